@@ -1,0 +1,300 @@
+Partial Public Class Form2
+    Inherits Form
+
+    ''' <summary>
+    ''' Rebuilds every project submenu each time the menu opens, so the lists follow the current
+    ''' project table and ComboBox100. A project can appear in several submenus at once: one
+    ''' fittings maker, one voltage class, one country and any number of wire types. If the project
+    ''' table is empty, every submenu is left empty.
+    ''' </summary>
+    Private Sub ContextMenuStrip50_Opening(sender As System.Object, e As System.ComponentModel.CancelEventArgs) Handles ContextMenuStrip50.Opening
+        Try
+
+            ' Clearing first is what stops items from piling up, because this handler runs on
+            ' every opening and only ever adds items.
+            ToolStripMenuItem300.DropDown.Items.Clear()
+            ToolStripMenuItem310.DropDown.Items.Clear()
+            ToolStripMenuItem320.DropDown.Items.Clear()
+            ToolStripMenuItem330.DropDown.Items.Clear()
+            ToolStripMenuItem340.DropDown.Items.Clear()
+            ToolStripMenuItem350.DropDown.Items.Clear()
+            ToolStripMenuItem360.DropDown.Items.Clear()
+            ToolStripMenuItem370.DropDown.Items.Clear()
+            ToolStripMenuItem380.DropDown.Items.Clear()
+            ToolStripMenuItem390.DropDown.Items.Clear()
+            ToolStripMenuItem400.DropDown.Items.Clear()
+            ToolStripMenuItem410.DropDown.Items.Clear()
+            ToolStripMenuItem420.DropDown.Items.Clear()
+            ToolStripMenuItem490.DropDown.Items.Clear()
+            ToolStripMenuItem500.DropDown.Items.Clear()
+            ToolStripMenuItem520.DropDown.Items.Clear()
+            ToolStripMenuItem530.DropDown.Items.Clear()
+
+
+            ' Any exception in this loop jumps to the outer Catch. That leaves the rest of this
+            ' loop and all four wire-type groups below unfilled for this opening.
+            For i As Integer = 0 To Form1.Database1DataSet1.Проект.Rows.Count - 1
+                If CBool(Form1.Database1DataSet1.Проект.Rows(i).Item(7) = "TALRIVIO") = True Then
+                    ' Only projects that ComboBox100 currently lists are offered. If two project
+                    ' rows share a name and both match, the name is added twice.
+                    If ComboBox100.Items.Contains(Form1.Database1DataSet1.Проект.Rows(i).Item(1)) = True Then
+                        ToolStripMenuItem300.DropDown.Items.Add(Form1.Database1DataSet1.Проект.Rows(i).Item(1))
+                    End If
+                End If
+                ' Column 3 holds a single value, so a project lands in at most one of these
+                ' voltage-class submenus. Each test is an exact string match, so any other
+                ' spelling falls into no group.
+                If CBool(Form1.Database1DataSet1.Проект.Rows(i).Item(3) = "ВЛ 0,4кВ") = True Then
+                    If ComboBox100.Items.Contains(Form1.Database1DataSet1.Проект.Rows(i).Item(1)) = True Then
+                        ToolStripMenuItem310.DropDown.Items.Add(Form1.Database1DataSet1.Проект.Rows(i).Item(1))
+                    End If
+                End If
+                If CBool(Form1.Database1DataSet1.Проект.Rows(i).Item(3) = "ВЛН 0,4кВ") = True Then
+                    If ComboBox100.Items.Contains(Form1.Database1DataSet1.Проект.Rows(i).Item(1)) = True Then
+                        ToolStripMenuItem320.DropDown.Items.Add(Form1.Database1DataSet1.Проект.Rows(i).Item(1))
+                    End If
+                End If
+                If CBool(Form1.Database1DataSet1.Проект.Rows(i).Item(3) = "ВЛ 6-20кВ") = True Then
+                    If ComboBox100.Items.Contains(Form1.Database1DataSet1.Проект.Rows(i).Item(1)) = True Then
+                        ToolStripMenuItem330.DropDown.Items.Add(Form1.Database1DataSet1.Проект.Rows(i).Item(1))
+                    End If
+                End If
+                If CBool(Form1.Database1DataSet1.Проект.Rows(i).Item(3) = "ВЛ 35кВ") = True Then
+                    If ComboBox100.Items.Contains(Form1.Database1DataSet1.Проект.Rows(i).Item(1)) = True Then
+                        ToolStripMenuItem340.DropDown.Items.Add(Form1.Database1DataSet1.Проект.Rows(i).Item(1))
+                    End If
+                End If
+                If CBool(Form1.Database1DataSet1.Проект.Rows(i).Item(3) = "ВЛ 110кВ") = True Then
+                    If ComboBox100.Items.Contains(Form1.Database1DataSet1.Проект.Rows(i).Item(1)) = True Then
+                        ToolStripMenuItem350.DropDown.Items.Add(Form1.Database1DataSet1.Проект.Rows(i).Item(1))
+                    End If
+                End If
+                If CBool(Form1.Database1DataSet1.Проект.Rows(i).Item(3) = "ВЛ 220кВ") = True Then
+                    If ComboBox100.Items.Contains(Form1.Database1DataSet1.Проект.Rows(i).Item(1)) = True Then
+                        ToolStripMenuItem360.DropDown.Items.Add(Form1.Database1DataSet1.Проект.Rows(i).Item(1))
+                    End If
+                End If
+                If CBool(Form1.Database1DataSet1.Проект.Rows(i).Item(3) = "Совместная") = True Then
+                    If ComboBox100.Items.Contains(Form1.Database1DataSet1.Проект.Rows(i).Item(1)) = True Then
+                        ToolStripMenuItem370.DropDown.Items.Add(Form1.Database1DataSet1.Проект.Rows(i).Item(1))
+                    End If
+                End If
+                If CBool(Form1.Database1DataSet1.Проект.Rows(i).Item(3) = "Освещение") = True Then
+                    If ComboBox100.Items.Contains(Form1.Database1DataSet1.Проект.Rows(i).Item(1)) = True Then
+                        ToolStripMenuItem380.DropDown.Items.Add(Form1.Database1DataSet1.Проект.Rows(i).Item(1))
+                    End If
+                End If
+                ' Column 6 is matched against four countries only. A project from any other
+                ' country appears in none of these submenus.
+                If CBool(Form1.Database1DataSet1.Проект.Rows(i).Item(6) = "Казахстан") = True Then
+                    If ComboBox100.Items.Contains(Form1.Database1DataSet1.Проект.Rows(i).Item(1)) = True Then
+                        ToolStripMenuItem490.DropDown.Items.Add(Form1.Database1DataSet1.Проект.Rows(i).Item(1))
+                    End If
+                End If
+                If CBool(Form1.Database1DataSet1.Проект.Rows(i).Item(6) = "Монголия") = True Then
+                    If ComboBox100.Items.Contains(Form1.Database1DataSet1.Проект.Rows(i).Item(1)) = True Then
+                        ToolStripMenuItem500.DropDown.Items.Add(Form1.Database1DataSet1.Проект.Rows(i).Item(1))
+                    End If
+                End If
+                If CBool(Form1.Database1DataSet1.Проект.Rows(i).Item(6) = "Беларусь") = True Then
+                    If ComboBox100.Items.Contains(Form1.Database1DataSet1.Проект.Rows(i).Item(1)) = True Then
+                        ToolStripMenuItem520.DropDown.Items.Add(Form1.Database1DataSet1.Проект.Rows(i).Item(1))
+                    End If
+                End If
+                If CBool(Form1.Database1DataSet1.Проект.Rows(i).Item(6) = "Украина") = True Then
+                    If ComboBox100.Items.Contains(Form1.Database1DataSet1.Проект.Rows(i).Item(1)) = True Then
+                        ToolStripMenuItem530.DropDown.Items.Add(Form1.Database1DataSet1.Проект.Rows(i).Item(1))
+                    End If
+                End If
+
+            Next
+
+            ' Each wire-type group has its own Try, so a failure here stops only this group's loop
+            ' for all remaining projects. The later groups still run.
+            Try
+                For i As Integer = 0 To Form1.Database1DataSet1.Проект.Rows.Count - 1
+
+                    For a As Integer = 0 To Form1.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1
+                        ' Wire rows whose column 2 is one of these six cross-sections are skipped
+                        ' entirely, whatever their type or usage flags.
+                        If CBool(
+                            Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(2) <> "2х16") And
+                            CBool(
+                            Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(2) <> "2х25") And
+                            CBool(
+                            Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(2) <> "2х35") And
+                            CBool(
+                            Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(2) <> "4х16") And
+                            CBool(
+                            Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(2) <> "4х25") And
+                            CBool(
+                            Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(2) <> "4х35") Then
+
+
+                            ' Column 10 holds one usage flag per project row, separated by "^".
+                            ' For example, "0^1^1" marks the wire as used by project rows 1 and 2
+                            ' but not row 0.
+                            Dim NewStr As String() = Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(10).ToString.Split({"^"c})
+
+                            ' The flag is picked by the project's row position i, not by its name,
+                            ' so the flags stay correct only while project rows keep their order.
+                            ' This index is read before the type check below. A column 10 with
+                            ' fewer than i+1 parts on any remaining wire row raises an exception
+                            ' and ends this group, even if that wire is of another type.
+                            If NewStr(i) = "1" Then
+
+
+                                If CBool(Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(1) = "СИП-2") = True Then
+                                    If ComboBox100.Items.Contains(Form1.Database1DataSet1.Проект.Rows(i).Item(1)) = True Then
+                                        ToolStripMenuItem390.DropDown.Items.Add(
+                                            Form1.Database1DataSet1.Проект.Rows(i).Item(1))
+                                    End If
+
+                                    ' Leaving the wire loop after the first matching wire adds
+                                    ' each project to this submenu at most once. A project that
+                                    ' has several matching wires is still listed only once.
+                                    Exit For
+                                End If
+                            End If
+                        End If
+
+                    Next
+                Next
+
+            Catch ex As Exception
+
+            End Try
+
+            ' This block follows the same pattern and rules as the СИП-2 block above, but for
+            ' СИП-3 wires into ToolStripMenuItem400.
+            Try
+                For i As Integer = 0 To Form1.Database1DataSet1.Проект.Rows.Count - 1
+
+                    For a As Integer = 0 To Form1.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1
+                        If CBool(
+                            Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(2) <> "2х16") And
+                            CBool(
+                            Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(2) <> "2х25") And
+                            CBool(
+                            Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(2) <> "2х35") And
+                            CBool(
+                            Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(2) <> "4х16") And
+                            CBool(
+                            Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(2) <> "4х25") And
+                            CBool(
+                            Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(2) <> "4х35") Then
+
+
+                            Dim NewStr As String() = Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(10).ToString.Split({"^"c})
+
+                            If NewStr(i) = "1" Then
+
+                                If CBool(Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(1) = "СИП-3") = True Then
+                                    If ComboBox100.Items.Contains(Form1.Database1DataSet1.Проект.Rows(i).Item(1)) = True Then
+                                        ToolStripMenuItem400.DropDown.Items.Add(
+                                            Form1.Database1DataSet1.Проект.Rows(i).Item(1))
+                                    End If
+
+                                    Exit For
+                                End If
+                            End If
+                        End If
+
+                    Next
+                Next
+
+            Catch ex As Exception
+
+            End Try
+
+            ' This block follows the same pattern and rules, for СИП-4 wires into
+            ' ToolStripMenuItem410.
+            Try
+                For i As Integer = 0 To Form1.Database1DataSet1.Проект.Rows.Count - 1
+
+                    For a As Integer = 0 To Form1.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1
+                        If CBool(
+                            Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(2) <> "2х16") And
+                            CBool(
+                            Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(2) <> "2х25") And
+                            CBool(
+                            Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(2) <> "2х35") And
+                            CBool(
+                            Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(2) <> "4х16") And
+                            CBool(
+                            Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(2) <> "4х25") And
+                            CBool(
+                            Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(2) <> "4х35") Then
+
+                            Dim newstr As String() = Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(10).ToString.Split({"^"c})
+
+                            If newstr(i) = "1" Then
+
+
+                                If CBool(Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(1) = "СИП-4") = True Then
+                                    If ComboBox100.Items.Contains(Form1.Database1DataSet1.Проект.Rows(i).Item(1)) = True Then
+                                        ToolStripMenuItem410.DropDown.Items.Add(
+                                            Form1.Database1DataSet1.Проект.Rows(i).Item(1))
+                                    End If
+
+                                    Exit For
+                                End If
+                            End If
+                        End If
+                    Next
+                Next
+
+            Catch ex As Exception
+
+            End Try
+
+            ' This block follows the same pattern and rules, for АС wires into
+            ' ToolStripMenuItem420.
+            Try
+                For i As Integer = 0 To Form1.Database1DataSet1.Проект.Rows.Count - 1
+
+                    For a As Integer = 0 To Form1.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1
+                        If CBool(
+                            Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(2) <> "2х16") And
+                            CBool(
+                            Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(2) <> "2х25") And
+                            CBool(
+                            Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(2) <> "2х35") And
+                            CBool(
+                            Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(2) <> "4х16") And
+                            CBool(
+                            Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(2) <> "4х25") And
+                            CBool(
+                            Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(2) <> "4х35") Then
+
+
+                            Dim NewStr As String() = Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(10).ToString.Split({"^"c})
+
+                            If NewStr(i) = "1" Then
+
+                                If CBool(Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(1) = "АС") = True Then
+                                    If ComboBox100.Items.Contains(Form1.Database1DataSet1.Проект.Rows(i).Item(1)) = True Then
+                                        ToolStripMenuItem420.DropDown.Items.Add(
+                                            Form1.Database1DataSet1.Проект.Rows(i).Item(1))
+                                    End If
+
+                                    Exit For
+                                End If
+                            End If
+                        End If
+
+                    Next
+                Next
+
+            Catch ex As Exception
+
+            End Try
+
+
+        Catch ex As Exception
+
+        End Try
+
+    End Sub
+
+End Class

@@ -1,0 +1,57 @@
+Partial Class Form2
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents GroupBox5 As GroupBox
+    Friend WithEvents Button3 As Button
+    Friend WithEvents ComboBox8 As ComboBox
+    Friend WithEvents ContextMenuStrip3 As ContextMenuStrip
+    Friend WithEvents ToolStripMenuItem3 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem4 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem5 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem6 As ToolStripMenuItem
+    Friend WithEvents ContextMenuStrip4 As ContextMenuStrip
+    Friend WithEvents ToolStripMenuItem7 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem8 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem9 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem10 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem11 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem12 As ToolStripMenuItem
+    Friend WithEvents GroupBox6 As GroupBox
+    Friend WithEvents ComboBox7 As ComboBox
+    Friend WithEvents Label11 As Label
+    Friend WithEvents TextBox13 As TextBox
+    Friend WithEvents CheckBox1 As CheckBox
+    Friend WithEvents TextBox12 As TextBox
+    Friend WithEvents Label10 As Label
+    Friend WithEvents ToolStripSeparator3 As ToolStripSeparator
+    Friend WithEvents ToolStripButton7 As ToolStripButton
+    Friend WithEvents ComboBox5 As ComboBox
+    Friend WithEvents Label12 As Label
+    Friend WithEvents ToolStripButton9 As ToolStripButton
+    Friend WithEvents TabPage2 As TabPage
+    Friend WithEvents GroupBox7 As GroupBox
+    Friend WithEvents TextBox105 As TextBox
+    Friend WithEvents Label18 As Label
+    Friend WithEvents TextBox104 As TextBox
+    Friend WithEvents Label17 As Label
+    Friend WithEvents ComboBox103 As ComboBox
+    Friend WithEvents Label13 As Label
+    Friend WithEvents GroupBox10 As GroupBox
+    Friend WithEvents Button5 As Button
+    Friend WithEvents TextBox102 As TextBox
+    Friend WithEvents Label19 As Label
+    Friend WithEvents TextBox101 As TextBox
+    Friend WithEvents Label20 As Label
+    Friend WithEvents ComboBox100 As ComboBox
+    Friend WithEvents Label21 As Label
+    Friend WithEvents ToolStrip3 As ToolStrip
+    Friend WithEvents Label22 As Label
+    Friend WithEvents TabControl1 As TabControl
+    Friend WithEvents TabPage5 As TabPage
+    Friend WithEvents SplitContainer5 As SplitContainer
+    Friend WithEvents SplitContainer4 As SplitContainer
+    Friend WithEvents TabPage6 As TabPage
+    Friend WithEvents ToolStripButton11 As ToolStripButton
+    Friend WithEvents ToolStripSeparator4 As ToolStripSeparator
+    Friend WithEvents ToolStripButton10 As ToolStripButton
+End Class

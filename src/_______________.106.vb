@@ -1,0 +1,36 @@
+Imports System.Data.SQLite
+
+Partial Public Class Экспресс_панель
+    Inherits System.Windows.Forms.Form
+
+    Private Sub ToolStripMenuItem78_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem78.Click
+        ' Errors raised by the main window's command are swallowed, so a failed command gives no
+        ' message.
+        Try
+            Кабель_основная.ToolStripMenuItem32.PerformClick()
+        Catch ex As Exception
+        End Try
+
+    End Sub
+
+    ''' <summary>
+    ''' Same target as ToolStripMenuItem78_Click.
+    ''' </summary>
+    Private Sub ToolStripMenuItem110_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Try
+            Кабель_основная.ToolStripMenuItem32.PerformClick()
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    Private Sub ToolStripMenuItem111_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Try
+            ' Runs whatever handlers ToolStripMenuItem79 has.
+            ToolStripMenuItem79.PerformClick()
+        Catch ex As Exception
+
+        End Try
+
+    End Sub
+
+End Class

@@ -1,0 +1,56 @@
+Partial Public Class Кабель_основная
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Button13 As System.Windows.Forms.Button
+    Friend WithEvents Button14 As System.Windows.Forms.Button
+    Friend WithEvents TextBox16G As System.Windows.Forms.TextBox
+    Friend WithEvents Label14G As System.Windows.Forms.Label
+    Friend WithEvents TextBox15G As System.Windows.Forms.TextBox
+    Friend WithEvents Label13G As System.Windows.Forms.Label
+    Friend WithEvents TextBox14G As System.Windows.Forms.TextBox
+    Friend WithEvents Label12G As System.Windows.Forms.Label
+    Friend WithEvents TextBox13G As System.Windows.Forms.TextBox
+    Friend WithEvents Label11G As System.Windows.Forms.Label
+    Friend WithEvents TextBox12G As System.Windows.Forms.TextBox
+    Friend WithEvents Label10G As System.Windows.Forms.Label
+    Friend WithEvents TextBox10G As System.Windows.Forms.TextBox
+    Friend WithEvents Label9G As System.Windows.Forms.Label
+    Friend WithEvents TextBox44 As System.Windows.Forms.TextBox
+    Friend WithEvents Label55 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox12 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label49 As System.Windows.Forms.Label
+    Friend WithEvents Label50 As System.Windows.Forms.Label
+    Friend WithEvents Label51 As System.Windows.Forms.Label
+    Friend WithEvents Label52 As System.Windows.Forms.Label
+    Friend WithEvents Label53 As System.Windows.Forms.Label
+    Friend WithEvents Label54 As System.Windows.Forms.Label
+    Friend WithEvents TextBox8GS As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox7GS As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox6GS As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox5GS As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox4GS As System.Windows.Forms.TextBox
+    Friend WithEvents CheckBox3GS As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox1GS As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox2GS As System.Windows.Forms.CheckBox
+    Friend WithEvents PictureBox6 As System.Windows.Forms.PictureBox
+    Friend WithEvents TextBox28 As System.Windows.Forms.TextBox
+    Friend WithEvents TabPage12 As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox13 As System.Windows.Forms.GroupBox
+    Friend WithEvents Button17 As System.Windows.Forms.Button
+    Friend WithEvents DataGridView1 As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridView3 As System.Windows.Forms.DataGridView
+    Friend WithEvents ToolStrip5 As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripButton17 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButton18 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents TextBox1T As System.Windows.Forms.TextBox
+    Friend WithEvents Label44 As System.Windows.Forms.Label
+    Friend WithEvents Label43 As System.Windows.Forms.Label
+    Friend WithEvents ContextMenuStrip3 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TextBox34 As System.Windows.Forms.TextBox
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents TextBox38 As System.Windows.Forms.TextBox
+    Friend WithEvents Label56 As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,17 @@
+Imports System
+
+
+Partial Public Class Кабель_основная
+    Inherits System.Windows.Forms.Form
+
+    Private Sub startForm10()
+        Try
+            Dim newForm = New fStatus
+            ' Modal call blocks until the dialog closes; any exception is discarded.
+            newForm.ShowDialog()
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
+End Class

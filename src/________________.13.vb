@@ -1,0 +1,431 @@
+Partial Public Class Редактор_траншеи
+    Inherits System.Windows.Forms.Form
+
+    ''' <summary>
+    ''' &amp;H1000 is the same bit as MsgBoxStyle.SystemModal, so these prompts stay above other
+    ''' windows.
+    ''' </summary>
+    Private Const TopMostMsg = &H1000
+
+    Public MOZHNOU As Integer
+
+    ''' <summary>
+    ''' Row index in Первоначальная_База.DataGridView8 of the record being edited. Every write in
+    ''' the Save handler goes to this row.
+    ''' </summary>
+    Private bnomerU As Integer
+
+    Friend WithEvents ComboBox9 As System.Windows.Forms.ComboBox
+
+
+    ''' <summary>
+    ''' Saves the form back into the selected record, then writes the table through daТраншея.
+    ''' </summary>
+    Private Sub Button2U_Click(sender As Object, e As EventArgs) Handles Button2U.Click
+
+        ' Demo mode blocks saving before any checks run.
+        If Первоначальная.DEMO <> 0 Then
+            MsgBox("Сохранить можно только для полной версии!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "DEMO версия")
+            Exit Sub
+        End If
+
+        Try
+            If ComboBox1U.Text = "" Then
+                MsgBox("Выберите котлован из списка!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                Exit Sub
+            End If
+            ' The record name is required because it replaces the name in column 1 and in
+            ' ComboBox1U.
+            If TextBox30U.Text = "" Then
+                MsgBox("Заполните наименование котлована!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                Exit Sub
+            End If
+
+            Dim vopros1 = MsgBox("Вы уверены, что хотите СОХРАНИТЬ все изменения???", vbYesNoCancel + vbQuestion + TopMostMsg, "Сообщение")
+            ' With Yes/No/Cancel buttons only Yes lets the save go on.
+            If vopros1 = vbNo Or vopros1 = vbCancel Or vopros1 = vbAbort Or vopros1 = vbIgnore Then
+                Exit Sub
+            End If
+
+            Первоначальная_База.DataGridView8.Item(1, bnomerU).Value = TextBox30U.Text
+
+            ' Errors while copying the picture do not stop the save. The rest of the record is
+            ' still written.
+            Try
+
+                ' A picture is copied into put only when the record had none before. If it already
+                ' had one, only the file name is written to column 4 and no file is copied.
+                If PamkartinkaUOLD = "" Then
+                    If PamkartinkaU <> "" Then
+                        If IO.File.Exists(put & FileIO.FileSystem.GetName(PamkartinkaU)) Then
+                            Dim ch As Integer = 1
+                            Dim chimy As String = FileIO.FileSystem.GetName(PamkartinkaU)
+                            ' Looks for a free name by prefixing a counter to the picture's file
+                            ' name. For example, if "a.jpg" exists it tries "1a.jpg", then
+                            ' "2a.jpg", and so on, so an existing file in put is not overwritten.
+                            Do While IO.File.Exists(put & FileIO.FileSystem.GetName(chimy))
+                                chimy = ch & FileIO.FileSystem.GetName(PamkartinkaU)
+                                ch = ch + 1
+                            Loop
+                            IO.File.Copy(PamkartinkaU, put & chimy)
+                            Первоначальная_База.DataGridView8.Item(4, bnomerU).Value = FileIO.FileSystem.GetName(put & chimy)
+                            Первоначальная_База.DataGridView8.Item(4, bnomerU).Value = FileIO.FileSystem.GetName(PamkartinkaU)
+                        Else
+                            IO.File.Copy(PamkartinkaU, put & FileIO.FileSystem.GetName(PamkartinkaU), True)
+                            Первоначальная_База.DataGridView8.Item(4, bnomerU).Value = FileIO.FileSystem.GetName(PamkartinkaU)
+                        End If
+                    Else
+                        Первоначальная_База.DataGridView8.Item(4, bnomerU).Value = ""
+                    End If
+                Else
+                    Первоначальная_База.DataGridView8.Item(4, bnomerU).Value = FileIO.FileSystem.GetName(PamkartinkaU)
+                End If
+                ' After a save the old and new picture are the same, so saving again does not copy
+                ' the file a second time.
+                PamkartinkaUOLD = PamkartinkaU
+            Catch ex As Exception
+
+            End Try
+
+            ' Cable rows are joined with "^" and their fields with "*". The order is
+            ' col1*flag*col4*col5*col6*flag*col8*col10, where the flags are 1 or 0. Two rows give
+            ' "A*1*x*y*z*0*p*q^B*0*...". The first row is handled apart so the string has no
+            ' leading "^". An empty grid gives "".
+            Dim strokakabel As String = ""
+            For el = 0 To DataGridView2U.RowCount - 1
+                If el = 0 Then
+                    strokakabel = DataGridView2U.Item(1, el).Value
+                    If DataGridView2U.Item(2, el).Value = True Then
+                        strokakabel = strokakabel & "*1"   'выведен заказчиком
+                    Else
+                        strokakabel = strokakabel & "*0" 'не выведен
+                    End If
+                    strokakabel = strokakabel + "*" + DataGridView2U.Item(4, el).Value + "*" + DataGridView2U.Item(5, el).Value + "*" + DataGridView2U.Item(6, el).Value
+                    If DataGridView2U.Item(7, el).Value = True Then
+                        strokakabel = strokakabel & "*1"   'выведен заказчиком
+                    Else
+                        strokakabel = strokakabel & "*0" 'не выведен
+                    End If
+                    strokakabel = strokakabel + "*" + DataGridView2U.Item(8, el).Value + "*" + DataGridView2U.Item(10, el).Value
+                Else
+                    strokakabel = strokakabel + "^" + DataGridView2U.Item(1, el).Value
+                    If DataGridView2U.Item(2, el).Value = True Then
+                        strokakabel = strokakabel & "*1"   'выведен заказчиком
+                    Else
+                        strokakabel = strokakabel & "*0" 'не выведен
+                    End If
+                    strokakabel = strokakabel + "*" + DataGridView2U.Item(4, el).Value + "*" + DataGridView2U.Item(5, el).Value + "*" + DataGridView2U.Item(6, el).Value
+                    If DataGridView2U.Item(7, el).Value = True Then
+                        strokakabel = strokakabel & "*1"   'выведен заказчиком
+                    Else
+                        strokakabel = strokakabel & "*0" 'не выведен
+                    End If
+                    strokakabel = strokakabel + "*" + DataGridView2U.Item(8, el).Value + "*" + DataGridView2U.Item(10, el).Value
+                End If
+
+            Next
+
+            Первоначальная_База.DataGridView8.Item(3, bnomerU).Value = strokakabel
+
+
+            ' Nine fields joined with "^" in this fixed order. Whatever reads column 5 splits them
+            ' by position, so the order must not change.
+            Dim strokakabelbase = ""
+            strokakabelbase = TextBox20U.Text                                      'номер котлована
+            strokakabelbase = strokakabelbase & "^" & TextBox21U.Text              'тип котлована
+            strokakabelbase = strokakabelbase & "^" & TextBox22U.Text             'координаты
+            If CheckBox1U.Checked = True Then
+                strokakabelbase = strokakabelbase & "^" & "1"  'готов
+            Else
+                strokakabelbase = strokakabelbase & "^" & "0"  'не готов
+            End If
+            strokakabelbase = strokakabelbase & "^" & TextBox23U.Text       'высота мин
+            strokakabelbase = strokakabelbase & "^" & TextBox24U.Text     ' ширина мин
+            strokakabelbase = strokakabelbase & "^" & TextBox25U.Text    'длина с/ка
+            strokakabelbase = strokakabelbase & "^" & TextBox26U.Text    'глубина
+            strokakabelbase = strokakabelbase & "^" & TextBox27U.Text    'комментарий
+            Первоначальная_База.DataGridView8.Item(5, bnomerU).Value = strokakabelbase
+
+            ' Column 6 keeps its value unless it is DBNull, which becomes "". Columns 7 and 8 are
+            ' always cleared.
+            If (Первоначальная_База.DataGridView8.Item(6, bnomerU).Value Is DBNull.Value) = False Then
+            Else
+                Первоначальная_База.DataGridView8.Item(6, bnomerU).Value = ""
+            End If
+            Первоначальная_База.DataGridView8.Item(7, bnomerU).Value = ""
+            Первоначальная_База.DataGridView8.Item(8, bnomerU).Value = ""
+
+
+            ' Column 9 holds the change status. "2" is what Save As writes for a new record, and
+            ' it is kept here. Any other value, or DBNull, becomes "1", marking a user correction.
+            Try
+                If (Первоначальная_База.DataGridView8.Item(9, bnomerU).Value Is DBNull.Value) = False Then
+                    If Первоначальная_База.DataGridView8.Item(9, bnomerU).Value <> "2" Then
+                        Первоначальная_База.DataGridView8.Item(9, bnomerU).Value = "1"
+                        ToolStripLabel1.Text = "Данные откорректированы пользователем!"
+                    End If
+                Else
+                    Первоначальная_База.DataGridView8.Item(9, bnomerU).Value = "1"
+                    ToolStripLabel1.Text = "Данные откорректированы пользователем!"
+                End If
+                ' The status text is also kept in SVOISTVA(3).
+                SVOISTVA(3) = ToolStripLabel1.Text
+            Catch EX As Exception
+
+            End Try
+
+            Первоначальная_База.DataGridView8.Item(10, bnomerU).Value = ""       ''owner^typeshtr^nomer^vid
+
+
+
+            Try
+                ' When no owner is chosen the string still starts with "^". This keeps four
+                ' positions, for example "^t^n^v".
+                If ComboBox31U.Text = "" Or ComboBox31U.Text = Nothing Then
+                    Первоначальная_База.DataGridView8.Item(10, bnomerU).Value = "^" & TextBox32U.Text & "^" & TextBox33U.Text & "^" & TextBox34U.Text
+                Else
+                    Первоначальная_База.DataGridView8.Item(10, bnomerU).Value = ComboBox31U.Text & "^" & TextBox32U.Text & "^" & TextBox33U.Text & "^" & TextBox34U.Text
+                End If
+            Catch ex As Exception
+            End Try
+
+            Первоначальная_База.DataGridView8.Item(11, bnomerU).Value = ""   'причина обезличения
+            Первоначальная_База.DataGridView8.Item(12, bnomerU).Value = ""
+            Первоначальная_База.DataGridView8.Item(13, bnomerU).Value = ""
+            Первоначальная_База.DataGridView8.Item(14, bnomerU).Value = ""
+
+
+            Первоначальная.daТраншея.Update(Первоначальная.dsТраншея.Tables(0))
+
+            ' Rebuilds both lists on Кабель_основная from rows whose column 2 is "Муфта", so a
+            ' renamed record shows under its new name. The earlier text of ComboBox9 is restored
+            ' only if that name is still present.
+            Try
+                Dim s = Кабель_основная.ComboBox9.Text
+                Кабель_основная.ComboBox9.Items.Clear()
+                Кабель_основная.ComboBox10.Items.Clear()
+                For y = 0 To Первоначальная_База.DataGridView8.Rows.Count - 1
+                    If Первоначальная_База.DataGridView8.Item(2, y).Value = "Муфта" Then
+                        Кабель_основная.ComboBox9.Items.Add(Первоначальная_База.DataGridView8.Item(1, y).Value)
+                        Кабель_основная.ComboBox10.Items.Add(Первоначальная_База.DataGridView8.Item(1, y).Value)
+                    End If
+                Next
+                If Кабель_основная.ComboBox9.Items.Contains(s) Then
+                    Кабель_основная.ComboBox9.Text = s
+                End If
+            Catch ex As Exception
+
+            End Try
+
+
+
+            Try
+                ' Random.Next with equal bounds returns that bound, so the toast always gets 2000
+                ' and a height of 100.
+                Dim mm As New ToastForm(rng.Next(2000, 2000), "Котлован сохранен!!!")
+                mm.Height = rng.Next(100, 100)
+                mm.Show()
+            Catch ex As Exception
+            End Try
+            Try
+                ' The selected item is replaced in place, which keeps the same index, so the
+                ' selection stays on the edited record.
+                If ComboBox1U.Text = TextBox30U.Text Then
+                Else
+                    Dim y2 = ComboBox1U.SelectedIndex
+                    ComboBox1U.Items.Item(y2) = TextBox30U.Text
+                    ComboBox1U.SelectedIndex = y2
+                End If
+            Catch ex As Exception
+            End Try
+
+        Catch ex As Exception
+
+            ' Any error not caught by an inner block ends the save with this message. Cells
+            ' already written stay changed in the grid.
+            MsgBox("Котлован не сохранен, обратитесь к разработчику!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+
+
+        End Try
+
+
+    End Sub
+
+
+    ''' <summary>
+    ''' Saves the form as a new record under a name entered in Кабель_название.
+    ''' </summary>
+    Private Sub Button3U_Click(sender As Object, e As EventArgs) Handles Button3U.Click
+        If Первоначальная.DEMO <> 0 Then
+            MsgBox("Сохранить можно только для полной версии!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "DEMO версия")
+            Exit Sub
+        End If
+
+        Try
+            If ComboBox1U.Text = "" Then
+                MsgBox("Выберите котлован из списка!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                Exit Sub
+            End If
+
+            Dim vopros1 = MsgBox("Вы уверены, что хотите СОХРАНИТЬ котлован КАК???", vbYesNoCancel + vbQuestion + TopMostMsg, "Сообщение")
+            If vopros1 = vbNo Or vopros1 = vbCancel Or vopros1 = vbAbort Or vopros1 = vbIgnore Then
+                Exit Sub
+            End If
+
+            ' MOZHNOU and NaimenU are reset before the dialog opens so values from an earlier run
+            ' cannot pass as a confirmed name. If MOZHNOU is still 0 afterwards, the handler
+            ' leaves.
+            Try
+                Me.Enabled = False
+                MOZHNOU = 0
+                NaimenU = ""
+                Varint = 4
+                Dim KabelName As New Кабель_название
+                KabelName.ShowDialog()
+                If MOZHNOU = 0 Then
+                    Exit Sub
+                End If
+
+            Catch ex As Exception
+
+            End Try
+            If NaimenU = "" Then
+                MsgBox("Название котлована пустым быть не может!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                Exit Sub
+            End If
+
+            ' Names must be unique among the list items. The check is an exact string match.
+            If ComboBox1U.Items.Contains(NaimenU) Then
+                MsgBox("Такое название уже существует!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                Exit Sub
+            End If
+
+
+            ComboBox1U.Items.Add(NaimenU)
+            Dim mestonahZU As String = ""
+            Try
+                If PamkartinkaU <> "" Then
+                    mestonahZU = FileIO.FileSystem.GetName(PamkartinkaU)
+                Else
+                    mestonahZU = ""
+                End If
+            Catch ex As Exception
+
+            End Try
+
+            Dim strokakabel As String = ""
+            For i = 0 To DataGridView2U.RowCount - 1
+                If i = 0 Then
+                    strokakabel = DataGridView2U.Item(1, i).Value
+                    If DataGridView2U.Item(2, i).Value = True Then
+                        strokakabel = strokakabel & "*1"   'выведен заказчиком
+                    Else
+                        strokakabel = strokakabel & "*0" 'не выведен
+                    End If
+                    strokakabel = strokakabel + "*" + DataGridView2U.Item(4, i).Value + "*" + DataGridView2U.Item(5, i).Value + "*" + DataGridView2U.Item(6, i).Value
+                    If DataGridView2U.Item(7, i).Value = True Then
+                        strokakabel = strokakabel & "*1"   'выведен заказчиком
+                    Else
+                        strokakabel = strokakabel & "*0" 'не выведен
+                    End If
+                    strokakabel = strokakabel + "*" + DataGridView2U.Item(8, i).Value + "*" + DataGridView2U.Item(10, i).Value
+                Else
+                    strokakabel = strokakabel + "^" + DataGridView2U.Item(1, i).Value
+                    If DataGridView2U.Item(2, i).Value = True Then
+                        strokakabel = strokakabel & "*1"   'выведен заказчиком
+                    Else
+                        strokakabel = strokakabel & "*0" 'не выведен
+                    End If
+                    strokakabel = strokakabel + "*" + DataGridView2U.Item(4, i).Value + "*" + DataGridView2U.Item(5, i).Value + "*" + DataGridView2U.Item(6, i).Value
+                    If DataGridView2U.Item(7, i).Value = True Then
+                        strokakabel = strokakabel & "*1"   'выведен заказчиком
+                    Else
+                        strokakabel = strokakabel & "*0" 'не выведен
+                    End If
+                    strokakabel = strokakabel + "*" + DataGridView2U.Item(8, i).Value + "*" + DataGridView2U.Item(10, i).Value
+                End If
+
+            Next
+
+            Dim strokakabelbase = ""
+            Dim strokakabelbaseold = ""
+            Dim strokakabelbaseNEW = ""
+            strokakabelbaseNEW = TextBox20U.Text                                      'номер котлована
+            strokakabelbaseNEW = strokakabelbaseNEW & "^" & TextBox21U.Text              'тип котлована
+            strokakabelbaseNEW = strokakabelbaseNEW & "^" & TextBox22U.Text            'координаты
+            If CheckBox1U.Checked = True Then
+                strokakabelbaseNEW = strokakabelbaseNEW & "^" & "1"  'готов
+            Else
+                strokakabelbaseNEW = strokakabelbaseNEW & "^" & "0"  'не готов
+            End If
+            strokakabelbaseNEW = strokakabelbaseNEW & "^" & TextBox23U.Text       'высота мин
+            strokakabelbaseNEW = strokakabelbaseNEW & "^" & TextBox24U.Text     ' ширина мин
+            strokakabelbaseNEW = strokakabelbaseNEW & "^" & TextBox25U.Text    'длина с/ка
+            strokakabelbaseNEW = strokakabelbaseNEW & "^" & TextBox26U.Text    'глубина
+            strokakabelbaseNEW = strokakabelbaseNEW & "^" & TextBox27U.Text    'комментарий
+
+            Try
+                Dim dTable As DataTable = Первоначальная.dsТраншея.Tables(0)
+                Dim newRow As DataRow = dTable.NewRow()
+                ' The new id is the last grid row's column 0 plus one, so a last id of 41 gives
+                ' 42. This relies on the last row holding the highest id. With an empty grid the
+                ' lookup throws, and the catch below skips adding the row.
+                newRow(0) = Первоначальная_База.DataGridView8.Item(0, Первоначальная_База.DataGridView8.Rows.Count - 1).Value + 1
+                newRow(1) = NaimenU
+                ' New records are always of type "Муфта", so they appear in the lists rebuilt from
+                ' that type.
+                newRow(2) = "Муфта"
+                newRow(3) = strokakabel
+                ' Only the file name is stored. This handler copies no picture file into put.
+                newRow(4) = mestonahZU
+                newRow(5) = strokakabelbaseNEW
+                newRow(6) = ""
+                newRow(7) = ""
+                newRow(8) = ""
+                ' "2" marks the record as added by the user. The Save handler keeps this value
+                ' instead of replacing it with "1".
+                newRow(9) = "2"
+                newRow(10) = ""   ''owner^typeshtr^nomer^vid
+                Try
+                    If ComboBox31U.Text = "" Or ComboBox31U.Text = Nothing Then
+                        newRow(10) = "^" & TextBox32U.Text & "^" & TextBox33U.Text & "^" & TextBox34U.Text
+                    Else
+                        newRow(10) = ComboBox31U.Text & "^" & TextBox32U.Text & "^" & TextBox33U.Text & "^" & TextBox34U.Text
+                    End If
+                Catch ex As Exception
+                End Try
+                newRow(11) = ""   'причина обезличения
+                newRow(12) = ""
+                newRow(13) = ""
+                newRow(14) = ""
+                ' The row is added to the shared table and the grid is rebound to it before the
+                ' adapter writes.
+                dTable.Rows.Add(newRow)
+                Первоначальная_База.DataGridView8.DataSource = dTable
+                ToolStripLabel1.Text = "Данные добавлены пользователем!"
+                SVOISTVA(3) = ToolStripLabel1.Text
+                Первоначальная.daТраншея.Update(Первоначальная.dsТраншея.Tables(0))
+            Catch ex As Exception
+
+            End Try
+            ' Selecting the new name switches the form to the record just added.
+            ComboBox1U.SelectedItem = NaimenU
+
+            Try
+                Dim mm As New ToastForm(rng.Next(2000, 2000), "Новый котлован сохранен!!!")
+                mm.Height = rng.Next(100, 100)
+                mm.Show()
+            Catch ex As Exception
+            End Try
+
+        Catch ex As Exception
+
+            MsgBox("Котлован не сохранен, обратитесь к разработчику!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+
+
+        End Try
+
+
+    End Sub
+
+End Class

@@ -1,0 +1,56 @@
+Partial Class Редактор_траншеи
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TextBox25D As TextBox
+    Friend WithEvents Label20 As Label
+    Friend WithEvents ContextMenuStrip3 As ContextMenuStrip
+    Friend WithEvents ContextMenuStrip5 As ContextMenuStrip
+    Friend WithEvents ToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents DataGridView2U As DataGridView
+    Friend WithEvents GroupBox5 As GroupBox
+    Friend WithEvents TextBox22U As TextBox
+    Friend WithEvents Label30 As Label
+    Friend WithEvents TextBox20U As TextBox
+    Friend WithEvents Label32 As Label
+    Friend WithEvents PictureBox1U As PictureBox
+    Friend WithEvents Button13U As Button
+    Friend WithEvents ComboBox1U As ComboBox
+    Friend WithEvents Button1U As Button
+    Friend WithEvents Button4U As Button
+    Friend WithEvents Button3U As Button
+    Friend WithEvents Button2U As Button
+    Friend WithEvents Label23 As Label
+    Friend WithEvents GroupBox2U As GroupBox
+    Friend WithEvents TextBox6U As TextBox
+    Friend WithEvents Label11U As Label
+    Friend WithEvents Button9U As Button
+    Friend WithEvents ComboBox6U As ComboBox
+    Friend WithEvents Label10U As Label
+    Friend WithEvents TextBox5U As TextBox
+    Friend WithEvents Button8U As Button
+    Friend WithEvents Label9U As Label
+    Friend WithEvents ComboBox5U As ComboBox
+    Friend WithEvents Label8U As Label
+    Friend WithEvents TextBox4U As TextBox
+    Friend WithEvents Label7U As Label
+    Friend WithEvents Button7U As Button
+    Friend WithEvents ComboBox4U As ComboBox
+    Friend WithEvents Label6U As Label
+    Friend WithEvents TextBox7U As TextBox
+    Friend WithEvents Label13U As Label
+    Friend WithEvents Button15U As Button
+    Friend WithEvents ComboBox7U As ComboBox
+    Friend WithEvents Label12U As Label
+    Friend WithEvents Button12U As Button
+    Friend WithEvents Button11U As Button
+    Friend WithEvents Button10U As Button
+    Friend WithEvents ContextMenuStrip6 As ContextMenuStrip
+    Friend WithEvents ContextMenuStrip7 As ContextMenuStrip
+    Friend WithEvents TextBox23U As TextBox
+    Friend WithEvents Label25 As Label
+    Friend WithEvents Label24 As Label
+    Friend WithEvents CheckBox1U As CheckBox
+    Friend WithEvents TextBox26U As TextBox
+    Friend WithEvents Label28 As Label
+    Friend WithEvents TextBox25U As TextBox
+End Class

@@ -1,0 +1,56 @@
+Partial Class Редактор_траншеи
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label27 As Label
+    Friend WithEvents TextBox24U As TextBox
+    Friend WithEvents Label26 As Label
+    Friend WithEvents TextBox21U As TextBox
+    Friend WithEvents TextBox27U As TextBox
+    Friend WithEvents Label29 As Label
+    Friend WithEvents ContextMenuStrip10 As ContextMenuStrip
+    Friend WithEvents ToolStripMenuItem2 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem3 As ToolStripMenuItem
+    Friend WithEvents ContextMenuStrip11 As ContextMenuStrip
+    Friend WithEvents ToolStripMenuItem4 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem5 As ToolStripMenuItem
+    Friend WithEvents Label31 As Label
+    Friend WithEvents GroupBox4 As GroupBox
+    Friend WithEvents TextBox11G As TextBox
+    Friend WithEvents Label20G As Label
+    Friend WithEvents Button15G As Button
+    Friend WithEvents ComboBox9G As ComboBox
+    Friend WithEvents Label34 As Label
+    Friend WithEvents TextBox5G As TextBox
+    Friend WithEvents Button8G As Button
+    Friend WithEvents Label9G As Label
+    Friend WithEvents ComboBox5G As ComboBox
+    Friend WithEvents Label42 As Label
+    Friend WithEvents TextBox4G As TextBox
+    Friend WithEvents Label7G As Label
+    Friend WithEvents Button7G As Button
+    Friend WithEvents ComboBox4G As ComboBox
+    Friend WithEvents Label44 As Label
+    Friend WithEvents Button13G As Button
+    Friend WithEvents Button2G As Button
+    Friend WithEvents Button3G As Button
+    Friend WithEvents ComboBox1G As ComboBox
+    Friend WithEvents Button4G As Button
+    Friend WithEvents Button1G As Button
+    Friend WithEvents Button12G As Button
+    Friend WithEvents Button11G As Button
+    Friend WithEvents Button10G As Button
+    Friend WithEvents PictureBox1G As PictureBox
+    Friend WithEvents DataGridView2G As DataGridView
+    Friend WithEvents ContextMenuStrip9 As ContextMenuStrip
+    Friend WithEvents ContextMenuStrip8 As ContextMenuStrip
+    Friend WithEvents GroupBox10 As GroupBox
+    Friend WithEvents Label33 As Label
+    Friend WithEvents Label35 As Label
+    Friend WithEvents Label36 As Label
+    Friend WithEvents Label37 As Label
+    Friend WithEvents Label43 As Label
+    Friend WithEvents Label45 As Label
+    Friend WithEvents TextBox8G As TextBox
+    Friend WithEvents TextBox7G As TextBox
+    Friend WithEvents TextBox6G As TextBox
+End Class

@@ -1,0 +1,51 @@
+Partial Class Редактор_траншеи
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Button12M As System.Windows.Forms.Button
+    Friend WithEvents Button11M As System.Windows.Forms.Button
+    Friend WithEvents Button10M As System.Windows.Forms.Button
+    Friend WithEvents PictureBox1M As System.Windows.Forms.PictureBox
+    Friend WithEvents DataGridView2M As System.Windows.Forms.DataGridView
+    Friend WithEvents GroupBox12 As System.Windows.Forms.GroupBox
+    Friend WithEvents Button3MM As System.Windows.Forms.Button
+    Friend WithEvents Button2MM As System.Windows.Forms.Button
+    Friend WithEvents Button1MM As System.Windows.Forms.Button
+    Friend WithEvents TextBox8MM As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox7MM As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox6MM As System.Windows.Forms.TextBox
+    Friend WithEvents CheckBox6MM As System.Windows.Forms.CheckBox
+    Friend WithEvents TextBox5MM As System.Windows.Forms.TextBox
+    Friend WithEvents CheckBox5MM As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox4MM As System.Windows.Forms.CheckBox
+    Friend WithEvents TextBox4MM As System.Windows.Forms.TextBox
+    Friend WithEvents CheckBox3MM As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox1MM As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox2MM As System.Windows.Forms.CheckBox
+    Friend WithEvents PictureBox3 As System.Windows.Forms.PictureBox
+    Friend WithEvents TableLayoutPanel49 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents Label60 As System.Windows.Forms.Label
+    Friend WithEvents ComboBox10 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label61 As System.Windows.Forms.Label
+    Friend WithEvents Label62 As System.Windows.Forms.Label
+    Friend WithEvents TextBox13 As System.Windows.Forms.TextBox
+    Friend WithEvents ContextMenuStrip16 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ContextMenuStrip17 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents TableLayoutPanel50 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents Label63 As System.Windows.Forms.Label
+    Friend WithEvents Button13O As System.Windows.Forms.Button
+    Friend WithEvents ComboBox1O As System.Windows.Forms.ComboBox
+    Friend WithEvents Button4O As System.Windows.Forms.Button
+    Friend WithEvents Button3O As System.Windows.Forms.Button
+    Friend WithEvents Button2O As System.Windows.Forms.Button
+    Friend WithEvents Button1O As System.Windows.Forms.Button
+    Friend WithEvents Button12O As System.Windows.Forms.Button
+    Friend WithEvents Button11O As System.Windows.Forms.Button
+    Friend WithEvents Button10O As System.Windows.Forms.Button
+    Friend WithEvents DataGridView2O As System.Windows.Forms.DataGridView
+    Friend WithEvents TableLayoutPanel51 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents Label64 As System.Windows.Forms.Label
+    Friend WithEvents Button13P As System.Windows.Forms.Button
+    Friend WithEvents ComboBox1P As System.Windows.Forms.ComboBox
+    Friend WithEvents Button4P As System.Windows.Forms.Button
+    Friend WithEvents Button3P As System.Windows.Forms.Button
+End Class

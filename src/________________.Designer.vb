@@ -1,0 +1,57 @@
+Partial Class Кабель_настройки
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Text17 As System.Windows.Forms.TextBox
+    Friend WithEvents TableLayoutPanel18 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents Text18 As System.Windows.Forms.TextBox
+    Friend WithEvents SplitContainer3 As System.Windows.Forms.SplitContainer
+    Friend WithEvents GroupBox7 As System.Windows.Forms.GroupBox
+    Friend WithEvents TableLayoutPanel35 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents Label37 As System.Windows.Forms.Label
+    Friend WithEvents TextBox11 As System.Windows.Forms.TextBox
+    Friend WithEvents TableLayoutPanel36 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents Label38 As System.Windows.Forms.Label
+    Friend WithEvents TextBox10 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox21 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox24 As System.Windows.Forms.TextBox
+    Friend WithEvents TableLayoutPanel23 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents ComboBox105 As System.Windows.Forms.ComboBox
+    Friend WithEvents TableLayoutPanel24 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents TableLayoutPanel22 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents TableLayoutPanel21 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents TableLayoutPanel20 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents Text101 As System.Windows.Forms.TextBox
+    Friend WithEvents TableLayoutPanel27 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents Text107 As System.Windows.Forms.TextBox
+    Friend WithEvents TableLayoutPanel26 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents Text106 As System.Windows.Forms.TextBox
+    Friend WithEvents TableLayoutPanel25 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents Text105 As System.Windows.Forms.TextBox
+    Friend WithEvents Text104 As System.Windows.Forms.TextBox
+    Friend WithEvents Text103 As System.Windows.Forms.TextBox
+    Friend WithEvents Text102 As System.Windows.Forms.TextBox
+    Friend WithEvents TableLayoutPanel38 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents TableLayoutPanel37 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents TableLayoutPanel34 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents TableLayoutPanel33 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents TableLayoutPanel32 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents TableLayoutPanel31 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents TableLayoutPanel30 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents TableLayoutPanel29 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents TableLayoutPanel28 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents Text116 As System.Windows.Forms.TextBox
+    Friend WithEvents Text115 As System.Windows.Forms.TextBox
+    Friend WithEvents Text114 As System.Windows.Forms.TextBox
+    Friend WithEvents Text113 As System.Windows.Forms.TextBox
+    Friend WithEvents Text112 As System.Windows.Forms.TextBox
+    Friend WithEvents Text111 As System.Windows.Forms.TextBox
+    Friend WithEvents Text110 As System.Windows.Forms.TextBox
+    Friend WithEvents Text109 As System.Windows.Forms.TextBox
+    Friend WithEvents Text108 As System.Windows.Forms.TextBox
+    Friend WithEvents Button1K As System.Windows.Forms.Button
+    Friend WithEvents Button3K As System.Windows.Forms.Button
+    Friend WithEvents Button2K As System.Windows.Forms.Button
+End Class
