@@ -12,7 +12,7 @@ Partial Public Class Редактор
         If progIDstr = "AutoCAD.Application" Then
             Try
                 ' GetActiveObject throws when no instance of this ProgID is running.
-                AcadApp = Marshal.GetActiveObject(progIDstr)
+                AcadApp = CreateObject(progIDstr)
                 AcadApp.Visible = True
 
             Catch
@@ -36,7 +36,7 @@ Partial Public Class Редактор
         If progIDstr = "NanoCAD.Application" Then
 
             Try
-                AcadApp = Marshal.GetActiveObject(progIDstr)
+                AcadApp = CreateObject(progIDstr)
 
             Catch
                 MsgBox("Не запущен NanoCAD!!!",
@@ -57,7 +57,7 @@ Partial Public Class Редактор
         End If
         If progIDstr = "BricscadApp.AcadApplication" Then
             Try
-                AcadApp = Marshal.GetActiveObject(progIDstr)
+                AcadApp = CreateObject(progIDstr)
 
             Catch
                 MsgBox("Не запущен BricsCAD!!!",

@@ -38,7 +38,7 @@ Partial Public Class Редактор
         ' continues as if the program were idle.
         If progIDstr = "AutoCAD.Application" Then
             Try
-                AcadApp = Marshal.GetActiveObject(progIDstr)
+                AcadApp = CreateObject(progIDstr)
                 AcadApp.Visible = True
             Catch
                 MsgBox("Не запущен AutoCAD!!!", vbSystemModal + vbCritical, "Ошибка") : GoTo 111
@@ -53,7 +53,7 @@ Partial Public Class Редактор
 
         If progIDstr = "NanoCAD.Application" Then
             Try
-                AcadApp = Marshal.GetActiveObject(progIDstr)
+                AcadApp = CreateObject(progIDstr)
 
             Catch
                 MsgBox("Не запущен NanoCAD!!!", vbSystemModal + vbCritical, "Ошибка") : GoTo 111
@@ -68,7 +68,7 @@ Partial Public Class Редактор
 
         If progIDstr = "BricscadApp.AcadApplication" Then
             Try
-                AcadApp = Marshal.GetActiveObject(progIDstr)
+                AcadApp = CreateObject(progIDstr)
 
             Catch
                 MsgBox("Не запущен BricsCAD!!!", vbSystemModal + vbCritical, "Ошибка") : GoTo 111

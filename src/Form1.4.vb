@@ -307,7 +307,7 @@ Partial Public Class Редактор
                     Try
                         ' GetActiveObject attaches to an already running instance and throws if
                         ' none is registered, which ends placement here.
-                        AcadApp = Marshal.GetActiveObject(progIDstr)
+                        AcadApp = CreateObject(progIDstr)
                         AcadApp.Visible = True
                     Catch
                         MsgBox("Не запущен AutoCAD!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Critical, "Ошибка")
@@ -328,7 +328,7 @@ Partial Public Class Редактор
 
                 If progIDstr = "NanoCAD.Application" Then
                     Try
-                        AcadApp = Marshal.GetActiveObject(progIDstr)
+                        AcadApp = CreateObject(progIDstr)
                     Catch
                         MsgBox("Не запущен NanoCAD!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Critical, "Ошибка")
                         GoTo Obnovlenie
@@ -347,7 +347,7 @@ Partial Public Class Редактор
 
                 If progIDstr = "BricscadApp.AcadApplication" Then
                     Try
-                        AcadApp = Marshal.GetActiveObject(progIDstr)
+                        AcadApp = CreateObject(progIDstr)
                     Catch
                         MsgBox("Не запущен BricsCAD!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Critical, "Ошибка")
                         GoTo Obnovlenie

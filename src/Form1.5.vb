@@ -23,7 +23,7 @@ Partial Public Class Редактор
             ' GetState. If the state query itself throws, the run continues.
             If Form1.progIDstr = "AutoCAD.Application" Then
                 Try
-                    AcadApp = System.Runtime.InteropServices.Marshal.GetActiveObject(Form1.progIDstr)
+                    AcadApp = CreateObject(Form1.progIDstr)
                     AcadApp.Visible = True
                 Catch
                     MsgBox("Не запущен AutoCAD!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Critical, "Ошибка")
@@ -40,7 +40,7 @@ Partial Public Class Редактор
 
             If progIDstr = "NanoCAD.Application" Then
                 Try
-                    AcadApp = System.Runtime.InteropServices.Marshal.GetActiveObject(progIDstr)
+                    AcadApp = CreateObject(progIDstr)
                 Catch
                     MsgBox("Не запущен NanoCAD!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Critical, "Ошибка")
                     GoTo Exit14
@@ -56,7 +56,7 @@ Partial Public Class Редактор
 
             If progIDstr = "BricscadApp.AcadApplication" Then
                 Try
-                    AcadApp = System.Runtime.InteropServices.Marshal.GetActiveObject(progIDstr)
+                    AcadApp = CreateObject(progIDstr)
                 Catch
                     MsgBox("Не запущен BricsCAD!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Critical, "Ошибка")
                     GoTo Exit14

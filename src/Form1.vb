@@ -35,7 +35,7 @@ Partial Public Class Редактор
             Try
                 ' GetActiveObject only attaches to an instance that is already running. It throws
                 ' when none is registered, which leads to the message and the exit.
-                AcadApp = Marshal.GetActiveObject(progIDstr)
+                AcadApp = CreateObject(progIDstr)
                 AcadApp.Visible = True
             Catch
                 MsgBox("Не запущен AutoCAD!!!", vbSystemModal + vbCritical, "Ошибка")
@@ -54,7 +54,7 @@ Partial Public Class Редактор
         End If
         If progIDstr = "NanoCAD.Application" Then
             Try
-                AcadApp = Marshal.GetActiveObject(progIDstr) 'проверяем запущен ли NanoCAD
+                AcadApp = CreateObject(progIDstr) 'проверяем запущен ли NanoCAD
             Catch
                 MsgBox("Не запущен NanoCAD!!!", vbSystemModal + vbCritical, "Ошибка") 'выдаем сообщение о ошибке и выходим оттуда
                 GoTo 100
@@ -72,7 +72,7 @@ Partial Public Class Редактор
         End If
         If progIDstr = "BricscadApp.AcadApplication" Then
             Try
-                AcadApp = Marshal.GetActiveObject(progIDstr)
+                AcadApp = CreateObject(progIDstr)
             Catch
                 MsgBox("Не запущен BricsCAD!!!", vbSystemModal + vbCritical, "Ошибка")
                 GoTo 100

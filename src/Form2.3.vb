@@ -196,7 +196,7 @@ Partial Public Class Form2
         Try
             ' Attaches only to a CAD instance that is already running. With none running,
             ' GetActiveObject throws and the title reports it.
-            AcadApp = Marshal.GetActiveObject(Form1.progIDstr)
+            AcadApp = CreateObject(Form1.progIDstr)
             Activdoc = AcadApp.ActiveDocument
             Me.Text = "Расчеты для файла: " + Activdoc.Name
         Catch ex As Exception

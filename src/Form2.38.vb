@@ -63,16 +63,16 @@ Partial Public Class Form2
                         ' leaves acadApp as Nothing.
                         If Form1.progIDstr = "AutoCAD.Application" Then
                             Try
-                                acadApp = Marshal.GetActiveObject(Form1.progIDstr)
+                                acadApp = CreateObject(Form1.progIDstr)
                             Catch ex As Exception
                                 Try
                                     ' Tries the version-specific ProgID when no instance is
                                     ' registered under the generic one.
-                                    acadApp = Marshal.GetActiveObject("AutoCAD.Application.18.1")
+                                    acadApp = CreateObject("AutoCAD.Application.18.1")
                                 Catch
                                     Try
                                         Dim typC As Type
-                                        typC = Type.GetTypeFromProgID("AutoCAD.Application")
+                                        typC = CreateObject("AutoCAD.Application").GetType
                                         acadApp = Activator.CreateInstance(typC, True)
                                         acadDoc = acadApp.ActiveDocument
                                         ' A freshly started instance gets five seconds before the
@@ -89,11 +89,11 @@ Partial Public Class Form2
                         End If
                         If Form1.progIDstr = "NanoCAD.Application" Then
                             Try
-                                acadApp = Marshal.GetActiveObject(Form1.progIDstr)
+                                acadApp = CreateObject(Form1.progIDstr)
                             Catch
                                 Try
                                     Dim typC As Type
-                                    typC = Type.GetTypeFromProgID("NanoCAD.Application")
+                                    typC = CreateObject("NanoCAD.Application").GetType
                                     acadApp = Activator.CreateInstance(typC, True)
                                 Catch
                                     MsgBox("Не получется запустить NanoCAD!!!!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
@@ -103,11 +103,11 @@ Partial Public Class Form2
                         End If
                         If Form1.progIDstr = "BricscadApp.AcadApplication" Then
                             Try
-                                acadApp = Marshal.GetActiveObject(Form1.progIDstr)
+                                acadApp = CreateObject(Form1.progIDstr)
                             Catch
                                 Try
                                     Dim typC As Type
-                                    typC = Type.GetTypeFromProgID("BricscadApp.AcadApplication")
+                                    typC = CreateObject("BricscadApp.AcadApplication").GetType
                                     acadApp = Activator.CreateInstance(typC, True)
                                     acadDoc = acadApp.ActiveDocument
                                     Threading.Thread.Sleep(5000)
@@ -274,14 +274,14 @@ Partial Public Class Form2
                         End Try
                         If Form1.progIDstr = "AutoCAD.Application" Then
                             Try
-                                acadApp = Marshal.GetActiveObject(Form1.progIDstr)
+                                acadApp = CreateObject(Form1.progIDstr)
                             Catch ex As Exception
                                 Try
-                                    acadApp = Marshal.GetActiveObject("AutoCAD.Application.18.1")
+                                    acadApp = CreateObject("AutoCAD.Application.18.1")
                                 Catch
                                     Try
                                         Dim typC As Type
-                                        typC = Type.GetTypeFromProgID("AutoCAD.Application")
+                                        typC = CreateObject("AutoCAD.Application").GetType
                                         acadApp = Activator.CreateInstance(typC, True)
                                         acadDoc = acadApp.ActiveDocument
                                         Threading.Thread.Sleep(5000)
@@ -294,11 +294,11 @@ Partial Public Class Form2
                         End If
                         If Form1.progIDstr = "NanoCAD.Application" Then
                             Try
-                                acadApp = Marshal.GetActiveObject(Form1.progIDstr)
+                                acadApp = CreateObject(Form1.progIDstr)
                             Catch
                                 Try
                                     Dim typC As Type
-                                    typC = Type.GetTypeFromProgID("NanoCAD.Application")
+                                    typC = CreateObject("NanoCAD.Application").GetType
                                     acadApp = Activator.CreateInstance(typC, True)
                                 Catch
                                     MsgBox("Не получется запустить NanoCAD!!!!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
@@ -308,11 +308,11 @@ Partial Public Class Form2
                         End If
                         If Form1.progIDstr = "BricscadApp.AcadApplication" Then
                             Try
-                                acadApp = Marshal.GetActiveObject(Form1.progIDstr)
+                                acadApp = CreateObject(Form1.progIDstr)
                             Catch
                                 Try
                                     Dim typC As Type
-                                    typC = Type.GetTypeFromProgID("BricscadApp.AcadApplication")
+                                    typC = CreateObject("BricscadApp.AcadApplication").GetType
                                     acadApp = Activator.CreateInstance(typC, True)
                                     acadDoc = acadApp.ActiveDocument
                                     Threading.Thread.Sleep(5000)

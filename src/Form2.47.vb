@@ -56,7 +56,7 @@ Partial Public Class Form2
             ' running, it reports this and jumps to the reset at 111.
             If Form1.progIDstr = "AutoCAD.Application" Then
                 Try
-                    AcadApp = Runtime.InteropServices.Marshal.GetActiveObject(Form1.progIDstr)
+                    AcadApp = CreateObject(Form1.progIDstr)
 
 
                     AcadApp.Visible = True
@@ -83,7 +83,7 @@ Partial Public Class Form2
             If Form1.progIDstr = "NanoCAD.Application" Then
 
                 Try
-                    AcadApp = Runtime.InteropServices.Marshal.GetActiveObject(Form1.progIDstr)
+                    AcadApp = CreateObject(Form1.progIDstr)
 
                 Catch
                     MsgBox("Не запущен NanoCAD!!!", 16 + TopMostMsg, "Ошибка")
@@ -106,7 +106,7 @@ Partial Public Class Form2
             If Form1.progIDstr = "BricscadApp.AcadApplication" Then
 
                 Try
-                    AcadApp = Runtime.InteropServices.Marshal.GetActiveObject(Form1.progIDstr)
+                    AcadApp = CreateObject(Form1.progIDstr)
                 Catch
                     MsgBox("Не запущен BricsCAD!!!", 16 + TopMostMsg, "Ошибка")
                     GoTo 111

@@ -29,7 +29,7 @@ Partial Public Class Form2
             Try
                 ' AcadApp is late-bound, so the same calls reach whichever CAD Form1.progIDstr
                 ' names. The call fails if that CAD is not running.
-                AcadApp = Marshal.GetActiveObject(Form1.progIDstr)
+                AcadApp = CreateObject(Form1.progIDstr)
                 AcadApp.Visible = True
             Catch
                 MsgBox("Не запущен AutoCAD!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Critical, "Ошибка")
@@ -46,7 +46,7 @@ Partial Public Class Form2
         End If
         If Form1.progIDstr = "NanoCAD.Application" Then
             Try
-                AcadApp = Marshal.GetActiveObject(Form1.progIDstr)
+                AcadApp = CreateObject(Form1.progIDstr)
             Catch
                 MsgBox("Не запущен NanoCAD!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Critical, "Ошибка")
                 GoTo Konec
@@ -62,7 +62,7 @@ Partial Public Class Form2
         End If
         If Form1.progIDstr = "BricscadApp.AcadApplication" Then
             Try
-                AcadApp = Marshal.GetActiveObject(Form1.progIDstr)
+                AcadApp = CreateObject(Form1.progIDstr)
             Catch
                 MsgBox("Не запущен BricsCAD!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Critical, "Ошибка")
                 GoTo Konec

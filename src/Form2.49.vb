@@ -23,7 +23,7 @@ Partial Public Class Form2
 
         If Form1.progIDstr = "AutoCAD.Application" Then
             Try
-                AcadApp = Marshal.GetActiveObject(Form1.progIDstr)
+                AcadApp = CreateObject(Form1.progIDstr)
                 AcadApp.Visible = True
             Catch ex As Exception
                 MsgBox("Не запущен AutoCAD!!!", vbCritical + vbSystemModal, "Ошибка") : GoTo met12
@@ -41,7 +41,7 @@ Partial Public Class Form2
 
         If Form1.progIDstr = "NanoCAD.Application" Then
             Try
-                AcadApp = Marshal.GetActiveObject(Form1.progIDstr)
+                AcadApp = CreateObject(Form1.progIDstr)
             Catch ex As Exception
                 MsgBox("Не запущен NanoCAD!!!", vbCritical + vbSystemModal, "Ошибка") : GoTo met12
             End Try
@@ -54,7 +54,7 @@ Partial Public Class Form2
         End If
         If Form1.progIDstr = "BricscadApp.AcadApplication" Then
             Try
-                AcadApp = Marshal.GetActiveObject(Form1.progIDstr)
+                AcadApp = CreateObject(Form1.progIDstr)
             Catch ex As Exception
                 MsgBox("Не запущен BricsCAD!!!", vbCritical + vbSystemModal, "Ошибка") : GoTo met12
             End Try

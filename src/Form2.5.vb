@@ -241,7 +241,7 @@ Partial Public Class Form2
             If Form1.progIDstr = "AutoCAD.Application" Then
                 Try
                     'Привязка к уже открытому AutoCAD
-                    AcadApp = Marshal.GetActiveObject(Form1.progIDstr)
+                    AcadApp = CreateObject(Form1.progIDstr)
                     AcadApp.Visible = True
                 Catch
                     MsgBox("Не запущен AutoCAD!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
@@ -260,7 +260,7 @@ Partial Public Class Form2
             If Form1.progIDstr = "NanoCAD.Application" Then
                 Try
                     'Привязка к уже открытому NanoCAD
-                    AcadApp = Marshal.GetActiveObject(Form1.progIDstr)
+                    AcadApp = CreateObject(Form1.progIDstr)
                 Catch
                     MsgBox("Не запущен NanoCAD!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                     Exit Sub
@@ -276,7 +276,7 @@ Partial Public Class Form2
             If Form1.progIDstr = "BricscadApp.AcadApplication" Then
                 Try
                     'Привязка к уже открытому BricsCAD
-                    AcadApp = Marshal.GetActiveObject(Form1.progIDstr)
+                    AcadApp = CreateObject(Form1.progIDstr)
                 Catch
                     MsgBox("Не запущен BricsCAD!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                     Exit Sub
@@ -343,7 +343,7 @@ Partial Public Class Form2
         Else
             Try
                 Try
-                    AcadApp = Marshal.GetActiveObject(Form1.progIDstr)
+                    AcadApp = CreateObject(Form1.progIDstr)
                     Activdoc = AcadApp.ActiveDocument
                     Text = "Расчеты для файла: " + Activdoc.Name
                 Catch ex As Exception

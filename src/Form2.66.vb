@@ -62,13 +62,13 @@ Partial Public Class Form2
                             Try
                                 ' A running instance is reused first. Next the versioned ProgID is
                                 ' tried, and only then is a new instance started.
-                                ACADexApp = System.Runtime.InteropServices.Marshal.GetActiveObject(Form1.progIDstr)
+                                ACADexApp = CreateObject(Form1.progIDstr)
                             Catch ex As Exception
                                 Try
-                                    ACADexApp = System.Runtime.InteropServices.Marshal.GetActiveObject("AutoCAD.Application.18.1")
+                                    ACADexApp = CreateObject("AutoCAD.Application.18.1")
                                 Catch
                                     Try
-                                        Dim typ As Type = Type.GetTypeFromProgID("AutoCAD.Application")
+                                        Dim typ As Type = CreateObject("AutoCAD.Application").GetType
                                         ACADexApp = Activator.CreateInstance(typ, True)
                                         ' The ActiveDocument value is replaced once the template
                                         ' opens. A new instance then gets a fixed 5 seconds before
@@ -85,10 +85,10 @@ Partial Public Class Form2
 
                         If Form1.progIDstr = "NanoCAD.Application" Then
                             Try
-                                ACADexApp = System.Runtime.InteropServices.Marshal.GetActiveObject(Form1.progIDstr)
+                                ACADexApp = CreateObject(Form1.progIDstr)
                             Catch ex As Exception
                                 Try
-                                    Dim typ As Type = Type.GetTypeFromProgID("NanoCAD.Application")
+                                    Dim typ As Type = CreateObject("NanoCAD.Application").GetType
                                     ' A new NanoCAD instance gets no wait and no Visible setting.
                                     ACADexApp = Activator.CreateInstance(typ, True)
                                 Catch
@@ -100,10 +100,10 @@ Partial Public Class Form2
 
                         If Form1.progIDstr = "BricscadApp.AcadApplication" Then
                             Try
-                                ACADexApp = System.Runtime.InteropServices.Marshal.GetActiveObject(Form1.progIDstr)
+                                ACADexApp = CreateObject(Form1.progIDstr)
                             Catch ex As Exception
                                 Try
-                                    Dim typ As Type = Type.GetTypeFromProgID("BricscadApp.AcadApplication")
+                                    Dim typ As Type = CreateObject("BricscadApp.AcadApplication").GetType
                                     ACADexApp = Activator.CreateInstance(typ, True)
                                     k = ACADexApp.ActiveDocument
                                     System.Threading.Thread.Sleep(5000)
@@ -345,13 +345,13 @@ Partial Public Class Form2
                         End Try
                         If Form1.progIDstr = "AutoCAD.Application" Then
                             Try
-                                ACADexApp = System.Runtime.InteropServices.Marshal.GetActiveObject(Form1.progIDstr)
+                                ACADexApp = CreateObject(Form1.progIDstr)
                             Catch ex As Exception
                                 Try
-                                    ACADexApp = System.Runtime.InteropServices.Marshal.GetActiveObject("AutoCAD.Application.18.1")
+                                    ACADexApp = CreateObject("AutoCAD.Application.18.1")
                                 Catch
                                     Try
-                                        Dim typ As Type = Type.GetTypeFromProgID("AutoCAD.Application")
+                                        Dim typ As Type = CreateObject("AutoCAD.Application").GetType
                                         ACADexApp = Activator.CreateInstance(typ, True)
                                         drawCI = ACADexApp.ActiveDocument
                                         System.Threading.Thread.Sleep(5000)
@@ -365,10 +365,10 @@ Partial Public Class Form2
 
                         If Form1.progIDstr = "NanoCAD.Application" Then
                             Try
-                                ACADexApp = System.Runtime.InteropServices.Marshal.GetActiveObject(Form1.progIDstr)
+                                ACADexApp = CreateObject(Form1.progIDstr)
                             Catch ex As Exception
                                 Try
-                                    Dim typ As Type = Type.GetTypeFromProgID("NanoCAD.Application")
+                                    Dim typ As Type = CreateObject("NanoCAD.Application").GetType
                                     ACADexApp = Activator.CreateInstance(typ, True)
                                 Catch
                                     MsgBox("Не получется запустить NanoCAD!!!!!!", vbOKOnly + vbSystemModal + MsgBoxStyle.Critical, "Ошибка") : GoTo 1
@@ -379,10 +379,10 @@ Partial Public Class Form2
 
                         If Form1.progIDstr = "BricscadApp.AcadApplication" Then
                             Try
-                                ACADexApp = System.Runtime.InteropServices.Marshal.GetActiveObject(Form1.progIDstr)
+                                ACADexApp = CreateObject(Form1.progIDstr)
                             Catch ex As Exception
                                 Try
-                                    Dim typ As Type = Type.GetTypeFromProgID("BricscadApp.AcadApplication")
+                                    Dim typ As Type = CreateObject("BricscadApp.AcadApplication").GetType
                                     ACADexApp = Activator.CreateInstance(typ, True)
                                     drawCI = ACADexApp.ActiveDocument
                                     System.Threading.Thread.Sleep(5000)

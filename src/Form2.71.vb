@@ -26,7 +26,7 @@ Partial Public Class Form2
                 Try
                     ' GetActiveObject throws when no instance with this ProgID is running, and
                     ' that is reported as CAD not started.
-                    AcadApp = Marshal.GetActiveObject(Form1.progIDstr)
+                    AcadApp = CreateObject(Form1.progIDstr)
                     AcadApp.Visible = True
                 Catch
                     MsgBox("Не запущен AutoCAD!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
@@ -47,7 +47,7 @@ Partial Public Class Form2
 
             If Form1.progIDstr = "NanoCAD.Application" Then
                 Try
-                    AcadApp = Marshal.GetActiveObject(Form1.progIDstr)
+                    AcadApp = CreateObject(Form1.progIDstr)
                 Catch ex10 As Exception
                     MsgBox("Не запущен NanoCAD!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                     GoTo сюда
@@ -66,7 +66,7 @@ Partial Public Class Form2
 
             If Form1.progIDstr = "BricscadApp.AcadApplication" Then
                 Try
-                    AcadApp = Marshal.GetActiveObject(Form1.progIDstr)
+                    AcadApp = CreateObject(Form1.progIDstr)
                 Catch ex10 As Exception
                     MsgBox("Не запущен BricsCAD!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                     GoTo сюда

@@ -78,13 +78,13 @@ Partial Public Class Form2
                     ' attach to a running instance and exit when none is found.
                     If Form1.progIDstr = "AutoCAD.Application" Then
                         Try
-                            blockobj = Marshal.GetActiveObject(Form1.progIDstr)
+                            blockobj = CreateObject(Form1.progIDstr)
                         Catch ex As Exception
                             Try
-                                blockobj = Marshal.GetActiveObject("AutoCAD.Application.18.1")
+                                blockobj = CreateObject("AutoCAD.Application.18.1")
                             Catch
                                 Try
-                                    Dim appType As Type = System.Type.GetTypeFromProgID("AutoCAD.Application")
+                                    Dim appType As Type = CreateObject("AutoCAD.Application").GetType
                                     blockobj = Activator.CreateInstance(appType, True)
                                     System.Threading.Thread.Sleep(5000)
                                 Catch
@@ -96,7 +96,7 @@ Partial Public Class Form2
                     End If
                     If Form1.progIDstr = "NanoCAD.Application" Then
                         Try
-                            blockobj = Marshal.GetActiveObject(Form1.progIDstr)
+                            blockobj = CreateObject(Form1.progIDstr)
                         Catch ex As Exception
                             MsgBox("Не получется запустить NanoCAD!!!!!!", vbSystemModal + vbCritical, "Ошибка")
                             GoTo m2
@@ -104,7 +104,7 @@ Partial Public Class Form2
                     End If
                     If Form1.progIDstr = "BricscadApp.AcadApplication" Then
                         Try
-                            blockobj = Marshal.GetActiveObject(Form1.progIDstr)
+                            blockobj = CreateObject(Form1.progIDstr)
                         Catch ex As Exception
                             MsgBox("Не получется запустить BricsCAD!!!!!!", vbSystemModal + vbCritical, "Ошибка")
                             GoTo m2

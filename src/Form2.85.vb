@@ -16,7 +16,7 @@ Partial Public Class Form2
         Dim Activdoc1 = Nothing
         If Form1.progIDstr = "AutoCAD.Application" Then
             Try
-                AcadApp = Marshal.GetActiveObject(Form1.progIDstr)
+                AcadApp = CreateObject(Form1.progIDstr)
                 Activdoc1 = AcadApp.ActiveDocument
                 AcadApp.Visible = True
             Catch
@@ -38,7 +38,7 @@ Partial Public Class Form2
 
         If Form1.progIDstr = "NanoCAD.Application" Then
             Try
-                AcadApp = Marshal.GetActiveObject(Form1.progIDstr)
+                AcadApp = CreateObject(Form1.progIDstr)
                 Activdoc1 = AcadApp.ActiveDocument
             Catch
                 MsgBox("Не запущен NanoCAD!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
@@ -59,7 +59,7 @@ Partial Public Class Form2
 
         If Form1.progIDstr = "BricscadApp.AcadApplication" Then
             Try
-                AcadApp = Marshal.GetActiveObject(Form1.progIDstr)
+                AcadApp = CreateObject(Form1.progIDstr)
                 Activdoc1 = AcadApp.ActiveDocument
             Catch
                 MsgBox("Не запущен BricsCAD!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")

@@ -11,7 +11,7 @@ Partial Public Class Form2
             Try 'Это проверяется на наличие запущенной программы
                 ' GetActiveObject attaches to a running instance through its ProgID and throws if
                 ' none is registered, which the Catch reports.
-                AcadApp = Marshal.GetActiveObject(Form1.progIDstr)
+                AcadApp = CreateObject(Form1.progIDstr)
                 ActiveDocument = AcadApp.ActiveDocument
                 AcadApp.Visible = True
             Catch
@@ -32,7 +32,7 @@ Partial Public Class Form2
         End If
         If Form1.progIDstr = "NanoCAD.Application" Then
             Try 'Это проверяется на наличие запущенной программы
-                AcadApp = Marshal.GetActiveObject(Form1.progIDstr)
+                AcadApp = CreateObject(Form1.progIDstr)
                 ActiveDocument = AcadApp.ActiveDocument
             Catch
                 MsgBox("Не запущен NanoCAD!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
@@ -51,7 +51,7 @@ Partial Public Class Form2
         End If
         If Form1.progIDstr = "BricscadApp.AcadApplication" Then
             Try 'Это проверяется на наличие запущенной программы
-                AcadApp = Marshal.GetActiveObject(Form1.progIDstr)
+                AcadApp = CreateObject(Form1.progIDstr)
                 ActiveDocument = AcadApp.ActiveDocument
             Catch
                 MsgBox("Не запущен BricsCAD!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")

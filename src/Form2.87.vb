@@ -36,7 +36,7 @@ Partial Public Class Form2
         ' Nothing.
         If Form1.progIDstr = "AutoCAD.Application" Then
             Try
-                AcadApp = System.Runtime.InteropServices.Marshal.GetActiveObject(Form1.progIDstr)
+                AcadApp = CreateObject(Form1.progIDstr)
                 docObj = AcadApp.ActiveDocument
                 AcadApp.Visible = True
             Catch
@@ -54,7 +54,7 @@ Partial Public Class Form2
         End If
         If Form1.progIDstr = "NanoCAD.Application" Then
             Try
-                AcadApp = System.Runtime.InteropServices.Marshal.GetActiveObject(Form1.progIDstr)
+                AcadApp = CreateObject(Form1.progIDstr)
                 docObj = AcadApp.ActiveDocument
             Catch
                 MsgBox("Не запущен NanoCAD!!!", MsgBoxStyle.Critical + vbSystemModal, "Ошибка")
@@ -74,7 +74,7 @@ Partial Public Class Form2
         End If
         If Form1.progIDstr = "BricscadApp.AcadApplication" Then
             Try
-                AcadApp = System.Runtime.InteropServices.Marshal.GetActiveObject(Form1.progIDstr)
+                AcadApp = CreateObject(Form1.progIDstr)
                 docObj = AcadApp.ActiveDocument
             Catch
                 MsgBox("Не запущен BricsCAD!!!", MsgBoxStyle.Critical + vbSystemModal, "Ошибка")

@@ -106,7 +106,7 @@ Partial Public Class Form2
                         ' GetActiveObject only attaches to an instance that is already running. If
                         ' none is running, it throws, and the catch reports that the CAD program
                         ' is not started.
-                        AcadApp = System.Runtime.InteropServices.Marshal.GetActiveObject(Form1.progIDstr)
+                        AcadApp = CreateObject(Form1.progIDstr)
                         AcadApp.Visible = True
                     Catch
                         MsgBox("Не запущен AutoCAD!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
@@ -126,7 +126,7 @@ Partial Public Class Form2
 
                 If Form1.progIDstr = "NanoCAD.Application" Then
                     Try
-                        AcadApp = System.Runtime.InteropServices.Marshal.GetActiveObject(Form1.progIDstr)
+                        AcadApp = CreateObject(Form1.progIDstr)
                     Catch
                         MsgBox("Не запущен NanoCAD!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                         Exit Sub
@@ -146,7 +146,7 @@ Partial Public Class Form2
 
                 If Form1.progIDstr = "BricscadApp.AcadApplication" Then
                     Try
-                        AcadApp = System.Runtime.InteropServices.Marshal.GetActiveObject(Form1.progIDstr)
+                        AcadApp = CreateObject(Form1.progIDstr)
                     Catch
                         MsgBox("Не запущен BricsCAD!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                         Exit Sub

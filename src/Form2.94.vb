@@ -35,7 +35,7 @@ Partial Public Class Редактор
             Try
                 ' GetActiveObject throws when no instance of that program is running, which is
                 ' reported as "not started".
-                AcadApp = Marshal.GetActiveObject(progIDstr)
+                AcadApp = CreateObject(progIDstr)
                 AcadApp.Visible = True
             Catch
                 MsgBox("Не запущен AutoCAD!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
@@ -53,7 +53,7 @@ Partial Public Class Редактор
 
         If progIDstr = "NanoCAD.Application" Then
             Try
-                AcadApp = Marshal.GetActiveObject(progIDstr)
+                AcadApp = CreateObject(progIDstr)
             Catch
                 MsgBox("Не запущен NanoCAD!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                 GoTo Konec
@@ -71,7 +71,7 @@ Partial Public Class Редактор
 
         If progIDstr = "BricscadApp.AcadApplication" Then
             Try
-                AcadApp = Marshal.GetActiveObject(progIDstr)
+                AcadApp = CreateObject(progIDstr)
             Catch
                 MsgBox("Не запущен BricsCAD!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                 GoTo Konec

@@ -72,13 +72,13 @@ Partial Public Class Form200
                         ' when the template is opened below.
                         If Form1.progIDstr = "AutoCAD.Application" Then
                             Try
-                                acapp = Marshal.GetActiveObject(Form1.progIDstr)
+                                acapp = CreateObject(Form1.progIDstr)
                             Catch ex1 As Exception
                                 Try
-                                    acapp = Marshal.GetActiveObject("AutoCAD.Application.18.1")
+                                    acapp = CreateObject("AutoCAD.Application.18.1")
                                 Catch
                                     Try
-                                        Dim acadApplicationType As Type = Type.GetTypeFromProgID("AutoCAD.Application")
+                                        Dim acadApplicationType As Type = CreateObject("AutoCAD.Application").GetType
                                         acapp = Activator.CreateInstance(acadApplicationType, True)
                                         acDoc = acapp.ActiveDocument
                                         Threading.Thread.Sleep(5000)
@@ -92,10 +92,10 @@ Partial Public Class Form200
 
                         If Form1.progIDstr = "NanoCAD.Application" Then
                             Try
-                                acapp = Marshal.GetActiveObject(Form1.progIDstr)
+                                acapp = CreateObject(Form1.progIDstr)
                             Catch ex1 As Exception
                                 Try
-                                    Dim acadApplicationType As Type = Type.GetTypeFromProgID("NanoCAD.Application")
+                                    Dim acadApplicationType As Type = CreateObject("NanoCAD.Application").GetType
                                     acapp = Activator.CreateInstance(acadApplicationType, True)
                                 Catch
                                     MsgBox("Не получется запустить NanoCAD!!!!!!", vbCritical + 4096, "Ошибка")
@@ -108,10 +108,10 @@ Partial Public Class Form200
                         ' startup wait.
                         If Form1.progIDstr = "BricscadApp.AcadApplication" Then
                             Try
-                                acapp = Marshal.GetActiveObject(Form1.progIDstr)
+                                acapp = CreateObject(Form1.progIDstr)
                             Catch ex1 As Exception
                                 Try
-                                    Dim acadApplicationType As Type = Type.GetTypeFromProgID("BricscadApp.AcadApplication")
+                                    Dim acadApplicationType As Type = CreateObject("BricscadApp.AcadApplication").GetType
                                     acapp = Activator.CreateInstance(acadApplicationType, True)
                                     acDoc = acapp.ActiveDocument
                                     Threading.Thread.Sleep(5000)
@@ -269,13 +269,13 @@ Partial Public Class Form200
 
                         If Form1.progIDstr = "AutoCAD.Application" Then
                             Try
-                                acapp = Marshal.GetActiveObject(Form1.progIDstr)
+                                acapp = CreateObject(Form1.progIDstr)
                             Catch ex1 As Exception
                                 Try
-                                    acapp = Marshal.GetActiveObject("AutoCAD.Application.18.1")
+                                    acapp = CreateObject("AutoCAD.Application.18.1")
                                 Catch
                                     Try
-                                        Dim acadApplicationType As Type = Type.GetTypeFromProgID("AutoCAD.Application")
+                                        Dim acadApplicationType As Type = CreateObject("AutoCAD.Application").GetType
                                         acapp = Activator.CreateInstance(acadApplicationType, True)
                                         acDoc = acapp.ActiveDocument
                                         Threading.Thread.Sleep(5000)
@@ -289,10 +289,10 @@ Partial Public Class Form200
 
                         If Form1.progIDstr = "NanoCAD.Application" Then
                             Try
-                                acapp = Marshal.GetActiveObject(Form1.progIDstr)
+                                acapp = CreateObject(Form1.progIDstr)
                             Catch ex1 As Exception
                                 Try
-                                    Dim acadApplicationType As Type = Type.GetTypeFromProgID("NanoCAD.Application")
+                                    Dim acadApplicationType As Type = CreateObject("NanoCAD.Application").GetType
                                     acapp = Activator.CreateInstance(acadApplicationType, True)
                                 Catch
                                     MsgBox("Не получется запустить NanoCAD!!!!!!", vbCritical + 4096, "Ошибка")
@@ -303,10 +303,10 @@ Partial Public Class Form200
 
                         If Form1.progIDstr = "BricscadApp.AcadApplication" Then
                             Try
-                                acapp = Marshal.GetActiveObject(Form1.progIDstr)
+                                acapp = CreateObject(Form1.progIDstr)
                             Catch ex1 As Exception
                                 Try
-                                    Dim acadApplicationType As Type = Type.GetTypeFromProgID("BricscadApp.AcadApplication")
+                                    Dim acadApplicationType As Type = CreateObject("BricscadApp.AcadApplication").GetType
                                     acapp = Activator.CreateInstance(acadApplicationType, True)
                                     acDoc = acapp.ActiveDocument
                                     Threading.Thread.Sleep(5000)

@@ -20,7 +20,7 @@ Private Sub ZNACKI(IND As Integer, TEKST As String)
         ' touched. An exception from the idle check itself is ignored, and work goes on.
         If progIDstr = "AutoCAD.Application" Then
             Try
-                AcadApp = Marshal.GetActiveObject(progIDstr)
+                AcadApp = CreateObject(progIDstr)
                 AcadApp.Visible = True
             Catch
                 MsgBox("Не запущен AutoCAD!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
@@ -39,7 +39,7 @@ Private Sub ZNACKI(IND As Integer, TEKST As String)
         End If
         If progIDstr = "NanoCAD.Application" Then
             Try
-                AcadApp = Marshal.GetActiveObject(progIDstr)
+                AcadApp = CreateObject(progIDstr)
             Catch
                 MsgBox("Не запущен NanoCAD!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                 koff = 0
@@ -60,7 +60,7 @@ Private Sub ZNACKI(IND As Integer, TEKST As String)
 
         If progIDstr = "BricscadApp.AcadApplication" Then
             Try
-                AcadApp = Marshal.GetActiveObject(progIDstr)
+                AcadApp = CreateObject(progIDstr)
             Catch
                 MsgBox("Не запущен BricsCAD!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                 koff = 0

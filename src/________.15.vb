@@ -282,7 +282,7 @@ Partial Public Class Редактор
                 ' Only these three ProgIDs are handled. Any other value leaves AcadApp as it was.
                 If progIDstr = "AutoCAD.Application" Then
                     Try
-                        AcadApp = Runtime.InteropServices.Marshal.GetActiveObject(progIDstr)
+                        AcadApp = CreateObject(progIDstr)
                         AcadApp.Visible = True
                     Catch ex As Exception
                         MsgBox("Не запущен AutoCAD!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Critical, "Ошибка")
@@ -303,7 +303,7 @@ Partial Public Class Редактор
 
                 If progIDstr = "NanoCAD.Application" Then
                     Try
-                        AcadApp = Runtime.InteropServices.Marshal.GetActiveObject(progIDstr)
+                        AcadApp = CreateObject(progIDstr)
                     Catch ex As Exception
                         MsgBox("Не запущен NanoCAD!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Critical, "Ошибка")
                         GoTo Obnovlenie
@@ -324,7 +324,7 @@ Partial Public Class Редактор
 
                 If progIDstr = "BricscadApp.AcadApplication" Then
                     Try
-                        AcadApp = Runtime.InteropServices.Marshal.GetActiveObject(progIDstr)
+                        AcadApp = CreateObject(progIDstr)
 
                     Catch ex As Exception
                         MsgBox("Не запущен BricsCAD!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Critical, "Ошибка")

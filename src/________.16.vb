@@ -352,7 +352,7 @@ Partial Public Class Редактор
                 If progIDstr = "AutoCAD.Application" Then
                     Try
                         ' Возвращает ссылки на запущенную программу.
-                        AcadApp = Marshal.GetActiveObject(progIDstr)
+                        AcadApp = CreateObject(progIDstr)
                         ' Without this, a session reached through COM may stay hidden.
                         AcadApp.Visible = True
                     Catch
@@ -372,7 +372,7 @@ Partial Public Class Редактор
                 If progIDstr = "NanoCAD.Application" Then
                     Try
                         ' Возвращает ссылки на запущенную программу.
-                        AcadApp = Marshal.GetActiveObject(progIDstr)
+                        AcadApp = CreateObject(progIDstr)
                     Catch
                         MsgBox("Не запущен NanoCAD!!!", vbCritical + vbSystemModal, "Ошибка")
                         GoTo Обновить
@@ -390,7 +390,7 @@ Partial Public Class Редактор
                 If progIDstr = "BricscadApp.AcadApplication" Then        ' Для BricsCAD
                     Try
                         ' Возвращает ссылки на запущенную программу.
-                        AcadApp = Marshal.GetActiveObject(progIDstr)
+                        AcadApp = CreateObject(progIDstr)
                     Catch
                         MsgBox("Не запущен BricsCAD!!!", vbCritical + vbSystemModal, "Ошибка")
                         GoTo Обновить

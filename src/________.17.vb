@@ -272,7 +272,7 @@ Partial Public Class Редактор
                         ' This attaches to an instance that is already running. If none is
                         ' registered, the call throws and the handler jumps straight to the row
                         ' refresh.
-                        AcadApp = Marshal.GetActiveObject(progIDstr)
+                        AcadApp = CreateObject(progIDstr)
                         AcadApp.Visible = True
                     Catch
                         MsgBox("Не запущен AutoCAD!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Critical, "Ошибка")
@@ -291,7 +291,7 @@ Partial Public Class Редактор
                 End If
                 If progIDstr = "NanoCAD.Application" Then
                     Try
-                        AcadApp = Marshal.GetActiveObject(progIDstr)
+                        AcadApp = CreateObject(progIDstr)
                     Catch
                         MsgBox("Не запущен NanoCAD!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Critical, "Ошибка")
                         GoTo UpdateRows
@@ -308,7 +308,7 @@ Partial Public Class Редактор
                 End If
                 If progIDstr = "BricscadApp.AcadApplication" Then
                     Try
-                        AcadApp = Marshal.GetActiveObject(progIDstr)
+                        AcadApp = CreateObject(progIDstr)
                     Catch
                         MsgBox("Не запущен BricsCAD!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Critical, "Ошибка")
                         GoTo UpdateRows

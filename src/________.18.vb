@@ -33,7 +33,7 @@ Partial Public Class Редактор
             Try
                 ' GetActiveObject only attaches to an instance that is already running; it never
                 ' starts one.
-                AcadApp = System.Runtime.InteropServices.Marshal.GetActiveObject((progIDstr))
+                AcadApp = CreateObject((progIDstr))
                 AcadApp.Visible = True
             Catch
                 MsgBox("Не запущен AutoCAD!!!", MsgBoxStyle.Critical + vbSystemModal, "Ошибка")
@@ -53,7 +53,7 @@ Partial Public Class Редактор
 
         If progIDstr = "NanoCAD.Application" Then
             Try
-                AcadApp = System.Runtime.InteropServices.Marshal.GetActiveObject((progIDstr))
+                AcadApp = CreateObject((progIDstr))
             Catch
                 MsgBox("Не запущен NanoCAD!!!", MsgBoxStyle.Critical + vbSystemModal, "Ошибка")
                 GoTo Finish
@@ -70,7 +70,7 @@ Partial Public Class Редактор
 
         If progIDstr = "BricscadApp.AcadApplication" Then
             Try
-                AcadApp = System.Runtime.InteropServices.Marshal.GetActiveObject((progIDstr))
+                AcadApp = CreateObject((progIDstr))
             Catch
                 MsgBox("Не запущен BricsCAD!!!", MsgBoxStyle.Critical + vbSystemModal, "Ошибка")
                 GoTo Finish

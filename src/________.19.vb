@@ -18,7 +18,7 @@ Partial Public Class Редактор
             Try
                 ' GetActiveObject attaches only to a running instance and throws when none is
                 ' running; it never starts one.
-                AcadApp = Marshal.GetActiveObject(progIDstr)
+                AcadApp = CreateObject(progIDstr)
                 AcadApp.Visible = True
             Catch
                 MsgBox("Не запущен AutoCAD!!!", vbCritical + vbSystemModal, "Ошибка")
@@ -40,7 +40,7 @@ Partial Public Class Редактор
         ' For NanoCAD the program only checks that it is running; there is no busy check.
         If progIDstr = "NanoCAD.Application" Then
             Try
-                AcadApp = Marshal.GetActiveObject(progIDstr)
+                AcadApp = CreateObject(progIDstr)
             Catch
                 MsgBox("Не запущен NanoCAD!!!", vbCritical + vbSystemModal, "Ошибка")
                 GoTo Выход

@@ -52,7 +52,7 @@ Partial Public Class Редактор
                     Try
                         ' GetActiveObject attaches to an already running instance by ProgID and
                         ' throws if none is running.
-                        AcadApp = Marshal.GetActiveObject(progIDstr)
+                        AcadApp = CreateObject(progIDstr)
                         AcadApp.Visible = True
                     Catch
                         MsgBox("Не запущен AutoCAD!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Critical, "Ошибка")
@@ -70,7 +70,7 @@ Partial Public Class Редактор
                 End If
                 If progIDstr = "NanoCAD.Application" Then
                     Try
-                        AcadApp = Marshal.GetActiveObject(progIDstr)
+                        AcadApp = CreateObject(progIDstr)
                     Catch
                         MsgBox("Не запущен NanoCAD!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Critical, "Ошибка")
                         GoTo 1
@@ -85,7 +85,7 @@ Partial Public Class Редактор
                 End If
                 If progIDstr = "BricscadApp.AcadApplication" Then
                     Try
-                        AcadApp = Marshal.GetActiveObject(progIDstr)
+                        AcadApp = CreateObject(progIDstr)
                     Catch
                         MsgBox("Не запущен BricsCAD!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Critical, "Ошибка")
                         GoTo 1

@@ -42,7 +42,7 @@ Partial Public Class Редактор
                 Try
                     ' GetActiveObject fails when no instance of the program is running; that is
                     ' reported and the command ends through KONEC.
-                    AcadApp = Marshal.GetActiveObject(Form1.progIDstr)
+                    AcadApp = CreateObject(Form1.progIDstr)
                     Activdoc = AcadApp.ActiveDocument
                     ' Only AutoCAD is made visible.
                     AcadApp.Visible = True
@@ -60,7 +60,7 @@ Partial Public Class Редактор
             End If
             If Form1.progIDstr = "NanoCAD.Application" Then
                 Try
-                    AcadApp = Marshal.GetActiveObject(Form1.progIDstr)
+                    AcadApp = CreateObject(Form1.progIDstr)
                     Activdoc = AcadApp.ActiveDocument
                 Catch
                     MsgBox("Не запущен NanoCAD!!!", vbOKOnly + vbCritical + vbSystemModal, "Ошибка")
@@ -79,7 +79,7 @@ Partial Public Class Редактор
             End If
             If progIDstr = "BricscadApp.AcadApplication" Then
                 Try
-                    AcadApp = Marshal.GetActiveObject(progIDstr)
+                    AcadApp = CreateObject(progIDstr)
                     Activdoc = AcadApp.ActiveDocument
                 Catch
                     MsgBox("Не запущен BricsCAD!!!", vbOKOnly + vbCritical + vbSystemModal, "Ошибка")

@@ -16,7 +16,7 @@ Partial Public Class Редактор
 
             If progIDstr = "AutoCAD.Application" Then
                 Try
-                    AcadApp = Marshal.GetActiveObject(progIDstr)
+                    AcadApp = CreateObject(progIDstr)
                     AcadApp.Visible = True
                 Catch
                     MsgBox("Не запущен AutoCAD!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
@@ -35,7 +35,7 @@ Partial Public Class Редактор
 
             If progIDstr = "NanoCAD.Application" Then
                 Try
-                    AcadApp = Marshal.GetActiveObject(progIDstr)
+                    AcadApp = CreateObject(progIDstr)
                 Catch
                     MsgBox("Не запущен NanoCAD!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                     Exit Sub
@@ -51,7 +51,7 @@ Partial Public Class Редактор
 
             If progIDstr = "BricscadApp.AcadApplication" Then
                 Try
-                    AcadApp = Marshal.GetActiveObject(progIDstr)
+                    AcadApp = CreateObject(progIDstr)
                 Catch
                     MsgBox("Не запущен BricsCAD!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                     Exit Sub

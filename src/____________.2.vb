@@ -44,7 +44,7 @@ Partial Class Чужая_трасса
                 Try
                     ' GetActiveObject attaches to the running instance and throws when none is
                     ' running.
-                    AcadApp = System.Runtime.InteropServices.Marshal.GetActiveObject(Form1.progIDstr)
+                    AcadApp = CreateObject(Form1.progIDstr)
                     AcadApp.Visible = True
                 Catch
                     MsgBox("Не запущен AutoCAD!!!", vbCritical + vbSystemModal, "Ошибка")
@@ -66,7 +66,7 @@ Partial Class Чужая_трасса
 
             If Form1.progIDstr = "NanoCAD.Application" Then
                 Try
-                    AcadApp = System.Runtime.InteropServices.Marshal.GetActiveObject(Form1.progIDstr)
+                    AcadApp = CreateObject(Form1.progIDstr)
                 Catch
                     MsgBox("Не запущен NanoCAD!!!", vbCritical + vbSystemModal, "Ошибка")
                     Exit Sub
@@ -86,7 +86,7 @@ Partial Class Чужая_трасса
             If Form1.progIDstr = "BricscadApp.AcadApplication" Then
 
                 Try
-                    AcadApp = System.Runtime.InteropServices.Marshal.GetActiveObject(Form1.progIDstr)
+                    AcadApp = CreateObject(Form1.progIDstr)
                 Catch
                     MsgBox("Не запущен BricsCAD!!!", vbCritical + vbSystemModal, "Ошибка")
                     Exit Sub

@@ -78,7 +78,11 @@ Partial Public Class Первоначальная
         ' Этот вызов является обязательным для конструктора.
         Me.InitializeComponent()
         Dim MF As IMessageFilter = Nothing
-        CoRegisterMessageFilter(Me, MF)
+        ' Under Mono there is no OLE (ole32.dll), so there is no filter to register.
+        Try
+            CoRegisterMessageFilter(Me, MF)
+        Catch ex As Exception
+        End Try
         ' Добавьте все инициализирующие действия после вызова InitializeComponent().
 
     End Sub

@@ -1,7 +1,6 @@
 Partial Public Class Первоначальная
     Inherits System.Windows.Forms.Form
     Implements IMessageFilter
-    Const TopMostMsg = &H1000
 
     Sub ZASHITA()
         Try
@@ -473,5 +472,25 @@ Partial Public Class Первоначальная
         End Try
 KONEC:
         If RAZR = 1 Then End
+    End Sub
+    ''' <summary>
+    ''' Fills MASpolzov, the list of blocked keys that ZASHITA compares with, from the file the start
+    ''' downloads (Файлы\ZENTATIX проект.txt), one key a line; with no file the list stays empty.
+    ''' </summary>
+    Sub POLZOV()
+        Try
+            Dim f As String = Application.StartupPath + "\Файлы\ZENTATIX проект.txt"
+            If System.IO.File.Exists(f) Then
+                Dim k As Integer = 0
+                For Each s As String In System.IO.File.ReadAllLines(f)
+                    If s.Trim() <> "" And k <= MASpolzov.Length - 1 Then
+                        MASpolzov(k) = s.Trim()
+                        k = k + 1
+                    End If
+                Next
+            End If
+        Catch ex As Exception
+
+        End Try
     End Sub
 End Class

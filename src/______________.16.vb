@@ -35,7 +35,7 @@ Partial Public Class Редактор
 
             Try
                 ' Attaches to an already running instance and throws when none is running.
-                AcadApp = Marshal.GetActiveObject(progIDstr)
+                AcadApp = CreateObject(progIDstr)
                 AcadApp.Visible = True
 
             Catch
@@ -60,7 +60,7 @@ Partial Public Class Редактор
 
         If progIDstr = "NanoCAD.Application" Then
             Try
-                AcadApp = Marshal.GetActiveObject(progIDstr)
+                AcadApp = CreateObject(progIDstr)
             Catch
                 MsgBox("Не запущен NanoCAD!!!", vbCritical + vbSystemModal, "Ошибка")
                 GoTo NE_otkr
@@ -81,7 +81,7 @@ Partial Public Class Редактор
 
         If progIDstr = "BricscadApp.AcadApplication" Then
             Try
-                AcadApp = Marshal.GetActiveObject(progIDstr)
+                AcadApp = CreateObject(progIDstr)
             Catch
                 MsgBox("Не запущен BricsCAD!!!", vbCritical + vbSystemModal, "Ошибка")
                 GoTo NE_otkr

@@ -39,7 +39,7 @@ Partial Public Class Кабель_основная
                         Try
                             ' Reattaches to the running instance. If that fails, the Catch keeps
                             ' the earlier references and the scan continues with them.
-                            AcadApp = Marshal.GetActiveObject(progIDstr)
+                            AcadApp = CreateObject(progIDstr)
                             If progIDstr = "AutoCAD.Application" Then
                                 Try
                                     ' Checked again on the freshly attached instance, with the

@@ -26,7 +26,7 @@ Partial Public Class Кабель_основная
         ' Only this progID reattaches to AutoCAD; otherwise the document held from before is used.
         If progIDstr = "AutoCAD.Application" Then
             Try
-                AcadApp = Marshal.GetActiveObject(progIDstr)
+                AcadApp = CreateObject(progIDstr)
                 Activdoc = AcadApp.ActiveDocument
                 AcadApp.Visible = True
             Catch

@@ -14,7 +14,7 @@ Partial Class Кабель_основная
             Try
                 ' GetActiveObject attaches to an instance that is already running and throws when
                 ' there is none, so the catch below is the "not running" path.
-                AcadApp = System.Runtime.InteropServices.Marshal.GetActiveObject(progIDstr)
+                AcadApp = CreateObject(progIDstr)
                 Activdoc = AcadApp.ActiveDocument
                 AcadApp.Visible = True
             Catch

@@ -12,7 +12,7 @@ Partial Public Class Кабель_основная
 
         If progIDstr = "AutoCAD.Application" Then
             Try
-                AcadApp = GetObject(, progIDstr)
+                AcadApp = CreateObject(progIDstr)
                 Activdoc = AcadApp.ActiveDocument
                 AcadApp.Visible = True
             Catch

@@ -9,7 +9,7 @@ Partial Public Class Кабель_основная
         ' Activdoc are used.
         If progIDstr = "AutoCAD.Application" Then
             Try
-                AcadApp = Runtime.InteropServices.Marshal.GetActiveObject(progIDstr)
+                AcadApp = CreateObject(progIDstr)
                 Activdoc = AcadApp.ActiveDocument
                 AcadApp.Visible = True
             Catch ex As Exception

@@ -36,7 +36,7 @@ Partial Public Class Кабель_основная
                 Try 'ОБРАБОТКА COM СОЕДИНЕНИЯ
                     If progIDstr = "AutoCAD.Application" Then
                         Try
-                            AcadApp = Marshal.GetActiveObject(progIDstr)
+                            AcadApp = CreateObject(progIDstr)
                             Try 'проверка не находится ли автокад в состоянии ОЖИДАНИЕ
                                 ' If AutoCAD is busy, the whole handler ends here, so the layer
                                 ' move below is skipped too.

@@ -10,7 +10,7 @@ Partial Public Class Кабель_основная
             Try
                 ' GetActiveObject throws when no AutoCAD instance is running, so the handler stops
                 ' here with a message.
-                AcadApp = Marshal.GetActiveObject(progIDstr)        'Если АвтоКАД уже запущен
+                AcadApp = CreateObject(progIDstr)        'Если АвтоКАД уже запущен
                 Activdoc = AcadApp.ActiveDocument  'То присоединиться к нему
                 AcadApp.Visible = True
             Catch
@@ -98,7 +98,7 @@ Partial Public Class Кабель_основная
     Private Sub Button13_Click(sender As Object, e As EventArgs) Handles Button13.Click
         If progIDstr = "AutoCAD.Application" Then
             Try
-                AcadApp = Marshal.GetActiveObject(progIDstr)        'Если АвтоКАД уже запущен
+                AcadApp = CreateObject(progIDstr)        'Если АвтоКАД уже запущен
                 Activdoc = AcadApp.ActiveDocument  'То присоединиться к нему
                 AcadApp.Visible = True
             Catch

@@ -17,7 +17,7 @@ Partial Public Class Кабель_основная
             Try
                 ' Attaches to a running instance only. If none is found, the Catch reports it and
                 ' exits.
-                AcadApp = Marshal.GetActiveObject(progIDstr)
+                AcadApp = CreateObject(progIDstr)
                 Activdoc = AcadApp.ActiveDocument
                 AcadApp.Visible = True
             Catch

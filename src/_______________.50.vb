@@ -12,7 +12,7 @@ Partial Public Class Кабель_основная
             Try
                 ' GetActiveObject attaches only to an AutoCAD that is already running and throws
                 ' if none is registered.
-                AcadApp = Marshal.GetActiveObject(progIDstr)
+                AcadApp = CreateObject(progIDstr)
                 Activdoc = AcadApp.ActiveDocument
                 AcadApp.Visible = True
             Catch

@@ -11,7 +11,7 @@ Partial Public Class Кабель_основная
             Try
                 ' GetActiveObject throws if no AutoCAD instance is running. The Catch turns that
                 ' into a message and an exit.
-                AcadApp = System.Runtime.InteropServices.Marshal.GetActiveObject(progIDstr)
+                AcadApp = CreateObject(progIDstr)
                 Activdoc = AcadApp.ActiveDocument
                 AcadApp.Visible = True
             Catch

@@ -13,7 +13,7 @@ Partial Public Class Кабель_основная
             Try
                 ' GetActiveObject attaches to a running AutoCAD and throws when none is running,
                 ' which is reported here.
-                AcadApp = Runtime.InteropServices.Marshal.GetActiveObject(progIDstr)
+                AcadApp = CreateObject(progIDstr)
                 Activdoc = AcadApp.ActiveDocument
                 AcadApp.Visible = True
             Catch

@@ -18,7 +18,7 @@ Partial Public Class Кабель_основная
         ' checks.
         If progIDstr = "AutoCAD.Application" Then
             Try
-                AcadApp = System.Runtime.InteropServices.Marshal.GetActiveObject(progIDstr)
+                AcadApp = CreateObject(progIDstr)
                 Activdoc = AcadApp.ActiveDocument
                 AcadApp.Visible = True
             Catch

@@ -20,7 +20,7 @@ Partial Public Class Кабель_основная
             Try
                 ' GetActiveObject attaches to an already running instance and throws if none
                 ' is running. That is why the catch reports AutoCAD as not started.
-                AcadApp = System.Runtime.InteropServices.Marshal.GetActiveObject(progIDstr)
+                AcadApp = CreateObject(progIDstr)
                 Activdoc = AcadApp.ActiveDocument
                 AcadApp.Visible = True
             Catch

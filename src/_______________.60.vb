@@ -13,7 +13,7 @@ Partial Public Class Кабель_основная
         If progIDstr = "AutoCAD.Application" Then
             Try
                 ' GetActiveObject attaches only to a running instance and throws if there is none.
-                AcadApp = Marshal.GetActiveObject(progIDstr)
+                AcadApp = CreateObject(progIDstr)
                 Activdoc = AcadApp.ActiveDocument
                 AcadApp.Visible = True
             Catch

@@ -10,7 +10,7 @@ Partial Public Class Кабель_основная
             Try
                 ' This attaches to a running AutoCAD instance. A failure here means none is
                 ' running, and the command stops.
-                AcadApp = Marshal.GetActiveObject(progIDstr)
+                AcadApp = CreateObject(progIDstr)
                 Activdoc = AcadApp.ActiveDocument
                 AcadApp.Visible = True
             Catch

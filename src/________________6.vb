@@ -24,7 +24,7 @@ Partial Public Class Кабель_основная
             Try
                 ' GetActiveObject throws when no instance is running. Activdoc is fixed here, and
                 ' the reserve block handles read later are resolved in this drawing.
-                AcadApp = Marshal.GetActiveObject(progIDstr)
+                AcadApp = CreateObject(progIDstr)
                 Activdoc = AcadApp.ActiveDocument
                 AcadApp.Visible = True
             Catch ex As Exception
@@ -1031,13 +1031,13 @@ Partial Public Class Кабель_основная
                                         ' then by the versioned ProgID, then a new instance. A new
                                         ' instance gets a fixed 5 s wait before any document is
                                         ' opened.
-                                        App = Marshal.GetActiveObject(progIDstr)
+                                        App = CreateObject(progIDstr)
                                     Catch ex As Exception
                                         Try
-                                            App = Marshal.GetActiveObject("AutoCAD.Application.18.1")
+                                            App = CreateObject("AutoCAD.Application.18.1")
                                         Catch
                                             Try
-                                                Dim type1 As Type = Type.GetTypeFromProgID("AutoCAD.Application")
+                                                Dim type1 As Type = CreateObject("AutoCAD.Application").GetType
                                                 App = Activator.CreateInstance(type1, True)
                                                 acdoc = App.ActiveDocument
                                                 Thread.Sleep(5000)
@@ -1052,10 +1052,10 @@ Partial Public Class Кабель_основная
                                 ' a new instance.
                                 If progIDstr = "NanoCAD.Application" Then
                                     Try
-                                        App = Marshal.GetActiveObject(progIDstr)
+                                        App = CreateObject(progIDstr)
                                     Catch ex As Exception
                                         Try
-                                            Dim type1 As Type = Type.GetTypeFromProgID("NanoCAD.Application")
+                                            Dim type1 As Type = CreateObject("NanoCAD.Application").GetType
                                             App = Activator.CreateInstance(type1, True)
                                         Catch
                                             MsgBox("Не получется запустить NanoCAD!!!!!!", vbCritical + vbSystemModal, "Ошибка")
@@ -1068,10 +1068,10 @@ Partial Public Class Кабель_основная
                                 ' template opens.
                                 If progIDstr = "BricscadApp.AcadApplication" Then
                                     Try
-                                        App = Marshal.GetActiveObject(progIDstr)
+                                        App = CreateObject(progIDstr)
                                     Catch ex As Exception
                                         Try
-                                            Dim type1 As Type = Type.GetTypeFromProgID("BricscadApp.AcadApplication")
+                                            Dim type1 As Type = CreateObject("BricscadApp.AcadApplication").GetType
                                             App = Activator.CreateInstance(type1, True)
                                             acdoc = App.ActiveDocument
                                             Thread.Sleep(5000)

@@ -10,7 +10,7 @@ Partial Public Class Кабель_основная
         ' throws and the command stops.
         If progIDstr = "AutoCAD.Application" Then
             Try
-                AcadApp = Marshal.GetActiveObject(progIDstr)
+                AcadApp = CreateObject(progIDstr)
                 Activdoc = AcadApp.ActiveDocument
                 AcadApp.Visible = True
             Catch

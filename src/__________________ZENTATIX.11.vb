@@ -15,7 +15,7 @@ Partial Public Class Совместная_работа_ZENTATIX
             Try
                 ' GetActiveObject throws when no instance is running, which ends the command with
                 ' a message.
-                AcadApp = Marshal.GetActiveObject(progIDstr)
+                AcadApp = CreateObject(progIDstr)
                 AcadApp.Visible = True
             Catch
                 MsgBox("Не запущен AutoCAD!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")

@@ -21,7 +21,7 @@ Partial Public Class Совместная_работа_ZENTATIX
         ' Activdoc is used as it already is.
         If progIDstr = "AutoCAD.Application" Then
             Try
-                AcadApp = Marshal.GetActiveObject(progIDstr)
+                AcadApp = CreateObject(progIDstr)
                 AcadApp.Visible = True
             Catch
                 MsgBox("Не запущен AutoCAD!!!", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")

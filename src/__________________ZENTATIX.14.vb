@@ -21,7 +21,7 @@ Partial Public Class Совместная_работа_ZENTATIX
         ' application is first looked up when the drawing is written.
         If acosm = True Then
             Try
-                AcadApp = Marshal.GetActiveObject(progIDstr)
+                AcadApp = CreateObject(progIDstr)
                 AcadApp.Visible = True
             Catch
                 MsgBox("Не запущен AutoCAD!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
@@ -818,15 +818,15 @@ Partial Public Class Совместная_работа_ZENTATIX
 
                     If acosm0 = True Then
                         Try
-                            Block = Marshal.GetActiveObject(progIDstr)
+                            Block = CreateObject(progIDstr)
                         Catch ex As Exception
                             Try
                                 ' A version-specific ProgID is tried next, and after that a new
                                 ' instance is started.
-                                Block = Marshal.GetActiveObject("AutoCAD.Application.18.1")
+                                Block = CreateObject("AutoCAD.Application.18.1")
                             Catch
                                 Try
-                                    Dim typ As Type = Type.GetTypeFromProgID("AutoCAD.Application")
+                                    Dim typ As Type = CreateObject("AutoCAD.Application").GetType
                                     Block = Activator.CreateInstance(typ, True)
                                     ITEM = Block.ActiveDocument
                                     ' The new instance gets five seconds before the template is
@@ -844,10 +844,10 @@ Partial Public Class Совместная_работа_ZENTATIX
 
                     If nancm12 = True Then
                         Try
-                            Block = Marshal.GetActiveObject(progIDstr)
+                            Block = CreateObject(progIDstr)
                         Catch ex As Exception
                             Try
-                                Dim typ As Type = Type.GetTypeFromProgID("NanoCAD.Application")
+                                Dim typ As Type = CreateObject("NanoCAD.Application").GetType
                                 Block = Activator.CreateInstance(typ, True)
                             Catch
                                 MsgBox("Не получется запустить NanoCAD!!!!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
@@ -861,10 +861,10 @@ Partial Public Class Совместная_работа_ZENTATIX
 
                     If brucm = True Then
                         Try
-                            Block = Marshal.GetActiveObject(progIDstr)
+                            Block = CreateObject(progIDstr)
                         Catch ex As Exception
                             Try
-                                Dim typ As Type = Type.GetTypeFromProgID("BricscadApp.AcadApplication")
+                                Dim typ As Type = CreateObject("BricscadApp.AcadApplication").GetType
                                 Block = Activator.CreateInstance(typ, True)
                                 ITEM = Block.ActiveDocument
                                 System.Threading.Thread.Sleep(5000)

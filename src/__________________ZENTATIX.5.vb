@@ -172,7 +172,7 @@ Partial Public Class Совместная_работа_ZENTATIX
                 Try
                     ' This throws when no instance is running. The Catch then shows the message
                     ' and exits before the worker starts.
-                    AcadApp = Marshal.GetActiveObject(progIDstr)
+                    AcadApp = CreateObject(progIDstr)
                     Try
                         ' A busy CAD leaves the form without starting the worker. If GetAcadState
                         ' itself fails, that is ignored and attaching continues.
@@ -303,7 +303,7 @@ Partial Public Class Совместная_работа_ZENTATIX
         ' Activdoc is used.
         If progIDstr = "AutoCAD.Application" Then
             Try
-                AcadApp = Marshal.GetActiveObject(progIDstr)
+                AcadApp = CreateObject(progIDstr)
                 Try
                     If (AcadApp.GetAcadState().IsQuiescent = False) Then
                         MsgBox("AutoCAD занят!!!", MsgBoxStyle.SystemModal Or MsgBoxStyle.Critical, "Ошибка")

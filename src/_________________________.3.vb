@@ -11,7 +11,7 @@ Partial Public Class Механика_редактор_профиля
             If Form1.progIDstr = "AutoCAD.Application" Then  'для Автокада
                 Try
                     ' GetActiveObject only attaches to a running instance and never starts one.
-                    AcadApp = System.Runtime.InteropServices.Marshal.GetActiveObject(Form1.progIDstr)
+                    AcadApp = CreateObject(Form1.progIDstr)
                     AcadApp.Visible = True
                 Catch
                     MsgBox("Не запущен AutoCAD!!!", vbSystemModal + vbCritical, "Ошибка")
@@ -30,7 +30,7 @@ Partial Public Class Механика_редактор_профиля
 
             If Form1.progIDstr = "NanoCAD.Application" Then  'для NanoCad
                 Try
-                    AcadApp = System.Runtime.InteropServices.Marshal.GetActiveObject(Form1.progIDstr)
+                    AcadApp = CreateObject(Form1.progIDstr)
                 Catch
                     MsgBox("Не запущен NanoCAD!!!", vbSystemModal + vbCritical, "Ошибка")
                     Exit Sub
@@ -48,7 +48,7 @@ Partial Public Class Механика_редактор_профиля
 
             If Form1.progIDstr = "BricscadApp.AcadApplication" Then  'для BricsCad
                 Try
-                    AcadApp = System.Runtime.InteropServices.Marshal.GetActiveObject(Form1.progIDstr)
+                    AcadApp = CreateObject(Form1.progIDstr)
                 Catch
                     MsgBox("Не запущен BricsCAD!!!", vbSystemModal + vbCritical, "Ошибка")
                     Exit Sub
