@@ -14,6 +14,7 @@ Public Class Form3
         Label1 = New Label() With {.Text = "Ключ:", .AutoSize = True, .Location = New Point(12, 12)}
         TextBox1 = New TextBox() With {.Location = New Point(12, 32), .Width = 396}
         Button1 = New Button() With {.Text = "OK", .Location = New Point(333, 62)}
+        Me.AcceptButton = Button1
         Me.Controls.AddRange(New Control() {Label1, TextBox1, Button1})
         Me.ClientSize = New Size(420, 98)
         Me.FormBorderStyle = FormBorderStyle.FixedDialog
