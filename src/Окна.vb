@@ -15,13 +15,23 @@ Module Окна
     End Sub
 
     ' The form whose public fields the settings dialogs (Пикет, Журнал, Отметки_ЗП) set: the calling
-    ' Совместная_работа_ZENTATIX, else Кабель_основная (late-bound: it may be outside the build).
+    ' Совместная_работа_ZENTATIX, else Кабель_основная.
     Friend Function Цель() As Object
         If TypeName(Form.ActiveForm) = "Совместная_работа_ZENTATIX" Then Return Form.ActiveForm
+        Return Форма("Кабель_основная")
+    End Function
+
+    ' The default instance of a form named имя, late-bound: its class may be outside the build.
+    Friend Function Форма(имя As String) As Object
         Try
-            Return CallByName(My.Forms, "Кабель_основная", CallType.Get)
+            Return CallByName(My.Forms, имя, CallType.Get)
         Catch ex As Exception
             Return Nothing
         End Try
+    End Function
+
+    ' A control of form f by name (controls are Friend, so late binding cannot reach them).
+    Friend Function Элемент(f As Object, имя As String) As Object
+        Return CType(f, Control).Controls.Find(имя, True)(0)
     End Function
 End Module
