@@ -47,7 +47,7 @@ Public Class StartTests
                 Threading.Thread.Sleep(500)
             Next
             Assert.True(seen)
-            Run("xdotool", "search --name ""Активация ZENTATIX проект"" windowfocus --sync key Return")
+            Run("xdotool", "search --onlyvisible --name ^OK$ mousemove --window %1 5 5 click 1")
             Assert.True(p.WaitForExit(20000))
             Assert.DoesNotContain(Windows(), Function(n) n.StartsWith("ZENTATIX проект ("))
         End Using
