@@ -298,19 +298,23 @@ Namespace OfficeStandIn
         Sub New(c As W.TableCell, part As OpenXmlPart)
             Me.c = c : Range = New WordRange(c, part)
         End Sub
-        ''' <summary>Merges this cell with the cells up to MergeTo in the same row; their text follows as paragraphs.</summary>
+        ''' <summary>Merges this cell with the cells up to MergeTo in the same row; their non-empty text follows as paragraphs.</summary>
         Public Sub Merge(MergeTo As WordCell)
             Dim cs = c.Parent.Elements(Of W.TableCell)().ToList()
             Dim span = 0
             For k = cs.IndexOf(c) To cs.IndexOf(MergeTo.c)
                 span += WordDocument.Span(cs(k))
                 If cs(k) IsNot c Then
-                    If cs(k).InnerText <> "" Then c.Append(cs(k).Elements(Of W.Paragraph)().Select(Function(p) p.CloneNode(True)))
+                    If cs(k).InnerText <> "" Then
+                        If c.InnerText = "" Then c.Elements(Of W.Paragraph)().ToList().ForEach(Sub(p) p.Remove())
+                        c.Append(cs(k).Elements(Of W.Paragraph)().Select(Function(p) p.CloneNode(True)))
+                    End If
                     cs(k).Remove()
                 End If
             Next
             If c.TableCellProperties Is Nothing Then c.PrependChild(New W.TableCellProperties())
             c.TableCellProperties.GridSpan = New W.GridSpan With {.Val = span}
+            c.TableCellProperties.TableCellWidth = Nothing
         End Sub
     End Class
 
