@@ -164,16 +164,16 @@ Partial Public Class База_данных
                                             Dim comboboxx As DataGridViewComboBoxCell = Nothing
                                             ' The first row is created with Add, and its combo
                                             ' cell is filled with every distinct name from column
-                                            ' 1 of Провода_Zalnonix. Later rows are created with
+                                            ' 1 of Провода_Ункомтех. Later rows are created with
                                             ' AddCopy(0), so they follow row 0's layout.
                                             If DataGridView100.RowCount = 0 Then
                                                 DataGridView100.Rows.Add()
-                                                For t As Integer = 0 To Form1.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1
+                                                For t As Integer = 0 To Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
                                                     Try
                                                         comboboxx = DirectCast(DataGridView100.Item(0, 0), DataGridViewComboBoxCell)
 
-                                                        If Not comboboxx.Items.Contains(Form1.Database1DataSet1.Провода_Zalnonix.Rows(t).Item(1).ToString) Then
-                                                            comboboxx.Items.Add(Form1.Database1DataSet1.Провода_Zalnonix.Rows(t).Item(1).ToString)
+                                                        If Not comboboxx.Items.Contains(Form1.Database1DataSet1.Провода_Ункомтех.Rows(t).Item(1).ToString) Then
+                                                            comboboxx.Items.Add(Form1.Database1DataSet1.Провода_Ункомтех.Rows(t).Item(1).ToString)
                                                         End If
                                                     Catch ex As Exception
 
@@ -208,12 +208,12 @@ Partial Public Class База_данных
                                             Dim comboboxx2 As DataGridViewComboBoxCell = Nothing
                                             If DataGridView200.RowCount = 0 Then
                                                 DataGridView200.Rows.Add()
-                                                For t As Integer = 0 To Form1.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1
+                                                For t As Integer = 0 To Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
                                                     Try
                                                         comboboxx2 = DirectCast(DataGridView200.Item(0, 0), DataGridViewComboBoxCell)
 
-                                                        If Not comboboxx2.Items.Contains(Form1.Database1DataSet1.Провода_Zalnonix.Rows(t).Item(1).ToString) Then
-                                                            comboboxx2.Items.Add(Form1.Database1DataSet1.Провода_Zalnonix.Rows(t).Item(1).ToString)
+                                                        If Not comboboxx2.Items.Contains(Form1.Database1DataSet1.Провода_Ункомтех.Rows(t).Item(1).ToString) Then
+                                                            comboboxx2.Items.Add(Form1.Database1DataSet1.Провода_Ункомтех.Rows(t).Item(1).ToString)
                                                         End If
                                                     Catch ex As Exception
 

@@ -87,19 +87,19 @@ Partial Public Class Form2
                         Catch ex As Exception
                         End Try
                         Try
-                            For k = 0 To Form1.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1
+                            For k = 0 To Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
                                 Try
                                     ' Column 10 holds "^"-separated flags. The position of the
                                     ' first "1" picks the DataGridView3 column whose row 0
                                     ' drop-down gets this wire, so "0^1" adds it to column 1. Only
                                     ' the first flag counts. A position past the last column
                                     ' throws, and the wire is skipped.
-                                    Dim strSplitArray() As String = Form1.Database1DataSet1.Провода_Zalnonix.Rows.Item(k).Item(10).ToString.Split("^"c)
+                                    Dim strSplitArray() As String = Form1.Database1DataSet1.Провода_Ункомтех.Rows.Item(k).Item(10).ToString.Split("^"c)
                                     Dim memBC As DataGridViewComboBoxCell
                                     For d = 0 To strSplitArray.Length - 1
                                         If strSplitArray(d) = "1" Then
                                             memBC = DataGridView3.Item(d, 0)
-                                            memBC.Items.Add(Form1.Database1DataSet1.Провода_Zalnonix.Rows.Item(k).Item(1).ToString & " " & Form1.Database1DataSet1.Провода_Zalnonix.Rows.Item(k).Item(2).ToString)
+                                            memBC.Items.Add(Form1.Database1DataSet1.Провода_Ункомтех.Rows.Item(k).Item(1).ToString & " " & Form1.Database1DataSet1.Провода_Ункомтех.Rows.Item(k).Item(2).ToString)
                                             Exit For
                                         End If
                                     Next
@@ -111,14 +111,14 @@ Partial Public Class Form2
                     Else
                         ComboBox37.Visible = False
                         Label22.Text = "7. Провод / кабель:"
-                        For k = 0 To Form1.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1
+                        For k = 0 To Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
                             Try
-                                Dim strSplitArray() As String = Form1.Database1DataSet1.Провода_Zalnonix.Rows.Item(k).Item(10).ToString.Split("^"c)
+                                Dim strSplitArray() As String = Form1.Database1DataSet1.Провода_Ункомтех.Rows.Item(k).Item(10).ToString.Split("^"c)
                                 Dim memBC As DataGridViewComboBoxCell
                                 For d = 0 To strSplitArray.Length - 1
                                     If strSplitArray(d) = "1" Then
                                         memBC = DataGridView3.Item(d, 0)
-                                        memBC.Items.Add(Form1.Database1DataSet1.Провода_Zalnonix.Rows.Item(k).Item(1).ToString & " " & Form1.Database1DataSet1.Провода_Zalnonix.Rows.Item(k).Item(2).ToString)
+                                        memBC.Items.Add(Form1.Database1DataSet1.Провода_Ункомтех.Rows.Item(k).Item(1).ToString & " " & Form1.Database1DataSet1.Провода_Ункомтех.Rows.Item(k).Item(2).ToString)
                                         Exit For
                                     End If
                                 Next

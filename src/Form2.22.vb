@@ -114,27 +114,27 @@ Partial Public Class Form2
             Try
                 For i As Integer = 0 To Form1.Database1DataSet1.Проект.Rows.Count - 1
 
-                    For a As Integer = 0 To Form1.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1
+                    For a As Integer = 0 To Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
                         ' Wire rows whose column 2 is one of these six cross-sections are skipped
                         ' entirely, whatever their type or usage flags.
                         If CBool(
-                            Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(2) <> "2х16") And
+                            Form1.Database1DataSet1.Провода_Ункомтех.Rows(a).Item(2) <> "2х16") And
                             CBool(
-                            Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(2) <> "2х25") And
+                            Form1.Database1DataSet1.Провода_Ункомтех.Rows(a).Item(2) <> "2х25") And
                             CBool(
-                            Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(2) <> "2х35") And
+                            Form1.Database1DataSet1.Провода_Ункомтех.Rows(a).Item(2) <> "2х35") And
                             CBool(
-                            Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(2) <> "4х16") And
+                            Form1.Database1DataSet1.Провода_Ункомтех.Rows(a).Item(2) <> "4х16") And
                             CBool(
-                            Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(2) <> "4х25") And
+                            Form1.Database1DataSet1.Провода_Ункомтех.Rows(a).Item(2) <> "4х25") And
                             CBool(
-                            Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(2) <> "4х35") Then
+                            Form1.Database1DataSet1.Провода_Ункомтех.Rows(a).Item(2) <> "4х35") Then
 
 
                             ' Column 10 holds one usage flag per project row, separated by "^".
                             ' For example, "0^1^1" marks the wire as used by project rows 1 and 2
                             ' but not row 0.
-                            Dim NewStr As String() = Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(10).ToString.Split({"^"c})
+                            Dim NewStr As String() = Form1.Database1DataSet1.Провода_Ункомтех.Rows(a).Item(10).ToString.Split({"^"c})
 
                             ' The flag is picked by the project's row position i, not by its name,
                             ' so the flags stay correct only while project rows keep their order.
@@ -144,7 +144,7 @@ Partial Public Class Form2
                             If NewStr(i) = "1" Then
 
 
-                                If CBool(Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(1) = "СИП-2") = True Then
+                                If CBool(Form1.Database1DataSet1.Провода_Ункомтех.Rows(a).Item(1) = "СИП-2") = True Then
                                     If ComboBox100.Items.Contains(Form1.Database1DataSet1.Проект.Rows(i).Item(1)) = True Then
                                         ToolStripMenuItem390.DropDown.Items.Add(
                                             Form1.Database1DataSet1.Проект.Rows(i).Item(1))
@@ -170,26 +170,26 @@ Partial Public Class Form2
             Try
                 For i As Integer = 0 To Form1.Database1DataSet1.Проект.Rows.Count - 1
 
-                    For a As Integer = 0 To Form1.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1
+                    For a As Integer = 0 To Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
                         If CBool(
-                            Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(2) <> "2х16") And
+                            Form1.Database1DataSet1.Провода_Ункомтех.Rows(a).Item(2) <> "2х16") And
                             CBool(
-                            Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(2) <> "2х25") And
+                            Form1.Database1DataSet1.Провода_Ункомтех.Rows(a).Item(2) <> "2х25") And
                             CBool(
-                            Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(2) <> "2х35") And
+                            Form1.Database1DataSet1.Провода_Ункомтех.Rows(a).Item(2) <> "2х35") And
                             CBool(
-                            Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(2) <> "4х16") And
+                            Form1.Database1DataSet1.Провода_Ункомтех.Rows(a).Item(2) <> "4х16") And
                             CBool(
-                            Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(2) <> "4х25") And
+                            Form1.Database1DataSet1.Провода_Ункомтех.Rows(a).Item(2) <> "4х25") And
                             CBool(
-                            Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(2) <> "4х35") Then
+                            Form1.Database1DataSet1.Провода_Ункомтех.Rows(a).Item(2) <> "4х35") Then
 
 
-                            Dim NewStr As String() = Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(10).ToString.Split({"^"c})
+                            Dim NewStr As String() = Form1.Database1DataSet1.Провода_Ункомтех.Rows(a).Item(10).ToString.Split({"^"c})
 
                             If NewStr(i) = "1" Then
 
-                                If CBool(Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(1) = "СИП-3") = True Then
+                                If CBool(Form1.Database1DataSet1.Провода_Ункомтех.Rows(a).Item(1) = "СИП-3") = True Then
                                     If ComboBox100.Items.Contains(Form1.Database1DataSet1.Проект.Rows(i).Item(1)) = True Then
                                         ToolStripMenuItem400.DropDown.Items.Add(
                                             Form1.Database1DataSet1.Проект.Rows(i).Item(1))
@@ -212,26 +212,26 @@ Partial Public Class Form2
             Try
                 For i As Integer = 0 To Form1.Database1DataSet1.Проект.Rows.Count - 1
 
-                    For a As Integer = 0 To Form1.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1
+                    For a As Integer = 0 To Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
                         If CBool(
-                            Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(2) <> "2х16") And
+                            Form1.Database1DataSet1.Провода_Ункомтех.Rows(a).Item(2) <> "2х16") And
                             CBool(
-                            Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(2) <> "2х25") And
+                            Form1.Database1DataSet1.Провода_Ункомтех.Rows(a).Item(2) <> "2х25") And
                             CBool(
-                            Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(2) <> "2х35") And
+                            Form1.Database1DataSet1.Провода_Ункомтех.Rows(a).Item(2) <> "2х35") And
                             CBool(
-                            Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(2) <> "4х16") And
+                            Form1.Database1DataSet1.Провода_Ункомтех.Rows(a).Item(2) <> "4х16") And
                             CBool(
-                            Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(2) <> "4х25") And
+                            Form1.Database1DataSet1.Провода_Ункомтех.Rows(a).Item(2) <> "4х25") And
                             CBool(
-                            Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(2) <> "4х35") Then
+                            Form1.Database1DataSet1.Провода_Ункомтех.Rows(a).Item(2) <> "4х35") Then
 
-                            Dim newstr As String() = Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(10).ToString.Split({"^"c})
+                            Dim newstr As String() = Form1.Database1DataSet1.Провода_Ункомтех.Rows(a).Item(10).ToString.Split({"^"c})
 
                             If newstr(i) = "1" Then
 
 
-                                If CBool(Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(1) = "СИП-4") = True Then
+                                If CBool(Form1.Database1DataSet1.Провода_Ункомтех.Rows(a).Item(1) = "СИП-4") = True Then
                                     If ComboBox100.Items.Contains(Form1.Database1DataSet1.Проект.Rows(i).Item(1)) = True Then
                                         ToolStripMenuItem410.DropDown.Items.Add(
                                             Form1.Database1DataSet1.Проект.Rows(i).Item(1))
@@ -253,26 +253,26 @@ Partial Public Class Form2
             Try
                 For i As Integer = 0 To Form1.Database1DataSet1.Проект.Rows.Count - 1
 
-                    For a As Integer = 0 To Form1.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1
+                    For a As Integer = 0 To Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
                         If CBool(
-                            Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(2) <> "2х16") And
+                            Form1.Database1DataSet1.Провода_Ункомтех.Rows(a).Item(2) <> "2х16") And
                             CBool(
-                            Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(2) <> "2х25") And
+                            Form1.Database1DataSet1.Провода_Ункомтех.Rows(a).Item(2) <> "2х25") And
                             CBool(
-                            Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(2) <> "2х35") And
+                            Form1.Database1DataSet1.Провода_Ункомтех.Rows(a).Item(2) <> "2х35") And
                             CBool(
-                            Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(2) <> "4х16") And
+                            Form1.Database1DataSet1.Провода_Ункомтех.Rows(a).Item(2) <> "4х16") And
                             CBool(
-                            Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(2) <> "4х25") And
+                            Form1.Database1DataSet1.Провода_Ункомтех.Rows(a).Item(2) <> "4х25") And
                             CBool(
-                            Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(2) <> "4х35") Then
+                            Form1.Database1DataSet1.Провода_Ункомтех.Rows(a).Item(2) <> "4х35") Then
 
 
-                            Dim NewStr As String() = Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(10).ToString.Split({"^"c})
+                            Dim NewStr As String() = Form1.Database1DataSet1.Провода_Ункомтех.Rows(a).Item(10).ToString.Split({"^"c})
 
                             If NewStr(i) = "1" Then
 
-                                If CBool(Form1.Database1DataSet1.Провода_Zalnonix.Rows(a).Item(1) = "АС") = True Then
+                                If CBool(Form1.Database1DataSet1.Провода_Ункомтех.Rows(a).Item(1) = "АС") = True Then
                                     If ComboBox100.Items.Contains(Form1.Database1DataSet1.Проект.Rows(i).Item(1)) = True Then
                                         ToolStripMenuItem420.DropDown.Items.Add(
                                             Form1.Database1DataSet1.Проект.Rows(i).Item(1))

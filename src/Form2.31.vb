@@ -461,58 +461,58 @@ Partial Public Class Form2
                                 Try
                                     ' A row matches when table column 1 + " " + column 2 equals
                                     ' the ComboBox text and grid column 3 equals table column 7.
-                                    For e11111 = 0 To Form1.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1
-                                        If Form1.Database1DataSet1.Провода_Zalnonix.Rows(e11111)(1).ToString() + " " + Form1.Database1DataSet1.Провода_Zalnonix.Rows(e11111)(2).ToString() = Информация1.ComboBox2.Text And DataGridView5.Item(3, DataGridView5.CurrentCell.RowIndex).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(e11111)(7).ToString() Then
-                                            Информация1.RichTextBox1.Text = Form1.Database1DataSet1.Провода_Zalnonix.Rows(e11111)(5).ToString()
+                                    For e11111 = 0 To Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
+                                        If Form1.Database1DataSet1.Провода_Ункомтех.Rows(e11111)(1).ToString() + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows(e11111)(2).ToString() = Информация1.ComboBox2.Text And DataGridView5.Item(3, DataGridView5.CurrentCell.RowIndex).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(e11111)(7).ToString() Then
+                                            Информация1.RichTextBox1.Text = Form1.Database1DataSet1.Провода_Ункомтех.Rows(e11111)(5).ToString()
                                             Информация1.DataGridView1.Rows.Clear()
                                             Информация1.DataGridView1.RowCount = 16
                                             Информация1.DataGridView1.Item(0, 0).Value = "Масса провода, кг/км"
-                                            Информация1.DataGridView1.Item(1, 0).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(e11111)(4).ToString()
+                                            Информация1.DataGridView1.Item(1, 0).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(e11111)(4).ToString()
 
                                             Информация1.DataGridView1.Item(0, 1).Value = "Наружный диаметр провода, мм"
-                                            Информация1.DataGridView1.Item(1, 1).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(e11111)(3).ToString()
+                                            Информация1.DataGridView1.Item(1, 1).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(e11111)(3).ToString()
 
                                             Информация1.DataGridView1.Item(0, 2).Value = "Завод-изготовитель"
-                                            Информация1.DataGridView1.Item(1, 2).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(e11111)(7).ToString()
+                                            Информация1.DataGridView1.Item(1, 2).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(e11111)(7).ToString()
 
                                             Информация1.DataGridView1.Item(0, 3).Value = "Допустимый ток нагрузки, А"
-                                            Информация1.DataGridView1.Item(1, 3).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(e11111)(14).ToString()
+                                            Информация1.DataGridView1.Item(1, 3).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(e11111)(14).ToString()
 
                                             Информация1.DataGridView1.Item(0, 4).Value = "Допустимый ток КЗ, кА"
-                                            Информация1.DataGridView1.Item(1, 4).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(e11111)(17).ToString()
+                                            Информация1.DataGridView1.Item(1, 4).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(e11111)(17).ToString()
 
                                             Информация1.DataGridView1.Item(0, 5).Value = "Удельное активное сопротивление, Ом/км:"
-                                            Информация1.DataGridView1.Item(1, 5).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(e11111)(12).ToString()
+                                            Информация1.DataGridView1.Item(1, 5).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(e11111)(12).ToString()
 
                                             Информация1.DataGridView1.Item(0, 6).Value = "Удельное реактивное сопротивление, Ом/км:"
-                                            Информация1.DataGridView1.Item(1, 6).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(e11111)(13).ToString()
+                                            Информация1.DataGridView1.Item(1, 6).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(e11111)(13).ToString()
 
                                             Информация1.DataGridView1.Item(0, 7).Value = "Прочность при растяжении жилы, кН:"
-                                            Информация1.DataGridView1.Item(1, 7).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(e11111)(8).ToString()
+                                            Информация1.DataGridView1.Item(1, 7).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(e11111)(8).ToString()
 
                                             Информация1.DataGridView1.Item(0, 8).Value = "Максимальная температура эксплуатации, гр.С:"
-                                            Информация1.DataGridView1.Item(1, 8).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(e11111)(19).ToString()
+                                            Информация1.DataGridView1.Item(1, 8).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(e11111)(19).ToString()
 
                                             Информация1.DataGridView1.Item(0, 9).Value = "Минимальная температура эксплуатации, гр.С:"
-                                            Информация1.DataGridView1.Item(1, 9).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(e11111)(18).ToString()
+                                            Информация1.DataGridView1.Item(1, 9).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(e11111)(18).ToString()
 
                                             Информация1.DataGridView1.Item(0, 10).Value = "Минимальная температура монтажа, гр.С:"
-                                            Информация1.DataGridView1.Item(1, 10).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(e11111)(20).ToString()
+                                            Информация1.DataGridView1.Item(1, 10).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(e11111)(20).ToString()
 
                                             Информация1.DataGridView1.Item(0, 15).Value = "ГОСТ:"
-                                            Информация1.DataGridView1.Item(1, 15).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(e11111)(16).ToString()
+                                            Информация1.DataGridView1.Item(1, 15).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(e11111)(16).ToString()
 
                                             Информация1.DataGridView1.Item(0, 11).Value = "Количество фазных жил, шт.:"
-                                            Информация1.DataGridView1.Item(1, 11).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(e11111)(21).ToString()
+                                            Информация1.DataGridView1.Item(1, 11).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(e11111)(21).ToString()
 
                                             Информация1.DataGridView1.Item(0, 12).Value = "Количество несущих / нулевых жил, шт.:"
-                                            Информация1.DataGridView1.Item(1, 12).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(e11111)(22).ToString()
+                                            Информация1.DataGridView1.Item(1, 12).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(e11111)(22).ToString()
 
                                             Информация1.DataGridView1.Item(0, 13).Value = "Модуль упругости, Н/мм²:"
-                                            Информация1.DataGridView1.Item(1, 13).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(e11111)(23).ToString()
+                                            Информация1.DataGridView1.Item(1, 13).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(e11111)(23).ToString()
 
                                             Информация1.DataGridView1.Item(0, 14).Value = "Температурный коэффициент линейного расширения, гр.-1:"
-                                            Информация1.DataGridView1.Item(1, 14).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(e11111)(24).ToString()
+                                            Информация1.DataGridView1.Item(1, 14).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(e11111)(24).ToString()
 
                                             ' PictureBox2 is shown only when the manufacturer text
                                             ' in row 2 contains this literal.
@@ -520,11 +520,11 @@ Partial Public Class Form2
 
                                             ' Only these five types replace the picture. Any other
                                             ' type keeps the previous image.
-                                            If Form1.Database1DataSet1.Провода_Zalnonix.Rows(e11111)(1).ToString() = "СИП-1" Then Информация1.PictureBox1.Image = My.Resources.СИП_1
-                                            If Form1.Database1DataSet1.Провода_Zalnonix.Rows(e11111)(1).ToString() = "СИП-2" Then Информация1.PictureBox1.Image = My.Resources.СИП_2
-                                            If Form1.Database1DataSet1.Провода_Zalnonix.Rows(e11111)(1).ToString() = "СИП-3" Then Информация1.PictureBox1.Image = My.Resources.СИП_3
-                                            If Form1.Database1DataSet1.Провода_Zalnonix.Rows(e11111)(1).ToString() = "СИП-4" Then Информация1.PictureBox1.Image = My.Resources.СИП_4
-                                            If Form1.Database1DataSet1.Провода_Zalnonix.Rows(e11111)(1).ToString() = "АС" Then Информация1.PictureBox1.Image = My.Resources.Провод_АС
+                                            If Form1.Database1DataSet1.Провода_Ункомтех.Rows(e11111)(1).ToString() = "СИП-1" Then Информация1.PictureBox1.Image = My.Resources.СИП_1
+                                            If Form1.Database1DataSet1.Провода_Ункомтех.Rows(e11111)(1).ToString() = "СИП-2" Then Информация1.PictureBox1.Image = My.Resources.СИП_2
+                                            If Form1.Database1DataSet1.Провода_Ункомтех.Rows(e11111)(1).ToString() = "СИП-3" Then Информация1.PictureBox1.Image = My.Resources.СИП_3
+                                            If Form1.Database1DataSet1.Провода_Ункомтех.Rows(e11111)(1).ToString() = "СИП-4" Then Информация1.PictureBox1.Image = My.Resources.СИП_4
+                                            If Form1.Database1DataSet1.Провода_Ункомтех.Rows(e11111)(1).ToString() = "АС" Then Информация1.PictureBox1.Image = My.Resources.Провод_АС
 
                                             Информация1.Show(Me)
                                             Информация1.provod = 6
@@ -534,7 +534,7 @@ Partial Public Class Form2
                                         ' A match exits at 466 before this test, so the message
                                         ' appears only when the last row was checked without a
                                         ' match. An empty table shows nothing.
-                                        If e11111 = Form1.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1 Then
+                                        If e11111 = Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1 Then
                                             MsgBox("Провода НЕТ в БАЗЕ!!!", MsgBoxStyle.Information + MsgBoxStyle.SystemModal, "Сообщение")
                                         End If
                                     Next

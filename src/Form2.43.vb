@@ -100,15 +100,15 @@ Partial Public Class Form2
 
                 Try
 
-                    For ki As Integer = 0 To Form1.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1
+                    For ki As Integer = 0 To Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
                         Dim Stroki() As String
                         ' Item(10) holds one "^"-separated flag per project, in the row order of
                         ' Проект. Only "1" lets the wire into this specification. If the list has
                         ' fewer entries than proy, the indexing throws and the Catch skips this
                         ' wire.
-                        Stroki = Form1.Database1DataSet1.Провода_Zalnonix.Rows(ki).Item(10).ToString().Split("^")
+                        Stroki = Form1.Database1DataSet1.Провода_Ункомтех.Rows(ki).Item(10).ToString().Split("^")
 
-                        If Form1.Database1DataSet1.Провода_Zalnonix.Rows(ki).Item(1).ToString & " " & Form1.Database1DataSet1.Провода_Zalnonix.Rows(ki).Item(2).ToString = DataGridView3.Item(0, j).Value And Stroki(proy) = "1" Then
+                        If Form1.Database1DataSet1.Провода_Ункомтех.Rows(ki).Item(1).ToString & " " & Form1.Database1DataSet1.Провода_Ункомтех.Rows(ki).Item(2).ToString = DataGridView3.Item(0, j).Value And Stroki(proy) = "1" Then
                             ' A row that already has this name in column 2 gets the length added
                             ' instead of a duplicate row. The loop bound is fixed when the loop
                             ' starts, so a row appended at the last index ends the loop.
@@ -144,9 +144,9 @@ Partial Public Class Form2
                                 ElseIf bn = DataGridView500.Rows.Count - 1 Then
                                     DataGridView500.Rows.Add()
                                     DataGridView500(0, DataGridView500.Rows.Count - 1).Value = kolvo & "." & nomer
-                                    DataGridView500(1, DataGridView500.Rows.Count - 1).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(ki).Item(5).ToString
+                                    DataGridView500(1, DataGridView500.Rows.Count - 1).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(ki).Item(5).ToString
                                     DataGridView500(2, DataGridView500.Rows.Count - 1).Value = DataGridView3.Item(0, j).Value
-                                    DataGridView500(3, DataGridView500.Rows.Count - 1).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(ki).Item(7).ToString
+                                    DataGridView500(3, DataGridView500.Rows.Count - 1).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(ki).Item(7).ToString
                                     DataGridView500(4, DataGridView500.Rows.Count - 1).Value = "м"
                                     Try
                                         ' The length rule is the same as for an existing row
@@ -168,11 +168,11 @@ Partial Public Class Form2
                                         ' Catalog Item(4) is divided by 1000 with three decimals:
                                         ' 120 gives "0.120", which is trimmed to "0.12" at the
                                         ' end.
-                                        DataGridView500(6, DataGridView500.Rows.Count - 1).Value = Format(CDbl(Form1.Database1DataSet1.Провода_Zalnonix.Rows(ki).Item(4).ToString) / 1000, "0.000")
+                                        DataGridView500(6, DataGridView500.Rows.Count - 1).Value = Format(CDbl(Form1.Database1DataSet1.Провода_Ункомтех.Rows(ki).Item(4).ToString) / 1000, "0.000")
                                     Catch ex As Exception
 
                                     End Try
-                                    DataGridView500(7, DataGridView500.Rows.Count - 1).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(ki).Item(16).ToString
+                                    DataGridView500(7, DataGridView500.Rows.Count - 1).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(ki).Item(16).ToString
                                     DataGridView500(11, DataGridView500.RowCount - 1).Value = DBNull.Value
                                     nomer = nomer + 1
 
@@ -181,7 +181,7 @@ Partial Public Class Form2
                             ' Only the first catalog row that matches the name and is flagged for
                             ' the project is used.
                             Exit For
-                        ElseIf ki = Form1.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1 And Form1.Database1DataSet1.Провода_Zalnonix.Rows(ki).Item(1).ToString & " " & Form1.Database1DataSet1.Провода_Zalnonix.Rows(ki).Item(2).ToString <> DataGridView3.Item(0, j).Value Then
+                        ElseIf ki = Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1 And Form1.Database1DataSet1.Провода_Ункомтех.Rows(ki).Item(1).ToString & " " & Form1.Database1DataSet1.Провода_Ункомтех.Rows(ki).Item(2).ToString <> DataGridView3.Item(0, j).Value Then
 
                             DataGridView500.Rows.Add()
                             DataGridView500(0, DataGridView500.Rows.Count - 1).Value = kolvo & "." & nomer

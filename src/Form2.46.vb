@@ -92,23 +92,23 @@ Partial Public Class Form2
                             Catch ex As Exception
                             End Try
                             '------------------------
-                            For i = 0 To Form1.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1
+                            For i = 0 To Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
                                 ' If column 10 has fewer flags than the project index, indexing
                                 ' throws. The inner Try then leaves this row without a catalogue
                                 ' length or red mark.
-                                Dim mass_pr As String() = Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(10).ToString.Split("^")
+                                Dim mass_pr As String() = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(10).ToString.Split("^")
                                 ' A catalogue entry matches when columns 1 and 2, joined by one
                                 ' space, equal the row name and its flag for this project is "1".
                                 ' And evaluates both sides, so the flag lookup runs even when the
                                 ' names differ.
-                                If Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(1) + " " + Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(2) = str And mass_pr(stroka_pr) = "1" Then
-                                    DataGridView201.Item(4, DataGridView201.Rows.Count - 1).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(7) 'определяем расчетную длину из сортамента провода
+                                If Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(1) + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(2) = str And mass_pr(stroka_pr) = "1" Then
+                                    DataGridView201.Item(4, DataGridView201.Rows.Count - 1).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(7) 'определяем расчетную длину из сортамента провода
                                     Exit For
                                 Else
                                     ' The red mark on column 3 is decided only at the last
                                     ' catalogue row, after the whole catalogue was scanned without
                                     ' Exit For. An empty catalogue leaves the row unmarked.
-                                    If i = Form1.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1 And (Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(1) + " " + Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(2) <> str Or mass_pr(stroka_pr) = "1") Then
+                                    If i = Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1 And (Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(1) + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(2) <> str Or mass_pr(stroka_pr) = "1") Then
                                         DataGridView201.Item(3, DataGridView201.Rows.Count - 1).Style.BackColor = Color.Red
                                     End If
                                 End If
@@ -153,13 +153,13 @@ Partial Public Class Form2
                                         Catch ex As Exception
                                         End Try
                                         '------------------------
-                                        For i = 0 To Form1.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1
-                                            Dim mass_pr As String() = Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(10).ToString.Split("^")
-                                            If Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(1) + " " + Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(2) = str And mass_pr(stroka_pr) = "1" Then
-                                                DataGridView201.Item(4, DataGridView201.Rows.Count - 1).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(7) 'определяем расчетную длину из сортамента провода
+                                        For i = 0 To Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
+                                            Dim mass_pr As String() = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(10).ToString.Split("^")
+                                            If Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(1) + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(2) = str And mass_pr(stroka_pr) = "1" Then
+                                                DataGridView201.Item(4, DataGridView201.Rows.Count - 1).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(7) 'определяем расчетную длину из сортамента провода
                                                 Exit For
                                             Else
-                                                If i = Form1.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1 And (Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(1) + " " + Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(2) <> str Or mass_pr(stroka_pr) = "1") Then
+                                                If i = Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1 And (Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(1) + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(2) <> str Or mass_pr(stroka_pr) = "1") Then
                                                     DataGridView201.Item(3, DataGridView201.Rows.Count - 1).Style.BackColor = Color.Red
                                                 End If
                                             End If
@@ -191,15 +191,15 @@ Partial Public Class Form2
                             End If
                             Try 'Это проверка на условие чтобы отображать неправильные провода (которых нет в базе)
                                 '------------------------
-                                For i = 0 To Form1.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1
-                                    Dim mass_pr As String() = Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(10).ToString.Split("^")
+                                For i = 0 To Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
+                                    Dim mass_pr As String() = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(10).ToString.Split("^")
                                     ' Here a match needs only the joined name, without the project
                                     ' flag.
-                                    If Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(1) + " " + Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(2) = str Then
-                                        DataGridView201.Item(4, DataGridView201.Rows.Count - 1).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(7) 'определяем расчетную длину из сортамента провода
+                                    If Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(1) + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(2) = str Then
+                                        DataGridView201.Item(4, DataGridView201.Rows.Count - 1).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(7) 'определяем расчетную длину из сортамента провода
                                         Exit For
                                     Else
-                                        If i = Form1.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1 And (Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(1) + " " + Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(2) <> str Or mass_pr(proect) = "1") Then
+                                        If i = Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1 And (Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(1) + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(2) <> str Or mass_pr(proect) = "1") Then
                                             DataGridView201.Item(3, DataGridView201.Rows.Count - 1).Style.BackColor = Color.Red
                                         End If
                                     End If
@@ -223,13 +223,13 @@ Partial Public Class Form2
                                         End If
                                         Try 'Это проверка на условие чтобы отображать неправильные провода (которых нет в базе)
                                             '------------------------
-                                            For i = 0 To Form1.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1
-                                                Dim mass_pr As String() = Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(10).ToString.Split("^")
-                                                If Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(1) + " " + Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(2) = str Then
-                                                    DataGridView201.Item(4, DataGridView201.Rows.Count - 1).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(7) 'определяем расчетную длину из сортамента провода
+                                            For i = 0 To Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
+                                                Dim mass_pr As String() = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(10).ToString.Split("^")
+                                                If Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(1) + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(2) = str Then
+                                                    DataGridView201.Item(4, DataGridView201.Rows.Count - 1).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(7) 'определяем расчетную длину из сортамента провода
                                                     Exit For
                                                 Else
-                                                    If i = Form1.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1 And (Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(1) + " " + Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(2) <> str Or mass_pr(proect) = "1") Then
+                                                    If i = Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1 And (Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(1) + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(2) <> str Or mass_pr(proect) = "1") Then
                                                         DataGridView201.Item(3, DataGridView201.Rows.Count - 1).Style.BackColor = Color.Red
                                                     End If
                                                 End If
@@ -267,13 +267,13 @@ Partial Public Class Form2
                         End If
                         Try 'Это проверка на условие чтобы отображать неправильные провода (которых нет в базе)
                             '------------------------
-                            For i = 0 To Form1.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1
-                                Dim mass_pr As String() = Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(10).ToString.Split("^")
-                                If Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(1) + " " + Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(2) = str Then
-                                    DataGridView201.Item(4, DataGridView201.Rows.Count - 1).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(7) 'определяем расчетную длину из сортамента провода
+                            For i = 0 To Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
+                                Dim mass_pr As String() = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(10).ToString.Split("^")
+                                If Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(1) + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(2) = str Then
+                                    DataGridView201.Item(4, DataGridView201.Rows.Count - 1).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(7) 'определяем расчетную длину из сортамента провода
                                     Exit For
                                 Else
-                                    If i = Form1.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1 And (Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(1) + " " + Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(2) <> str Or mass_pr(proect) = "1") Then
+                                    If i = Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1 And (Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(1) + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(2) <> str Or mass_pr(proect) = "1") Then
                                         DataGridView201.Item(3, DataGridView201.Rows.Count - 1).Style.BackColor = Color.Red
                                     End If
                                 End If
@@ -299,13 +299,13 @@ Partial Public Class Form2
                                     End If
                                     Try 'Это проверка на условие чтобы отображать неправильные провода (которых нет в базе)
                                         '------------------------
-                                        For i = 0 To Form1.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1
-                                            Dim mass_pr As String() = Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(10).ToString.Split("^")
-                                            If Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(1) + " " + Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(2) = str Then
-                                                DataGridView201.Item(4, DataGridView201.Rows.Count - 1).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(7) 'определяем расчетную длину из сортамента провода
+                                        For i = 0 To Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
+                                            Dim mass_pr As String() = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(10).ToString.Split("^")
+                                            If Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(1) + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(2) = str Then
+                                                DataGridView201.Item(4, DataGridView201.Rows.Count - 1).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(7) 'определяем расчетную длину из сортамента провода
                                                 Exit For
                                             Else
-                                                If i = Form1.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1 And (Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(1) + " " + Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(2) <> str Or mass_pr(proect) = "1") Then
+                                                If i = Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1 And (Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(1) + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(2) <> str Or mass_pr(proect) = "1") Then
                                                     DataGridView201.Item(3, DataGridView201.Rows.Count - 1).Style.BackColor = Color.Red
                                                 End If
                                             End If

@@ -107,55 +107,55 @@ Partial Public Class Form2
                 Try
                     ' The catalogue row must match both "type mark" (items 1 and 2) and the
                     ' manufacturer in cell 4 against item 7. The first match wins.
-                    For i As Integer = 0 To Form1.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1
-                        If Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(1).ToString + " " + Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(2).ToString = Информация1.ComboBox2.Text And Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(7).ToString = DataGridView101.Rows(DataGridView101.CurrentRow.Index).Cells(4).Value Then
-                            Информация1.RichTextBox1.Text = Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(5).ToString
+                    For i As Integer = 0 To Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
+                        If Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(1).ToString + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(2).ToString = Информация1.ComboBox2.Text And Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(7).ToString = DataGridView101.Rows(DataGridView101.CurrentRow.Index).Cells(4).Value Then
+                            Информация1.RichTextBox1.Text = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(5).ToString
                             Информация1.DataGridView1.Rows.Clear()
                             Информация1.DataGridView1.RowCount = 16
                             Информация1.DataGridView1.Item(0, 0).Value = "Масса провода, кг/км"
-                            Информация1.DataGridView1.Item(1, 0).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(4).ToString
+                            Информация1.DataGridView1.Item(1, 0).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(4).ToString
                             Информация1.DataGridView1.Item(0, 1).Value = "Наружный диаметр провода, мм"
-                            Информация1.DataGridView1.Item(1, 1).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(3).ToString
+                            Информация1.DataGridView1.Item(1, 1).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(3).ToString
                             Информация1.DataGridView1.Item(0, 2).Value = "Завод-изготовитель"
-                            Информация1.DataGridView1.Item(1, 2).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(7).ToString
+                            Информация1.DataGridView1.Item(1, 2).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(7).ToString
 
                             Информация1.DataGridView1.Item(0, 3).Value = "Допустимый ток нагрузки, А"
-                            Информация1.DataGridView1.Item(1, 3).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(14).ToString
+                            Информация1.DataGridView1.Item(1, 3).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(14).ToString
                             Информация1.DataGridView1.Item(0, 4).Value = "Допустимый ток КЗ, кА"
-                            Информация1.DataGridView1.Item(1, 4).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(17).ToString
+                            Информация1.DataGridView1.Item(1, 4).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(17).ToString
                             Информация1.DataGridView1.Item(0, 5).Value = "Удельное активное сопротивление, Ом/км:"
-                            Информация1.DataGridView1.Item(1, 5).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(12).ToString
+                            Информация1.DataGridView1.Item(1, 5).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(12).ToString
                             Информация1.DataGridView1.Item(0, 6).Value = "Удельное реактивное сопротивление, Ом/км:"
-                            Информация1.DataGridView1.Item(1, 6).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(13).ToString
+                            Информация1.DataGridView1.Item(1, 6).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(13).ToString
                             Информация1.DataGridView1.Item(0, 7).Value = "Прочность при растяжении жилы, кН:"
-                            Информация1.DataGridView1.Item(1, 7).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(8).ToString
+                            Информация1.DataGridView1.Item(1, 7).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(8).ToString
                             Информация1.DataGridView1.Item(0, 8).Value = "Максимальная температура эксплуатации, гр.С:"
-                            Информация1.DataGridView1.Item(1, 8).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(19).ToString
+                            Информация1.DataGridView1.Item(1, 8).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(19).ToString
                             Информация1.DataGridView1.Item(0, 9).Value = "Минимальная температура эксплуатации, гр.С:"
-                            Информация1.DataGridView1.Item(1, 9).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(18).ToString
+                            Информация1.DataGridView1.Item(1, 9).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(18).ToString
                             Информация1.DataGridView1.Item(0, 10).Value = "Минимальная температура монтажа, гр.С:"
-                            Информация1.DataGridView1.Item(1, 10).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(20).ToString
+                            Информация1.DataGridView1.Item(1, 10).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(20).ToString
                             Информация1.DataGridView1.Item(0, 15).Value = "ГОСТ:"
-                            Информация1.DataGridView1.Item(1, 15).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(16).ToString
+                            Информация1.DataGridView1.Item(1, 15).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(16).ToString
                             Информация1.DataGridView1.Item(0, 11).Value = "Количество фазных жил, шт.:"
-                            Информация1.DataGridView1.Item(1, 11).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(21).ToString
+                            Информация1.DataGridView1.Item(1, 11).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(21).ToString
                             Информация1.DataGridView1.Item(0, 12).Value = "Количество несущих / нулевых жил, шт.:"
-                            Информация1.DataGridView1.Item(1, 12).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(22).ToString
+                            Информация1.DataGridView1.Item(1, 12).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(22).ToString
                             Информация1.DataGridView1.Item(0, 13).Value = "Модуль упругости, Н/мм²:"
-                            Информация1.DataGridView1.Item(1, 13).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(23).ToString
+                            Информация1.DataGridView1.Item(1, 13).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(23).ToString
                             Информация1.DataGridView1.Item(0, 14).Value = "Температурный коэффициент линейного расширения, гр.-1:"
-                            Информация1.DataGridView1.Item(1, 14).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(24).ToString
+                            Информация1.DataGridView1.Item(1, 14).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(24).ToString
                             ' The second picture is shown only for a manufacturer whose name
                             ' contains "Zalnonix".
                             If Информация1.DataGridView1.Item(1, 2).Value.ToString.Contains("Zalnonix") Then Информация1.PictureBox2.Visible = True Else Информация1.PictureBox2.Visible = False
                             Информация1.PictureBox1.Image = Nothing
                             ' The picture was cleared just before, so any type other than these
                             ' five shows no picture.
-                            If Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(1).ToString = "СИП-1" Then Информация1.PictureBox1.Image = My.Resources.СИП_1
-                            If Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(1).ToString = "СИП-2" Then Информация1.PictureBox1.Image = My.Resources.СИП_2
-                            If Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(1).ToString = "СИП-3" Then Информация1.PictureBox1.Image = My.Resources.СИП_3
-                            If Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(1).ToString = "СИП-4" Then Информация1.PictureBox1.Image = My.Resources.СИП_4
-                            If Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(1).ToString = "АС" Then Информация1.PictureBox1.Image = My.Resources.Провод_АС
+                            If Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(1).ToString = "СИП-1" Then Информация1.PictureBox1.Image = My.Resources.СИП_1
+                            If Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(1).ToString = "СИП-2" Then Информация1.PictureBox1.Image = My.Resources.СИП_2
+                            If Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(1).ToString = "СИП-3" Then Информация1.PictureBox1.Image = My.Resources.СИП_3
+                            If Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(1).ToString = "СИП-4" Then Информация1.PictureBox1.Image = My.Resources.СИП_4
+                            If Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(1).ToString = "АС" Then Информация1.PictureBox1.Image = My.Resources.Провод_АС
                             Exit For
                         End If
                     Next

@@ -284,7 +284,7 @@ Partial Public Class Form2
         End Try
         'кнопка инфо
         Try
-            ' prover becomes 1 only when the wire is found in Провода_Zalnonix. Otherwise the
+            ' prover becomes 1 only when the wire is found in Провода_Ункомтех. Otherwise the
             ' general catalogue lookup below is used.
             If DataGridView13.CurrentCell.ColumnIndex = 8 Then
                 Dim prover% = 0
@@ -298,49 +298,49 @@ Partial Public Class Form2
                     'найдем и обновим информацию
                     Try
                         ' Wire rows are read from Form1's dataset.
-                        For item2fdsa As Integer = 0 To Form1.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1
+                        For item2fdsa As Integer = 0 To Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
 
                             ' A match needs Item(1) & " " & Item(2) to equal the name in column 2,
                             ' and Item(7) to equal column 3.
-                            If Form1.Database1DataSet1.Провода_Zalnonix.Rows(item2fdsa).Item(1).ToString & " " & Form1.Database1DataSet1.Провода_Zalnonix.Rows(item2fdsa).Item(2).ToString = Информация1.ComboBox2.Text And DataGridView13.Item(3, DataGridView13.CurrentCell.RowIndex).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(item2fdsa).Item(7).ToString Then
+                            If Form1.Database1DataSet1.Провода_Ункомтех.Rows(item2fdsa).Item(1).ToString & " " & Form1.Database1DataSet1.Провода_Ункомтех.Rows(item2fdsa).Item(2).ToString = Информация1.ComboBox2.Text And DataGridView13.Item(3, DataGridView13.CurrentCell.RowIndex).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(item2fdsa).Item(7).ToString Then
                                 prover = 1
-                                Информация1.RichTextBox1.Text = Form1.Database1DataSet1.Провода_Zalnonix.Rows(item2fdsa).Item(5).ToString
+                                Информация1.RichTextBox1.Text = Form1.Database1DataSet1.Провода_Ункомтех.Rows(item2fdsa).Item(5).ToString
                                 Информация1.DataGridView1.Rows.Clear()
                                 Информация1.DataGridView1.RowCount = 16
 
                                 Информация1.DataGridView1.Item(0, 0).Value = "Масса провода, кг/км"
-                                Информация1.DataGridView1.Item(1, 0).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(item2fdsa).Item(4).ToString
+                                Информация1.DataGridView1.Item(1, 0).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(item2fdsa).Item(4).ToString
                                 Информация1.DataGridView1.Item(0, 1).Value = "Наружный диаметр провода, мм"
-                                Информация1.DataGridView1.Item(1, 1).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(item2fdsa).Item(3).ToString
+                                Информация1.DataGridView1.Item(1, 1).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(item2fdsa).Item(3).ToString
                                 Информация1.DataGridView1.Item(0, 2).Value = "Завод-изготовитель"
-                                Информация1.DataGridView1.Item(1, 2).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(item2fdsa).Item(7).ToString
+                                Информация1.DataGridView1.Item(1, 2).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(item2fdsa).Item(7).ToString
                                 Информация1.DataGridView1.Item(0, 3).Value = "Допустимый ток нагрузки, А"
-                                Информация1.DataGridView1.Item(1, 3).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(item2fdsa).Item(14).ToString
+                                Информация1.DataGridView1.Item(1, 3).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(item2fdsa).Item(14).ToString
                                 Информация1.DataGridView1.Item(0, 4).Value = "Допустимый ток КЗ, кА"
-                                Информация1.DataGridView1.Item(1, 4).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(item2fdsa).Item(17).ToString
+                                Информация1.DataGridView1.Item(1, 4).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(item2fdsa).Item(17).ToString
                                 Информация1.DataGridView1.Item(0, 5).Value = "Удельное активное сопротивление, Ом/км:"
-                                Информация1.DataGridView1.Item(1, 5).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(item2fdsa).Item(12).ToString
+                                Информация1.DataGridView1.Item(1, 5).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(item2fdsa).Item(12).ToString
                                 Информация1.DataGridView1.Item(0, 6).Value = "Удельное реактивное сопротивление, Ом/км:"
-                                Информация1.DataGridView1.Item(1, 6).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(item2fdsa).Item(13).ToString
+                                Информация1.DataGridView1.Item(1, 6).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(item2fdsa).Item(13).ToString
                                 Информация1.DataGridView1.Item(0, 7).Value = "Прочность при растяжении жилы, кН:"
-                                Информация1.DataGridView1.Item(1, 7).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(item2fdsa).Item(8).ToString
+                                Информация1.DataGridView1.Item(1, 7).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(item2fdsa).Item(8).ToString
                                 Информация1.DataGridView1.Item(0, 8).Value = "Максимальная температура эксплуатации, гр.С:"
-                                Информация1.DataGridView1.Item(1, 8).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(item2fdsa).Item(19).ToString
+                                Информация1.DataGridView1.Item(1, 8).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(item2fdsa).Item(19).ToString
                                 Информация1.DataGridView1.Item(0, 9).Value = "Минимальная температура эксплуатации, гр.С:"
-                                Информация1.DataGridView1.Item(1, 9).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(item2fdsa).Item(18).ToString
+                                Информация1.DataGridView1.Item(1, 9).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(item2fdsa).Item(18).ToString
                                 Информация1.DataGridView1.Item(0, 10).Value = "Минимальная температура монтажа, гр.С:"
-                                Информация1.DataGridView1.Item(1, 10).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(item2fdsa).Item(20).ToString
+                                Информация1.DataGridView1.Item(1, 10).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(item2fdsa).Item(20).ToString
                                 Информация1.DataGridView1.Item(0, 15).Value = "ГОСТ:"
-                                Информация1.DataGridView1.Item(1, 15).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(item2fdsa).Item(16).ToString
+                                Информация1.DataGridView1.Item(1, 15).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(item2fdsa).Item(16).ToString
 
                                 Информация1.DataGridView1.Item(0, 11).Value = "Количество фазных жил, шт.:"
-                                Информация1.DataGridView1.Item(1, 11).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(item2fdsa).Item(21).ToString
+                                Информация1.DataGridView1.Item(1, 11).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(item2fdsa).Item(21).ToString
                                 Информация1.DataGridView1.Item(0, 12).Value = "Количество несущих / нулевых жил, шт.:"
-                                Информация1.DataGridView1.Item(1, 12).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(item2fdsa).Item(22).ToString
+                                Информация1.DataGridView1.Item(1, 12).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(item2fdsa).Item(22).ToString
                                 Информация1.DataGridView1.Item(0, 13).Value = "Модуль упругости, Н/мм²:"
-                                Информация1.DataGridView1.Item(1, 13).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(item2fdsa).Item(23).ToString
+                                Информация1.DataGridView1.Item(1, 13).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(item2fdsa).Item(23).ToString
                                 Информация1.DataGridView1.Item(0, 14).Value = "Температурный коэффициент линейного расширения, гр.-1:"
-                                Информация1.DataGridView1.Item(1, 14).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(item2fdsa).Item(24).ToString
+                                Информация1.DataGridView1.Item(1, 14).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(item2fdsa).Item(24).ToString
 
                                 ' The second picture box depends on the manufacturer text in row
                                 ' 2.
@@ -351,11 +351,11 @@ Partial Public Class Form2
                                 End If
                                 ' Only these wire types set a picture. Any other type keeps the
                                 ' image already shown.
-                                If Form1.Database1DataSet1.Провода_Zalnonix.Rows(item2fdsa).Item(1).ToString = "СИП-1" Then : Информация1.PictureBox1.Image = My.Resources.СИП_1 : End If
-                                If Form1.Database1DataSet1.Провода_Zalnonix.Rows(item2fdsa).Item(1).ToString = "СИП-2" Then : Информация1.PictureBox1.Image = My.Resources.СИП_2 : End If
-                                If Form1.Database1DataSet1.Провода_Zalnonix.Rows(item2fdsa).Item(1).ToString = "СИП-3" Then : Информация1.PictureBox1.Image = My.Resources.СИП_3 : End If
-                                If Form1.Database1DataSet1.Провода_Zalnonix.Rows(item2fdsa).Item(1).ToString = "СИП-4" Then : Информация1.PictureBox1.Image = My.Resources.СИП_4 : End If
-                                If Form1.Database1DataSet1.Провода_Zalnonix.Rows(item2fdsa).Item(1).ToString = "АС" Then : Информация1.PictureBox1.Image = My.Resources.Провод_АС : End If
+                                If Form1.Database1DataSet1.Провода_Ункомтех.Rows(item2fdsa).Item(1).ToString = "СИП-1" Then : Информация1.PictureBox1.Image = My.Resources.СИП_1 : End If
+                                If Form1.Database1DataSet1.Провода_Ункомтех.Rows(item2fdsa).Item(1).ToString = "СИП-2" Then : Информация1.PictureBox1.Image = My.Resources.СИП_2 : End If
+                                If Form1.Database1DataSet1.Провода_Ункомтех.Rows(item2fdsa).Item(1).ToString = "СИП-3" Then : Информация1.PictureBox1.Image = My.Resources.СИП_3 : End If
+                                If Form1.Database1DataSet1.Провода_Ункомтех.Rows(item2fdsa).Item(1).ToString = "СИП-4" Then : Информация1.PictureBox1.Image = My.Resources.СИП_4 : End If
+                                If Form1.Database1DataSet1.Провода_Ункомтех.Rows(item2fdsa).Item(1).ToString = "АС" Then : Информация1.PictureBox1.Image = My.Resources.Провод_АС : End If
 
                                 Информация1.Show(Me)
                                 Информация1.provod = 6

@@ -143,10 +143,10 @@ Partial Public Class Form2
                     DataGridView8.Refresh()
                 Catch
                 End Try
-                For j As Integer = 0 To Form1.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1
+                For j As Integer = 0 To Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
                     Try
                         Dim column As DataGridViewComboBoxCell = CType(DataGridView8(0, 0), DataGridViewComboBoxCell)
-                        column.Items.Add(Form1.Database1DataSet1.Провода_Zalnonix.Rows(j)(1).ToString + " " + Form1.Database1DataSet1.Провода_Zalnonix.Rows(j)(2).ToString)
+                        column.Items.Add(Form1.Database1DataSet1.Провода_Ункомтех.Rows(j)(1).ToString + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows(j)(2).ToString)
                     Catch
                     End Try
                 Next
@@ -201,7 +201,7 @@ Partial Public Class Form2
                                 DataGridView8.Refresh()
                             Catch
                             End Try
-                            For j As Integer = 0 To Form1.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1
+                            For j As Integer = 0 To Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
                                 Try
                                     ' Column 10 holds "^"-separated flags, one per row of Проект,
                                     ' and ARR(ROW) picks the flag by the matched project's row
@@ -209,11 +209,11 @@ Partial Public Class Form2
                                     ' offered. The test does not depend on j2: a wire is added to
                                     ' column 0 on the first pass when its flag is "1". An array
                                     ' shorter than ROW+1 throws and that wire is skipped.
-                                    Dim ARR() As String = Form1.Database1DataSet1.Провода_Zalnonix.Rows(j)(10).ToString.Split("^")
+                                    Dim ARR() As String = Form1.Database1DataSet1.Провода_Ункомтех.Rows(j)(10).ToString.Split("^")
                                     For j2 As Integer = 0 To ARR.Length - 1
                                         If ARR(ROW) = "1" Then
                                             Dim column As DataGridViewComboBoxCell = CType(DataGridView8(j2, 0), DataGridViewComboBoxCell)
-                                            column.Items.Add(Form1.Database1DataSet1.Провода_Zalnonix.Rows(j)(1).ToString + " " + Form1.Database1DataSet1.Провода_Zalnonix.Rows(j)(2).ToString)
+                                            column.Items.Add(Form1.Database1DataSet1.Провода_Ункомтех.Rows(j)(1).ToString + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows(j)(2).ToString)
                                             Exit For
                                         End If
                                     Next

@@ -91,12 +91,12 @@ Partial Public Class Form2
                     DataGridView9.Rows.Clear()
                     ' A red name cell skips the catalogue lookup and leaves the table blank.
                     If DataGridView8.Item(1, rr).Style.BackColor <> Color.Red Then
-                        For gg = 0 To Form1.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1
+                        For gg = 0 To Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
                             Try
                                 ' A catalogue wire is identified by its columns 1 and 2 joined
                                 ' with one space, and this must equal the DataGridView8 text
                                 ' exactly.
-                                If Form1.Database1DataSet1.Провода_Zalnonix.Rows.Item(gg).Item(1).ToString & " " & Form1.Database1DataSet1.Провода_Zalnonix.Rows.Item(gg).Item(2).ToString = DataGridView8.Item(0, rr).Value Then
+                                If Form1.Database1DataSet1.Провода_Ункомтех.Rows.Item(gg).Item(1).ToString & " " & Form1.Database1DataSet1.Провода_Ункомтех.Rows.Item(gg).Item(2).ToString = DataGridView8.Item(0, rr).Value Then
                                     DataGridView9.RowCount = 12
                                     ' MASPROVOD(rr) is a "^"-separated record. Fields 0 to 9 fill
                                     ' rows 0 to 9, and fields 10 and 11 hold the permissible
@@ -201,7 +201,7 @@ Partial Public Class Form2
                                 Else
                                     ' The blank table is shown only after the last catalogue row
                                     ' fails to match, since a match exits the loop.
-                                    If gg = Form1.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1 And (Form1.Database1DataSet1.Провода_Zalnonix.Rows.Item(gg).Item(1).ToString & " " & Form1.Database1DataSet1.Провода_Zalnonix.Rows.Item(gg).Item(2).ToString <> DataGridView8.Item(0, rr).Value) Then
+                                    If gg = Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1 And (Form1.Database1DataSet1.Провода_Ункомтех.Rows.Item(gg).Item(1).ToString & " " & Form1.Database1DataSet1.Провода_Ункомтех.Rows.Item(gg).Item(2).ToString <> DataGridView8.Item(0, rr).Value) Then
                                         DataGridView9.RowCount = 12
                                         DataGridView9.Item(0, 0).Value = "Масса, кг/км"
                                         DataGridView9.Item(1, 0).Value = ""

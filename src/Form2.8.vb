@@ -78,10 +78,10 @@ Partial Public Class Form2
                 ' Only rows whose load cell already holds a value are recalculated.
                 If DataGridView1.Rows(i).Cells(7).Value <> Nothing Then
                     Try
-                        For u As Integer = 0 To Form1.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1 Step 1
+                        For u As Integer = 0 To Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1 Step 1
                             ' A wire is identified by Item(1) and Item(2) joined with a space.
                             ' This must match the text in grid column 4.
-                            If Form1.Database1DataSet1.Провода_Zalnonix.Rows(u).Item(1).ToString + " " + Form1.Database1DataSet1.Провода_Zalnonix.Rows(u).Item(2).ToString = DataGridView1.Rows(i).Cells(4).Value Then
+                            If Form1.Database1DataSet1.Провода_Ункомтех.Rows(u).Item(1).ToString + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows(u).Item(2).ToString = DataGridView1.Rows(i).Cells(4).Value Then
                                 ' The factor starts at 1, but the cell is written only when the
                                 ' ComboBox5 text matches a row of poprkof. With no match the old
                                 ' value stays.
@@ -97,7 +97,7 @@ Partial Public Class Form2
                                             ' load. Dots are replaced by commas so that CDbl reads
                                             ' a stored "30.0" under a comma-decimal culture. With
                                             ' a factor of 0.9 the cell becomes "27,0".
-                                            DataGridView1.Rows(i).Cells(7).Value = Format(CDbl(Form1.Database1DataSet1.Провода_Zalnonix.Rows(u).Item(14).ToString.Replace(".", ",")) * ks, "0.0")
+                                            DataGridView1.Rows(i).Cells(7).Value = Format(CDbl(Form1.Database1DataSet1.Провода_Ункомтех.Rows(u).Item(14).ToString.Replace(".", ",")) * ks, "0.0")
                                             Exit For
                                         End If
                                     Next
@@ -125,14 +125,14 @@ Partial Public Class Form2
                     ' Count - 1 below.
                     For x As Integer = 0 To ComboBox8.Items.Count - 2 Step 1
                         Try
-                            For d As Integer = 0 To Form1.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1 Step 1
-                                If Form1.Database1DataSet1.Провода_Zalnonix.Rows(d).Item(1).ToString + " " + Form1.Database1DataSet1.Провода_Zalnonix.Rows(d).Item(2).ToString = Tablica(s, x, 4) Then
+                            For d As Integer = 0 To Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1 Step 1
+                                If Form1.Database1DataSet1.Провода_Ункомтех.Rows(d).Item(1).ToString + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows(d).Item(2).ToString = Tablica(s, x, 4) Then
                                     k = 1
                                     Try
                                         For z As Object = 0 To poprkof.GetUpperBound(0) Step 1
                                             If ComboBox5.Text = poprkof(z, 0) Then
                                                 k = poprkof(z, 1)
-                                                Tablica(s, x, 7) = Format(CDbl(Form1.Database1DataSet1.Провода_Zalnonix.Rows(d).Item(14).ToString.Replace(".", ",")) * k, "0.0")
+                                                Tablica(s, x, 7) = Format(CDbl(Form1.Database1DataSet1.Провода_Ункомтех.Rows(d).Item(14).ToString.Replace(".", ",")) * k, "0.0")
                                                 Exit For
                                             End If
                                         Next

@@ -78,9 +78,9 @@ Partial Public Class Form2
                         ' Catalog rows are matched by column 1, a space and column 2 against the
                         ' name in column 0. The first match wins because of the Exit For after
                         ' PODBOR.
-                        For ee As Integer = 0 To Form1.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1
+                        For ee As Integer = 0 To Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
                             Try
-                                If Form1.Database1DataSet1.Провода_Zalnonix.Rows(ee)(1).ToString + " " + Form1.Database1DataSet1.Провода_Zalnonix.Rows(ee)(2).ToString = DataGridView8(0, rr).Value Then
+                                If Form1.Database1DataSet1.Провода_Ункомтех.Rows(ee)(1).ToString + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows(ee)(2).ToString = DataGridView8(0, rr).Value Then
 
                                     Try
                                         ' Safety factors in rows 1 and 4 of DataGridView14 depend
@@ -141,32 +141,32 @@ Partial Public Class Form2
                                     DataGridView9.RowCount = 12
 
                                     DataGridView9(0, 0).Value = "Масса, кг/км"
-                                    DataGridView9(1, 0).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(ee).Item(4)
+                                    DataGridView9(1, 0).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(ee).Item(4)
                                     DataGridView9(0, 1).Value = "Наружный диаметр, мм"
-                                    DataGridView9(1, 1).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(ee).Item(3)
+                                    DataGridView9(1, 1).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(ee).Item(3)
                                     DataGridView9(0, 2).Value = "Сечение токопроводящей жилы, мм²"
                                     ' For СИП-4 the conductor section is four times catalog column
                                     ' 11, so 16 becomes 64 mm². That product is also the fallback
                                     ' section used for the stresses.
                                     If DataGridView8(0, rr).Value.ToString.Contains("СИП-4") Then
-                                        DataGridView9(1, 2).Value = CStr(CType(Form1.Database1DataSet1.Провода_Zalnonix.Rows(ee).Item(11), Double) * 4)
+                                        DataGridView9(1, 2).Value = CStr(CType(Form1.Database1DataSet1.Провода_Ункомтех.Rows(ee).Item(11), Double) * 4)
                                     Else
-                                        DataGridView9(1, 2).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(ee).Item(11)
+                                        DataGridView9(1, 2).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(ee).Item(11)
                                     End If
                                     DataGridView9(0, 3).Value = "Сечение нулевой несущей жилы жилы, мм²"
-                                    DataGridView9(1, 3).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(ee).Item(15)
+                                    DataGridView9(1, 3).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(ee).Item(15)
                                     DataGridView9(0, 4).Value = "Минимальная температура эксплуатации, гр.С"
-                                    DataGridView9(1, 4).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(ee).Item(18)
+                                    DataGridView9(1, 4).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(ee).Item(18)
                                     DataGridView9(0, 5).Value = "Максимальная температура эксплуатации, гр.С"
-                                    DataGridView9(1, 5).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(ee).Item(19)
+                                    DataGridView9(1, 5).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(ee).Item(19)
                                     DataGridView9(0, 6).Value = "Минимально допустимая температура монтажа, гр.С"
-                                    DataGridView9(1, 6).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(ee).Item(20)
+                                    DataGridView9(1, 6).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(ee).Item(20)
                                     DataGridView9(0, 7).Value = "Модуль упругости, Н/мм² (ПУЭ т.2.5.8)"
-                                    DataGridView9(1, 7).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(ee).Item(23)
+                                    DataGridView9(1, 7).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(ee).Item(23)
                                     DataGridView9(0, 8).Value = "Температурный коэффициент линейного удлинения, гр.-1 (ПУЭ т.2.5.8)"
-                                    DataGridView9(1, 8).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(ee).Item(24)
+                                    DataGridView9(1, 8).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(ee).Item(24)
                                     DataGridView9(0, 9).Value = "Прочность при растяжении провода, кН"
-                                    DataGridView9(1, 9).Value = Form1.Database1DataSet1.Провода_Zalnonix.Rows(ee).Item(8)
+                                    DataGridView9(1, 9).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(ee).Item(8)
                                     DataGridView9(0, 10).Value = "Допустимое напряжение Gmax и Gtmin, МПа (ПУЭ т.2.5.7)"
                                     DataGridView9(0, 11).Value = "Допустимое напряжение G при среднегодовой t, МПа"
 
@@ -318,7 +318,7 @@ Partial Public Class Form2
                                         ' 21 as field 14 and catalog column 1 as field 15. Field 0
                                         ' orders the phase assignment and field 15 is matched
                                         ' against the phase grids.
-                                        MASPROVOD(rr) = DataGridView9(1, 0).Value + "^" + DataGridView9(1, 1).Value + "^" + DataGridView9(1, 2).Value + "^" + DataGridView9(1, 3).Value + "^" + DataGridView9(1, 4).Value + "^" + DataGridView9(1, 5).Value + "^" + DataGridView9(1, 6).Value + "^" + DataGridView9(1, 7).Value + "^" + DataGridView9(1, 8).Value + "^" + DataGridView9(1, 9).Value + "^" + DataGridView9(1, 10).Value + "^" + DataGridView9(1, 11).Value + "^" + "" + "^" + "" + "^" + Form1.Database1DataSet1.Провода_Zalnonix.Rows(ee).Item(21) + "^" + Form1.Database1DataSet1.Провода_Zalnonix.Rows(ee).Item(1)
+                                        MASPROVOD(rr) = DataGridView9(1, 0).Value + "^" + DataGridView9(1, 1).Value + "^" + DataGridView9(1, 2).Value + "^" + DataGridView9(1, 3).Value + "^" + DataGridView9(1, 4).Value + "^" + DataGridView9(1, 5).Value + "^" + DataGridView9(1, 6).Value + "^" + DataGridView9(1, 7).Value + "^" + DataGridView9(1, 8).Value + "^" + DataGridView9(1, 9).Value + "^" + DataGridView9(1, 10).Value + "^" + DataGridView9(1, 11).Value + "^" + "" + "^" + "" + "^" + Form1.Database1DataSet1.Провода_Ункомтех.Rows(ee).Item(21) + "^" + Form1.Database1DataSet1.Провода_Ункомтех.Rows(ee).Item(1)
                                     Catch ex As Exception
                                     End Try
 
@@ -499,7 +499,7 @@ Partial Public Class Form2
                             ' Reached only when the last catalog row was tried without a match, so
                             ' an unknown name leaves an empty data table and MASPROVOD(rr)
                             ' unchanged.
-                            If ee = Form1.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1 And Not (Form1.Database1DataSet1.Провода_Zalnonix.Rows(ee).Item(1).ToString + " " + Form1.Database1DataSet1.Провода_Zalnonix.Rows(ee).Item(2).ToString) = DataGridView8(0, rr).Value Then
+                            If ee = Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1 And Not (Form1.Database1DataSet1.Провода_Ункомтех.Rows(ee).Item(1).ToString + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows(ee).Item(2).ToString) = DataGridView8(0, rr).Value Then
                                 DataGridView9.RowCount = 12
 
                                 DataGridView9(0, 0).Value = "Масса, кг/км"

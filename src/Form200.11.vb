@@ -123,29 +123,29 @@ Partial Public Class Form200
 
             'Сортировка по типязации проводов
             Try
-                ' Column 10 of each Провода_Zalnonix row holds "^"-separated flags, one per Проект
+                ' Column 10 of each Провода_Ункомтех row holds "^"-separated flags, one per Проект
                 ' row in table order, so the project row index i is also the field index. With
                 ' "1^0^1", the projects at rows 0 and 2 use that wire. If Проект has a fourth row,
                 ' Str(3) throws and the Catch below ends this submenu. Projects from row 3 onward
                 ' are then never added to it, though rows 0 to 2 stay.
                 For i = 0 To Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows.Count - 1
-                    For j = 0 To Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1
+                    For j = 0 To Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
                         ' Wires whose column 2 is one of these six sizes are never looked at,
                         ' whatever their type. A project flagged only on such wires stays out of
                         ' all four wire-type submenus.
-                        If Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(j).Item(2) <> "2х16" And
-                            Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(j).Item(2) <> "2х25" And
-                            Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(j).Item(2) <> "2х35" And
-                            Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(j).Item(2) <> "4х16" And
-                            Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(j).Item(2) <> "4х25" And
-                            Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(j).Item(2) <> "4х35" Then
+                        If Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(2) <> "2х16" And
+                            Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(2) <> "2х25" And
+                            Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(2) <> "2х35" And
+                            Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(2) <> "4х16" And
+                            Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(2) <> "4х25" And
+                            Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(2) <> "4х35" Then
                             'Попадание значений из строки провод в сплитстринг 
-                            Dim Str() As String = Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(j).Item(10).ToString.Split("^")
+                            Dim Str() As String = Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(10).ToString.Split("^")
                             'Сравнение есть ли в строке с заданным индексом 1, Если - ДА, то проект проверяется - относится ли он к данной строке в таблице проводов
                             If Str(i) = "1" Then
                                 ' A project flagged on wires of several types lands in each
                                 ' matching submenu (390 to 420), one entry per type.
-                                If Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(j).Item(1) = "СИП-2" Then
+                                If Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(1) = "СИП-2" Then
                                     'Проверка - есть ли проект в комбобоксе этапов. Если - есть, то добавление его в соотв. перечень
                                     If ComboBox100.Items.Contains(Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i).Item(1)) Then
                                         ToolStripMenuItem390.DropDown.Items.Add(Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i).Item(1))
@@ -171,20 +171,20 @@ Partial Public Class Form200
                 ' Runs over every project for each wire type, so the work grows with projects
                 ' times wires, repeated four times on each opening.
                 For i = 0 To Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows.Count - 1
-                    For j = 0 To Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1
-                        If Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(j).Item(2) <> "2х16" And
-                            Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(j).Item(2) <> "2х25" And
-                            Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(j).Item(2) <> "2х35" And
-                            Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(j).Item(2) <> "4х16" And
-                            Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(j).Item(2) <> "4х25" And
-                            Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(j).Item(2) <> "4х35" Then
+                    For j = 0 To Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
+                        If Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(2) <> "2х16" And
+                            Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(2) <> "2х25" And
+                            Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(2) <> "2х35" And
+                            Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(2) <> "4х16" And
+                            Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(2) <> "4х25" And
+                            Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(2) <> "4х35" Then
                             'Попадание значений из строки провод в сплитстринг 
-                            Dim Str() As String = Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(j).Item(10).ToString.Split("^")
+                            Dim Str() As String = Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(10).ToString.Split("^")
                             'Сравнение есть ли в строке с заданным индексом 1, Если - ДА, то проект проверяется - относится ли он к данной строке в таблице проводов
                             If Str(i) = "1" Then
                                 ' Same scan as the СИП-2 block; only the wire type and the target
                                 ' submenu differ.
-                                If Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(j).Item(1) = "СИП-3" Then
+                                If Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(1) = "СИП-3" Then
                                     'Проверка - есть ли проект в комбобоксе этапов. Если - есть, то добавление его в соотв. перечень
                                     If ComboBox100.Items.Contains(Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i).Item(1)) Then
                                         ToolStripMenuItem400.DropDown.Items.Add(Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i).Item(1))
@@ -201,19 +201,19 @@ Partial Public Class Form200
 
             Try
                 For i = 0 To Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows.Count - 1
-                    For j = 0 To Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1
-                        If Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(j).Item(2) <> "2х16" And
-                            Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(j).Item(2) <> "2х25" And
-                            Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(j).Item(2) <> "2х35" And
-                            Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(j).Item(2) <> "4х16" And
-                            Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(j).Item(2) <> "4х25" And
-                            Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(j).Item(2) <> "4х35" Then
+                    For j = 0 To Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
+                        If Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(2) <> "2х16" And
+                            Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(2) <> "2х25" And
+                            Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(2) <> "2х35" And
+                            Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(2) <> "4х16" And
+                            Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(2) <> "4х25" And
+                            Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(2) <> "4х35" Then
                             'Попадание значений из строки провод в сплитстринг 
-                            Dim Str() As String = Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(j).Item(10).ToString.Split("^")
+                            Dim Str() As String = Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(10).ToString.Split("^")
                             'Сравнение есть ли в строке с заданным индексом 1, Если - ДА, то проект проверяется - относится ли он к данной строке в таблице проводов
                             If Str(i) = "1" Then
                                 ' Same scan as the СИП-2 block, filling the СИП-4 submenu.
-                                If Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(j).Item(1) = "СИП-4" Then
+                                If Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(1) = "СИП-4" Then
                                     'Проверка - есть ли проект в комбобоксе этапов. Если - есть, то добавление его в соотв. перечень
                                     If ComboBox100.Items.Contains(Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i).Item(1)) Then
                                         ToolStripMenuItem410.DropDown.Items.Add(Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i).Item(1))
@@ -230,19 +230,19 @@ Partial Public Class Form200
 
             Try
                 For i = 0 To Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows.Count - 1
-                    For j = 0 To Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1
-                        If Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(j).Item(2) <> "2х16" And
-                            Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(j).Item(2) <> "2х25" And
-                            Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(j).Item(2) <> "2х35" And
-                            Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(j).Item(2) <> "4х16" And
-                            Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(j).Item(2) <> "4х25" And
-                            Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(j).Item(2) <> "4х35" Then
+                    For j = 0 To Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
+                        If Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(2) <> "2х16" And
+                            Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(2) <> "2х25" And
+                            Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(2) <> "2х35" And
+                            Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(2) <> "4х16" And
+                            Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(2) <> "4х25" And
+                            Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(2) <> "4х35" Then
                             'Попадание значений из строки провод в сплитстринг 
-                            Dim Str() As String = Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(j).Item(10).ToString.Split("^")
+                            Dim Str() As String = Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(10).ToString.Split("^")
                             'Сравнение есть ли в строке с заданным индексом 1, Если - ДА, то проект проверяется - относится ли он к данной строке в таблице проводов
                             If Str(i) = "1" Then
                                 ' Same scan as the СИП-2 block, filling the АС submenu.
-                                If Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(j).Item(1) = "АС" Then
+                                If Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(1) = "АС" Then
                                     'Проверка - есть ли проект в комбобоксе этапов. Если - есть, то добавление его в соотв. перечень
                                     If ComboBox100.Items.Contains(Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i).Item(1)) Then
                                         ToolStripMenuItem420.DropDown.Items.Add(Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i).Item(1))

@@ -96,14 +96,14 @@ Partial Public Class Form200
             ' that name.
             For j = 0 To DataGridView3.Rows.Count - 1
                 Try
-                    For i = 0 To Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1
+                    For i = 0 To Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
                         ' Column 10 of a wire row holds "^"-separated flags, one per project row,
                         ' read at position mass2. A list shorter than mass2 + 1 throws and drops
                         ' the wire.
-                        Dim Kol_nit As String() = Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(10).ToString.Split("^")
+                        Dim Kol_nit As String() = Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(10).ToString.Split("^")
                         ' A catalogue row matches when "column 1 column 2" equals the grid name
                         ' and its flag for the current project is "1". The first match wins.
-                        If (Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(1).ToString & " " & Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(2).ToString) = DataGridView3(0, j).Value And Kol_nit(mass2) = "1" Then
+                        If (Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(1).ToString & " " & Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(2).ToString) = DataGridView3(0, j).Value And Kol_nit(mass2) = "1" Then
                             ' DataGridView5 always holds the header row here, so this loop runs at
                             ' least once.
                             For j1 = 0 To DataGridView5.Rows.Count - 1
@@ -121,7 +121,7 @@ Partial Public Class Form200
                                             ' Without ComboBox37, rows with column 21 = "1" and a
                                             ' non-empty column 12 count the length three times,
                                             ' e.g. 3 × 500 × 1.03 = 1545.
-                                            If Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(21).ToString = "1" And Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(12).ToString <> "" Then
+                                            If Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(21).ToString = "1" And Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(12).ToString <> "" Then
                                                 DataGridView5(5, j1).Value = Format(DataGridView5(5, j1).Value + 3 * (TextBox101.Text) * (1 + TextBox106.Text / 100), "0")
                                             Else
                                                 DataGridView5(5, j1).Value = Format(DataGridView5(5, j1).Value + (TextBox101.Text) * (1 + TextBox106.Text / 100), "0")
@@ -134,15 +134,15 @@ Partial Public Class Form200
                                 ElseIf j1 = DataGridView5.Rows.Count - 1 Then
                                     DataGridView5.Rows.Add()
                                     DataGridView5(0, DataGridView5.Rows.Count - 1).Value = raiz & "." & mass1
-                                    DataGridView5(1, DataGridView5.Rows.Count - 1).Value = Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(5).ToString
+                                    DataGridView5(1, DataGridView5.Rows.Count - 1).Value = Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(5).ToString
                                     DataGridView5(2, DataGridView5.Rows.Count - 1).Value = DataGridView3(0, j).Value
-                                    DataGridView5(3, DataGridView5.Rows.Count - 1).Value = Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(7).ToString
+                                    DataGridView5(3, DataGridView5.Rows.Count - 1).Value = Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(7).ToString
                                     DataGridView5(4, DataGridView5.Rows.Count - 1).Value = "м"
                                     Try
                                         If ComboBox37.Visible = True Then
                                             DataGridView5(5, DataGridView5.Rows.Count - 1).Value = Format(TextBox101.Text * ComboBox37.Text * (1 + TextBox106.Text / 100), "0")
                                         Else
-                                            If Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(21).ToString = "1" And Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(12).ToString <> "" Then
+                                            If Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(21).ToString = "1" And Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(12).ToString <> "" Then
                                                 DataGridView5(5, DataGridView5.Rows.Count - 1).Value = Format(3 * TextBox101.Text * (1 + TextBox106.Text / 100), "0")
                                             Else
                                                 DataGridView5(5, DataGridView5.Rows.Count - 1).Value = Format(TextBox101.Text * (1 + TextBox106.Text / 100), "0")
@@ -154,17 +154,17 @@ Partial Public Class Form200
                                     Try
                                         ' Column 4 divided by 1000 with three decimals, e.g. 245
                                         ' gives "0.245".
-                                        DataGridView5(6, DataGridView5.Rows.Count - 1).Value = Format(Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(4).ToString / 1000, "0.000")
+                                        DataGridView5(6, DataGridView5.Rows.Count - 1).Value = Format(Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(4).ToString / 1000, "0.000")
                                     Catch ex As Exception
 
                                     End Try
-                                    DataGridView5(7, DataGridView5.Rows.Count - 1).Value = Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(16).ToString
+                                    DataGridView5(7, DataGridView5.Rows.Count - 1).Value = Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(16).ToString
                                     DataGridView5(11, DataGridView5.RowCount - 1).Value = DBNull.Value
                                     mass1 = mass1 + 1
                                 End If
                             Next
                             Exit For
-                        ElseIf (i = Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1) And (Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(1).ToString & " " & Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(2).ToString) <> DataGridView3(0, j).Value Then
+                        ElseIf (i = Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1) And (Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(1).ToString & " " & Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(2).ToString) <> DataGridView3(0, j).Value Then
                             DataGridView5.Rows.Add()
                             DataGridView5(0, DataGridView5.Rows.Count - 1).Value = raiz & "." & mass1
                             DataGridView5(2, DataGridView5.Rows.Count - 1).Value = DataGridView3(0, j).Value

@@ -121,15 +121,15 @@ Partial Public Class Form200
                     Try
 
 
-                        For ii3 = 0 To Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1
+                        For ii3 = 0 To Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
 
                             ' Column 10 of the wire catalog holds one "^"-separated flag per
                             ' project, in project row order; masSTR(ii2) = "1" marks the wire for
                             ' the chosen project. A list shorter than ii2 + 1 throws, and the
                             ' Catch below drops the rest of this DataGridView3 row.
-                            Dim masSTR() As String = Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(ii3).Item(10).ToString.Split("^")
+                            Dim masSTR() As String = Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(ii3).Item(10).ToString.Split("^")
 
-                            If Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(ii3).Item(1).ToString & " " & Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(ii3).Item(2).ToString = DataGridView3(0, k).Value And masSTR(ii2) = "1" Then
+                            If Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(ii3).Item(1).ToString & " " & Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(ii3).Item(2).ToString = DataGridView3(0, k).Value And masSTR(ii2) = "1" Then
 
                                 ' The header row added above gives this search at least one row to
                                 ' visit, which is what lets the last-row test below add the first
@@ -152,7 +152,7 @@ Partial Public Class Form200
                                                 ' When wire column 21 is "1" and column 12 is not
                                                 ' empty, the length is tripled. Example: 100 m,
                                                 ' reserve 2: 3 × 100 × 1.02 = 306.
-                                                If Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(ii3).Item(21).ToString = "1" And Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(ii3).Item(12).ToString <> "" Then
+                                                If Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(ii3).Item(21).ToString = "1" And Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(ii3).Item(12).ToString <> "" Then
                                                     DataGridView330(2, ii).Value = Format(CDbl(DataGridView330(2, ii).Value) + 3 * TextBox101.Text * (1 + TextBox106.Text / 100), "0")
                                                 Else
                                                     DataGridView330(2, ii).Value = Format(CDbl(DataGridView330(2, ii).Value) + TextBox101.Text * (1 + TextBox106.Text / 100), "0")
@@ -184,7 +184,7 @@ Partial Public Class Form200
                                             If ComboBox37.Visible = True Then
                                                 DataGridView330(2, DataGridView330.Rows.Count - 1).Value = Format(TextBox101.Text * ComboBox37.Text * (1 + TextBox106.Text / 100), "0")
                                             Else
-                                                If Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(ii3).Item(21).ToString = "1" And Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(ii3).Item(12).ToString <> "" Then
+                                                If Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(ii3).Item(21).ToString = "1" And Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(ii3).Item(12).ToString <> "" Then
                                                     DataGridView330(2, DataGridView330.Rows.Count - 1).Value = Format(3 * TextBox101.Text * (1 + TextBox106.Text / 100), "0")
                                                 Else
                                                     DataGridView330(2, DataGridView330.Rows.Count - 1).Value = Format(TextBox101.Text * (1 + TextBox106.Text / 100), "0")
@@ -212,7 +212,7 @@ Partial Public Class Form200
                                 ' reserve, with no multiplier and no tripling, and it is not
                                 ' merged with an existing row of the same name. With an empty
                                 ' catalog nothing is added.
-                                If ii3 = Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1 And Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(ii3).Item(1).ToString & " " & Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(ii3).Item(2).ToString <> DataGridView3(0, k).Value Then
+                                If ii3 = Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1 And Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(ii3).Item(1).ToString & " " & Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(ii3).Item(2).ToString <> DataGridView3(0, k).Value Then
 
                                     DataGridView330.Rows.Add()
                                     DataGridView330(0, DataGridView330.Rows.Count - 1).Value = ii1 & "." & ii0

@@ -91,14 +91,14 @@ Partial Public Class Form200
             End Try
             For j = 0 To DataGridView3.Rows.Count - 1
                 Try
-                    For i2 = 0 To Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1
+                    For i2 = 0 To Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
                         ' Item(10) holds one '^'-separated flag per project row, in the order of
                         ' Проект, and "1" enables the wire for the selected project. A list
                         ' shorter than ff + 1 throws, and the Catch below ends the search for this
                         ' wire.
-                        Dim тест As String() = Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(i2).Item(10).ToString.Split("^")
+                        Dim тест As String() = Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(i2).Item(10).ToString.Split("^")
 
-                        If Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(i2).Item(1).ToString & " " & Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(i2).Item(2).ToString = DataGridView3.Item(0, j).Value And тест(ff) = "1" Then
+                        If Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(i2).Item(1).ToString & " " & Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(i2).Item(2).ToString = DataGridView3.Item(0, j).Value And тест(ff) = "1" Then
                             ' Row 0 (totals) and the section header have an empty column 2, so
                             ' they never match. Because the header row was added above, the
                             ' last-row branch is reached when no earlier row holds this wire. VB
@@ -115,7 +115,7 @@ Partial Public Class Form200
                                             ' when Item(21) is "1" and Item(12) is non-empty.
                                             DataGridView500.Item(5, j1).Value = Format(CDbl(DataGridView500.Item(5, j1).Value) + CDbl(TextBox101.Text) * CDbl(ComboBox37.Text) * (1 + Me.TextBox106.Text / 100), "0")
                                         Else
-                                            If Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(i2).Item(21).ToString = "1" And Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(i2).Item(12).ToString <> "" Then
+                                            If Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(i2).Item(21).ToString = "1" And Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(i2).Item(12).ToString <> "" Then
                                                 DataGridView500.Item(5, j1).Value = Format(CDbl(DataGridView500.Item(5, j1).Value) + 3 * CDbl(TextBox101.Text) * (1 + Me.TextBox106.Text / 100), "0")
                                             Else
                                                 DataGridView500.Item(5, j1).Value = Format(CDbl(DataGridView500.Item(5, j1).Value) + CDbl(TextBox101.Text) * (1 + Me.TextBox106.Text / 100), "0")
@@ -131,15 +131,15 @@ Partial Public Class Form200
                                     ' Item numbers continue within section 1 as "1.1", "1.2" and
                                     ' so on, and иии4 grows only when a row is added.
                                     DataGridView500.Item(0, DataGridView500.Rows.Count - 1).Value = иии1 & "." & иии4
-                                    DataGridView500.Item(1, DataGridView500.Rows.Count - 1).Value = Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(i2).Item(5).ToString
+                                    DataGridView500.Item(1, DataGridView500.Rows.Count - 1).Value = Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(i2).Item(5).ToString
                                     DataGridView500.Item(2, DataGridView500.Rows.Count - 1).Value = DataGridView3.Item(0, j).Value
-                                    DataGridView500.Item(3, DataGridView500.Rows.Count - 1).Value = Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(i2).Item(7).ToString
+                                    DataGridView500.Item(3, DataGridView500.Rows.Count - 1).Value = Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(i2).Item(7).ToString
                                     DataGridView500.Item(4, DataGridView500.Rows.Count - 1).Value = "м"
                                     Try
                                         If ComboBox37.Visible = True Then
                                             DataGridView500.Item(5, DataGridView500.Rows.Count - 1).Value = Format(CDbl(TextBox101.Text) * CDbl(ComboBox37.Text) * (1 + Me.TextBox106.Text / 100), "0")
                                         Else
-                                            If Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(i2).Item(21).ToString = "1" And Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(i2).Item(12).ToString <> "" Then
+                                            If Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(i2).Item(21).ToString = "1" And Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(i2).Item(12).ToString <> "" Then
                                                 DataGridView500.Item(5, DataGridView500.Rows.Count - 1).Value = Format(3 * CDbl(TextBox101.Text) * (1 + Me.TextBox106.Text / 100), "0")
                                             Else
                                                 DataGridView500.Item(5, DataGridView500.Rows.Count - 1).Value = Format(CDbl(TextBox101.Text) * (1 + Me.TextBox106.Text / 100), "0")
@@ -151,18 +151,18 @@ Partial Public Class Form200
                                         ' Item(4) is divided by 1000 and shown with three
                                         ' decimals, so 1250 becomes "1.250". A non-numeric value
                                         ' leaves the cell empty.
-                                        DataGridView500.Item(6, DataGridView500.Rows.Count - 1).Value = Format(CDbl(Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(i2).Item(4).ToString) / 1000, "0.000")
+                                        DataGridView500.Item(6, DataGridView500.Rows.Count - 1).Value = Format(CDbl(Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(i2).Item(4).ToString) / 1000, "0.000")
                                     Catch ex As Exception
 
                                     End Try
 
-                                    DataGridView500.Item(7, DataGridView500.Rows.Count - 1).Value = Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(i2).Item(16).ToString
+                                    DataGridView500.Item(7, DataGridView500.Rows.Count - 1).Value = Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(i2).Item(16).ToString
                                     DataGridView500.Item(11, DataGridView500.RowCount - 1).Value = System.DBNull.Value
                                     иии4 = иии4 + 1
                                 End If
                             Next
                             Exit For
-                        ElseIf i2 = Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1 And Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(i2).Item(1).ToString & " " & Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Zalnonix.Rows(i2).Item(2).ToString <> DataGridView3.Item(0, j).Value Then
+                        ElseIf i2 = Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1 And Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(i2).Item(1).ToString & " " & Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(i2).Item(2).ToString <> DataGridView3.Item(0, j).Value Then
                             DataGridView500.Rows.Add()
                             DataGridView500.Item(0, DataGridView500.Rows.Count - 1).Value = иии1 & "." & иии4
                             DataGridView500.Item(2, DataGridView500.Rows.Count - 1).Value = DataGridView3.Item(0, j).Value

@@ -81,8 +81,8 @@ Partial Public Class Редактор
                                     Catch ex As Exception
 
                                     End Try
-                                    For i13 = 0 To Form1.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1
-                                        Dim COROK5 = Form1.Database1DataSet1.Провода_Zalnonix.Rows(i13)(10).ToString.Split("^")
+                                    For i13 = 0 To Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
+                                        Dim COROK5 = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i13)(10).ToString.Split("^")
                                         ' A wire matches when column 1, a space and column 2 of
                                         ' the wire row equal the parsed name, and its column 10
                                         ' flag for this project is "1". Column 10 is a ^-separated
@@ -90,9 +90,9 @@ Partial Public Class Редактор
                                         ' Example: "1^0^1" allows the wire for project rows 0 and
                                         ' 2 only. A list shorter than the project index throws,
                                         ' and the catch leaves the colours as they were.
-                                        If Form1.Database1DataSet1.Провода_Zalnonix.Rows(i13)(1) + " " + Form1.Database1DataSet1.Провода_Zalnonix.Rows(i13)(2) = VIBROPROV And COROK5(IND) = "1" Then
+                                        If Form1.Database1DataSet1.Провода_Ункомтех.Rows(i13)(1) + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows(i13)(2) = VIBROPROV And COROK5(IND) = "1" Then
 
-                                            Dim COROK2 = Form1.Database1DataSet1.Провода_Zalnonix.Rows(i13)(10).ToString.Split("^")
+                                            Dim COROK2 = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i13)(10).ToString.Split("^")
                                             ' COROK2 is the same split as COROK5. The two tests
                                             ' differ only in their index, i12 against IND, and IND
                                             ' normally equals i12 because both come from the same
@@ -183,7 +183,7 @@ Partial Public Class Редактор
                                             Exit For
                                         End If
 
-                                        If i13 = Form1.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1 Then
+                                        If i13 = Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1 Then
                                             DataGridView1(9, DataGridView1.CurrentCell.RowIndex).Style.BackColor = Color.DarkRed
                                             DataGridView1(9, DataGridView1.CurrentCell.RowIndex).Style.ForeColor = Color.White
                                             DataGridView1(10, DataGridView1.CurrentCell.RowIndex).Style.BackColor = Color.DarkRed
@@ -260,11 +260,11 @@ Partial Public Class Редактор
                                 Catch ex As Exception
 
                                 End Try
-                                For i13 = 0 To Form1.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1
-                                    Dim COROK5 = Form1.Database1DataSet1.Провода_Zalnonix.Rows(i13)(10).ToString.Split("^")
-                                    If Form1.Database1DataSet1.Провода_Zalnonix.Rows(i13)(1) + " " + Form1.Database1DataSet1.Провода_Zalnonix.Rows(i13)(2) = VIBROPROV And COROK5(IND) = "1" Then
+                                For i13 = 0 To Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
+                                    Dim COROK5 = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i13)(10).ToString.Split("^")
+                                    If Form1.Database1DataSet1.Провода_Ункомтех.Rows(i13)(1) + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows(i13)(2) = VIBROPROV And COROK5(IND) = "1" Then
 
-                                        Dim COROK2 = Form1.Database1DataSet1.Провода_Zalnonix.Rows(i13)(10).ToString.Split("^")
+                                        Dim COROK2 = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i13)(10).ToString.Split("^")
                                         If COROK2(i12) = "1" Then
                                             DataGridView1(9, DataGridView1.CurrentCell.RowIndex).Style.BackColor = Color.White
                                             DataGridView1(9, DataGridView1.CurrentCell.RowIndex).Style.ForeColor = Color.Black
@@ -339,7 +339,7 @@ Partial Public Class Редактор
                                         Exit For
                                     End If
 
-                                    If i13 = Form1.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1 Then
+                                    If i13 = Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1 Then
                                         DataGridView1(9, DataGridView1.CurrentCell.RowIndex).Style.BackColor = Color.DarkRed
                                         DataGridView1(9, DataGridView1.CurrentCell.RowIndex).Style.ForeColor = Color.White
                                         DataGridView1(10, DataGridView1.CurrentCell.RowIndex).Style.BackColor = Color.DarkRed
@@ -715,9 +715,9 @@ Partial Public Class Редактор
 
                                             ' The same name and project-flag test as the wire
                                             ' checks above, using IND11.
-                                            For i123 = 0 To Form1.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1
-                                                Dim COROK5 = Form1.Database1DataSet1.Провода_Zalnonix.Rows(i123)(10).ToString.Split("^")
-                                                If Form1.Database1DataSet1.Провода_Zalnonix.Rows(i123)(1) + " " + Form1.Database1DataSet1.Провода_Zalnonix.Rows(i123)(2) = PROVODOTV And COROK5(IND11) = "1" Then
+                                            For i123 = 0 To Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
+                                                Dim COROK5 = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i123)(10).ToString.Split("^")
+                                                If Form1.Database1DataSet1.Провода_Ункомтех.Rows(i123)(1) + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows(i123)(2) = PROVODOTV And COROK5(IND11) = "1" Then
                                                     DataGridView1(9, DataGridView1.CurrentCell.RowIndex).Style.BackColor = Color.White
                                                     DataGridView1(9, DataGridView1.CurrentCell.RowIndex).Style.ForeColor = Color.Black
                                                     ' Both outcomes push i13 to the last index: a match
@@ -728,7 +728,7 @@ Partial Public Class Редактор
                                                     i13 = ZZ.Length - 1
                                                     Exit For
                                                 End If
-                                                If i123 = Form1.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1 Then
+                                                If i123 = Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1 Then
                                                     DataGridView1(9, DataGridView1.CurrentCell.RowIndex).Style.BackColor = Color.DarkRed
                                                     DataGridView1(9, DataGridView1.CurrentCell.RowIndex).Style.ForeColor = Color.White
                                                     i13 = ZZ.Length - 1

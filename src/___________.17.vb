@@ -73,17 +73,17 @@ Partial Public Class База_данных
                         Catch ex As Exception
                         End Try
                         Try
-                            ' Row i of Провода_Zalnonix and item i of CheckedListBox1 must be the
+                            ' Row i of Провода_Ункомтех and item i of CheckedListBox1 must be the
                             ' same wire, and both must have the same count. Otherwise
                             ' GetItemChecked throws and the save stops with an error.
-                            For i = 0 To Form1.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1   'меняем/добавляем коэф.нагрузки в гриде
+                            For i = 0 To Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1   'меняем/добавляем коэф.нагрузки в гриде
                                 Dim rew As String = ""
                                 If CheckedListBox1.GetItemChecked(i) = True Then
                                     ' Column 10 holds one "1"/"0" entry per project, in Проект row
                                     ' order. For example, "0^1^1" with chislo = 1 becomes "0^0^1"
                                     ' when the wire is unchecked. Only the entry at position
                                     ' chislo is replaced.
-                                    Dim mas As String() = Form1.Database1DataSet1.Провода_Zalnonix.Rows(i)(10).ToString.Split("^")
+                                    Dim mas As String() = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i)(10).ToString.Split("^")
                                     For ii = 0 To mas.Length - 1
                                         If ii <> chislo Then
                                             rew = rew & mas(ii) & "^"
@@ -93,9 +93,9 @@ Partial Public Class База_данных
                                     Next
                                     ' Removes the trailing "^" left by the loop.
                                     rew = rew.Remove(rew.Length - 1, 1)
-                                    Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(10) = rew
+                                    Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(10) = rew
                                 Else
-                                    Dim mas As String() = Form1.Database1DataSet1.Провода_Zalnonix.Rows(i)(10).ToString.Split("^")
+                                    Dim mas As String() = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i)(10).ToString.Split("^")
                                     For ii = 0 To mas.Length - 1
                                         If ii <> chislo Then
                                             rew = rew & mas(ii) & "^"
@@ -104,13 +104,13 @@ Partial Public Class База_данных
                                         End If
                                     Next
                                     rew = rew.Remove(rew.Length - 1, 1)
-                                    Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(10) = rew
+                                    Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(10) = rew
                                 End If
                             Next
-                            Form1.Провода_ZalnonixTableAdapter.Update(Form1.Database1DataSet1.Провода_Zalnonix)
+                            Form1.Провода_УнкомтехTableAdapter.Update(Form1.Database1DataSet1.Провода_Ункомтех)
                             ' AcceptChanges clears the row states after the write, so the next
                             ' Update does not send the same rows again.
-                            Form1.Database1DataSet1.Провода_Zalnonix.AcceptChanges()
+                            Form1.Database1DataSet1.Провода_Ункомтех.AcceptChanges()
                         Catch ex As Exception
                             MsgBox("Не удалось сохранить, обратитесь к автору!", MsgBoxStyle.Critical + 4096, "Ошибка")
                             Me.Visible = True
@@ -307,18 +307,18 @@ Partial Public Class База_данных
                             ' becomes "1^0^1" when the wire is checked. The project row is already
                             ' saved at this point. If this step fails, the lists stay one entry
                             ' short.
-                            For i = 0 To Form1.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1    ' добавляем коэф нагрузки в колонку к ветке проекта
+                            For i = 0 To Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1    ' добавляем коэф нагрузки в колонку к ветке проекта
                                 Dim rew As String
-                                rew = Form1.Database1DataSet1.Провода_Zalnonix.Rows(i)(10)
+                                rew = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i)(10)
                                 If CheckedListBox1.GetItemChecked(i) = True Then
                                     rew = rew & "^1"
                                 Else
                                     rew = rew & "^0"
                                 End If
-                                Form1.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(10) = rew
+                                Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(10) = rew
                             Next
-                            Form1.Провода_ZalnonixTableAdapter.Update(Form1.Database1DataSet1.Провода_Zalnonix)
-                            Form1.Database1DataSet1.Провода_Zalnonix.AcceptChanges()
+                            Form1.Провода_УнкомтехTableAdapter.Update(Form1.Database1DataSet1.Провода_Ункомтех)
+                            Form1.Database1DataSet1.Провода_Ункомтех.AcceptChanges()
                         Catch ex As Exception
                             MsgBox("Не удалось сохранить, обратитесь к автору!", MsgBoxStyle.Critical + 4096, "Ошибка")
                             Me.Visible = True

@@ -11,7 +11,6 @@ Partial Public Class Редактор_БАЗЫ
     Private components As System.ComponentModel.IContainer
 
     Friend WithEvents ПроводаZalnonixBindingSource As System.Windows.Forms.BindingSource
-    Friend WithEvents Провода_ZalnonixTableAdapter As ZENTATIX.Database1DataSet1TableAdapters.Провода_ZalnonixTableAdapter
     Friend WithEvents ПроводаZalnonixBindingSource1 As System.Windows.Forms.BindingSource
     Friend WithEvents DataGridViewTextBoxColumn29 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents DataGridViewTextBoxColumn30 As System.Windows.Forms.DataGridViewTextBoxColumn

@@ -284,25 +284,25 @@ Partial Public Class Редактор_БАЗЫ
                         ' "^"-separated, in the order of DataGridView1 rows. The new project is
                         ' the last row, so every existing wire gets one flag appended: "1" if it
                         ' is in the imported list, else "0". Example: "1^0" becomes "1^0^1".
-                        For y = 0 To Database1DataSet1.Провода_Zalnonix.Rows.Count - 1
+                        For y = 0 To Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
                             Dim f As Integer = 0
                             For u = 0 To massPR.Length - 1
                                 Dim mass() As String = massPR(u).Split("#")
-                                If mass(0) & mass(1) & mass(2) = Database1DataSet1.Провода_Zalnonix.Rows(y)(1) + Database1DataSet1.Провода_Zalnonix.Rows(y)(2) + Database1DataSet1.Провода_Zalnonix.Rows(y)(7) Then
-                                    Database1DataSet1.Провода_Zalnonix.Rows(y)(10) += "^1"
+                                If mass(0) & mass(1) & mass(2) = Database1DataSet1.Провода_Ункомтех.Rows(y)(1) + Database1DataSet1.Провода_Ункомтех.Rows(y)(2) + Database1DataSet1.Провода_Ункомтех.Rows(y)(7) Then
+                                    Database1DataSet1.Провода_Ункомтех.Rows(y)(10) += "^1"
                                     f = 1
                                     Exit For
                                 End If
                             Next
-                            If f = 0 Then Database1DataSet1.Провода_Zalnonix.Rows(y)(10) += "^0"
+                            If f = 0 Then Database1DataSet1.Провода_Ункомтех.Rows(y)(10) += "^0"
                         Next
 
                         Try
                             'берем провода из удаленного типового проекта и их заносим
                             Dim maxpr As Integer = 0
                             Try
-                                For i = 0 To Database1DataSet1.Провода_Zalnonix.Rows.Count - 1
-                                    If Database1DataSet1.Провода_Zalnonix.Rows(i)(0) > maxpr Then maxpr = Database1DataSet1.Провода_Zalnonix.Rows(i)(0)
+                                For i = 0 To Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
+                                    If Database1DataSet1.Провода_Ункомтех.Rows(i)(0) > maxpr Then maxpr = Database1DataSet1.Провода_Ункомтех.Rows(i)(0)
                                 Next
                             Catch ex As Exception
 
@@ -319,9 +319,9 @@ Partial Public Class Редактор_БАЗЫ
                                 Dim f As Integer = 0
                                 Dim mass() As String = massPR(y).Split("#") 'каждый элемент провода в таблице
                                 'сравниваем каждый провод с массивом проводов, берем только новые
-                                For z = 0 To Database1DataSet1.Провода_Zalnonix.Rows.Count - 1
+                                For z = 0 To Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
                                     'если провод из типового проекта имеется в массиве проводов в 2000
-                                    If mass(0) & mass(1) & mass(2) = Database1DataSet1.Провода_Zalnonix.Rows(z)(1) + Database1DataSet1.Провода_Zalnonix.Rows(z)(2) + Database1DataSet1.Провода_Zalnonix.Rows(z)(7) Then
+                                    If mass(0) & mass(1) & mass(2) = Database1DataSet1.Провода_Ункомтех.Rows(z)(1) + Database1DataSet1.Провода_Ункомтех.Rows(z)(2) + Database1DataSet1.Провода_Ункомтех.Rows(z)(7) Then
                                         f = 1
                                         Exit For
                                     End If
@@ -331,7 +331,7 @@ Partial Public Class Редактор_БАЗЫ
                                     For i = 0 To DataGridView20.RowCount - 1
                                         If mass(0) & mass(1) & mass(2) = DataGridView20(2, i).Value + DataGridView20(3, i).Value + DataGridView20(8, i).Value Then
                                             Dim newrow1 As DataRow
-                                            newrow1 = Database1DataSet1.Провода_Zalnonix.NewRow()
+                                            newrow1 = Database1DataSet1.Провода_Ункомтех.NewRow()
                                             With newrow1
                                                 .Item(0) = maxpr
                                                 .Item(1) = DataGridView20(2, i).Value
@@ -481,7 +481,7 @@ Partial Public Class Редактор_БАЗЫ
                                                 .Item(26) = DataGridView20(27, i).Value
                                                 .Item(27) = DataGridView20(28, i).Value
                                             End With
-                                            Database1DataSet1.Провода_Zalnonix.Rows.Add(newrow1)
+                                            Database1DataSet1.Провода_Ункомтех.Rows.Add(newrow1)
                                             maxpr += 1
                                             DataGridView20(29, i).Tag = "1"
                                             DataGridView20(29, i).Value = My.Resources.равно
@@ -509,8 +509,8 @@ Partial Public Class Редактор_БАЗЫ
                         ' added rows and the appended flags. It runs even when the import loop
                         ' failed, because that failure is caught inside.
                         DataGridView2.Update()
-                        Провода_ZalnonixTableAdapter.Update(Database1DataSet1.Провода_Zalnonix)
-                        Database1DataSet1.Провода_Zalnonix.AcceptChanges()
+                        Провода_УнкомтехTableAdapter.Update(Database1DataSet1.Провода_Ункомтех)
+                        Database1DataSet1.Провода_Ункомтех.AcceptChanges()
 
                         'перерисовываем таблицу провода
                         For y = 0 To DataGridView2.RowCount - 1

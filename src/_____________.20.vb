@@ -316,9 +316,9 @@ Partial Public Class Редактор_БАЗЫ
                                 ' New id is the largest column 0 value plus one. Example: ids 3,
                                 ' 7, 5 give 8; an empty table gives 1. An exception partway keeps
                                 ' the largest value read so far.
-                                For i As Integer = 0 To Me.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1
-                                    If Me.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(0) > code_number Then
-                                        code_number = Me.Database1DataSet1.Провода_Zalnonix.Rows(i).Item(0)
+                                For i As Integer = 0 To Me.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
+                                    If Me.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(0) > code_number Then
+                                        code_number = Me.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(0)
                                     End If
                                 Next
                             Catch ex As Exception
@@ -334,7 +334,7 @@ Partial Public Class Редактор_БАЗЫ
                         End If
                         ' Import grid column n goes to table column n-1 (grid 2 to 28 go to table
                         ' 1 to 27). Table columns 6 and 9 get no value here.
-                        Dim NewRow = Database1DataSet1.Провода_Zalnonix.NewRow
+                        Dim NewRow = Database1DataSet1.Провода_Ункомтех.NewRow
                         With NewRow
                             .Item(0) = code_number
                             .Item(1) = DataGridView20.Item(2, e.RowIndex).Value
@@ -485,7 +485,7 @@ Partial Public Class Редактор_БАЗЫ
                             .Item(27) = DataGridView20.Item(28, e.RowIndex).Value
                         End With
                         ' Adds the row to the DataSet only; it is written to the database at 435.
-                        Me.Database1DataSet1.Провода_Zalnonix.Rows.Add(NewRow)
+                        Me.Database1DataSet1.Провода_Ункомтех.Rows.Add(NewRow)
 
 
                         '------------------------------------------------------------------
@@ -506,8 +506,8 @@ Partial Public Class Редактор_БАЗЫ
 
                         ' The table adapter writes the pending insert to the database.
                         DataGridView2.Update()
-                        Провода_ZalnonixTableAdapter.Update(Database1DataSet1.Провода_Zalnonix)
-                        Me.Database1DataSet1.Провода_Zalnonix.AcceptChanges()
+                        Провода_УнкомтехTableAdapter.Update(Database1DataSet1.Провода_Ункомтех)
+                        Me.Database1DataSet1.Провода_Ункомтех.AcceptChanges()
                         ' Renumbers column 0 from 1 and restores each row's status Tag, icon and
                         ' colours from the snapshot by matching the id in column 1.
                         For i As Integer = 0 To DataGridView2.RowCount - 1

@@ -141,22 +141,22 @@ Partial Public Class Редактор_БАЗЫ
                         DataGridView2.CurrentCell = Nothing : DataGridView2.EndEdit()
                         ' The project's wire list has entries split by "^". The first three "#"
                         ' fields of each entry are matched against items 1, 2 and 7 of
-                        ' Провода_Zalnonix, and below against DataGridView20 columns 2, 3 and 8.
+                        ' Провода_Ункомтех, and below against DataGridView20 columns 2, 3 and 8.
                         Dim massKOMv10 As String() = DataGridView10(0, k10).Tag.ToString.Split("^")
                         ' Item 10 of each wire is a "^"-separated list with one "0" or "1" per
                         ' project. Every existing wire gets one entry for the project just added,
                         ' "1" when the project lists it. Example: "1^0" becomes "1^0^1". Wires
                         ' added for earlier projects in this run are already in the table, so they
                         ' get their entry too.
-                        For i10 As Integer = 0 To Database1DataSet1.Провода_Zalnonix.Rows.Count - 1
+                        For i10 As Integer = 0 To Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
                             Dim provodrer As Integer = 0
                             For m10 As Integer = 0 To massKOMv10.Length - 1
                                 Dim massKOMv10v As String() = massKOMv10(m10).Split("#")
-                                If massKOMv10v(0) & massKOMv10v(1) & massKOMv10v(2) = Database1DataSet1.Провода_Zalnonix.Rows(i10).Item(1) + Database1DataSet1.Провода_Zalnonix.Rows(i10).Item(2) + Database1DataSet1.Провода_Zalnonix.Rows(i10).Item(7) Then
-                                    Database1DataSet1.Провода_Zalnonix.Rows(i10).Item(10) += "^" + "1" : provodrer = 1 : Exit For
+                                If massKOMv10v(0) & massKOMv10v(1) & massKOMv10v(2) = Database1DataSet1.Провода_Ункомтех.Rows(i10).Item(1) + Database1DataSet1.Провода_Ункомтех.Rows(i10).Item(2) + Database1DataSet1.Провода_Ункомтех.Rows(i10).Item(7) Then
+                                    Database1DataSet1.Провода_Ункомтех.Rows(i10).Item(10) += "^" + "1" : provodrer = 1 : Exit For
                                 End If
                             Next
-                            If provodrer = 0 Then Database1DataSet1.Провода_Zalnonix.Rows(i10).Item(10) += "^" + "0"
+                            If provodrer = 0 Then Database1DataSet1.Провода_Ункомтех.Rows(i10).Item(10) += "^" + "0"
                         Next
                         ' Adds each listed wire that DataGridView20 marks as new ("2"). Only the
                         ' first such row per entry is used, and its status turns to "1", so a wire
@@ -174,8 +174,8 @@ Partial Public Class Редактор_БАЗЫ
                                         Next
 
                                         Try
-                                            For n = 0 To Database1DataSet1.Провода_Zalnonix.Rows.Count - 1
-                                                If Database1DataSet1.Провода_Zalnonix.Rows(n).Item(0) > ERnomerVseKom10 Then ERnomerVseKom10 = Database1DataSet1.Провода_Zalnonix.Rows(n).Item(0)
+                                            For n = 0 To Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
+                                                If Database1DataSet1.Провода_Ункомтех.Rows(n).Item(0) > ERnomerVseKom10 Then ERnomerVseKom10 = Database1DataSet1.Провода_Ункомтех.Rows(n).Item(0)
                                             Next
                                         Catch ex As Exception
                                         End Try
@@ -186,7 +186,7 @@ Partial Public Class Редактор_БАЗЫ
                                     End If
 
                                     ' Item n takes column n + 1; items 6 and 9 are not copied.
-                                    newRoww = Database1DataSet1.Провода_Zalnonix.NewRow 'заносим новий комплекс в таблицу проводов комплексов
+                                    newRoww = Database1DataSet1.Провода_Ункомтех.NewRow 'заносим новий комплекс в таблицу проводов комплексов
                                     With newRoww
                                         .Item(0) = ERnomerVseKom10
                                         .Item(1) = DataGridView20(2, k10v).Value
@@ -299,7 +299,7 @@ Partial Public Class Редактор_БАЗЫ
                                         .Item(26) = DataGridView20(27, k10v).Value
                                         .Item(27) = DataGridView20(28, k10v).Value
                                     End With
-                                    Database1DataSet1.Провода_Zalnonix.Rows.Add(newRoww)
+                                    Database1DataSet1.Провода_Ункомтех.Rows.Add(newRoww)
                                     DataGridView20(29, k10v).Tag = "1" : DataGridView20(29, k10v).Value = My.Resources.равно : DataGridView20(29, k10v).ToolTipText = "Провода СООТВЕТСТВУЮТ!!!" : DataGridView20(31, k10v).Value = DBNull.Value
                                     DataGridView20(2, k10v).Style.ForeColor = Color.Black : DataGridView20(0, k10v).Style.ForeColor = Color.Black : DataGridView20(3, k10v).Style.ForeColor = Color.Black : DataGridView20(8, k10v).Style.ForeColor = Color.Black
                                     Exit For
@@ -625,8 +625,8 @@ Partial Public Class Редактор_БАЗЫ
             If ernomer10 = 1 Or ernomer = 1 Then
                 DataGridView2.Update()
 
-                Провода_ZalnonixTableAdapter.Update(Database1DataSet1.Провода_Zalnonix)  ' стартуем базу проводов с новими проводами
-                Database1DataSet1.Провода_Zalnonix.AcceptChanges()
+                Провода_УнкомтехTableAdapter.Update(Database1DataSet1.Провода_Ункомтех)  ' стартуем базу проводов с новими проводами
+                Database1DataSet1.Провода_Ункомтех.AcceptChanges()
 
                 For k10 = 0 To DataGridView2.RowCount - 1
                     DataGridView2(0, k10).Value = CStr(k10 + 1)

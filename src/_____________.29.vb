@@ -197,22 +197,22 @@ Partial Public Class Редактор_БАЗЫ
                         ' project without a tag throws here, and the whole wire step for it is
                         ' skipped.
                         Dim pr_10_Patch_4_pr_4() As String = DataGridView10.Item(0, w10).Tag.ToString.Split(CChar("^"))
-                        For pr_2_3 = 0 To Me.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1
+                        For pr_2_3 = 0 To Me.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
                             Dim pr_2_pr_4_pr_9 As Integer = 0
                             For pr_10_Patch_4_pr_4_5 = 0 To pr_10_Patch_4_pr_4.Length - 1
                                 Dim pr_10_Patch_4_pr_4_5_ver() = pr_10_Patch_4_pr_4(pr_10_Patch_4_pr_4_5).Split(CChar("#"))
                                 ' The three key parts and table columns 1, 2 and 7 are each joined
                                 ' without a separator before they are compared. A key with fewer
                                 ' than three parts throws and ends the wire step for this project.
-                                If pr_10_Patch_4_pr_4_5_ver(0) & pr_10_Patch_4_pr_4_5_ver(1) & pr_10_Patch_4_pr_4_5_ver(2) = Me.Database1DataSet1.Провода_Zalnonix.Rows(pr_2_3).Item(1) + Me.Database1DataSet1.Провода_Zalnonix.Rows(pr_2_3).Item(2) + Me.Database1DataSet1.Провода_Zalnonix.Rows(pr_2_3).Item(7) Then
-                                    ' Column 10 of every Провода_Zalnonix row is a positional "^"
+                                If pr_10_Patch_4_pr_4_5_ver(0) & pr_10_Patch_4_pr_4_5_ver(1) & pr_10_Patch_4_pr_4_5_ver(2) = Me.Database1DataSet1.Провода_Ункомтех.Rows(pr_2_3).Item(1) + Me.Database1DataSet1.Провода_Ункомтех.Rows(pr_2_3).Item(2) + Me.Database1DataSet1.Провода_Ункомтех.Rows(pr_2_3).Item(7) Then
+                                    ' Column 10 of every Провода_Ункомтех row is a positional "^"
                                     ' list with one flag per project row: "1" when that project
                                     ' uses the wire and "0" when it does not. Adding a project
                                     ' appends one flag to every existing wire, so the new
                                     ' project's flag always goes last, after the flags of the
                                     ' projects already in the table. A wire that appears in the
                                     ' new project's key list gets "^1".
-                                    Me.Database1DataSet1.Провода_Zalnonix.Rows(pr_2_3).Item(10) += "^1"
+                                    Me.Database1DataSet1.Провода_Ункомтех.Rows(pr_2_3).Item(10) += "^1"
                                     pr_2_pr_4_pr_9 = 1
                                     Exit For
                                 End If
@@ -221,7 +221,7 @@ Partial Public Class Редактор_БАЗЫ
                             ' gets "^0", so each existing wire gains exactly one flag for each
                             ' project added.
                             If pr_2_pr_4_pr_9 = 0 Then
-                                Me.Database1DataSet1.Провода_Zalnonix.Rows(pr_2_3).Item(10) += "^0"
+                                Me.Database1DataSet1.Провода_Ункомтех.Rows(pr_2_3).Item(10) += "^0"
                             End If
                         Next
                         ' Next, the new source wire for each key is added. It is found in
@@ -235,9 +235,9 @@ Partial Public Class Редактор_БАЗЫ
                                     End If
                                     If pr_2_proverka = 0 Then
                                         Try
-                                            For p4 = 0 To Me.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1
-                                                If Me.Database1DataSet1.Провода_Zalnonix.Rows(p4).Item(0) > qwe_2 Then
-                                                    qwe_2 = Me.Database1DataSet1.Провода_Zalnonix.Rows(p4).Item(0)
+                                            For p4 = 0 To Me.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
+                                                If Me.Database1DataSet1.Провода_Ункомтех.Rows(p4).Item(0) > qwe_2 Then
+                                                    qwe_2 = Me.Database1DataSet1.Провода_Ункомтех.Rows(p4).Item(0)
                                                 End If
                                             Next
                                         Catch ex As Exception
@@ -249,7 +249,7 @@ Partial Public Class Редактор_БАЗЫ
                                     End If
                                     ' Table columns 6 and 9 are not set here and keep whatever the
                                     ' new row starts with.
-                                    Dim row2 As DataRow = Me.Database1DataSet1.Провода_Zalnonix.NewRow
+                                    Dim row2 As DataRow = Me.Database1DataSet1.Провода_Ункомтех.NewRow
                                     With row2
                                         .Item(0) = qwe_2
                                         .Item(1) = DataGridView20.Item(2, pr_2_0).Value
@@ -401,7 +401,7 @@ Partial Public Class Редактор_БАЗЫ
                                     End With
                                     ' The source wire is marked "1" so the wire pass below skips
                                     ' it.
-                                    Me.Database1DataSet1.Провода_Zalnonix.Rows.Add(row2)
+                                    Me.Database1DataSet1.Провода_Ункомтех.Rows.Add(row2)
                                     DataGridView20.Item(29, pr_2_0).Tag = "1"
                                     DataGridView20.Item(29, pr_2_0).Value = My.Resources.Resources.равно
                                     DataGridView20.Item(29, pr_2_0).ToolTipText = "Провода СООТВЕТСТВУЮТ!!!"
@@ -718,9 +718,9 @@ Partial Public Class Редактор_БАЗЫ
                     Dim row2 As DataRow
                     If pr_2_proverka = 0 Then
                         Try
-                            For p4 = 0 To Me.Database1DataSet1.Провода_Zalnonix.Rows.Count - 1
-                                If Me.Database1DataSet1.Провода_Zalnonix.Rows(p4).Item(0) > qwe_2 Then
-                                    qwe_2 = Me.Database1DataSet1.Провода_Zalnonix.Rows(p4).Item(0)
+                            For p4 = 0 To Me.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
+                                If Me.Database1DataSet1.Провода_Ункомтех.Rows(p4).Item(0) > qwe_2 Then
+                                    qwe_2 = Me.Database1DataSet1.Провода_Ункомтех.Rows(p4).Item(0)
                                 End If
                             Next
                         Catch ex As Exception
@@ -730,7 +730,7 @@ Partial Public Class Редактор_БАЗЫ
                     Else
                         qwe_2 += 1
                     End If
-                    row2 = Me.Database1DataSet1.Провода_Zalnonix.NewRow
+                    row2 = Me.Database1DataSet1.Провода_Ункомтех.NewRow
                     With row2
                         .Item(0) = qwe_2
                         .Item(1) = DataGridView20.Item(2, w20).Value
@@ -838,7 +838,7 @@ Partial Public Class Редактор_БАЗЫ
                         row2.Item(26) = DataGridView20.Item(27, w20).Value
                         row2.Item(27) = DataGridView20.Item(28, w20).Value
                     End With
-                    Me.Database1DataSet1.Провода_Zalnonix.Rows.Add(row2)
+                    Me.Database1DataSet1.Провода_Ункомтех.Rows.Add(row2)
                     DataGridView20.Item(29, w20).Tag = "1"
                     DataGridView20.Item(29, w20).Value = My.Resources.Resources.равно
                     DataGridView20.Item(29, w20).ToolTipText = "Провода СООТВЕТСТВУЮТ!!!"
@@ -1291,13 +1291,13 @@ vra:
                 Catch ex As Exception
                 End Try
             End If
-            ' Провода_Zalnonix is also saved when only a project was added, because adding a
+            ' Провода_Ункомтех is also saved when only a project was added, because adding a
             ' project appends a flag to column 10 of every existing wire even if no new wire came
             ' in.
             If pr_2_proverka = 1 Or pr_4_proverka = 1 Then
                 DataGridView2.Update()
-                Me.Провода_ZalnonixTableAdapter.Update(Me.Database1DataSet1.Провода_Zalnonix)
-                Me.Database1DataSet1.Провода_Zalnonix.AcceptChanges()
+                Me.Провода_УнкомтехTableAdapter.Update(Me.Database1DataSet1.Провода_Ункомтех)
+                Me.Database1DataSet1.Провода_Ункомтех.AcceptChanges()
                 For q = 0 To DataGridView2.RowCount - 1
                     DataGridView2.Item(0, q).Value = CStr(q + 1)
                     ' pr_2 holds only the rows that existed before this run, so new wires get

@@ -33,50 +33,50 @@ Partial Public Class Совместная_работа_ZENTATIX
 
 
         Try
-            For i = 0 To Database1DataSet1.Провода_Zalnonix.Rows.Count - 1
+            For i = 0 To Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
 
                 ' Column DISTANCE holds one "^"-separated flag per project, in the same order as
                 ' the rows of Проект. Only wires flagged "1" for the chosen project match. A
                 ' missing element throws, and the outer Catch then ends the whole search.
-                Dim data() As String = Database1DataSet1.Провода_Zalnonix.Rows(i).Item(DISTANCE).ToString.Split("^")
+                Dim data() As String = Database1DataSet1.Провода_Ункомтех.Rows(i).Item(DISTANCE).ToString.Split("^")
                 ' The catalogue name is the two columns joined by a single space, so ima must be
                 ' built the same way.
-                If Database1DataSet1.Провода_Zalnonix.Rows(i).Item(1).ToString & " " & Database1DataSet1.Провода_Zalnonix.Rows(i).Item(2).ToString = ima And data(provi) = "1" Then
-                    Информация1.RichTextBox1.Text = Database1DataSet1.Провода_Zalnonix.Rows(i).Item(5).ToString
+                If Database1DataSet1.Провода_Ункомтех.Rows(i).Item(1).ToString & " " & Database1DataSet1.Провода_Ункомтех.Rows(i).Item(2).ToString = ima And data(provi) = "1" Then
+                    Информация1.RichTextBox1.Text = Database1DataSet1.Провода_Ункомтех.Rows(i).Item(5).ToString
                     Информация1.DataGridView1.Rows.Clear()
                     Информация1.DataGridView1.RowCount = 16
                     Информация1.DataGridView1.Item(0, 0).Value = "Масса провода, кг/км"
-                    Информация1.DataGridView1.Item(1, 0).Value = Database1DataSet1.Провода_Zalnonix.Rows(i).Item(4).ToString
+                    Информация1.DataGridView1.Item(1, 0).Value = Database1DataSet1.Провода_Ункомтех.Rows(i).Item(4).ToString
                     Информация1.DataGridView1.Item(0, 1).Value = "Наружный диаметр провода, мм"
-                    Информация1.DataGridView1.Item(1, 1).Value = Database1DataSet1.Провода_Zalnonix.Rows(i).Item(3).ToString
+                    Информация1.DataGridView1.Item(1, 1).Value = Database1DataSet1.Провода_Ункомтех.Rows(i).Item(3).ToString
                     Информация1.DataGridView1.Item(0, 2).Value = "Завод-изготовитель"
-                    Информация1.DataGridView1.Item(1, 2).Value = Database1DataSet1.Провода_Zalnonix.Rows(i).Item(7).ToString
+                    Информация1.DataGridView1.Item(1, 2).Value = Database1DataSet1.Провода_Ункомтех.Rows(i).Item(7).ToString
                     Информация1.DataGridView1.Item(0, 3).Value = "Допустимый ток нагрузки, А"
-                    Информация1.DataGridView1.Item(1, 3).Value = Database1DataSet1.Провода_Zalnonix.Rows(i).Item(14).ToString
+                    Информация1.DataGridView1.Item(1, 3).Value = Database1DataSet1.Провода_Ункомтех.Rows(i).Item(14).ToString
                     Информация1.DataGridView1.Item(0, 4).Value = "Допустимый ток КЗ, кА"
-                    Информация1.DataGridView1.Item(1, 4).Value = Database1DataSet1.Провода_Zalnonix.Rows(i).Item(17).ToString
+                    Информация1.DataGridView1.Item(1, 4).Value = Database1DataSet1.Провода_Ункомтех.Rows(i).Item(17).ToString
                     Информация1.DataGridView1.Item(0, 5).Value = "Удельное активное сопротивление, Ом/км:"
-                    Информация1.DataGridView1.Item(1, 5).Value = Database1DataSet1.Провода_Zalnonix.Rows(i).Item(12).ToString
+                    Информация1.DataGridView1.Item(1, 5).Value = Database1DataSet1.Провода_Ункомтех.Rows(i).Item(12).ToString
                     Информация1.DataGridView1.Item(0, 6).Value = "Удельное реактивное сопротивление, Ом/км:"
-                    Информация1.DataGridView1.Item(1, 6).Value = Database1DataSet1.Провода_Zalnonix.Rows(i).Item(13).ToString
+                    Информация1.DataGridView1.Item(1, 6).Value = Database1DataSet1.Провода_Ункомтех.Rows(i).Item(13).ToString
                     Информация1.DataGridView1.Item(0, 7).Value = "Прочность при растяжении жилы, кН:"
-                    Информация1.DataGridView1.Item(1, 7).Value = Database1DataSet1.Провода_Zalnonix.Rows(i).Item(8).ToString
+                    Информация1.DataGridView1.Item(1, 7).Value = Database1DataSet1.Провода_Ункомтех.Rows(i).Item(8).ToString
                     Информация1.DataGridView1.Item(0, 8).Value = "Максимальная температура эксплуатации, гр.С:"
-                    Информация1.DataGridView1.Item(1, 8).Value = Database1DataSet1.Провода_Zalnonix.Rows(i).Item(19).ToString
+                    Информация1.DataGridView1.Item(1, 8).Value = Database1DataSet1.Провода_Ункомтех.Rows(i).Item(19).ToString
                     Информация1.DataGridView1.Item(0, 9).Value = "Минимальная температура эксплуатации, гр.С:"
-                    Информация1.DataGridView1.Item(1, 9).Value = Database1DataSet1.Провода_Zalnonix.Rows(i).Item(18).ToString
+                    Информация1.DataGridView1.Item(1, 9).Value = Database1DataSet1.Провода_Ункомтех.Rows(i).Item(18).ToString
                     Информация1.DataGridView1.Item(0, DISTANCE).Value = "Минимальная температура монтажа, гр.С:"
-                    Информация1.DataGridView1.Item(1, DISTANCE).Value = Database1DataSet1.Провода_Zalnonix.Rows(i).Item(20).ToString
+                    Информация1.DataGridView1.Item(1, DISTANCE).Value = Database1DataSet1.Провода_Ункомтех.Rows(i).Item(20).ToString
                     Информация1.DataGridView1.Item(0, 15).Value = "ГОСТ:"
-                    Информация1.DataGridView1.Item(1, 15).Value = Database1DataSet1.Провода_Zalnonix.Rows(i).Item(16).ToString
+                    Информация1.DataGridView1.Item(1, 15).Value = Database1DataSet1.Провода_Ункомтех.Rows(i).Item(16).ToString
                     Информация1.DataGridView1.Item(0, 11).Value = "Количество фазных жил, шт.:"
-                    Информация1.DataGridView1.Item(1, 11).Value = Database1DataSet1.Провода_Zalnonix.Rows(i).Item(21).ToString
+                    Информация1.DataGridView1.Item(1, 11).Value = Database1DataSet1.Провода_Ункомтех.Rows(i).Item(21).ToString
                     Информация1.DataGridView1.Item(0, 12).Value = "Количество несущих / нулевых жил, шт.:"
-                    Информация1.DataGridView1.Item(1, 12).Value = Database1DataSet1.Провода_Zalnonix.Rows(i).Item(22).ToString
+                    Информация1.DataGridView1.Item(1, 12).Value = Database1DataSet1.Провода_Ункомтех.Rows(i).Item(22).ToString
                     Информация1.DataGridView1.Item(0, 13).Value = "Модуль упругости, Н/мм²:"
-                    Информация1.DataGridView1.Item(1, 13).Value = Database1DataSet1.Провода_Zalnonix.Rows(i).Item(23).ToString
+                    Информация1.DataGridView1.Item(1, 13).Value = Database1DataSet1.Провода_Ункомтех.Rows(i).Item(23).ToString
                     Информация1.DataGridView1.Item(0, 14).Value = "Температурный коэффициент линейного расширения, гр.-1:"
-                    Информация1.DataGridView1.Item(1, 14).Value = Database1DataSet1.Провода_Zalnonix.Rows(i).Item(24).ToString
+                    Информация1.DataGridView1.Item(1, 14).Value = Database1DataSet1.Провода_Ункомтех.Rows(i).Item(24).ToString
 
                     ' This reads the manufacturer cell written above, so it must stay after that
                     ' assignment.
@@ -87,11 +87,11 @@ Partial Public Class Совместная_работа_ZENTATIX
                     End If
                     ' Only these five types change the picture. Any other type keeps the image
                     ' left from the previous call.
-                    If Database1DataSet1.Провода_Zalnonix.Rows(i).Item(1).ToString = "СИП-1" Then Информация1.PictureBox1.Image = My.Resources.СИП_1
-                    If Database1DataSet1.Провода_Zalnonix.Rows(i).Item(1).ToString = "СИП-2" Then Информация1.PictureBox1.Image = My.Resources.СИП_2
-                    If Database1DataSet1.Провода_Zalnonix.Rows(i).Item(1).ToString = "СИП-3" Then Информация1.PictureBox1.Image = My.Resources.СИП_3
-                    If Database1DataSet1.Провода_Zalnonix.Rows(i).Item(1).ToString = "СИП-4" Then Информация1.PictureBox1.Image = My.Resources.СИП_4
-                    If Database1DataSet1.Провода_Zalnonix.Rows(i).Item(1).ToString = "АС" Then Информация1.PictureBox1.Image = My.Resources.Провод_АС
+                    If Database1DataSet1.Провода_Ункомтех.Rows(i).Item(1).ToString = "СИП-1" Then Информация1.PictureBox1.Image = My.Resources.СИП_1
+                    If Database1DataSet1.Провода_Ункомтех.Rows(i).Item(1).ToString = "СИП-2" Then Информация1.PictureBox1.Image = My.Resources.СИП_2
+                    If Database1DataSet1.Провода_Ункомтех.Rows(i).Item(1).ToString = "СИП-3" Then Информация1.PictureBox1.Image = My.Resources.СИП_3
+                    If Database1DataSet1.Провода_Ункомтех.Rows(i).Item(1).ToString = "СИП-4" Then Информация1.PictureBox1.Image = My.Resources.СИП_4
+                    If Database1DataSet1.Провода_Ункомтех.Rows(i).Item(1).ToString = "АС" Then Информация1.PictureBox1.Image = My.Resources.Провод_АС
                     ' The first matching row wins, and later duplicates are ignored.
                     Exit For
                 End If
@@ -141,7 +141,7 @@ Partial Public Class Совместная_работа_ZENTATIX
         Try
             ' One failing Fill skips every later table and reports the database as damaged, then
             ' opens the user data folder.
-            Me.Провода_ZalnonixTableAdapter.Fill(Me.Database1DataSet1.Провода_Zalnonix)
+            Me.Провода_УнкомтехTableAdapter.Fill(Me.Database1DataSet1.Провода_Ункомтех)
             Me.Стойка_ж_бTableAdapter1.Fill(Me.Database1DataSet1._Стойка_ж_б)
             Me.ОпораTableAdapter1.Fill(Me.Database1DataSet1.Опора)
             Me.ПроектTableAdapter1.Fill(Me.Database1DataSet1.Проект)

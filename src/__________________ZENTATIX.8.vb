@@ -359,20 +359,20 @@ Partial Public Class Совместная_работа_ZENTATIX
                         ' ComboBox is compared with column 1 of Проект. On a match, only wires
                         ' flagged for that project are considered.
                         If ComboBox = Database1DataSet1.Проект.Rows(i).Item(1) Then
-                            For j = 0 To Database1DataSet1.Провода_Zalnonix.Rows.Count - 1       'Цикл по всем проводам
+                            For j = 0 To Database1DataSet1.Провода_Ункомтех.Rows.Count - 1       'Цикл по всем проводам
                                 Try
                                     ' Element i of this "^" list, where i is the project's row
                                     ' index, flags membership. A list shorter than i + 1 throws,
                                     ' and that wire is skipped.
-                                    Dim arr_cores() As String = Database1DataSet1.Провода_Zalnonix.Rows(j).Item(DISTANCE).ToString().Split("^")
+                                    Dim arr_cores() As String = Database1DataSet1.Провода_Ункомтех.Rows(j).Item(DISTANCE).ToString().Split("^")
                                     For k = 0 To arr_cores.Length - 1                                         'Цикл по проектам провода
                                         If arr_cores(i) = "1" Then
                                             Try
                                                 For w = 0 To z - 1
-                                                    If (Database1DataSet1.Провода_Zalnonix.Rows(j).Item(1).ToString() & " " & Database1DataSet1.Провода_Zalnonix.Rows(j).Item(2).ToString()) = vitiMas(w, 0) Then
+                                                    If (Database1DataSet1.Провода_Ункомтех.Rows(j).Item(1).ToString() & " " & Database1DataSet1.Провода_Ункомтех.Rows(j).Item(2).ToString()) = vitiMas(w, 0) Then
                                                         vitiMas(w, 3) = 1
                                                         If Not vitiMas(w, 1) = 0 Then
-                                                            If Database1DataSet1.Провода_Zalnonix.Rows(j).Item(21).ToString() = "1" Then
+                                                            If Database1DataSet1.Провода_Ункомтех.Rows(j).Item(21).ToString() = "1" Then
                                                                 ' With column 21 = "1", a count of 6 repeats 2
                                                                 ' times. A count of 4 gives 1.333, which the output
                                                                 ' loop writes once.
@@ -397,13 +397,13 @@ Partial Public Class Совместная_работа_ZENTATIX
                             Exit For
                         ElseIf i = Database1DataSet1.Проект.Rows.Count - 1 Then
                             Try
-                                For j = 0 To Database1DataSet1.Провода_Zalnonix.Rows.Count - 1       'Цикл по всем проводам
+                                For j = 0 To Database1DataSet1.Провода_Ункомтех.Rows.Count - 1       'Цикл по всем проводам
                                     Try
                                         For w = 0 To z - 1
-                                            If (Database1DataSet1.Провода_Zalnonix.Rows(j).Item(1).ToString() & " " & Database1DataSet1.Провода_Zalnonix.Rows(j).Item(2).ToString()) = vitiMas(w, 0) Then
+                                            If (Database1DataSet1.Провода_Ункомтех.Rows(j).Item(1).ToString() & " " & Database1DataSet1.Провода_Ункомтех.Rows(j).Item(2).ToString()) = vitiMas(w, 0) Then
                                                 vitiMas(w, 3) = 1
                                                 If Not vitiMas(w, 1) = 0 Then
-                                                    If Database1DataSet1.Провода_Zalnonix.Rows(j).Item(21).ToString() = "1" Then
+                                                    If Database1DataSet1.Провода_Ункомтех.Rows(j).Item(21).ToString() = "1" Then
                                                         vitiMas(w, 2) = vitiMas(w, 1) / 3
                                                     Else
                                                         vitiMas(w, 2) = vitiMas(w, 1)
