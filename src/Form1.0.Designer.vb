@@ -420,7 +420,7 @@ Partial Class Form1
         SuspendLayout()
         TabControl1.Controls.AddRange({TabPage1, TabPage2, TabPage3})
         TabControl1.Dock = DockStyle.Fill
-        TabPage1.Controls.AddRange({TabControl3, PictureBox5, Button6, Label4, TextBox1, Label2, RichTextBox1, ComboBox1, Label1, GroupBox1, ToolStrip2})
+        TabPage1.Controls.AddRange({TabControl3, Button6, Label4, TextBox1, Label2, RichTextBox1, ComboBox1, Label1, GroupBox1, ToolStrip2, PictureBox5})
         TabControl3.Controls.AddRange({TabPage6, TabPage7, TabPage14})
         TabControl3.Dock = DockStyle.Fill
         TabPage6.Controls.Add(DataGridView2)
