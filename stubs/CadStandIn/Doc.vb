@@ -169,7 +169,7 @@ Public Class Doc
         For Each k In SummaryInfo.Custom : W(o, "CUSTOM", k.Key, k.Value) : Next
         For Each k In Vars : W(o, "VAR", k.Key, Enc(k.Value)) : Next
         For Each l As Ent In Layers.L : o.Add("LAYER" & vbTab & Esc(l.Name) & l.Props()) : Next
-        For Each m As XRec In Dictionaries.Item("ACAD_MLINESTYLE").L : W(o, "MLSTYLE", m.Name) : Next
+        For Each m As XRec In CType(Dictionaries.Item("ACAD_MLINESTYLE"), Dict).L : W(o, "MLSTYLE", m.Name) : Next
         For Each b In Blocks.Values
             W(o, "BLOCK", b.Name)
             For Each a In b.Atts : W(o, "ATTDEF", a(0), a(1)) : Next
