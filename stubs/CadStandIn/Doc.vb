@@ -106,7 +106,8 @@ Public Class Doc
         Return line.Split({" "c}, StringSplitOptions.RemoveEmptyEntries).Select(Function(h) HandleToObject(h)).ToList()
     End Function
 
-    ' Commands are recorded in Commands (and in the file); _SELECT, UnSelectAll and _REVERSE act on the drawing.
+    ' Commands are recorded in Commands (and in the file); _SELECT, UnSelectAll, _REVERSE, _PEDIT (line or arc
+    ' to polyline) and _JOIN (polyline with lines, arcs, polylines meeting at its ends) act on the drawing.
     Public Sub SendCommand(Command As String)
         Commands.Add(Command)
         Dim hs = Text.RegularExpressions.Regex.Matches(Command, "\(handent\s+""([0-9A-Fa-f]+)""\)").Cast(Of Text.RegularExpressions.Match).
@@ -115,6 +116,11 @@ Public Class Doc
         If c = "_SELECT" Then Previous = hs : First = hs
         If c = "UNSELECTALL" OrElse c.StartsWith(Chr(27)) Then First = Nothing
         If c = "_REVERSE" Then hs.ForEach(Sub(e) e.Reverse())
+        If c = "_PEDIT" AndAlso hs.Count > 0 AndAlso hs(0).ObjectName <> "AcDbPolyline" Then
+            Dim e = hs(0).Own.AddLightWeightPolyline(hs(0).Ends().SelectMany(Function(p) p.Take(2)).ToArray())
+            e.Layer = hs(0).Layer : e.Color = hs(0).Color : e.Linetype = hs(0).Linetype : e.Lineweight = hs(0).Lineweight : hs(0).Delete()
+        End If
+        If c = "_JOIN" AndAlso hs.Count > 1 AndAlso hs(0).ObjectName = "AcDbPolyline" Then hs(0).Join(hs.Skip(1))
     End Sub
 
     ' ---- file form ----

@@ -220,6 +220,28 @@ Public Class Ent
         Dim v = Verts() : v.Reverse() : C = v.SelectMany(Function(x) x).ToArray()
     End Sub
 
+    Friend Function Ends() As List(Of Double())
+        Return If(ObjectName = "AcDbLine" OrElse ObjectName = "AcDbArc", New List(Of Double()) From {StartPoint, EndPoint}, Verts())
+    End Function
+    Friend Sub Join(others As IEnumerable(Of Ent))
+        For Each b In others
+            Dim va = Verts(), vb = b.Ends(), r As New List(Of Double())
+            Dim Near = Function(p As Double(), q As Double()) Dist(p, q) < 0.000001
+            If Near(va.Last, vb(0)) Then
+                r = va.Concat(vb.Skip(1)).ToList()
+            ElseIf Near(va.Last, vb.Last) Then
+                vb.Reverse() : r = va.Concat(vb.Skip(1)).ToList()
+            ElseIf Near(va(0), vb.Last) Then
+                r = vb.Concat(va.Skip(1)).ToList()
+            ElseIf Near(va(0), vb(0)) Then
+                vb.Reverse() : r = vb.Concat(va.Skip(1)).ToList()
+            Else
+                Continue For
+            End If
+            C = r.SelectMany(Function(p) p.Take(2)).ToArray() : b.Delete()
+        Next
+    End Sub
+
     Friend Function Clone(Optional into As Space = Nothing) As Ent
         Dim e = CType(MemberwiseClone(), Ent)
         e.Handle = Nothing : e.Erased = False : e.Own = If(into, Own)
