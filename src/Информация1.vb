@@ -18,7 +18,7 @@ Public Class Информация1
         DataGridView1 = New DataGridView() With {.Dock = DockStyle.Fill, .AllowUserToAddRows = False, .ReadOnly = True, .RowHeadersVisible = False, .ColumnHeadersVisible = False, .ColumnCount = 2, .AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill}
         PictureBox1 = New PictureBox() With {.Dock = DockStyle.Left, .Width = 200, .SizeMode = PictureBoxSizeMode.Zoom}
         PictureBox2 = New PictureBox() With {.Dock = DockStyle.Bottom, .Height = 40, .SizeMode = PictureBoxSizeMode.Zoom, .Visible = False}
-        ComboBox2 = New ComboBox() With {.Dock = DockStyle.Top, .DropDownStyle = ComboBoxStyle.DropDownList}
+        ComboBox2 = New ComboBox() With {.Dock = DockStyle.Top}
         RichTextBox1 = New RichTextBox() With {.Dock = DockStyle.Bottom, .Height = 80, .ReadOnly = True}
         Me.Controls.AddRange(New Control() {DataGridView1, PictureBox1, RichTextBox1, PictureBox2, ComboBox2})
         Me.ClientSize = New Size(700, 500)
