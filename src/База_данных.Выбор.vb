@@ -1,0 +1,146 @@
+Partial Public Class База_данных
+    Private Function Полный(ByVal pr As String) As Boolean
+        Dim q As String = ""
+        For Each r As DataRow In Form1.Database1DataSet1.Опора.Rows
+            If r(11).ToString = pr Then q &= r(14).ToString & " "
+        Next
+        Return q.Contains("ОП ") And q.Contains("ОА ") And q.Contains("ОУА ")
+    End Function
+
+    Private Sub База_данных_Load(sender As Object, e As EventArgs) Handles Me.Load
+        ListBox1.Items.Clear()
+        For Each r As DataRow In Form1.Database1DataSet1.Проект.Rows
+            ListBox1.Items.Add(r(1).ToString & If(Полный(r(1).ToString), "", "!"))
+        Next
+        ListBox2.Items.Clear()
+        CheckedListBox1.Items.Clear()
+        For Each r As DataRow In Form1.Database1DataSet1.Провода_Ункомтех.Rows
+            ListBox2.Items.Add(r(2).ToString)
+            CheckedListBox1.Items.Add(r(2).ToString)
+        Next
+        If ListBox1.Items.Count > 0 Then ListBox1.SelectedIndex = 0
+    End Sub
+
+    Private Sub ListBox1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ListBox1.SelectedIndexChanged
+        If ListBox1.SelectedIndex < 0 Then Exit Sub
+        Dim pr As String = ListBox1.SelectedItem.ToString.Replace("!", "")
+        For n = 0 To Form1.Database1DataSet1.Проект.Rows.Count - 1
+            Dim r As DataRow = Form1.Database1DataSet1.Проект.Rows(n)
+            If r(1).ToString = pr Then
+                TextBox9.Text = pr
+                RichTextBox2.Text = r(2).ToString
+                ComboBox8.Text = r(3).ToString
+                DataGridView5.Rows.Clear()
+                For Each t In r(4).ToString.Split("^")
+                    If t.Contains("*") Then DataGridView5.Rows.Add(t.Split("*")(0), t.Split("*")(1))
+                Next
+                For i = 0 To CheckedListBox1.Items.Count - 1
+                    Dim f As String() = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i)(10).ToString.Split("^")
+                    CheckedListBox1.SetItemChecked(i, f.Length > n AndAlso f(n) = "1")
+                Next
+                Exit For
+            End If
+        Next
+        OBNTAB()
+    End Sub
+
+    ''' <summary>Refills ListBox3 (poles of the selected project) and DataGridView10 (those poles, or all with CheckBox1) after the lists changed.</summary>
+    Private Sub OBNTAB()
+        Dim pr As String = If(ListBox1.SelectedItem, "").ToString.Replace("!", "")
+        ListBox3.Items.Clear()
+        DataGridView10.Rows.Clear()
+        For Each r As DataRow In Form1.Database1DataSet1.Опора.Rows
+            If r(11).ToString = pr Then ListBox3.Items.Add(r(1).ToString)
+            If (r(11).ToString = pr Or CheckBox1.Checked) And (ToolStripComboBox1.Text = "" Or ToolStripComboBox1.Text = "все" Or r(3).ToString.Split("+")(0) = ToolStripComboBox1.Text) Then
+                DataGridView10.Rows.Add(DataGridView10.RowCount + 1, r(1), r(2), r(14), r(11), r(3), r(9), "Показать опору", "DWG", r(21))
+            End If
+        Next
+    End Sub
+
+    Private Sub Фильтр_Changed(sender As Object, e As EventArgs) Handles CheckBox1.CheckedChanged, ToolStripComboBox1.SelectedIndexChanged
+        OBNTAB()
+    End Sub
+
+    Private Sub ListBox2_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ListBox2.SelectedIndexChanged
+        If ListBox2.SelectedIndex >= 0 Then TabControl1.SelectedTab = TabPage5
+    End Sub
+
+    Private Sub ToolStripButton18_Click(sender As Object, e As EventArgs) Handles ToolStripButton18.Click
+        If redproekt <> 0 Or ListBox1.SelectedIndex < 0 Then Exit Sub
+        STARPROECT = TextBox9.Text
+        Проект_правка(1)
+    End Sub
+
+    Private Sub ToolStripButton20_Click(sender As Object, e As EventArgs) Handles ToolStripButton20.Click
+        If redproekt <> 0 Then Exit Sub
+        STARPROECT = ""
+        TextBox9.Text = ""
+        RichTextBox2.Text = ""
+        DataGridView10.Visible = False
+        CheckBox1.Visible = False
+        Проект_правка(2)
+    End Sub
+
+    ''' <summary>The inverse of the view-mode block at the end of ToolStripButton19_Click.</summary>
+    Private Sub Проект_правка(ByVal m As Integer)
+        redproekt = m
+        SplitContainer7.Panel1Collapsed = True
+        SplitContainer11.Panel1Collapsed = True
+        TabShow(TabControl1, TabPage5, False)
+        TabShow(TabControl1, TabPage6, False)
+        ToolStrip2.Visible = False
+        RichTextBox2.ReadOnly = False
+        TextBox9.ReadOnly = False
+        DataGridView5.ReadOnly = False
+        ComboBox8.Enabled = True
+        ToolStripSeparator14.Visible = True
+        ToolStripButton19.Visible = True
+    End Sub
+
+    Private Sub ToolStripButton13_Click(sender As Object, e As EventArgs) Handles ToolStripButton13.Click
+        If RedOpora = 0 And NomerOpora <> "" Then Опора_правка(1)
+    End Sub
+
+    Private Sub ToolStripButton15_Click(sender As Object, e As EventArgs) Handles ToolStripButton15.Click
+        If RedOpora <> 0 Then Exit Sub
+        If DataGridView2.RowCount < 6 Then DataGridView2.RowCount = 6
+        DataGridView2(1, 1).Value = ""
+        Опора_правка(2)
+    End Sub
+
+    ''' <summary>The inverse of the view-mode block of ToolStripButton14_Click.</summary>
+    Private Sub Опора_правка(ByVal m As Integer)
+        RedOpora = m
+        TabControl1.SelectedTab = TabPage6
+        SplitContainer7.Panel1Collapsed = True
+        SplitContainer11.Panel1Collapsed = True
+        TabShow(TabControl1, TabPage4, False)
+        TabShow(TabControl1, TabPage5, False)
+        For Each c As Control In New Control() {Label36, CheckBox100, CheckBox101, CheckBox102, CheckBox103, CheckBox104, CheckBox105, CheckBox106, CheckBox107, ComboBox9, ComboBox2, TextBox27, ComboBox10, ComboBox11, TextBox10, ComboBox12, ComboBox13, TextBox28, ComboBox6, TextBox25, TextBox26, ComboBox5, TextBox30, TextBox31, TextBox32, TextBox33, TextBox34, DataGridView2, DataGridView100, DataGridView200}
+            c.Enabled = True
+        Next
+        For Each c As Control In New Control() {ToolStrip7, ToolStrip9, ToolStrip10, ToolStrip11, ToolStrip12, ToolStrip13, Button1, Button2, Button4, Button5}
+            c.Visible = True
+        Next
+        ToolStrip2.Visible = False
+        DataGridView2.Columns(1).ReadOnly = False
+        DataGridView1.Columns(1).ReadOnly = False
+        DataGridView1.Columns(3).ReadOnly = False
+        DataGridView3.Columns(1).ReadOnly = False
+        For k = 0 To 3
+            DataGridView7.Columns(k).ReadOnly = False
+        Next
+        ToolStripSeparator15.Visible = True
+        ToolStripButton14.Visible = True
+    End Sub
+
+    Private Sub ToolStripButton16_Click(sender As Object, e As EventArgs) Handles ToolStripButton16.Click
+        If RedOpora <> 0 Or NomerOpora = "" Then Exit Sub
+        For Each r As DataRow In Form1.Database1DataSet1.Опора.Rows
+            If r(0).ToString = NomerOpora Then r.Delete() : Exit For
+        Next
+        Form1.ОпораTableAdapter1.Update(Form1.Database1DataSet1.Опора)
+        NomerOpora = ""
+        OBNTAB()
+    End Sub
+End Class
