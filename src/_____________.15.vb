@@ -33,7 +33,7 @@ Partial Public Class Редактор_БАЗЫ
     ''' Brings the start window back when the editor closes, so the user is not left without a
     ''' visible window.
     ''' </summary>
-    Private Sub Form1_FormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub Form1_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
         ' Any exception from showing the start window is swallowed, so the editor still closes.
         Try
             Первоначальная.Show()

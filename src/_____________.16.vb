@@ -6,7 +6,7 @@ Partial Public Class Редактор_БАЗЫ
     ''' builds stage links in cell Tags. Each step has its own Try, so one failing step does not
     ''' stop the later ones.
     ''' </summary>
-    Private Sub Редактор_Load(sender As System.Object, e As System.EventArgs)
+    Private Sub Редактор_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
 
         ' Double buffering is only cosmetic, so any failure here is ignored.
         Try

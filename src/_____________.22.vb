@@ -684,7 +684,7 @@ Partial Public Class Редактор_БАЗЫ
                     msgbstyle = MsgBoxStyle.YesNoCancel
                     msgbtitle = "Сообщение"
 
-                    Dim vsr As MsgBoxResult = MsgBox(msgb, msgbstyle + vbExclamation + TopMostMsg, msgbtitle)
+                    Dim vsr As MsgBoxResult = If(Без_вопроса, MsgBoxResult.Yes, MsgBox(msgb, msgbstyle + vbExclamation + TopMostMsg, msgbtitle))
                     ' The add goes ahead only after an explicit Yes. Any other answer jumps to
                     ' ennnd with nothing changed.
                     Select Case vsr

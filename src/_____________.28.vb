@@ -180,7 +180,7 @@ Partial Public Class Редактор_БАЗЫ
             Dim buttons As MsgBoxStyle = MsgBoxStyle.YesNoCancel
             caption = "Сообщение"
             Dim result As MsgBoxResult
-            result = MsgBox(message, buttons + MsgBoxStyle.Question + TopMostMsg, caption)
+            result = If(Без_вопроса, MsgBoxResult.Yes, MsgBox(message, buttons + MsgBoxStyle.Question + TopMostMsg, caption))
             If result = vbNo Or result = vbCancel Or result = vbAbort Or result = vbIgnore Then
                 Exit Try
             End If
@@ -198,7 +198,7 @@ Partial Public Class Редактор_БАЗЫ
             Dim iddd As Integer = 0
             Dim iddr As Integer = 0
             For i = 0 To DataGridView50.RowCount - 1
-                If DataGridView50.Item(24, i).Tag = "2" Then
+                If DataGridView50.Item(24, i).Tag = "2" And (Одна_строка < 0 Or Одна_строка = i) Then
                     If iddd = 0 Then
                         ' The grid's column 1 value and its column 24 status tag are copied before
                         ' any row is added. After saving they are put back by matching column 1.
