@@ -46,7 +46,7 @@ Partial Public Class Редактор_БАЗЫ
     End Sub
 
     ' Catalogue row of the loaded base: col 25 shows it (beside the own row of the same mark and maker), col 26 adds it.
-    Private Sub DataGridView50_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView50.CellClick
+    Friend Sub DataGridView50_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView50.CellClick
         If e.RowIndex < 0 Then Exit Sub
         If e.ColumnIndex = 25 Then
             For k = 0 To DataGridView5.RowCount - 1
@@ -87,12 +87,21 @@ Partial Public Class Редактор_БАЗЫ
         Dim s As Integer() = {9, 29, 27, 14, 24}
         Dim t = Array.IndexOf(c, sender)
         If g(t).DataSource Is Nothing Then Exit Sub
-        Dim cm = CType(BindingContext(g(t).DataSource), CurrencyManager)
+        Dim cm = CType(g(t).BindingContext(g(t).DataSource, g(t).DataMember), CurrencyManager)
+        Dim vis(g(t).RowCount - 1) As Boolean
+        For Each r As DataGridViewRow In g(t).Rows
+            Dim v = r.Cells(s(t)).Tag
+            vis(r.Index) = Choose(c(t).SelectedIndex + 1, True, v <> "1", v = "2", v = "0")
+        Next
+        ' Mono hides no row at the position even with binding suspended: the position goes to a row that stays.
+        If Array.IndexOf(vis, True) >= 0 Then cm.Position = Array.IndexOf(vis, True)
         g(t).CurrentCell = Nothing
         cm.SuspendBinding()
         For Each r As DataGridViewRow In g(t).Rows
-            Dim v = r.Cells(s(t)).Tag
-            r.Visible = Choose(c(t).SelectedIndex + 1, True, v <> "1", v = "2", v = "0")
+            Try
+                r.Visible = vis(r.Index)
+            Catch ex As InvalidOperationException
+            End Try
         Next
         cm.ResumeBinding()
     End Sub

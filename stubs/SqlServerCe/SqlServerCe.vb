@@ -37,7 +37,17 @@ Namespace System.Data.SqlServerCe
         End Sub
 
         Public Function Fill(dataSet As DataSet) As Integer
-            Return Da.Fill(dataSet)
+            ' Mono's DataGridView makes no column for a byte() (IList) field, so BLOB columns come as Object.
+            Dim n = Da.Fill(dataSet), t = dataSet.Tables(dataSet.Tables.Count - 1), o = t.Clone()
+            For Each c As DataColumn In o.Columns
+                If c.DataType Is GetType(Byte()) Then c.DataType = GetType(Object)
+            Next
+            For Each r As DataRow In t.Rows
+                o.ImportRow(r)
+            Next
+            dataSet.Tables.Remove(t)
+            dataSet.Tables.Add(o)
+            Return n
         End Function
 
         Public Function Fill(dataTable As DataTable) As Integer

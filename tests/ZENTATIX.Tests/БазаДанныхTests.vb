@@ -1,0 +1,96 @@
+Imports System.IO
+Imports System.Data.SQLite
+
+Public Class БазаДанныхTests
+
+    ' A copy of the shipped Database1.sdf with the given SQL run on it.
+    Private Shared Function База(ParamArray sql As String()) As String
+        Dim p = Path.Combine(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName, "Database1.sdf")
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Database1.sdf"), p)
+        Using cn As New SQLiteConnection("Data Source=" & p)
+            cn.Open()
+            Dim t As New DataTable(), u As New List(Of String)
+            Call New SQLiteDataAdapter("SELECT name FROM sqlite_master WHERE type = 'table'", cn).Fill(t)
+            For Each r As DataRow In t.Rows
+                Dim p2 As New DataTable()
+                Call New SQLiteDataAdapter("PRAGMA table_info([" & r(0) & "])", cn).Fill(p2)
+                ' The program writes "" where a text field is empty, never NULL.
+                For Each c As DataRow In p2.Rows
+                    If CStr(c("type")) = "TEXT" Then u.Add("UPDATE [" & r(0) & "] SET [" & c("name") & "] = '' WHERE [" & c("name") & "] IS NULL")
+                Next
+            Next
+            For Each s In sql.Concat(u)
+                Using c As New SQLiteCommand(s, cn)
+                    c.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+        Return p
+    End Function
+
+    Private Shared Function Значение(p As String, sql As String) As Object
+        Using cn As New SQLiteConnection("Data Source=" & p)
+            cn.Open()
+            Using c As New SQLiteCommand(sql, cn)
+                Return c.ExecuteScalar()
+            End Using
+        End Using
+    End Function
+
+    Private Shared answered As New List(Of String)
+
+    ' Answers Yes to each message box, and OK with the given file to a file dialog (the timer ticks inside their modal loops).
+    Private Shared Function Отвечать(Optional d As FileDialog = Nothing, Optional file As String = Nothing) As Timer
+        Dim t As New Timer() With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each m As Form In Application.OpenForms
+                                   If m.GetType().Name.Contains("MessageBox") Then
+                                       answered.Add(m.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(m))
+                                       m.DialogResult = DialogResult.Yes : Exit For
+                                   ElseIf d IsNot Nothing AndAlso m.GetType().Namespace = "System.Windows.Forms" Then
+                                       Dim bf = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+                                       Dim fd = GetType(FileDialog)
+                                       CType(fd.GetField("fileNameComboBox", bf).GetValue(d), Control).Text = file
+                                       CType(fd.GetField("openSaveButton", bf).GetValue(d), Button).PerformClick()
+                                       Exit For
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    ' Редактор_БАЗЫ loads a second base: the changed catalogue row is marked ≠ (tag 0), the new one + (tag 2); adding it writes it to the own base.
+    <Fact>
+    Public Sub РедакторСравниваетИДобавляетНовуюПозицию()
+        Const R = "INSERT INTO Каталог (Номер, Позиция, Имя, Масса, Производитель) VALUES "
+        Dim own = База(R & "(1, 'A', 'Зажим', '1', 'M')")
+        Dim other = База(R & "(1, 'A', 'Зажим', '2', 'M')", R & "(2, 'B', 'Скоба', '3', 'M')")
+        AppDomain.CurrentDomain.SetData("DataDirectory", Path.GetDirectoryName(own))
+        Try
+            Dim f = ZENTATIX.My.MyProject.Forms.Редактор_БАЗЫ
+            f.Show()
+            Assert.Equal(1, f.DataGridView5.RowCount)
+            answered.Clear()
+            Dim t = Отвечать(f.OpenFileDialog1, other)
+            f.ToolStripButton14.PerformClick()
+            t.Stop()
+            Dim g = f.DataGridView50
+            Assert.Equal(2, g.RowCount)
+            Assert.Equal({"0", "2"}, {g(24, 0).Tag, g(24, 1).Tag})
+            f.ComboBox24.SelectedIndex = 2
+            Assert.False(g.Rows(0).Visible)
+            Assert.True(g.Rows(1).Visible)
+            f.ComboBox24.SelectedIndex = 0
+            t = Отвечать()
+            f.DataGridView50_CellClick(g, New DataGridViewCellEventArgs(26, 1))
+            t.Stop()
+            Assert.Equal("1", g(24, 1).Tag)
+            Assert.Equal("Скоба", Значение(own, "SELECT Имя FROM Каталог WHERE Позиция = 'B'"))
+            Assert.Equal("1", Значение(own, "SELECT Масса FROM Каталог WHERE Позиция = 'A'"))
+            f.Hide()
+        Finally
+            AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
+        End Try
+    End Sub
+End Class
