@@ -32,10 +32,7 @@ Partial Public Class База_данных
                 ComboBox8.Text = r(3).ToString
                 DataGridView5.Rows.Clear()
                 For Each t In r(4).ToString.Split("^")
-                    If Not t.Contains("*") Then Continue For
-                    Dim c As DataGridViewComboBoxColumn = DataGridView5.Columns(0)
-                    If Not c.Items.Contains(t.Split("*")(0)) Then c.Items.Add(t.Split("*")(0))
-                    DataGridView5.Rows.Add(t.Split("*")(0), t.Split("*")(1))
+                    If t.Contains("*") Then DataGridView5.Rows.Add(t.Split("*")(0), t.Split("*")(1))
                 Next
                 For i = 0 To CheckedListBox1.Items.Count - 1
                     Dim f As String() = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i)(10).ToString.Split("^")

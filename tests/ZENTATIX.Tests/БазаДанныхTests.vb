@@ -93,4 +93,47 @@ Public Class БазаДанныхTests
             AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
         End Try
     End Sub
+    ' Form1's tables, which База_данных reads and writes, refilled from the base in DataDirectory.
+    Private Shared Function Form1Из(p As String) As ZENTATIX.Form1
+        AppDomain.CurrentDomain.SetData("DataDirectory", Path.GetDirectoryName(p))
+        Dim f = ZENTATIX.My.MyProject.Forms.Form1
+        f.Show()
+        f.Hide()
+        With f.Database1DataSet1
+            f.ПроектTableAdapter1.Fill(.Проект)
+            f.ОпораTableAdapter1.Fill(.Опора)
+            f.Провода_УнкомтехTableAdapter.Fill(.Провода_Ункомтех)
+        End With
+        Return f
+    End Function
+
+    Private Const П1 = "INSERT INTO Проект (Номер, Шифр, Тип, Напряжение, Тяжение) VALUES (1, 'П1', 'Описание', 'ВЛ 0,4кВ', '1*5')"
+    Private Const О1 = "INSERT INTO Опора (Номер, Имя, Тип, Цепь, Стойка, Nст, Hст, gст, Sст, Угол, Проект, Выбор) VALUES (1, 'О1', 'Промежуточная', '1', 'СВ105*1', '1', '0', '0', '0', '0', 'П1', 'ОП')"
+
+    ' A pole opened from its project, edited and saved is in Database1.sdf after a new Fill.
+    <Fact>
+    Public Sub ОпораПравитсяИСохраняется()
+        Dim own = База(П1, О1)
+        Try
+            Form1Из(own)
+            Dim f = ZENTATIX.My.MyProject.Forms.База_данных
+            f.Show()
+            Assert.Equal({"П1!"}, f.ListBox1.Items.Cast(Of String).ToArray())
+            f.ListBox1.SelectedIndex = 0
+            Assert.Equal("О1", f.DataGridView10(1, 0).Value)
+            f.ListBox3.SelectedItem = "О1"
+            f.ToolStripButton13.PerformClick()
+            Assert.Equal(1, f.TabControl1.TabPages.Count)
+            f.DataGridView2(1, 2).Value = "Промежуточная новая"
+            answered.Clear()
+            Dim t = Отвечать()
+            f.ToolStripButton14.PerformClick()
+            t.Stop()
+            Assert.Equal("Промежуточная новая", Значение(own, "SELECT Тип FROM Опора WHERE Номер = 1"))
+            Assert.Equal(3, f.TabControl1.TabPages.Count)
+            f.Hide()
+        Finally
+            AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
+        End Try
+    End Sub
 End Class
