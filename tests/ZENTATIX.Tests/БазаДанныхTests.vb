@@ -136,4 +136,50 @@ Public Class БазаДанныхTests
             AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
         End Try
     End Sub
+    ' "Общие настройки" merges another DatabaseLEPPRO.db: its new project (status 1) is added to the local base with status 2.
+    <Fact>
+    Public Sub НастройкиДобавляютПроектИзДругойБазы()
+        Dim f = ZENTATIX.My.MyProject.Forms.Первоначальная
+        f.MOZHNO10 = 1
+        f.Show()
+        Dim local = f.SQLite_DB.Substring("Data Source=".Length)
+        Using cn As New SQLiteConnection(f.SQLite_DB)
+            cn.Open()
+            Call New SQLiteCommand("INSERT INTO Проект (Номер, Шифр, Доп1) VALUES (7, 'СВОЙ', '1')", cn).ExecuteNonQuery()
+        End Using
+        f.dsПроект.Tables(0).Clear()
+        f.daПроект.Fill(f.dsПроект.Tables(0))
+        Dim other = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".db")
+        File.Copy(local, other)
+        Using cn As New SQLiteConnection("Data Source=" & other)
+            cn.Open()
+            Call New SQLiteCommand("DELETE FROM Проект; INSERT INTO Проект (Номер, Шифр, Тип, Напряжение, Тяжение, Доп1, Доп2, Доп3, Поле8, Поле9, Поле10) VALUES (1, 'ИМП-1', 'Т', 'ВЛ 0,4кВ', '', '1', '', '', '', '', '')", cn).ExecuteNonQuery()
+        End Using
+        answered.Clear()
+        Dim t = Отвечать()
+        f.Button16.PerformClick()
+        ZENTATIX.My.MyProject.Forms.Первоначальная_настройки.Загрузить(other)
+        t.Stop()
+        ZENTATIX.My.MyProject.Forms.Первоначальная_настройки.Hide()
+        Assert.Equal({"Команда выполнена УСПЕШНО!!!"}, answered.ToArray())
+        Assert.Equal("2", Значение(local, "SELECT Доп1 FROM Проект WHERE Номер = 8 AND Шифр = 'ИМП-1'"))
+        f.Hide()
+    End Sub
+
+    ' Two pasted lines mapped as Марка and Артикул fill two rows of BIG_DATA's table and show the Артикул column.
+    <Fact>
+    Public Sub БуферРаскладываетСтолбцы()
+        ZENTATIX.My.MyProject.Forms.BIG_DATA.BufObmen = "Зажим" & vbTab & "A-1" & vbCrLf & "Скоба" & vbTab & "A-2"
+        Dim f = ZENTATIX.My.MyProject.Forms.BIG_DATA__Буфер
+        f.Show()
+        Assert.Equal(2, f.DataGridView1.RowCount)
+        f.DataGridView1(2, 0).Value = "Марка"
+        f.DataGridView1(2, 1).Value = "Артикул"
+        f.ToolStripButton13.PerformClick()
+        Dim g = ZENTATIX.My.MyProject.Forms.BIG_DATA.DataGridView100
+        Assert.Equal(2, g.RowCount)
+        Assert.Equal({"Скоба", "A-2"}, {g(1, 1).Value, g(5, 1).Value})
+        Assert.True(g.Columns(5).Visible)
+        Assert.True(ZENTATIX.My.MyProject.Forms.BIG_DATA.ToolStripMenuItem37.Checked)
+    End Sub
 End Class
