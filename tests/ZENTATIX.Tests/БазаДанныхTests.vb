@@ -2,6 +2,13 @@ Imports System.IO
 Imports System.Data.SQLite
 
 Public Class БазаДанныхTests
+    Implements IDisposable
+
+    ' Finalizers of closed forms run while the display is still there, not at domain unload where Mono's fail.
+    Public Sub Dispose() Implements IDisposable.Dispose
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
+    End Sub
 
     ' A copy of the shipped Database1.sdf with the given SQL run on it.
     Private Shared Function База(ParamArray sql As String()) As String
@@ -88,7 +95,11 @@ Public Class БазаДанныхTests
             Assert.Equal("1", g(24, 1).Tag)
             Assert.Equal("Скоба", Значение(own, "SELECT Имя FROM Каталог WHERE Позиция = 'B'"))
             Assert.Equal("1", Значение(own, "SELECT Масса FROM Каталог WHERE Позиция = 'A'"))
-            f.Hide()
+            ' Closing shows the start window again (here behind the licence check).
+            ZENTATIX.My.MyProject.Forms.Первоначальная.MOZHNO10 = 1
+            f.Close()
+            Assert.True(ZENTATIX.My.MyProject.Forms.Первоначальная.Visible)
+            ZENTATIX.My.MyProject.Forms.Первоначальная.Hide()
         Finally
             AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
         End Try
@@ -131,7 +142,7 @@ Public Class БазаДанныхTests
             t.Stop()
             Assert.Equal("Промежуточная новая", Значение(own, "SELECT Тип FROM Опора WHERE Номер = 1"))
             Assert.Equal(3, f.TabControl1.TabPages.Count)
-            f.Hide()
+            f.Close()
         Finally
             AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
         End Try
@@ -160,7 +171,7 @@ Public Class БазаДанныхTests
         f.Button16.PerformClick()
         ZENTATIX.My.MyProject.Forms.Первоначальная_настройки.Загрузить(other)
         t.Stop()
-        ZENTATIX.My.MyProject.Forms.Первоначальная_настройки.Hide()
+        ZENTATIX.My.MyProject.Forms.Первоначальная_настройки.Close()
         Assert.Equal({"Команда выполнена УСПЕШНО!!!"}, answered.ToArray())
         Assert.Equal("2", Значение(local, "SELECT Доп1 FROM Проект WHERE Номер = 8 AND Шифр = 'ИМП-1'"))
         f.Hide()
@@ -181,5 +192,6 @@ Public Class БазаДанныхTests
         Assert.Equal({"Скоба", "A-2"}, {g(1, 1).Value, g(5, 1).Value})
         Assert.True(g.Columns(5).Visible)
         Assert.True(ZENTATIX.My.MyProject.Forms.BIG_DATA.ToolStripMenuItem37.Checked)
+        ZENTATIX.My.MyProject.Forms.BIG_DATA.Dispose()
     End Sub
 End Class
