@@ -51,13 +51,13 @@ Partial Public Class База_данных
         DataGridView10.Rows.Clear()
         For Each r As DataRow In Form1.Database1DataSet1.Опора.Rows
             If r(11).ToString = pr Then ListBox3.Items.Add(r(1).ToString)
-            If (r(11).ToString = pr Or CheckBox1.Checked) And (ToolStripComboBox1.Text = "" Or ToolStripComboBox1.Text = "все" Or r(3).ToString.Split("+")(0) = ToolStripComboBox1.Text) Then
-                DataGridView10.Rows.Add(DataGridView10.RowCount + 1, r(1), r(2), r(14), r(11), r(3), r(9), "Показать опору", "DWG", r(21))
+            If (r(11).ToString = pr Or CheckBox1.Checked) And r(1).ToString.ToLower.Contains(ToolStripTextBox3.Text.ToLower) And (ToolStripComboBox1.Text = "" Or ToolStripComboBox1.Text = "все" Or r(3).ToString.Split("+")(0) = ToolStripComboBox1.Text) Then
+                DataGridView10.Rows.Add(DataGridView10.RowCount + 1, r(1), r(2), r(14), r(11), r(3), r(9), Nothing, Nothing, r(21))
             End If
         Next
     End Sub
 
-    Private Sub Фильтр_Changed(sender As Object, e As EventArgs) Handles CheckBox1.CheckedChanged, ToolStripComboBox1.SelectedIndexChanged
+    Private Sub Фильтр_Changed(sender As Object, e As EventArgs) Handles CheckBox1.CheckedChanged, ToolStripComboBox1.SelectedIndexChanged, ToolStripTextBox3.TextChanged
         OBNTAB()
     End Sub
 
@@ -141,6 +141,64 @@ Partial Public Class База_данных
         Next
         Form1.ОпораTableAdapter1.Update(Form1.Database1DataSet1.Опора)
         NomerOpora = ""
+        OBNTAB()
+    End Sub
+    Private Sub ToolStripButton1_Click(sender As Object, e As EventArgs) Handles ToolStripButton1.Click
+        If RedOpora = 0 And NomerOpora <> "" Then Опора_правка(2)
+    End Sub
+
+    Private Sub ToolStripButton3_Click(sender As Object, e As EventArgs) Handles ToolStripButton3.Click
+        If redproekt <> 0 Or ListBox1.SelectedIndex < 0 Then Exit Sub
+        STARPROECT = ""
+        TextBox9.Text &= " (аналог)"
+        Проект_правка(2)
+    End Sub
+
+    ''' <summary>Deletes the selected typical project; its poles stay in the base without a project.</summary>
+    Private Sub ToolStripButton21_Click(sender As Object, e As EventArgs) Handles ToolStripButton21.Click
+        If redproekt <> 0 Or ListBox1.SelectedIndex < 0 Then Exit Sub
+        Dim pr As String = ListBox1.SelectedItem.ToString.Replace("!", "")
+        If MsgBox("Удалить типовой проект " & pr & "???", MsgBoxStyle.YesNoCancel + MsgBoxStyle.Question + MsgBoxStyle.SystemModal, "Сообщение") <> MsgBoxResult.Yes Then Exit Sub
+        For Each r As DataRow In Form1.Database1DataSet1.Опора.Rows
+            If r(11).ToString = pr Then r(11) = ""
+        Next
+        For Each r As DataRow In Form1.Database1DataSet1.Проект.Rows
+            If r(1).ToString = pr Then r.Delete() : Exit For
+        Next
+        Form1.ОпораTableAdapter1.Update(Form1.Database1DataSet1.Опора)
+        Form1.ПроектTableAdapter1.Update(Form1.Database1DataSet1.Проект)
+        ListBox1.Items.RemoveAt(ListBox1.SelectedIndex)
+        OBNOVLENIE()
+        OBNTAB()
+    End Sub
+
+    Private Sub Картинка_Click(sender As Object, e As EventArgs) Handles Button2.Click, ToolStripMenuItem1.Click
+        Dim d As New OpenFileDialog With {.Filter = "Картинка (*.jpg;*.png;*.bmp)|*.jpg;*.png;*.bmp"}
+        If d.ShowDialog() <> DialogResult.OK Then Exit Sub
+        kartinka = d.FileName
+        PictureBox2.Image = Image.FromFile(kartinka)
+        PictureBox3.Image = PictureBox2.Image
+    End Sub
+
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+        kartinka = ""
+        PictureBox2.Image = Nothing
+        PictureBox3.Image = Nothing
+    End Sub
+
+    Private Sub PictureBox_Click(sender As Object, e As EventArgs) Handles PictureBox2.Click, PictureBox3.Click
+        PictureBox3.Visible = sender Is PictureBox2 And PictureBox2.Image IsNot Nothing
+    End Sub
+
+    ' The pole's DWG: the download of its row in the project grid.
+    Private Sub DWG_Click(sender As Object, e As EventArgs) Handles ToolStripButton32.Click, Button3.Click
+        For j = 0 To DataGridView10.RowCount - 1
+            If DataGridView10(1, j).Value = DataGridView2(1, 1).Value And DataGridView10(4, j).Value = DataGridView2(1, 0).Value Then DataGridView10_CellContentClick(DataGridView10, New DataGridViewCellEventArgs(8, j)) : Exit Sub
+        Next
+    End Sub
+
+    Private Sub ToolStripButton37_Click(sender As Object, e As EventArgs) Handles ToolStripButton37.Click
+        CheckBox1.Checked = True
         OBNTAB()
     End Sub
 End Class

@@ -194,4 +194,30 @@ Public Class БазаДанныхTests
         Assert.True(ZENTATIX.My.MyProject.Forms.BIG_DATA.ToolStripMenuItem37.Checked)
         ZENTATIX.My.MyProject.Forms.BIG_DATA.Dispose()
     End Sub
+    ' A typical project edited (description, wire ticked) and saved is in Database1.sdf; the wire's flag for it is set.
+    <Fact>
+    Public Sub ПроектПравитсяИСохраняется()
+        Dim own = База(П1, О1, "INSERT INTO [Провода Ункомтех] (Номер, СИП, [Марка провода], Проект) VALUES (1, 'СИП-2', 'СИП-2 3х50', '0')")
+        Try
+            Form1Из(own)
+            Dim f = ZENTATIX.My.MyProject.Forms.База_данных
+            f.Show()
+            f.ListBox1.SelectedIndex = 0
+            Assert.Equal("Описание", f.RichTextBox2.Text)
+            f.ToolStripButton18.PerformClick()
+            Assert.False(f.RichTextBox2.ReadOnly)
+            f.RichTextBox2.Text = "Новое описание"
+            f.CheckedListBox1.SetItemChecked(0, True)
+            answered.Clear()
+            Dim t = Отвечать()
+            f.ToolStripButton19.PerformClick()
+            t.Stop()
+            Assert.Equal("Новое описание", Значение(own, "SELECT Тип FROM Проект WHERE Шифр = 'П1'"))
+            Assert.Equal("1", Значение(own, "SELECT Проект FROM [Провода Ункомтех] WHERE Номер = 1"))
+            Assert.True(f.RichTextBox2.ReadOnly)
+            f.Close()
+        Finally
+            AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
+        End Try
+    End Sub
 End Class
