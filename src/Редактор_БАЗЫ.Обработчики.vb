@@ -117,4 +117,9 @@ Partial Public Class Редактор_БАЗЫ
             c(k).Visible = k = i
         Next
     End Sub
+
+    ' The imports clear an add icon with DBNull: .NET paints it empty, Mono's image cell throws while painting.
+    Private Sub Пусто(sender As Object, e As DataGridViewCellFormattingEventArgs) Handles DataGridView10.CellFormatting, DataGridView20.CellFormatting, DataGridView30.CellFormatting, DataGridView40.CellFormatting, DataGridView50.CellFormatting
+        If e.Value Is DBNull.Value AndAlso TypeOf sender.Columns(e.ColumnIndex) Is DataGridViewImageColumn Then e.Value = Nothing : e.FormattingApplied = True
+    End Sub
 End Class

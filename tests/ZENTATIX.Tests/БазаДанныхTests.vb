@@ -220,4 +220,27 @@ Public Class БазаДанныхTests
             AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
         End Try
     End Sub
+    ' "Добавить новые Опоры!" adds every pole marked + in the loaded base, tied to its typical project.
+    <Fact>
+    Public Sub РедакторДобавляетНовыеОпоры()
+        Dim own = База(П1)
+        Dim other = База(П1, О1, О1.Replace("(1, 'О1'", "(2, 'О2'"))
+        AppDomain.CurrentDomain.SetData("DataDirectory", Path.GetDirectoryName(own))
+        Try
+            Dim f = ZENTATIX.My.MyProject.Forms.Редактор_БАЗЫ
+            f.Show()
+            Dim t = Отвечать(f.OpenFileDialog1, other)
+            f.ToolStripButton14.PerformClick()
+            Assert.Equal({"2", "2"}, {f.DataGridView30(27, 0).Tag, f.DataGridView30(27, 1).Tag})
+            f.ToolStripMenuItem3.PerformClick()
+            t.Stop()
+            Assert.Equal(2L, Значение(own, "SELECT COUNT(*) FROM Опора WHERE Проект = 'П1' AND Имя IN ('О1', 'О2')"))
+            Assert.Equal("1", f.DataGridView30(27, 1).Tag)
+            ZENTATIX.My.MyProject.Forms.Первоначальная.MOZHNO10 = 1
+            f.Close()
+            ZENTATIX.My.MyProject.Forms.Первоначальная.Hide()
+        Finally
+            AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
+        End Try
+    End Sub
 End Class
