@@ -116,6 +116,17 @@ Public Module Cad
         Return r
     End Function
 
+    ''' <summary>A group-code value in the type the CAD keeps for that code.</summary>
+    Friend Function Typed(code As Short, v As Object) As Object
+        Select Case code
+            Case 10 To 59, 1010 To 1059 : Return If(TypeOf v Is Array, v, CDbl(v))
+            Case 60 To 79, 1070 : Return CShort(v)
+            Case 90 To 99, 1071 : Return CInt(v)
+            Case 0 To 9, 300 To 369, 1000 To 1009 : Return CStr(v)
+        End Select
+        Return v
+    End Function
+
     ' AutoCAD wildcard match (wcmatch): comma lists, * ? # @ . [..] ~ and ` escapes; case-insensitive.
     Friend Function WcMatch(s As String, pat As String) As Boolean
         For Each p In Text.RegularExpressions.Regex.Split(pat, "(?<!`),")

@@ -470,7 +470,7 @@ Public Class XRec
     End Sub
     Public Sub SetXRecordData(XRecordDataType As Object, XRecordData As Object)
         Codes = CType(XRecordDataType, Array).Cast(Of Object).Select(Function(c) CShort(c)).ToArray()
-        Vals = CType(XRecordData, Array).Cast(Of Object).ToArray()
+        Vals = CType(XRecordData, Array).Cast(Of Object).Select(Function(x, k) Typed(Codes(k), x)).ToArray()
     End Sub
     Friend Sub SetData(f As String(), k As Integer)
         SetXRecordData(f.Skip(k).Select(Function(x) CShort(x.Split("="c)(0))).ToArray(), f.Skip(k).Select(Function(x) Doc.Dec(x.Substring(x.IndexOf("="c) + 1))).ToArray())

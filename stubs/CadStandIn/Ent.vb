@@ -244,7 +244,7 @@ Public Class Ent
 
     Friend Function Clone(Optional into As Space = Nothing) As Ent
         Dim e = CType(MemberwiseClone(), Ent)
-        e.Handle = Nothing : e.Erased = False : e.Own = If(into, Own)
+        e.Handle = Nothing : e.Erased = False : e.Own = If(into, Own) : e.D = If(e.Own Is Nothing, D, e.Own.D)
         e.P = P.ToDictionary(Function(k) k.Key, Function(k) CType(k.Value.Clone(), Double()), StringComparer.OrdinalIgnoreCase)
         e.C = C.Clone() : e.Cells = New Dictionary(Of String, String)(Cells)
         e.XD = New Dictionary(Of String, Object())(XD, StringComparer.OrdinalIgnoreCase)
@@ -255,7 +255,7 @@ Public Class Ent
             For Each x As XRec In Ext.L : e.Ext.AddXRecord(x.Name).SetXRecordData(x.Codes, x.Vals) : Next
         End If
         If e.Own IsNot Nothing AndAlso ObjectName <> "AcDbAttribute" Then e.Own.L.Add(e)
-        If D IsNot Nothing Then D.Register(e)
+        If e.D IsNot Nothing Then e.D.Register(e)
         Return e
     End Function
     Public Function Copy() As Ent
@@ -268,7 +268,7 @@ Public Class Ent
             Dim def = D.Blocks(EffectiveName), o = P("InsertionPoint"), k = XScaleFactor, cs = Math.Cos(Rotation), sn = Math.Sin(Rotation)
             Dim f = Function(p As Double()) New Double() {o(0) + k * (p(0) * cs - p(1) * sn), o(1) + k * (p(0) * sn + p(1) * cs), o(2) + k * p(2)}
             For Each g In def.Ents
-                Dim e = g.Clone(Own) : e.D = D : D.Register(e)
+                Dim e = g.Clone(Own)
                 e.Xf(f, Function(p) New Double() {k * (p(0) * cs - p(1) * sn), k * (p(0) * sn + p(1) * cs), k * p(2)})
                 e.Radius *= k : e.Height *= k : e.StartAngle += Rotation : e.EndAngle += Rotation : e.Rotation += Rotation
                 r.Add(e)
@@ -326,7 +326,8 @@ Public Class Ent
 
     ' ---- XData and extension dictionary ----
     Public Sub SetXData(XDataType As Object, XDataValue As Object)
-        Dim t = CType(XDataType, Array).Cast(Of Object).Select(Function(x) CShort(x)).ToArray(), v = CType(XDataValue, Array).Cast(Of Object).ToArray()
+        Dim t = CType(XDataType, Array).Cast(Of Object).Select(Function(x) CShort(x)).ToArray()
+        Dim v = CType(XDataValue, Array).Cast(Of Object).Select(Function(x, k) Typed(t(k), x)).ToArray()
         Dim i = 0
         Do While i < t.Length
             Dim j = i + 1
