@@ -94,12 +94,15 @@ Partial Public Class Редактор_БАЗЫ
             vis(r.Index) = Choose(c(t).SelectedIndex + 1, True, v <> "1", v = "2", v = "0")
         Next
         ' Mono hides no row at the position even with binding suspended: the position goes to a row that stays.
+        For Each r As DataGridViewRow In g(t).Rows
+            If vis(r.Index) Then r.Visible = True
+        Next
         If Array.IndexOf(vis, True) >= 0 Then cm.Position = Array.IndexOf(vis, True)
         g(t).CurrentCell = Nothing
         cm.SuspendBinding()
         For Each r As DataGridViewRow In g(t).Rows
             Try
-                r.Visible = vis(r.Index)
+                If Not vis(r.Index) Then r.Visible = False
             Catch ex As InvalidOperationException
             End Try
         Next

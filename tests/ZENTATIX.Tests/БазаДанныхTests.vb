@@ -88,6 +88,9 @@ Public Class БазаДанныхTests
             f.ComboBox24.SelectedIndex = 2
             Assert.False(g.Rows(0).Visible)
             Assert.True(g.Rows(1).Visible)
+            f.ComboBox24.SelectedIndex = 3
+            Assert.True(g.Rows(0).Visible)
+            Assert.False(g.Rows(1).Visible)
             f.ComboBox24.SelectedIndex = 0
             t = Отвечать()
             f.DataGridView50_CellClick(g, New DataGridViewCellEventArgs(26, 1))
@@ -239,6 +242,49 @@ Public Class БазаДанныхTests
             ZENTATIX.My.MyProject.Forms.Первоначальная.MOZHNO10 = 1
             f.Close()
             ZENTATIX.My.MyProject.Forms.Первоначальная.Hide()
+        Finally
+            AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
+        End Try
+    End Sub
+    ' Saving a pole outside edit mode only tells so and writes nothing.
+    <Fact>
+    Public Sub ОпораНеСохраняетсяВнеПравки()
+        Dim own = База(П1, О1)
+        Try
+            Form1Из(own)
+            Dim f = ZENTATIX.My.MyProject.Forms.База_данных
+            f.Show()
+            f.ListBox1.SelectedIndex = 0
+            f.ListBox3.SelectedItem = "О1"
+            f.DataGridView2(1, 2).Value = "Другой"
+            answered.Clear()
+            Dim t = Отвечать()
+            f.ToolStripButton14.PerformClick()
+            t.Stop()
+            Assert.Equal({"Сохранить опору можно только в режиме редактирования!!!"}, answered.ToArray())
+            Assert.Equal("Промежуточная", Значение(own, "SELECT Тип FROM Опора WHERE Номер = 1"))
+            f.Close()
+        Finally
+            AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
+        End Try
+    End Sub
+
+    ' Deleting a typical project removes its row; its poles stay, without a project.
+    <Fact>
+    Public Sub ПроектУдаляется()
+        Dim own = База(П1, О1)
+        Try
+            Form1Из(own)
+            Dim f = ZENTATIX.My.MyProject.Forms.База_данных
+            f.Show()
+            f.ListBox1.SelectedIndex = 0
+            Dim t = Отвечать()
+            f.ToolStripButton21.PerformClick()
+            t.Stop()
+            Assert.Equal(0L, Значение(own, "SELECT COUNT(*) FROM Проект"))
+            Assert.Equal("", Значение(own, "SELECT Проект FROM Опора WHERE Номер = 1"))
+            Assert.Equal(0, f.ListBox1.Items.Count)
+            f.Close()
         Finally
             AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
         End Try
