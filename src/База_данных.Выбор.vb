@@ -201,4 +201,29 @@ Partial Public Class База_данных
         CheckBox1.Checked = True
         OBNTAB()
     End Sub
+
+    ' Work list (DataGridView7, read by the pole save): add a row, clear, copy to another pole and paste.
+    Private Shared Работы As New List(Of Object())
+
+    Private Sub ToolStripButton26_Click(sender As Object, e As EventArgs) Handles ToolStripButton26.Click
+        DataGridView7.Rows.Add()
+    End Sub
+
+    Private Sub ToolStripButton34_Click(sender As Object, e As EventArgs) Handles ToolStripButton34.Click
+        DataGridView7.Rows.Clear()
+    End Sub
+
+    Private Sub ToolStripMenuItem14_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem14.Click
+        Работы.Clear()
+        For Each r As DataGridViewRow In DataGridView7.Rows
+            If Not r.IsNewRow Then Работы.Add(r.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.Value).ToArray())
+        Next
+    End Sub
+
+    Private Sub ToolStripButton33_Click(sender As Object, e As EventArgs) Handles ToolStripButton33.Click
+        DataGridView7.Rows.Clear()
+        For Each v In Работы
+            DataGridView7.Rows.Add(v)
+        Next
+    End Sub
 End Class

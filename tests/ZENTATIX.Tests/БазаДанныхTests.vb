@@ -289,4 +289,30 @@ Public Class БазаДанныхTests
             AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
         End Try
     End Sub
+    ' A work list row copied from one pole is pasted in place of another pole's list.
+    <Fact>
+    Public Sub ВедомостьРаботКопируетсяИВставляется()
+        Dim own = База(П1, О1)
+        Try
+            Form1Из(own)
+            Dim f = ZENTATIX.My.MyProject.Forms.База_данных
+            f.Show()
+            f.ListBox1.SelectedIndex = 0
+            f.ListBox3.SelectedItem = "О1"
+            f.ToolStripButton13.PerformClick()
+            Dim g = f.DataGridView7
+            g.Rows.Clear()
+            f.ToolStripButton26.PerformClick()
+            g(0, 0).Value = "Установка опоры"
+            g(1, 0).Value = "1"
+            f.ToolStripMenuItem14.PerformClick()
+            f.ToolStripButton34.PerformClick()
+            Assert.Equal(0, g.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
+            f.ToolStripButton33.PerformClick()
+            Assert.Equal({"Установка опоры", "1"}, {g(0, 0).Value, g(1, 0).Value})
+            f.Close()
+        Finally
+            AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
+        End Try
+    End Sub
 End Class
