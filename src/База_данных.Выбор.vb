@@ -116,7 +116,7 @@ Partial Public Class База_данных
         SplitContainer11.Panel1Collapsed = True
         TabShow(TabControl1, TabPage4, False)
         TabShow(TabControl1, TabPage5, False)
-        For Each c As Control In New Control() {Label36, CheckBox100, CheckBox101, CheckBox102, CheckBox103, CheckBox104, CheckBox105, CheckBox106, CheckBox107, ComboBox9, ComboBox2, TextBox27, ComboBox10, ComboBox11, TextBox10, ComboBox12, ComboBox13, TextBox28, ComboBox6, TextBox25, TextBox26, ComboBox5, TextBox30, TextBox31, TextBox32, TextBox33, TextBox34, DataGridView2, DataGridView100, DataGridView200}
+        For Each c As Control In New Control() {Label36, CheckBox100, CheckBox101, CheckBox102, CheckBox103, CheckBox104, CheckBox105, CheckBox106, CheckBox107, ComboBox9, ComboBox2, TextBox27, ComboBox10, ComboBox11, TextBox10, ComboBox12, ComboBox13, TextBox28, ComboBox6, ComboBox5, TextBox30, TextBox31, TextBox32, TextBox33, TextBox34, DataGridView2, DataGridView100, DataGridView200}
             c.Enabled = True
         Next
         For Each c As Control In New Control() {ToolStrip7, ToolStrip9, ToolStrip10, ToolStrip11, ToolStrip12, ToolStrip13, Button1, Button2, Button4, Button5}
@@ -130,6 +130,7 @@ Partial Public Class База_данных
         For k = 0 To 3
             DataGridView7.Columns(k).ReadOnly = False
         Next
+        ComboBox6_SelectedIndexChanged(ComboBox6, EventArgs.Empty)
         ToolStripSeparator15.Visible = True
         ToolStripButton14.Visible = True
     End Sub
@@ -225,5 +226,12 @@ Partial Public Class База_данных
         For Each v In Работы
             DataGridView7.Rows.Add(v)
         Next
+    End Sub
+
+    ' Guy sizes are entered only for a pole "С оттяжкой".
+    Private Sub ComboBox6_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox6.SelectedIndexChanged
+        TextBox25.Enabled = RedOpora <> 0 And ComboBox6.SelectedIndex = 1
+        TextBox26.Enabled = TextBox25.Enabled
+        If ComboBox6.SelectedIndex = 0 Then TextBox25.Text = "" : TextBox26.Text = ""
     End Sub
 End Class
