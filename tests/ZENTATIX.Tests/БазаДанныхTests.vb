@@ -92,6 +92,13 @@ Public Class БазаДанныхTests
             Assert.True(g.Rows(0).Visible)
             Assert.False(g.Rows(1).Visible)
             f.ComboBox24.SelectedIndex = 0
+            f.DataGridView50_CellClick(g, New DataGridViewCellEventArgs(25, 0))
+            Dim i = ZENTATIX.My.MyProject.Forms.Редактор_БАЗЫ_Info
+            Assert.True(i.Visible)
+            Assert.Equal({"1", "2"}, {i.DataGridView1(1, 3).Value, i.DataGridView2(0, 3).Value})
+            Assert.Equal(Drawing.Color.Red, i.DataGridView1(1, 3).Style.ForeColor)
+            Assert.NotEqual(Drawing.Color.Red, i.DataGridView1(1, 0).Style.ForeColor)
+            i.Close()
             t = Отвечать()
             f.DataGridView50_CellClick(g, New DataGridViewCellEventArgs(26, 1))
             t.Stop()
