@@ -234,4 +234,38 @@ Partial Public Class База_данных
         TextBox26.Enabled = TextBox25.Enabled
         If ComboBox6.SelectedIndex = 0 Then TextBox25.Text = "" : TextBox26.Text = ""
     End Sub
+
+    ' The project's main poles per role (Опора col14 ОП, ОУП, ОУА, ОА), chosen under ToolStripMenuItem2–5.
+    Private ReadOnly Роли As String() = {"ОП", "ОУП", "ОУА", "ОА"}
+
+    Private Sub ToolStripSplitButton1_ButtonClick(sender As Object, e As EventArgs) Handles ToolStripSplitButton1.ButtonClick
+        Dim pr As String = If(ListBox1.SelectedItem, "").ToString.Replace("!", "")
+        Dim c = {ToolStripComboBox2, ToolStripComboBox3, ToolStripComboBox4, ToolStripComboBox5}
+        For k = 0 To 3
+            c(k).Items.Clear()
+            c(k).Items.AddRange(ListBox3.Items.Cast(Of Object).ToArray())
+            c(k).Text = ""
+            For Each r As DataRow In Form1.Database1DataSet1.Опора.Rows
+                If r(11).ToString = pr And r(14).ToString = Роли(k) Then c(k).Text = r(1).ToString
+            Next
+        Next
+        If ToolStripSplitButton1.Visible Then ToolStripSplitButton1.ShowDropDown()
+    End Sub
+
+    Private Sub ToolStripMenuItem6_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem6.Click
+        If ListBox1.SelectedIndex < 0 Then Exit Sub
+        Dim pr As String = ListBox1.SelectedItem.ToString.Replace("!", "")
+        Dim c = {ToolStripComboBox2.Text, ToolStripComboBox3.Text, ToolStripComboBox4.Text, ToolStripComboBox5.Text}
+        For Each r As DataRow In Form1.Database1DataSet1.Опора.Rows
+            If r(11).ToString <> pr Then Continue For
+            Dim n = Array.IndexOf(c, r(1).ToString)
+            If n >= 0 Then
+                r(14) = Роли(n)
+            ElseIf Array.IndexOf(Роли, r(14).ToString) >= 0 Then
+                r(14) = ""
+            End If
+        Next
+        Form1.ОпораTableAdapter1.Update(Form1.Database1DataSet1.Опора)
+        ListBox1.Items(ListBox1.SelectedIndex) = pr & If(Полный(pr), "", "!")
+    End Sub
 End Class

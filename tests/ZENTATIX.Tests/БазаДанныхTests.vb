@@ -322,4 +322,26 @@ Public Class БазаДанныхTests
             AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
         End Try
     End Sub
+    ' Main poles chosen per role are written to the poles; with ОП, ОУА and ОА set the project loses its "!".
+    <Fact>
+    Public Sub ОсновныеОпорыСохраняются()
+        Dim own = База(П1, О1, О1.Replace("(1, 'О1'", "(2, 'О2'").Replace("'ОП')", "'')"), О1.Replace("(1, 'О1'", "(3, 'О3'").Replace("'ОП')", "'')"))
+        Try
+            Form1Из(own)
+            Dim f = ZENTATIX.My.MyProject.Forms.База_данных
+            f.Show()
+            f.ListBox1.SelectedIndex = 0
+            f.ToolStripSplitButton1.PerformButtonClick()
+            Assert.Equal("О1", f.ToolStripComboBox2.Text)
+            f.ToolStripComboBox4.Text = "О3"
+            f.ToolStripComboBox5.Text = "О2"
+            f.ToolStripMenuItem6.PerformClick()
+            Assert.Equal({"П1"}, f.ListBox1.Items.Cast(Of String).ToArray())
+            Assert.Equal("ОА", Значение(own, "SELECT Выбор FROM Опора WHERE Имя = 'О2'"))
+            Assert.Equal("ОУА", Значение(own, "SELECT Выбор FROM Опора WHERE Имя = 'О3'"))
+            f.Close()
+        Finally
+            AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
+        End Try
+    End Sub
 End Class
