@@ -92,6 +92,7 @@ Partial Public Class База_данных
         RichTextBox2.ReadOnly = False
         TextBox9.ReadOnly = False
         DataGridView5.ReadOnly = False
+        DataGridView5.ContextMenuStrip = ContextMenuStrip2
         ComboBox8.Enabled = True
         ToolStripSeparator14.Visible = True
         ToolStripButton19.Visible = True
@@ -267,5 +268,25 @@ Partial Public Class База_данных
         Next
         Form1.ОпораTableAdapter1.Update(Form1.Database1DataSet1.Опора)
         ListBox1.Items(ListBox1.SelectedIndex) = pr & If(Полный(pr), "", "!")
+    End Sub
+
+    ' Circuit rows: ContextMenuStrip2 on the project tension grid (DataGridView5, set in project edit), 6 and 7 on the wire grids.
+    Private Sub Цепь_Добавить(sender As ToolStripMenuItem, e As EventArgs) Handles ToolStripMenuItem19.Click, ToolStripMenuItem10.Click, ToolStripMenuItem12.Click
+        Dim g = Сетка(sender)
+        If g Is DataGridView5 Then g.Rows.Add(CStr(g.RowCount + 1), "") Else g.Rows.Add()
+    End Sub
+
+    Private Sub Цепь_Удалить(sender As ToolStripMenuItem, e As EventArgs) Handles ToolStripMenuItem20.Click, ToolStripMenuItem11.Click, ToolStripMenuItem13.Click
+        Dim g = Сетка(sender)
+        If g.RowCount > 0 Then g.Rows.RemoveAt(g.RowCount - 1)
+    End Sub
+
+    Private Function Сетка(i As ToolStripMenuItem) As DataGridView
+        Dim m As ContextMenuStrip = i.Owner
+        Return If(m.SourceControl, If(m Is ContextMenuStrip2, DataGridView5, If(m Is ContextMenuStrip6, DataGridView100, DataGridView200)))
+    End Function
+
+    Private Sub Провод_Добавить(sender As Object, e As EventArgs) Handles ToolStripButton35.Click, ToolStripButton36.Click
+        If sender Is ToolStripButton35 Then DataGridView100.Rows.Add() Else DataGridView200.Rows.Add()
     End Sub
 End Class

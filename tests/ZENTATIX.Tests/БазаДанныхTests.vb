@@ -344,4 +344,25 @@ Public Class БазаДанныхTests
             AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
         End Try
     End Sub
+    ' In project edit the tension grid's menu adds a circuit row numbered after the last and removes the last.
+    <Fact>
+    Public Sub ЦепьДобавляетсяИУдаляется()
+        Dim own = База(П1)
+        Try
+            Form1Из(own)
+            Dim f = ZENTATIX.My.MyProject.Forms.База_данных
+            f.Show()
+            f.ListBox1.SelectedIndex = 0
+            f.ToolStripButton18.PerformClick()
+            Dim g = f.DataGridView5
+            Assert.Same(f.ContextMenuStrip2, g.ContextMenuStrip)
+            f.ToolStripMenuItem19.PerformClick()
+            Assert.Equal({"1", "5", "2", ""}, {g(0, 0).Value, g(1, 0).Value, g(0, 1).Value, g(1, 1).Value})
+            f.ToolStripMenuItem20.PerformClick()
+            Assert.Equal(1, g.RowCount)
+            f.Close()
+        Finally
+            AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
+        End Try
+    End Sub
 End Class
