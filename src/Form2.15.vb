@@ -5,7 +5,6 @@ Partial Public Class Form2
     ''' 4096 is the value of MsgBoxStyle.SystemModal, so the confirmation box stays above other
     ''' windows.
     ''' </summary>
-    Private Const TopMostMsg As Integer = 4096
     Public rr1 As Integer
     Public colum1 As Integer
 

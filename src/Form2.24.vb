@@ -9,9 +9,9 @@ Partial Public Class Form2
     ''' summed quantities and raised counts. A row uses columns 0 to 6 and 8 to 10, so each table
     ''' needs at least 11 columns; column 7 is never written here.
     ''' </summary>
-    Sub PZapolnenie1(ByRef Razdel As String, ByRef el, ByRef el1, ByRef ZHB, ByRef ZHBKol As Integer, ByRef ARM, ByRef ARMKol As Integer, ByRef STAL, ByRef STALKol As Integer,
-                     ByRef ELECTROT, ByRef ELECTROTKol As Integer, ByRef MATER, ByRef MATERKol As Integer, ByRef STANDART, ByRef STANDARTKol As Integer,
-                     ByRef INSTRUMENT, ByRef INSTRUMENTKol As Integer, ByRef DEREVO, ByRef DEREVOKol As Integer, ByRef SBORUZEL, ByRef SBORUZELKol As Integer, ByRef MATPROKAT, ByRef MATPROKATKol As Integer)
+    Sub PZapolnenie1(ByRef Razdel As String, ByRef el As Object, ByRef el1 As Object, ByRef ZHB As Object, ByRef ZHBKol As Integer, ByRef ARM As Object, ByRef ARMKol As Integer, ByRef STAL As Object, ByRef STALKol As Integer,
+                     ByRef ELECTROT As Object, ByRef ELECTROTKol As Integer, ByRef MATER As Object, ByRef MATERKol As Integer, ByRef STANDART As Object, ByRef STANDARTKol As Integer,
+                     ByRef INSTRUMENT As Object, ByRef INSTRUMENTKol As Integer, ByRef DEREVO As Object, ByRef DEREVOKol As Integer, ByRef SBORUZEL As Object, ByRef SBORUZELKol As Integer, ByRef MATPROKAT As Object, ByRef MATPROKATKol As Integer)
         ' Any exception ends the routine silently through the empty Catch, including an index past
         ' a table's upper bound or a quantity CDbl cannot read. Rows and sums written before the
         ' failure stay. A counter is raised only after a row's last column is set, so a row that

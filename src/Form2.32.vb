@@ -5,7 +5,6 @@ Partial Public Class Form2
     Inherits System.Windows.Forms.Form
 
     'Вывод кастомных сообщений
-    Const TopMostMsg = &H1000
     'Вывод кастомных сообщений
 
 

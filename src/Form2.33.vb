@@ -1,7 +1,6 @@
 Partial Public Class Form2
     Inherits System.Windows.Forms.Form
 
-    Private Const TopMostMsg As Integer = &H1000&
 
 #Region "КЛ Copy, Cut, Paste, Del ... FromDataGridView5 to DataGridView5"
     ''' <summary>

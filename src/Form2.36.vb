@@ -8,7 +8,6 @@ Partial Public Class Form2
     ''' This value equals MsgBoxStyle.SystemModal. Adding it to the style keeps the confirmation box
     ''' above other windows.
     ''' </summary>
-    Private Const TopMostMsg = &H1000
     Dim thread1 As Thread
 
     Private Sub ToolStripButton44_Click(sender As Object, e As EventArgs) Handles ToolStripButton44.Click

@@ -7,7 +7,6 @@ Partial Public Class Form2
     ''' <summary>
     ''' Same value as MsgBoxStyle.SystemModal.
     ''' </summary>
-    Const TopMostMsg As Integer = &H1000 'Отображать сообщения поверх других окон.
 
 
     Private Sub ToolStripButton17_Click(sender As Object, e As EventArgs) Handles ToolStripButton17.Click

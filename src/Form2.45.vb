@@ -3,7 +3,6 @@ Imports System.Text.RegularExpressions
 Partial Public Class Form2
     Inherits System.Windows.Forms.Form
 
-    Private Const TopMostMsg As Integer = &H1000
     Public stroka10 As Integer
     Public stroka11 As Integer
 

@@ -11,7 +11,6 @@ Imports DocumentFormat.OpenXml
 Imports DocumentFormat.OpenXml.Packaging
 Partial Public Class Form2
     Inherits System.Windows.Forms.Form
-    Const TopMostMsg% = 4096
 
     Friend WithEvents ToolStripProgressBar1 As System.Windows.Forms.ToolStripProgressBar
     Friend WithEvents DataGridView10 As System.Windows.Forms.DataGridView

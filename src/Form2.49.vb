@@ -8,11 +8,7 @@ Partial Public Class Form2
     ''' Same value as the system-modal flag, so the prompt stays above the CAD window while this
     ''' form is open.
     ''' </summary>
-    Const TopMostMsg = &H1000
 
-    <DllImport("user32.dll", EntryPoint:="SetForegroundWindow")>
-    Private Shared Function SetForegroundWindow(ByVal hWnd As IntPtr) As Boolean
-    End Function
 
     Private Sub Button6_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim otvet, msgtitle As String

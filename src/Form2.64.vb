@@ -12,7 +12,6 @@ Partial Public Class Form2
     ''' question box above other windows. Together with 32 (MsgBoxStyle.Question), the confirmation
     ''' style below is YesNoCancel + Question + SystemModal.
     ''' </summary>
-    Private Const TopMostMsg As Integer = &H1000
     ''' <summary>
     ''' VidSPEC selects the grid every handler works on: 3 means DataGridView130, and any other
     ''' value means DataGridView13. Each handler repeats its logic for both grids, so a change to

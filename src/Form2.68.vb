@@ -13,7 +13,6 @@ Partial Public Class Form2
     ''' <summary>
     ''' Adding this to a MsgBox style gives the same value as MsgBoxStyle.SystemModal.
     ''' </summary>
-    Private Const TopMostMsg As Integer = &H1000
 
 #Region "ДОБАВЛЕНИЕ АНАЛОГОВ В СПЕЦИФИКАЦИИ РЕД 3 или 2"
 
