@@ -1,7 +1,6 @@
 Partial Public Class Кабель_основная
     Inherits System.Windows.Forms.Form
 
-    Private Const TopMostMsg As Integer = &H1000
 
     Private Sub ToolStripMenuItem17_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem17.Click
 

@@ -354,7 +354,7 @@ www:
                                                     ' example 1.5 + 2.25 gives "3.75".
                                                     rtyu(oip * 3 + 1) = CInt(rtyu(oip * 3 + 1)) + CInt(rtyu(yui * 3 + 1))
                                                 Else
-                                                    rtyu(oip * 3 + 1) = Format(CDbl(rtyu(oip * 3 + 1)) + CDbl(rtyu(yui * 3 + 1)), "0.00")
+                                                    rtyu(oip * 3 + 1) = Strings.Format(CDbl(rtyu(oip * 3 + 1)) + CDbl(rtyu(yui * 3 + 1)), "0.00")
                                                 End If
                                                 rtyu(yui * 3) = "-0"
                                                 rtyu(yui * 3 + 1) = "-0"

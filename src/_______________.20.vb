@@ -9,11 +9,6 @@ Partial Public Class Кабель_основная
 
 #Region "Extension dictionary stuff..."
 
-    '''<summary> String to use for the name of the record item in the XRECORD
-    '''</summary>
-    '''<remarks>MUST be unique within the extension dictionary
-    '''</remarks>
-    Public Const XRName = "Данные EvvaTra"
 
 #End Region
 

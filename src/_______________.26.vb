@@ -395,7 +395,7 @@ Partial Public Class Кабель_основная
                             End Try
 
 
-                            SOPRB(coord12, coord22, coord11, coord21, ent1, ent2)
+                            Экспресс_панель.SOPRB(coord12, coord22, coord11, coord21, ent1, ent2)
 
                             Try
                                 Dim ff6 As Object = Nothing
@@ -499,7 +499,7 @@ Partial Public Class Кабель_основная
                             End Try
 
 
-                            SOPRB(coord22, coord12, coord21, coord11, ent2, ent1)
+                            Экспресс_панель.SOPRB(coord22, coord12, coord21, coord11, ent2, ent1)
 
                             Try
                                 Dim ff6 As Object = Nothing

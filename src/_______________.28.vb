@@ -6,7 +6,7 @@ Imports System.Data.SQLite
 Partial Public Class Кабель_основная
     Inherits System.Windows.Forms.Form
 
-    Public progIDstr$, AcadApp, Activdoc, ObhandleKL$
+    Public progIDstr$
 
     Private Sub ToolStripButton9_Click(sender As Object, e As EventArgs) Handles ToolStripButton9.Click
         Try

@@ -6,7 +6,6 @@ Imports System.Runtime.InteropServices
 Partial Public Class Кабель_основная
     Inherits System.Windows.Forms.Form
 
-    Const TopMostMsg = &H1000   ' 4096
 
 
     Private Sub Button21_Click(sender As Object, e As EventArgs) Handles Button21.Click

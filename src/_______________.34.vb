@@ -305,7 +305,7 @@ Partial Public Class Кабель_основная
                                                         koff = 0
                                                         ' The trench geometry is recomputed only after koff
                                                         ' is back to 0 and all controls hold the new values.
-                                                        GEOMETKLM()
+                                                        PRIMENIT()
                                                         ' The first base row matching both name and type
                                                         ' wins. Later duplicates are ignored.
                                                         Exit For
@@ -652,7 +652,7 @@ Partial Public Class Кабель_основная
                         koff = 0
                         ' The closed-crossing geometry is recomputed only after koff is back to 0
                         ' and the controls hold the new values.
-                        GEOMETGNB()
+                        PRIMENITG()
                     End If
 
 
@@ -1024,7 +1024,7 @@ Partial Public Class Кабель_основная
 
                         ' GEOMETKLM runs for every block in the batch after its attribute is set,
                         ' whatever koffBL is.
-                        GEOMETKLM()
+                        PRIMENIT()
 
                         BlockPAM.Update()
 

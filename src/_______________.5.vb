@@ -37,7 +37,7 @@ Partial Public Class Кабель_основная
                     ' Distance in plan only, Z is ignored. For T2 (0,0) and the picked point (3,4)
                     ' it is 5. It is used only for the inner line lengths of a first segment with
                     ' two or three lines.
-                    Dim lll As Double = Math.Sqrt((T2(0) - TOcope(0)) * (T2(0) - TOcope(0)) + (T2(1) - TOcope(1)) * (T2(1) - TOcope(1)))
+                    Dim lll As Double = System.Math.Sqrt((T2(0) - TOcope(0)) * (T2(0) - TOcope(0)) + (T2(1) - TOcope(1)) * (T2(1) - TOcope(1)))
                     If RIS = 0 Then
                         Try
                             ' The block is inserted at the previous point and stretched to the
@@ -112,7 +112,7 @@ Partial Public Class Кабель_основная
                         ' Half chord of a circle of radius RafST cut by a chord of length
                         ' kakoeSech. With words(2) = 10 and words(1) = 6: RafST = 5, sqrt(25 - 9)
                         ' = 4. It needs words(1) <= words(2); otherwise Math.Sqrt returns NaN.
-                        Dim polovinaSech As Double = Math.Sqrt(RafST * RafST - (kakoeSech * kakoeSech / 4))
+                        Dim polovinaSech As Double = System.Math.Sqrt(RafST * RafST - (kakoeSech * kakoeSech / 4))
 
 
                         ' The narishovat texts are written to property 26 and compared by exact
@@ -172,8 +172,8 @@ Partial Public Class Кабель_основная
                                     ' alignment point. The larger of the two labels, doubled, goes
                                     ' to property 21, so 3 becomes 6. Any failure leaves property
                                     ' 21 unchanged.
-                                    Dim dliinaText1 As Double = Math.Abs(bb(1).InsertionPoint(0) - bb(1).TextAlignmentPoint(0))
-                                    Dim dliinaText2 As Double = Math.Abs(bb(2).InsertionPoint(0) - bb(2).TextAlignmentPoint(0))
+                                    Dim dliinaText1 As Double = System.Math.Abs(bb(1).InsertionPoint(0) - bb(1).TextAlignmentPoint(0))
+                                    Dim dliinaText2 As Double = System.Math.Abs(bb(2).InsertionPoint(0) - bb(2).TextAlignmentPoint(0))
 
                                     If dliinaText1 > dliinaText2 Then
                                         newdynprob(21).value = dliinaText1 * 2
@@ -331,8 +331,8 @@ Partial Public Class Кабель_основная
                             If words(3) = "0" Then bb(1).TextString = TextBox2.Text + TextBox3.Text
                             If words(3) = "1" Then bb(1).TextString = "ПК"
                             Try
-                                Dim dliinaText1 As Double = Math.Abs(bb(1).InsertionPoint(0) - bb(1).TextAlignmentPoint(0))
-                                Dim dliinaText2 As Double = Math.Abs(bb(2).InsertionPoint(0) - bb(2).TextAlignmentPoint(0))
+                                Dim dliinaText1 As Double = System.Math.Abs(bb(1).InsertionPoint(0) - bb(1).TextAlignmentPoint(0))
+                                Dim dliinaText2 As Double = System.Math.Abs(bb(2).InsertionPoint(0) - bb(2).TextAlignmentPoint(0))
 
                                 If dliinaText1 > dliinaText2 Then
                                     newdynprob(21).value = dliinaText1 * 2

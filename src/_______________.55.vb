@@ -4,7 +4,7 @@ Imports System
 Partial Public Class Кабель_основная
     Inherits System.Windows.Forms.Form
 
-    Private Sub startForm10()
+    Public Sub startForm1()
         Try
             Dim newForm = New fStatus
             ' Modal call blocks until the dialog closes; any exception is discarded.

@@ -613,7 +613,7 @@ Partial Public Class Кабель_основная
             SaveFileDialog1.Filter = "(*.docx)|*.docx|All files (*.*)|*.*"
             If SaveFileDialog1.ShowDialog() = DialogResult.OK Then
                 Try
-                    thread10 = New Thread(AddressOf startForm10)
+                    thread10 = New Thread(AddressOf startForm1)
                     thread10.Start()
                 Catch ex As Exception
 

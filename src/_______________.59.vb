@@ -16,7 +16,6 @@ Partial Public Class Кабель_основная
     ''' &amp;H1000 is the same value as MsgBoxStyle.SystemModal, which the other message boxes here
     ''' use.
     ''' </summary>
-    Private Const TopMostMsg As Integer = &H1000 'Значение константы API MB_TOPMOST
 
     ''' <summary>
     ''' Menu command for the 1:500 plan. Only Yes continues. It asks for a target name, refuses an
