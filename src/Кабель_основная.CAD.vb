@@ -133,4 +133,28 @@ Partial Public Class Кабель_основная
         Next
         Button21.Enabled = izm : Button20.Enabled = izm
     End Sub
+
+    ' Width of an attribute's text (insertion to alignment point along X).
+    Private Shared Function SHIR(ByVal a As Object) As Double
+        Return Math.Abs(a.InsertionPoint(0) - a.TextAlignmentPoint(0))
+    End Function
+
+    ' The start/end leader of a "Кабельная линия 2024" block fits the longer of its two labels.
+    Public Sub VINOSKAOP(ByRef atts As Object, ByRef dyn As Object)
+        dyn(21).value = Math.Max(SHIR(atts(1)), SHIR(atts(2))) * 2
+    End Sub
+
+    ' The shelf of a pipe block ("Труба") fits its longer label.
+    Public Sub FunDLINATR(ByRef dyn As Object, ByRef atts As Object)
+        dyn(27).value = Math.Max(SHIR(atts(3)), SHIR(atts(If(dyn(5).value = "4) С футляром d710", 7, 5)))) * 2
+        dyn(33).value = dyn(27).value / 2
+    End Sub
+
+    ' The shelf of a closed crossing ("ГНБ") fits its longer label; the second label depends on the bore count.
+    Public Sub FunDLINAGNB(ByRef dyn As Object, ByRef atts As Object)
+        Dim v As String = dyn(13).value, w = SHIR(atts(6))
+        If v <> "7) Кривое ГНБ" Then w = Math.Max(w, SHIR(atts(If(v.Contains("1 прокол"), 8, If(v.Contains("2 прокола"), 9, 10)))))
+        dyn(60).value = w * 2
+        dyn(62).value = dyn(60).value / 2
+    End Sub
 End Class
