@@ -121,9 +121,8 @@ Partial Public Class Кабель_основная
 
                                 Try
                                     ' On cancellation the collected pairs are wiped, so no partial
-                                    ' list remains, and the scan stops. This checks
-                                    ' BackgroundWorker1, not the worker argument.
-                                    If BackgroundWorker1.CancellationPending = True Then
+                                    ' list remains, and the scan stops.
+                                    If BackgroundWorker2.CancellationPending = True Then
                                         For i = 0 To 1000
                                             For k = 0 To 100
                                                 VSEIMALINII(i, k) = ""
@@ -413,10 +412,8 @@ Partial Public Class Кабель_основная
 
                         End Try
 
-                        ' Sets CancellationPending on BackgroundWorker1 once the pass ends. If
-                        ' that worker does not support cancellation this throws, and the Catch
-                        ' swallows it.
-                        BackgroundWorker1.CancelAsync()
+                        ' Sets CancellationPending on BackgroundWorker2 once the pass ends.
+                        BackgroundWorker2.CancelAsync()
                     End If
                 Catch
 

@@ -44,7 +44,7 @@ Partial Public Class Кабель_основная
 
     ' Re-reads the drawing's lines (layers) and their circuits into VSEIMALINII, then ComboBox6.
     Private Sub ToolStripButton21_Click(sender As Object, e As EventArgs) Handles ToolStripButton21.Click, ToolStripMenuItem3.Click
-        If BackgroundWorker2.IsBusy Then Exit Sub
+        If BackgroundWorker2.IsBusy Then BackgroundWorker2.CancelAsync() : Exit Sub
         Dim f = 0
         FunCAD(f, AcadApp, Activdoc)
         If f = 1 Then ToolStripStatusLabel1.Text = "Не запущен AutoCAD!!!" : Exit Sub
@@ -53,7 +53,10 @@ Partial Public Class Кабель_основная
     End Sub
 
     Private Sub BackgroundWorker2_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker2.DoWork
-        e.Result = ComputeFibonacci3(e.Argument, sender, e)
+        ' Passes repeat until cancelled: each pass ends by cancelling, a new refresh cancels the running one.
+        While Not BackgroundWorker2.CancellationPending
+            e.Result = ComputeFibonacci3(e.Argument, sender, e)
+        End While
     End Sub
 
     Private Sub BackgroundWorker2_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker2.RunWorkerCompleted

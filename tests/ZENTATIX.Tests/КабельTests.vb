@@ -1,0 +1,61 @@
+Imports System.IO
+
+Public Class КабельTests
+    ' Кабель_основная opened from the start window on a new drawing, with the picks given.
+    Private Shared Function Открыть(picks As String) As ZENTATIX.Кабель_основная
+        Dim dir = Path.Combine(Path.GetTempPath(), "kl" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dir)
+        Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", Path.Combine(dir, "Трасса.dwg"))
+        File.WriteAllText(Path.Combine(dir, "picks.txt"), picks)
+        Environment.SetEnvironmentVariable("ZENTATIX_CAD_PICKS", Path.Combine(dir, "picks.txt"))
+        Dim p = ZENTATIX.My.MyProject.Forms.Первоначальная
+        p.MOZHNO10 = 1
+        If Not p.Visible Then p.Show()
+        p.Button7.PerformClick()
+        Dim f = ZENTATIX.My.MyProject.Forms.Кабель_основная
+        Ждать(f)
+        Return f
+    End Function
+
+    Private Shared Sub Ждать(f As ZENTATIX.Кабель_основная)
+        While f.BackgroundWorker2.IsBusy : Application.DoEvents() : End While
+        Application.DoEvents()
+    End Sub
+
+    ' Three picked points, one cable line laid as blocks.
+    Private Shared Function Проложить(имя As String) As ZENTATIX.Кабель_основная
+        Dim f = Открыть("0,0" & vbLf & "100,0" & vbLf & "100,50" & vbLf)
+        f.TextBox1.Text = имя
+        f.TextBox3.Text = "1"
+        f.ComboBox12.SelectedIndex = 0
+        f.ToolStripButton4.PerformClick()
+        Return f
+    End Function
+
+    ' Job 1: "Кабельная линия" blocks on the line's layer, numbered, with the segment lengths.
+    <Fact>
+    Public Sub ЛинияПоТремТочкам()
+        Dim f = Проложить("КЛ-1")
+        Dim r As New List(Of String)
+        For Each o In f.Activdoc.ModelSpace
+            If o.ObjectName = "AcDbBlockReference" AndAlso o.EffectiveName = "Кабельная линия" Then
+                r.Add(o.Layer & " " & o.GetAttributes()(0).TextString & " " & CDbl(o.GetDynamicBlockProperties()(3).Value))
+            End If
+        Next
+        Assert.Equal({"КЛ-1 1 100", "КЛ-1 2 50"}, r)
+        f.Close()
+    End Sub
+
+    ' Job 12: the refresh lists the drawing's lines; the chosen one becomes the working line.
+    <Fact>
+    Public Sub ОбновлениеСпискаЛиний()
+        Dim f = Проложить("КЛ-7")
+        f.ToolStripButton21.PerformClick()
+        Ждать(f)
+        Assert.Contains("КЛ-7", f.ComboBox6.Items.Cast(Of String))
+        f.ComboBox6.SelectedItem = "КЛ-7"
+        Assert.Equal("КЛ-7", f.Namelinii)
+        Assert.Equal(Drawing.Color.Black, f.ToolStripStatusLabel1.ForeColor)
+        f.Close()
+    End Sub
+End Class
