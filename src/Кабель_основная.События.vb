@@ -42,6 +42,10 @@ Partial Public Class Кабель_основная
         Кабель_каталог.Show()
     End Sub
 
+    Private Sub ToolStripMenuItem30_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem30.Click
+        УРОКИ.Show()
+    End Sub
+
     ' Re-reads the drawing's lines (layers) and their circuits into VSEIMALINII, then ComboBox6.
     Private Sub ToolStripButton21_Click(sender As Object, e As EventArgs) Handles ToolStripButton21.Click, ToolStripMenuItem3.Click
         If BackgroundWorker2.IsBusy Then BackgroundWorker2.CancelAsync() : Exit Sub

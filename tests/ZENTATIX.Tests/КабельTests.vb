@@ -58,4 +58,18 @@ Public Class КабельTests
         Assert.Equal(Drawing.Color.Black, f.ToolStripStatusLabel1.ForeColor)
         f.Close()
     End Sub
+    ' Job 11: the route table of a line lists its segments with their plan lengths.
+    <Fact>
+    Public Sub ТаблицаТрассы()
+        Dim f = Проложить("КЛ-3")
+        f.DataGridView2.Rows.Clear()
+        f.MASSIVtab("КЛ-3")
+        Dim r As New List(Of String)
+        For Each row As DataGridViewRow In f.DataGridView2.Rows
+            If Not row.IsNewRow Then r.Add(row.Cells(4).Value & " " & row.Cells(6).Value & " " & row.Cells(8).Value)
+        Next
+        r.Sort()
+        Assert.Equal({"КЛ-3 Кабельная линия 100", "КЛ-3 Кабельная линия 50"}, r)
+        f.Close()
+    End Sub
 End Class
