@@ -123,7 +123,7 @@ Partial Public Class Кабель_основная
         End Try
     End Sub
 
-    ' The pipe tab's apply/cancel are live only while its fields differ from the block's (svoistva).
+    ' The pipe tab's "Применить" shows while its fields differ from the block's (svoistva).
     Private Sub Proverca()
         Dim tb() As TextBox = {TextBox10T, TextBox12T, TextBox13T, TextBox14T, TextBox40, TextBox45, TextBox43, TextBox46, TextBox42}
         Dim ix() As Integer = {0, 1, 2, 3, 6, 7, 8, 9, 10}
@@ -131,7 +131,7 @@ Partial Public Class Кабель_основная
         For i = 0 To tb.Length - 1
             If svoistva IsNot Nothing AndAlso tb(i).Text <> svoistva(ix(i)) Then izm = True
         Next
-        Button21.Enabled = izm : Button20.Enabled = izm
+        Button21.Visible = izm
     End Sub
 
     ' Width of an attribute's text (insertion to alignment point along X).

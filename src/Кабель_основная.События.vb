@@ -92,3 +92,43 @@ Partial Public Class Кабель_основная
         End Try
     End Sub
 End Class
+
+Partial Public Class Кабель_основная
+    ' The element picked in the drawing is read into the Корректировка tab (ObhandleKL, svoistva).
+    Private Sub Timer3_Tick(sender As Object, e As EventArgs) Handles Timer3.Tick
+        Try
+            Dim ss = Activdoc.PickfirstSelectionSet
+            If ss.Count = 1 AndAlso ss.Item(0).Handle <> ObhandleKL Then SVOISTVA_CHTENIE(ss.Item(0))
+        Catch
+        End Try
+    End Sub
+
+    Private Sub ТрубаИзменена(sender As Object, e As EventArgs) Handles TextBox10T.TextChanged, TextBox12T.TextChanged, TextBox14T.TextChanged, TextBox40.TextChanged, TextBox43.TextChanged, TextBox45.TextChanged, TextBox46.TextChanged, CheckBox22.CheckedChanged, CheckBox23.CheckedChanged, CheckBox25.CheckedChanged, CheckBox26.CheckedChanged
+        If SvoistvIZM = 0 Then Proverca()
+    End Sub
+
+    Friend Sub SVOISTVA_CHTENIE(ByVal b As Object)
+        If b.ObjectName <> "AcDbBlockReference" Then Exit Sub
+        Dim a = b.GetAttributes, p = b.GetDynamicBlockProperties
+        CHISTKA()
+        ObhandleKL = b.Handle : TabControl3.Visible = True
+        For i = 0 To 42 : svoistva(i) = "" : Next
+        Select Case b.EffectiveName
+            Case "Кабельная линия"
+                TabControl3.SelectedTab = TabPage8
+                TextBox10.Text = b.Layer : TextBox12.Text = a(0).TextString : TextBox14.Text = a(1).TextString
+                TextBox15.Text = a(3).TextString : TextBox16.Text = a(4).TextString
+            Case "Труба"
+                TabControl3.SelectedTab = TabPage9
+                Dim v As String = p(5).Value, n = Val(v)
+                svoistva(0) = b.Layer : svoistva(1) = a(3).TextString.Replace("%%C", "Ø") : svoistva(2) = a(5).TextString : svoistva(3) = a(0).TextString
+                svoistva(4) = If(n = 2 Or n = 3 Or n = 7 Or n = 8, "1", "0") : svoistva(5) = If(n = 3 Or n = 8, "1", "0")
+                svoistva(6) = CStr(p(15).Value * 1000) : svoistva(7) = CStr(p(19).Value * 1000) : svoistva(8) = CStr((p(21).Value - p(19).Value) * 1000)
+                svoistva(9) = a(4).TextString : svoistva(DISTANCE) = a(1).TextString
+                svoistva(11) = If(n = 4, "1", "0") : svoistva(12) = If(n >= 6, "1", "0") : svoistva(13) = CStr(p(23).Value * 2000)
+                Dim s As String() = (a(6).TextString & "#").Split("#"c)
+                svoistva(37) = s(0) : svoistva(14) = s(1)
+                OTMENITTR()
+        End Select
+    End Sub
+End Class

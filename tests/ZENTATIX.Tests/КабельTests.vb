@@ -72,4 +72,30 @@ Public Class КабельTests
         Assert.Equal({"КЛ-3 Кабельная линия 100", "КЛ-3 Кабельная линия 50"}, r)
         f.Close()
     End Sub
+    ' Job 8: a pipe block picked in the drawing fills the Труба tab; an edit applied goes back into the block.
+    <Fact>
+    Public Sub КорректировкаТрубы()
+        Dim f = Открыть("")
+        f.InsertBlock1()
+        Dim pt() As Double = {10, 10, 0}
+        Dim b = f.Activdoc.ModelSpace.InsertBlock(pt, "Труба", 1, 1, 1, 0)
+        b.Layer = "0"
+        b.GetAttributes()(3).TextString = "2 ПНД %%C110"
+        b.GetAttributes()(6).TextString = "Проект#"
+        b.GetDynamicBlockProperties()(5).Value = "2) На 2 ЛИНИИ"
+        b.GetDynamicBlockProperties()(15).Value = 0.2
+        b.GetDynamicBlockProperties()(19).Value = 0.1
+        f.SVOISTVA_CHTENIE(b)
+        Assert.Equal(b.Handle, f.ObhandleKL)
+        Assert.Equal("2 ПНД Ø110", f.TextBox12T.Text)
+        Assert.Equal("200", f.TextBox40.Text)
+        Assert.True(f.CheckBox23.Checked)
+        Assert.False(f.CheckBox22.Checked)
+        f.TabControl1.SelectedTab = f.TabPage2
+        f.TextBox12T.Text = "3 ПНД Ø160"
+        Application.DoEvents()
+        f.Button21.PerformClick()
+        Assert.Equal("3 ПНД %%C160", b.GetAttributes()(3).TextString)
+        f.Close()
+    End Sub
 End Class
