@@ -98,4 +98,25 @@ Public Class КабельTests
         Assert.Equal("3 ПНД %%C160", b.GetAttributes()(3).TextString)
         f.Close()
     End Sub
+    ' Кабель_каталог: the list shows the catalogue items that pass the filters and the search.
+    <Fact>
+    Public Sub КаталогФильтр()
+        Открыть("").Close()
+        Dim t = CType(ZENTATIX.My.MyProject.Forms.Первоначальная_База.DataGridView6.DataSource, DataView).Table
+        For Each s In {"Труба ПНД 110*Труба*Завод А", "Труба ПНД 160*Труба*Завод Б", "Плита ПЗК*Плита*Завод А"}
+            Dim v = s.Split("*"c), r = t.NewRow()
+            r(1) = v(0) : r(2) = v(0) : r(3) = v(1) : r(9) = v(2)
+            t.Rows.Add(r)
+        Next
+        Dim k = ZENTATIX.My.MyProject.Forms.Кабель_каталог
+        k.Show()
+        k.ComboBox3.Text = "Завод А"
+        k.TextBox1.Text = "труба"
+        Assert.Equal(1, k.DataGridView1.RowCount)
+        Assert.Equal("Труба ПНД 110", k.DataGridView1.Item(0, 0).Value)
+        k.ComboBox3.SelectedIndex = 0
+        Assert.Equal(2, k.DataGridView1.RowCount)
+        k.Close()
+        t.RejectChanges()
+    End Sub
 End Class
