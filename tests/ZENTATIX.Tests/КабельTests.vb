@@ -93,7 +93,6 @@ Public Class КабельTests
         Assert.False(f.CheckBox22.Checked)
         f.TabControl1.SelectedTab = f.TabPage2
         f.TextBox12T.Text = "3 ПНД Ø160"
-        Application.DoEvents()
         f.Button21.PerformClick()
         Assert.Equal("3 ПНД %%C160", b.GetAttributes()(3).TextString)
         f.Close()
@@ -118,5 +117,37 @@ Public Class КабельTests
         Assert.Equal(2, k.DataGridView1.RowCount)
         k.Close()
         t.RejectChanges()
+    End Sub
+    ' Кабель_нумерация: the elements picked one after another get prefix, number and suffix.
+    <Fact>
+    Public Sub НумерацияВручную()
+        Dim f = Проложить("КЛ-5")
+        Dim h As New List(Of String)
+        For Each o In f.Activdoc.ModelSpace : h.Add(o.Handle) : Next
+        File.WriteAllText(Environment.GetEnvironmentVariable("ZENTATIX_CAD_PICKS"), h(1) & vbLf & h(0) & vbLf)
+        Dim n = ZENTATIX.My.MyProject.Forms.Кабель_нумерация
+        n.Show()
+        n.TextBox1.Text = "КЛ-" : n.TextBox2.Text = "7" : n.TextBox3.Text = "а"
+        n.Button5.PerformClick()
+        Assert.Equal("КЛ-7а", f.Activdoc.HandleToObject(h(1)).GetAttributes()(0).TextString)
+        Assert.Equal("КЛ-8а", f.Activdoc.HandleToObject(h(0)).GetAttributes()(0).TextString)
+        Assert.Equal("9", n.TextBox2.Text)
+        n.Close()
+        f.Close()
+    End Sub
+    ' A 2024 segment's 27 fields go into its XData and come back; a block without them reads blank.
+    <Fact>
+    Public Sub ДанныеКЛ2024()
+        Dim f = Проложить("КЛ-9")
+        Dim b As Object = Nothing
+        For Each o In f.Activdoc.ModelSpace : b = o : Next
+        f.infoKL2024(b, 1001)
+        Assert.Equal("", f.masKABEL2024(1001, 5))
+        For i = 0 To 26 : f.masKABEL2024(0, i) = "v" & i : Next
+        f.SOHRAN2024(b, 0)
+        f.infoKL2024(b, 1001)
+        Assert.Equal("v5", f.masKABEL2024(1001, 5))
+        Assert.Equal("v26", f.masKABEL2024(1001, 26))
+        f.Close()
     End Sub
 End Class
