@@ -42,6 +42,10 @@ Partial Public Class Кабель_основная
         Кабель_каталог.Show()
     End Sub
 
+    Private Sub ToolStripMenuItem42_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem42.Click
+        Кабель_настройки.Show()
+    End Sub
+
     Private Sub ToolStripMenuItem30_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem30.Click
         УРОКИ.Show()
     End Sub

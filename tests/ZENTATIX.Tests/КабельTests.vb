@@ -150,4 +150,16 @@ Public Class КабельTests
         Assert.Equal("v26", f.masKABEL2024(1001, 26))
         f.Close()
     End Sub
+    ' Кабель_настройки: the clearance values are kept in the settings, a typed point becomes a comma.
+    <Fact>
+    Public Sub НастройкиГабарит()
+        Dim n = ZENTATIX.My.MyProject.Forms.Кабель_настройки
+        n.Show()
+        n.Text101.Text = "2.5"
+        n.Button1K.PerformClick()
+        Assert.StartsWith("2,5^1^", ZENTATIX.My.MySettings.Default.НастройкиГабарит)
+        n.Button2K.PerformClick()
+        Assert.Equal("1", n.Text101.Text)
+        n.Close()
+    End Sub
 End Class
