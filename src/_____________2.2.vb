@@ -4,7 +4,7 @@ Imports System.Drawing.Printing
 Partial Public Class Кабель_проект2
     Inherits System.Windows.Forms.Form
 
-    Private Sub DataGridView1_SelectionChanged(sender As Object, e As EventArgs)
+    Private Sub DataGridView1_SelectionChanged(sender As Object, e As EventArgs) Handles DataGridView1.SelectionChanged
         ' Selection changes are ignored while MENIAEMVN is nonzero.
         If MENIAEMVN = 0 Then
             Try
@@ -267,7 +267,7 @@ Partial Public Class Кабель_проект2
         End If
     End Sub
 
-    Private Sub DataGridView2_CellClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub DataGridView2_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView2.CellClick
         Try
             If e.RowIndex <> -1 Then
                 ' The edit menu opens only from column 0 of the active variant. Header clicks give
@@ -280,7 +280,7 @@ Partial Public Class Кабель_проект2
 
         End Try
     End Sub
-    Private Sub dataGridView2_CellPainting(ByVal sender As Object, ByVal e As DataGridViewCellPaintingEventArgs)
+    Private Sub dataGridView2_CellPainting(ByVal sender As Object, ByVal e As DataGridViewCellPaintingEventArgs) Handles DataGridView2.CellPainting
         Try
             If e.ColumnIndex = 1 Then
                 ' Removing the right border of column 1 leaves no line between it and column 2.
@@ -291,7 +291,7 @@ Partial Public Class Кабель_проект2
         End Try
     End Sub
 
-    Private Sub DataGridView2_SelectionChanged(sender As Object, e As EventArgs)
+    Private Sub DataGridView2_SelectionChanged(sender As Object, e As EventArgs) Handles DataGridView2.SelectionChanged
         If MENIAEMVN = 0 Then
             Try
                 Dim nomvar As Integer = DataGridView2.CurrentRow.Index
@@ -393,7 +393,7 @@ Partial Public Class Кабель_проект2
         End If
     End Sub
 
-    Private Sub DataGridView3_CellClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub DataGridView3_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView3.CellClick
         Try
             ' Header clicks store -1.
             Nomsolbec = e.RowIndex
@@ -407,7 +407,7 @@ Partial Public Class Кабель_проект2
         End Try
     End Sub
 
-    Private Sub DataGridView3_CellMouseDown(sender As Object, e As DataGridViewCellMouseEventArgs)
+    Private Sub DataGridView3_CellMouseDown(sender As Object, e As DataGridViewCellMouseEventArgs) Handles DataGridView3.CellMouseDown
         Try
             ' The row is recorded on every button press, before any click handling.
             Nomsolbec = e.RowIndex
@@ -416,7 +416,7 @@ Partial Public Class Кабель_проект2
         End Try
     End Sub
 
-    Private Sub DataGridView4_CurrentCellDirtyStateChanged(sender As Object, e As EventArgs)
+    Private Sub DataGridView4_CurrentCellDirtyStateChanged(sender As Object, e As EventArgs) Handles DataGridView4.CurrentCellDirtyStateChanged
         Try
             If DataGridView4.CurrentCell.ColumnIndex = 1 Then
                 ' Clearing the current cell ends the edit. A choice in a column 1 combo is
@@ -429,7 +429,7 @@ Partial Public Class Кабель_проект2
         End Try
     End Sub
 
-    Private Sub DataGridView4_CellClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub DataGridView4_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView4.CellClick
         Try
             If e.ColumnIndex = 0 Then
                 ' This uses the current cell's row, not e.RowIndex. An unset or empty slot opens
@@ -466,7 +466,7 @@ Partial Public Class Кабель_проект2
         End Try
     End Sub
 
-    Private Sub TextBox1_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub TextBox1_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox1.KeyPress
         ' Digits, "/", "." and "-" are allowed. Only typed characters pass through this filter,
         ' and pasted text is not checked.
         If Not Char.IsDigit(e.KeyChar) AndAlso
@@ -481,7 +481,7 @@ Partial Public Class Кабель_проект2
     End Sub
 
 
-    Private Sub CheckBox1_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CheckBox1_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox1.CheckedChanged
         If CheckBox1.Checked = True Then
             TextBox2.ReadOnly = False
             TextBox2.BackColor = Color.White
@@ -498,7 +498,7 @@ Partial Public Class Кабель_проект2
         End If
     End Sub
 
-    Private Sub CheckBox3_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CheckBox3_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox3.CheckedChanged
         If CheckBox3.Checked = True Then
             TextBox4.ReadOnly = False
             TextBox4.BackColor = Color.White
@@ -513,7 +513,7 @@ Partial Public Class Кабель_проект2
         End If
     End Sub
 
-    Private Sub CheckBox4_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CheckBox4_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox4.CheckedChanged
         If CheckBox4.Checked = True Then
             TextBox5.ReadOnly = False
             TextBox5.BackColor = Color.White
@@ -528,7 +528,7 @@ Partial Public Class Кабель_проект2
         End If
     End Sub
 
-    Private Sub TextBox2_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub TextBox2_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox2.KeyPress
         ' Both separators are accepted, and TextBox2_TextChanged turns "." into ",".
         If Not Char.IsDigit(e.KeyChar) AndAlso CStr(e.KeyChar) <> "," AndAlso CStr(e.KeyChar) <> "." Then
             ' Если не проверять на символ, отличный от BACK_SPACE, то нельзя отредактировать текст
@@ -538,7 +538,7 @@ Partial Public Class Кабель_проект2
         End If
     End Sub
 
-    Private Sub TextBox2_TextChanged(sender As Object, e As EventArgs)
+    Private Sub TextBox2_TextChanged(sender As Object, e As EventArgs) Handles TextBox2.TextChanged
         Try
             ' Setting Text moves the caret to the start. The replacement keeps the length, so the
             ' saved position is still valid. Assigning Text raises TextChanged again, which finds
@@ -553,7 +553,7 @@ Partial Public Class Кабель_проект2
         End Try
     End Sub
 
-    Private Sub ComboBox1_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub ComboBox1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox1.SelectedIndexChanged
         Try
             ' Index 0 locks TextBox3. Any other item, and also no selection (-1), makes it
             ' editable.
@@ -574,7 +574,7 @@ Partial Public Class Кабель_проект2
         End Try
     End Sub
 
-    Private Sub TextBox3_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub TextBox3_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox3.KeyPress
         If Not Char.IsDigit(e.KeyChar) AndAlso CStr(e.KeyChar) <> "," AndAlso CStr(e.KeyChar) <> "." Then
             ' Если не проверять на символ, отличный от BACK_SPACE, то нельзя отредактировать текст
             If e.KeyChar <> ChrW(8) Then
@@ -583,7 +583,7 @@ Partial Public Class Кабель_проект2
         End If
     End Sub
 
-    Private Sub TextBox3_TextChanged(sender As Object, e As EventArgs)
+    Private Sub TextBox3_TextChanged(sender As Object, e As EventArgs) Handles TextBox3.TextChanged
         Try
             Dim pozitia As Integer = TextBox3.SelectionStart
             If TextBox3.Text.Contains(".") Then
@@ -595,7 +595,7 @@ Partial Public Class Кабель_проект2
         End Try
     End Sub
 
-    Private Sub TextBox4_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub TextBox4_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox4.KeyPress
         If Not Char.IsDigit(e.KeyChar) AndAlso CStr(e.KeyChar) <> "," AndAlso CStr(e.KeyChar) <> "." Then
             ' Если не проверять на символ, отличный от BACK_SPACE, то нельзя отредактировать текст
             If e.KeyChar <> ChrW(8) Then
@@ -604,7 +604,7 @@ Partial Public Class Кабель_проект2
         End If
     End Sub
 
-    Private Sub TextBox4_TextChanged(sender As Object, e As EventArgs)
+    Private Sub TextBox4_TextChanged(sender As Object, e As EventArgs) Handles TextBox4.TextChanged
         Try
             Dim pozitia As Integer = TextBox4.SelectionStart
             If TextBox4.Text.Contains(".") Then
@@ -616,7 +616,7 @@ Partial Public Class Кабель_проект2
         End Try
     End Sub
 
-    Private Sub TextBox5_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub TextBox5_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox5.KeyPress
         If Not Char.IsDigit(e.KeyChar) AndAlso CStr(e.KeyChar) <> "," AndAlso CStr(e.KeyChar) <> "." Then
             ' Если не проверять на символ, отличный от BACK_SPACE, то нельзя отредактировать текст
             If e.KeyChar <> ChrW(8) Then
@@ -625,7 +625,7 @@ Partial Public Class Кабель_проект2
         End If
     End Sub
 
-    Private Sub TextBox5_TextChanged(sender As Object, e As EventArgs)
+    Private Sub TextBox5_TextChanged(sender As Object, e As EventArgs) Handles TextBox5.TextChanged
         Try
             Dim pozitia As Integer = TextBox5.SelectionStart
             If TextBox5.Text.Contains(".") Then
@@ -637,7 +637,7 @@ Partial Public Class Кабель_проект2
         End Try
     End Sub
 
-    Private Sub TextBox6_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox6.KeyPress
+    Private Sub TextBox6_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox6.KeyPress, TextBox7.KeyPress, TextBox8.KeyPress, TextBox9.KeyPress
         If Not Char.IsDigit(e.KeyChar) AndAlso CStr(e.KeyChar) <> "," AndAlso CStr(e.KeyChar) <> "." Then
             ' Если не проверять на символ, отличный от BACK_SPACE, то нельзя отредактировать текст
             If e.KeyChar <> ChrW(8) Then

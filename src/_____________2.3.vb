@@ -299,7 +299,7 @@ Partial Public Class Кабель_проект2
     ''' <summary>
     ''' Empties the brand cell of row Nomsolbec. Errors are swallowed the same way.
     ''' </summary>
-    Private Sub ToolStripMenuItem13_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripMenuItem13_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem13.Click
         Try
             DataGridView3.Item(2, Nomsolbec).Value = ""
         Catch ex As Exception

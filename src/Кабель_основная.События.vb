@@ -42,6 +42,12 @@ Partial Public Class Кабель_основная
         Кабель_каталог.Show()
     End Sub
 
+    Private Sub ToolStripButton24_Click(sender As Object, e As EventArgs) Handles ToolStripButton24.Click
+        Dim f = 0
+        FunCAD(f, AcadApp, Activdoc)
+        If f = 0 Then Кабель_проект2.Show()
+    End Sub
+
     Private Sub ToolStripMenuItem42_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem42.Click
         Кабель_настройки.Show()
     End Sub

@@ -162,4 +162,26 @@ Public Class КабельTests
         Assert.Equal("1", n.Text101.Text)
         n.Close()
     End Sub
+    ' Кабель_проект2: the drawing's project is shown by line, variant and circuit; edits go back into "ПРОЕКТ".
+    <Fact>
+    Public Sub ПроектЛинии()
+        Dim f = Открыть("")
+        f.Activdoc.SummaryInfo.AddCustomInfo("ПРОЕКТ", "КЛ-1^В1*****" & "*В2******^Ц1*1*0*Ц2*0*1^10*1*2**3*0*0*4*0*5^М1*М2")
+        f.ToolStripButton24.PerformClick()
+        Dim p = ZENTATIX.My.MyProject.Forms.Кабель_проект2
+        Assert.Equal("КЛ-1", p.DataGridView1.Item(1, 0).Value)
+        Assert.Equal(2, p.DataGridView2.RowCount)
+        Assert.Equal({True, False}, {CBool(p.DataGridView3.Item(3, 0).Value), CBool(p.DataGridView3.Item(3, 1).Value)})
+        Assert.Equal("10", p.TextBox1.Text)
+        p.TextBox1.Text = "20"
+        p.DataGridView3.Item(3, 1).Value = True
+        p.Close()
+        Dim v As String = ""
+        f.Activdoc.SummaryInfo.GetCustomByKey("ПРОЕКТ", v)
+        Dim so = v.Split("^"c)
+        Assert.Equal("Ц1*1*0*Ц2*1*1", so(2))
+        Assert.StartsWith("20*1*2*", so(3))
+        Assert.Equal("М1*М2", so(4))
+        f.Close()
+    End Sub
 End Class
