@@ -184,4 +184,23 @@ Public Class КабельTests
         Assert.Equal("М1*М2", so(4))
         f.Close()
     End Sub
+    ' Job 1 with the project: the variant's circuits go with the laid blocks and come back as the line's circuits.
+    <Fact>
+    Public Sub ЛинияСВариантомПроекта()
+        Dim f = Открыть("0,0" & vbLf & "100,0" & vbLf)
+        f.Activdoc.SummaryInfo.AddCustomInfo("ПРОЕКТ", "КЛ-2^В1*****" & "*В2******^Ц1*1*0*Ц2*0*1")
+        f.ToolStripButton21.PerformClick()
+        Ждать(f)
+        f.TextBox1.Text = "КЛ-2" : f.TextBox3.Text = "1"
+        Assert.Equal({"В1", "В2"}, f.ComboBox4.Items.Cast(Of String))
+        Assert.Equal("Ц1", f.DataGridView1.Item(1, 0).Value)
+        f.ComboBox12.SelectedIndex = 0
+        f.ToolStripButton4.PerformClick()
+        For Each o In f.Activdoc.ModelSpace : Assert.Equal("В1#Ц1*", o.GetAttributes()(5).TextString) : Next
+        f.ToolStripButton21.PerformClick()
+        Ждать(f)
+        f.ComboBox6.SelectedItem = "КЛ-2"
+        Assert.Contains("Ц1", f.ComboBox3.Items.Cast(Of String))
+        f.Close()
+    End Sub
 End Class
