@@ -195,3 +195,42 @@ Partial Public Class Кабель_основная
         If ComboBox8.Text <> ComboBox4.Text Then ComboBox8.Text = ComboBox4.Text
     End Sub
 End Class
+
+Partial Public Class Кабель_основная
+    ' Number fields: digits and the decimal separator only, a typed point becomes a comma.
+    Private Sub Chislo_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox12G.KeyPress, TextBox14G.KeyPress, TextBox15G.KeyPress, TextBox16G.KeyPress, TextBox14T.KeyPress, _
+            TextBox26.KeyPress, TextBox27.KeyPress, TextBox28L11.KeyPress, TextBox28L111.KeyPress, TextBox28L21.KeyPress, _
+            TextBox28L211.KeyPress, TextBox28P11.KeyPress, TextBox28P111.KeyPress, TextBox28P21.KeyPress, _
+            TextBox28P211.KeyPress, TextBox32.KeyPress, TextBox33.KeyPress, TextBox34.KeyPress, TextBox35.KeyPress, _
+            TextBox38.KeyPress, TextBox39.KeyPress, TextBox40.KeyPress, TextBox43.KeyPress, TextBox45.KeyPress, _
+            TextBox46.KeyPress, TextBox4GS.KeyPress, TextBox5GS.KeyPress, TextBox6GS.KeyPress, TextBox7GS.KeyPress, _
+            TextBox8GS.KeyPress, TextBox51.KeyPress, TextBox52.KeyPress, TextBox520.KeyPress, TextBox53.KeyPress, _
+            TextBox530.KeyPress
+        If Not Char.IsDigit(e.KeyChar) AndAlso e.KeyChar <> "," AndAlso e.KeyChar <> "." AndAlso e.KeyChar <> ControlChars.Back Then e.Handled = True
+    End Sub
+
+    Private Sub Chislo_TextChanged(sender As Object, e As EventArgs) Handles TextBox12G.TextChanged, TextBox14G.TextChanged, TextBox15G.TextChanged, TextBox16G.TextChanged, _
+            TextBox26.TextChanged, TextBox27.TextChanged, TextBox28L11.TextChanged, TextBox28L111.TextChanged, _
+            TextBox28L21.TextChanged, TextBox28L211.TextChanged, TextBox28P11.TextChanged, TextBox28P111.TextChanged, _
+            TextBox28P21.TextChanged, TextBox28P211.TextChanged, TextBox32.TextChanged, TextBox33.TextChanged, _
+            TextBox34.TextChanged, TextBox35.TextChanged, TextBox38.TextChanged, TextBox39.TextChanged, _
+            TextBox4GS.TextChanged, TextBox5GS.TextChanged, TextBox6GS.TextChanged, TextBox7GS.TextChanged, _
+            TextBox8GS.TextChanged, TextBox52.TextChanged, TextBox520.TextChanged, TextBox53.TextChanged, _
+            TextBox530.TextChanged, TextBox40.TextChanged, TextBox43.TextChanged, TextBox45.TextChanged, TextBox46.TextChanged
+        CSIFRA(sender)
+    End Sub
+
+    Private Sub ToolStripSplitButton_ButtonClick(sender As Object, e As EventArgs) Handles ToolStripSplitButton1.ButtonClick, ToolStripSplitButton2.ButtonClick, ToolStripSplitButton3.ButtonClick, _
+            ToolStripSplitButton4.ButtonClick, ToolStripSplitButton5.ButtonClick, ToolStripSplitButton6.ButtonClick, _
+            ToolStripSplitButton7.ButtonClick, _
+            ToolStripSplitButton1.MouseHover, ToolStripSplitButton2.MouseHover, ToolStripSplitButton3.MouseHover, _
+            ToolStripSplitButton4.MouseHover, ToolStripSplitButton5.MouseHover, ToolStripSplitButton6.MouseHover, _
+            ToolStripSplitButton7.MouseHover, ToolStripSplitButton8.MouseHover
+        sender.ShowDropDown()
+    End Sub
+
+    ' Scope of a selection: the point/joint numbers are needed only between points or joints.
+    Private Sub RadioButton1_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton1.CheckedChanged, RadioButton2.CheckedChanged, RadioButton3.CheckedChanged, RadioButton4.CheckedChanged
+        TextBox49.Enabled = RadioButton2.Checked Or RadioButton3.Checked : TextBox50.Enabled = TextBox49.Enabled
+    End Sub
+End Class
