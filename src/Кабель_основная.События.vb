@@ -234,3 +234,11 @@ Partial Public Class Кабель_основная
         TextBox49.Enabled = RadioButton2.Checked Or RadioButton3.Checked : TextBox50.Enabled = TextBox49.Enabled
     End Sub
 End Class
+
+Partial Public Class Кабель_основная
+    ' "Спецификация выбранного варианта" of the cable tab: the joint tab's button does the same for the same line and variant.
+    Private Sub Button25_Click(sender As Object, e As EventArgs) Handles Button25.Click
+        TextBox1M.Text = TextBox1.Text : ComboBox8.SelectedIndex = ComboBox4.SelectedIndex
+        Button26_Click(sender, e)
+    End Sub
+End Class
