@@ -66,25 +66,28 @@ Partial Public Class Кабель_основная
         block.SetXData(t, v)
     End Sub
 
-    ' Title block: the active drawing's custom properties go into the attributes (CAD, kind 0) or
-    ' bookmarks (Word, kind 1) of the same name.
+    ' Title block: attributes (CAD, kind 0) or bookmarks (Word, kind 1) named after a custom property of the active
+    ' drawing get its value.
     Public Sub SHTAMPZapoln(ByVal doc As Object, ByVal kind As Integer)
-        Dim si = Activdoc.SummaryInfo, k As String = "", v As String = ""
-        For i = 0 To si.NumCustomInfo - 1
-            si.GetCustomByIndex(i, k, v)
-            If kind = 1 Then
-                Try : doc.Bookmarks(k).Range.Text = v : Catch : End Try
-            Else
-                For Each sp In {doc.PaperSpace, doc.ModelSpace}
-                    For Each o In sp
-                        If o.ObjectName = "AcDbBlockReference" AndAlso o.HasAttributes Then
-                            For Each a In o.GetAttributes
-                                If a.TagString = k Then a.TextString = v
-                            Next
-                        End If
-                    Next
-                Next
-            End If
+        Dim si = Activdoc.SummaryInfo
+        Dim pole = Sub(k As String, o As Object)
+                       Dim v As Object = Nothing
+                       Try : si.GetCustomByKey(k, v) : Catch : Exit Sub : End Try
+                       If kind = 1 Then o.Range.Text = v Else o.TextString = v
+                   End Sub
+        If kind = 1 Then
+            For Each b In doc.Bookmarks : pole(b.Name, b) : Next
+            Exit Sub
+        End If
+        For Each sp In {doc.PaperSpace, doc.ModelSpace}
+            For Each o In sp
+                If o.ObjectName = "AcDbBlockReference" Then
+                    Try
+                        For Each a In o.GetAttributes : pole(a.TagString, a) : Next
+                    Catch
+                    End Try
+                End If
+            Next
         Next
     End Sub
 
@@ -96,15 +99,15 @@ Partial Public Class Кабель_основная
         End If
     End Sub
 
-    ' Custom properties of a drawing file by index (items(10) names the kind of template).
+    ' Properties of a drawing file: items(10) the kind of drawing (Subject, e.g. "Профиль закрытого перехода"),
+    ' items(6) the closed crossing's variant of a profile ("Вариант скважины").
     Public Sub GetPropertiesTest(ByVal path As String, ByRef items() As String)
         Dim f = 0
         If AcadApp Is Nothing Then FunCADminus(f, AcadApp)
-        Dim d = AcadApp.Documents.Open(path, True), k As String = "", v As String = ""
+        Dim d = AcadApp.Documents.Open(path, True), v As Object = ""
         Try
-            For i = 0 To Math.Min(d.SummaryInfo.NumCustomInfo - 1, UBound(items))
-                d.SummaryInfo.GetCustomByIndex(i, k, v) : items(i) = v
-            Next
+            items(10) = d.SummaryInfo.Subject
+            Try : d.SummaryInfo.GetCustomByKey("Вариант скважины", v) : items(6) = v : Catch : End Try
         Finally
             d.Close(False)
         End Try

@@ -203,4 +203,22 @@ Public Class КабельTests
         Assert.Contains("Ц1", f.ComboBox3.Items.Cast(Of String))
         f.Close()
     End Sub
+    ' Templates are found by their kind (Subject); the title block takes the drawing's custom properties.
+    <Fact>
+    Public Sub ШаблонИШтамп()
+        Dim f = Проложить("КЛ-4")
+        Dim dir = Path.Combine(Path.GetTempPath(), "sh" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dir)
+        File.WriteAllText(Path.Combine(dir, "a.dwg"), "ZENTATIX-CAD 1" & vbLf & "INFO" & vbTab & "Subject" & vbTab & "Профиль трассы" & vbLf)
+        File.WriteAllText(Path.Combine(dir, "b.dwg"), "ZENTATIX-CAD 1" & vbLf & "INFO" & vbTab & "Subject" & vbTab & "Профиль закрытого перехода" & vbLf & "CUSTOM" & vbTab & "Вариант скважины" & vbTab & "ГНБ-1" & vbLf)
+        f.VIBORshablon(dir & "/", "Профиль закрытого перехода")
+        Assert.Equal(Path.Combine(dir, "b.dwg"), f.ViborSh)
+        Dim p(100) As String
+        f.GetPropertiesTest(f.ViborSh, p)
+        Assert.Equal("ГНБ-1", p(6))
+        f.Activdoc.SummaryInfo.AddCustomInfo("НОМЕР", "Ш-1")
+        f.SHTAMPZapoln(f.Activdoc, 0)
+        For Each o In f.Activdoc.ModelSpace : Assert.Equal("Ш-1", o.GetAttributes()(0).TextString) : Next
+        f.Close()
+    End Sub
 End Class
