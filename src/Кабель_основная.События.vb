@@ -67,10 +67,11 @@ Partial Public Class Кабель_основная
     End Sub
 
     Private Sub BackgroundWorker2_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker2.DoWork
-        ' Passes repeat until cancelled: each pass ends by cancelling, a new refresh cancels the running one.
-        While Not BackgroundWorker2.CancellationPending
+        ' A pass that finds the CAD busy is repeated; each pass ends by cancelling, and so does a new refresh.
+        Do
             e.Result = ComputeFibonacci3(e.Argument, sender, e)
-        End While
+            If Not BackgroundWorker2.CancellationPending Then Threading.Thread.Sleep(500)
+        Loop Until BackgroundWorker2.CancellationPending
     End Sub
 
     Private Sub BackgroundWorker2_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker2.RunWorkerCompleted
