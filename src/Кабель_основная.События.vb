@@ -9,6 +9,10 @@ Partial Public Class Кабель_основная
         For Each r As DataGridViewRow In Первоначальная_База.DataGridView8.Rows
             If "" & r.Cells(2).Value = "Муфта" Then ComboBox9.Items.Add("" & r.Cells(1).Value) : ComboBox10.Items.Add("" & r.Cells(1).Value)
         Next
+        ' Drawing mode and Lитог = k·Lплан + d, and the last line, as the user left them.
+        Dim pl() = (My.Settings.Полилиния & "**").Split("*"c)
+        ComboBox12.SelectedIndex = Math.Max(0, Math.Min(2, CInt(Val(pl(0))))) : TextBox52.Text = pl(1) : TextBox53.Text = pl(2)
+        TextBox1.Text = My.Settings.ПоследняяЛиния
         ZapolColor()
         CHISTKA()
         ToolStripButton21.PerformClick()
@@ -18,6 +22,9 @@ Partial Public Class Кабель_основная
 
     Private Sub Кабель_основная_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         Timer.Stop() : Timer3.Stop()
+        My.Settings.Полилиния = ComboBox12.SelectedIndex & "*" & TextBox52.Text & "*" & TextBox53.Text
+        My.Settings.ПоследняяЛиния = TextBox1.Text
+        My.Settings.Save()
         Try : Кабель_меню.Close() : Catch : End Try
         Первоначальная.Show()
     End Sub
@@ -117,7 +124,8 @@ Partial Public Class Кабель_основная
     End Sub
 
     Private Sub ТрубаИзменена(sender As Object, e As EventArgs) Handles TextBox10T.TextChanged, TextBox12T.TextChanged, TextBox14T.TextChanged, TextBox40.TextChanged, TextBox43.TextChanged, TextBox45.TextChanged, TextBox46.TextChanged, CheckBox22.CheckedChanged, CheckBox23.CheckedChanged, CheckBox25.CheckedChanged, CheckBox26.CheckedChanged
-        If SvoistvIZM = 0 Then Proverca()
+        Try : If SvoistvIZM = 0 Then Proverca()
+        Catch : End Try
     End Sub
 
     Friend Sub SVOISTVA_CHTENIE(ByVal b As Object)
@@ -152,7 +160,7 @@ Partial Public Class Кабель_основная
         Dim t As TextBox = sender
         Dim cb = If(t Is TextBox1, ComboBox4, ComboBox8)
         cb.Items.Clear()
-        For Each ln In MASSIVPAM.Split("#"c)
+        For Each ln In ("" & MASSIVPAM).Split("#"c)
             Dim s As String() = ln.Split("^"c)
             If s(0) = t.Text AndAlso s.Length > 1 Then
                 Dim v As String() = s(1).Split("*"c)
@@ -161,14 +169,14 @@ Partial Public Class Кабель_основная
         Next
         If cb.Items.Count > 0 Then cb.SelectedIndex = 0
         For Each o In {TextBox1, TextBox1M, TextBox1G, TextBox1T}
-            If o.Text <> t.Text Then o.Text = t.Text
+            If o IsNot Nothing AndAlso o.Text <> t.Text Then o.Text = t.Text
         Next
     End Sub
 
     ' The variant's circuits into DataGridView1 and its open-trench layout into the cable tab (as ComboBox8 does for the joint tab).
     Private Sub ComboBox4_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox4.SelectedIndexChanged
         DataGridView1.RowCount = 0
-        For Each ln In MASSIVPAM.Split("#"c)
+        For Each ln In ("" & MASSIVPAM).Split("#"c)
             Dim s As String() = ln.Split("^"c)
             If s(0) <> TextBox1.Text OrElse s.Length < 2 Then Continue For
             Dim v As String() = s(1).Split("*"c)
@@ -232,7 +240,8 @@ Partial Public Class Кабель_основная
 
     ' Scope of a selection: the point/joint numbers are needed only between points or joints.
     Private Sub RadioButton1_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton1.CheckedChanged, RadioButton2.CheckedChanged, RadioButton3.CheckedChanged, RadioButton4.CheckedChanged
-        TextBox49.Enabled = RadioButton2.Checked Or RadioButton3.Checked : TextBox50.Enabled = TextBox49.Enabled
+        Try : TextBox49.Enabled = RadioButton2.Checked Or RadioButton3.Checked : TextBox50.Enabled = TextBox49.Enabled
+        Catch : End Try
     End Sub
 End Class
 
