@@ -95,13 +95,16 @@ Partial Public Class Кабель_основная
 
     ' The chosen line; ComboBox3 lists its circuits, item 0 meaning all of them.
     Private Sub ComboBox6_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox6.SelectedIndexChanged
-        Namelinii = ComboBox6.Text
-        ComboBox3.Items.Clear() : ComboBox3.Items.Add("Все")
-        For i = 0 To 1000
-            If "" & VSEIMALINII(i, 0) = "" Then Exit For
-            If VSEIMALINII(i, 0) = Namelinii AndAlso VSEIMALINII(i, 1) <> "" AndAlso Not ComboBox3.Items.Contains(VSEIMALINII(i, 1)) Then ComboBox3.Items.Add(VSEIMALINII(i, 1))
-        Next
-        ComboBox3.SelectedIndex = 0
+        Try
+            Namelinii = ComboBox6.Text
+            ComboBox3.Items.Clear() : ComboBox3.Items.Add("Все")
+            For i = 0 To 1000
+                If "" & VSEIMALINII(i, 0) = "" Then Exit For
+                If VSEIMALINII(i, 0) = Namelinii AndAlso VSEIMALINII(i, 1) <> "" AndAlso Not ComboBox3.Items.Contains(VSEIMALINII(i, 1)) Then ComboBox3.Items.Add(VSEIMALINII(i, 1))
+            Next
+            ComboBox3.SelectedIndex = 0
+        Catch
+        End Try
     End Sub
 
     ' The status turns red when another drawing has been made active than the lists were read from.
@@ -157,51 +160,57 @@ End Class
 Partial Public Class Кабель_основная
     ' The line's variants from the project (MASSIVPAM) on the cable and joint tabs; the line name is the same on all tabs.
     Private Sub TextBox1_TextChanged(sender As Object, e As EventArgs) Handles TextBox1.TextChanged, TextBox1M.TextChanged
-        Dim t As TextBox = sender
-        Dim cb = If(t Is TextBox1, ComboBox4, ComboBox8)
-        cb.Items.Clear()
-        For Each ln In ("" & MASSIVPAM).Split("#"c)
-            Dim s As String() = ln.Split("^"c)
-            If s(0) = t.Text AndAlso s.Length > 1 Then
-                Dim v As String() = s(1).Split("*"c)
-                For k = 0 To v.Length \ 6 - 1 : cb.Items.Add(v(k * 6)) : Next
-            End If
-        Next
-        If cb.Items.Count > 0 Then cb.SelectedIndex = 0
-        For Each o In {TextBox1, TextBox1M, TextBox1G, TextBox1T}
-            If o IsNot Nothing AndAlso o.Text <> t.Text Then o.Text = t.Text
-        Next
+        Try
+            Dim t As TextBox = sender
+            Dim cb = If(t Is TextBox1, ComboBox4, ComboBox8)
+            cb.Items.Clear()
+            For Each ln In ("" & MASSIVPAM).Split("#"c)
+                Dim s As String() = ln.Split("^"c)
+                If s(0) = t.Text AndAlso s.Length > 1 Then
+                    Dim v As String() = s(1).Split("*"c)
+                    For k = 0 To v.Length \ 6 - 1 : cb.Items.Add(v(k * 6)) : Next
+                End If
+            Next
+            If cb.Items.Count > 0 Then cb.SelectedIndex = 0
+            For Each o In {TextBox1, TextBox1M, TextBox1G, TextBox1T}
+                If o IsNot Nothing AndAlso o.Text <> t.Text Then o.Text = t.Text
+            Next
+        Catch
+        End Try
     End Sub
 
     ' The variant's circuits into DataGridView1 and its open-trench layout into the cable tab (as ComboBox8 does for the joint tab).
     Private Sub ComboBox4_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox4.SelectedIndexChanged
-        DataGridView1.RowCount = 0
-        For Each ln In ("" & MASSIVPAM).Split("#"c)
-            Dim s As String() = ln.Split("^"c)
-            If s(0) <> TextBox1.Text OrElse s.Length < 2 Then Continue For
-            Dim v As String() = s(1).Split("*"c)
-            For k = 0 To v.Length \ 6 - 1
-                If v(k * 6) <> ComboBox4.Text OrElse v(k * 6 + 1) = "" Then Continue For
-                For Each r As DataGridViewRow In Первоначальная_База.DataGridView8.Rows
-                    If "" & r.Cells(1).Value = v(k * 6 + 1) AndAlso "" & r.Cells(2).Value = "Открытая траншея" Then
-                        Dim m As String() = ("" & r.Cells(5).Value).Split("^"c)
-                        Dim cb() As CheckBox = {CheckBox1, CheckBox2, CheckBox3, CheckBox4, CheckBox5, CheckBox6}, tb() As TextBox = {TextBox4, TextBox5, TextBox6, TextBox7, TextBox8}, bt() As Button = {Button1, Button2, Button3}
-                        For i = 0 To Math.Min(13, m.Length - 1)
-                            If i < 6 Then cb(i).Checked = m(i) = "1" Else If i < 11 Then tb(i - 6).Text = m(i) Else bt(i - 11).Tag = m(i) : bt(i - 11).BackgroundImage = If(m(i) = "0", My.Resources.Forward, My.Resources.Back).ToBitmap
-                        Next
-                        Exit For
-                    End If
+        Try
+            DataGridView1.RowCount = 0
+            For Each ln In ("" & MASSIVPAM).Split("#"c)
+                Dim s As String() = ln.Split("^"c)
+                If s(0) <> TextBox1.Text OrElse s.Length < 2 Then Continue For
+                Dim v As String() = s(1).Split("*"c)
+                For k = 0 To v.Length \ 6 - 1
+                    If v(k * 6) <> ComboBox4.Text OrElse v(k * 6 + 1) = "" Then Continue For
+                    For Each r As DataGridViewRow In Первоначальная_База.DataGridView8.Rows
+                        If "" & r.Cells(1).Value = v(k * 6 + 1) AndAlso "" & r.Cells(2).Value = "Открытая траншея" Then
+                            Dim m As String() = ("" & r.Cells(5).Value).Split("^"c)
+                            Dim cb() As CheckBox = {CheckBox1, CheckBox2, CheckBox3, CheckBox4, CheckBox5, CheckBox6}, tb() As TextBox = {TextBox4, TextBox5, TextBox6, TextBox7, TextBox8}, bt() As Button = {Button1, Button2, Button3}
+                            For i = 0 To Math.Min(13, m.Length - 1)
+                                If i < 6 Then cb(i).Checked = m(i) = "1" Else If i < 11 Then tb(i - 6).Text = m(i) Else bt(i - 11).Tag = m(i) : bt(i - 11).BackgroundImage = If(m(i) = "0", My.Resources.Forward, My.Resources.Back).ToBitmap
+                            Next
+                            Exit For
+                        End If
+                    Next
                 Next
+                If s.Length > 2 AndAlso s(2) <> "" Then
+                    Dim c As String() = s(2).Split("*"c), j = ComboBox4.Items.Count + 1
+                    For ix = 0 To c.Length \ j - 1
+                        If c(ix * j + 1 + ComboBox4.SelectedIndex) = "1" Then DataGridView1.Rows.Add() : DataGridView1.Item(1, DataGridView1.RowCount - 1).Value = c(ix * j)
+                    Next
+                End If
             Next
-            If s.Length > 2 AndAlso s(2) <> "" Then
-                Dim c As String() = s(2).Split("*"c), j = ComboBox4.Items.Count + 1
-                For ix = 0 To c.Length \ j - 1
-                    If c(ix * j + 1 + ComboBox4.SelectedIndex) = "1" Then DataGridView1.Rows.Add() : DataGridView1.Item(1, DataGridView1.RowCount - 1).Value = c(ix * j)
-                Next
-            End If
-        Next
-        DataGridView1.CurrentCell = Nothing
-        If ComboBox8.Text <> ComboBox4.Text Then ComboBox8.Text = ComboBox4.Text
+            DataGridView1.CurrentCell = Nothing
+            If ComboBox8.Text <> ComboBox4.Text Then ComboBox8.Text = ComboBox4.Text
+        Catch
+        End Try
     End Sub
 End Class
 
