@@ -221,4 +221,18 @@ Public Class КабельTests
         For Each o In f.Activdoc.ModelSpace : Assert.Equal("Ш-1", o.GetAttributes()(0).TextString) : Next
         f.Close()
     End Sub
+    ' Job 4: a joint laid from picked points gives a "Муфта" block followed by the cable, on the line's layer.
+    <Fact>
+    Public Sub МуфтаИКабель()
+        Dim f = Открыть("0,0" & vbLf & "5,0" & vbLf & "60,0" & vbLf)
+        f.TextBox1M.Text = "КЛ-6" : f.TextBox3M.Text = "1" : f.TextBox24.Text = "2" : f.TextBox25.Text = "1"
+        f.ToolStripButton2.PerformClick()
+        Dim r As New List(Of String)
+        For Each o In f.Activdoc.ModelSpace
+            If o.ObjectName = "AcDbBlockReference" Then r.Add(o.EffectiveName & " " & o.Layer)
+        Next
+        Assert.Equal("Муфта КЛ-6", r(0))
+        Assert.Contains("Кабельная линия КЛ-6", r)
+        f.Close()
+    End Sub
 End Class
