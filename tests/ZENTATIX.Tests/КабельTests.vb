@@ -235,4 +235,17 @@ Public Class КабельTests
         Assert.Contains("Кабельная линия КЛ-6", r)
         f.Close()
     End Sub
+    ' Job 5: a closed crossing (ГНБ) laid from picked points gives a "ГНБ" block on the line's layer.
+    <Fact>
+    Public Sub ЗакрытыйПереход()
+        Dim f = Открыть("0,0" & vbLf & "40,0" & vbLf & "90,0" & vbLf)
+        f.TextBox1G.Text = "КЛ-8" : f.TextBox3G.Text = "1" : f.TextBox7G.Text = "720"
+        f.ToolStripButton7.PerformClick()
+        Dim r As New List(Of String)
+        For Each o In f.Activdoc.ModelSpace
+            If o.ObjectName = "AcDbBlockReference" Then r.Add(o.EffectiveName & " " & o.Layer)
+        Next
+        Assert.Equal("ГНБ КЛ-8", r(0))
+        f.Close()
+    End Sub
 End Class
