@@ -6,7 +6,6 @@ Imports System.Runtime.InteropServices
 Imports Microsoft.Win32
 Partial Public Class Экспресс_панель
     Inherits System.Windows.Forms.Form
-    Const TopMostMsg As Integer = &H1000&
     Private Sub ToolStripMenuItem113_Click(sender As Object, e As EventArgs)
         Try
             Dim AcadApp = Nothing
