@@ -16,14 +16,14 @@ Partial Public Class Экспресс_панель
     ''' <summary>
     ''' Same target as ToolStripMenuItem78_Click.
     ''' </summary>
-    Private Sub ToolStripMenuItem110_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItem110_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem110.Click
         Try
             Кабель_основная.ToolStripMenuItem32.PerformClick()
         Catch ex As Exception
         End Try
     End Sub
 
-    Private Sub ToolStripMenuItem111_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItem111_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem111.Click
         Try
             ' Runs whatever handlers ToolStripMenuItem79 has.
             ToolStripMenuItem79.PerformClick()

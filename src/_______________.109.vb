@@ -8,7 +8,7 @@ Partial Public Class Экспресс_панель
     Public thread1 As System.Threading.Thread
 
 
-    Private Sub ToolStripMenuItem97_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripMenuItem97_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem97.Click
         Try
             Dim prove As Integer = 0
             Call Кабель_основная.FunCAD(prove, Кабель_основная.AcadApp, Кабель_основная.Activdoc)

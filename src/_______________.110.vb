@@ -3,7 +3,7 @@ Imports System.Text.RegularExpressions
 Partial Public Class Экспресс_панель
     Inherits System.Windows.Forms.Form
 
-    Private Sub ToolStripMenuItem98_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripMenuItem98_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem98.Click
         Try
             Dim bDobor As Integer = 0
             Кабель_основная.FunCAD(bDobor, Кабель_основная.AcadApp, Кабель_основная.Activdoc)

@@ -13,7 +13,7 @@ Partial Public Class Экспресс_панель
     ''' pickets or couplings and on one route, fills the first table of a template drawing and saves
     ''' it under a new name. Most step errors are swallowed.
     ''' </summary>
-    Private Sub ToolStripMenuItem117_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItem117_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem117.Click
         Try
             If Namelinii = "" And NameliniiV = "" Then
                 MsgBox("Выберите линию из списка!!!", MsgBoxStyle.Information + MsgBoxStyle.SystemModal, "Сообщение")

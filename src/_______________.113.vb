@@ -6,7 +6,7 @@ Imports System.Runtime.InteropServices
 Imports Microsoft.Win32
 Partial Public Class Экспресс_панель
     Inherits System.Windows.Forms.Form
-    Private Sub ToolStripMenuItem113_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripMenuItem113_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem113.Click
         Try
             Dim AcadApp = Nothing
             Dim Doc = Nothing
@@ -136,7 +136,7 @@ Partial Public Class Экспресс_панель
         Catch ex As Exception
         End Try
     End Sub
-    Private Sub ToolStripMenuItem114_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripMenuItem114_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem114.Click
         Try
             ИУЛ.Show()
         Catch ex As Exception
@@ -149,7 +149,7 @@ Partial Public Class Экспресс_панель
         End Try
     End Sub
 
-    Private Sub ToolStripMenuItem116_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripMenuItem116_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem116.Click
         Try
             Изменение_тома.Show()
         Catch ex As Exception

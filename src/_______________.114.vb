@@ -10,7 +10,7 @@ Partial Public Class Экспресс_панель
     ''' trimmed or extended to meet before each _JOIN. Every failure inside is swallowed, and
     ''' the command ends on a message or silently.
     ''' </summary>
-    Private Sub ToolStripMenuItem108_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripMenuItem108_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem108.Click
         Try
             ' The command continues only when EndLoop is not 1 after FunCAD.
             Dim EndLoop As Integer = 0

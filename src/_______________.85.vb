@@ -22,14 +22,14 @@ Partial Public Class Экспресс_панель
         End Try
     End Sub
 
-    Private Sub ToolStripButton13_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripButton13_Click(sender As Object, e As EventArgs) Handles ToolStripButton13.Click
         Try
             Кабель_основная.ToolStripButton13.PerformClick()
         Catch ex As Exception
 
         End Try
     End Sub
-    Private Sub ToolStripButton13_MouseDown(sender As Object, e As MouseEventArgs)
+    Private Sub ToolStripButton13_MouseDown(sender As Object, e As MouseEventArgs) Handles ToolStripButton13.MouseDown
         Try
             If e.Button = Windows.Forms.MouseButtons.Right Then
                 ' Reacts to the right button only; the menu opens at the cursor's screen position.
@@ -40,7 +40,7 @@ Partial Public Class Экспресс_панель
         End Try
     End Sub
 
-    Private Sub ToolStripButton6_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripButton6_Click(sender As Object, e As EventArgs) Handles ToolStripButton6.Click
         Try
             Кабель_основная.ToolStripButton6.PerformClick()
         Catch ex As Exception
@@ -117,7 +117,7 @@ Partial Public Class Экспресс_панель
         End Try
     End Sub
 
-    Private Sub ToolStripDropDownButton1_DropDownItemClicked(sender As Object, e As ToolStripItemClickedEventArgs)
+    Private Sub ToolStripDropDownButton1_DropDownItemClicked(sender As Object, e As ToolStripItemClickedEventArgs) Handles ToolStripDropDownButton1.DropDownItemClicked
         Try
             ' With AutoClose off, the dropdown stays open after an item click, so several items
             ' can be set in turn.

@@ -3,7 +3,7 @@ Imports System.Text.RegularExpressions
 Partial Public Class Экспресс_панель
     Inherits Form
 
-    Private Sub ToolStripMenuItem106_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripMenuItem106_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem106.Click
         If Namelinii = "" Then
             MsgBox("Выберите линию из списка!!!", vbInformation + vbSystemModal, "Сообщение")
         Else

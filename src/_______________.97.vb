@@ -11,14 +11,14 @@ Partial Public Class Экспресс_панель
     Friend WithEvents ToolStripMenuItem30 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripTextBox1 As System.Windows.Forms.ToolStripTextBox
 
-    Private Sub ToolStripMenuItem93_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripMenuItem93_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem93.Click
         Try
             Кабель_нумерация.Show()
         Catch ex As Exception
         End Try
     End Sub
 
-    Private Sub ToolStripMenuItem94_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripMenuItem94_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem94.Click
         Try
             Нумерация.Show()
         Catch ex As Exception
