@@ -658,7 +658,7 @@ Partial Public Class Экспресс_панель
                                                     ' Groups are read six fields at a time. Trailing
                                                     ' fields that do not fill a full group are not read
                                                     ' as a group start.
-                                                    For io = 0 To (Mas2.Length / 6) - 1
+                                                    For io As Integer = 0 To (Mas2.Length / 6) - 1
                                                         If Mas2(io * 6) = massPAM Then
                                                             Dim punkt As String = Mas2((io * 6) + 1) ''план-факт длина строится
                                                             If punkt <> "" Then

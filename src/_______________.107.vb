@@ -493,7 +493,7 @@ Partial Public Class Экспресс_панель
                                 Try
 
 
-                                    thread1 = New Threading.Thread(AddressOf StartForm1)
+                                    thread1 = New Threading.Thread(AddressOf Кабель_основная.startForm1)
                                     thread1.Start()
 
                                 Catch ex As Exception

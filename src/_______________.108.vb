@@ -100,7 +100,7 @@ Partial Public Class Экспресс_панель
                     Next
 
                     Try
-                        GetPropertiesTest(file2(kkor), str)
+                        Кабель_основная.GetPropertiesTest(file2(kkor), str)
                     Catch ex As Exception
 
                     End Try
@@ -1443,7 +1443,7 @@ Partial Public Class Экспресс_панель
                                 ' thread1 runs StartForm1 only while the table is filled and
                                 ' saved. It is aborted after the save and again at label 1, where
                                 ' errors from an ended or missing thread are ignored.
-                                thread1 = New Thread(AddressOf StartForm1)
+                                thread1 = New Thread(AddressOf Кабель_основная.startForm1)
 
                                 thread1.Start()
                             Catch ex As Exception

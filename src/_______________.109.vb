@@ -170,7 +170,7 @@ Partial Public Class Экспресс_панель
 
                     If SaveFileDialog1.ShowDialog = DialogResult.OK Then
                         Try
-                            thread1 = New System.Threading.Thread(AddressOf StartForm1)
+                            thread1 = New System.Threading.Thread(AddressOf Кабель_основная.startForm1)
                             thread1.Start()
                         Catch ex As Exception
 

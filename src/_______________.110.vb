@@ -146,7 +146,7 @@ Partial Public Class Экспресс_панель
                     SaveFileDialog1.Filter = "(*.docx)|*.docx|All files (*.*)|*.*"
                     If SaveFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
                         Try
-                            thread1 = New Threading.Thread(AddressOf StartForm1)
+                            thread1 = New Threading.Thread(AddressOf Кабель_основная.startForm1)
                             thread1.Start()
                         Catch ex As Exception
 

@@ -395,7 +395,7 @@ Partial Public Class Экспресс_панель
                                                         For k1 As Integer = 0 To 100
                                                             SimbolChisl0(k1) = ""
                                                         Next
-                                                        GetPropertiesTest(MasF(0), SimbolChisl0)
+                                                        Кабель_основная.GetPropertiesTest(MasF(0), SimbolChisl0)
                                                         If SimbolChisl0(DISTANCE) = "Профиль закрытого перехода" Then
                                                             Dim NameClose As String = SimbolChisl0(6)
                                                             BLOK(KOLzapicey - 1, 6) = NameClose

@@ -115,12 +115,12 @@ Partial Public Class Экспресс_панель
         Dim flag As Integer = 0
         shet = ""
         ' PT and PB first hold the zoom window, and later a search box and the current segment
-        ' ends. mx and my start high, Mx2 and My2 start low. VB names ignore case, so mx2 and my2
+        ' ends. mx and myy start high, Mx2 and My2 start low. VB names ignore case, so mx2 and my2
         ' below are these same variables.
         Dim PT(2), PB(2) As Double 'расширение рамок
         Dim mx As Double = 1000000000
         Dim Mx2 As Double = -100000000
-        Dim my As Double = 1000000000
+        Dim myy As Double = 1000000000
         Dim My2 As Double = -100000000
         ' DataGridView3 collects the segments of all selected cable and overhead lines without
         ' being cleared between them, so chainage runs on continuously from one line into the
@@ -302,7 +302,7 @@ Partial Public Class Экспресс_панель
                                 If tek(0) > mx2 Then mx2 = tek(0)
                                 If tek(0) < mx Then mx = tek(0)
                                 If tek(1) > my2 Then my2 = tek(1)
-                                If tek(1) < my Then my = tek(1)
+                                If tek(1) < myy Then myy = tek(1)
                                 If DataGridView2(8, j).Value <> "0" Then
                                     DataGridView3.Rows.Add()
                                     Dim koor(2) As Double : Dim koor2(2) As Double
@@ -399,11 +399,11 @@ Partial Public Class Экспресс_панель
                                 If koor(0) > mx2 Then mx2 = koor(0)
                                 If koor(0) < mx Then mx = koor(0)
                                 If koor(1) > my2 Then my2 = koor(1)
-                                If koor(1) < my Then my = koor(1)
+                                If koor(1) < myy Then myy = koor(1)
                                 If koor2(0) > mx2 Then mx2 = koor2(0)
                                 If koor2(0) < mx Then mx = koor2(0)
                                 If koor2(1) > my2 Then my2 = koor2(1)
-                                If koor2(1) < my Then my = koor2(1)
+                                If koor2(1) < myy Then myy = koor2(1)
                                 If DataGridView2(6, j).Value = "Кабельная мультилиния" Then
 
 
@@ -469,13 +469,13 @@ metkaLine1:
                         ' The bounds span every line processed so far. When all points coincide, a
                         ' 60 by 60 window around the point is used; for example, (100, 200) gives
                         ' (70, 170)–(130, 230).
-                        If mx <> mx2 Or my <> my2 Then
-                            PT(0) = mx : PT(1) = my
+                        If mx <> mx2 Or myy <> my2 Then
+                            PT(0) = mx : PT(1) = myy
                             PB(0) = mx2 : PB(1) = my2
 
                         Else
                             PT(0) = mx - 30
-                            PT(1) = my - 30
+                            PT(1) = myy - 30
 
                             PB(0) = PT(0) + 60
                             PB(1) = PT(1) + 60
@@ -549,7 +549,7 @@ metkaLine1E:
                                 If tek(0) > mx2 Then mx2 = tek(0)
                                 If tek(0) < mx Then mx = tek(0)
                                 If tek(1) > my2 Then my2 = tek(1)
-                                If tek(1) < my Then my = tek(1)
+                                If tek(1) < myy Then myy = tek(1)
 
                                 ' Support-only and additional rows widen the bounds but add no
                                 ' segment.
@@ -571,12 +571,12 @@ metkaLine2:
                         MsgBox("НЕ обнаружена линия: " & line(i), MsgBoxStyle.Information + MsgBoxStyle.SystemModal, "Сообщение")
                     Else
                         flag = 1
-                        If mx <> mx2 Or my <> my2 Then
-                            PT(0) = mx : PT(1) = my
+                        If mx <> mx2 Or myy <> my2 Then
+                            PT(0) = mx : PT(1) = myy
                             PB(0) = mx2 : PB(1) = my2
                         Else
                             PT(0) = mx - 30
-                            PT(1) = my - 30
+                            PT(1) = myy - 30
                             PB(0) = PT(0) + 60
                             PB(1) = PT(1) + 60
                         End If
@@ -958,12 +958,12 @@ metkaLine2E:
         Try
             ' Inside the loop PT and PB served as search boxes and as segment ends, so the final
             ' zoom window is rebuilt here from the accumulated bounds.
-            If mx <> mx2 Or my <> my2 Then
-                PT(0) = mx : PT(1) = my
+            If mx <> mx2 Or myy <> my2 Then
+                PT(0) = mx : PT(1) = myy
                 PB(0) = mx2 : PB(1) = my2
             Else
                 PT(0) = mx - 30
-                PT(1) = my - 30
+                PT(1) = myy - 30
                 PB(0) = PT(0) + 60
                 PB(1) = PT(1) + 60
             End If

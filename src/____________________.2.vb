@@ -373,7 +373,7 @@ Partial Public Class Расстановка_размеров
                             ' objects.
                             ProgressBar1.Maximum = NSS.Count
                             ProgressBar1.Visible = True
-                            For Each Объект In NSS
+                            For Each Объект1 As Object In NSS : Объект = Объект1
                                 ProgressBar1.PerformStep()
                                 If Объект.ObjectName = "AcDbBlockReference" Then
                                     If Объект.EffectiveName = blok And Объект.Visible = True Then

@@ -8,6 +8,7 @@ Partial Class Изменение_тома
     Friend WithEvents TextBox1 As TextBox
     Friend WithEvents TextBox2 As TextBox
     Friend WithEvents TextBox4 As TextBox
+    Const TopMostMsg As Integer = &H1000
 
     Private Sub InitializeComponent()
         ToolStrip1 = New ToolStrip()
