@@ -24,6 +24,9 @@ Partial Public Class Кабель_основная
     Friend WithEvents ToolStripButton1 As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripButton20 As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripButton10 As System.Windows.Forms.ToolStripButton
+    Private Sub ToolStripButton10_Click(sender As Object, e As EventArgs) Handles ToolStripButton10.Click
+        Экспресс_панель.Show()
+    End Sub
     Friend WithEvents ToolStripButton12 As System.Windows.Forms.ToolStripButton
     ''' <summary>
     ''' Value must stay between Minimum and Maximum. Setting it outside that range throws
