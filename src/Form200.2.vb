@@ -87,7 +87,6 @@ Partial Public Class Form200
 
     End Sub
 
-    Dim ll = 0
     Dim SORT3 As String = "1"
     Dim SORTV1 As String = "1"
     Dim SORTV2 As String = "0"

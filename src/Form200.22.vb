@@ -2,10 +2,6 @@ Partial Public Class Form200
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' &amp;H1000 is the system-modal MsgBox flag, which keeps the question above other windows.
-    ''' </summary>
-    Private Const TopMostMsg As Integer = &H1000 'TopMost MsgBox
-    ''' <summary>
     ''' Replaces the item in row stroka20 with the analogue named by the clicked menu text. Every
     ''' error is swallowed, so a failure leaves the row partly or wholly unchanged without a
     ''' message.

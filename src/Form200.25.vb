@@ -11,10 +11,6 @@ Imports iTextSharp.text.html
 Partial Public Class Form200
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Added to a MsgBox style, &amp;H1000 is the same bit as MsgBoxStyle.SystemModal.
-    ''' </summary>
-    Const TopMostMsg = &H1000
 
     Private Sub ToolStripButton44_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton44.Click
         ' PVidSPEC = 1 exports DataGridView5. Any other value exports DataGridView500, which also

@@ -3,7 +3,6 @@ Imports System.Management
 Partial Public Class Form200
     Inherits System.Windows.Forms.Form
 
-    Private Const TopMostMsg As Integer = &H1000
 
     Private Sub ToolStripButton17_Click(sender As Object, e As EventArgs) Handles ToolStripButton17.Click
         Try

@@ -1,7 +1,6 @@
 Partial Public Class Form200
     Inherits System.Windows.Forms.Form
 
-    Dim Tt As ToolTip
     Public Sub editStart20(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles DataGridView2.EditingControlShowing
         Try
             ' With no rows there is no current cell to read.

@@ -1,14 +1,6 @@
 Partial Public Class Form200
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Declared but not passed below; the SetWindowPos call uses flags &amp;H3 instead.
-    ''' </summary>
-    Private Const SWP_SHOWWINDOW As Integer = &H40
-    <System.Runtime.InteropServices.DllImport("user32.dll", EntryPoint:="SetWindowPos", SetLastError:=True)> _
-    Public Shared Function SetWindowPos(ByVal hWnd As IntPtr, ByVal hWndInsertAfter As IntPtr, ByVal X As Int32, ByVal Y As Int32, ByVal W As Int32, ByVal H As Int32, ByVal uFlags As UInt32) As Boolean
-
-    End Function
 
 
 

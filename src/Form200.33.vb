@@ -1,18 +1,6 @@
 Partial Public Class Form200
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' 4096 is the value of MsgBoxStyle.SystemModal. It is added to the style of the replace
-    ''' prompt.
-    ''' </summary>
-    Private Const TopMostMsg As Integer = 4096
-    Dim Tt As ToolTip
-
-    Public Declare Function SetWindowPos Lib "user32.dll" _
-        (ByVal hWnd As IntPtr, ByVal hWndInsertAfter As IntPtr, _
-        ByVal X As Integer, ByVal Y As Integer, ByVal W As Integer, _
-        ByVal H As Integer, ByVal uFlags As UInteger) _
-        As Boolean
 
     Private Sub ToolStripMenuItem53_Click(sender As Object, e As EventArgs)
         Try

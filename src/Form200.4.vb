@@ -168,7 +168,7 @@ Partial Public Class Form200
                                 ' Set right before each call so it always holds the mark of the
                                 ' row being specified.
                                 Form1.marcaOPOR = DataGridView2(9, f).ToolTipText
-                                Form1.SPEC(DataGridView2(5, f).Value, sv, sv2, VedPr)
+                                Совместная_работа_ZENTATIX.SPEC(DataGridView2(5, f).Value, sv, sv2, VedPr)
 
 
                             End If
@@ -200,20 +200,20 @@ Partial Public Class Form200
                                                 ' ToolStripComboBox2 must have at least as many
                                                 ' items as DataGridView3 has rows, or this index
                                                 ' throws.
-                                                Form1.SPECotv(otvName, ToolStripComboBox2.Items.Item(z), "СИП-4 2х25")
+                                                CObj(Form1).SPECotv(otvName, ToolStripComboBox2.Items.Item(z), "СИП-4 2х25")
                                             End If
                                             If oms2(1) = "Абонентское ответвление (3-фазное)" Then
                                                 otvName = oms(j).Remove(0, oms(j).IndexOf("*") + 1)
 
                                                 Form1.marcaOPOR = DataGridView2(9, i).ToolTipText
-                                                Form1.SPECotv(otvName, ToolStripComboBox2.Items.Item(z), "СИП-4 4х25")
+                                                CObj(Form1).SPECotv(otvName, ToolStripComboBox2.Items.Item(z), "СИП-4 4х25")
 
 
                                             End If
                                             If oms2(1) = "Магистральное ответвление" Then
                                                 otvName = oms(j).Remove(0, oms(j).IndexOf("*") + 1)
                                                 Form1.marcaOPOR = DataGridView2(9, i).ToolTipText
-                                                Form1.SPECmag(otvName, ToolStripComboBox2.Items.Item(z), ToolStripComboBox2.Items.Item(z))
+                                                CObj(Form1).SPECmag(otvName, ToolStripComboBox2.Items.Item(z), ToolStripComboBox2.Items.Item(z))
                                             End If
                                             ' Entries that matched none of the three kinds, such
                                             ' as the pole equipment taken from Item(16), go to
@@ -221,7 +221,7 @@ Partial Public Class Form200
                                             If otvName = "" Then
                                                 otvName = oms(j).Remove(0, oms(j).IndexOf("*") + 1)
                                                 Form1.marcaOPOR = DataGridView2(9, i).ToolTipText
-                                                Form1.SPECdop(otvName, ToolStripComboBox2.Items.Item(z), "")
+                                                Совместная_работа_ZENTATIX.SPECdop(otvName, ToolStripComboBox2.Items.Item(z), "")
                                             End If
                                             ' Whatever otvName holds after the calls replaces
                                             ' everything after the count, so the entry keeps its

@@ -259,13 +259,13 @@ Partial Public Class Form200
                                             ' For "0*label*value" it is "label*value".
                                             poStr = PERPO1(PO2).Remove(0, PERPO1(PO2).IndexOf("*") + 1)
                                             My.Forms.Совместная_работа_ZENTATIX.marcaOPOR = DataGridView2.Item(9, w).ToolTipText
-                                            My.Forms.Совместная_работа_ZENTATIX.SPECotv(poStr, ToolStripComboBox2.Items.Item(PO), "СИП-4 2х25")
+                                            CObj(Form1).SPECotv(poStr, ToolStripComboBox2.Items.Item(PO), "СИП-4 2х25")
                                         End If
 
                                         If split(1) = "Абонентское ответвление (3-фазное)" Then
                                             poStr = PERPO1(PO2).Remove(0, PERPO1(PO2).IndexOf("*") + 1)
                                             My.Forms.Совместная_работа_ZENTATIX.marcaOPOR = DataGridView2.Item(9, w).ToolTipText
-                                            My.Forms.Совместная_работа_ZENTATIX.SPECotv(poStr, ToolStripComboBox2.Items.Item(PO), "СИП-4 4х25")
+                                            CObj(Form1).SPECotv(poStr, ToolStripComboBox2.Items.Item(PO), "СИП-4 4х25")
                                         End If
 
                                         If split(1) = "Магистральное ответвление" Then
@@ -273,7 +273,7 @@ Partial Public Class Form200
                                             My.Forms.Совместная_работа_ZENTATIX.marcaOPOR = DataGridView2.Item(9, w).ToolTipText
                                             ' The main branch passes the same wire name for both
                                             ' wire arguments.
-                                            My.Forms.Совместная_работа_ZENTATIX.SPECmag(poStr, ToolStripComboBox2.Items.Item(PO), ToolStripComboBox2.Items.Item(PO))
+                                            CObj(Form1).SPECmag(poStr, ToolStripComboBox2.Items.Item(PO), ToolStripComboBox2.Items.Item(PO))
                                         End If
 
                                         ' Reached only for entries with none of the three

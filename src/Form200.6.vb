@@ -9,7 +9,6 @@ Imports DocumentFormat.OpenXml
 Partial Public Class Form200
     Inherits System.Windows.Forms.Form
 
-    Private Const TopMostMsg As Integer = &H1000
 
 
     ''' <summary>

@@ -7,7 +7,6 @@ Imports Microsoft
 Partial Public Class Form200
     Inherits System.Windows.Forms.Form
 
-    Dim Tt As ToolTip
     ''' <summary>
     ''' Live input filter for column 1 of DataGridView4. The unit in column 2 picks the rule: "шт."
     ''' allows digits only, any other unit also allows a comma as the decimal separator.

@@ -224,10 +224,6 @@ Partial Public Class Form200
     Friend WithEvents ToolStripButton21 As ToolStripButton
 
     ''' <summary>
-    ''' This constant is typed Int32 to match the msg parameter of SendMessage.
-    ''' </summary>
-    Private Const TopMostMsg As Int32 = 4096 'иниц смену свойств
-    ''' <summary>
     ''' These fields are declared As Object, so the compiler knows none of their members. Calls
     ''' through AcadApp and Activdoc are bound only at run time, and a misspelled member fails only
     ''' then.
@@ -245,7 +241,6 @@ Partial Public Class Form200
     ''' Tt is not declared WithEvents, so no Handles clause can attach to its events, unlike
     ''' ToolTip1.
     ''' </summary>
-    Private Tt As ToolTip
     ''' <summary>
     ''' The trailing As applies to the whole list, so all three names are Integer and start at 0.
     ''' </summary>

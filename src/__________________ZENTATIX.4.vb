@@ -60,12 +60,12 @@ Partial Public Class Совместная_работа_ZENTATIX
 
                     End Try
                     Try
-                        ' The path is a plain concatenation of База_данных.put and column 11. The
+                        ' The path is a plain concatenation of Инфо.put and column 11. The
                         ' FOTO flag becomes 1 only when a file was actually loaded; a missing file
                         ' shows the placeholder image. Image.FromFile keeps the file open until
                         ' the image is disposed.
-                        If IO.File.Exists(База_данных.put + Database1DataSet1.Каталог.Rows(ii)(11)) Then
-                            Инфо.PictureBox1.Image = System.Drawing.Image.FromFile(База_данных.put + Database1DataSet1.Каталог.Rows(ii)(11)) : Инфо.FOTO = 1
+                        If IO.File.Exists(Инфо.put + Database1DataSet1.Каталог.Rows(ii)(11)) Then
+                            Инфо.PictureBox1.Image = System.Drawing.Image.FromFile(Инфо.put + Database1DataSet1.Каталог.Rows(ii)(11)) : Инфо.FOTO = 1
                         Else
                             Инфо.PictureBox1.Image = My.Resources.photo
                         End If
