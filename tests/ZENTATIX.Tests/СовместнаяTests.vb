@@ -1,0 +1,88 @@
+Imports System.IO
+Imports ZENTATIX.Database1DataSet1TableAdapters
+
+Public Class СовместнаяTests
+
+    Private Shared Sub Wait(done As Func(Of Boolean))
+        For k = 1 To 400
+            Application.DoEvents()
+            If done() Then Exit Sub
+            Threading.Thread.Sleep(50)
+        Next
+    End Sub
+
+    ' Presses Enter (the first button, "Да") on the next message box titled t.
+    Private Shared Sub Answer(t As String)
+        Dim th As New Threading.Thread(Sub()
+                                           For k = 1 To 200
+                                               Dim p = Process.Start(New ProcessStartInfo("xdotool", "search --onlyvisible --name ^" & t & "$ key Return") With {.UseShellExecute = False})
+                                               p.WaitForExit()
+                                               If p.ExitCode = 0 Then Exit Sub
+                                               Threading.Thread.Sleep(100)
+                                           Next
+                                       End Sub)
+        th.Start()
+    End Sub
+
+    ' The drawing's КЛ lines (layers of cable blocks) and ВЛ lines (layers of pole blocks) are listed.
+    <Fact>
+    Public Sub DrawingLinesAreListed()
+        Dim dwg = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".dwg")
+        File.WriteAllLines(dwg, {"ZENTATIX-CAD 1",
+            "ENT" & vbTab & "M" & vbTab & "AcDbBlockReference" & vbTab & "Name=Кабельная линия" & vbTab & "EffectiveName=Кабельная линия" & vbTab & "Layer=КЛ-1",
+            "ENT" & vbTab & "M" & vbTab & "AcDbBlockReference" & vbTab & "Name=Муфта" & vbTab & "EffectiveName=Муфта" & vbTab & "Layer=КЛ-2",
+            "ENT" & vbTab & "M" & vbTab & "AcDbBlockReference" & vbTab & "Name=Кабельная линия" & vbTab & "EffectiveName=Кабельная линия" & vbTab & "Layer=КЛ-2",
+            "ENT" & vbTab & "M" & vbTab & "AcDbBlockReference" & vbTab & "Name=Блок_Опора_Нилед" & vbTab & "EffectiveName=Блок_Опора_Нилед" & vbTab & "Layer=ВЛ-1"})
+        Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", dwg)
+        Dim z = ZENTATIX.My.MyProject.Forms.Совместная_работа_ZENTATIX
+        z.Show()
+        Wait(Function() z.CheckedListBox1.Items.Count > 0)
+        Assert.Equal({"КЛ-1", "КЛ-2"}, z.CheckedListBox1.Items.Cast(Of String))
+        Assert.Equal({"ВЛ-1"}, z.CheckedListBox2.Items.Cast(Of String))
+        Assert.Equal("Обновить файл", z.ToolStripButton21.Text)
+        z.Hide()
+    End Sub
+
+    ' Picking a typical project lists its poles under the project row.
+    <Fact>
+    Public Sub TypicalProjectListsItsPoles()
+        Dim z = ZENTATIX.My.MyProject.Forms.Совместная_работа_ZENTATIX
+        Dim f = ZENTATIX.My.MyProject.Forms.Form200
+        f.Show()
+        Dim ds = z.Database1DataSet1
+        Dim pr = ds.Опора.Rows(0)(11).ToString
+        f.ComboBox100.Text = pr
+        Assert.Equal(pr, f.DataGridView2(0, 0).Value)
+        Dim n = ds.Опора.Rows.Cast(Of DataRow).Count(Function(r) r(11).ToString = pr AndAlso r(3).ToString = f.ComboBox37.Text)
+        Assert.True(n > 0)
+        Assert.Equal(n + 1, f.DataGridView2.Rows.Count)
+        f.Hide()
+    End Sub
+
+    ' A new position saved in Инфо is in the catalogue after a new Fill.
+    <Fact>
+    Public Sub NewCataloguePositionIsSaved()
+        Dim dir = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Database1.sdf"), Path.Combine(dir, "Database1.sdf"))
+        AppDomain.CurrentDomain.SetData("DataDirectory", dir)
+        Try
+            Dim f1 = ZENTATIX.My.MyProject.Forms.Form1
+            f1.Show() : f1.Hide()
+            Dim i = ZENTATIX.My.MyProject.Forms.Инфо
+            i.Text = "Создать позицию в каталоге"
+            i.DataGridView2.RowCount = 14
+            i.DataGridView2(1, 0).Value = "Зажим ТЕСТ-1"
+            i.DataGridView2(1, 2).Value = "Тест"
+            i.DataGridView2(1, 8).Value = "шт."
+            i.ComboBox1.Text = "Арматура"
+            Answer("Сообщение")
+            i.ToolStripButton2.PerformClick()
+            Dim ds As New ZENTATIX.Database1DataSet1
+            Call New КаталогTableAdapter().Fill(ds.Каталог)
+            Assert.Contains(ds.Каталог.Rows.Cast(Of DataRow), Function(r) r(1).ToString = "Зажим ТЕСТ-1" AndAlso r(10).ToString = "Тест" AndAlso r(6).ToString = "Арматура")
+            Assert.Equal(1, ZENTATIX.My.MyProject.Forms.Каталог.DataGridView1.Rows.Count)
+        Finally
+            AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
+        End Try
+    End Sub
+End Class
