@@ -11,11 +11,11 @@ Public Class СовместнаяTests
         Next
     End Sub
 
-    ' Presses Enter (the first button, "Да") on the next message box titled t.
-    Private Shared Sub Answer(t As String)
+    ' Clicks "Yes" on the next message box.
+    Private Shared Sub Answer()
         Dim th As New Threading.Thread(Sub()
                                            For k = 1 To 200
-                                               Dim p = Process.Start(New ProcessStartInfo("xdotool", "search --onlyvisible --name ^" & t & "$ key Return") With {.UseShellExecute = False})
+                                               Dim p = Process.Start(New ProcessStartInfo("xdotool", "search --onlyvisible --name ^(Yes|Да)$ mousemove --window %1 5 5 click 1") With {.UseShellExecute = False})
                                                p.WaitForExit()
                                                If p.ExitCode = 0 Then Exit Sub
                                                Threading.Thread.Sleep(100)
@@ -49,13 +49,19 @@ Public Class СовместнаяTests
         Dim z = ZENTATIX.My.MyProject.Forms.Совместная_работа_ZENTATIX
         Dim f = ZENTATIX.My.MyProject.Forms.Form200
         f.Show()
-        Dim ds = z.Database1DataSet1
-        Dim pr = ds.Опора.Rows(0)(11).ToString
+        Dim ds = z.Database1DataSet1, pr = "ТП-10"
+        ds.Проект.Rows.Add(1, pr, "Типовой проект", "ВЛИ 0,4кВ")
+        For k = 1 To 3
+            Dim r = ds.Опора.NewRow()
+            r(0) = k : r(1) = "П" & k : r(2) = "Промежуточная" : r(3) = If(k = 3, "2", "1") : r(4) = "СВ95-3" : r(5) = "1" : r(11) = pr : r(12) = "Зажим ПС*2*шт.^^^"
+            ds.Опора.Rows.Add(r)
+        Next
+        f.ComboBox100.Items.Add(pr)
         f.ComboBox100.Text = pr
         Assert.Equal(pr, f.DataGridView2(0, 0).Value)
-        Dim n = ds.Опора.Rows.Cast(Of DataRow).Count(Function(r) r(11).ToString = pr AndAlso r(3).ToString = f.ComboBox37.Text)
-        Assert.True(n > 0)
-        Assert.Equal(n + 1, f.DataGridView2.Rows.Count)
+        Assert.Equal("1", f.ComboBox37.Text)
+        Assert.Equal({pr, "П1", "П2"}, f.DataGridView2.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value))
+        Assert.Equal("СВ95-3*1*шт.*Зажим ПС*2*шт.", f.DataGridView2(5, 1).Value)
         f.Hide()
     End Sub
 
@@ -75,7 +81,7 @@ Public Class СовместнаяTests
             i.DataGridView2(1, 2).Value = "Тест"
             i.DataGridView2(1, 8).Value = "шт."
             i.ComboBox1.Text = "Арматура"
-            Answer("Сообщение")
+            Answer()
             i.ToolStripButton2.PerformClick()
             Dim ds As New ZENTATIX.Database1DataSet1
             Call New КаталогTableAdapter().Fill(ds.Каталог)
