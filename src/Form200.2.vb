@@ -159,7 +159,7 @@ Partial Public Class Form200
     End Sub
 
 
-    Private Sub ToolStripButton21_MouseEnter(sender As Object, e As System.EventArgs)
+    Private Sub ToolStripButton21_MouseEnter(sender As Object, e As System.EventArgs) Handles ToolStripButton21.MouseEnter
         Try
             Focus()
             [Select]()

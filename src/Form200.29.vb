@@ -17,7 +17,7 @@ Partial Public Class Form200
     ''' sections and the support rows. Almost every step sits in its own Try with an empty Catch, so
     ''' a bad value skips that step or row and the build carries on with the rest.
     ''' </summary>
-    Private Sub ToolStripButton66_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripButton66_Click(sender As Object, e As EventArgs) Handles ToolStripButton66.Click
         Try
             ' ii1 is the top-level group number and becomes 2 once group 1 is done.
             Dim ii1 As Integer = 1

@@ -5,7 +5,7 @@ Partial Public Class Form200
     ''' Flat numbering. Every row whose column 0 is not in the section color gets the next integer
     ''' from 1, so categories and items share one sequence. Section rows get an empty number.
     ''' </summary>
-    Private Sub ToolStripMenuItem51_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripMenuItem51_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem51.Click
         Try
             Dim i As Integer = 1
             Dim j As Integer = 1
@@ -41,7 +41,7 @@ Partial Public Class Form200
     ''' next item number. A section, a category, two items, a category and an item come out as 1,
     ''' 1.1, 1.1.1, 1.1.2, 1.2, 1.2.1.
     ''' </summary>
-    Private Sub ToolStripMenuItem52_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripMenuItem52_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem52.Click
         Try
             Dim i As Integer = 1
             Dim j As Integer = 1
@@ -166,7 +166,7 @@ Partial Public Class Form200
     ''' Moves the current item down one row within its group. Only item rows move, never past the
     ''' last row or across a category or section row.
     ''' </summary>
-    Private Sub ToolStripButton67_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripButton67_Click(sender As Object, e As EventArgs) Handles ToolStripButton67.Click
         Try
             Dim r As Integer = DataGridView330.CurrentRow.Index
             ' If column 0 holds Nothing, ToString throws here and the outer Catch leaves the row
@@ -210,7 +210,7 @@ Partial Public Class Form200
     ''' <summary>
     ''' Moves the current item up one row within its group. The rules mirror the move down.
     ''' </summary>
-    Private Sub ToolStripButton68_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripButton68_Click(sender As Object, e As EventArgs) Handles ToolStripButton68.Click
         Try
             Dim r As Integer = DataGridView330.CurrentRow.Index
             Dim d() As String = DataGridView330.Item(0, (r)).Value.ToString().Split(".")
@@ -271,7 +271,7 @@ Partial Public Class Form200
     ''' Inserts an empty row below the current one. When there is no current cell or the insert
     ''' fails, the Catch appends a row at the end instead.
     ''' </summary>
-    Private Sub ToolStripButton69_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripButton69_Click(sender As Object, e As EventArgs) Handles ToolStripButton69.Click
         Try
             DataGridView330.Rows.Insert((DataGridView330.CurrentCell.RowIndex) + 1)
         Catch ex As Exception
@@ -285,7 +285,7 @@ Partial Public Class Form200
     ''' same group are renumbered. A category or section goes with its whole block after
     ''' confirmation, and its numbers are left for a renumbering run.
     ''' </summary>
-    Private Sub ToolStripButton70_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripButton70_Click(sender As Object, e As EventArgs) Handles ToolStripButton70.Click
         Try
             If DataGridView330.Item(1, DataGridView330.CurrentRow.Index).Style.BackColor <> Color.Yellow And DataGridView330.Item(1, DataGridView330.CurrentRow.Index).Style.BackColor <> Color.FromArgb((255), (192), (192)) Then
                 Dim row As Integer = DataGridView330.CurrentRow.Index
@@ -446,7 +446,7 @@ Partial Public Class Form200
     ''' <summary>
     ''' Sorts the rows between each pair of section rows alphabetically by column 1.
     ''' </summary>
-    Private Sub ToolStripButton71_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripButton71_Click(sender As Object, e As EventArgs) Handles ToolStripButton71.Click
         Try
             Dim message As String = "Отсортировать таблицу по алфавиту???"
             Dim caption As String = "Сообщение"

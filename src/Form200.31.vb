@@ -1,7 +1,7 @@
 Partial Public Class Form200
     Inherits Form
 
-    Private Sub ToolStripButton72_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripButton72_Click(sender As Object, e As EventArgs) Handles ToolStripButton72.Click
         Dim иии1 As Integer = 1
         Dim i, k As String
         Dim l As MsgBoxStyle

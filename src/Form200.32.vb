@@ -17,7 +17,7 @@ Imports System.Data.SQLite
 Partial Public Class Form200
     Inherits System.Windows.Forms.Form
 
-    Private Sub DataGridView500_CellMouseLeave(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub DataGridView500_CellMouseLeave(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView500.CellMouseLeave
         Try
             ' Column or row index -1 is a header cell, which is never recoloured.
             If e.ColumnIndex <> -1 And e.RowIndex <> -1 Then
@@ -57,7 +57,7 @@ Partial Public Class Form200
         End Try
     End Sub
 
-    Private Sub DataGridView500_CellMouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs)
+    Private Sub DataGridView500_CellMouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridView500.CellMouseMove
         Try
             If e.ColumnIndex <> -1 And e.RowIndex <> -1 Then
                 ' Every column gets the hover colour, unlike on leave, where columns 0 to 12 are

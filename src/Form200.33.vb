@@ -2,7 +2,7 @@ Partial Public Class Form200
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub ToolStripMenuItem53_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripMenuItem53_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem53.Click
         Try
             Dim oo As Integer = 1
             Dim op As Integer = 1
@@ -44,7 +44,7 @@ Partial Public Class Form200
         End Try
     End Sub
 
-    Private Sub ToolStripMenuItem54_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripMenuItem54_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem54.Click
         Try
             Dim v5 As Integer = 1
             Dim vj As Integer = 1
@@ -103,7 +103,7 @@ Partial Public Class Form200
         End Try
     End Sub
 
-    Private Sub ToolStripMenuItem55_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripMenuItem55_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem55.Click
         Try
             Dim vj1 As Integer = 1
             Dim vjj1 As Integer = 1
@@ -134,7 +134,7 @@ Partial Public Class Form200
         End Try
     End Sub
 
-    Private Sub DataGridView500_CellMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs)
+    Private Sub DataGridView500_CellMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridView500.CellMouseDown
         Try
             DataGridView500.ClearSelection()
             ' Only columns 1 and 2 open the analog menu. The row and column are kept for the menu
@@ -196,7 +196,7 @@ Partial Public Class Form200
         End Try
     End Sub
 
-    Private Sub ContextMenuStrip100_Click(sender As Object, e As ToolStripItemClickedEventArgs)
+    Private Sub ContextMenuStrip100_Click(sender As Object, e As ToolStripItemClickedEventArgs) Handles ContextMenuStrip100.Click
         Try
             If e.ClickedItem.Text = "АНАЛОГИ" Then Exit Sub
             Dim Message, Capt As String
@@ -299,7 +299,7 @@ Partial Public Class Form200
         End Try
     End Sub
 
-    Private Sub DataGridView500_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub DataGridView500_KeyDown(sender As Object, e As KeyEventArgs) Handles DataGridView500.KeyDown
         Try
             If e.KeyCode = Keys.Delete Then
                 For i = 0 To DataGridView500.SelectedCells.Count - 1
@@ -323,7 +323,7 @@ Partial Public Class Form200
         End Try
     End Sub
 
-    Public Sub editStart5000(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs)
+    Public Sub editStart5000(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView500.EditingControlShowing
         Try
             If DataGridView500.RowCount > 1 Then
                 ' Only columns from 12 up are restricted to numeric input, and only when the grid
@@ -366,7 +366,7 @@ Partial Public Class Form200
         End Try
     End Sub
 
-    Private Sub DataGridView500_CellValueChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub DataGridView500_CellValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles DataGridView500.CellValueChanged
         Try
             ' Yellow section rows are never totalled.
             If DataGridView500.Item(1, DataGridView500.CurrentCell.RowIndex).Style.BackColor = Color.Yellow = False Then

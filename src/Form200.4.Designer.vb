@@ -148,7 +148,7 @@ Partial Class Form200
         Me.ToolStrip4.AutoSize = False
         Me.ToolStrip4.BackColor = System.Drawing.Color.Green
         Me.ToolStrip4.GripStyle = System.Windows.Forms.ToolStripGripStyle.Hidden
-        Me.ToolStrip4.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripButton62, Me.ToolStripSeparator36, Me.ToolStripButton13, Me.ToolStripSeparator41, Me.ToolStripButton12, Me.ToolStripButton14, Me.ToolStripButton15, Me.ToolStripButton16, Me.ToolStripButton64, Me.ToolStripSeparator6, Me.ToolStripButton40, Me.ToolStripSeparator23})
+        Me.ToolStrip4.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripButton62, Me.ToolStripSeparator36, Me.ToolStripButton13, Me.ToolStripButton72, Me.ToolStripSeparator41, Me.ToolStripButton12, Me.ToolStripButton14, Me.ToolStripButton15, Me.ToolStripButton16, Me.ToolStripButton64, Me.ToolStripSeparator6, Me.ToolStripButton40, Me.ToolStripSeparator23})
         Me.ToolStrip4.Location = New System.Drawing.Point(0, 0)
         Me.ToolStrip4.Name = "ToolStrip4"
         Me.ToolStrip4.Size = New System.Drawing.Size(1171, 30)

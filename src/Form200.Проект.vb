@@ -1,4 +1,5 @@
 Partial Public Class Form200
+    Friend WithEvents ToolStripButton72 As New ToolStripButton("Поопорная спецификация")
     ' Typical project picked: its wires, its wire counts and its poles (through ComboBox37).
     Private Sub ComboBox100_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox100.SelectedIndexChanged
         pred = 1
