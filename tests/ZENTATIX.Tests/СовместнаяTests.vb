@@ -11,13 +11,14 @@ Public Class СовместнаяTests
         Next
     End Sub
 
-    ' Clicks "Yes" on the next message box.
-    Private Shared Sub Answer()
+    ' Clicks "Yes" on the next message box (with more, the buttons named until none is left for a while).
+    Private Shared Sub Answer(Optional names As String = "Yes|Да", Optional times As Integer = 1)
         Dim th As New Threading.Thread(Sub()
                                            For k = 1 To 200
-                                               Dim p = Process.Start(New ProcessStartInfo("xdotool", "search --onlyvisible --name ^(Yes|Да)$ mousemove --window %1 5 5 click 1") With {.UseShellExecute = False})
+                                               Dim p = Process.Start(New ProcessStartInfo("xdotool", "search --onlyvisible --name ^(" & names & ")$ mousemove --window %1 5 5 click 1") With {.UseShellExecute = False})
                                                p.WaitForExit()
-                                               If p.ExitCode = 0 Then Exit Sub
+                                               If p.ExitCode = 0 Then times -= 1 : k = 1
+                                               If times = 0 Then Exit Sub
                                                Threading.Thread.Sleep(100)
                                            Next
                                        End Sub)
@@ -43,25 +44,63 @@ Public Class СовместнаяTests
         z.Hide()
     End Sub
 
+    ' Typical project "ТП-10" (poles П1, П2 for one wire, П3 for two) picked in Form200.
+    Private Shared Function Project(f As ZENTATIX.Form200) As String
+        Dim ds = ZENTATIX.My.MyProject.Forms.Совместная_работа_ZENTATIX.Database1DataSet1, pr = "ТП-10"
+        ds.Проект.Clear() : ds.Опора.Clear() : ds.Каталог.Clear()
+        For Each c In {({"СВ95-3", "Стойка", "Железобетонные элементы", "ЖБИ"}), ({"Зажим ПС", "Зажим поддерживающий", "Линейная арматура", "Завод"})}
+            Dim r = ds.Каталог.NewRow()
+            For j = 1 To 22 : If j <> 7 Then r(j) = ""
+            Next
+            r(0) = ds.Каталог.Rows.Count + 1 : r(1) = c(0) : r(2) = c(1) : r(4) = "1" : r(6) = c(2) : r(10) = c(3) : r(13) = "шт."
+            ds.Каталог.Rows.Add(r)
+        Next
+        ds.Проект.Rows.Add(1, pr, "Типовой проект", "ВЛИ 0,4кВ")
+        For k = 1 To 3
+            Dim r = ds.Опора.NewRow()
+            r(0) = k : r(1) = "П" & k : r(2) = "Промежуточная" : r(3) = If(k = 3, "2", "1") : r(4) = "СВ95-3*ЖБИ" : r(5) = "1" : r(11) = pr : r(12) = "Зажим ПС Завод*2*шт.^^^"
+            ds.Опора.Rows.Add(r)
+        Next
+        f.ComboBox100.Items.Clear() : f.ComboBox100.Items.Add(pr)
+        f.ComboBox100.SelectedIndex = -1 : f.ComboBox100.Text = pr
+        Return pr
+    End Function
+
+    ' The general specification of 10 poles of a typical project is exported to .xlsx with its rows.
+    <Fact>
+    Public Sub SpecificationExportsToXlsx()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form200
+        f.Show() : f.Hide()
+        Project(f)
+        f.DataGridView2(2, 1).Value = "10"
+        Answer()
+        f.ToolStripButton13.PerformClick()
+        Dim rows = f.DataGridView5.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(2).Value & "|" & r.Cells(5).Value).ToList
+        Dim i = rows.IndexOf("Зажим ПС|20")
+        Assert.True(i > 0)
+        Dim dir = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
+        Environment.CurrentDirectory = dir
+        Answer("Yes|Да|Save|Сохранить|OK", 3)
+        f.ToolStripButton44.PerformClick()
+        Dim x = Path.Combine(dir, "Спецификация.xlsx")
+        Assert.True(File.Exists(x))
+        Dim ws = CreateObject("Excel.Application").Workbooks.Open(x).Sheets(1)
+        Assert.Equal("Зажим ПС", ws.Range("C" & i + 3).Value)
+        Assert.Equal("20", ws.Range("G" & i + 3).Value.ToString)
+        f.Hide()
+    End Sub
+
     ' Picking a typical project lists its poles under the project row.
     <Fact>
     Public Sub TypicalProjectListsItsPoles()
         Dim z = ZENTATIX.My.MyProject.Forms.Совместная_работа_ZENTATIX
         Dim f = ZENTATIX.My.MyProject.Forms.Form200
         f.Show()
-        Dim ds = z.Database1DataSet1, pr = "ТП-10"
-        ds.Проект.Rows.Add(1, pr, "Типовой проект", "ВЛИ 0,4кВ")
-        For k = 1 To 3
-            Dim r = ds.Опора.NewRow()
-            r(0) = k : r(1) = "П" & k : r(2) = "Промежуточная" : r(3) = If(k = 3, "2", "1") : r(4) = "СВ95-3" : r(5) = "1" : r(11) = pr : r(12) = "Зажим ПС*2*шт.^^^"
-            ds.Опора.Rows.Add(r)
-        Next
-        f.ComboBox100.Items.Add(pr)
-        f.ComboBox100.Text = pr
+        Dim pr = Project(f)
         Assert.Equal(pr, f.DataGridView2(0, 0).Value)
         Assert.Equal("1", f.ComboBox37.Text)
         Assert.Equal({pr, "П1", "П2"}, f.DataGridView2.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value))
-        Assert.Equal("СВ95-3*1*шт.*Зажим ПС*2*шт.", f.DataGridView2(5, 1).Value)
+        Assert.Equal("СВ95-3*ЖБИ*1*шт.*Зажим ПС Завод*2*шт.", f.DataGridView2(5, 1).Value)
         f.Hide()
     End Sub
 
