@@ -30,8 +30,8 @@ Partial Class Совместная_работа_ZENTATIX
         Dim t As New TableLayoutPanel With {.Dock = DockStyle.Fill, .RowCount = 2}
         t.Controls.Add(SplitContainer1, 0, 0) : t.Controls.Add(SplitContainer2, 0, 1)
         GroupBox1.Controls.Add(t)
-        DataGridView1 = New DataGridView With {.ColumnCount = 23, .Visible = False} : DataGridView2 = New DataGridView With {.ColumnCount = 30, .Visible = False}
-        DataGridView22 = New DataGridView With {.ColumnCount = 28, .Visible = False} : DataGridView10 = New DataGridView With {.ColumnCount = 41, .Visible = False}
+        DataGridView1 = New DataGridView With {.ColumnCount = 23, .Visible = False, .AllowUserToAddRows = False} : DataGridView2 = New DataGridView With {.ColumnCount = 30, .Visible = False, .AllowUserToAddRows = False}
+        DataGridView22 = New DataGridView With {.ColumnCount = 28, .Visible = False, .AllowUserToAddRows = False} : DataGridView10 = New DataGridView With {.ColumnCount = 41, .Visible = False, .AllowUserToAddRows = False}
         BackgroundWorker1 = New ComponentModel.BackgroundWorker With {.WorkerSupportsCancellation = True} : Timer3 = New Timer(components) With {.Interval = 500}
         SaveFileDialog1 = New SaveFileDialog : OpenFileDialog1 = New OpenFileDialog
         Database1DataSet1 = New Database1DataSet1

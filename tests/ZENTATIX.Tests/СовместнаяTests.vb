@@ -44,6 +44,35 @@ Public Class СовместнаяTests
         z.Hide()
     End Sub
 
+    ' A "Кабельная линия" block of plan length len on layer, its installed length inst ("" = plan).
+    Private Shared Function Cable(layer As String, x As Integer, len As Integer, inst As String) As String()
+        Dim t = vbTab, r As New List(Of String) From {"ENT" & t & "M" & t & "AcDbBlockReference" & t & "Name=Кабельная линия" & t & "EffectiveName=Кабельная линия" & t & "Layer=" & layer & t & "InsertionPoint=[" & x & ",0,0]"}
+        For Each a In {"1", inst, "", "", "", ""} : r.Add("ATT" & t & "TextString=" & a) : Next
+        For k = 0 To 8 : r.Add("DYN" & t & "P" & k & t & If(k = 3, "#" & len, If(k = 8, "1) 1 Линия", "#0"))) : Next
+        Return r.ToArray
+    End Function
+
+    ' Route totals of a drawing with two cable lines list both with their lengths.
+    <Fact>
+    Public Sub RouteTotalsOfTwoCableLines()
+        Dim dwg = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".dwg")
+        File.WriteAllLines(dwg, {"ZENTATIX-CAD 1"}.Concat(Cable("КЛ-1", 0, 50, "")).Concat(Cable("КЛ-1", 100, 30, "")).Concat(Cable("КЛ-2", 500, 120, "125")))
+        Dim z = ZENTATIX.My.MyProject.Forms.Совместная_работа_ZENTATIX
+        z.Show()
+        Wait(Function() z.ToolStripButton21.Text = "Обновить файл")
+        Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", dwg)
+        Answer()
+        z.ToolStripButton21.PerformClick()
+        Wait(Function() z.CheckedListBox1.Items.Count = 2 AndAlso z.ToolStripButton21.Text = "Обновить файл")
+        z.CheckedListBox1.SetItemChecked(0, True) : z.CheckedListBox1.SetItemChecked(1, True)
+        Answer()
+        z.ToolStripButton1.PerformClick()
+        Dim t = z.RichTextBox2.Text.Replace(vbCr, vbLf)
+        Assert.Contains("КЛ-1 (вся линия)" & vbLf & "Общая (установ.) длина: " & Format(80, "0.0") & " м" & vbLf & "Длина трассы по плану: " & Format(80, "0.0") & " м", t)
+        Assert.Contains("КЛ-2 (вся линия)" & vbLf & "Общая (установ.) длина: " & Format(125, "0.0") & " м" & vbLf & "Длина трассы по плану: " & Format(120, "0.0") & " м", t)
+        z.Hide()
+    End Sub
+
     ' Typical project "ТП-10" (poles П1, П2 for one wire, П3 for two) picked in Form200.
     Private Shared Function Project(f As ZENTATIX.Form200) As String
         Dim ds = ZENTATIX.My.MyProject.Forms.Совместная_работа_ZENTATIX.Database1DataSet1, pr = "ТП-10"
