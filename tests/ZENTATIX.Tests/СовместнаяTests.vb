@@ -133,6 +133,27 @@ Public Class СовместнаяTests
         f.Hide()
     End Sub
 
+    ' Clicking a pole lists its main specification: the stand, then the positions with count and unit.
+    <Fact>
+    Public Sub PoleClickListsItsSpecification()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form200
+        f.Show() : f.Hide()
+        Project(f)
+        GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.DataGridView2, {New DataGridViewCellEventArgs(0, 1)})
+        Assert.Equal({"СВ95-3 ЖБИ|1|шт.", "Зажим ПС Завод|2|шт."}, f.DataGridView4.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value & "|" & r.Cells(1).Value & "|" & r.Cells(2).Value))
+    End Sub
+
+    ' Adding a wire lists the project's poles for two wires.
+    <Fact>
+    Public Sub AddedWireListsPolesForTwoWires()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form200
+        f.Show() : f.Hide()
+        Project(f)
+        GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.Button26, {EventArgs.Empty})
+        Assert.Equal(2, f.DataGridView3.Rows.Count)
+        Assert.Equal({"ТП-10", "П3"}, f.DataGridView2.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value))
+    End Sub
+
     ' A new position saved in Инфо is in the catalogue after a new Fill.
     <Fact>
     Public Sub NewCataloguePositionIsSaved()
