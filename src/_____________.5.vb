@@ -7,9 +7,7 @@ Imports Newtonsoft
 Imports Newtonsoft.Json
 Imports Newtonsoft.Json.Linq
 Imports System.Text.RegularExpressions
-Imports DocumentFormat.OpenXml
 Imports DocumentFormat.OpenXml.Packaging
-Imports DocumentFormat.OpenXml.Spreadsheet
 Imports System.Security
 Imports System.Math
 Imports System.Reflection.Emit

@@ -118,7 +118,7 @@ Partial Class Кабель_Расчет
                                 Try
                                     NomNiti = en(0).TextString
                                     Dim input As String = NomNiti
-                                    Dim matches As String() = Text.RegularExpressions.Regex.Matches(input, "[0-9]+(\[0-9]+)?").Cast(Of Object).Select(Function(M) CType(M, Text.RegularExpressions.Match)).Select(Function(M) M.Groups(0).Value).ToArray()
+                                    Dim matches As String() = System.Text.RegularExpressions.Regex.Matches(input, "[0-9]+(\[0-9]+)?").Cast(Of Object).Select(Function(M) CType(M, System.Text.RegularExpressions.Match)).Select(Function(M) M.Groups(0).Value).ToArray()
 
                                     DataGridView2.Rows.Add()
                                     DataGridView2(0, DataGridView2.RowCount - 1).Value = oBlkRef.Handle

@@ -226,7 +226,7 @@ Partial Public Class Кабель_Расчет
                                 ' give a·10000 + b, e.g. "2-15" gives 20015. The second number
                                 ' must stay below 10000 to keep the order. Any other count
                                 ' shows "-//-" and the key 900000000, so such rows sort last.
-                                Dim results = (From M As Text.RegularExpressions.Match In Text.RegularExpressions.Regex.Matches(HA, "[0-9]+(\[0-9]+)?")
+                                Dim results = (From M As System.Text.RegularExpressions.Match In System.Text.RegularExpressions.Regex.Matches(HA, "[0-9]+(\[0-9]+)?")
                                                Select M.Groups(0).Value).ToArray
 
                                 DataGridView2.Rows.Add()
@@ -621,7 +621,7 @@ Partial Public Class Кабель_Расчет
                             Dim HA1 As String
                             HA1 = n
 
-                            Dim results = (From M As Text.RegularExpressions.Match In Text.RegularExpressions.Regex.Matches(HA1, "[0-9]+(\[0-9]+)?")
+                            Dim results = (From M As System.Text.RegularExpressions.Match In System.Text.RegularExpressions.Regex.Matches(HA1, "[0-9]+(\[0-9]+)?")
                                            Select M.Groups(0).Value).ToArray
 
                             DataGridView2.Rows.Add()
@@ -809,7 +809,7 @@ Partial Public Class Кабель_Расчет
                             Dim HA1 As String
                             HA1 = n
 
-                            Dim results = (From M As Text.RegularExpressions.Match In Text.RegularExpressions.Regex.Matches(HA1, "[0-9]+(\[0-9]+)?")
+                            Dim results = (From M As System.Text.RegularExpressions.Match In System.Text.RegularExpressions.Regex.Matches(HA1, "[0-9]+(\[0-9]+)?")
                                            Select M.Groups(0).Value).ToArray
 
                             DataGridView2.Rows.Add()
