@@ -45,7 +45,7 @@ Partial Public Class Кабель_Расчет
         For i = 0 To g.Rows.Count - 1
             If g.Item(1, i).Value & " " & g.Item(4, i).Value = ToolStripComboBox1.Text Then
                 For r = 0 To PARAM.Length - 1
-                    DataGridView1.Item(1, r).Value = g.Item(If(r < KOL.Length, KOL(r), r + 1), i).Value & ""
+                    DataGridView1.Item(1, r).Value = g.Item(If(r < KOL.Length, KOL(r), If(r = 36, 38, r + 1)), i).Value & ""
                 Next
                 Exit For
             End If
@@ -125,7 +125,7 @@ Partial Public Class Кабель_Расчет
         For Each g In {DataGridView1, DataGridView10, DataGridView20}
             g.Rows.Clear()
             For Each r In d(g.Name)
-                g.Rows.Add(r.ToObject(Of Object())())
+                g.Rows.Add(CType(r.ToObject(GetType(Object())), Object()))
             Next
         Next
     End Sub
@@ -138,8 +138,9 @@ Partial Public Class Кабель_Расчет
     End Sub
 
     Public Sub PDF(f As String)
-        Dim shr = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Fonts), "times.ttf")
-        Dim fnt As New iTextSharp.text.Font(iTextSharp.text.pdf.BaseFont.CreateFont(shr, iTextSharp.text.pdf.BaseFont.IDENTITY_H, iTextSharp.text.pdf.BaseFont.EMBEDDED), 10)
+        iTextSharp.text.FontFactory.RegisterDirectories()
+        Dim shr = If(iTextSharp.text.FontFactory.IsRegistered("times new roman"), "times new roman", "dejavu serif")
+        Dim fnt = iTextSharp.text.FontFactory.GetFont(shr, iTextSharp.text.pdf.BaseFont.IDENTITY_H, iTextSharp.text.pdf.BaseFont.EMBEDDED, 10)
         Dim doc As New iTextSharp.text.Document()
         Using s As New IO.FileStream(f, IO.FileMode.Create)
             iTextSharp.text.pdf.PdfWriter.GetInstance(doc, s)
