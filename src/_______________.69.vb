@@ -3,7 +3,7 @@ Imports System.Text.RegularExpressions
 Partial Public Class Кабель_редактор
     Inherits Form
 
-    Private Sub ToolStripButton1_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripButton1_Click(sender As Object, e As EventArgs) Handles ToolStripButton1.Click
         ' koff is set to 1 here and back to 0 at label 10.
         koff = 1
         Dim STAT As Integer = 0

@@ -22,7 +22,7 @@ Partial Public Class Кабель_редактор
     ''' background and border only, so it looks empty. This matches column 15 being unlocked only
     ''' for "Муфта" in the selection handlers. Any exception leaves the default painting in place.
     ''' </summary>
-    Private Sub DataGridView1_CellPainting(sender As Object, e As System.Windows.Forms.DataGridViewCellPaintingEventArgs)
+    Private Sub DataGridView1_CellPainting(sender As Object, e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles DataGridView1.CellPainting
         Try
             ' RowIndex -1 is the column header row, which is painted as usual.
             If e.ColumnIndex = 15 AndAlso e.RowIndex > -1 Then
@@ -35,7 +35,7 @@ Partial Public Class Кабель_редактор
         End Try
     End Sub
 
-    Private Sub ToolStripButton13_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ToolStripButton13_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripButton13.Click
         Dim ii As Integer = 0
         ' koff stays 1 for the whole refresh and is reset to 0 at a1, which every exit path passes
         ' through.
@@ -185,7 +185,7 @@ a1:
     ''' the columns allowed for that type are unlocked. Yellow cells keep their colours. A type not
     ''' listed here keeps its colours and gains no editable columns.
     ''' </summary>
-    Private Sub ToolStripMenuItem7_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ToolStripMenuItem7_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem7.Click
         Try
             For i As Integer = 0 To DataGridView1.RowCount - 1
                 If DataGridView1.Rows(i).Visible = True Then
@@ -274,7 +274,7 @@ a1:
     ''' Unchecks every visible row and locks all columns except column 1, so a row can be checked
     ''' again. Yellow cells keep their back colour.
     ''' </summary>
-    Private Sub ToolStripMenuItem8_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ToolStripMenuItem8_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem8.Click
         Try
             For i As Integer = 0 To DataGridView1.RowCount - 1
                 If DataGridView1.Rows(i).Visible = True Then
@@ -310,7 +310,7 @@ a1:
     ''' Works like the select-all handler but on rows of the selected cells, hidden rows included. A
     ''' row with several selected cells is processed once per cell, with the same result.
     ''' </summary>
-    Private Sub ToolStripMenuItem33_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ToolStripMenuItem33_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem33.Click
         Try
             For i As Integer = 0 To DataGridView1.SelectedCells.Count - 1
                 Dim row = DataGridView1.Rows(DataGridView1.SelectedCells(i).RowIndex)
@@ -385,7 +385,7 @@ a1:
     ''' <summary>
     ''' Works like the deselect-all handler but on rows of the selected cells, hidden rows included.
     ''' </summary>
-    Private Sub ToolStripMenuItem34_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ToolStripMenuItem34_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem34.Click
         Try
             For i As Integer = 0 To DataGridView1.SelectedCells.Count - 1
                 Dim row = DataGridView1.Rows(DataGridView1.SelectedCells(i).RowIndex)

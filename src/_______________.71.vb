@@ -8,7 +8,7 @@ Partial Public Class Кабель_редактор
     ''' locked, and hidden rows are left untouched. Any exception is swallowed, so a failure partway
     ''' leaves earlier rows changed and skips DLINA.
     ''' </summary>
-    Private Sub ToolStripMenuItem9_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItem9_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem9.Click
         Try
             For i As Integer = 0 To DataGridView1.RowCount - 1 Step +1
                 ' Hidden rows are skipped entirely and keep their previous flag, colours and
@@ -121,7 +121,7 @@ Partial Public Class Кабель_редактор
     ''' Selects every row that has a selected cell, then deselects and locks every other visible
     ''' row. The Tag of column 1 records which rows were picked in this pass.
     ''' </summary>
-    Private Sub ToolStripMenuItem10_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItem10_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem10.Click
         ' koff stays 1 across the whole selection loop, not just around single writes, and is
         ' reset at the end.
         koff = 1
@@ -241,7 +241,7 @@ Partial Public Class Кабель_редактор
     ''' deselects and locks the rest. Only exact equal strings match, so a "Кабельная линия" row
     ''' does not pull in "Кабельная полилиния" rows.
     ''' </summary>
-    Private Sub ToolStripMenuItem15_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItem15_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem15.Click
         Try
             Dim dat As String
             ' stroka must be a valid row index. Otherwise the exception is swallowed and nothing

@@ -17,7 +17,7 @@ Partial Public Class Кабель_редактор
     ''' planned length (column 8) otherwise. Cable types feed the route totals, and every other type
     ''' feeds pipe length (Trs).
     ''' </summary>
-    Private Sub ToolStripButton14_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripButton14_Click(sender As Object, e As EventArgs) Handles ToolStripButton14.Click
 
         Try
             If DataGridView1.Rows.Count = 0 Then
@@ -242,7 +242,7 @@ Partial Public Class Кабель_редактор
     ''' Clears the installed length of checked visible rows, both in the grid and in the block
     ''' attribute, then drops rows whose blocks failed.
     ''' </summary>
-    Private Sub ToolStripMenuItem14_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripMenuItem14_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem14.Click
 
         ' koff stays 1 while this command runs. Every exit reaches label 1, where it is reset to
         ' 0, because all exceptions are caught.

@@ -7,7 +7,7 @@ Partial Class Кабель_редактор
     ''' chosen by the kind in column 6. Each edited column has its own Try, and most of them treat
     ''' any failure as an erased object.
     ''' </summary>
-    Private Sub DataGridView1_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub DataGridView1_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellValueChanged
         ' While koff is 1 the whole handler is skipped; the column 3 branch sets it during its own
         ' cell copies.
         If koff = 0 Then

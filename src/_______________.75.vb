@@ -6,7 +6,7 @@ Partial Class Кабель_редактор
     ''' and styling, 5 and 7 open dialogs, 21 refreshes and 22 re-routes. Each branch sits in its
     ''' own Try, so a failure in one is swallowed and the later checks still run.
     ''' </summary>
-    Private Sub DataGridView1_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub DataGridView1_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellContentClick
         ' Header clicks report index -1 and are ignored.
         If e.RowIndex >= 0 And e.ColumnIndex >= 0 Then
             ' koff stays 1 while the click is handled. Every GoTo 2 lands on the label that resets

@@ -22,7 +22,7 @@ Partial Public Class Кабель_редактор
     ''' Sets koff to 1 for the run; the only reset is at the end, which the GoTo 1 exits and the
     ''' outer catch also reach.
     ''' </summary>
-    Private Sub ToolStripMenuItem35_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripMenuItem35_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem35.Click
         koff = 1
         Try
 

@@ -50,7 +50,7 @@ Partial Public Class Кабель_редактор
     ''' Every filter control ends in FILTRLIN, and exceptions are dropped. A failed filter leaves
     ''' the grid showing its previous rows, with no message.
     ''' </summary>
-    Private Sub ComboBox1_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub ComboBox1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox1.SelectedIndexChanged
 
         Try
             FILTRLIN()
@@ -61,7 +61,7 @@ Partial Public Class Кабель_редактор
         End Try
     End Sub
 
-    Private Sub ComboBox2_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub ComboBox2_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox2.SelectedIndexChanged
 
         Try
             FILTRLIN()
@@ -97,7 +97,7 @@ Partial Public Class Кабель_редактор
         End Try
     End Sub
 
-    Private Sub CheckBox2_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CheckBox2_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox2.CheckedChanged
 
         Try
             FILTRLIN()
@@ -108,7 +108,7 @@ Partial Public Class Кабель_редактор
         End Try
     End Sub
 
-    Private Sub CheckBox3_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CheckBox3_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox3.CheckedChanged
 
         Try
             FILTRLIN()
@@ -119,7 +119,7 @@ Partial Public Class Кабель_редактор
         End Try
     End Sub
 
-    Private Sub CheckBox4_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CheckBox4_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox4.CheckedChanged
 
         Try
             FILTRLIN()
@@ -130,7 +130,7 @@ Partial Public Class Кабель_редактор
         End Try
     End Sub
 
-    Private Sub CheckBox5_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CheckBox5_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox5.CheckedChanged
 
         Try
             FILTRLIN()
@@ -154,7 +154,7 @@ Partial Public Class Кабель_редактор
     ''' the three group buttons back to their "shown" colour. Columns 0, 1, 17 and 18 are not
     ''' touched.
     ''' </summary>
-    Private Sub ToolStripButton6_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripButton6_Click(sender As Object, e As EventArgs) Handles ToolStripButton6.Click
 
         Try
 
@@ -203,7 +203,7 @@ Partial Public Class Кабель_редактор
     ''' group's state, so the colours set here must match the ones tested in the menu handlers and
     ''' in ToolStripButton6.
     ''' </summary>
-    Private Sub ToolStripButton3_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripButton3_Click(sender As Object, e As EventArgs) Handles ToolStripButton3.Click
 
 
         Try
@@ -243,7 +243,7 @@ Partial Public Class Кабель_редактор
     ''' <summary>
     ''' Same toggle as ToolStripButton3, applied to columns 7 to 13 as a single group.
     ''' </summary>
-    Private Sub ToolStripButton4_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripButton4_Click(sender As Object, e As EventArgs) Handles ToolStripButton4.Click
 
         Try
             If Первоначальная.STILLEPRPO = 0 Then
@@ -305,7 +305,7 @@ Partial Public Class Кабель_редактор
     ''' Same toggle as ToolStripButton3, applied to columns 16 and 19. Column 19 has no menu item in
     ''' this file, so this button and ToolStripButton6 are the only controls here that change it.
     ''' </summary>
-    Private Sub ToolStripButton5_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripButton5_Click(sender As Object, e As EventArgs) Handles ToolStripButton5.Click
 
 
         Try
@@ -348,7 +348,7 @@ Partial Public Class Кабель_редактор
     ''' Clicking the main part of the split button opens the column menu, so both parts behave the
     ''' same.
     ''' </summary>
-    Private Sub ToolStripSplitButton1_ButtonClick(sender As Object, e As EventArgs)
+    Private Sub ToolStripSplitButton1_ButtonClick(sender As Object, e As EventArgs) Handles ToolStripSplitButton1.ButtonClick
 
         Try
             ToolStripSplitButton1.ShowDropDown()
@@ -363,7 +363,7 @@ Partial Public Class Кабель_редактор
     ''' correct after the group buttons or ToolStripButton6 have changed columns. The mapping is
     ''' menu item N to column N − 16, for example item 18 to column 2 and item 32 to column 16.
     ''' </summary>
-    Private Sub ToolStripSplitButton1_DropDownOpened(sender As Object, e As EventArgs)
+    Private Sub ToolStripSplitButton1_DropDownOpened(sender As Object, e As EventArgs) Handles ToolStripSplitButton1.DropDownOpened
 
         Try
 
@@ -463,7 +463,7 @@ Partial Public Class Кабель_редактор
     ''' Column visibility follows the item's Checked value at the moment Click runs, not a value
     ''' computed here. The check mark and the column must agree for this to work.
     ''' </summary>
-    Private Sub ToolStripMenuItem18_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripMenuItem18_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem18.Click
 
         Try
             If ToolStripMenuItem18.Checked = True Then
@@ -482,7 +482,7 @@ Partial Public Class Кабель_редактор
         End Try
     End Sub
 
-    Private Sub ToolStripMenuItem19_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripMenuItem19_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem19.Click
 
         Try
             If ToolStripMenuItem19.Checked = True Then
@@ -503,7 +503,7 @@ Partial Public Class Кабель_редактор
     ''' Besides setting column 4, this keeps ToolStripButton3's colour in line with its group
     ''' (columns 4 and 5).
     ''' </summary>
-    Private Sub ToolStripMenuItem20_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripMenuItem20_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem20.Click
 
         Try
             If ToolStripMenuItem20.Checked = True Then
@@ -554,7 +554,7 @@ Partial Public Class Кабель_редактор
     ''' Mirror of ToolStripMenuItem20 for column 5. The same pair test sets ToolStripButton3's
     ''' colour.
     ''' </summary>
-    Private Sub ToolStripMenuItem21_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripMenuItem21_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem21.Click
 
         Try
             If ToolStripMenuItem21.Checked = True Then
@@ -595,7 +595,7 @@ Partial Public Class Кабель_редактор
     ''' <summary>
     ''' Column 6 belongs to no group button. Only this item and ToolStripButton6 change it.
     ''' </summary>
-    Private Sub ToolStripMenuItem22_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripMenuItem22_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem22.Click
 
         Try
             If ToolStripMenuItem22.Checked = True Then
@@ -616,7 +616,7 @@ Partial Public Class Кабель_редактор
     ''' Column 7 is part of ToolStripButton4's group (7 to 13). After the change, the button's
     ''' colour is brought in line with the whole group.
     ''' </summary>
-    Private Sub ToolStripMenuItem23_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripMenuItem23_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem23.Click
 
         Try
             If ToolStripMenuItem23.Checked = True Then
@@ -658,7 +658,7 @@ Partial Public Class Кабель_редактор
         End Try
     End Sub
 
-    Private Sub ToolStripMenuItem24_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripMenuItem24_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem24.Click
 
         Try
             If ToolStripMenuItem24.Checked = True Then
@@ -697,7 +697,7 @@ Partial Public Class Кабель_редактор
         End Try
     End Sub
 
-    Private Sub ToolStripMenuItem25_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripMenuItem25_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem25.Click
 
         Try
             If ToolStripMenuItem25.Checked = True Then
@@ -736,7 +736,7 @@ Partial Public Class Кабель_редактор
         End Try
     End Sub
 
-    Private Sub ToolStripMenuItem26_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripMenuItem26_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem26.Click
 
         Try
             If ToolStripMenuItem26.Checked = True Then
@@ -775,7 +775,7 @@ Partial Public Class Кабель_редактор
         End Try
     End Sub
 
-    Private Sub ToolStripMenuItem27_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripMenuItem27_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem27.Click
 
         Try
             If ToolStripMenuItem27.Checked = True Then

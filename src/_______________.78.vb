@@ -26,7 +26,7 @@ Partial Public Class Кабель_редактор
         End Try
     End Sub
 
-    Private Sub ToolStripMenuItem28_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripMenuItem28_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem28.Click
         Try
             If (ToolStripMenuItem28.Checked) Then
                 DataGridView1.Columns(12).Visible = True
@@ -64,7 +64,7 @@ Partial Public Class Кабель_редактор
         End Try
     End Sub
 
-    Private Sub ToolStripMenuItem29_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripMenuItem29_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem29.Click
         Try
             If (ToolStripMenuItem29.Checked) Then
                 DataGridView1.Columns(13).Visible = True
@@ -97,7 +97,7 @@ Partial Public Class Кабель_редактор
         End Try
     End Sub
 
-    Private Sub ToolStripMenuItem30_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripMenuItem30_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem30.Click
         Try
             If (ToolStripMenuItem30.Checked) Then
                 DataGridView1.Columns(14).Visible = True
@@ -110,7 +110,7 @@ Partial Public Class Кабель_редактор
         End Try
     End Sub
 
-    Private Sub ToolStripMenuItem31_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripMenuItem31_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem31.Click
         Try
             If (ToolStripMenuItem31.Checked) Then
                 DataGridView1.Columns(15).Visible = True
@@ -123,7 +123,7 @@ Partial Public Class Кабель_редактор
         End Try
     End Sub
 
-    Private Sub ToolStripMenuItem32_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripMenuItem32_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem32.Click
         Try
             ' Columns 16 and 19 are always shown or hidden together, and ToolStripButton5 reflects
             ' only that pair.
@@ -161,13 +161,13 @@ Partial Public Class Кабель_редактор
     '==================================
     '==========СОРТИРОВКА ЛИНИЙ==========
     '==================================
-    Private Sub ToolStripButton12_ButtonClick(sender As Object, e As System.EventArgs)
+    Private Sub ToolStripButton12_ButtonClick(sender As Object, e As System.EventArgs) Handles ToolStripButton12.ButtonClick
         Try
             ToolStripButton12.ShowDropDown()
         Catch ex As Exception
         End Try
     End Sub
-    Private Sub ToolStripMenuItem17_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripMenuItem17_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem17.Click
         koff = 1
         Try
             If (DataGridView1.Rows.Count = 0) Then
@@ -422,7 +422,7 @@ metka:
     '===============================================
     '==========УДАЛИТЬ ВЫБРАННЫЕ ЭЛЕМЕНТЫ==========
     '===============================================
-    Private Sub ToolStripButton11_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripButton11_Click(sender As Object, e As EventArgs) Handles ToolStripButton11.Click
 
 
         Try

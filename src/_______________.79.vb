@@ -22,7 +22,7 @@ Partial Public Class Кабель_редактор
 
     Private Const TopMostMsg As Integer = &H1000     'TopMost MsgBox constant
 
-    Private Sub ToolStripButton9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripButton9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton9.Click
 
         koff = 1
 
@@ -74,7 +74,7 @@ Finish:
 
     End Sub
 
-    Private Sub ToolStripButton10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripButton10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton10.Click
 
         koff = 1
 
@@ -121,7 +121,7 @@ Finish:
 
     End Sub
 
-    Private Sub ToolStripMenuItem16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItem16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem16.Click
 
         koff = 1
 
@@ -338,7 +338,7 @@ Finish:
 
     End Sub
 
-    Private Sub ToolStrip1_ItemClicked(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStrip1_ItemClicked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStrip1.ItemClicked
         Try
             ' Leaves 192 pixels of the strip for the other items.
             ToolStripProgressBar1.Width = ToolStrip1.Width - 192
@@ -347,7 +347,7 @@ Finish:
         End Try
     End Sub
 
-    Private Sub ToolStripButton16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripButton16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton16.Click
         Try
             DataGridView1.Columns(16).Visible = True
             DataGridView1.Columns(19).Visible = True
@@ -364,7 +364,7 @@ Finish:
 
     End Sub
 
-    Private Sub ToolStripMenuItem12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItem12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem12.Click
         Try
             ' This inner Catch lets the dialog still open if any prefill step fails, for example
             ' on a Nothing in column 18. Only the fields filled before the failure are set.
@@ -478,7 +478,7 @@ Finish:
         End Try
     End Sub
 
-    Private Sub ToolStripButton18_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripButton18_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton18.Click
         Try
             DataGridView1.Columns(16).Visible = True
             DataGridView1.Columns(19).Visible = True

@@ -7,7 +7,7 @@ Partial Public Class Кабель_редактор11
     Private rng As Random
 
     '-----------------расставить муфты
-    Private Sub ToolStripButton1_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripButton1_Click(sender As Object, e As EventArgs) Handles ToolStripButton1.Click
         Try
             Dim Message, Title As String
             Dim Style As MsgBoxStyle
@@ -138,7 +138,7 @@ Partial Public Class Кабель_редактор11
     End Sub
 
     '----------------------Удалить муфты
-    Private Sub ToolStripButton2_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripButton2_Click(sender As Object, e As EventArgs) Handles ToolStripButton2.Click
         Try
             Dim Message, Title As String
             Dim Style As MsgBoxStyle

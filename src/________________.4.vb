@@ -1,6 +1,5 @@
 Imports System.Data.SqlServerCe
 Imports Microsoft.VisualBasic.ApplicationServices
-Imports DocumentFormat.OpenXml.Office2010.Excel
 
 Partial Public Class Кабель_редактор
     Inherits System.Windows.Forms.Form
@@ -55,7 +54,7 @@ Partial Public Class Кабель_редактор
     ''' The dropdown opens on hover, and any exception from ShowDropDown is ignored so that hovering
     ''' never raises.
     ''' </summary>
-    Private Sub ToolStripSplitButton1_MouseEnter(sender As Object, e As EventArgs)
+    Private Sub ToolStripSplitButton1_MouseEnter(sender As Object, e As EventArgs) Handles ToolStripSplitButton1.MouseEnter
         Try
             ToolStripSplitButton1.ShowDropDown()
         Catch ex As Exception
@@ -63,7 +62,7 @@ Partial Public Class Кабель_редактор
         End Try
     End Sub
 
-    Private Sub ToolStripButton12_MouseEnter(sender As Object, e As EventArgs)
+    Private Sub ToolStripButton12_MouseEnter(sender As Object, e As EventArgs) Handles ToolStripButton12.MouseEnter
         Try
             ToolStripButton12.ShowDropDown()
         Catch ex As Exception
@@ -185,10 +184,10 @@ Partial Public Class Кабель_редактор
 
 
         Try
-            SetDoubleBuffered(DataGridView1)
-            SetDoubleBuffered(DataGridView2)
-            SetDoubleBuffered(DataGridView3)
-            SetDoubleBuffered(DataGridView4)
+            Кабель_Расчет.SetDoubleBuffered(DataGridView1)
+            Кабель_Расчет.SetDoubleBuffered(DataGridView2)
+            Кабель_Расчет.SetDoubleBuffered(DataGridView3)
+            Кабель_Расчет.SetDoubleBuffered(DataGridView4)
         Catch ex As Exception
 
         End Try

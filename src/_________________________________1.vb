@@ -5,7 +5,7 @@ Partial Public Class Кабель_редактор11
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub ToolStripTextBox2_TextChanged(sender As Object, e As EventArgs)
+    Private Sub ToolStripTextBox2_TextChanged(sender As Object, e As EventArgs) Handles ToolStripTextBox2.TextChanged
         Try
             Dim selStart As Integer = ToolStripTextBox2.SelectionStart
             ' The limits are converted from text using the current culture, and later rows compare

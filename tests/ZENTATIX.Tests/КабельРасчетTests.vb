@@ -1,0 +1,129 @@
+Public Class КабельРасчетTests
+    ' АПвПу2г 1x240/35-10 in the catalogue, picked by brand on the form.
+    Private Shared Function Форма() As ZENTATIX.Кабель_Расчет
+        Dim s = ZENTATIX.My.MyProject.Forms.Первоначальная
+        s.MOZHNO10 = 1
+        s.Show() : s.Hide()
+        Dim t = CType(ZENTATIX.My.MyProject.Forms.Первоначальная_База.DataGridView7.DataSource, DataView).Table
+        For Each q In {"50|8,0|0,641|28", "240|18,1|0,125|40"}
+            Dim a = q.Split("|"c)
+            If t.Select("Поле1 = 'АПвПу2г 1x" & a(0) & "/35-10'").Length > 0 Then Continue For
+            Dim v = {"АПвПу2г 1x" & a(0) & "/35-10", "", "", "Завод", "10", a(0), "Алюминий", "многопроволочная", a(1), a(2), a(3), "90", "35", "Медь", "проволоки", "0,8", "0,5", "80", a(0), "", "4", "0,5", "0,5", "0,5", "0,2", "3,5", "3,5", "6", "250", "350", "0", "2400000", "2400000", "0,001", "2,5", "Нет", "", "1600"}
+            Dim r = t.NewRow()
+            For i = 0 To v.Length - 1 : r(i + 1) = v(i) : Next
+            t.Rows.Add(r)
+        Next
+        Dim f = ZENTATIX.My.MyProject.Forms.Кабель_Расчет
+        f.Show()
+        f.FILTR()
+        f.ToolStripComboBox1.Text = "АПвПу2г 1x240/35-10 Завод"
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub Cable10kVGivesHeatingAndShortCircuit()
+        Dim c = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ru-RU")
+        Dim f = Форма()
+        Assert.Equal("10", f.DataGridView1.Item(1, 3).Value)
+        Assert.Equal("240", f.DataGridView1.Item(1, 5).Value)
+        Входные(f)
+        f.TRAN = 1
+        f.ToolStripButton2.PerformClick()
+        Assert.Equal("300", f.TextBox100.Text)
+        Assert.InRange(CDbl(f.TextBox101.Text), 300, 700)
+        Assert.InRange(CDbl(f.TextBox102.Text), 15, 90)
+        Assert.True(CDbl(f.TextBox104.Text) > 10 AndAlso CDbl(f.TextBox105.Text) > 1)
+        f.TRAN = 0 : f.Hide()
+        Threading.Thread.CurrentThread.CurrentCulture = c
+    End Sub
+
+    Private Shared Sub Входные(f As ZENTATIX.Кабель_Расчет)
+        f.TextBox1.Text = "10" : f.TextBox4.Text = "300" : f.TextBox5.Text = "20000" : f.TextBox6.Text = "5000" : f.TextBox7.Text = "1" : f.TextBox8.Text = "1"
+        f.ComboBox201.SelectedIndex = 1 : f.ComboBox202.SelectedIndex = 6 : f.ComboBox203.SelectedIndex = 1
+        f.ComboBox211.Text = "Нет" : f.ComboBox212.Text = "Нет" : f.ComboBox216.Text = "Нет" : f.TextBox502.Text = "20"
+        f.TextBox221.Text = "0,7" : f.TextBox501.Text = "15" : f.TextBox503.Text = "1,2" : f.TextBox504.Text = "1,2" : f.TextBox505.Text = "100"
+        f.DataGridView10.Rows.Clear()
+        f.DataGridView10.Rows.Add("1", "1000", "0", "0", "0", "0", "0", "0", "0")
+    End Sub
+
+    ' ПОДБОР passes over the 50 mm² cable (Iдоп below 300 A) and stops at 240 mm².
+    <Fact>
+    Public Sub SelectionPicksTheFirstCableThatCarriesTheLoad()
+        Dim c = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ru-RU")
+        Dim f = Форма()
+        Входные(f)
+        Assert.Equal("АПвПу2г 1x240/35-10 Завод", f.PODBOR())
+        Assert.Equal("240", f.DataGridView1.Item(1, 5).Value)
+        f.TextBox4.Text = "5000"
+        Assert.Equal("", f.PODBOR())
+        f.Hide()
+        Threading.Thread.CurrentThread.CurrentCulture = c
+    End Sub
+
+    ' The voltage filter keeps only the catalogue rows of that voltage.
+    <Fact>
+    Public Sub VoltageFilterLeavesOtherCablesOut()
+        Dim f = Форма()
+        f.ToolStripComboBox2.Text = "110"
+        f.FILTR()
+        Assert.DoesNotContain("АПвПу2г 1x240/35-10 Завод", f.ToolStripComboBox1.Items.Cast(Of String))
+        f.ToolStripComboBox2.Text = "10"
+        f.FILTR()
+        Assert.Contains("АПвПу2г 1x240/35-10 Завод", f.ToolStripComboBox1.Items.Cast(Of String))
+        f.Hide()
+    End Sub
+
+    ' A saved calculation loads back into the fields and tables; the PDF is written.
+    <Fact>
+    Public Sub SaveLoadAndPdf()
+        Dim f = Форма()
+        Входные(f)
+        Dim j = IO.Path.GetTempFileName(), p = IO.Path.GetTempFileName()
+        f.SOHRANIT(j)
+        f.TextBox4.Text = "1" : f.DataGridView10.Rows.Clear() : f.DataGridView1.Item(1, 5).Value = ""
+        f.ZAGRUZIT(j)
+        Assert.Equal("300", f.TextBox4.Text)
+        Assert.Equal("1000", f.DataGridView10.Item(1, 0).Value)
+        Assert.Equal("240", f.DataGridView1.Item(1, 5).Value)
+        f.PDF(p)
+        Assert.True(New iTextSharp.text.pdf.PdfReader(p).NumberOfPages >= 1)
+        f.Hide()
+    End Sub
+
+    ' The trench window hands the other lines of the trench to the neighbour table.
+    <Fact>
+    Public Sub TrenchLinesBecomeNeighbours()
+        Dim f = Форма()
+        Dim t = ZENTATIX.My.MyProject.Forms.Кабель_Расчёт_траншеи
+        t.Show()
+        f.TextBox112.Text = "30" : f.TextBox221.Text = "0,7"
+        t.ToolStripButton1.PerformClick()
+        f.TextBox112.Text = "25"
+        t.ToolStripButton1.PerformClick()
+        t.DataGridView1.Item(2, 1).Value = "0,5"
+        t.DataGridView1.CurrentCell = t.DataGridView1.Item(0, 0)
+        t.ToolStripButton3.PerformClick()
+        Assert.Equal(1, f.DataGridView20.RowCount - If(f.DataGridView20.AllowUserToAddRows, 1, 0))
+        Assert.Equal("25" & Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator & "00", f.DataGridView20.Item(1, 0).Value)
+        t.Hide() : f.Hide()
+    End Sub
+
+    ' Route rows read from the drawing are chained end to start.
+    <Fact>
+    Public Sub RouteRowsAreChained()
+        Dim f = Форма()
+        Dim g = f.DataGridView2
+        g.Rows.Clear()
+        For Each k In {2, 0, 1}
+            Dim i = g.Rows.Add()
+            g.Item(2, i).Value = "т" & k
+            g.Item(12, i).Value = New Double() {k * 10, 0}
+            g.Item(13, i).Value = New Double() {k * 10 + 10, 0}
+        Next
+        f.SORTIROVCA()
+        Assert.Equal({"т0", "т1", "т2"}, (From r As DataGridViewRow In g.Rows Where Not r.IsNewRow Select CStr(r.Cells(2).Value)).ToArray())
+        f.Hide()
+    End Sub
+End Class
