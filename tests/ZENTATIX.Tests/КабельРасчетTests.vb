@@ -1,10 +1,23 @@
 Public Class КабельРасчетTests
+    Implements IDisposable
+
+    ' The catalogue rows added for a test leave with it.
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each r In Таблица().Select("Поле1 LIKE 'АПвПу2г 1x*'")
+            r.Delete()
+        Next
+    End Sub
+
+    Private Shared Function Таблица() As DataTable
+        Return CType(ZENTATIX.My.MyProject.Forms.Первоначальная_База.DataGridView7.DataSource, DataView).Table
+    End Function
+
     ' АПвПу2г 1x240/35-10 in the catalogue, picked by brand on the form.
     Private Shared Function Форма() As ZENTATIX.Кабель_Расчет
         Dim s = ZENTATIX.My.MyProject.Forms.Первоначальная
         s.MOZHNO10 = 1
         s.Show() : s.Hide()
-        Dim t = CType(ZENTATIX.My.MyProject.Forms.Первоначальная_База.DataGridView7.DataSource, DataView).Table
+        Dim t = Таблица()
         For Each q In {"50|8,0|0,641|28", "240|18,1|0,125|40"}
             Dim a = q.Split("|"c)
             If t.Select("Поле1 = 'АПвПу2г 1x" & a(0) & "/35-10'").Length > 0 Then Continue For
