@@ -3,6 +3,8 @@ Imports System.IO.File
 
 Partial Public Class Привязка
     Inherits System.Windows.Forms.Form
+    Public Activdoc As Object
+    Private Const DISTANCE As Integer = 10
 
     ''' <summary>
     ''' Fits one arc per conductor or fibre cable at the bend between the previous block
