@@ -2,12 +2,29 @@ Imports System.Data.SqlServerCe
 Partial Public Class Form40
     Inherits System.Windows.Forms.Form
 
+    ' Lists the sheets held in massiv (kolvo rows; columns 0-9 are the grid's columns 1-10).
+    Private Sub Form40_Load(sender As Object, e As EventArgs) Handles Me.Load
+        DataGridView1.Rows.Clear()
+        For i = 0 To kolvo - 1
+            Dim n = DataGridView1.Rows.Add()
+            For c = 0 To 9
+                DataGridView1.Rows(n).Cells(c + 1).Value = massiv(i, c)
+            Next
+            DataGridView1.Rows(n).Cells("Вид").Tag = massiv(i, 1)
+            DataGridView1.Rows(n).Cells("СтолбецПечать").Value = "Печать"
+        Next
+    End Sub
+
+    Private Sub Form40_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        DataGridView1.CurrentCell = Nothing
+    End Sub
+
     ''' <summary>
     ''' Selects every row: resets colours, unlocks the editable cells, relocks placeholder cells,
     ''' highlights values that differ from massiv and ticks CHECK. An exception outside the inner
     ''' Try ends the loop, so the remaining rows stay as they were.
     ''' </summary>
-    Private Sub ToolStripMenuItem27_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ToolStripMenuItem27_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem27.Click
         Try
             ' Clearing the current cell first means no cell stays in edit mode while its value,
             ' style and ReadOnly flag are rewritten.
@@ -134,7 +151,7 @@ Partial Public Class Form40
     ''' No select command writes Принтер, Кол, Подпись, Монохром or СтолбецПечать back, so the
     ''' values emptied here stay empty after reselecting.
     ''' </summary>
-    Private Sub ToolStripMenuItem28_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ToolStripMenuItem28_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem28.Click
         Try
             DataGridView1.CurrentCell = Nothing
             For Each r As DataGridViewRow In DataGridView1.Rows
@@ -179,7 +196,7 @@ Partial Public Class Form40
     ''' Selects rows whose Вид tag is "Документ" the same way as selecting all. Every other row,
     ''' including one with no tag, is cleared the same way as clearing all.
     ''' </summary>
-    Private Sub ToolStripMenuItem29_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ToolStripMenuItem29_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem29.Click
         Try
             DataGridView1.CurrentCell = Nothing
             For Each r As DataGridViewRow In DataGridView1.Rows
@@ -318,7 +335,7 @@ Partial Public Class Form40
     ''' Same as selecting documents only, but for rows whose Вид tag is "Чертеж". All other rows are
     ''' cleared.
     ''' </summary>
-    Private Sub ToolStripMenuItem100_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ToolStripMenuItem100_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem100.Click
         Try
             DataGridView1.CurrentCell = Nothing
             For Each r As DataGridViewRow In DataGridView1.Rows

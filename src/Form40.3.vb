@@ -9,7 +9,7 @@ Partial Public Class Form40
     Private Const TopMostMsg As Integer = &H1000
 
 
-    Private Sub ToolStripButton7_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ToolStripButton7_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripButton7.Click
 
         Try
 
@@ -202,6 +202,40 @@ Partial Public Class Form40
         ToolStripProgressBar2.Visible = False
         ToolStripProgressBar2.Value = 0
 
+    End Sub
+
+    ' Plots the paper layouts at the positions in fil ("1#3") of the drawing put\file to PDFs in
+    ' newPath (the drawing's folder\PDF), adding them to files(k...). apps stays open with the
+    ' drawing for the next call; fl = 1 once it is started.
+    Private Sub PDF(put As String, file As String, ByRef newPath As String, podpis As Integer, ByRef apps As Object, ByRef fl As Integer, files() As String, fil As String, ByRef k As Integer, монохромн As Integer)
+        Try
+            Dim path = IO.Path.Combine(put, file)
+            If newPath = "" Then newPath = IO.Path.GetDirectoryName(path) & "\PDF"
+            IO.Directory.CreateDirectory(newPath)
+            If fl = 0 Then
+                apps = CreateObject(progIDstr)
+                fl = 1
+            Else
+                apps.ActiveDocument.Close(False)
+            End If
+            Dim doc = apps.Documents.Open(path, True)
+            If podpis = 0 Then
+                Try : doc.Layers.Item("Слой_Подписи").LayerOn = False : Catch : End Try
+            End If
+            For Each m In fil.Split("#")
+                For Each lay In doc.Layouts
+                    If lay.TabOrder = Val(m) And lay.Name <> "Model" Then
+                        doc.ActiveLayout = lay
+                        lay.ConfigName = "DWG To PDF.pc3"
+                        If монохромн > 0 Then lay.StyleSheet = If(монохромн = 1, "monochrome.ctb", "")
+                        files(k) = newPath & "\" & IO.Path.GetFileNameWithoutExtension(file) & " - " & lay.Name & ".pdf"
+                        doc.Plot.PlotToFile(files(k), "DWG To PDF.pc3")
+                        k = k + 1
+                    End If
+                Next
+            Next
+        Catch ex As Exception
+        End Try
     End Sub
 
 End Class
