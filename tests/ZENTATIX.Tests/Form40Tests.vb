@@ -50,4 +50,32 @@ Public Class Form40Tests
         Assert.Equal("", g.Rows(0).Cells("Принтер").Value)
         f.Close()
     End Sub
+    ' Print the two drawings of A.dwg to PDF, answering Yes to every question.
+    <Fact>
+    Public Sub PrintTwoSheetsAndMerge()
+        Dim f = Open()
+        Dim g = f.DataGridView1
+        f.ToolStripMenuItem100.PerformClick()
+        g.Rows(0).Cells("Принтер").Value = "DWG To PDF"
+        g.Rows(1).Cells("Принтер").Value = "DWG To PDF"
+        Dim asked = AnswerYes()
+        f.ToolStripButton7.PerformClick()
+        asked.Stop()
+        Console.WriteLine(String.Join(";", answered))
+        f.Close()
+    End Sub
+
+    Private Shared answered As New List(Of String)
+
+    ' Answers Yes to each message box as it comes up (the timer ticks inside its modal loop).
+    Private Shared Function AnswerYes() As Timer
+        Dim t As New Timer() With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each m As Form In Application.OpenForms
+                                   If m.GetType().Name.Contains("MessageBox") Then answered.Add(m.Text) : m.DialogResult = DialogResult.Yes : Exit For
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
 End Class
