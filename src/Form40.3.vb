@@ -204,7 +204,7 @@ Partial Public Class Form40
 
     End Sub
 
-    ' Plots the paper layouts at the positions in fil ("1#3") of the drawing put\file to PDFs in
+    ' Plots the paper layouts at the positions in fil ("1#3", Model not counted) of the drawing put\file to PDFs in
     ' newPath (the drawing's folder\PDF), adding them to files(k...). apps stays open with the
     ' drawing for the next call; fl = 1 once it is started.
     Private Sub PDF(put As String, file As String, ByRef newPath As String, podpis As Integer, ByRef apps As Object, ByRef fl As Integer, files() As String, fil As String, ByRef k As Integer, монохромн As Integer)
@@ -219,20 +219,23 @@ Partial Public Class Form40
                 apps.ActiveDocument.Close(False)
             End If
             Dim doc = apps.Documents.Open(path, True)
-            If podpis = 0 Then
-                Try : doc.Layers.Item("Слой_Подписи").LayerOn = False : Catch : End Try
-            End If
-            For Each m In fil.Split("#")
-                For Each lay In doc.Layouts
-                    If lay.TabOrder = Val(m) And lay.Name <> "Model" Then
-                        doc.ActiveLayout = lay
+            Dim pos = 0
+            For i = 0 To doc.Layouts.Count - 1
+                Dim lay = doc.Layouts.Item(i)
+                If lay.Name <> "Model" Then
+                    pos = pos + 1
+                    If Array.IndexOf(fil.Split("#"), CStr(pos)) >= 0 Then
+                        doc.SetVariable("CTAB", lay.Name)
+                        For Each ent In lay.Block
+                            If podpis = 0 And ent.Layer = "Слой_Подписи" Then ent.Visible = False
+                        Next
                         lay.ConfigName = "DWG To PDF.pc3"
                         If монохромн > 0 Then lay.StyleSheet = If(монохромн = 1, "monochrome.ctb", "")
                         files(k) = newPath & "\" & IO.Path.GetFileNameWithoutExtension(file) & " - " & lay.Name & ".pdf"
                         doc.Plot.PlotToFile(files(k), "DWG To PDF.pc3")
                         k = k + 1
                     End If
-                Next
+                End If
             Next
         Catch ex As Exception
         End Try

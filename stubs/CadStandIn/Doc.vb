@@ -18,6 +18,7 @@ Public Class Doc
     Public ReadOnly Property Dictionaries As New Dict
     Public ReadOnly Property Groups As New Coll
     Public ReadOnly Property Layouts As New Coll
+    Public ReadOnly Property Plot As New Plot With {.D = Me}
     Public ReadOnly Property ActiveSelectionSet As New SelSet
     Public Property ActiveLayer As Ent
     Public Commands As New List(Of String)
@@ -331,6 +332,8 @@ End Class
 Public Class Layout
     Public Property Name As String
     Public Property Block As Space
+    Public Property ConfigName As String = ""
+    Public Property StyleSheet As String = ""
 End Class
 
 Public Class SelSets : Inherits Coll
