@@ -976,9 +976,9 @@ Dimens:
                                 ' SOPRB gets the current well and the previous well.
                                 If FF = 1 Then
                                     If rtr = 0 Then
-                                        ZENTATIX.Профиль.SOPRB(rty, Linl, rtgr, PtrL)
+                                        Экспресс_панель.SOPRB(rty, Linl, rtgr, PtrL, bhj, oj)
                                     Else
-                                        ZENTATIX.Профиль.SOPRB(Linl, rty, PtrL, rtgr)
+                                        Экспресс_панель.SOPRB(Linl, rty, PtrL, rtgr, oj, bhj)
                                     End If
                                 End If
                             Catch ex As Exception
@@ -1015,9 +1015,9 @@ Dimens:
                                     Try
                                         If FFx = 1 Then
                                             If rtr = 0 Then
-                                                ZENTATIX.Профиль.SOPRB(rtyx, Linr, rtgrz, PtrR)
+                                                Экспресс_панель.SOPRB(rtyx, Linr, rtgrz, PtrR, bhjx, ojz)
                                             Else
-                                                ZENTATIX.Профиль.SOPRB(Linr, rtyx, PtrR, rtgrz)
+                                                Экспресс_панель.SOPRB(Linr, rtyx, PtrR, rtgrz, ojz, bhjx)
                                             End If
                                         End If
                                     Catch ex As Exception
@@ -1056,9 +1056,9 @@ Dimens:
                                     Try
                                         If FFxs = 1 Then
                                             If rtr = 0 Then
-                                                ZENTATIX.Профиль.SOPRB(rtyxs, Linr2, rtgrzs, PtrR2)
+                                                Экспресс_панель.SOPRB(rtyxs, Linr2, rtgrzs, PtrR2, bhjxs, ojzs)
                                             Else
-                                                ZENTATIX.Профиль.SOPRB(Linr2, rtyxs, PtrR2, rtgrzs)
+                                                Экспресс_панель.SOPRB(Linr2, rtyxs, PtrR2, rtgrzs, ojzs, bhjxs)
                                             End If
                                         End If
                                     Catch ex As Exception
