@@ -17,6 +17,19 @@ Public Class КабельTests
         Return f
     End Function
 
+    ' Answers the next message box with the given button (xdotool).
+    Private Shared Sub Ответить(кнопка As String)
+        Threading.Tasks.Task.Run(Sub()
+                                     For k = 1 To 100
+                                         Threading.Thread.Sleep(300)
+                                         Using p = Process.Start(New ProcessStartInfo("xdotool", "search --onlyvisible --name ^" & кнопка & "$ mousemove --window %1 5 5 click 1") With {.UseShellExecute = False})
+                                             p.WaitForExit()
+                                             If p.ExitCode = 0 Then Exit For
+                                         End Using
+                                     Next
+                                 End Sub)
+    End Sub
+
     Private Shared Sub Ждать(f As ZENTATIX.Кабель_основная)
         While f.BackgroundWorker2.IsBusy : Application.DoEvents() : End While
         Application.DoEvents()
@@ -246,6 +259,24 @@ Public Class КабельTests
             If o.ObjectName = "AcDbBlockReference" Then r.Add(o.EffectiveName & " " & o.Layer)
         Next
         Assert.Equal("ГНБ КЛ-8", r(0))
+        f.Close()
+    End Sub
+    ' Job 6: a pipe block bound to a picked cable segment, between two picked points, on the line's layer.
+    <Fact>
+    Public Sub ТрубаНаКабеле()
+        Dim f = Проложить("КЛ-10")
+        Dim h As String = Nothing
+        For Each o In f.Activdoc.ModelSpace : If h Is Nothing Then h = o.Handle
+        Next
+        File.WriteAllText(Environment.GetEnvironmentVariable("ZENTATIX_CAD_PICKS"), h & " 50,0" & vbLf & "20,0" & vbLf & "30,0" & vbLf)
+        f.TextBox1T.Text = "КЛ-10" : f.TextBox100.Text = "Труба ПНД"
+        Ответить("No")
+        f.ToolStripButton17.PerformClick()
+        Dim r As New List(Of String)
+        For Each o In f.Activdoc.ModelSpace
+            If o.EffectiveName = "Труба" Then r.Add(o.Layer)
+        Next
+        Assert.Equal({"КЛ-10"}, r)
         f.Close()
     End Sub
 End Class
