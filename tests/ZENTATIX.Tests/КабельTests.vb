@@ -17,12 +17,12 @@ Public Class КабельTests
         Return f
     End Function
 
-    ' Answers the next message box with the given button (xdotool).
-    Private Shared Sub Ответить(кнопка As String)
+    ' Answers the next message box with the given button (xdotool), or does что on the window so named.
+    Private Shared Sub Ответить(кнопка As String, Optional что As String = "mousemove --window %1 5 5 click 1")
         Threading.Tasks.Task.Run(Sub()
                                      For k = 1 To 100
                                          Threading.Thread.Sleep(300)
-                                         Using p = Process.Start(New ProcessStartInfo("xdotool", "search --onlyvisible --name ^" & кнопка & "$ mousemove --window %1 5 5 click 1") With {.UseShellExecute = False})
+                                         Using p = Process.Start(New ProcessStartInfo("xdotool", "search --onlyvisible --name ^" & кнопка & "$ " & что) With {.UseShellExecute = False})
                                              p.WaitForExit()
                                              If p.ExitCode = 0 Then Exit For
                                          End Using
@@ -277,6 +277,31 @@ Public Class КабельTests
             If o.EffectiveName = "Труба" Then r.Add(o.Layer)
         Next
         Assert.Equal({"КЛ-10"}, r)
+        f.Close()
+    End Sub
+    ' Job 16: the coordinates statement of a line is written as a .docx, one row a point.
+    <Fact>
+    Public Sub ВедомостьКоординат()
+        Dim f = Проложить("КЛ-11")
+        f.ToolStripButton21.PerformClick()
+        Ждать(f)
+        f.ComboBox6.SelectedItem = "КЛ-11"
+        Dim dir = Path.GetDirectoryName(Environment.GetEnvironmentVariable("ZENTATIX_CAD_PICKS"))
+        f.SaveFileDialog1.InitialDirectory = dir
+        Ответить("Yes")
+        Ответить("OK")
+        Ответить("Save", "key Return")
+        f.ToolStripMenuItem29.PerformClick()
+        ' Under Mono the aborted status thread leaves its window (fStatus) open and modal.
+        For Each fr In Application.OpenForms.Cast(Of Form).ToList()
+            If TypeOf fr Is ZENTATIX.fStatus Then fr.Dispose() Else fr.Enabled = True
+        Next
+        Dim doc = Path.Combine(dir, "Ведомость координат.docx")
+        Assert.True(File.Exists(doc))
+        Using d = DocumentFormat.OpenXml.Packaging.WordprocessingDocument.Open(doc, False)
+            Dim tb = d.MainDocumentPart.Document.Body.Descendants(Of DocumentFormat.OpenXml.Wordprocessing.Table)().First()
+            Assert.Equal(4, tb.Elements(Of DocumentFormat.OpenXml.Wordprocessing.TableRow)().Count())
+        End Using
         f.Close()
     End Sub
 End Class
