@@ -261,3 +261,41 @@ Partial Public Class Кабель_основная
         Button26_Click(sender, e)
     End Sub
 End Class
+
+Partial Public Class Кабель_основная
+    ' "Спецификация выбранного варианта" of the pipe, ГНБ and correction tabs: the variant's specification of that kind
+    ' (row r of the variant in the project) opened in Редактор_траншеи, as Button26 does for the open trench.
+    Private Sub Button19_Click(sender As Object, e As EventArgs) Handles Button19.Click
+        SPECIFIKACIA(TextBox1T.Text, ComboBox5.Text, 1, "Коммуникация", 1, Редактор_траншеи.ComboBox1T)
+    End Sub
+
+    Private Sub Button30_Click(sender As Object, e As EventArgs) Handles Button30.Click
+        SPECIFIKACIA(TextBox1G.Text, ComboBox11.Text, 4, "Закрытый переход", 3, Редактор_траншеи.ComboBox1G)
+    End Sub
+
+    Private Sub Button29_Click(sender As Object, e As EventArgs) Handles Button29.Click
+        SPECIFIKACIA(TextBox10.Text, ComboBox7.Text, 0, "Открытая траншея", 0, Редактор_траншеи.ComboBox1)
+    End Sub
+
+    Private Sub SPECIFIKACIA(lin As String, var As String, r As Integer, vid As String, tab As Integer, cb As Object)
+        For Each ln In ("" & MASSIVPAM).Split("#"c)
+            Dim s As String() = ln.Split("^"c)
+            If s(0) <> lin OrElse s.Length < 2 Then Continue For
+            Dim v As String() = s(1).Split("*"c)
+            For k = 0 To v.Length \ 6 - 1
+                If v(k * 6) <> var Then Continue For
+                Dim nm = v(k * 6 + 1 + r)
+                If nm = "" Then MsgBox("Для данного варианта не выбрана спецификация!!!", MsgBoxStyle.Information + MsgBoxStyle.SystemModal, "Сообщение") : Exit Sub
+                If Not Первоначальная_База.DataGridView8.Rows.Cast(Of DataGridViewRow).Any(Function(g) "" & g.Cells(1).Value = nm AndAlso "" & g.Cells(2).Value = vid) Then
+                    MsgBox("Такой спецификации нет в базе данных!!!", MsgBoxStyle.Information + MsgBoxStyle.SystemModal, "Сообщение") : Exit Sub
+                End If
+                Редактор_траншеи.Show() : Редактор_траншеи.WindowState = FormWindowState.Maximized
+                Редактор_траншеи.TabControl100.SelectedIndex = 0 : Редактор_траншеи.TabControl101.SelectedIndex = tab
+                cb.Text = nm
+                Exit Sub
+            Next
+        Next
+        Dim t As New ToastForm(rng.Next(2000, 2000), "Выберите из списка...!!!") With {.Height = 100}
+        t.Show()
+    End Sub
+End Class
