@@ -52,4 +52,15 @@ Partial Class Инфо
     Private Sub PictureBox1_Click(sender As Object, e As EventArgs) Handles PictureBox1.Click
         If PictureBox1.ContextMenuStrip IsNot Nothing Then ToolStripMenuItem1.PerformClick()
     End Sub
+    ' Mass and load (rows 4, 5) and the composition count take numbers only.
+    Private Sub DataGridView2_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView2.EditingControlShowing, DataGridView3.EditingControlShowing
+        RemoveHandler e.Control.TextChanged, AddressOf Число
+        Dim c = CType(sender, DataGridView).CurrentCell
+        If If(sender Is DataGridView2, c.RowIndex = 4 Or c.RowIndex = 5, c.ColumnIndex = 1) Then AddHandler e.Control.TextChanged, AddressOf Число
+    End Sub
+
+    Private Sub Число(sender As Object, e As EventArgs)
+        Dim t As TextBox = sender, p = t.SelectionStart, v = System.Text.RegularExpressions.Regex.Replace(t.Text, "[^0-9,]", "")
+        If v <> t.Text Then t.Text = v : t.SelectionStart = Math.Max(p - 1, 0)
+    End Sub
 End Class

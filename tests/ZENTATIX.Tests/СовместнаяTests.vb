@@ -180,4 +180,25 @@ Public Class СовместнаяTests
             AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
         End Try
     End Sub
+
+    ' НИЛЕД armature is refused: nothing reaches the catalogue.
+    <Fact>
+    Public Sub NiledArmatureIsRefused()
+        Dim f1 = ZENTATIX.My.MyProject.Forms.Form1
+        f1.Show() : f1.Hide()
+        Dim n = f1.Database1DataSet1.Каталог.Rows.Count
+        Dim i = ZENTATIX.My.MyProject.Forms.Инфо
+        i.Text = "Создать позицию в каталоге"
+        i.DataGridView2.RowCount = 14
+        i.DataGridView2(1, 0).Value = "Зажим ТЕСТ-2"
+        i.DataGridView2(1, 2).Value = "НИЛЕД"
+        i.DataGridView2(1, 8).Value = "шт."
+        i.ComboBox1.Text = "Арматура"
+        Answer("Yes|Да|OK", 2)
+        i.ToolStripButton2.PerformClick()
+        Assert.Equal(n, f1.Database1DataSet1.Каталог.Rows.Count)
+        Assert.True(i.ToolStripButton2.Available)
+        Assert.False(i.ToolStripTextBox1.Available)
+        i.Hide()
+    End Sub
 End Class
