@@ -2,6 +2,14 @@ Imports System.IO
 Imports ZENTATIX.Database1DataSet1TableAdapters
 
 Public Class СовместнаяTests
+    Implements IDisposable
+
+    ' Windows left by a test are disposed (Mono's X11 finalizers fail on forms left undisposed at exit).
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Name <> "Первоначальная").ToList
+            f.Dispose()
+        Next
+    End Sub
 
     Private Shared Sub Wait(done As Func(Of Boolean))
         For k = 1 To 400
