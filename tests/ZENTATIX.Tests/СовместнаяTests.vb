@@ -63,21 +63,62 @@ Public Class СовместнаяTests
     ' Route totals of a drawing with two cable lines list both with their lengths.
     <Fact>
     Public Sub RouteTotalsOfTwoCableLines()
-        Dim dwg = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".dwg")
-        File.WriteAllLines(dwg, {"ZENTATIX-CAD 1"}.Concat(Cable("КЛ-1", 0, 50, "")).Concat(Cable("КЛ-1", 100, 30, "")).Concat(Cable("КЛ-2", 500, 120, "125")))
-        Dim z = ZENTATIX.My.MyProject.Forms.Совместная_работа_ZENTATIX
-        z.Show()
-        Wait(Function() z.ToolStripButton21.Text = "Обновить файл")
-        Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", dwg)
-        Answer()
-        z.ToolStripButton21.PerformClick()
-        Wait(Function() z.CheckedListBox1.Items.Count = 2 AndAlso z.ToolStripButton21.Text = "Обновить файл")
+        Dim z = Drawing(Cable("КЛ-1", 0, 50, "").Concat(Cable("КЛ-1", 100, 30, "")).Concat(Cable("КЛ-2", 500, 120, "125")))
         z.CheckedListBox1.SetItemChecked(0, True) : z.CheckedListBox1.SetItemChecked(1, True)
         Answer()
         z.ToolStripButton1.PerformClick()
         Dim t = z.RichTextBox2.Text.Replace(vbCr, vbLf)
         Assert.Contains("КЛ-1 (вся линия)" & vbLf & "Общая (установ.) длина: " & Format(80, "0.0") & " м" & vbLf & "Длина трассы по плану: " & Format(80, "0.0") & " м", t)
         Assert.Contains("КЛ-2 (вся линия)" & vbLf & "Общая (установ.) длина: " & Format(125, "0.0") & " м" & vbLf & "Длина трассы по плану: " & Format(120, "0.0") & " м", t)
+        z.Hide()
+    End Sub
+
+    <Runtime.InteropServices.DllImport("libX11")> Private Shared Function XOpenDisplay(d As IntPtr) As IntPtr
+    End Function
+    <Runtime.InteropServices.DllImport("libX11")> Private Shared Function XDefaultRootWindow(d As IntPtr) As IntPtr
+    End Function
+    <Runtime.InteropServices.DllImport("libX11")> Private Shared Function XInternAtom(d As IntPtr, n As String, o As Boolean) As IntPtr
+    End Function
+    <Runtime.InteropServices.DllImport("libX11")> Private Shared Function XChangeProperty(d As IntPtr, w As IntPtr, p As IntPtr, t As IntPtr, f As Integer, m As Integer, ByRef v As IntPtr, n As Integer) As Integer
+    End Function
+    <Runtime.InteropServices.DllImport("libX11")> Private Shared Function XFlush(d As IntPtr) As Integer
+    End Function
+
+    ' Makes f the active window as a window manager would (_NET_ACTIVE_WINDOW); Xvfb has none.
+    Private Shared Sub Activate(f As Form)
+        Dim d = XOpenDisplay(IntPtr.Zero), h = f.Handle
+        XChangeProperty(d, XDefaultRootWindow(d), XInternAtom(d, "_NET_ACTIVE_WINDOW", False), New IntPtr(33), 32, 0, h, 1)
+        XFlush(d)
+        Wait(Function() Form.ActiveForm Is f)
+    End Sub
+
+    ' Opens the drawing in the CAD stand-in and waits for the lists of lines.
+    Private Shared Function Drawing(lines As IEnumerable(Of String)) As ZENTATIX.Совместная_работа_ZENTATIX
+        Dim dwg = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".dwg")
+        File.WriteAllLines(dwg, {"ZENTATIX-CAD 1"}.Concat(lines))
+        Dim z = ZENTATIX.My.MyProject.Forms.Совместная_работа_ZENTATIX
+        z.Show()
+        Wait(Function() z.ToolStripButton21.Text = "Обновить файл")
+        Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", dwg)
+        Answer()
+        z.ToolStripButton21.PerformClick()
+        Wait(Function() z.CheckedListBox1.Items.Count > 0 AndAlso z.ToolStripButton21.Text = "Обновить файл")
+        Return z
+    End Function
+
+    ' Pickets every 100 m along a cable line of 250 m.
+    <Fact>
+    Public Sub PicketsAlongCableLine()
+        Dim z = Drawing(Cable("КЛ-1", 0, 250, ""))
+        z.CheckedListBox1.SetItemChecked(0, True)
+        Activate(z)
+        Answer("Yes|Да|OK", 3)
+        z.ToolStripButton3.PerformClick()
+        Dim p As New List(Of String)
+        For Each o In z.Activdoc.ModelSpace
+            If o.ObjectName = "AcDbBlockReference" AndAlso o.EffectiveName = "Пикет" Then p.Add(o.Layer & "|" & o.GetAttributes()(0).TextString & "|" & o.InsertionPoint(0))
+        Next
+        Assert.Equal({"Кабель_Пикет|ПК0|0", "Кабель_Пикет|ПК1|100", "Кабель_Пикет|ПК2|200"}, p)
         z.Hide()
     End Sub
 
