@@ -53,9 +53,9 @@ Public Class СовместнаяTests
     End Sub
 
     ' A "Кабельная линия" block of plan length len on layer, its installed length inst ("" = plan).
-    Private Shared Function Cable(layer As String, x As Integer, len As Integer, inst As String) As String()
+    Private Shared Function Cable(layer As String, x As Integer, len As Integer, inst As String, Optional brand As String = "", Optional n As String = "1") As String()
         Dim t = vbTab, r As New List(Of String) From {"ENT" & t & "M" & t & "AcDbBlockReference" & t & "Name=Кабельная линия" & t & "EffectiveName=Кабельная линия" & t & "Layer=" & layer & t & "InsertionPoint=[" & x & ",0,0]"}
-        For Each a In {"1", inst, "", "", "", ""} : r.Add("ATT" & t & "TextString=" & a) : Next
+        For Each a In {n, inst, "", "", "", brand} : r.Add("ATT" & t & "TextString=" & a) : Next
         For k = 0 To 8 : r.Add("DYN" & t & "P" & k & t & If(k = 3, "#" & len, If(k = 8, "1) 1 Линия", "#0"))) : Next
         Return r.ToArray
     End Function
@@ -122,6 +122,23 @@ Public Class СовместнаяTests
         z.Hide()
     End Sub
 
+    ' The cable journal of a line is written into the table of the journal template (first point in row 3) and saved as a drawing.
+    <Fact>
+    Public Sub CableJournalIsSaved()
+        Dim z = Drawing(Cable("КЛ-1", 0, 100, "", "АПвБбШп 4х240", "1").Concat(Cable("КЛ-1", 100, 150, "", "АПвБбШп 4х240", "2")))
+        z.CheckedListBox1.SetItemChecked(0, True)
+        Activate(z)
+        Dim dir = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
+        Environment.CurrentDirectory = dir
+        Answer("Yes|Да|OK|Save|Сохранить", 4)
+        z.ToolStripButton7.PerformClick()
+        Assert.Equal("Кабельный журнал.dwg", Path.GetFileName(z.SaveFileDialog1.FileName))
+        Dim t = File.ReadAllLines(z.SaveFileDialog1.FileName)
+        Assert.Contains("CELL" & vbTab & "0" & vbTab & "0" & vbTab & "Кабельный журнал", t)
+        Assert.Contains("CELL" & vbTab & "3" & vbTab & "1" & vbTab & "т.1", t)
+        z.Hide()
+    End Sub
+
     ' Typical project "ТП-10" (poles П1, П2 for one wire, П3 for two) picked in Form200.
     Private Shared Function Project(f As ZENTATIX.Form200) As String
         Dim ds = ZENTATIX.My.MyProject.Forms.Совместная_работа_ZENTATIX.Database1DataSet1, pr = "ТП-10"
@@ -160,7 +177,8 @@ Public Class СовместнаяTests
         Environment.CurrentDirectory = dir
         Answer("Yes|Да|Save|Сохранить|OK", 3)
         f.ToolStripButton44.PerformClick()
-        Dim x = Path.Combine(dir, "Спецификация.xlsx")
+        Dim x = f.SaveFileDialog1.FileName
+        Assert.Equal("Спецификация.xlsx", Path.GetFileName(x))
         Assert.True(File.Exists(x))
         Dim ws = CreateObject("Excel.Application").Workbooks.Open(x).Sheets(1)
         Assert.Equal("Зажим ПС", ws.Range("C" & i + 3).Value)
