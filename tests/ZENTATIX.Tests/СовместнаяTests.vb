@@ -2,6 +2,14 @@ Imports System.IO
 Imports ZENTATIX.Database1DataSet1TableAdapters
 
 Public Class СовместнаяTests
+    Implements IDisposable
+
+    ' Windows left by a test are disposed (Mono's X11 finalizers fail on forms left undisposed at exit).
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Name <> "Первоначальная").ToList
+            f.Dispose()
+        Next
+    End Sub
 
     Private Shared Sub Wait(done As Func(Of Boolean))
         For k = 1 To 400
@@ -45,9 +53,9 @@ Public Class СовместнаяTests
     End Sub
 
     ' A "Кабельная линия" block of plan length len on layer, its installed length inst ("" = plan).
-    Private Shared Function Cable(layer As String, x As Integer, len As Integer, inst As String) As String()
+    Private Shared Function Cable(layer As String, x As Integer, len As Integer, inst As String, Optional brand As String = "", Optional n As String = "1") As String()
         Dim t = vbTab, r As New List(Of String) From {"ENT" & t & "M" & t & "AcDbBlockReference" & t & "Name=Кабельная линия" & t & "EffectiveName=Кабельная линия" & t & "Layer=" & layer & t & "InsertionPoint=[" & x & ",0,0]"}
-        For Each a In {"1", inst, "", "", "", ""} : r.Add("ATT" & t & "TextString=" & a) : Next
+        For Each a In {n, inst, "", "", "", brand} : r.Add("ATT" & t & "TextString=" & a) : Next
         For k = 0 To 8 : r.Add("DYN" & t & "P" & k & t & If(k = 3, "#" & len, If(k = 8, "1) 1 Линия", "#0"))) : Next
         Return r.ToArray
     End Function
@@ -55,21 +63,79 @@ Public Class СовместнаяTests
     ' Route totals of a drawing with two cable lines list both with their lengths.
     <Fact>
     Public Sub RouteTotalsOfTwoCableLines()
-        Dim dwg = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".dwg")
-        File.WriteAllLines(dwg, {"ZENTATIX-CAD 1"}.Concat(Cable("КЛ-1", 0, 50, "")).Concat(Cable("КЛ-1", 100, 30, "")).Concat(Cable("КЛ-2", 500, 120, "125")))
-        Dim z = ZENTATIX.My.MyProject.Forms.Совместная_работа_ZENTATIX
-        z.Show()
-        Wait(Function() z.ToolStripButton21.Text = "Обновить файл")
-        Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", dwg)
-        Answer()
-        z.ToolStripButton21.PerformClick()
-        Wait(Function() z.CheckedListBox1.Items.Count = 2 AndAlso z.ToolStripButton21.Text = "Обновить файл")
+        Dim z = Drawing(Cable("КЛ-1", 0, 50, "").Concat(Cable("КЛ-1", 100, 30, "")).Concat(Cable("КЛ-2", 500, 120, "125")))
         z.CheckedListBox1.SetItemChecked(0, True) : z.CheckedListBox1.SetItemChecked(1, True)
         Answer()
         z.ToolStripButton1.PerformClick()
         Dim t = z.RichTextBox2.Text.Replace(vbCr, vbLf)
         Assert.Contains("КЛ-1 (вся линия)" & vbLf & "Общая (установ.) длина: " & Format(80, "0.0") & " м" & vbLf & "Длина трассы по плану: " & Format(80, "0.0") & " м", t)
         Assert.Contains("КЛ-2 (вся линия)" & vbLf & "Общая (установ.) длина: " & Format(125, "0.0") & " м" & vbLf & "Длина трассы по плану: " & Format(120, "0.0") & " м", t)
+        z.Hide()
+    End Sub
+
+    <Runtime.InteropServices.DllImport("libX11")> Private Shared Function XOpenDisplay(d As IntPtr) As IntPtr
+    End Function
+    <Runtime.InteropServices.DllImport("libX11")> Private Shared Function XDefaultRootWindow(d As IntPtr) As IntPtr
+    End Function
+    <Runtime.InteropServices.DllImport("libX11")> Private Shared Function XInternAtom(d As IntPtr, n As String, o As Boolean) As IntPtr
+    End Function
+    <Runtime.InteropServices.DllImport("libX11")> Private Shared Function XChangeProperty(d As IntPtr, w As IntPtr, p As IntPtr, t As IntPtr, f As Integer, m As Integer, ByRef v As IntPtr, n As Integer) As Integer
+    End Function
+    <Runtime.InteropServices.DllImport("libX11")> Private Shared Function XFlush(d As IntPtr) As Integer
+    End Function
+
+    ' Makes f the active window as a window manager would (_NET_ACTIVE_WINDOW); Xvfb has none.
+    Private Shared Sub Activate(f As Form)
+        Dim d = XOpenDisplay(IntPtr.Zero), h = f.Handle
+        XChangeProperty(d, XDefaultRootWindow(d), XInternAtom(d, "_NET_ACTIVE_WINDOW", False), New IntPtr(33), 32, 0, h, 1)
+        XFlush(d)
+        Wait(Function() Form.ActiveForm Is f)
+    End Sub
+
+    ' Opens the drawing in the CAD stand-in and waits for the lists of lines.
+    Private Shared Function Drawing(lines As IEnumerable(Of String)) As ZENTATIX.Совместная_работа_ZENTATIX
+        Dim dwg = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".dwg")
+        File.WriteAllLines(dwg, {"ZENTATIX-CAD 1"}.Concat(lines))
+        Dim z = ZENTATIX.My.MyProject.Forms.Совместная_работа_ZENTATIX
+        z.Show()
+        Wait(Function() z.ToolStripButton21.Text = "Обновить файл")
+        Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", dwg)
+        Answer()
+        z.ToolStripButton21.PerformClick()
+        Wait(Function() z.CheckedListBox1.Items.Count > 0 AndAlso z.ToolStripButton21.Text = "Обновить файл")
+        Return z
+    End Function
+
+    ' Pickets every 100 m along a cable line of 250 m.
+    <Fact>
+    Public Sub PicketsAlongCableLine()
+        Dim z = Drawing(Cable("КЛ-1", 0, 250, ""))
+        z.CheckedListBox1.SetItemChecked(0, True)
+        Activate(z)
+        Answer("Yes|Да|OK", 3)
+        z.ToolStripButton3.PerformClick()
+        Dim p As New List(Of String)
+        For Each o In z.Activdoc.ModelSpace
+            If o.ObjectName = "AcDbBlockReference" AndAlso o.EffectiveName = "Пикет" Then p.Add(o.Layer & "|" & o.GetAttributes()(0).TextString & "|" & o.InsertionPoint(0))
+        Next
+        Assert.Equal({"Кабель_Пикет|ПК0|0", "Кабель_Пикет|ПК1|100", "Кабель_Пикет|ПК2|200"}, p)
+        z.Hide()
+    End Sub
+
+    ' The cable journal of a line is written into the table of the journal template (first point in row 3) and saved as a drawing.
+    <Fact>
+    Public Sub CableJournalIsSaved()
+        Dim z = Drawing(Cable("КЛ-1", 0, 100, "", "АПвБбШп 4х240", "1").Concat(Cable("КЛ-1", 100, 150, "", "АПвБбШп 4х240", "2")))
+        z.CheckedListBox1.SetItemChecked(0, True)
+        Activate(z)
+        Dim dir = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
+        Environment.CurrentDirectory = dir
+        Answer("Yes|Да|OK|Save|Сохранить", 4)
+        z.ToolStripButton7.PerformClick()
+        Assert.Equal("Кабельный журнал.dwg", Path.GetFileName(z.SaveFileDialog1.FileName))
+        Dim t = File.ReadAllLines(z.SaveFileDialog1.FileName)
+        Assert.Contains("CELL" & vbTab & "0" & vbTab & "0" & vbTab & "Кабельный журнал", t)
+        Assert.Contains("CELL" & vbTab & "3" & vbTab & "1" & vbTab & "т.1", t)
         z.Hide()
     End Sub
 
@@ -111,7 +177,8 @@ Public Class СовместнаяTests
         Environment.CurrentDirectory = dir
         Answer("Yes|Да|Save|Сохранить|OK", 3)
         f.ToolStripButton44.PerformClick()
-        Dim x = Path.Combine(dir, "Спецификация.xlsx")
+        Dim x = f.SaveFileDialog1.FileName
+        Assert.Equal("Спецификация.xlsx", Path.GetFileName(x))
         Assert.True(File.Exists(x))
         Dim ws = CreateObject("Excel.Application").Workbooks.Open(x).Sheets(1)
         Assert.Equal("Зажим ПС", ws.Range("C" & i + 3).Value)
@@ -179,5 +246,26 @@ Public Class СовместнаяTests
         Finally
             AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
         End Try
+    End Sub
+
+    ' НИЛЕД armature is refused: nothing reaches the catalogue.
+    <Fact>
+    Public Sub NiledArmatureIsRefused()
+        Dim f1 = ZENTATIX.My.MyProject.Forms.Form1
+        f1.Show() : f1.Hide()
+        Dim n = f1.Database1DataSet1.Каталог.Rows.Count
+        Dim i = ZENTATIX.My.MyProject.Forms.Инфо
+        i.Text = "Создать позицию в каталоге"
+        i.DataGridView2.RowCount = 14
+        i.DataGridView2(1, 0).Value = "Зажим ТЕСТ-2"
+        i.DataGridView2(1, 2).Value = "НИЛЕД"
+        i.DataGridView2(1, 8).Value = "шт."
+        i.ComboBox1.Text = "Арматура"
+        Answer("Yes|Да|OK", 2)
+        i.ToolStripButton2.PerformClick()
+        Assert.Equal(n, f1.Database1DataSet1.Каталог.Rows.Count)
+        Assert.True(i.ToolStripButton2.Available)
+        Assert.False(i.ToolStripTextBox1.Available)
+        i.Hide()
     End Sub
 End Class
