@@ -2,6 +2,13 @@ Imports System.IO
 Imports System.Data.SQLite
 
 Public Class БазаДанныхTests
+    Implements IDisposable
+
+    ' Finalizers of closed forms run while the display is still there, not at domain unload where Mono's fail.
+    Public Sub Dispose() Implements IDisposable.Dispose
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
+    End Sub
 
     ' A copy of the shipped Database1.sdf with the given SQL run on it.
     Private Shared Function База(ParamArray sql As String()) As String
@@ -88,7 +95,11 @@ Public Class БазаДанныхTests
             Assert.Equal("1", g(24, 1).Tag)
             Assert.Equal("Скоба", Значение(own, "SELECT Имя FROM Каталог WHERE Позиция = 'B'"))
             Assert.Equal("1", Значение(own, "SELECT Масса FROM Каталог WHERE Позиция = 'A'"))
-            f.Hide()
+            ' Closing shows the start window again (here behind the licence check).
+            ZENTATIX.My.MyProject.Forms.Первоначальная.MOZHNO10 = 1
+            f.Close()
+            Assert.True(ZENTATIX.My.MyProject.Forms.Первоначальная.Visible)
+            ZENTATIX.My.MyProject.Forms.Первоначальная.Hide()
         Finally
             AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
         End Try
@@ -131,7 +142,7 @@ Public Class БазаДанныхTests
             t.Stop()
             Assert.Equal("Промежуточная новая", Значение(own, "SELECT Тип FROM Опора WHERE Номер = 1"))
             Assert.Equal(3, f.TabControl1.TabPages.Count)
-            f.Hide()
+            f.Close()
         Finally
             AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
         End Try
@@ -160,7 +171,7 @@ Public Class БазаДанныхTests
         f.Button16.PerformClick()
         ZENTATIX.My.MyProject.Forms.Первоначальная_настройки.Загрузить(other)
         t.Stop()
-        ZENTATIX.My.MyProject.Forms.Первоначальная_настройки.Hide()
+        ZENTATIX.My.MyProject.Forms.Первоначальная_настройки.Close()
         Assert.Equal({"Команда выполнена УСПЕШНО!!!"}, answered.ToArray())
         Assert.Equal("2", Значение(local, "SELECT Доп1 FROM Проект WHERE Номер = 8 AND Шифр = 'ИМП-1'"))
         f.Hide()
@@ -181,5 +192,55 @@ Public Class БазаДанныхTests
         Assert.Equal({"Скоба", "A-2"}, {g(1, 1).Value, g(5, 1).Value})
         Assert.True(g.Columns(5).Visible)
         Assert.True(ZENTATIX.My.MyProject.Forms.BIG_DATA.ToolStripMenuItem37.Checked)
+        ZENTATIX.My.MyProject.Forms.BIG_DATA.Dispose()
+    End Sub
+    ' A typical project edited (description, wire ticked) and saved is in Database1.sdf; the wire's flag for it is set.
+    <Fact>
+    Public Sub ПроектПравитсяИСохраняется()
+        Dim own = База(П1, О1, "INSERT INTO [Провода Ункомтех] (Номер, СИП, [Марка провода], Проект) VALUES (1, 'СИП-2', 'СИП-2 3х50', '0')")
+        Try
+            Form1Из(own)
+            Dim f = ZENTATIX.My.MyProject.Forms.База_данных
+            f.Show()
+            f.ListBox1.SelectedIndex = 0
+            Assert.Equal("Описание", f.RichTextBox2.Text)
+            f.ToolStripButton18.PerformClick()
+            Assert.False(f.RichTextBox2.ReadOnly)
+            f.RichTextBox2.Text = "Новое описание"
+            f.CheckedListBox1.SetItemChecked(0, True)
+            answered.Clear()
+            Dim t = Отвечать()
+            f.ToolStripButton19.PerformClick()
+            t.Stop()
+            Assert.Equal("Новое описание", Значение(own, "SELECT Тип FROM Проект WHERE Шифр = 'П1'"))
+            Assert.Equal("1", Значение(own, "SELECT Проект FROM [Провода Ункомтех] WHERE Номер = 1"))
+            Assert.True(f.RichTextBox2.ReadOnly)
+            f.Close()
+        Finally
+            AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
+        End Try
+    End Sub
+    ' "Добавить новые Опоры!" adds every pole marked + in the loaded base, tied to its typical project.
+    <Fact>
+    Public Sub РедакторДобавляетНовыеОпоры()
+        Dim own = База(П1)
+        Dim other = База(П1, О1, О1.Replace("(1, 'О1'", "(2, 'О2'"))
+        AppDomain.CurrentDomain.SetData("DataDirectory", Path.GetDirectoryName(own))
+        Try
+            Dim f = ZENTATIX.My.MyProject.Forms.Редактор_БАЗЫ
+            f.Show()
+            Dim t = Отвечать(f.OpenFileDialog1, other)
+            f.ToolStripButton14.PerformClick()
+            Assert.Equal({"2", "2"}, {f.DataGridView30(27, 0).Tag, f.DataGridView30(27, 1).Tag})
+            f.ToolStripMenuItem3.PerformClick()
+            t.Stop()
+            Assert.Equal(2L, Значение(own, "SELECT COUNT(*) FROM Опора WHERE Проект = 'П1' AND Имя IN ('О1', 'О2')"))
+            Assert.Equal("1", f.DataGridView30(27, 1).Tag)
+            ZENTATIX.My.MyProject.Forms.Первоначальная.MOZHNO10 = 1
+            f.Close()
+            ZENTATIX.My.MyProject.Forms.Первоначальная.Hide()
+        Finally
+            AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
+        End Try
     End Sub
 End Class
