@@ -162,8 +162,10 @@ Partial Public Class Кабель_Расчет
 
     'Обновить файл: активный чертёж и список линий (слоёв)
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
+        Dim Act As Integer = 0
+        Кабель_основная.FunCADminus(Act, Кабель_основная.AcadApp)
+        If Act = 1 Then Exit Sub
         Try
-            Кабель_основная.FunActiv()
             AcadApp = Кабель_основная.AcadApp
             Activdoc = AcadApp.ActiveDocument
             ToolStripLabel2.Text = Activdoc.Name

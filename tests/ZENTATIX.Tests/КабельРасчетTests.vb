@@ -139,4 +139,51 @@ Public Class КабельРасчетTests
         Assert.Equal({"т0", "т1", "т2"}, (From r As DataGridViewRow In g.Rows Where Not r.IsNewRow Select CStr(r.Cells(2).Value)).ToArray())
         f.Hide()
     End Sub
+    ' Line КЛ1 in the drawing (spans of 100 and 200 m and its end point) gives the section lengths.
+    <Fact>
+    Public Sub RouteLengthsFromTheDrawing()
+        Dim dwg = IO.Path.Combine(IO.Path.GetTempPath(), "kl1.dwg")
+        IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Файлы", "Шаблон_кабель.dwg"), dwg, True)
+        Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", dwg)
+        Dim d = CreateObject("AutoCAD.Application").ActiveDocument
+        d.Layers.Add("КЛ1")
+        Dim x = 0.0
+        For Each n In {1, 2, 3}
+            Dim b = d.ModelSpace.InsertBlock(New Double() {x, 0, 0}, "Кабельная линия", 1, 1, 1, 0)
+            b.Layer = "КЛ1"
+            b.GetAttributes()(0).TextString = CStr(n)
+            b.GetDynamicBlockProperties()(3).Value = 100.0 * n
+            b.GetDynamicBlockProperties()(8).Value = If(n = 3, "15) Точка", "1) 1 Линия")
+            x += 100 * n
+        Next
+        Dim f = Форма()
+        Dim p As Control = f.Button2
+        Do While p IsNot Nothing
+            If TypeOf p Is TabPage Then CType(p.Parent, TabControl).SelectedTab = p
+            p = p.Parent
+        Loop
+        f.Button2.PerformClick()
+        Assert.Contains("КЛ1", f.ComboBox6.Items.Cast(Of String))
+        f.ComboBox6.Text = "КЛ1"
+        Assert.Equal(3, f.DataGridView2.RowCount)
+        f.RadioButton1.Checked = True
+        Dim ответ = Threading.Tasks.Task.Run(Sub() Да())
+        f.Button1.PerformClick()
+        Assert.Equal("1 - 3", f.DataGridView10.Item(0, 0).Value)
+        Assert.Equal(Format(300, "0.0"), f.DataGridView10.Item(1, 0).Value)
+        Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", Nothing)
+        f.Hide()
+    End Sub
+
+    ' Clicks Yes in the program's question box, as the user would.
+    Private Shared Sub Да()
+        For k = 1 To 100
+            Threading.Thread.Sleep(300)
+            Dim psi As New ProcessStartInfo("xdotool", "search --onlyvisible --name ^Yes$ mousemove --window %1 5 5 click 1") With {.UseShellExecute = False}
+            Using p = Process.Start(psi)
+                p.WaitForExit()
+                If p.ExitCode = 0 Then Exit Sub
+            End Using
+        Next
+    End Sub
 End Class
