@@ -1,0 +1,81 @@
+Imports System.IO
+
+Public Class Form1Tests
+    ' A new drawing, the picks script and Form1 set for project "ВЛ 0,4 кВ", pole П10-1, wire СИП-2 3х50, line ВЛ-1.
+    Private Shared Function Setup(ParamArray picks() As String) As ZENTATIX.Form1
+        Dim d = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", d & ".dwg")
+        File.WriteAllLines(d & ".txt", picks) : Environment.SetEnvironmentVariable("ZENTATIX_CAD_PICKS", d & ".txt")
+        Dim f = ZENTATIX.My.MyProject.Forms.Form1
+        If f.Database1DataSet1.Опора.Select("Имя = 'П10-1'").Length = 0 Then
+            Dim r = f.Database1DataSet1.Опора.NewRow() : r(1) = "П10-1" : r(11) = "ВЛ 0,4 кВ" : f.Database1DataSet1.Опора.Rows.Add(r)
+        End If
+        f.ComboBox1.Items.Clear() : f.ComboBox1.Items.Add("ВЛ 0,4 кВ") : f.ComboBox1.SelectedIndex = 0
+        f.TextBox1.Text = "ВЛ-1"
+        f.DataGridView2.Rows.Clear() : f.DataGridView2.Rows.Add("СИП-2 3х50", "1")
+        Return f
+    End Function
+
+    Private Shared Function Poles() As List(Of Object)
+        Return CType(CreateObject("AutoCAD.Application").ActiveDocument.ModelSpace, IEnumerable).Cast(Of Object).Where(Function(o) o.EffectiveName = "Блок_Опора_Нилед").ToList()
+    End Function
+
+    ' Three picked points give three poles on the line's layer, numbered, each with its span to the next.
+    <Fact>
+    Public Sub LineOfPolesFromPickedPoints()
+        Setup("0,0", "30,40", "60,40").POSTROENIE(False)
+        Dim p = Poles()
+        Assert.Equal(3, p.Count)
+        Assert.Equal({"1\PП10-1", "2\PП10-1", "3\PП10-1"}, p.Select(Function(o) CStr(o.GetAttributes()(1).TextString)))
+        Assert.All(p, Sub(o) Assert.Equal("ВЛ-1", o.Layer))
+        Assert.Equal("СИП-2 3х50", p(0).GetAttributes()(0).TextString)
+        Assert.Equal({50.0, 30.0, 0.0}, p.Select(Function(o) CDbl(o.GetDynamicBlockProperties()(0).Value)))
+    End Sub
+
+    ' Continuing the line: the last pole's span reaches the first new pole; numbers go on.
+    <Fact>
+    Public Sub ContinuedLineJoinsTheLastPole()
+        Dim f = Setup("0,0", "0,20")
+        f.POSTROENIE(False)
+        File.WriteAllLines(Environment.GetEnvironmentVariable("ZENTATIX_CAD_PICKS"), {"0,50"})
+        File.SetLastWriteTimeUtc(Environment.GetEnvironmentVariable("ZENTATIX_CAD_PICKS"), Date.UtcNow.AddMinutes(1))
+        f.POSTROENIE(True)
+        Dim p = Poles()
+        Assert.Equal(3, p.Count)
+        Assert.Equal(30.0, CDbl(p(1).GetDynamicBlockProperties()(0).Value), 6)
+        Assert.Equal("3\PП10-1", p(2).GetAttributes()(1).TextString)
+    End Sub
+
+    ' The statement of poles has one row a pole after the header.
+    <Fact>
+    Public Sub StatementOfPolesOneRowAPole()
+        Dim f = Setup("0,0", "30,40", "60,40")
+        f.POSTROENIE(False)
+        Dim doc = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".docx")
+        f.VEDOMOSTOPOR(doc)
+        Dim t = CreateObject("Word.Application").Documents.Open(doc).Tables(1)
+        Assert.Equal(4, t.Rows.Count)
+        Assert.StartsWith("2", CStr(t.Cell(3, 1).Range.Text))
+        Assert.StartsWith("П10-1", CStr(t.Cell(3, 2).Range.Text))
+        Assert.StartsWith("30,00; 40,00", CStr(t.Cell(3, 4).Range.Text).Replace(".", ","))
+    End Sub
+
+    ' Repeated wires become "n х(...)"; single ones stay as they are.
+    <Fact>
+    Public Sub WireCalloutGroupsRepeats()
+        Dim r = ""
+        ZENTATIX.My.MyProject.Forms.Form1.VINOSKAOB1("СИП-2 3х50; СИП-2 3х50; СИП-4 2х16", r, "")
+        Assert.Equal("2х(СИП-2 3х50); СИП-4 2х16", r)
+    End Sub
+
+    ' Первоначальная.Button10 opens the overhead-line window.
+    <Fact>
+    Public Sub OpenedFromTheStart()
+        Dim s = ZENTATIX.My.MyProject.Forms.Первоначальная
+        s.MOZHNO10 = 1 : s.Show()
+        s.Button10.PerformClick()
+        Assert.True(ZENTATIX.My.MyProject.Forms.Form1.Visible)
+        Assert.Equal("ЛЭП ПРО", ZENTATIX.My.MyProject.Forms.Form1.Text)
+        ZENTATIX.My.MyProject.Forms.Form1.Hide() : s.Show()
+    End Sub
+End Class
