@@ -87,7 +87,6 @@ Partial Public Class Form200
 
     End Sub
 
-    Dim ll = 0
     Dim SORT3 As String = "1"
     Dim SORTV1 As String = "1"
     Dim SORTV2 As String = "0"
@@ -160,7 +159,7 @@ Partial Public Class Form200
     End Sub
 
 
-    Private Sub ToolStripButton21_MouseEnter(sender As Object, e As System.EventArgs)
+    Private Sub ToolStripButton21_MouseEnter(sender As Object, e As System.EventArgs) Handles ToolStripButton21.MouseEnter
         Try
             Focus()
             [Select]()

@@ -13,7 +13,7 @@ Partial Public Class Экспресс_панель
     ''' pickets or couplings and on one route, fills the first table of a template drawing and saves
     ''' it under a new name. Most step errors are swallowed.
     ''' </summary>
-    Private Sub ToolStripMenuItem117_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItem117_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem117.Click
         Try
             If Namelinii = "" And NameliniiV = "" Then
                 MsgBox("Выберите линию из списка!!!", MsgBoxStyle.Information + MsgBoxStyle.SystemModal, "Сообщение")
@@ -395,7 +395,7 @@ Partial Public Class Экспресс_панель
                                                         For k1 As Integer = 0 To 100
                                                             SimbolChisl0(k1) = ""
                                                         Next
-                                                        GetPropertiesTest(MasF(0), SimbolChisl0)
+                                                        Кабель_основная.GetPropertiesTest(MasF(0), SimbolChisl0)
                                                         If SimbolChisl0(DISTANCE) = "Профиль закрытого перехода" Then
                                                             Dim NameClose As String = SimbolChisl0(6)
                                                             BLOK(KOLzapicey - 1, 6) = NameClose
