@@ -87,19 +87,19 @@ Partial Public Class Form2
                 ' The text is converted to a number using the current culture, which is why the
                 ' key filter allows a comma. Empty or unparsable text throws here. The catch then
                 ' leaves both figures unchanged, and the list reset below still runs.
-                TextBox104.Text = 2 * Math.Round(TextBox101.Text / 1000)
-                TextBox105.Text = Math.Round(TextBox101.Text / 1000)
+                TextBox104.Text = 2 * System.Math.Round(TextBox101.Text / 1000)
+                TextBox105.Text = System.Math.Round(TextBox101.Text / 1000)
             End If
             If ComboBox103.Text = "Средняя" Then
-                TextBox104.Text = 3 * Math.Round(TextBox101.Text / 1000)
-                TextBox105.Text = Math.Round(TextBox101.Text / 1000)
+                TextBox104.Text = 3 * System.Math.Round(TextBox101.Text / 1000)
+                TextBox105.Text = System.Math.Round(TextBox101.Text / 1000)
             End If
             If ComboBox103.Text = "Сложная" Then
                 ' Worked example: 7400 with "Сложная" gives Math.Round(7.4) = 7, so TextBox104 =
                 ' 35 and TextBox105 = 14. Math.Round rounds halves to even, so 2500 gives 2 and
                 ' 3500 gives 4.
-                TextBox104.Text = 5 * Math.Round(TextBox101.Text / 1000)
-                TextBox105.Text = 2 * Math.Round(TextBox101.Text / 1000)
+                TextBox104.Text = 5 * System.Math.Round(TextBox101.Text / 1000)
+                TextBox105.Text = 2 * System.Math.Round(TextBox101.Text / 1000)
             End If
         Catch ex As Exception
         End Try
@@ -147,16 +147,16 @@ Partial Public Class Form2
     Private Sub TextBox101_TextChanged(sender As Object, e As EventArgs) Handles TextBox101.TextChanged
         Try
             If ComboBox103.Text = "Простая" Then
-                TextBox104.Text = 2 * Math.Round(TextBox101.Text / 1000)
-                TextBox105.Text = Math.Round(TextBox101.Text / 1000)
+                TextBox104.Text = 2 * System.Math.Round(TextBox101.Text / 1000)
+                TextBox105.Text = System.Math.Round(TextBox101.Text / 1000)
             End If
             If ComboBox103.Text = "Средняя" Then
-                TextBox104.Text = 3 * Math.Round(TextBox101.Text / 1000)
-                TextBox105.Text = Math.Round(TextBox101.Text / 1000)
+                TextBox104.Text = 3 * System.Math.Round(TextBox101.Text / 1000)
+                TextBox105.Text = System.Math.Round(TextBox101.Text / 1000)
             End If
             If ComboBox103.Text = "Сложная" Then
-                TextBox104.Text = 5 * Math.Round(TextBox101.Text / 1000)
-                TextBox105.Text = 2 * Math.Round(TextBox101.Text / 1000)
+                TextBox104.Text = 5 * System.Math.Round(TextBox101.Text / 1000)
+                TextBox105.Text = 2 * System.Math.Round(TextBox101.Text / 1000)
             End If
         Catch ex As Exception
         End Try

@@ -125,16 +125,16 @@ Partial Public Class Form2
                                                     ' The length is TextBox101 × ComboBox37 × (1 +
                                                     ' TextBox106 / 100), rounded to whole metres by "0".
                                                     ' For example, 1000 × 2 × 1.02 gives 2040.
-                                                    DataGridView330.Item(2, j8).Value = Format(CDbl(DataGridView330.Item(2, j8).Value) + CType(TextBox101.Text, Double) * CDbl(ComboBox37.Text) * (1 + (CDbl(TextBox106.Text) / 100)), "0")
+                                                    DataGridView330.Item(2, j8).Value = Strings.Format(CDbl(DataGridView330.Item(2, j8).Value) + CType(TextBox101.Text, Double) * CDbl(ComboBox37.Text) * (1 + (CDbl(TextBox106.Text) / 100)), "0")
                                                 Else
                                                     ' When ComboBox37 is hidden, the length is tripled
                                                     ' unless the name contains СИП-1, СИП-2 or СИП-4.
                                                     ' For example, 1000 m with a 2 % reserve gives 3060
                                                     ' for other wires and 1020 for those.
                                                     If Not DataGridView3.Item(0, c4).Value.ToString.Contains("СИП-1") And Not DataGridView3.Item(0, c4).Value.ToString.Contains("СИП-2") And Not DataGridView3.Item(0, c4).Value.ToString.Contains("СИП-4") Then
-                                                        DataGridView330.Item(2, j8).Value = Format(CDbl(DataGridView330.Item(2, j8).Value) + 3 * CType(TextBox101.Text, Double) * (1 + (CDbl(TextBox106.Text) / 100)), "0")
+                                                        DataGridView330.Item(2, j8).Value = Strings.Format(CDbl(DataGridView330.Item(2, j8).Value) + 3 * CType(TextBox101.Text, Double) * (1 + (CDbl(TextBox106.Text) / 100)), "0")
                                                     Else
-                                                        DataGridView330.Item(2, j8).Value = Format(CDbl(DataGridView330.Item(2, j8).Value) + CType(TextBox101.Text, Double) * (1 + (CDbl(TextBox106.Text) / 100)), "0")
+                                                        DataGridView330.Item(2, j8).Value = Strings.Format(CDbl(DataGridView330.Item(2, j8).Value) + CType(TextBox101.Text, Double) * (1 + (CDbl(TextBox106.Text) / 100)), "0")
                                                     End If
                                                 End If
                                             Catch ex As Exception
@@ -152,12 +152,12 @@ Partial Public Class Form2
                                             ' branch above, without a previous total.
                                             Try
                                                 If ComboBox37.Visible = True Then
-                                                    DataGridView330.Item(2, DataGridView330.Rows.Count - 1).Value = Format(CType(TextBox101.Text, Double) * CDbl(ComboBox37.Text) * (1 + (CDbl(TextBox106.Text) / 100)), "0")
+                                                    DataGridView330.Item(2, DataGridView330.Rows.Count - 1).Value = Strings.Format(CType(TextBox101.Text, Double) * CDbl(ComboBox37.Text) * (1 + (CDbl(TextBox106.Text) / 100)), "0")
                                                 Else
                                                     If Not DataGridView3.Item(0, c4).Value.ToString.Contains("СИП-1") And Not DataGridView3.Item(0, c4).Value.ToString.Contains("СИП-2") And Not DataGridView3.Item(0, c4).Value.ToString.Contains("СИП-4") Then
-                                                        DataGridView330.Item(2, DataGridView330.Rows.Count - 1).Value = Format(3 * CType(TextBox101.Text, Double) * (1 + (CDbl(TextBox106.Text) / 100)), "0")
+                                                        DataGridView330.Item(2, DataGridView330.Rows.Count - 1).Value = Strings.Format(3 * CType(TextBox101.Text, Double) * (1 + (CDbl(TextBox106.Text) / 100)), "0")
                                                     Else
-                                                        DataGridView330.Item(2, DataGridView330.Rows.Count - 1).Value = Format(CType(TextBox101.Text, Double) * (1 + (CDbl(TextBox106.Text) / 100)), "0")
+                                                        DataGridView330.Item(2, DataGridView330.Rows.Count - 1).Value = Strings.Format(CType(TextBox101.Text, Double) * (1 + (CDbl(TextBox106.Text) / 100)), "0")
                                                     End If
                                                 End If
                                             Catch ex As Exception
@@ -174,7 +174,7 @@ Partial Public Class Form2
                                     DataGridView330.Item(1, DataGridView330.Rows.Count - 1).Value = DataGridView3.Item(0, c4).Value
                                     DataGridView330.Item(3, DataGridView330.Rows.Count - 1).Value = "м"
                                     Try
-                                        DataGridView330.Item(2, DataGridView330.Rows.Count - 1).Value = Format(CType(TextBox101.Text, Double) * (1 + (CDbl(TextBox106.Text) / 100)), "0")
+                                        DataGridView330.Item(2, DataGridView330.Rows.Count - 1).Value = Strings.Format(CType(TextBox101.Text, Double) * (1 + (CDbl(TextBox106.Text) / 100)), "0")
                                     Catch ex As Exception
 
                                     End Try
@@ -228,9 +228,9 @@ Partial Public Class Form2
                                                                 ' rounds to whole units; the trim at the end evens
                                                                 ' out the display.
                                                                 If forel(3) = "шт." Then
-                                                                    DataGridView330.Item(2, j3).Value = Format(CDbl(DataGridView10K.Item(4, c4).Value) * (1 + ((CDbl(TextBox106.Text) / 100))) * CDbl(forel(2)) + CDbl(DataGridView330.Item(2, j3).Value), "0.00")
+                                                                    DataGridView330.Item(2, j3).Value = Strings.Format(CDbl(DataGridView10K.Item(4, c4).Value) * (1 + ((CDbl(TextBox106.Text) / 100))) * CDbl(forel(2)) + CDbl(DataGridView330.Item(2, j3).Value), "0.00")
                                                                 Else
-                                                                    DataGridView330.Item(2, j3).Value = Format((1 + ((CDbl(TextBox106.Text) / 100))) * CDbl(forel(2)) + CDbl(DataGridView330.Item(2, j3).Value), "0.00")
+                                                                    DataGridView330.Item(2, j3).Value = Strings.Format((1 + ((CDbl(TextBox106.Text) / 100))) * CDbl(forel(2)) + CDbl(DataGridView330.Item(2, j3).Value), "0.00")
                                                                 End If
                                                             Catch ex As Exception
 
@@ -248,9 +248,9 @@ Partial Public Class Form2
                                                         DataGridView330.Item(3, DataGridView330.RowCount - 1).Value = "м"
                                                         DataGridView330.Item(4, DataGridView330.RowCount - 1).Value = ""
                                                         If forel(3) = "шт." Then
-                                                            DataGridView330.Item(2, DataGridView330.RowCount - 1).Value = Format(CDbl(DataGridView10K.Item(4, c4).Value) * (1 + ((CDbl(TextBox106.Text) / 100))) * CDbl(forel(2)), "0")
+                                                            DataGridView330.Item(2, DataGridView330.RowCount - 1).Value = Strings.Format(CDbl(DataGridView10K.Item(4, c4).Value) * (1 + ((CDbl(TextBox106.Text) / 100))) * CDbl(forel(2)), "0")
                                                         Else
-                                                            DataGridView330.Item(2, DataGridView330.RowCount - 1).Value = Format((1 + ((CDbl(TextBox106.Text) / 100))) * CDbl(forel(2)), "0")
+                                                            DataGridView330.Item(2, DataGridView330.RowCount - 1).Value = Strings.Format((1 + ((CDbl(TextBox106.Text) / 100))) * CDbl(forel(2)), "0")
                                                         End If
                                                         nachstolb = nachstolb + 1
                                                     End If
@@ -270,9 +270,9 @@ Partial Public Class Form2
                                                         If DataGridView330.Item(1, j3).Value = Form1.Database1DataSet1.Кабель.Rows(c6).Item(1) Then
                                                             Try
                                                                 If forel(4) = "шт." Then
-                                                                    DataGridView330.Item(2, j3).Value = Format(CDbl(DataGridView10K.Item(4, c4).Value) * (1 + ((CDbl(TextBox106.Text) / 100))) * CDbl(forel(3)) + CDbl(DataGridView330.Item(2, j3).Value), "0.00")
+                                                                    DataGridView330.Item(2, j3).Value = Strings.Format(CDbl(DataGridView10K.Item(4, c4).Value) * (1 + ((CDbl(TextBox106.Text) / 100))) * CDbl(forel(3)) + CDbl(DataGridView330.Item(2, j3).Value), "0.00")
                                                                 Else
-                                                                    DataGridView330.Item(2, j3).Value = Format((1 + ((CDbl(TextBox106.Text) / 100))) * CDbl(forel(3)) + CDbl(DataGridView330.Item(2, j3).Value), "0.00")
+                                                                    DataGridView330.Item(2, j3).Value = Strings.Format((1 + ((CDbl(TextBox106.Text) / 100))) * CDbl(forel(3)) + CDbl(DataGridView330.Item(2, j3).Value), "0.00")
                                                                 End If
                                                             Catch ex As Exception
 
@@ -288,9 +288,9 @@ Partial Public Class Form2
                                                         DataGridView330.Item(3, DataGridView330.RowCount - 1).Value = "м"
                                                         DataGridView330.Item(4, DataGridView330.RowCount - 1).Value = ""
                                                         If forel(4) = "шт." Then
-                                                            DataGridView330.Item(2, DataGridView330.RowCount - 1).Value = Format(CDbl(DataGridView10K.Item(4, c4).Value) * (1 + ((CDbl(TextBox106.Text) / 100))) * CDbl(forel(3)), "0")
+                                                            DataGridView330.Item(2, DataGridView330.RowCount - 1).Value = Strings.Format(CDbl(DataGridView10K.Item(4, c4).Value) * (1 + ((CDbl(TextBox106.Text) / 100))) * CDbl(forel(3)), "0")
                                                         Else
-                                                            DataGridView330.Item(2, DataGridView330.RowCount - 1).Value = Format((1 + ((CDbl(TextBox106.Text) / 100))) * CDbl(forel(3)), "0")
+                                                            DataGridView330.Item(2, DataGridView330.RowCount - 1).Value = Strings.Format((1 + ((CDbl(TextBox106.Text) / 100))) * CDbl(forel(3)), "0")
                                                         End If
                                                         nachstolb = nachstolb + 1
                                                     End If
@@ -608,9 +608,9 @@ Partial Public Class Form2
                                                         ' the whole cable-line pass.
                                                         Try
                                                             If forel(3) <> "" Then
-                                                                naim = Format(kol * CDbl(forel(3)) / del, "0.00")
+                                                                naim = Strings.Format(kol * CDbl(forel(3)) / del, "0.00")
                                                             Else
-                                                                naim = Format(kol * CDbl(forel(2)) / del, "0.00")
+                                                                naim = Strings.Format(kol * CDbl(forel(2)) / del, "0.00")
                                                             End If
                                                         Catch ex As Exception
 
@@ -777,9 +777,9 @@ Partial Public Class Form2
                                                         Else
                                                             Try
                                                                 If forel(3) <> "" Then
-                                                                    naim = Format(kol * CDbl(forel(3)) / del, "0.00")
+                                                                    naim = Strings.Format(kol * CDbl(forel(3)) / del, "0.00")
                                                                 Else
-                                                                    naim = Format(kol * CDbl(forel(2)) / del, "0.00")
+                                                                    naim = Strings.Format(kol * CDbl(forel(2)) / del, "0.00")
                                                                 End If
                                                             Catch ex As Exception
 

@@ -73,7 +73,7 @@ Partial Public Class Form2
                             ' Length is property 0 times the multiplier, divided by the drawing
                             ' scale, kept as text with one decimal. For example 12500 * 2 / 100
                             ' gives "250.0".
-                            DataGridView201.Item(2, DataGridView201.Rows.Count - 1).Value = Format(vardynamicblockpropertiesBl(0).value * koeff / Form1.MASHTAB, "0.0") 'значение прмера длины
+                            DataGridView201.Item(2, DataGridView201.Rows.Count - 1).Value = Strings.Format(vardynamicblockpropertiesBl(0).value * koeff / Form1.MASHTAB, "0.0") 'значение прмера длины
                         End If
                         Try 'Это проверка на условие чтобы отображать неправильные провода (которых нет в базе)
                             'Определяем в какой строке проверочного столбца подставить проверку 1
@@ -109,7 +109,7 @@ Partial Public Class Form2
                                     ' catalogue row, after the whole catalogue was scanned without
                                     ' Exit For. An empty catalogue leaves the row unmarked.
                                     If i = Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1 And (Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(1) + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(2) <> str Or mass_pr(stroka_pr) = "1") Then
-                                        DataGridView201.Item(3, DataGridView201.Rows.Count - 1).Style.BackColor = Color.Red
+                                        DataGridView201.Item(3, DataGridView201.Rows.Count - 1).Style.BackColor = System.Drawing.Color.Red
                                     End If
                                 End If
                             Next
@@ -126,7 +126,7 @@ Partial Public Class Form2
                                     ' parsed back with CDbl and rounded to one decimal again after
                                     ' each addition. Format and CDbl both use the current culture,
                                     ' which keeps that round trip consistent.
-                                    DataGridView201.Item(2, h).Value = Format(CDbl(DataGridView201.Item(2, h).Value) + CDbl(vardynamicblockpropertiesBl(0).value * koeff / Form1.MASHTAB), "0.0") 'если проводник уже был то мы к существующему количеству добавляем еще
+                                    DataGridView201.Item(2, h).Value = Strings.Format(CDbl(DataGridView201.Item(2, h).Value) + CDbl(vardynamicblockpropertiesBl(0).value * koeff / Form1.MASHTAB), "0.0") 'если проводник уже был то мы к существующему количеству добавляем еще
                                 End If
                                 Exit For
                             Else
@@ -138,7 +138,7 @@ Partial Public Class Form2
                                     DataGridView201.Item(0, DataGridView201.Rows.Count - 1).Value = True
                                     DataGridView201.Item(1, DataGridView201.Rows.Count - 1).Value = str
                                     If vardynamicblockpropertiesBl(23).value <> "2. Только опора" Then
-                                        DataGridView201.Item(2, DataGridView201.Rows.Count - 1).Value = Format(vardynamicblockpropertiesBl(0).value * koeff / Form1.MASHTAB, "0.0") 'значение прмера длины
+                                        DataGridView201.Item(2, DataGridView201.Rows.Count - 1).Value = Strings.Format(vardynamicblockpropertiesBl(0).value * koeff / Form1.MASHTAB, "0.0") 'значение прмера длины
                                     End If
                                     Try 'Это проверка на условие чтобы отображать неправильные провода (которых нет в базе)
                                         'Определяем в какой строке проверочного столбца подставить проверку 1
@@ -160,7 +160,7 @@ Partial Public Class Form2
                                                 Exit For
                                             Else
                                                 If i = Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1 And (Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(1) + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(2) <> str Or mass_pr(stroka_pr) = "1") Then
-                                                    DataGridView201.Item(3, DataGridView201.Rows.Count - 1).Style.BackColor = Color.Red
+                                                    DataGridView201.Item(3, DataGridView201.Rows.Count - 1).Style.BackColor = System.Drawing.Color.Red
                                                 End If
                                             End If
                                         Next
@@ -187,7 +187,7 @@ Partial Public Class Form2
                             If vardynamicblockpropertiesBl(23).value <> "2. Только опора" Then
                                 ' No multiplier applies in this section. Each entry adds the plain
                                 ' scaled span length.
-                                DataGridView201.Item(2, DataGridView201.Rows.Count - 1).Value = Format(vardynamicblockpropertiesBl(0).value / Form1.MASHTAB, "0.0") 'значение прмера длины
+                                DataGridView201.Item(2, DataGridView201.Rows.Count - 1).Value = Strings.Format(vardynamicblockpropertiesBl(0).value / Form1.MASHTAB, "0.0") 'значение прмера длины
                             End If
                             Try 'Это проверка на условие чтобы отображать неправильные провода (которых нет в базе)
                                 '------------------------
@@ -200,7 +200,7 @@ Partial Public Class Form2
                                         Exit For
                                     Else
                                         If i = Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1 And (Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(1) + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(2) <> str Or mass_pr(proect) = "1") Then
-                                            DataGridView201.Item(3, DataGridView201.Rows.Count - 1).Style.BackColor = Color.Red
+                                            DataGridView201.Item(3, DataGridView201.Rows.Count - 1).Style.BackColor = System.Drawing.Color.Red
                                         End If
                                     End If
                                 Next
@@ -210,7 +210,7 @@ Partial Public Class Form2
                             For h = 0 To DataGridView201.Rows.Count - 1 'пройдем по созданному ранее массиву с данными проводом
                                 If DataGridView201.Item(1, h).Value = str Then 'проверим существует ли такой провод в нашей таблице
                                     If vardynamicblockpropertiesBl(23).value <> "2. Только опора" Then
-                                        DataGridView201.Item(2, h).Value = Format(CDbl(DataGridView201.Item(2, h).Value) + CDbl(vardynamicblockpropertiesBl(0).value) / Form1.MASHTAB, "0.0") 'если проводник уже был то мы к существующему количеству добавляем еще
+                                        DataGridView201.Item(2, h).Value = Strings.Format(CDbl(DataGridView201.Item(2, h).Value) + CDbl(vardynamicblockpropertiesBl(0).value) / Form1.MASHTAB, "0.0") 'если проводник уже был то мы к существующему количеству добавляем еще
                                     End If
                                     Exit For
                                 Else
@@ -219,7 +219,7 @@ Partial Public Class Form2
                                         DataGridView201.Item(0, DataGridView201.Rows.Count - 1).Value = True
                                         DataGridView201.Item(1, DataGridView201.Rows.Count - 1).Value = str
                                         If vardynamicblockpropertiesBl(23).value <> "2. Только опора" Then
-                                            DataGridView201.Item(2, DataGridView201.Rows.Count - 1).Value = Format(CDbl(vardynamicblockpropertiesBl(0).value) / Form1.MASHTAB, "0.0") 'значение прмера длины
+                                            DataGridView201.Item(2, DataGridView201.Rows.Count - 1).Value = Strings.Format(CDbl(vardynamicblockpropertiesBl(0).value) / Form1.MASHTAB, "0.0") 'значение прмера длины
                                         End If
                                         Try 'Это проверка на условие чтобы отображать неправильные провода (которых нет в базе)
                                             '------------------------
@@ -230,7 +230,7 @@ Partial Public Class Form2
                                                     Exit For
                                                 Else
                                                     If i = Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1 And (Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(1) + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(2) <> str Or mass_pr(proect) = "1") Then
-                                                        DataGridView201.Item(3, DataGridView201.Rows.Count - 1).Style.BackColor = Color.Red
+                                                        DataGridView201.Item(3, DataGridView201.Rows.Count - 1).Style.BackColor = System.Drawing.Color.Red
                                                     End If
                                                 End If
                                             Next
@@ -263,7 +263,7 @@ Partial Public Class Form2
                         DataGridView201.Item(0, DataGridView201.Rows.Count - 1).Value = True
                         DataGridView201.Item(1, DataGridView201.Rows.Count - 1).Value = str
                         If vardynamicblockpropertiesBl(23).value <> "2. Только опора" Then
-                            DataGridView201.Item(2, DataGridView201.Rows.Count - 1).Value = Format(vardynamicblockpropertiesBl(0).value * koefff / Form1.MASHTAB, "0.0") 'значение прмера длины
+                            DataGridView201.Item(2, DataGridView201.Rows.Count - 1).Value = Strings.Format(vardynamicblockpropertiesBl(0).value * koefff / Form1.MASHTAB, "0.0") 'значение прмера длины
                         End If
                         Try 'Это проверка на условие чтобы отображать неправильные провода (которых нет в базе)
                             '------------------------
@@ -274,7 +274,7 @@ Partial Public Class Form2
                                     Exit For
                                 Else
                                     If i = Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1 And (Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(1) + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(2) <> str Or mass_pr(proect) = "1") Then
-                                        DataGridView201.Item(3, DataGridView201.Rows.Count - 1).Style.BackColor = Color.Red
+                                        DataGridView201.Item(3, DataGridView201.Rows.Count - 1).Style.BackColor = System.Drawing.Color.Red
                                     End If
                                 End If
                             Next
@@ -286,7 +286,7 @@ Partial Public Class Form2
                                 If vardynamicblockpropertiesBl(23).value <> "2. Только опора" Then
                                     ' koefff doubles the scaled span here just as when the row is
                                     ' created, so repeated blocks accumulate the same way.
-                                    DataGridView201.Item(2, h).Value = Format(CDbl(DataGridView201.Item(2, h).Value) + CDbl(vardynamicblockpropertiesBl(0).value) * koefff / Form1.MASHTAB, "0.0") 'если проводник уже был то мы к существующему количеству добавляем еще
+                                    DataGridView201.Item(2, h).Value = Strings.Format(CDbl(DataGridView201.Item(2, h).Value) + CDbl(vardynamicblockpropertiesBl(0).value) * koefff / Form1.MASHTAB, "0.0") 'если проводник уже был то мы к существующему количеству добавляем еще
                                 End If
                                 Exit For
                             Else
@@ -295,7 +295,7 @@ Partial Public Class Form2
                                     DataGridView201.Item(0, DataGridView201.Rows.Count - 1).Value = True
                                     DataGridView201.Item(1, DataGridView201.Rows.Count - 1).Value = str
                                     If vardynamicblockpropertiesBl(23).value <> "2. Только опора" Then
-                                        DataGridView201.Item(2, DataGridView201.Rows.Count - 1).Value = Format(CDbl(vardynamicblockpropertiesBl(0).value) * koefff / Form1.MASHTAB, "0.0") 'значение прмера длины
+                                        DataGridView201.Item(2, DataGridView201.Rows.Count - 1).Value = Strings.Format(CDbl(vardynamicblockpropertiesBl(0).value) * koefff / Form1.MASHTAB, "0.0") 'значение прмера длины
                                     End If
                                     Try 'Это проверка на условие чтобы отображать неправильные провода (которых нет в базе)
                                         '------------------------
@@ -306,7 +306,7 @@ Partial Public Class Form2
                                                 Exit For
                                             Else
                                                 If i = Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1 And (Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(1) + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(2) <> str Or mass_pr(proect) = "1") Then
-                                                    DataGridView201.Item(3, DataGridView201.Rows.Count - 1).Style.BackColor = Color.Red
+                                                    DataGridView201.Item(3, DataGridView201.Rows.Count - 1).Style.BackColor = System.Drawing.Color.Red
                                                 End If
                                             End If
                                         Next

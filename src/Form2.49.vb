@@ -300,7 +300,7 @@ Partial Public Class Form2
                 nomz = 0
                 PERE6 = ""
                 ' Runs the calculation for one line layer over the whole selection.
-                zapolnenie1(PERE2(PIRV), nomz, PERE6, ss1)
+                zapolnenie10(PERE2(PIRV), nomz, PERE6, ss1)
                 ' nomz 0 with no text means no poles. Text with nomz 1 is reported alone. Text
                 ' with nomz 0 is reported after the no-poles note.
                 If nomz = 0 And PERE6 = "" Then PERE611 = PERE611 & "На линии: " & PERE2(PIRV) & "- нет опор!" & vbCr

@@ -765,9 +765,9 @@ Partial Public Class Form2
         Try
             Try
 
-                ' VIVOD1 writes the category arrays into DataGridView13 from section iss onward.
+                ' VIVOD writes the category arrays into DataGridView13 from section iss onward.
                 ' If it throws, the trimming and display below still run on whatever rows exist.
-                VIVOD1(iss, masteOsmotr, ostChis, masteOsmotrFund, ostChisFund, masteOsmotrMetConstr, ostChisMetConstr, masteOsmotrMonsht, ostChisMonsht,
+                VIVOD(iss, masteOsmotr, ostChis, masteOsmotrFund, ostChisFund, masteOsmotrMetConstr, ostChisMetConstr, masteOsmotrMonsht, ostChisMonsht,
             masteOsmotrmaterial, ostChisMaterial, masteOsmotrMetiz, ostChisMetiz, masteOsmotrMeh_usl, ostChisMeh_usl, masteOsmotrDer, ostChisDer, masteOsmotrpr_rab, ostChispr_rab, masteOsmotrProch, ostChisProch)
             Catch ex As Exception
 

@@ -54,7 +54,7 @@ Partial Public Class Form2
                                 ' decimals, e.g. 1250 gives "1.250" (the separator follows the
                                 ' current culture). If the value is not numeric, the cell keeps
                                 ' its previous weight.
-                                DataGridView130(6, stroka10).Value = Format(CDbl(Form1.Database1DataSet1.Каталог.Rows(j)(4)) / 1000, "0.000")
+                                DataGridView130(6, stroka10).Value = Strings.Format(CDbl(Form1.Database1DataSet1.Каталог.Rows(j)(4)) / 1000, "0.000")
                             Catch ex As Exception
 
                             End Try
@@ -152,7 +152,7 @@ Partial Public Class Form2
                             DataGridView13(3, stroka10).Value = Form1.Database1DataSet1.Каталог.Rows(j)(10) 'ИМЕНОВАНИЕ
 
                             Try
-                                DataGridView13(6, stroka10).Value = Format(CDbl(Form1.Database1DataSet1.Каталог.Rows(j)(4)) / 1000, "0.000")
+                                DataGridView13(6, stroka10).Value = Strings.Format(CDbl(Form1.Database1DataSet1.Каталог.Rows(j)(4)) / 1000, "0.000")
                             Catch ex As Exception
 
                             End Try

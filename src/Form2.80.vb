@@ -232,8 +232,8 @@ Partial Public Class Form2
 
                                                     max4 = 0.3 * max2
 
-                                                    DataGridView9(1, 10).Value = Format(max3, "0.00")
-                                                    DataGridView9(1, 11).Value = Format(max4, "0.00")
+                                                    DataGridView9(1, 10).Value = Strings.Format(max3, "0.00")
+                                                    DataGridView9(1, 11).Value = Strings.Format(max4, "0.00")
                                                 End If
                                             Else
                                                 Try
@@ -308,8 +308,8 @@ Partial Public Class Form2
 
                                         max4 = 0.3 * max2
 
-                                        DataGridView9(1, 10).Value = Format(max3, "0.00")
-                                        DataGridView9(1, 11).Value = Format(max4, "0.00")
+                                        DataGridView9(1, 10).Value = Strings.Format(max3, "0.00")
+                                        DataGridView9(1, 11).Value = Strings.Format(max4, "0.00")
                                     End If
 
                                     Try
