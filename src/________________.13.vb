@@ -5,7 +5,6 @@ Partial Public Class Редактор_траншеи
     ''' &amp;H1000 is the same bit as MsgBoxStyle.SystemModal, so these prompts stay above other
     ''' windows.
     ''' </summary>
-    Private Const TopMostMsg = &H1000
 
     Public MOZHNOU As Integer
 
