@@ -1327,7 +1327,7 @@ Partial Public Class Добавить_КЛ
                             ' separator if it becomes the last character. "1.250" gives "1.25",
                             ' "2.000" gives "2" and "0.000" gives "0".
                             For k As Integer = rm.Length - 1 To 0 Step -1
-                                If rm.Item(k) = "0" Then
+                                If rm.Chars(k) = "0" Then
                                     rm = rm.Substring(0, rm.Length - 1)
                                     ' After one character is cut, k is set to the new length, so
                                     ' Next lowers it to the new last index and the scan starts
@@ -1337,7 +1337,7 @@ Partial Public Class Добавить_КЛ
                                     ' Only a separator is removed here, and any other digit ends
                                     ' the scan. "10.500" stops at "10.5" and the integer digits
                                     ' are never touched.
-                                    If rm.Item(k) = "," Or rm.Item(k) = "." Then
+                                    If rm.Chars(k) = "," Or rm.Chars(k) = "." Then
                                         rm = rm.Substring(0, rm.Length - 1)
                                     End If
                                     Exit For

@@ -1,0 +1,115 @@
+Imports System.Text.RegularExpressions
+Partial Public Class Редактор_траншеи
+    Dim rr, colum As Integer
+
+    ' Remainder row ("Остаток" tooltip, column 2) = section area h·(b1+b2)/2 less the areas of the other layers and slabs.
+    Private Sub ПлощадьОстатка(g As DataGridView, h As TextBox, b1 As TextBox, b2 As TextBox)
+        Dim s As Double = CDbl(h.Text) * (CDbl(b1.Text) + CDbl(If(b2.Text = "", b1.Text, b2.Text))) / 2
+        Dim ost As Integer = -1
+        For i As Integer = 0 To g.RowCount - 1
+            If g.Item(1, i).ToolTipText = "Остаток" Then
+                ost = i
+            ElseIf (g.Item(8, i).Value = "Слой" Or g.Item(8, i).Value = "Плита") AndAlso IsNumeric(g.Item(2, i).Value) Then
+                s -= CDbl(g.Item(2, i).Value)
+            End If
+        Next
+        If ost >= 0 Then g.Item(2, ost).Value = Format(s, "0.000")
+    End Sub
+    Private Sub PLOSHAD()
+        ПлощадьОстатка(DataGridView1, TextBox1, TextBox2, TextBox3)
+    End Sub
+    Private Sub PLOSHADT()
+        ПлощадьОстатка(DataGridView1T, TextBox1T, TextBox2T, TextBox3T)
+    End Sub
+    Private Sub PLOSHADD()
+        ПлощадьОстатка(DataGridView1D, TextBox1D, TextBox2D, TextBox3D)
+    End Sub
+
+    ' A section's spec grid back into its record string (as ComboBox2_SelectedIndexChanged reads it):
+    ' name*1*c2*c3*unit*c5*c6*1*type*c9[*tag pair]; records joined by "^".
+    Private Function СпецСтрока(g As DataGridView) As String
+        Dim r As New List(Of String)
+        For i As Integer = 0 To g.RowCount - 1
+            Dim t As String = String.Join("*", g.Item(1, i).Value & "", "1", g.Item(2, i).Value & "", g.Item(3, i).Value & "", (g.Item(4, i).Value & "").Replace("м²", "м2").Replace("м³", "м3"), g.Item(5, i).Value & "", g.Item(6, i).Value & "", "1", g.Item(8, i).Value & "", g.Item(9, i).Value & "")
+            If g.Item(2, i).Tag & "" <> "" Then t &= "*" & g.Item(2, i).Tag
+            r.Add(t)
+        Next
+        Return String.Join("^", r)
+    End Function
+    Private Sub BAZAIZM(k As Integer)
+        If MOZHNOIZM = 0 Or ComboBox2.SelectedIndex < 0 Then Exit Sub
+        Baza(ComboBox2.SelectedIndex, 6) = СпецСтрока(DataGridView1)
+        CPECIZM()
+    End Sub
+    Private Sub BAZAIZMD(k As Integer)
+        If ComboBox2D.SelectedIndex >= 0 Then BazaD(ComboBox2D.SelectedIndex, 6) = СпецСтрока(DataGridView1D)
+    End Sub
+
+    ' Record of type typ named nm in the Траншея grid: its row, name box, picture and owner fields (column 10).
+    Private Function Запись(nm As String, typ As String, name As TextBox, pic As PictureBox, owner As ComboBox, t2 As TextBox, t3 As TextBox, t4 As TextBox) As Integer
+        For st As Integer = 0 To Первоначальная_База.DataGridView8.Rows.Count - 1
+            If Первоначальная_База.DataGridView8.Item(1, st).Value = nm And Первоначальная_База.DataGridView8.Item(2, st).Value = typ Then
+                name.Text = nm
+                Try
+                    pic.Image = Image.FromFile(put + Первоначальная_База.DataGridView8.Item(4, st).Value)
+                Catch
+                    pic.Image = Nothing
+                End Try
+                Dim v() As String = (Первоначальная_База.DataGridView8.Item(10, st).Value & "^^^").Split("^")
+                owner.Text = v(0) : t2.Text = v(1) : t3.Text = v(2) : t4.Text = v(3)
+                Return st
+            End If
+        Next
+        Return -1
+    End Function
+
+    Private Sub PEREKLT()
+        MOZHNOIZMT = 0
+        ComboBox2T.Items.Clear()
+        For r As Integer = 0 To 200 : For c As Integer = 0 To 6 : BazaT(r, c) = "" : Next : Next
+        Dim st = Запись(ComboBox1T.Text, "Коммуникация", TextBox30T, PictureBox1T, ComboBox31T, TextBox32T, TextBox33T, TextBox34T)
+        If st < 0 OrElse Первоначальная_База.DataGridView8.Item(3, st).Value & "" = "" Then CPECIZMT() : Exit Sub
+        Dim u() As String = Первоначальная_База.DataGridView8.Item(3, st).Value.ToString.Split("#")
+        For L As Integer = 0 To u.Length - 1
+            Dim s() As String = u(L).Split("^")
+            For c As Integer = 0 To 5 : BazaT(L, c) = s(c) : Next
+            BazaT(L, 6) = String.Join("^", s, 6, s.Length - 6)
+            ComboBox2T.Items.Add("Участок №" & (L + 1))
+        Next
+        CPECIZMT()
+        MOZHNOIZMT = 1
+    End Sub
+
+    ' Joint pit: params (column 5) and cable spec (column 3: col1*flag*col4*col5*col6*flag*col8*col10) as Button2U writes them.
+    Private Sub PEREKLU()
+        DataGridView2U.Rows.Clear()
+        bnomerU = Запись(ComboBox1U.Text, "Муфта", TextBox30U, PictureBox1U, ComboBox31U, TextBox32U, TextBox33U, TextBox34U)
+        If bnomerU < 0 Then Exit Sub
+        Dim p() As String = (Первоначальная_База.DataGridView8.Item(5, bnomerU).Value & "^^^^^^^^").Split("^")
+        TextBox20U.Text = p(0) : TextBox21U.Text = p(1) : TextBox22U.Text = p(2) : CheckBox1U.Checked = p(3) = "1"
+        TextBox23U.Text = p(4) : TextBox24U.Text = p(5) : TextBox25U.Text = p(6) : TextBox26U.Text = p(7) : TextBox27U.Text = p(8)
+        Спец(DataGridView2U, Первоначальная_База.DataGridView8.Item(3, bnomerU).Value & "")
+    End Sub
+    Private Sub PEREKLM()
+        DataGridView2M.Rows.Clear()
+        Dim st = Запись(ComboBox1M.Text, "Металлоконструкции", TextBox30M, PictureBox1M, ComboBox31M, TextBox32M, TextBox33M, TextBox34M)
+        If st >= 0 Then Спец(DataGridView2M, Первоначальная_База.DataGridView8.Item(3, st).Value & "")
+    End Sub
+    Private Sub Спец(g As DataGridView, s As String)
+        If s = "" Then Exit Sub
+        For Each z In s.Split("^")
+            Dim m() As String = (z & "*******").Split("*")
+            g.Rows.Add()
+            Dim i = g.RowCount - 1
+            g.Item(0, i).Value = CStr(i + 1) : g.Item(1, i).Value = m(0) : g.Item(2, i).Value = m(1) <> "0" : g.Item(4, i).Value = m(2)
+            g.Item(5, i).Value = m(3) : g.Item(6, i).Value = m(4) : g.Item(7, i).Value = m(5) <> "0" : g.Item(8, i).Value = m(6) : g.Item(10, i).Value = m(7)
+        Next
+    End Sub
+
+    ' Quantity cells of DataGridView2M (columns 3 and 5): digits and one decimal comma.
+    Public Sub CellEditing2m(sender As Object, e As EventArgs)
+        Dim N As TextBox = sender
+        Dim t As String = Regex.Replace(N.Text.Replace(".", ","), "[^0-9,]", "")
+        If t <> N.Text Then Dim p = N.SelectionStart : N.Text = t : N.SelectionStart = Math.Min(p, t.Length)
+    End Sub
+End Class
