@@ -74,7 +74,7 @@ Partial Public Class Редактор_траншеи
         End Try
     End Sub
 
-    Private Sub DataGridView2_CellClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub DataGridView2_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView2.CellClick
         Try
             ' Column 13 opens the catalogue entry, using the values in columns 1 and 10 of the
             ' clicked row.

@@ -17,7 +17,7 @@ Partial Public Class Редактор_траншеи
     Friend WithEvents Button15T As System.Windows.Forms.Button
     Friend WithEvents ComboBox9T As System.Windows.Forms.ComboBox
 
-    Private Sub Button15T_Click(sender As Object, e As EventArgs)
+    Private Sub Button15T_Click(sender As Object, e As EventArgs) Handles Button15T.Click
         Try
             If ComboBox2T.Text = "" Then
                 MsgBox("Выберите участок траншеи!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Critical, "Ошибка")
@@ -122,7 +122,7 @@ Partial Public Class Редактор_траншеи
     ''' <summary>
     ''' Enter in the count box acts like the add button.
     ''' </summary>
-    Private Sub TextBox11T_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub TextBox11T_KeyDown(sender As Object, e As KeyEventArgs) Handles TextBox11T.KeyDown
         Try
             If e.KeyCode = Keys.Enter Then
                 Button15T.PerformClick()
@@ -132,7 +132,7 @@ Partial Public Class Редактор_траншеи
         End Try
     End Sub
 
-    Private Sub Button8T_Click(sender As Object, e As EventArgs)
+    Private Sub Button8T_Click(sender As Object, e As EventArgs) Handles Button8T.Click
         Try
             If ComboBox2T.Text = "" Then
                 MsgBox("Выберите участок траншеи!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Critical, "Ошибка")
@@ -208,7 +208,7 @@ Partial Public Class Редактор_траншеи
 
     End Sub
 
-    Private Sub TextBox5T_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub TextBox5T_KeyDown(sender As Object, e As KeyEventArgs) Handles TextBox5T.KeyDown
         Try
             If e.KeyCode = Keys.Enter Then
                 Button8T.PerformClick()
@@ -218,7 +218,7 @@ Partial Public Class Редактор_траншеи
         End Try
     End Sub
 
-    Private Sub ComboBox6T_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub ComboBox6T_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox6T.SelectedIndexChanged
         Try
 
             For i As Integer = 0 To Первоначальная_База.DataGridView6.Rows.Count - 1
@@ -243,7 +243,7 @@ Partial Public Class Редактор_траншеи
 
     End Sub
 
-    Private Sub ComboBox7T_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub ComboBox7T_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox7T.SelectedIndexChanged
         Try
             If PlitaT <> "" Then
 
@@ -281,7 +281,7 @@ Partial Public Class Редактор_траншеи
         End Try
     End Sub
 
-    Private Sub Button9T_Click(sender As Object, e As EventArgs)
+    Private Sub Button9T_Click(sender As Object, e As EventArgs) Handles Button9T.Click
         Try
             If ComboBox1T.Text = "" Then
                 MsgBox("Выберите траншею!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Critical, "Ошибка")
@@ -384,7 +384,7 @@ Partial Public Class Редактор_траншеи
 
     End Sub
 
-    Private Sub TextBox6T_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub TextBox6T_KeyDown(sender As Object, e As KeyEventArgs) Handles TextBox6T.KeyDown
         Try
             If e.KeyCode = Keys.Enter Then
                 Button9T.PerformClick()

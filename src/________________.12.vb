@@ -321,7 +321,7 @@ Partial Public Class Редактор_траншеи
         End If
     End Sub
 
-    Private Sub ToolStripButton13_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripButton13_Click(sender As Object, e As EventArgs) Handles ToolStripButton13.Click
         'СПЕЦИФИКАЦИЯ ВВЕРХ не через контектс меню
         Try
             If DataGridView1D.RowCount = 0 Then
@@ -379,7 +379,7 @@ Partial Public Class Редактор_траншеи
 
     End Sub
 
-    Private Sub ToolStripButton15_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripButton15_Click(sender As Object, e As EventArgs) Handles ToolStripButton15.Click
         'СПЕЦИФИКАЦИЯ ВНИЗ не через контектс меню
         Try
             If DataGridView1D.RowCount = 0 Then

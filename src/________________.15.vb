@@ -5,7 +5,7 @@ Partial Public Class Редактор_траншеи
     Friend WithEvents TextBox2 As System.Windows.Forms.TextBox
     Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
 
-    Private Sub TextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox1.TextChanged
         Try
             Dim pos As Integer = TextBox1.SelectionStart
             If TextBox1.Text.Contains(".") Then
@@ -225,7 +225,7 @@ Partial Public Class Редактор_траншеи
     End Sub
 
 
-    Private Sub TextBox2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox2.KeyPress
         ' Digits, comma, dot and backspace pass, and every other key is dropped. This handler does
         ' not turn dots into commas.
         If Not (Char.IsDigit(e.KeyChar) OrElse e.KeyChar = ",") AndAlso e.KeyChar <> ControlChars.Back AndAlso Not e.KeyChar = "." Then

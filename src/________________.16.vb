@@ -7,7 +7,7 @@ Imports System.Management
 Partial Public Class Редактор_траншеи
     Inherits System.Windows.Forms.Form
 
-    Private Sub TextBox2_TextChanged(sender As Object, e As EventArgs)
+    Private Sub TextBox2_TextChanged(sender As Object, e As EventArgs) Handles TextBox2.TextChanged
         Try
             ' Assigning Text moves the caret to the start, so its position is kept and restored;
             ' swapping "." for "," keeps the length, so the old position stays valid.
@@ -207,7 +207,7 @@ Partial Public Class Редактор_траншеи
     ''' This lets through digits, comma, dot and Backspace. Pasted text does not raise KeyPress, so
     ''' it is not filtered here.
     ''' </summary>
-    Private Sub TextBox3_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub TextBox3_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox3.KeyPress
         If Not Char.IsDigit(e.KeyChar) AndAlso e.KeyChar <> "," AndAlso e.KeyChar <> "." AndAlso e.KeyChar <> ChrW(Keys.Back) Then
             e.Handled = True
         End If

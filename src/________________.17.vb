@@ -6,7 +6,7 @@ Partial Public Class Редактор_траншеи
     Friend WithEvents Button9 As System.Windows.Forms.Button
     Friend WithEvents Button8 As System.Windows.Forms.Button
 
-    Private Sub TextBox3_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox3_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox3.TextChanged
         Try
             Dim selectposit As Integer
             selectposit = Me.TextBox3.SelectionStart
@@ -244,7 +244,7 @@ Partial Public Class Редактор_траншеи
     ''' This field takes integers only. Digits and Backspace get through, and every other key
     ''' character is discarded.
     ''' </summary>
-    Private Sub TextBox4_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox4_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox4.KeyPress
         If Not Char.IsDigit(e.KeyChar) Then
             If e.KeyChar <> ControlChars.Back Then
                 e.Handled = True
@@ -256,7 +256,7 @@ Partial Public Class Редактор_траншеи
     ''' This field takes decimals. Digits, comma, period and Backspace get through, and TextChanged
     ''' turns a period into a comma. Only single keys are checked, not the text as a whole.
     ''' </summary>
-    Private Sub TextBox5_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox5_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox5.KeyPress
         If Not Char.IsDigit(e.KeyChar) Then
             If e.KeyChar <> "," Then
                 If e.KeyChar <> "." Then
@@ -271,7 +271,7 @@ Partial Public Class Редактор_траншеи
     ''' <summary>
     ''' This is the same period-to-comma swap as TextBox3, without the grid and save steps.
     ''' </summary>
-    Private Sub TextBox5_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox5_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox5.TextChanged
         Try
             Dim selectposit As Integer
             selectposit = Me.TextBox5.SelectionStart
@@ -286,7 +286,7 @@ Partial Public Class Редактор_траншеи
     ''' <summary>
     ''' Same integer-only rule as TextBox4.
     ''' </summary>
-    Private Sub TextBox6_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox6_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox6.KeyPress
         If Not Char.IsDigit(e.KeyChar) Then
             If e.KeyChar <> ControlChars.Back Then
                 e.Handled = True
@@ -297,7 +297,7 @@ Partial Public Class Редактор_траншеи
     ''' <summary>
     ''' Same decimal rule as TextBox5.
     ''' </summary>
-    Private Sub TextBox7_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox7_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox7.KeyPress
         If Not Char.IsDigit(e.KeyChar) Then
             If e.KeyChar <> "," Then
                 If e.KeyChar <> "." Then
@@ -309,7 +309,7 @@ Partial Public Class Редактор_траншеи
         End If
     End Sub
 
-    Private Sub TextBox7_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox7_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox7.TextChanged
         Try
             Dim selectposit As Integer
             selectposit = Me.TextBox7.SelectionStart
@@ -324,7 +324,7 @@ Partial Public Class Редактор_траншеи
     ''' <summary>
     ''' Enter in this field acts as a click on Button7.
     ''' </summary>
-    Private Sub TextBox4_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub TextBox4_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox4.KeyDown
         Try
             If e.KeyCode = Keys.Enter Then
                 Button7.PerformClick()
@@ -337,7 +337,7 @@ Partial Public Class Редактор_траншеи
     ''' <summary>
     ''' Enter in this field acts as a click on Button8.
     ''' </summary>
-    Private Sub TextBox5_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub TextBox5_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox5.KeyDown
         Try
             If e.KeyCode = Keys.Enter Then
                 Button8.PerformClick()
@@ -350,7 +350,7 @@ Partial Public Class Редактор_траншеи
     ''' <summary>
     ''' Enter in this field acts as a click on Button9.
     ''' </summary>
-    Private Sub TextBox6_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub TextBox6_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox6.KeyDown
         Try
             If e.KeyCode = Keys.Enter Then
                 Button9.PerformClick()
@@ -362,7 +362,7 @@ Partial Public Class Редактор_траншеи
     ''' <summary>
     ''' Same decimal rule as TextBox5; the other M fields and TextBox8 to TextBox10 follow it too.
     ''' </summary>
-    Private Sub TextBox4M_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox4M_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox4M.KeyPress
         If Not Char.IsDigit(e.KeyChar) Then
             If e.KeyChar <> "," Then
                 If e.KeyChar <> "." Then
@@ -378,7 +378,7 @@ Partial Public Class Редактор_траншеи
     ''' A period becomes a comma and the caret stays where it was, because the length does not
     ''' change.
     ''' </summary>
-    Private Sub TextBox4M_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox4M_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox4M.TextChanged
         Try
             Dim selectposit As Integer
             selectposit = Me.TextBox4M.SelectionStart
@@ -390,7 +390,7 @@ Partial Public Class Редактор_траншеи
         End Try
     End Sub
 
-    Private Sub TextBox5M_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox5M_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox5M.KeyPress
         If Not Char.IsDigit(e.KeyChar) Then
             If e.KeyChar <> "," Then
                 If e.KeyChar <> "." Then
@@ -402,7 +402,7 @@ Partial Public Class Редактор_траншеи
         End If
     End Sub
 
-    Private Sub TextBox5M_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox5M_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox5M.TextChanged
         Try
             Dim selectposit As Integer
             selectposit = Me.TextBox5M.SelectionStart
@@ -414,7 +414,7 @@ Partial Public Class Редактор_траншеи
         End Try
     End Sub
 
-    Private Sub TextBox6M_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox6M_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox6M.KeyPress
         If Not Char.IsDigit(e.KeyChar) Then
             If e.KeyChar <> "," Then
                 If e.KeyChar <> "." Then
@@ -426,7 +426,7 @@ Partial Public Class Редактор_траншеи
         End If
     End Sub
 
-    Private Sub TextBox6M_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox6M_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox6M.TextChanged
         Try
             Dim selectposit As Integer
             selectposit = Me.TextBox6M.SelectionStart
@@ -438,7 +438,7 @@ Partial Public Class Редактор_траншеи
         End Try
     End Sub
 
-    Private Sub TextBox7M_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox7M_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox7M.KeyPress
         If Not Char.IsDigit(e.KeyChar) Then
             If e.KeyChar <> "," Then
                 If e.KeyChar <> "." Then
@@ -450,7 +450,7 @@ Partial Public Class Редактор_траншеи
         End If
     End Sub
 
-    Private Sub TextBox7M_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox7M_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox7M.TextChanged
         Try
             Dim selectposit As Integer
             selectposit = Me.TextBox7M.SelectionStart
@@ -462,7 +462,7 @@ Partial Public Class Редактор_траншеи
         End Try
     End Sub
 
-    Private Sub TextBox8M_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox8M_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox8M.KeyPress
         If Not Char.IsDigit(e.KeyChar) Then
             If e.KeyChar <> "," Then
                 If e.KeyChar <> "." Then
@@ -474,7 +474,7 @@ Partial Public Class Редактор_траншеи
         End If
     End Sub
 
-    Private Sub TextBox8m_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox8m_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox8M.TextChanged
         Try
             Dim selectposit As Integer
             selectposit = Me.TextBox8M.SelectionStart
@@ -486,7 +486,7 @@ Partial Public Class Редактор_траншеи
         End Try
     End Sub
 
-    Private Sub TextBox8_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox8_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox8.KeyPress
         If Not Char.IsDigit(e.KeyChar) Then
             If e.KeyChar <> "," Then
                 If e.KeyChar <> "." Then
@@ -498,7 +498,7 @@ Partial Public Class Редактор_траншеи
         End If
     End Sub
 
-    Private Sub TextBox8_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox8_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox8.TextChanged
         Try
             Dim selectposit As Integer
             selectposit = Me.TextBox8.SelectionStart
@@ -510,7 +510,7 @@ Partial Public Class Редактор_траншеи
         End Try
     End Sub
 
-    Private Sub TextBox9_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox9_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox9.KeyPress
         If Not Char.IsDigit(e.KeyChar) Then
             If e.KeyChar <> "," Then
                 If e.KeyChar <> "." Then
@@ -522,7 +522,7 @@ Partial Public Class Редактор_траншеи
         End If
     End Sub
 
-    Private Sub TextBox9_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox9_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox9.TextChanged
         Try
             Dim selectposit As Integer
             selectposit = Me.TextBox9.SelectionStart
@@ -534,7 +534,7 @@ Partial Public Class Редактор_траншеи
         End Try
     End Sub
 
-    Private Sub TextBox10_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox10_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox10.KeyPress
         If Not Char.IsDigit(e.KeyChar) Then
             If e.KeyChar <> "," Then
                 If e.KeyChar <> "." Then
@@ -546,7 +546,7 @@ Partial Public Class Редактор_траншеи
         End If
     End Sub
 
-    Private Sub TextBox10_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox10_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox10.TextChanged
         Try
             Dim selectposit As Integer
             selectposit = Me.TextBox10.SelectionStart
@@ -562,7 +562,7 @@ Partial Public Class Редактор_траншеи
     ''' Only edits in columns 2, 3 and 5 pass their text to CellEditing as it is typed. An empty
     ''' grid hooks nothing, and any error here is ignored.
     ''' </summary>
-    Sub EditStart(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs)
+    Sub EditStart(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView1.EditingControlShowing
         Try
             If DataGridView1.RowCount > 0 Then
                 If DataGridView1.CurrentCell.ColumnIndex = 2 Or DataGridView1.CurrentCell.ColumnIndex = 3 Or DataGridView1.CurrentCell.ColumnIndex = 5 Then

@@ -206,7 +206,7 @@ Partial Public Class Редактор_траншеи
         End If
     End Sub
 
-    Private Sub TextBox1T_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox1T_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox1T.KeyPress
         ' Same rule as the other decimal boxes: digits, comma, dot and Backspace only.
         If Not Char.IsDigit(e.KeyChar) AndAlso e.KeyChar <> "," AndAlso e.KeyChar <> "." Then
             If e.KeyChar <> Microsoft.VisualBasic.ChrW(Keys.Back) Then
@@ -218,7 +218,7 @@ Partial Public Class Редактор_траншеи
     ''' Turns a dot into a comma and keeps one remainder row in DataGridView1T in step with the
     ''' material in ComboBox8T. It then recalculates the area and saves the entered values to BazaT.
     ''' </summary>
-    Private Sub TextBox1T_TextChanged(sender As Object, e As System.EventArgs)
+    Private Sub TextBox1T_TextChanged(sender As Object, e As System.EventArgs) Handles TextBox1T.TextChanged
 
         Try
             Dim cs As Integer = TextBox1T.SelectionStart
@@ -438,7 +438,7 @@ Partial Public Class Редактор_траншеи
         End Try
     End Sub
 
-    Private Sub TextBox2T_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox2T_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox2T.KeyPress
         ' Digits, comma, dot and Backspace only. Every other key is dropped.
         If Not Char.IsDigit(e.KeyChar) AndAlso e.KeyChar <> "," AndAlso e.KeyChar <> "." Then
             If e.KeyChar <> Microsoft.VisualBasic.ChrW(Keys.Back) Then

@@ -8,7 +8,7 @@ Partial Public Class Редактор_траншеи
     ''' finds no "." and runs the rest of this method, so row updates, the area and the BazaT write
     ''' all happen twice for one keystroke.
     ''' </summary>
-    Private Sub TextBox2T_TextChanged(sender As Object, e As EventArgs)
+    Private Sub TextBox2T_TextChanged(sender As Object, e As EventArgs) Handles TextBox2T.TextChanged
         Try
             ' The caret is captured before replacing, because assigning Text moves it to the
             ' start. Each "." becomes exactly one ",", so the length is unchanged and pos stays in
@@ -208,7 +208,7 @@ Partial Public Class Редактор_траншеи
 
         End Try
     End Sub
-    Private Sub TextBox3T_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub TextBox3T_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox3T.KeyPress
         ' Only digits, ",", "." and backspace (Chr(8)) are accepted. Any number of separators is
         ' allowed, and "." is not converted to "," here.
         If Not Char.IsDigit(e.KeyChar) AndAlso e.KeyChar <> "," AndAlso e.KeyChar <> "." AndAlso e.KeyChar <> Chr(8) Then

@@ -16,7 +16,7 @@ Partial Public Class Редактор_траншеи
     Friend WithEvents CheckBox1T As System.Windows.Forms.CheckBox
     Friend WithEvents TextBox24T As System.Windows.Forms.TextBox
 
-    Private Sub TextBox3T_TextChanged(sender As Object, e As EventArgs)
+    Private Sub TextBox3T_TextChanged(sender As Object, e As EventArgs) Handles TextBox3T.TextChanged
         Try
             ' Assigning Text moves the caret to the start, so the position is saved first and
             ' restored afterwards. The replacement keeps the length the same, so the saved
@@ -249,7 +249,7 @@ Partial Public Class Редактор_траншеи
     ''' <summary>
     ''' The hint is set on every hover, so it follows the current visibility of DataGridView2T.
     ''' </summary>
-    Private Sub Button12T_MouseHover(sender As Object, e As EventArgs)
+    Private Sub Button12T_MouseHover(sender As Object, e As EventArgs) Handles Button12T.MouseHover
 
         Try
             If DataGridView2T.Visible = True Then
@@ -265,7 +265,7 @@ Partial Public Class Редактор_траншеи
     ''' <summary>
     ''' Only digits and Backspace are accepted as typed characters.
     ''' </summary>
-    Private Sub TextBox4T_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub TextBox4T_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox4T.KeyPress
 
         If Not Char.IsDigit(e.KeyChar) Then
             If e.KeyChar <> ControlChars.Back Then
@@ -273,7 +273,7 @@ Partial Public Class Редактор_траншеи
             End If
         End If
     End Sub
-    Private Sub TextBox11T_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub TextBox11T_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox11T.KeyPress
 
         If Not Char.IsDigit(e.KeyChar) Then
             If e.KeyChar <> ControlChars.Back Then
@@ -286,7 +286,7 @@ Partial Public Class Редактор_траншеи
     ''' <summary>
     ''' Both "," and "." are accepted. TextChanged turns "." into ",".
     ''' </summary>
-    Private Sub TextBox5T_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub TextBox5T_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox5T.KeyPress
 
         If Not Char.IsDigit(e.KeyChar) Then
             If e.KeyChar <> ControlChars.Back Then
@@ -297,7 +297,7 @@ Partial Public Class Редактор_траншеи
             End If
         End If
     End Sub
-    Private Sub TextBox5T_TextChanged(sender As Object, e As EventArgs)
+    Private Sub TextBox5T_TextChanged(sender As Object, e As EventArgs) Handles TextBox5T.TextChanged
         Try
             ' Stored text always uses the comma as decimal mark. The caret is restored because
             ' assigning Text resets it.
@@ -312,7 +312,7 @@ Partial Public Class Редактор_траншеи
     End Sub
 
 
-    Private Sub TextBox6T_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub TextBox6T_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox6T.KeyPress
 
         If Not Char.IsDigit(e.KeyChar) Then
             If e.KeyChar <> ControlChars.Back Then
@@ -322,7 +322,7 @@ Partial Public Class Редактор_траншеи
     End Sub
 
 
-    Private Sub TextBox7T_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub TextBox7T_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox7T.KeyPress
 
         If Not Char.IsDigit(e.KeyChar) Then
             If e.KeyChar <> ControlChars.Back Then
@@ -332,7 +332,7 @@ Partial Public Class Редактор_траншеи
             End If
         End If
     End Sub
-    Private Sub TextBox7T_TextChanged(sender As Object, e As EventArgs)
+    Private Sub TextBox7T_TextChanged(sender As Object, e As EventArgs) Handles TextBox7T.TextChanged
         Try
             Dim st As Integer = TextBox7T.SelectionStart
             If TextBox7T.Text.Contains(".") Then
@@ -345,7 +345,7 @@ Partial Public Class Редактор_траншеи
 
     End Sub
 
-    Private Sub TextBox22T_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub TextBox22T_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox22T.KeyPress
 
         If Not Char.IsDigit(e.KeyChar) Then
             If e.KeyChar <> ControlChars.Back Then
@@ -353,7 +353,7 @@ Partial Public Class Редактор_траншеи
             End If
         End If
     End Sub
-    Private Sub TextBox23T_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub TextBox23T_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox23T.KeyPress
 
         If Not Char.IsDigit(e.KeyChar) Then
             If e.KeyChar <> ControlChars.Back Then
@@ -361,7 +361,7 @@ Partial Public Class Редактор_траншеи
             End If
         End If
     End Sub
-    Private Sub TextBox24T_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub TextBox24T_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox24T.KeyPress
 
         If Not Char.IsDigit(e.KeyChar) Then
             If e.KeyChar <> ControlChars.Back Then
@@ -371,7 +371,7 @@ Partial Public Class Редактор_траншеи
             End If
         End If
     End Sub
-    Private Sub TextBox24T_TextChanged(sender As Object, e As EventArgs)
+    Private Sub TextBox24T_TextChanged(sender As Object, e As EventArgs) Handles TextBox24T.TextChanged
         Try
             Dim st As Integer = TextBox24T.SelectionStart
             If TextBox24T.Text.Contains(".") Then
@@ -387,7 +387,7 @@ Partial Public Class Редактор_траншеи
     ''' <summary>
     ''' Only the quantity column (3) and columns 2 and 5 get the character filter.
     ''' </summary>
-    Sub EditStart1(sender As Object, e As DataGridViewEditingControlShowingEventArgs)
+    Sub EditStart1(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView1T.EditingControlShowing
         Try
             'Проверяем наличие строк
             If (DataGridView1T.RowCount > 0) Then
@@ -473,7 +473,7 @@ Partial Public Class Редактор_траншеи
         End Try
     End Sub
 
-    Private Sub ToolStripMenuItem6_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripMenuItem6_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem6.Click
         Try
             ' Assigning SelectedText replaces the current selection, or inserts "Ø" at the caret
             ' when nothing is selected.
@@ -484,7 +484,7 @@ Partial Public Class Редактор_траншеи
         End Try
     End Sub
 
-    Private Sub CheckBox1T_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CheckBox1T_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox1T.CheckedChanged
         Try
             If CheckBox1T.Checked = True Then
                 TextBox23T.BackColor = Color.White

@@ -269,7 +269,7 @@ Partial Public Class Редактор_траншеи
             End If
         End If
     End Sub
-    Private Sub TextBox11D_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox11D_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox11D.KeyPress
         If Not Char.IsDigit(e.KeyChar) Then
             If e.KeyChar <> ChrW(Keys.Back) Then
                 e.Handled = True
@@ -409,7 +409,7 @@ Partial Public Class Редактор_траншеи
     ''' This has the EditingControlShowing signature but no Handles clause, so it acts only where it
     ''' is attached. It hooks text checks for columns 2, 3 and 5 only.
     ''' </summary>
-    Public Sub EditStart2(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs)
+    Public Sub EditStart2(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView1D.EditingControlShowing
 
         Try
             If DataGridView1D.RowCount > 0 Then

@@ -294,7 +294,7 @@ Partial Public Class Редактор_траншеи
     ''' Hiding the labels and boxes does not clear their text. Values typed before unchecking stay
     ''' in the boxes.
     ''' </summary>
-    Private Sub CheckBox1G_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CheckBox1G_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox1G.CheckedChanged
         Try
             If CheckBox1G.Checked = True Then
                 Label45.Visible = True
@@ -315,7 +315,7 @@ Partial Public Class Редактор_траншеи
     ''' <summary>
     ''' Same pattern as CheckBox1G: visibility changes only, and the text is kept.
     ''' </summary>
-    Private Sub CheckBox3G_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CheckBox3G_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox3G.CheckedChanged
         Try
             If CheckBox3G.Checked = True Then
                 Label37.Visible = True
@@ -333,7 +333,7 @@ Partial Public Class Редактор_траншеи
         End Try
     End Sub
 
-    Private Sub TextBox1G_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub TextBox1G_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox1G.KeyPress
         If Not Char.IsDigit(e.KeyChar) Then
             If e.KeyChar <> "," Then
                 If e.KeyChar <> "." Then
@@ -345,7 +345,7 @@ Partial Public Class Редактор_траншеи
         End If
     End Sub
 
-    Private Sub TextBox1G_TextChanged(sender As Object, e As EventArgs)
+    Private Sub TextBox1G_TextChanged(sender As Object, e As EventArgs) Handles TextBox1G.TextChanged
         Try
             Dim pos = TextBox1G.SelectionStart
             If TextBox1G.Text.Contains(".") Then
@@ -357,7 +357,7 @@ Partial Public Class Редактор_траншеи
         End Try
     End Sub
 
-    Private Sub TextBox2G_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub TextBox2G_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox2G.KeyPress
         If Not Char.IsDigit(e.KeyChar) Then
             If e.KeyChar <> "," Then
                 If e.KeyChar <> "." Then
@@ -368,7 +368,7 @@ Partial Public Class Редактор_траншеи
             End If
         End If
     End Sub
-    Private Sub TextBox2G_TextChanged(sender As Object, e As EventArgs)
+    Private Sub TextBox2G_TextChanged(sender As Object, e As EventArgs) Handles TextBox2G.TextChanged
         Try
             Dim pos = TextBox2G.SelectionStart
             If TextBox2G.Text.Contains(".") Then
@@ -557,7 +557,7 @@ Partial Public Class Редактор_траншеи
     ''' The two size boxes are reset to "0" before the search. A name missing from the catalogue
     ''' then leaves zeros instead of the previous pipe's sizes.
     ''' </summary>
-    Private Sub ComboBox9_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub ComboBox9_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox9.SelectedIndexChanged
         Try
             Me.TextBox11.Text = "0"
             Me.TextBox12.Text = "0"
@@ -593,7 +593,7 @@ Partial Public Class Редактор_траншеи
     ''' catalogue. Later rows are copies of row 0. After the last row is deleted, the next add
     ''' rebuilds the list from the catalogue.
     ''' </summary>
-    Private Sub ToolStripMenuItem7_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripMenuItem7_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem7.Click
         Try
             If Me.DataGridView3G.RowCount = 0 Then
                 Me.DataGridView3G.RowCount = 1
@@ -623,7 +623,7 @@ Partial Public Class Редактор_траншеи
     ''' and CellValueChanged fills the sizes immediately, without waiting for the user to leave the
     ''' cell.
     ''' </summary>
-    Private Sub DataGridView3g_CurrentCellDirtyStateChanged(sender As Object, e As EventArgs)
+    Private Sub DataGridView3g_CurrentCellDirtyStateChanged(sender As Object, e As EventArgs) Handles DataGridView3G.CurrentCellDirtyStateChanged
         Try
             If colum = 1 Then
                 Me.DataGridView3G.ClearSelection()
@@ -638,7 +638,7 @@ Partial Public Class Редактор_траншеи
     ''' The values are kept for CurrentCellDirtyStateChanged. A press on a header gives a row index
     ''' of -1.
     ''' </summary>
-    Private Sub DataGridView3g_CellMouseDown(sender As Object, e As DataGridViewCellMouseEventArgs)
+    Private Sub DataGridView3g_CellMouseDown(sender As Object, e As DataGridViewCellMouseEventArgs) Handles DataGridView3G.CellMouseDown
         Try
             rr = e.RowIndex
             colum = e.ColumnIndex
@@ -651,7 +651,7 @@ Partial Public Class Редактор_траншеи
     ''' Column 1 is the pipe drop-down. Making the cell current, starting the edit and sending F4
     ''' opens the list with a single click instead of two.
     ''' </summary>
-    Private Sub DataGridView3g_CellContentClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub DataGridView3g_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView3G.CellContentClick
         Try
             If e.ColumnIndex = 1 Then
                 Me.DataGridView3G.CurrentCell = Me.DataGridView3G.Item(e.ColumnIndex, e.RowIndex)
@@ -675,7 +675,7 @@ Partial Public Class Редактор_траншеи
     ''' Sizes are copied only when a catalogue name matches. Unlike ComboBox9, a miss leaves the
     ''' row's old sizes in place.
     ''' </summary>
-    Private Sub DataGridView3g_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub DataGridView3g_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView3G.CellValueChanged
         Try
             If e.ColumnIndex = 1 Then
                 For i As Integer = 0 To Первоначальная_База.DataGridView6.Rows.Count - 1

@@ -67,12 +67,12 @@ Partial Public Class Редактор_траншеи
     ''' Lets through digits, comma, dot and Backspace (Chr(8)); any other key is dropped before it
     ''' reaches the box.
     ''' </summary>
-    Private Sub TextBox11_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) ' Обработчик события KeyPress.
+    Private Sub TextBox11_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox11.KeyPress ' Обработчик события KeyPress.
         If (Not Char.IsDigit(e.KeyChar)) AndAlso (CStr(e.KeyChar) <> ",") AndAlso (CStr(e.KeyChar) <> ".") AndAlso (e.KeyChar <> Chr(8)) Then ' Проверка на цифру.
             e.Handled = True ' Отключаем ввод, если символ не цифра и не запятая.
         End If
     End Sub
-    Private Sub TextBox11_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox11_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox11.TextChanged
         Try
             Dim carpos = TextBox11.SelectionStart
             ' A dot becomes a comma, so both keys give the same separator for CDbl, which parses
@@ -92,12 +92,12 @@ Partial Public Class Редактор_траншеи
 
         End Try
     End Sub
-    Private Sub TextBox12_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) ' Обработчик события KeyPress.
+    Private Sub TextBox12_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox12.KeyPress ' Обработчик события KeyPress.
         If (Not Char.IsDigit(e.KeyChar)) AndAlso (CStr(e.KeyChar) <> ",") AndAlso (CStr(e.KeyChar) <> ".") AndAlso (e.KeyChar <> Chr(8)) Then ' Проверка на цифру.
             e.Handled = True ' Отключаем ввод, если символ не цифра и не запятая.
         End If
     End Sub
-    Private Sub TextBox12_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox12_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox12.TextChanged
         Try
             Dim carpos = TextBox12.SelectionStart
             ' Same dot-to-comma handling as TextBox11.
@@ -117,7 +117,7 @@ Partial Public Class Редактор_траншеи
     ''' Attaches the typing filter when an editor opens on the count (0) or diameter (2) column. The
     ''' RowCount check keeps CurrentCell from being read on an empty grid.
     ''' </summary>
-    Public Sub EditStart3G(sender As Object, e As DataGridViewEditingControlShowingEventArgs)
+    Public Sub EditStart3G(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView3G.EditingControlShowing
         Try
             If DataGridView3G.RowCount > 0 Then
                 If DataGridView3G.CurrentCell.ColumnIndex = 0 Or
@@ -177,7 +177,7 @@ Partial Public Class Редактор_траншеи
     ''' <summary>
     ''' Columns 3 and 7 are quantity cells; each is filtered by the unit in the column to its right.
     ''' </summary>
-    Public Sub EditStart100(sender As Object, e As DataGridViewEditingControlShowingEventArgs)
+    Public Sub EditStart100(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView100.EditingControlShowing
         Try
             If DataGridView100.RowCount > 0 Then
                 If DataGridView100.CurrentCell.ColumnIndex = 3 Or

@@ -193,7 +193,7 @@ Partial Public Class Редактор_траншеи
     ''' Rebuilds the six category lists from the catalog in Первоначальная_База.DataGridView8.
     ''' Column 2 of the catalog is the category and column 1 is the item added to the list.
     ''' </summary>
-    Private Sub ToolStripComboBox2_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub ToolStripComboBox2_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ToolStripComboBox2.SelectedIndexChanged
         Try
             ' "!Все" lists every catalog row with no group filter.
             If ToolStripComboBox2.Text = "!Все" Then

@@ -451,7 +451,7 @@ Partial Public Class Редактор_траншеи
     End Sub
 
 
-    Private Sub ComboBox1_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub ComboBox1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox1.SelectedIndexChanged
         Try
             PEREKL()
             ' The tooltip shows the full name, which may be wider than the combo box.
@@ -462,7 +462,7 @@ Partial Public Class Редактор_траншеи
 
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs)
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         ' The form stays disabled during the add. Every exit path, including each GoTo, goes
         ' through label 10, which enables it again.
         Me.Enabled = False
@@ -558,7 +558,7 @@ Partial Public Class Редактор_траншеи
         Me.Enabled = True
     End Sub
 
-    Private Sub Button13_Click(sender As Object, e As EventArgs)
+    Private Sub Button13_Click(sender As Object, e As EventArgs) Handles Button13.Click
         Try
             Dim MESSAGE As String = "Вы уверены, что хотите ОТМЕНИТЬ все изменения???"
             Dim TITLE As String

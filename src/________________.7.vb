@@ -31,7 +31,7 @@ Partial Public Class Редактор_траншеи
     ''' Writes the edited trench back into row bnomer of DataGridView8 and sends the table to the
     ''' database through daТраншея.
     ''' </summary>
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         If Первоначальная.DEMO <> 0 Then
             MsgBox("Сохранить можно только для полной версии!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "DEMO версия")
             Exit Sub
@@ -241,7 +241,7 @@ Partial Public Class Редактор_траншеи
     ''' Adds the current settings as a new trench row under a name taken from the Кабель_название
     ''' dialog.
     ''' </summary>
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Try
             If Первоначальная.DEMO <> 0 Then
                 MsgBox("Сохранить можно только для полной версии!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "DEMO версия")

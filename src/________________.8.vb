@@ -7,7 +7,7 @@ Partial Public Class Редактор_траншеи
     ''' Deletes the selected trench from the list and from the stored trench table after a Yes
     ''' confirmation.
     ''' </summary>
-    Private Sub Button4_Click(sender As Object, e As EventArgs)
+    Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
         Try
 
             If ComboBox1.Text = "" Then
@@ -85,7 +85,7 @@ Partial Public Class Редактор_траншеи
     ''' <summary>
     ''' Adds an empty section with type index 0 and zero values, and makes it current.
     ''' </summary>
-    Private Sub Button5_Click(sender As Object, e As EventArgs)
+    Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
         Try
 
             If ComboBox1.Text = "" Then
@@ -172,7 +172,7 @@ Partial Public Class Редактор_траншеи
     ''' <summary>
     ''' Reloads the section inputs and item grid from Baza for the selected section.
     ''' </summary>
-    Private Sub ComboBox2_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub ComboBox2_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox2.SelectedIndexChanged
         ' MOZHNOIZM stays 0 while the section is reloaded. It returns to 1 at the end even if
         ' loading fails, because every failure inside is caught.
         MOZHNOIZM = 0
@@ -362,7 +362,7 @@ Partial Public Class Редактор_траншеи
     ''' <summary>
     ''' Deletes the selected section, renumbers the rest and shifts their Baza rows up.
     ''' </summary>
-    Private Sub Button6_Click(sender As Object, e As EventArgs)
+    Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click
         Try
 
             If ComboBox1.Text = "" Then
@@ -425,7 +425,7 @@ Partial Public Class Редактор_траншеи
     ''' <summary>
     ''' Looks up the chosen slab in the catalogue to set Plita.
     ''' </summary>
-    Private Sub ComboBox6_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub ComboBox6_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox6.SelectedIndexChanged
         Try
 
             Dim i As Integer

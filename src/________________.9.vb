@@ -14,7 +14,7 @@ Partial Public Class Редактор_траншеи
 
     Public stroka10, stroka11 As Integer
 
-    Private Sub ComboBox7_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub ComboBox7_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox7.SelectedIndexChanged
         Try
             If Plita <> "" Then 'Если выбранная плита в списке
                 Dim stroka() As String = Plita.Split("^")
@@ -50,7 +50,7 @@ Partial Public Class Редактор_траншеи
         End Try
     End Sub
 
-    Private Sub Button9_Click(sender As Object, e As EventArgs)
+    Private Sub Button9_Click(sender As Object, e As EventArgs) Handles Button9.Click
         Try
             If ComboBox1.Text = "" Then
                 MsgBox("Выберите траншею!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
@@ -156,7 +156,7 @@ Partial Public Class Редактор_траншеи
         End Try
     End Sub
 
-    Private Sub ComboBox5_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub ComboBox5_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox5.SelectedIndexChanged
 
     End Sub
 
@@ -256,7 +256,7 @@ Partial Public Class Редактор_траншеи
     End Sub
 
 
-    Private Sub Button8_Click(sender As Object, e As EventArgs)
+    Private Sub Button8_Click(sender As Object, e As EventArgs) Handles Button8.Click
         Try
             If ComboBox2.Text = "" Then
                 MsgBox("Выберите участок траншеи!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
@@ -323,7 +323,7 @@ Partial Public Class Редактор_траншеи
         End Try
     End Sub
 
-    Private Sub ContextMenuStrip1_Opening(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub ContextMenuStrip1_Opening(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles ContextMenuStrip1.Opening
         Try
             ContextMenuStrip1.Items.Clear()
             If stroka11 = 6 Then
@@ -341,7 +341,7 @@ Partial Public Class Редактор_траншеи
         End Try
     End Sub
 
-    Private Sub DataGridView1_CellMouseDown(sender As Object, e As DataGridViewCellMouseEventArgs)
+    Private Sub DataGridView1_CellMouseDown(sender As Object, e As DataGridViewCellMouseEventArgs) Handles DataGridView1.CellMouseDown
         Try
             DataGridView1.ClearSelection()
             If e.ColumnIndex = 3 Then
@@ -363,7 +363,7 @@ Partial Public Class Редактор_траншеи
         End Try
     End Sub
 
-    Private Sub ContextMenuStrip1_Click(sender As Object, e As ToolStripItemClickedEventArgs)
+    Private Sub ContextMenuStrip1_Click(sender As Object, e As ToolStripItemClickedEventArgs) Handles ContextMenuStrip1.Click
         Try
             ' The chosen variant replaces column 6 of the row that was last clicked, not of the
             ' row under the menu.
@@ -373,7 +373,7 @@ Partial Public Class Редактор_траншеи
         End Try
     End Sub
 
-    Private Sub DataGridView1_CellClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub DataGridView1_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellClick
         Try
             If e.ColumnIndex = 7 Then
                 ' MOZHNOIZM is 0 while the row is removed and the rows are renumbered. It is set
@@ -415,7 +415,7 @@ Partial Public Class Редактор_траншеи
         End Try
     End Sub
 
-    Private Sub DataGridView1_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub DataGridView1_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellValueChanged
         Try
             'Пересчет площади
             If e.ColumnIndex = 2 And DataGridView1(1, e.RowIndex).ToolTipText <> "Остаток" Then
@@ -450,7 +450,7 @@ Partial Public Class Редактор_траншеи
         End Try
     End Sub
 
-    Private Sub DataGridView1_CurrentCellDirtyStateChanged(sender As Object, e As EventArgs)
+    Private Sub DataGridView1_CurrentCellDirtyStateChanged(sender As Object, e As EventArgs) Handles DataGridView1.CurrentCellDirtyStateChanged
         Try
             ' If the last click was on column 4, the current cell is dropped as soon as it becomes
             ' dirty, which ends the edit.

@@ -9,7 +9,7 @@ Partial Public Class Редактор_траншеи
         For i As Integer = 0 To g.RowCount - 1
             If g.Item(1, i).ToolTipText = "Остаток" Then
                 ost = i
-            ElseIf (g.Item(8, i).Value = "Слой" Or g.Item(8, i).Value = "Плита") AndAlso IsNumeric(g.Item(2, i).Value) Then
+            ElseIf (g.Item(8, i).Value = "Слой" Or g.Item(8, i).Value = "Плита" Or g.Item(8, i).Value = "Труба") AndAlso IsNumeric(g.Item(2, i).Value) Then
                 s -= CDbl(g.Item(2, i).Value)
             End If
         Next
@@ -111,5 +111,19 @@ Partial Public Class Редактор_траншеи
         Dim N As TextBox = sender
         Dim t As String = Regex.Replace(N.Text.Replace(".", ","), "[^0-9,]", "")
         If t <> N.Text Then Dim p = N.SelectionStart : N.Text = t : N.SelectionStart = Math.Min(p, t.Length)
+    End Sub
+    ' Opening fills the six record lists (and loads their first records) from the Траншея grid through the group filter "!Все".
+    Private Sub Редактор_траншеи_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        ToolStripComboBox2.SelectedIndex = -1
+        ToolStripComboBox2.SelectedItem = "!Все"
+    End Sub
+    Private Sub ComboBox1T_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox1T.SelectedIndexChanged
+        PEREKLT()
+    End Sub
+    Private Sub ComboBox1U_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox1U.SelectedIndexChanged
+        PEREKLU()
+    End Sub
+    Private Sub ComboBox1M_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox1M.SelectedIndexChanged
+        PEREKLM()
     End Sub
 End Class

@@ -1,0 +1,113 @@
+Imports System.Data.SQLite
+Imports ZENTATIX
+
+Public Class ТраншеяTests
+
+    Private Shared Function Старт() As Первоначальная
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ru-RU")
+        Dim f = ZENTATIX.My.MyProject.Forms.Первоначальная
+        If Not f.Visible Then f.MOZHNO10 = 1 : f.Show()
+        Return f
+    End Function
+
+    ' Answers the next modal window (a form for which w is true) with a while the caller waits in it.
+    Private Shared Sub Ответить(w As Func(Of Form, Boolean), a As Action(Of Form))
+        Dim t As New Timer() With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each o As Form In Application.OpenForms
+                                   If w(o) Then t.Stop() : a(o) : Exit For
+                               Next
+                           End Sub
+        t.Start()
+    End Sub
+    ' A click on a button of a tab page that is not on screen (PerformClick needs it selectable).
+    Private Shared Sub Клик(b As Button)
+        GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(b, {EventArgs.Empty})
+    End Sub
+    Private Shared Sub Да()
+        Ответить(Function(o) o.GetType().Name.Contains("MessageBox"),
+                 Sub(o) o.Controls.OfType(Of Button)().First(Function(b) b.DialogResult = DialogResult.Yes OrElse b.Text.Contains("Yes") OrElse b.Text.Contains("Да")).PerformClick())
+    End Sub
+
+    ' Job: a new open-trench record, a section with two layers and a pipe, saved, is in DatabaseKVLproekt.db.
+    <Fact>
+    Public Sub НоваяТраншеяСохраняетсяВБазу()
+        Dim f = Старт()
+        Dim r = ZENTATIX.My.MyProject.Forms.Редактор_траншеи
+        r.Show()
+        Assert.Contains("Траншея типовая", r.ComboBox1.Items.Cast(Of Object).ToList())
+        Ответить(Function(o) TypeOf o Is Кабель_название, Sub(o)
+                                                           CType(o, Кабель_название).TextBox1.Text = "Т-тест"
+                                                           CType(o, Кабель_название).Button1.PerformClick()
+                                                       End Sub)
+        Клик(r.Button1)
+        Assert.Equal("Т-тест", r.ComboBox1.Text)
+        Клик(r.Button5)
+        r.TextBox1.Text = "1" : r.TextBox2.Text = "1" : r.TextBox3.Text = "1"
+        For Each l In {"Песок мелкий", "Грунт местный"}
+            r.ComboBox5.SelectedItem = l : r.TextBox5.Text = "0,3" : Клик(r.Button8)
+        Next
+        r.ComboBox11.SelectedItem = "Труба ПНД 110" : r.TextBox14.Text = "2" : Клик(r.Button14)
+        Assert.Equal(3, r.DataGridView1.RowCount)
+        Да()
+        Клик(r.Button2)
+        r.Hide()
+        Using cn As New SQLiteConnection(f.SQLite_DBKL)
+            cn.Open()
+            Dim s = CStr(New SQLiteCommand("SELECT Поле3 FROM Траншея WHERE Поле1='Т-тест'", cn).ExecuteScalar())
+            Assert.Contains("Песок мелкий*", s) : Assert.Contains("Грунт местный*", s) : Assert.Contains("*Труба", s)
+        End Using
+    End Sub
+
+    ' Remainder of a 1 m × 1 m section after 0,3 m² of layer and two 110 mm pipes.
+    <Fact>
+    Public Sub ОстатокПлощади()
+        Старт()
+        Dim r = ZENTATIX.My.MyProject.Forms.Редактор_траншеи
+        r.Show()
+        r.ComboBox1.SelectedItem = "Траншея типовая"
+        r.ComboBox8.SelectedItem = "Грунт местный" : r.TextBox1.Text = "1,0"
+        r.ComboBox5.SelectedItem = "Песок мелкий" : r.TextBox5.Text = "0,3" : Клик(r.Button8)
+        r.ComboBox11.SelectedItem = "Труба ПНД 110" : r.TextBox14.Text = "2" : Клик(r.Button14)
+        Dim o = r.DataGridView1.Rows.Cast(Of DataGridViewRow).First(Function(x) x.Cells(1).ToolTipText = "Остаток")
+        Assert.Equal(Format(0.8 - 0.3 - 2 * Math.PI * 0.11 ^ 2 / 4, "0.000"), o.Cells(2).Value)
+        r.Hide()
+    End Sub
+
+    ' Job: a cable from the catalogue into the specification gets the next number and its quantity.
+    <Fact>
+    Public Sub КабельВСпецификацию()
+        Старт()
+        Dim s = ZENTATIX.My.MyProject.Forms.Кабель_спецификация
+        s.ToolStripButton1.PerformClick()
+        Dim d = ZENTATIX.My.MyProject.Forms.Добавить_КЛ
+        d.ComboBox1.SelectedItem = "!Кабельная продукция"
+        d.ComboBox3.Text = "АПвБбШв 4х240-1"
+        Assert.Equal("м", d.ComboBox6.Text)
+        d.TextBox5.Text = "125,5"
+        d.Button1.PerformClick()
+        Assert.Equal("1", s.DataGridView3.Item(0, 0).Value)
+        Assert.Equal("125,5", s.DataGridView3.Item(4, 0).Value)
+        Assert.Equal("Кабель", s.DataGridView3.Item(13, 0).Value)
+    End Sub
+
+    ' A layer of area goes to the trench spec as м² in column 2; the group list narrows the items.
+    <Fact>
+    Public Sub СлойПлощадьюВСпецификациюТраншеи()
+        Старт()
+        Dim r = ZENTATIX.My.MyProject.Forms.Редактор_траншеи
+        r.Show()
+        r.ComboBox1.SelectedItem = "Траншея типовая"
+        r.ToolStripButton3.PerformClick()
+        Dim d = ZENTATIX.My.MyProject.Forms.Добавить_КЛ
+        d.ComboBox1.SelectedItem = "Слой"
+        Assert.Equal(2, d.ComboBox3.Items.Count)
+        d.ComboBox3.Text = "Песок мелкий"
+        d.TextBox5.Text = "0,2"
+        d.Button1.PerformClick()
+        Dim n = r.DataGridView1.RowCount - 1
+        Assert.Equal("0,2", r.DataGridView1.Item(2, n).Value)
+        Assert.Equal("м²", r.DataGridView1.Item(4, n).Value)
+        r.Hide()
+    End Sub
+End Class
