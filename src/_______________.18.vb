@@ -98,4 +98,10 @@ Partial Public Class Кабель_основная
         End Try
     End Sub
 
+    Private Sub ToolStripButton11_Click(sender As Object, e As EventArgs) Handles ToolStripButton11.Click
+        Редактор_траншеи.Show()
+    End Sub
+    Private Sub ToolStripMenuItem9_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem9.Click
+        Кабель_спецификация.Show()
+    End Sub
 End Class
