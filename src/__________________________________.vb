@@ -1,7 +1,7 @@
 Partial Class Кабельное_освещение_Редактор_опоры
     Inherits System.Windows.Forms.Form
 
-    Private Sub ToolStripButton1_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripButton1_Click(sender As Object, e As EventArgs) Handles ToolStripButton1.Click
         Try
 
             Dim msg1 As String = "СОХРАНИТЬ измения???" 'Объявляем переменную.
