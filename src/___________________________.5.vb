@@ -8,7 +8,6 @@ Partial Public Class Редактор_траншеи_и_скважины
     ''' &amp;H1000 is the value of MsgBoxStyle.SystemModal, so adding it keeps the confirmation box
     ''' above other windows.
     ''' </summary>
-    Const TopMostMsg As Int32 = &H1000 '<---Константа
 
     Private Sub FILTR()
         Try

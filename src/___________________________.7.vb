@@ -7,7 +7,6 @@ Partial Public Class Редактор_траншеи_и_скважины
     ''' &amp;H1000 equals MsgBoxStyle.SystemModal (4096), so the confirmation boxes stay above all
     ''' windows.
     ''' </summary>
-    Const TopMostMsg As Integer = &H1000
 
     ''' <summary>
     ''' Column 5 deletes the row, column 1 toggles its mark and column 0 loads it into the edit

@@ -1,7 +1,6 @@
 Partial Public Class Редактор_траншеи_и_скважины
     Inherits System.Windows.Forms.Form
 
-    Const TopMostMsg As Integer = &H1000
 
 
     ''' <summary>

@@ -17,10 +17,10 @@ Public Class Кабельное_освещение
     Friend WithEvents ToolStripComboBox1, ToolStripComboBox3, ToolStripComboBox4 As ToolStripComboBox
 
     Public Sub New()
-        DataGridView1 = New DataGridView() With {.ColumnCount = 4, .Dock = DockStyle.Top}
-        DataGridView2 = New DataGridView() With {.ColumnCount = 3, .Dock = DockStyle.Fill}
-        DataGridView3 = New DataGridView() With {.ColumnCount = 3, .Dock = DockStyle.Bottom}
-        DataGridView100 = New DataGridView() With {.ColumnCount = 13, .Dock = DockStyle.Bottom}
+        DataGridView1 = New DataGridView() With {.ColumnCount = 4, .AllowUserToAddRows = False, .Dock = DockStyle.Top}
+        DataGridView2 = New DataGridView() With {.ColumnCount = 3, .AllowUserToAddRows = False, .Dock = DockStyle.Fill}
+        DataGridView3 = New DataGridView() With {.ColumnCount = 3, .AllowUserToAddRows = False, .Dock = DockStyle.Bottom}
+        DataGridView100 = New DataGridView() With {.ColumnCount = 13, .AllowUserToAddRows = False, .Dock = DockStyle.Bottom}
         Button1 = New Button() With {.Text = "Цвет", .Dock = DockStyle.Bottom}
         ProgressBar1 = New ProgressBar() With {.Dock = DockStyle.Bottom, .Visible = False}
         ToolStripTextBox1 = New ToolStripTextBox() With {.Text = "30"} : ToolStripTextBox2 = New ToolStripTextBox()

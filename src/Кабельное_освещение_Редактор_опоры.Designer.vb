@@ -12,7 +12,7 @@ Partial Class Кабельное_освещение_Редактор_опоры
         TextBox1 = New TextBox() With {.Location = New Point(90, 30), .Width = 200}
         ComboBox1 = New ComboBox() With {.Location = New Point(90, 58), .Width = 200}
         ComboBox2 = New ComboBox() With {.Location = New Point(90, 86), .Width = 200}
-        DataGridView3 = New DataGridView() With {.ColumnCount = 3, .Location = New Point(300, 30), .Size = New Size(480, 84)}
+        DataGridView3 = New DataGridView() With {.ColumnCount = 3, .AllowUserToAddRows = False, .Location = New Point(300, 30), .Size = New Size(480, 84)}
         DataGridView100 = New DataGridView() With {.ColumnCount = 13, .Location = New Point(12, 120), .Size = New Size(768, 200), .AllowUserToAddRows = False}
         DataGridView101 = New DataGridView() With {.ColumnCount = 3, .Location = New Point(12, 326), .Size = New Size(380, 120), .AllowUserToAddRows = False}
         DataGridView4 = New DataGridView() With {.ColumnCount = 5, .Location = New Point(400, 326), .Size = New Size(380, 120), .AllowUserToAddRows = False}

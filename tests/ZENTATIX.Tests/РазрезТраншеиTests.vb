@@ -1,0 +1,34 @@
+Imports ZENTATIX
+
+Public Class РазрезТраншеиTests
+
+    Private Shared Sub Старт()
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ru-RU")
+        Dim f = ZENTATIX.My.MyProject.Forms.Первоначальная
+        If Not f.Visible Then f.MOZHNO10 = 1 : f.Show()
+    End Sub
+    Private Shared Sub Клик(b As Button)
+        GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(b, {EventArgs.Empty})
+    End Sub
+
+    ' Job: a pipe from the catalogue is placed in the trench cross-section; the layer hatching is kept in the settings.
+    <Fact>
+    Public Sub РазрезТраншеи()
+        Старт()
+        Dim r = ZENTATIX.My.MyProject.Forms.Редактор_траншеи_и_скважины
+        r.Show()
+        r.ComboBox1.SelectedIndex = 1
+        Assert.Equal(2, r.DataGridView1.RowCount)
+        r.ComboBox3T.SelectedItem = "Труба ПНД 110" : r.ComboBox4T.SelectedIndex = 0
+        r.TextBox1T.Text = "100" : r.TextBox2T.Text = "500"
+        Клик(r.Button2)
+        Assert.Equal("Труба d=110", r.DataGridView1T.Item(1, 0).Value)
+        Assert.Equal("№1", r.DataGridView1T.Item(4, 0).Value)
+        Dim n = ZENTATIX.My.MyProject.Forms.Редактор_траншеи_настройки
+        n.ComboBox1.Items.Add("Песок мелкий") : n.ComboBox2.Items.AddRange({"!По умолчанию", "0", "1", "2", "3", "4"})
+        n.ComboBox1.SelectedIndex = 0 : n.ComboBox2.SelectedIndex = 5
+        Клик(n.Button1)
+        Assert.Contains("Песок мелкий*5", ZENTATIX.My.Settings.Штриховка)
+        r.Hide()
+    End Sub
+End Class
