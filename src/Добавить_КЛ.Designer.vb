@@ -48,4 +48,11 @@ Partial Public Class Добавить_КЛ
             End If
         Next
     End Sub
+
+    ' The caller that disabled itself for this dialog is enabled again.
+    Private Sub Добавить_КЛ_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        For Each f As Form In Application.OpenForms
+            If Not f.Enabled Then f.Enabled = True
+        Next
+    End Sub
 End Class

@@ -126,4 +126,34 @@ Partial Public Class Редактор_траншеи
     Private Sub ComboBox1M_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox1M.SelectedIndexChanged
         PEREKLM()
     End Sub
+    ' Spec "ДОБАВИТЬ" of the other sections: Добавить_КЛ writes into their grids by Varint (D 3, U 4, G 7, M 9, узел 10, P 11, O 12).
+    Private Sub ДобавитьВСпец(sender As Object, e As EventArgs) Handles ToolStripButton11.Click, ToolStripButton20.Click, ToolStripButton16.Click, ToolStripButton18.Click, ToolStripButton1.Click, ToolStripButton1P.Click, ToolStripButton1O.Click
+        Добавить_КЛ.Varint = {3, 4, 7, 9, 10, 11, 12}(Array.IndexOf({ToolStripButton11, ToolStripButton20, ToolStripButton16, ToolStripButton18, ToolStripButton1, ToolStripButton1P, ToolStripButton1O}, sender))
+        If Добавить_КЛ.ComboBox1.Items.Count = 0 Then
+            Добавить_КЛ.ComboBox1.Items.AddRange({"!Все", "!Кабельная продукция"})
+            For i = 0 To Первоначальная_База.DataGridView6.Rows.Count - 1
+                If Not Добавить_КЛ.ComboBox1.Items.Contains(Первоначальная_База.DataGridView6.Item(3, i).Value) Then Добавить_КЛ.ComboBox1.Items.Add(Первоначальная_База.DataGridView6.Item(3, i).Value)
+            Next
+            Добавить_КЛ.ComboBox1.SelectedItem = "!Все"
+        End If
+        Добавить_КЛ.Show()
+        Me.Enabled = False
+    End Sub
+    ' Spec "Очистить" of the other sections.
+    Private Sub ОчиститьСпец(sender As Object, e As EventArgs) Handles ToolStripButton12.Click, ToolStripButton21.Click, ToolStripButton17.Click, ToolStripButton19.Click, ToolStripButton2.Click, ToolStripButton2P.Click, ToolStripButton2O.Click
+        Dim g = {DataGridView1D, DataGridView2U, DataGridView2G, DataGridView2M, DataGridView100, DataGridView2P, DataGridView2O}(Array.IndexOf({ToolStripButton12, ToolStripButton21, ToolStripButton17, ToolStripButton19, ToolStripButton2, ToolStripButton2P, ToolStripButton2O}, sender))
+        If MsgBox("Вы уверены, что хотите ОЧИСТИТЬ спецификацию???", MsgBoxStyle.YesNo + MsgBoxStyle.Question + TopMostMsg, "Сообщение") <> MsgBoxResult.Yes Then Exit Sub
+        g.Rows.Clear()
+        If g Is DataGridView1D Then BAZAIZMD(-1)
+    End Sub
+    ' ВВЕРХ / ВНИЗ of the crossing spec (DataGridView1T): the row moves, its number stays with the place.
+    Private Sub СдвигT(sender As Object, e As EventArgs) Handles ToolStripButton9.Click, ToolStripButton10.Click
+        If DataGridView1T.CurrentRow Is Nothing Then Exit Sub
+        Dim i = DataGridView1T.CurrentRow.Index, j = i + If(sender Is ToolStripButton9, -1, 1)
+        If j < 0 Or j >= DataGridView1T.RowCount Then Exit Sub
+        Dim r = DataGridView1T.Rows(i), n = DataGridView1T.Item(0, j).Value
+        DataGridView1T.Rows.Remove(r) : DataGridView1T.Rows.Insert(j, r)
+        DataGridView1T.Item(0, i).Value = DataGridView1T.Item(0, j).Value : DataGridView1T.Item(0, j).Value = n
+        DataGridView1T.CurrentCell = DataGridView1T.Item(1, j)
+    End Sub
 End Class

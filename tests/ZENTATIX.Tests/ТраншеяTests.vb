@@ -110,4 +110,23 @@ Public Class ТраншеяTests
         Assert.Equal("м²", r.DataGridView1.Item(4, n).Value)
         r.Hide()
     End Sub
+    ' "ДОБАВИТЬ" of the joint section sends the item to its spec grid (Varint 4) and the editor is enabled again.
+    <Fact>
+    Public Sub ПозицияВСпецификациюМуфты()
+        Старт()
+        Dim r = ZENTATIX.My.MyProject.Forms.Редактор_траншеи
+        r.Show()
+        Dim n = r.DataGridView2U.RowCount
+        r.ToolStripButton20.PerformClick()
+        Dim d = ZENTATIX.My.MyProject.Forms.Добавить_КЛ
+        Assert.Equal(4, d.Varint)
+        d.ComboBox1.SelectedItem = "Плита"
+        d.ComboBox3.Text = "Плита ПЗК"
+        d.TextBox5.Text = "2"
+        d.Button1.PerformClick()
+        Assert.Equal(n + 1, r.DataGridView2U.RowCount)
+        Assert.Equal("Плита ПЗК", r.DataGridView2U.Item(1, n).Value)
+        Assert.True(r.Enabled)
+        r.Hide()
+    End Sub
 End Class
