@@ -129,4 +129,21 @@ Public Class ТраншеяTests
         Assert.True(r.Enabled)
         r.Hide()
     End Sub
+    ' A joint record (params and cable spec as Button2U writes them) is read back into the joint tab.
+    <Fact>
+    Public Sub МуфтаЧитается()
+        Старт()
+        Dim t = ZENTATIX.My.MyProject.Forms.Первоначальная.dsТраншея.Tables(0)
+        t.Rows.Add(99, "М-тест", "Муфта", "АПвБбШв 4х240-1*1*2*м*x*0*Кабель*q", "", "1^2^3^1^4^5^6^7^8", "", "", "", "2", "", "", "", "", "")
+        Dim r = ZENTATIX.My.MyProject.Forms.Редактор_траншеи
+        r.Show()
+        r.ToolStripComboBox2.SelectedIndex = -1 : r.ToolStripComboBox2.SelectedItem = "!Все"
+        r.ComboBox1U.SelectedItem = "М-тест"
+        Assert.Equal("М-тест", r.TextBox30U.Text)
+        Assert.Equal("1", r.TextBox20U.Text) : Assert.True(r.CheckBox1U.Checked) : Assert.Equal("8", r.TextBox27U.Text)
+        Assert.Equal("АПвБбШв 4х240-1", r.DataGridView2U.Item(1, 0).Value)
+        Assert.Equal(True, r.DataGridView2U.Item(2, 0).Value) : Assert.Equal(False, r.DataGridView2U.Item(7, 0).Value)
+        Assert.Equal("q", r.DataGridView2U.Item(10, 0).Value)
+        r.Hide()
+    End Sub
 End Class
