@@ -52,6 +52,7 @@ Public Class ТраншеяTests
         Да()
         Клик(r.Button2)
         r.Hide()
+        ZENTATIX.My.MyProject.Forms.Первоначальная_База.DataGridView8.DataSource = f.dsТраншея.Tables(0).DefaultView
         Using cn As New SQLiteConnection(f.SQLite_DBKL)
             cn.Open()
             Dim s = CStr(New SQLiteCommand("SELECT Поле3 FROM Траншея WHERE Поле1='Т-тест'", cn).ExecuteScalar())
@@ -134,7 +135,7 @@ Public Class ТраншеяTests
     Public Sub МуфтаЧитается()
         Старт()
         Dim t = ZENTATIX.My.MyProject.Forms.Первоначальная.dsТраншея.Tables(0)
-        t.Rows.Add(99, "М-тест", "Муфта", "АПвБбШв 4х240-1*1*2*м*x*0*Кабель*q", "", "1^2^3^1^4^5^6^7^8", "", "", "", "2", "", "", "", "", "")
+        Dim row = t.Rows.Add(99, "М-тест", "Муфта", "АПвБбШв 4х240-1*1*2*м*x*0*Кабель*q", "", "1^2^3^1^4^5^6^7^8", "", "", "", "2", "", "", "", "", "")
         Dim r = ZENTATIX.My.MyProject.Forms.Редактор_траншеи
         r.Show()
         r.ToolStripComboBox2.SelectedIndex = -1 : r.ToolStripComboBox2.SelectedItem = "!Все"
@@ -144,6 +145,6 @@ Public Class ТраншеяTests
         Assert.Equal("АПвБбШв 4х240-1", r.DataGridView2U.Item(1, 0).Value)
         Assert.Equal(True, r.DataGridView2U.Item(2, 0).Value) : Assert.Equal(False, r.DataGridView2U.Item(7, 0).Value)
         Assert.Equal("q", r.DataGridView2U.Item(10, 0).Value)
-        r.Hide()
+        r.Hide() : row.Delete()
     End Sub
 End Class
