@@ -36,4 +36,49 @@ Public Class ЭкспрессTests
         Assert.Equal("КЛ-5", f.ToolStripSplitButton2.Text)
         f.Close()
     End Sub
+    ' Answers the program's dialogs from another thread: each step waits for a window of that name, then runs xdotool on it (ID).
+    Private Shared Sub Ответы(ParamArray шаги As String())
+        Dim t As New Threading.Thread(Sub()
+                                          For i = 0 To шаги.Length - 1 Step 2
+                                              Dim id = ""
+                                              While id = ""
+                                                  Threading.Thread.Sleep(300)
+                                                  id = Xdo("search --onlyvisible --name """ & шаги(i) & """").Split(ChrW(10))(0).Trim()
+                                              End While
+                                              Xdo(шаги(i + 1).Replace("ID", id))
+                                          Next
+                                      End Sub) With {.IsBackground = True}
+        t.Start()
+    End Sub
+
+    Private Shared Function Xdo(args As String) As String
+        Dim psi As New ProcessStartInfo("xdotool", args) With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Using p = Process.Start(psi)
+            Dim o = p.StandardOutput.ReadToEnd()
+            p.WaitForExit()
+            Return o
+        End Using
+    End Function
+
+    ' Job 6: the coordinate statement of the chosen line comes out as a .docx with one row a point.
+    <Fact>
+    Public Sub ВедомостьКоординат()
+        Dim f = Панель("КЛ-6")
+        f.Namelinii = "КЛ-6" : f.linii = 1
+        f.ToolStripComboBox6.SelectedIndex = 0
+        Dim doc = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Ведомость координат.docx")
+        File.Delete(doc)
+        Const Клик = "mousemove --window ID 5 5 click 1"
+        Ответы("^Yes$", Клик, "^Save$", Клик, "^OK$", Клик)
+        f.ToolStripMenuItem50.PerformClick()
+        Assert.True(File.Exists(doc))
+        Dim w = CreateObject("Word.Application")
+        Dim d = w.Documents.Open(doc)
+        Dim tb = d.Tables(1)
+        Assert.Equal(3, tb.Rows.Count)
+        Assert.StartsWith("т.1", tb.Cell(2, 1).Range.Text)
+        Assert.StartsWith("т.2", tb.Cell(3, 1).Range.Text)
+        d.Close()
+        f.Close()
+    End Sub
 End Class
