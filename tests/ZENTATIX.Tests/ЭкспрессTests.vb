@@ -66,12 +66,13 @@ Public Class ЭкспрессTests
         Dim f = Панель("КЛ-6")
         f.Namelinii = "КЛ-6" : f.linii = 1
         f.ToolStripComboBox6.SelectedIndex = 0
-        Dim doc = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Ведомость координат.docx")
-        File.Delete(doc)
+        Dim t0 = Now.AddSeconds(-1)
         Const Клик = "mousemove --window ID 5 5 click 1"
         Ответы("^Yes$", Клик, "^Save$", Клик, "^OK$", Клик)
         f.ToolStripMenuItem50.PerformClick()
-        Assert.True(File.Exists(doc))
+        Dim doc = ZENTATIX.My.MyProject.Forms.Кабель_основная.SaveFileDialog1.FileName
+        Assert.EndsWith("Ведомость координат.docx", doc)
+        Assert.True(File.GetLastWriteTime(doc) > t0)
         Dim w = CreateObject("Word.Application")
         Dim d = w.Documents.Open(doc)
         Dim tb = d.Tables(1)
@@ -79,6 +80,35 @@ Public Class ЭкспрессTests
         Assert.StartsWith("т.1", tb.Cell(2, 1).Range.Text)
         Assert.StartsWith("т.2", tb.Cell(3, 1).Range.Text)
         d.Close()
+        f.Close()
+    End Sub
+
+    ' Job 7: the volume stamp writes one revision row into the title-block table of every drawing chosen in a folder.
+    <Fact>
+    Public Sub ИзменениеТома()
+        Dim f = Панель("КЛ-7")
+        Dim dir = Path.Combine(Path.GetTempPath(), "tom" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dir)
+        For Each n In {"A.dwg", "B.dwg"}
+            File.WriteAllText(Path.Combine(dir, n), "ZENTATIX-CAD 1" & vbLf & "INFO" & vbTab & "Title" & vbTab & "Рабочий чертеж" & vbLf &
+                "ENT" & vbTab & "P" & vbTab & "AcDbBlockReference" & vbTab & "Name=Рамка" & vbTab & "EffectiveName=Рамка" & vbTab & "InsertionPoint=[0,0,0]" & vbLf &
+                "ENT" & vbTab & "P" & vbTab & "AcDbTable" & vbTab & "Width=#65" & vbTab & "Rows=%4" & vbTab & "Columns=%6" & vbTab & "InsertionPoint=[0,0,0]" & vbLf)
+        Next
+        f.ToolStripMenuItem116.PerformClick()
+        Dim t = ZENTATIX.My.MyProject.Forms.Изменение_тома
+        t.TextBox2.Text = "1" : t.TextBox1.Text = "-" : t.ComboBox1.SelectedIndex = 0 : t.TextBox4.Text = "17-24"
+        Dim cwd = Environment.CurrentDirectory
+        Environment.CurrentDirectory = dir
+        Const Клик = "mousemove --window ID 5 5 click 1"
+        Ответы("^Yes$", Клик, "^Look in:$", "mousemove --window ID 100 45 click 1 key ctrl+a", "^File name:$", "mousemove --window ID 420 8 click 1", "^OK$", Клик)
+        t.ToolStripButton1.PerformClick()
+        Environment.CurrentDirectory = cwd
+        For Each n In {"A.dwg", "B.dwg"}
+            Dim ln = File.ReadAllLines(Path.Combine(dir, n)).Where(Function(l) l.StartsWith("CELL")).ToArray()
+            Assert.Contains("CELL" & vbTab & "3" & vbTab & "0" & vbTab & "1", ln)
+            Assert.Contains("CELL" & vbTab & "3" & vbTab & "3" & vbTab & "17-24", ln)
+        Next
+        t.Close()
         f.Close()
     End Sub
 End Class
