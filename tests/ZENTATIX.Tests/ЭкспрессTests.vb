@@ -111,4 +111,22 @@ Public Class ЭкспрессTests
         t.Close()
         f.Close()
     End Sub
+
+    ' Job 8: numbering the points of the chosen line writes prefix and number into its blocks, in the order of their numbers.
+    <Fact>
+    Public Sub НумерацияТочек()
+        Dim f = Панель("КЛ-8")
+        f.Namelinii = "КЛ-8" : f.linii = 1 : f.NameliniiV = ""
+        f.ToolStripMenuItem94.PerformClick()
+        Dim n = ZENTATIX.My.MyProject.Forms.Нумерация
+        n.TextBox1.Text = "т." : n.TextBox2.Text = "5"
+        n.Button1.PerformClick()
+        Dim r As New List(Of String)
+        For Each o In ZENTATIX.My.MyProject.Forms.Кабель_основная.Activdoc.ModelSpace
+            If o.ObjectName = "AcDbBlockReference" AndAlso o.EffectiveName = "Кабельная линия" Then r.Add(o.GetAttributes()(0).TextString & " " & CDbl(o.GetDynamicBlockProperties()(3).Value))
+        Next
+        Assert.Equal({"т.5 100", "т.6 50"}, r)
+        n.Close()
+        f.Close()
+    End Sub
 End Class
