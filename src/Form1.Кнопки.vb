@@ -44,11 +44,10 @@ Partial Class Form1
     ' Builds the line from points picked in the CAD (until the pick is cancelled): a pole at each, spans between.
     ' Continuing starts at the last pole drawn, whose span then reaches the first new point.
     Public Sub POSTROENIE(prodolzhit As Boolean)
-        If ComboBox1.Text = "" Then MsgBox("Выберите ТИПОВОЙ ПРОЕКТ!!!", vbCritical + vbSystemModal, "Ошибка") : Exit Sub
-        Activdoc = CreateObject(progIDstr).ActiveDocument
-        VINOSKA100(DataGridView2, ComboBox1)
+        If Not NACHALO() Then Exit Sub
         Dim pts As New List(Of Double())
-        If prodolzhit AndAlso starBlock IsNot Nothing Then pts.Add(starBlock.InsertionPoint) Else starBlock = Nothing : NOMER = 0 : UGOL = 1000.0
+        prodolzhit = prodolzhit AndAlso starBlock IsNot Nothing
+        If prodolzhit Then pts.Add(starBlock.InsertionPoint)
         Do
             Try
                 pts.Add(If(pts.Count = 0, Activdoc.Utility.GetPoint(, "Укажите точку опоры:"), Activdoc.Utility.GetPoint(pts.Last, "Укажите точку опоры:")))
@@ -56,7 +55,20 @@ Partial Class Form1
                 Exit Do
             End Try
         Loop
-        For i = If(prodolzhit AndAlso starBlock IsNot Nothing, 1, 0) To pts.Count - 1
+        LINIYA(pts, prodolzhit)
+    End Sub
+
+    Private Function NACHALO() As Boolean
+        If ComboBox1.Text = "" Then MsgBox("Выберите ТИПОВОЙ ПРОЕКТ!!!", vbCritical + vbSystemModal, "Ошибка") : Return False
+        Activdoc = CreateObject(progIDstr).ActiveDocument
+        VINOSKA100(DataGridView2, ComboBox1)
+        Return True
+    End Function
+
+    ' Poles at pts (the first one already drawn when prodolzhit), each span toward the next point.
+    Private Sub LINIYA(pts As List(Of Double()), prodolzhit As Boolean)
+        If Not prodolzhit Then starBlock = Nothing : NOMER = 0 : UGOL = 1000.0
+        For i = If(prodolzhit, 1, 0) To pts.Count - 1
             Dim TN = pts(i), PT = If(i < pts.Count - 1, pts(i + 1), {2 * TN(0) - pts(Math.Max(i - 1, 0))(0), 2 * TN(1) - pts(Math.Max(i - 1, 0))(1), 0})
             If i > 0 AndAlso starBlock IsNot Nothing Then
                 Dim d = starBlock.GetDynamicBlockProperties, P0 = pts(i - 1)
@@ -68,26 +80,117 @@ Partial Class Form1
         Next
     End Sub
 
+    ' The route along a picked polyline: a pole at each vertex.
+    Private Sub ToolStripButton15_Click(sender As Object, e As EventArgs) Handles ToolStripButton15.Click
+        If Not NACHALO() Then Exit Sub
+        Dim o As Object = Nothing, p As Object = Nothing
+        Try : Activdoc.Utility.GetEntity(o, p, "Выберите полилинию:") : Catch : Exit Sub : End Try
+        Dim c = o.Coordinates, pts As New List(Of Double())
+        For i = 0 To UBound(c) - 1 Step 2 : pts.Add({CDbl(c(i)), CDbl(c(i + 1)), 0}) : Next
+        LINIYA(pts, False)
+    End Sub
+
+    ' Scale and length coefficient kept in the drawing's properties, as the other windows read them.
+    Private Sub ToolStripButton14_Click(sender As Object, e As EventArgs) Handles ToolStripButton14.Click
+        Activdoc = CreateObject(progIDstr).ActiveDocument
+        For Each kv In {({"Масштаб_ЛЭП_ПРО", ComboBox14.Text}), ({"Коэффициент_ЛЭП_ПРО", TextBox16.Text.Replace(",", ".")})}
+            Try : Activdoc.SummaryInfo.SetCustomByKey(kv(0), kv(1)) : Catch : Activdoc.SummaryInfo.AddCustomInfo(kv(0), kv(1)) : End Try
+        Next
+    End Sub
+
+    ' Lines of the drawing (layers of the pole blocks).
+    Private Sub ToolStripButton6_Click(sender As Object, e As EventArgs) Handles ToolStripButton6.Click
+        Activdoc = CreateObject(progIDstr).ActiveDocument
+        ComboBox6.Items.Clear()
+        For Each o In Activdoc.ModelSpace
+            If o.ObjectName = "AcDbBlockReference" AndAlso o.EffectiveName = "Блок_Опора_Нилед" AndAlso Not ComboBox6.Items.Contains(o.Layer) Then ComboBox6.Items.Add(o.Layer)
+        Next
+        If ComboBox6.Items.Count > 0 Then ComboBox6.SelectedIndex = 0
+    End Sub
+
+    ' Poles of the chosen line (ComboBox6, else TextBox1, else all), of the section between poles TextBox7–TextBox8
+    ' when RadioButton2 is on, in number order.
+    Public Function OPORY() As List(Of Object)
+        Activdoc = CreateObject(progIDstr).ActiveDocument
+        Dim l = If(ComboBox6.Text <> "", ComboBox6.Text, TextBox1.Text), r As New List(Of Object)
+        For Each o In Activdoc.ModelSpace
+            If o.ObjectName <> "AcDbBlockReference" OrElse o.EffectiveName <> "Блок_Опора_Нилед" OrElse (l <> "" AndAlso o.Layer <> l) Then Continue For
+            If RadioButton2.Checked AndAlso (NOM(o) < Val(TextBox7.Text) OrElse NOM(o) > Val(TextBox8.Text)) Then Continue For
+            r.Add(o)
+        Next
+        Return r.OrderBy(Function(o) NOM(o)).ToList()
+    End Function
+
+    Private Shared Function NOM(o As Object) As Double
+        Dim t As String = o.GetAttributes()(1).TextString
+        Return Val(If(t.Contains("\P"), t.Substring(0, t.IndexOf("\P")), t))
+    End Function
+
+    ' Length of the section in plan (spans to the last pole, coefficient TextBox16) and its poles by brand.
+    Private Sub ToolStripButton7_Click(sender As Object, e As EventArgs) Handles ToolStripButton7.Click
+        Dim op = OPORY(), L = 0.0
+        For i = 0 To op.Count - 2 : L += op(i).GetDynamicBlockProperties()(0).Value / MASHTAB : Next
+        TextBox9.Text = Format(L * Val(TextBox16.Text.Replace(",", ".")), "0.0")
+        RichTextBox2.Text = "Опор: " & op.Count & vbLf & String.Join(vbLf, op.GroupBy(Function(o) CStr(o.GetAttributes()(1).TextString).Split({"\P"}, 2, StringSplitOptions.None).Last).Select(Function(g) g.Key & ": " & g.Count))
+    End Sub
+
+    Private Sub ToolStripButton3_Click(sender As Object, e As EventArgs) Handles ToolStripButton3.Click
+        Dim op = OPORY()
+        If op.Count = 0 Then Exit Sub
+        For Each o In op : Try : o.Highlight(True) : Catch : End Try : Next
+        Activdoc.Application.ZoomWindow(op(0).InsertionPoint, op.Last.InsertionPoint)
+    End Sub
+
+    ' Polyline of the route through its poles, on the line's layer.
+    Private Sub ToolStripMenuItem13_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem13.Click
+        Dim op = OPORY()
+        If op.Count < 2 Then Exit Sub
+        Dim c As New List(Of Double)
+        For Each o In op : c.Add(o.InsertionPoint(0)) : c.Add(o.InsertionPoint(1)) : Next
+        Activdoc.ModelSpace.AddLightWeightPolyline(c.ToArray).Layer = op(0).Layer
+    End Sub
+
+    Private Sub ToolStripMenuItem14_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem14.Click
+        Кабель_основная.ToolStripMenuItem32.PerformClick()
+    End Sub
+
+    Private Sub ToolStripMenuItem22_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem22.Click, ToolStripMenuItem43.Click
+        SaveFileDialog1.Filter = "Word|*.docx" : SaveFileDialog1.FileName = "Ведомость координат.docx"
+        If SaveFileDialog1.ShowDialog() = DialogResult.OK Then VEDOMOSTKOORD(SaveFileDialog1.FileName, sender Is ToolStripMenuItem43)
+    End Sub
+
+    ' Statement of coordinates: pole number, X, Y (and with pickets the chainage ПКn+m along the spans).
+    Public Sub VEDOMOSTKOORD(path As String, piket As Boolean)
+        Dim op = OPORY(), rows As New List(Of String()), L = 0.0
+        For i = 0 To op.Count - 1
+            Dim p = op(i).InsertionPoint
+            If i > 0 Then L += op(i - 1).GetDynamicBlockProperties()(0).Value / MASHTAB
+            rows.Add({CStr(NOM(op(i))), Format(p(0), "0.00"), Format(p(1), "0.00"), "ПК" & Int(L / 100) & "+" & Format(L - 100 * Int(L / 100), "0.00")})
+        Next
+        WORD(path, If(piket, "Ведомость координат №3.docx", "Ведомость координат.docx"), rows, If(piket, 4, 3))
+    End Sub
+
     Private Sub ToolStripMenuItem15_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem15.Click
         SaveFileDialog1.Filter = "Word|*.docx" : SaveFileDialog1.FileName = "Ведомость опор.docx"
         If SaveFileDialog1.ShowDialog() = DialogResult.OK Then VEDOMOSTOPOR(SaveFileDialog1.FileName)
     End Sub
 
-    ' Statement of poles: one row a pole of the line (layer TextBox1, or all lines), in number order.
+    ' Statement of poles: one row a pole (number, brand, wire, coordinates).
     Public Sub VEDOMOSTOPOR(path As String)
-        Activdoc = CreateObject(progIDstr).ActiveDocument
         Dim rows As New List(Of String())
-        For Each o In Activdoc.ModelSpace
-            If o.ObjectName <> "AcDbBlockReference" OrElse o.EffectiveName <> "Блок_Опора_Нилед" Then Continue For
-            If TextBox1.Text <> "" AndAlso o.Layer <> TextBox1.Text Then Continue For
+        For Each o In OPORY()
             Dim a = o.GetAttributes, t As String = a(1).TextString, p = o.InsertionPoint, k = t.IndexOf("\P")
             rows.Add({If(k < 0, t, t.Substring(0, k)), If(k < 0, "", t.Substring(k + 2)), a(0).TextString, Format(p(0), "0.00") & "; " & Format(p(1), "0.00")})
         Next
-        rows = rows.OrderBy(Function(r) Val(r(0))).ToList()
-        Dim w = CreateObject("Word.Application"), doc = w.Documents.Open(Application.StartupPath & "\Файлы\Ведомость опор.docx"), tb = doc.Tables(1)
+        WORD(path, "Ведомость опор.docx", rows, 4)
+    End Sub
+
+    ' rows into table 1 of the template (row 1 its header), saved as path.
+    Private Sub WORD(path As String, shablon As String, rows As List(Of String()), n As Integer)
+        Dim w = CreateObject("Word.Application"), doc = w.Documents.Open(Application.StartupPath & "\Файлы\" & shablon), tb = doc.Tables(1)
         For i = 0 To rows.Count - 1
             If i + 2 > tb.Rows.Count Then tb.Rows.Add()
-            For c = 0 To 3 : tb.Cell(i + 2, c + 1).Range.Text = rows(i)(c) : Next
+            For c = 0 To n - 1 : tb.Cell(i + 2, c + 1).Range.Text = rows(i)(c) : Next
         Next
         doc.SaveAs(path)
         doc.Close()

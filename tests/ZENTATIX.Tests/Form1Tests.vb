@@ -60,6 +60,30 @@ Public Class Form1Tests
         Assert.StartsWith("30,00; 40,00", CStr(t.Cell(3, 4).Range.Text).Replace(".", ","))
     End Sub
 
+    ' Length of the route in plan and its poles by brand (scale 1:1000, coefficient 1).
+    <Fact>
+    Public Sub RouteLengthAndPoles()
+        Dim f = Setup("0,0", "30,40", "60,40")
+        f.POSTROENIE(False)
+        f.ComboBox6.Text = "" : f.ComboBox14.SelectedIndex = 3 : f.TextBox16.Text = "1"
+        f.ToolStripButton7.PerformClick()
+        Assert.Equal(Format(80, "0.0"), f.TextBox9.Text)
+        Assert.Equal("Опор: 3" & vbLf & "П10-1: 3", f.RichTextBox2.Text)
+    End Sub
+
+    ' The statement of coordinates with pickets: number, X, Y and the chainage of each pole.
+    <Fact>
+    Public Sub StatementOfCoordinatesWithPickets()
+        Dim f = Setup("0,0", "30,40", "160,40")
+        f.POSTROENIE(False)
+        f.ComboBox14.SelectedIndex = 3
+        Dim doc = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".docx")
+        f.VEDOMOSTKOORD(doc, True)
+        Dim t = CreateObject("Word.Application").Documents.Open(doc).Tables(1)
+        Assert.Equal(4, t.Rows.Count)
+        Assert.StartsWith("ПК1+" & Format(80, "0.00"), CStr(t.Cell(4, 4).Range.Text))
+    End Sub
+
     ' Repeated wires become "n х(...)"; single ones stay as they are.
     <Fact>
     Public Sub WireCalloutGroupsRepeats()
