@@ -1,20 +1,8 @@
 Partial Public Class Form200
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' 4096 is the value of MsgBoxStyle.SystemModal. It is added to the style of the replace
-    ''' prompt.
-    ''' </summary>
-    Private Const TopMostMsg As Integer = 4096
-    Dim Tt As ToolTip
 
-    Public Declare Function SetWindowPos Lib "user32.dll" _
-        (ByVal hWnd As IntPtr, ByVal hWndInsertAfter As IntPtr, _
-        ByVal X As Integer, ByVal Y As Integer, ByVal W As Integer, _
-        ByVal H As Integer, ByVal uFlags As UInteger) _
-        As Boolean
-
-    Private Sub ToolStripMenuItem53_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripMenuItem53_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem53.Click
         Try
             Dim oo As Integer = 1
             Dim op As Integer = 1
@@ -56,7 +44,7 @@ Partial Public Class Form200
         End Try
     End Sub
 
-    Private Sub ToolStripMenuItem54_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripMenuItem54_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem54.Click
         Try
             Dim v5 As Integer = 1
             Dim vj As Integer = 1
@@ -115,7 +103,7 @@ Partial Public Class Form200
         End Try
     End Sub
 
-    Private Sub ToolStripMenuItem55_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripMenuItem55_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem55.Click
         Try
             Dim vj1 As Integer = 1
             Dim vjj1 As Integer = 1
@@ -146,7 +134,7 @@ Partial Public Class Form200
         End Try
     End Sub
 
-    Private Sub DataGridView500_CellMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs)
+    Private Sub DataGridView500_CellMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridView500.CellMouseDown
         Try
             DataGridView500.ClearSelection()
             ' Only columns 1 and 2 open the analog menu. The row and column are kept for the menu
@@ -208,7 +196,7 @@ Partial Public Class Form200
         End Try
     End Sub
 
-    Private Sub ContextMenuStrip100_Click(sender As Object, e As ToolStripItemClickedEventArgs)
+    Private Sub ContextMenuStrip100_Click(sender As Object, e As ToolStripItemClickedEventArgs) Handles ContextMenuStrip100.Click
         Try
             If e.ClickedItem.Text = "АНАЛОГИ" Then Exit Sub
             Dim Message, Capt As String
@@ -311,7 +299,7 @@ Partial Public Class Form200
         End Try
     End Sub
 
-    Private Sub DataGridView500_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub DataGridView500_KeyDown(sender As Object, e As KeyEventArgs) Handles DataGridView500.KeyDown
         Try
             If e.KeyCode = Keys.Delete Then
                 For i = 0 To DataGridView500.SelectedCells.Count - 1
@@ -335,7 +323,7 @@ Partial Public Class Form200
         End Try
     End Sub
 
-    Public Sub editStart5000(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs)
+    Public Sub editStart5000(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView500.EditingControlShowing
         Try
             If DataGridView500.RowCount > 1 Then
                 ' Only columns from 12 up are restricted to numeric input, and only when the grid
@@ -378,7 +366,7 @@ Partial Public Class Form200
         End Try
     End Sub
 
-    Private Sub DataGridView500_CellValueChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub DataGridView500_CellValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles DataGridView500.CellValueChanged
         Try
             ' Yellow section rows are never totalled.
             If DataGridView500.Item(1, DataGridView500.CurrentCell.RowIndex).Style.BackColor = Color.Yellow = False Then

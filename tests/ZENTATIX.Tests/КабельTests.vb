@@ -17,6 +17,19 @@ Public Class КабельTests
         Return f
     End Function
 
+    ' Answers the next message box with the given button (xdotool), or does что on the window so named.
+    Private Shared Sub Ответить(кнопка As String, Optional что As String = "mousemove --window %1 5 5 click 1")
+        Threading.Tasks.Task.Run(Sub()
+                                     For k = 1 To 100
+                                         Threading.Thread.Sleep(300)
+                                         Using p = Process.Start(New ProcessStartInfo("xdotool", "search --onlyvisible --name ^" & кнопка & "$ " & что) With {.UseShellExecute = False})
+                                             p.WaitForExit()
+                                             If p.ExitCode = 0 Then Exit For
+                                         End Using
+                                     Next
+                                 End Sub)
+    End Sub
+
     Private Shared Sub Ждать(f As ZENTATIX.Кабель_основная)
         While f.BackgroundWorker2.IsBusy : Application.DoEvents() : End While
         Application.DoEvents()
@@ -182,6 +195,113 @@ Public Class КабельTests
         Assert.Equal("Ц1*1*0*Ц2*1*1", so(2))
         Assert.StartsWith("20*1*2*", so(3))
         Assert.Equal("М1*М2", so(4))
+        f.Close()
+    End Sub
+    ' Job 1 with the project: the variant's circuits go with the laid blocks and come back as the line's circuits.
+    <Fact>
+    Public Sub ЛинияСВариантомПроекта()
+        Dim f = Открыть("0,0" & vbLf & "100,0" & vbLf)
+        f.Activdoc.SummaryInfo.AddCustomInfo("ПРОЕКТ", "КЛ-2^В1*****" & "*В2******^Ц1*1*0*Ц2*0*1")
+        f.ToolStripButton21.PerformClick()
+        Ждать(f)
+        f.TextBox1.Text = "КЛ-2" : f.TextBox3.Text = "1"
+        Assert.Equal({"В1", "В2"}, f.ComboBox4.Items.Cast(Of String))
+        Assert.Equal("Ц1", f.DataGridView1.Item(1, 0).Value)
+        f.ComboBox12.SelectedIndex = 0
+        f.ToolStripButton4.PerformClick()
+        For Each o In f.Activdoc.ModelSpace : Assert.Equal("В1#Ц1*", o.GetAttributes()(5).TextString) : Next
+        f.ToolStripButton21.PerformClick()
+        Ждать(f)
+        f.ComboBox6.SelectedItem = "КЛ-2"
+        Assert.Contains("Ц1", f.ComboBox3.Items.Cast(Of String))
+        f.Close()
+    End Sub
+    ' Templates are found by their kind (Subject); the title block takes the drawing's custom properties.
+    <Fact>
+    Public Sub ШаблонИШтамп()
+        Dim f = Проложить("КЛ-4")
+        Dim dir = Path.Combine(Path.GetTempPath(), "sh" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dir)
+        File.WriteAllText(Path.Combine(dir, "a.dwg"), "ZENTATIX-CAD 1" & vbLf & "INFO" & vbTab & "Subject" & vbTab & "Профиль трассы" & vbLf)
+        File.WriteAllText(Path.Combine(dir, "b.dwg"), "ZENTATIX-CAD 1" & vbLf & "INFO" & vbTab & "Subject" & vbTab & "Профиль закрытого перехода" & vbLf & "CUSTOM" & vbTab & "Вариант скважины" & vbTab & "ГНБ-1" & vbLf)
+        f.VIBORshablon(dir & "/", "Профиль закрытого перехода")
+        Assert.Equal(Path.Combine(dir, "b.dwg"), f.ViborSh)
+        Dim p(100) As String
+        f.GetPropertiesTest(f.ViborSh, p)
+        Assert.Equal("ГНБ-1", p(6))
+        f.Activdoc.SummaryInfo.AddCustomInfo("НОМЕР", "Ш-1")
+        f.SHTAMPZapoln(f.Activdoc, 0)
+        For Each o In f.Activdoc.ModelSpace : Assert.Equal("Ш-1", o.GetAttributes()(0).TextString) : Next
+        f.Close()
+    End Sub
+    ' Job 4: a joint laid from picked points gives a "Муфта" block followed by the cable, on the line's layer.
+    <Fact>
+    Public Sub МуфтаИКабель()
+        Dim f = Открыть("0,0" & vbLf & "5,0" & vbLf & "60,0" & vbLf)
+        f.TextBox1M.Text = "КЛ-6" : f.TextBox3M.Text = "1" : f.TextBox24.Text = "2" : f.TextBox25.Text = "1"
+        f.ToolStripButton2.PerformClick()
+        Dim r As New List(Of String)
+        For Each o In f.Activdoc.ModelSpace
+            If o.ObjectName = "AcDbBlockReference" Then r.Add(o.EffectiveName & " " & o.Layer)
+        Next
+        Assert.Equal("Муфта КЛ-6", r(0))
+        Assert.Contains("Кабельная линия КЛ-6", r)
+        f.Close()
+    End Sub
+    ' Job 5: a closed crossing (ГНБ) laid from picked points gives a "ГНБ" block on the line's layer.
+    <Fact>
+    Public Sub ЗакрытыйПереход()
+        Dim f = Открыть("0,0" & vbLf & "40,0" & vbLf & "90,0" & vbLf)
+        f.TextBox1G.Text = "КЛ-8" : f.TextBox3G.Text = "1" : f.TextBox7G.Text = "720"
+        f.ToolStripButton7.PerformClick()
+        Dim r As New List(Of String)
+        For Each o In f.Activdoc.ModelSpace
+            If o.ObjectName = "AcDbBlockReference" Then r.Add(o.EffectiveName & " " & o.Layer)
+        Next
+        Assert.Equal("ГНБ КЛ-8", r(0))
+        f.Close()
+    End Sub
+    ' Job 6: a pipe block bound to a picked cable segment, between two picked points, on the line's layer.
+    <Fact>
+    Public Sub ТрубаНаКабеле()
+        Dim f = Проложить("КЛ-10")
+        Dim h As String = Nothing
+        For Each o In f.Activdoc.ModelSpace : If h Is Nothing Then h = o.Handle
+        Next
+        File.WriteAllText(Environment.GetEnvironmentVariable("ZENTATIX_CAD_PICKS"), h & " 50,0" & vbLf & "20,0" & vbLf & "30,0" & vbLf)
+        f.TextBox1T.Text = "КЛ-10" : f.TextBox100.Text = "Труба ПНД"
+        Ответить("No")
+        f.ToolStripButton17.PerformClick()
+        Dim r As New List(Of String)
+        For Each o In f.Activdoc.ModelSpace
+            If o.EffectiveName = "Труба" Then r.Add(o.Layer)
+        Next
+        Assert.Equal({"КЛ-10"}, r)
+        f.Close()
+    End Sub
+    ' Job 16: the coordinates statement of a line is written as a .docx, one row a point.
+    <Fact>
+    Public Sub ВедомостьКоординат()
+        Dim f = Проложить("КЛ-11")
+        f.ToolStripButton21.PerformClick()
+        Ждать(f)
+        f.ComboBox6.SelectedItem = "КЛ-11"
+        Dim dir = Path.GetDirectoryName(Environment.GetEnvironmentVariable("ZENTATIX_CAD_PICKS"))
+        f.SaveFileDialog1.InitialDirectory = dir
+        Ответить("Yes")
+        Ответить("OK")
+        Ответить("Save", "key Return")
+        f.ToolStripMenuItem29.PerformClick()
+        ' Under Mono the aborted status thread leaves its window (fStatus) open and modal.
+        For Each fr In Application.OpenForms.Cast(Of Form).ToList()
+            If TypeOf fr Is ZENTATIX.fStatus Then fr.Dispose() Else fr.Enabled = True
+        Next
+        Dim doc = Path.Combine(dir, "Ведомость координат.docx")
+        Assert.True(File.Exists(doc))
+        Using d = DocumentFormat.OpenXml.Packaging.WordprocessingDocument.Open(doc, False)
+            Dim tb = d.MainDocumentPart.Document.Body.Descendants(Of DocumentFormat.OpenXml.Wordprocessing.Table)().First()
+            Assert.Equal(4, tb.Elements(Of DocumentFormat.OpenXml.Wordprocessing.TableRow)().Count())
+        End Using
         f.Close()
     End Sub
 End Class
