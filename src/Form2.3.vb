@@ -86,7 +86,7 @@ Partial Public Class Form2
             Try
                 ' The property holds twelve fields joined by "^". If the key cannot be read, the
                 ' catch leaves every field unchanged.
-                Activdoc.SummaryInfo.GetCustomByKey("Данные_TALRIVIO", tekss)
+                Activdoc.SummaryInfo.GetCustomByKey("Данные_НИЛЕД", tekss)
                 Dim Words() As String = tekss.Split("^")
                 ' A record with any other field count is ignored as a whole, so no field is filled
                 ' from a partial record. Exit Try leaves only the inner Try.
