@@ -37,7 +37,7 @@ Partial Public Class Form2
 
     ''' <summary>
     ''' Poles (blocks Блок_Опора_Нилед) of line lin in the drawing, or in ss when given, into
-    ''' DataGridView104: number, mark, project, line; in range mode only numbers TextBox100..200.
+    ''' DataGridView104: number, mark, wire, line; in range mode only numbers TextBox100..200.
     ''' NAIDENO is 1 when the line has such poles; SOOBSHENIE tells of marks missing in Опора.
     ''' </summary>
     Sub zapolnenie10(lin As String, ByRef NAIDENO As Integer, ByRef SOOBSHENIE As String, Optional ss As Object = Nothing)
@@ -46,12 +46,12 @@ Partial Public Class Form2
         If TextBox200.Visible AndAlso IsNumeric(TextBox200.Text) Then z = CDbl(TextBox200.Text)
         For Each o In If(ss, Activdoc.ModelSpace)
             If o.ObjectName <> "AcDbBlockReference" OrElse o.EffectiveName <> "Блок_Опора_Нилед" OrElse o.Layer <> lin Then Continue For
-            Dim at = o.GetAttributes(), n As String = at(1).TextString
+            Dim at = o.GetAttributes(), nm = (at(1).TextString & "\P").Split({"\P"}, StringSplitOptions.None), n = nm(0)
             If IsNumeric(n) AndAlso (CDbl(n) < a OrElse CDbl(n) > z) Then Continue For
             NAIDENO = 1
-            DataGridView104.Rows.Add(n, at(0).TextString, at(2).TextString, lin)
-            If Form1.Database1DataSet1.Опора.Select("[" & Form1.Database1DataSet1.Опора.Columns(1).ColumnName & "] = '" & at(0).TextString.Replace("'", "''") & "'").Length = 0 Then
-                SOOBSHENIE &= "На линии: " & lin & " опора №" & n & " (" & at(0).TextString & ") нет в базе!" & vbCr
+            DataGridView104.Rows.Add(n, nm(1), at(0).TextString, lin)
+            If Not Form1.Database1DataSet1.Опора.Rows.Cast(Of DataRow).Any(Function(r) r(1).ToString = nm(1)) Then
+                SOOBSHENIE &= "На линии: " & lin & " опора №" & n & " (" & nm(1) & ") нет в базе!" & vbCr
             End If
         Next
     End Sub

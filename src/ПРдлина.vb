@@ -24,7 +24,7 @@ Public Class ПРдлина
         Dim p As New SortedList(Of Double, Object)
         For Each o In Form2.Activdoc.ModelSpace
             If o.ObjectName = "AcDbBlockReference" AndAlso o.EffectiveName = "Блок_Опора_Нилед" AndAlso o.Layer = ComboBox6.Text Then
-                Dim n As String = o.GetAttributes()(1).TextString
+                Dim n = o.GetAttributes()(1).TextString.Split({"\P"}, StringSplitOptions.None)(0)
                 If IsNumeric(n) AndAlso Not p.ContainsKey(CDbl(n)) Then p.Add(CDbl(n), o.InsertionPoint)
             End If
         Next
