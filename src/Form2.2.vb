@@ -354,7 +354,7 @@ Partial Public Class Form2
                             ' The comma adds a second pattern. The backquote makes '*' literal, so
                             ' names beginning with "*U" also match. Dynamic block instances are
                             ' stored under such anonymous names.
-                            DataValues(1) = "Блок_Опора_Talrivio,`*U*"
+                            DataValues(1) = "Блок_Опора_Нилед,`*U*"
                             Dim SelectionSet1 = Activdoc.SelectionSets.Add("Sokol3")
                             SelectionSet1.Select(5, , , GroupCode, DataValues)
                             Try
@@ -377,7 +377,7 @@ Partial Public Class Form2
                                 If enitty.ObjectName = "AcDbBlockReference" Then
                                     ' EffectiveName gives the real block name behind an anonymous
                                     ' "*U" reference.
-                                    If enitty.EffectiveName = "Блок_Опора_Talrivio" Then
+                                    If enitty.EffectiveName = "Блок_Опора_Нилед" Then
                                         Try
                                             ' Past index 1000 this assignment throws and the layer
                                             ' is dropped, but ijk still increases.

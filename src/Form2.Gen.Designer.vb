@@ -576,7 +576,7 @@ Partial Class Form2
         Me.TextBox106 = New TextBox()
         Me.Label195 = New Label()
         Me.DataGridView3 = New DataGridView()
-        Me.BackgroundWorker1 = New System.ComponentModel.BackgroundWorker()
+        Me.BackgroundWorker1 = New System.ComponentModel.BackgroundWorker() With {.WorkerSupportsCancellation = True}
         Me.Button21 = New Button()
         Me.ToolStripSeparator19 = New ToolStripSeparator()
         Me.ToolStripLabel1 = New ToolStripLabel()

@@ -1,0 +1,71 @@
+Imports System.IO
+
+Public Class Form2Tests
+    Private Shared Sub Drawing(ParamArray lines() As String)
+        Dim d = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName()) & ".dwg"
+        If lines.Length > 0 Then File.WriteAllLines(d, {"ZENTATIX-CAD 1"}.Concat(lines))
+        Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", d)
+    End Sub
+
+    Private Shared Sub Wait(done As Func(Of Boolean))
+        For k = 1 To 200
+            Application.DoEvents()
+            If done() Then Exit Sub
+            Threading.Thread.Sleep(50)
+        Next
+    End Sub
+
+    ' Climate data saved into the drawing (key Данные_НИЛЕД, as ToolStripButton1 writes them) load back.
+    <Fact>
+    Public Sub ClimateDataLoadBackFromTheDrawing()
+        Drawing("CUSTOM" & vbTab & "Данные_НИЛЕД" & vbTab & "ВЛ-1^12^3^4^-35^2^Минск^II^III^10^100^5")
+        Dim f = ZENTATIX.My.MyProject.Forms.Form2
+        f.Show()
+        Wait(Function() f.TextBox6.Text = "5")
+        Assert.Equal({"12", "3", "4", "-35", "10", "100", "5"}, {f.TextBox1.Text, f.TextBox2.Text, f.TextBox3.Text, f.TextBox34.Text, f.TextBox4.Text, f.TextBox5.Text, f.TextBox6.Text})
+        Assert.True(f.RadioButton2.Checked)
+        f.Hide()
+    End Sub
+
+    ' Ruling span of a line of three poles with spans 50 and 30 m: √((50³+30³)/80).
+    <Fact>
+    Public Sub RulingSpanOfALine()
+        Drawing()
+        Dim d = Path.ChangeExtension(Environment.GetEnvironmentVariable("ZENTATIX_CAD_DRAWING"), ".txt")
+        File.WriteAllLines(d, {"0,0", "30,40", "60,40"}) : Environment.SetEnvironmentVariable("ZENTATIX_CAD_PICKS", d)
+        Dim f1 = ZENTATIX.My.MyProject.Forms.Form1
+        If f1.Database1DataSet1.Опора.Select("Имя = 'П10-1'").Length = 0 Then
+            Dim r = f1.Database1DataSet1.Опора.NewRow() : r(1) = "П10-1" : r(11) = "ВЛ 0,4 кВ" : f1.Database1DataSet1.Опора.Rows.Add(r)
+        End If
+        f1.ComboBox1.Items.Clear() : f1.ComboBox1.Items.Add("ВЛ 0,4 кВ") : f1.ComboBox1.SelectedIndex = 0
+        f1.TextBox1.Text = "ВЛ-1" : f1.DataGridView2.Rows.Clear() : f1.DataGridView2.Rows.Add("СИП-2 3х50", "1")
+        f1.POSTROENIE(False)
+        Dim f = ZENTATIX.My.MyProject.Forms.Form2
+        f.Activdoc = CreateObject("AutoCAD.Application").ActiveDocument
+        Dim p = ZENTATIX.My.MyProject.Forms.ПРдлина
+        p.ComboBox6.Items.Add("ВЛ-1") : p.ComboBox6.SelectedIndex = 0
+        p.Show() : p.Button1.PerformClick()
+        Assert.Equal(43.6, Double.Parse(f.TextBox32.Text.Replace(",", "."), Globalization.CultureInfo.InvariantCulture), 1)
+        Assert.Equal(1, p.RASHET)
+        ' The same poles are the line's pole list (J11), numbered 1..3.
+        Dim n = 0, m = ""
+        f.DataGridView104.Rows.Clear()
+        f.zapolnenie10("ВЛ-1", n, m)
+        Assert.Equal(1, n)
+        Assert.Equal({"1", "2", "3"}, f.DataGridView104.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(0).Value)))
+        Assert.Equal("", m)
+    End Sub
+
+    ' The settings window writes the sections, categories and sort options back to the preliminary
+    ' specification's fields (VID 3).
+    <Fact>
+    Public Sub SettingsWriteBackToTheSpecification()
+        Dim s = ZENTATIX.My.MyProject.Forms.Form2_Настройки, f = ZENTATIX.My.MyProject.Forms.Form2
+        s.DataGridView1.Rows.Clear() : s.DataGridView1.Rows.Add("1", "A", "Раздел A") : s.DataGridView1.Rows.Add("2", "B", "")
+        s.DataGridView2.Rows.Clear() : s.DataGridView2.Rows.Add("1", "К1")
+        s.ToolStripComboBox3.SelectedIndex = 0 : s.ToolStripComboBox1.SelectedIndex = 1 : s.ToolStripComboBox2.SelectedIndex = 1
+        s.VID = 3 : s.Show()
+        s.Button1.PerformClick()
+        Assert.Equal({"A^B", "Раздел A^", "0", "1", "1", "К1"}, {f.PRAZDEL, f.PRAZDELgot, f.PSORT1, f.PSORT2, f.PSORT3, f.PKATEGORIA})
+    End Sub
+End Class
