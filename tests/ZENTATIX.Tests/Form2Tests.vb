@@ -68,4 +68,17 @@ Public Class Form2Tests
         s.Button1.PerformClick()
         Assert.Equal({"A^B", "Раздел A^", "0", "1", "1", "К1"}, {f.PRAZDEL, f.PRAZDELgot, f.PSORT1, f.PSORT2, f.PSORT3, f.PKATEGORIA})
     End Sub
+
+    ' Opened from Form1's «.СО» (Спецификация), titled with a drawing.
+    <Fact>
+    Public Sub OpenedFromForm1()
+        Drawing()
+        Dim f1 = ZENTATIX.My.MyProject.Forms.Form1, f = ZENTATIX.My.MyProject.Forms.Form2
+        f1.Show()
+        f1.ToolStripButton24.PerformClick()
+        Assert.True(f.Visible)
+        Wait(Function() Not f.BackgroundWorker1.IsBusy AndAlso f.Text.StartsWith("Расчеты для файла: "))
+        Assert.StartsWith("Расчеты для файла: ", f.Text)
+        f.Hide() : f1.Hide()
+    End Sub
 End Class
