@@ -81,4 +81,13 @@ Public Class Form2Tests
         Assert.StartsWith("Расчеты для файла: ", f.Text)
         f.Hide() : f1.Hide()
     End Sub
+
+    ' Insulators of a string: 10 kV, λ 2 cm/kV, leakage 30 cm, diameter 15 cm: k = 1.5, n = 1.15, so 2.
+    <Fact>
+    Public Sub InsulatorsOfAString()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form2
+        f.TextBox37.Text = "10" : f.TextBox38.Text = "2" : f.TextBox39.Text = "30" : f.TextBox40.Text = "15"
+        Assert.Equal("2", f.TextBox41.Text)
+        Assert.Equal(1.15, Double.Parse(f.Label88.Text.Replace("n = ", "").Replace(",", "."), Globalization.CultureInfo.InvariantCulture), 3)
+    End Sub
 End Class
