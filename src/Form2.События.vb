@@ -76,4 +76,34 @@ Partial Public Class Form2
             If s.BackColor <> Color.Yellow And s.BackColor <> Color.FromArgb(255, 192, 192) Then s.BackColor = b : s.ForeColor = f
         Next
     End Sub
+
+    ' "Добавить цепь": one more wire row of the span (number in column 3), as ToolStripMenuItem20 removes one.
+    Private Sub ToolStripMenuItem19_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem19.Click
+        Try
+            DataGridView8.Rows.Add()
+            DataGridView8.Item(3, DataGridView8.RowCount - 1).Value = CStr(DataGridView8.RowCount)
+            DataGridView8.Columns(0).HeaderText = "Провод СИП (" & DataGridView8.Rows.Count & " шт.)"
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    ' "Вниз" / "Вверх": the current row of the preliminary list swaps with its neighbour (values and colours).
+    Private Sub ToolStripButton12_Click(sender As Object, e As EventArgs) Handles ToolStripButton12.Click, ToolStripButton14.Click
+        If DataGridView5.CurrentCell Is Nothing Then Exit Sub
+        Dim r = DataGridView5.CurrentCell.RowIndex, n = r + If(sender Is ToolStripButton12, 1, -1)
+        If n < 0 Or n >= DataGridView5.RowCount Then Exit Sub
+        For j = 1 To DataGridView5.ColumnCount - 1
+            Dim a = DataGridView5(j, r), b = DataGridView5(j, n), v = a.Value, s = a.Style
+            a.Value = b.Value : a.Style = b.Style : b.Value = v : b.Style = s
+        Next
+        DataGridView5.CurrentCell = DataGridView5(DataGridView5.CurrentCell.ColumnIndex, n)
+    End Sub
+
+    ' Column 11 deletes the position (asked first) and numbers the rest again.
+    Private Sub DataGridView30_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView30.CellClick
+        If e.ColumnIndex <> 11 Or e.RowIndex < 0 Then Exit Sub
+        If MsgBox("Вы действительно хотите удалить позицию №" & DataGridView30(0, e.RowIndex).Value & "???", MsgBoxStyle.YesNoCancel + MsgBoxStyle.Question + TopMostMsg, "Сообщение") <> MsgBoxResult.Yes Then Exit Sub
+        DataGridView30.Rows.RemoveAt(e.RowIndex)
+        For i = 0 To DataGridView30.RowCount - 1 : DataGridView30(0, i).Value = CStr(i + 1) : Next
+    End Sub
 End Class
