@@ -90,4 +90,53 @@ Public Class Form2Tests
         Assert.Equal("2", f.TextBox41.Text)
         Assert.Equal(1.15, Double.Parse(f.Label88.Text.Replace("n = ", "").Replace(",", "."), Globalization.CultureInfo.InvariantCulture), 3)
     End Sub
+
+    ' Answers the next message box or dialog with the given button (xdotool).
+    Private Shared Sub Answer(button As String, Optional how As String = "mousemove --window %1 5 5 click 1")
+        Threading.Tasks.Task.Run(Sub()
+                                     For k = 1 To 100
+                                         Threading.Thread.Sleep(300)
+                                         Using p = Process.Start(New ProcessStartInfo("xdotool", "search --onlyvisible --name ^" & button & "$ " & how) With {.UseShellExecute = False})
+                                             p.WaitForExit()
+                                             If p.ExitCode = 0 Then Exit For
+                                         End Using
+                                     Next
+                                 End Sub)
+    End Sub
+
+    ' The preliminary specification (a section and two positions) goes to Спецификация.xlsx from row 3.
+    <Fact>
+    Public Sub PreliminarySpecificationToExcel()
+        Drawing()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form2, dir = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Directory.CreateDirectory(dir)
+        f.Show() : Wait(Function() Not f.BackgroundWorker1.IsBusy)
+        f.PVidSPEC = 1
+        f.DataGridView5.Rows.Clear()
+        f.DataGridView5.Rows.Add("1", "Железобетонные элементы")
+        f.DataGridView5(1, 0).Style.BackColor = System.Drawing.Color.Yellow
+        f.DataGridView5.Rows.Add("1.1", "Стойка железобетонная", "СВ95-3", "", "шт.", "5", "1,1", "", "", "ГОСТ")
+        f.DataGridView5.Rows.Add("1.2", "Ригель", "Р1", "", "шт.", "5")
+        f.SaveFileDialog1.InitialDirectory = dir
+        Answer("Yes") : Answer("Save", "key Return") : Answer("OK")
+        f.ToolStripButton44.PerformClick()
+        For Each fr In Application.OpenForms.Cast(Of Form).ToList()
+            If TypeOf fr Is ZENTATIX.fStatus Then fr.Dispose()
+        Next
+        Dim x = Path.Combine(dir, "Спецификация.xlsx")
+        Assert.True(File.Exists(x))
+        Using d = DocumentFormat.OpenXml.Packaging.SpreadsheetDocument.Open(x, False)
+            Dim ws = d.WorkbookPart.WorksheetParts.First().Worksheet, ss = d.WorkbookPart.SharedStringTablePart
+            Dim cell = Function(r As String) As String
+                           Dim c = ws.Descendants(Of DocumentFormat.OpenXml.Spreadsheet.Cell)().FirstOrDefault(Function(q) q.CellReference.Value = r)
+                           If c Is Nothing Then Return Nothing
+                           If c.InlineString IsNot Nothing Then Return c.InlineString.InnerText
+                           If c.DataType IsNot Nothing AndAlso c.DataType.Value = DocumentFormat.OpenXml.Spreadsheet.CellValues.SharedString Then Return ss.SharedStringTable.ElementAt(CInt(c.CellValue.Text)).InnerText
+                           Return c.CellValue?.Text
+                       End Function
+            Assert.Equal({"Железобетонные элементы", "Стойка железобетонная", "Ригель"}, {cell("B3"), cell("B4"), cell("B5")})
+            Assert.Equal({"СВ95-3", "ГОСТ", "5"}, {cell("C4"), cell("D4"), cell("G4")})
+        End Using
+        f.Hide()
+    End Sub
 End Class
