@@ -1,23 +1,19 @@
 ''' <summary>
-''' A load for the caller's electrical table (owner's DataGridView1): a row after the current one
-''' with the consumer (cell 0), its load, kW (1) and cos φ (2). The disabled owner is enabled
-''' again on close.
+''' A load for the caller's electrical table (owner's DataGridView1): the load, kW (cell 1) and
+''' cos φ (2) at the end of the current span row. The disabled owner is enabled again on close.
 ''' </summary>
 Public Class Нагрузка
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents TextBox1 As TextBox
     Friend WithEvents TextBox2 As TextBox
     Friend WithEvents TextBox3 As TextBox
     Friend WithEvents Button1 As Button
 
     Public Sub New()
-        TextBox1 = New TextBox() With {.Location = New Point(110, 10), .Width = 200}
         TextBox2 = New TextBox() With {.Location = New Point(110, 38), .Width = 200}
         TextBox3 = New TextBox() With {.Location = New Point(110, 66), .Width = 200, .Text = "0,95"}
         Button1 = New Button() With {.Text = "Добавить", .Location = New Point(210, 94), .Width = 100}
-        Me.Controls.AddRange(New Control() {New Label() With {.Text = "Потребитель", .Location = New Point(12, 13), .AutoSize = True}, TextBox1,
-            New Label() With {.Text = "Нагрузка, кВт", .Location = New Point(12, 41), .AutoSize = True}, TextBox2,
+        Me.Controls.AddRange(New Control() {New Label() With {.Text = "Нагрузка, кВт", .Location = New Point(12, 41), .AutoSize = True}, TextBox2,
             New Label() With {.Text = "Cos φ", .Location = New Point(12, 69), .AutoSize = True}, TextBox3, Button1})
         Me.AcceptButton = Button1
         Me.ClientSize = New Size(322, 128)
@@ -31,12 +27,12 @@ Public Class Нагрузка
         If Not IsNumeric(p) OrElse CDbl(p) <= 0 Then MsgBox("Введите нагрузку!!!", vbCritical + vbSystemModal, "Ошибка") : Exit Sub
         If Not IsNumeric(c) OrElse CDbl(c) <= 0 OrElse CDbl(c) > 1 Then MsgBox("Cosφ не соответствует нормативным значениям!!!", vbCritical + vbSystemModal, "Ошибка") : Exit Sub
         Dim g As DataGridView = Элемент(If(Owner, Form2), "DataGridView1")
-        Dim n = If(g.CurrentCell Is Nothing, g.Rows.Count, g.CurrentCell.RowIndex + 1)
-        g.Rows.Insert(n, 1)
-        Dim v = {TextBox1.Text, p, c}
-        For i = 0 To 2
+        If g.CurrentCell Is Nothing OrElse g.CurrentCell.RowIndex < 1 Then MsgBox("Выберите пролет!!!", vbCritical + vbSystemModal, "Ошибка") : Exit Sub
+        Dim n = g.CurrentCell.RowIndex, v = {p, c}
+        ' Each cell is made current before it is set, as if typed, so the caller's handler takes it in.
+        For i = 1 To 2
             g.CurrentCell = g.Item(i, n)
-            g.CurrentCell.Value = v(i)
+            g.CurrentCell.Value = v(i - 1)
         Next
         Me.Close()
     End Sub
