@@ -5,6 +5,7 @@ Public Class КабельРедакторTests
         s.Show() : s.Hide()
         Dim f = ZENTATIX.My.MyProject.Forms.Кабель_редактор
         f.Show()
+        f.koff = 1 ' rows below are the test's, not edits for the drawing
         f.DataGridView1.Rows.Clear()
         For Each r In {"1|КЛ1|Кабельная линия|Ц1*0^Ц2*0|В1", "2|КЛ1|Муфта|Ц1*0|В1", "3|КЛ2|Кабельная линия|Ц3*0|В2"}
             Dim a = r.Split("|"c), i = f.DataGridView1.Rows.Add()
@@ -51,5 +52,45 @@ Public Class КабельРедакторTests
         d.GEOMETRIA(0, k)
         Assert.Equal(0, k)
         f.Hide()
+    End Sub
+
+    ' The route of line КЛ1 (spans of 100 and 200 m, then its end point) loads one row a block with its length; a
+    ' changed point number goes back into the block.
+    <Fact>
+    Public Sub RouteLoadsAndNumberGoesBack()
+        Dim dwg = IO.Path.Combine(IO.Path.GetTempPath(), "kl1r.dwg")
+        IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Файлы", "Шаблон_кабель.dwg"), dwg, True)
+        Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", dwg)
+        Dim d = CreateObject("AutoCAD.Application").ActiveDocument
+        d.Layers.Add("КЛ1")
+        Dim x = 0.0, h As New List(Of String)
+        For Each n In {1, 2, 3}
+            Dim b = d.ModelSpace.InsertBlock(New Double() {x, 0, 0}, "Кабельная линия", 1, 1, 1, 0)
+            b.Layer = "КЛ1"
+            b.GetAttributes()(0).TextString = CStr(n)
+            b.GetDynamicBlockProperties()(3).Value = If(n = 3, 0, 100.0 * n)
+            b.GetDynamicBlockProperties()(8).Value = If(n = 3, "15) Точка", "1) 1 Линия")
+            h.Add(b.Handle)
+            x += 100 * n
+        Next
+        Dim f = Редактор()
+        Dim ок = Threading.Tasks.Task.Run(Sub() Нажать("OK"))
+        f.ToolStripButton1.PerformClick()
+        Assert.Equal({"1|100,00", "2|200,00", "3|0"}, (From r As DataGridViewRow In f.DataGridView1.Rows Select r.Cells(3).Value & "|" & r.Cells(8).Value).ToArray())
+        f.DataGridView1.Item(2, 0).Value = "ПК"
+        Assert.Equal("ПК1", d.HandleToObject(h(0)).GetAttributes()(0).TextString)
+        f.Hide()
+        Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", Nothing)
+    End Sub
+
+    ' Clicks the button of that caption in the program's message box, as the user would.
+    Private Shared Sub Нажать(caption As String)
+        For k = 1 To 100
+            Threading.Thread.Sleep(300)
+            Using p = Process.Start(New ProcessStartInfo("xdotool", "search --onlyvisible --name ^" & caption & "$ mousemove --window %1 5 5 click 1") With {.UseShellExecute = False})
+                p.WaitForExit()
+                If p.ExitCode = 0 Then Exit Sub
+            End Using
+        Next
     End Sub
 End Class
