@@ -36,4 +36,17 @@ Partial Public Class Кабель_редактор
     Private Sub TextBox1_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox1.KeyPress
         If Not Char.IsDigit(e.KeyChar) AndAlso e.KeyChar <> ChrW(8) Then e.Handled = True
     End Sub
+
+    'СОХРАНИТЬ: отмеченные видимые строки в блоки чертежа
+    Private Sub ToolStripButton2_Click(sender As Object, e As EventArgs) Handles ToolStripButton2.Click
+        Dim rez, udal As Integer
+        Кабель_основная.FunCAD(rez, AcadApp, Activdoc)
+        If rez = 1 Then Exit Sub
+        koff = 1
+        For i = 0 To DataGridView1.RowCount - 1
+            If DataGridView1(1, i).Value = True AndAlso DataGridView1.Rows(i).Visible Then SOHRANENIEVSE(i, udal)
+        Next
+        koff = 0
+        If udal > 0 Then MsgBox("Не найдено в файле элементов трассы: " & udal, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+    End Sub
 End Class

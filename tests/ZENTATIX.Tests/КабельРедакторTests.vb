@@ -55,7 +55,7 @@ Public Class КабельРедакторTests
     End Sub
 
     ' The route of line КЛ1 (spans of 100 and 200 m, then its end point) loads one row a block with its length; a
-    ' changed point number goes back into the block.
+    ' changed prefix goes back into the block at once, a changed number on СОХРАНИТЬ.
     <Fact>
     Public Sub RouteLoadsAndNumberGoesBack()
         Dim dwg = IO.Path.Combine(IO.Path.GetTempPath(), "kl1r.dwg")
@@ -79,6 +79,10 @@ Public Class КабельРедакторTests
         Assert.Equal({"1|100,00", "2|200,00", "3|0"}, (From r As DataGridViewRow In f.DataGridView1.Rows Select r.Cells(3).Value & "|" & r.Cells(8).Value).ToArray())
         f.DataGridView1.Item(2, 0).Value = "ПК"
         Assert.Equal("ПК1", d.HandleToObject(h(0)).GetAttributes()(0).TextString)
+        f.koff = 1 : f.DataGridView1.Item(3, 1).Value = "9" : f.koff = 0
+        Assert.Equal("2", d.HandleToObject(h(1)).GetAttributes()(0).TextString)
+        f.ToolStripButton2.PerformClick()
+        Assert.Equal("9", d.HandleToObject(h(1)).GetAttributes()(0).TextString)
         f.Hide()
         Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", Nothing)
     End Sub
