@@ -49,4 +49,40 @@ Partial Public Class Кабель_редактор
         koff = 0
         If udal > 0 Then MsgBox("Не найдено в файле элементов трассы: " & udal, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
     End Sub
+
+    'Показать элемент КЛ: блок текущей строки в центре экрана, выбран
+    Private Sub ToolStripButton7_Click(sender As Object, e As EventArgs) Handles ToolStripButton7.Click
+        Dim rez As Integer
+        Кабель_основная.FunCAD(rez, AcadApp, Activdoc)
+        If rez = 1 OrElse DataGridView1.CurrentRow Is Nothing Then Exit Sub
+        Try
+            Dim b = Activdoc.HandleToObject(DataGridView1(0, DataGridView1.CurrentRow.Index).Value)
+            Dim t As Double() = b.InsertionPoint
+            Activdoc.Application.ZoomWindow(New Double() {t(0) - 30, t(1) - 30, 0}, New Double() {t(0) + 30, t(1) + 30, 0})
+            Activdoc.SendCommand("_SELECT" & vbCr & "(handent """ & b.Handle & """)" & vbCr & vbCr)
+        Catch ex As Exception
+            MsgBox("Элемент трассы не найден в файле!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+        End Try
+    End Sub
+
+    'Выбрать элементы КЛ: блоки отмеченных видимых строк выбираются в чертеже
+    Private Sub ToolStripButton8_Click(sender As Object, e As EventArgs) Handles ToolStripButton8.Click
+        Dim rez As Integer
+        Кабель_основная.FunCAD(rez, AcadApp, Activdoc)
+        If rez = 1 Then Exit Sub
+        Dim c = "_SELECT" & vbCr
+        For Each r As DataGridViewRow In DataGridView1.Rows
+            If r.Visible AndAlso r.Cells(1).Value = True Then c &= "(handent """ & r.Cells(0).Value & """)" & vbCr
+        Next
+        Activdoc.SendCommand(c & vbCr)
+    End Sub
+
+    '8. Без отметок Z (черных): отмечены только видимые строки без отметки земли
+    Private Sub ToolStripMenuItem11_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem11.Click
+        koff = 1
+        For Each r As DataGridViewRow In DataGridView1.Rows
+            If r.Visible Then r.Cells(1).Value = CStr(r.Cells(10).Value & "").Trim() = ""
+        Next
+        koff = 0
+    End Sub
 End Class

@@ -21,7 +21,8 @@ Public Class КабельРедакторTests
         Return String.Join(",", From r As DataGridViewRow In f.DataGridView1.Rows Where r.Visible Select CStr(r.Cells(3).Value))
     End Function
 
-    ' The filters leave the rows of the chosen line, circuit, element types and number range.
+    ' The filters leave the rows of the chosen line, circuit, element types and number range; "Без отметок Z" ticks
+    ' the rows with no ground level.
     <Fact>
     Public Sub FiltersHideOtherRows()
         Dim f = Редактор()
@@ -36,6 +37,9 @@ Public Class КабельРедакторTests
         Assert.Equal("2,3", Видимые(f))
         f.ComboBox3.SelectedIndex = 0
         Assert.Equal("1,2,3", Видимые(f))
+        f.DataGridView1.Item(10, 0).Value = "150,2"
+        f.ToolStripMenuItem11.PerformClick()
+        Assert.Equal("2,3", String.Join(",", From r As DataGridViewRow In f.DataGridView1.Rows Where r.Cells(1).Value = True Select CStr(r.Cells(3).Value)))
         f.Hide()
     End Sub
 
@@ -83,6 +87,9 @@ Public Class КабельРедакторTests
         Assert.Equal("2", d.HandleToObject(h(1)).GetAttributes()(0).TextString)
         f.ToolStripButton2.PerformClick()
         Assert.Equal("9", d.HandleToObject(h(1)).GetAttributes()(0).TextString)
+        f.DataGridView1.CurrentCell = f.DataGridView1.Item(3, 1)
+        f.ToolStripButton7.PerformClick()
+        f.ToolStripButton8.PerformClick()
         f.Hide()
         Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", Nothing)
     End Sub
