@@ -31,3 +31,16 @@ Partial Class Кабель_редактор11
         Text = "Расстановка муфт"
     End Sub
 End Class
+
+Partial Class Кабель_редактор11
+    'Показать на трассе!: точка строки (столбец 5, "x; y") в центре экрана
+    Private Sub DataGridView1_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellClick
+        If e.ColumnIndex <> DISTANCE OrElse e.RowIndex < 0 Then Exit Sub
+        Try
+            Dim p = CStr(DataGridView1(5, e.RowIndex).Value).Split(";"c)
+            Dim x As Double = p(0), y As Double = p(1)
+            Кабель_редактор.Activdoc.Application.ZoomWindow(New Double() {x - 30, y - 30, 0}, New Double() {x + 30, y + 30, 0})
+        Catch ex As Exception
+        End Try
+    End Sub
+End Class

@@ -62,6 +62,8 @@ Public Class КабельРедакторTests
     ' changed prefix goes back into the block at once, a changed number on СОХРАНИТЬ.
     <Fact>
     Public Sub RouteLoadsAndNumberGoesBack()
+        Dim c = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ru-RU")
         Dim dwg = IO.Path.Combine(IO.Path.GetTempPath(), "kl1r.dwg")
         IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Файлы", "Шаблон_кабель.dwg"), dwg, True)
         Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", dwg)
@@ -90,6 +92,12 @@ Public Class КабельРедакторTests
         f.DataGridView1.CurrentCell = f.DataGridView1.Item(3, 1)
         f.ToolStripButton7.PerformClick()
         f.ToolStripButton8.PerformClick()
+        f.ToolStripButton15.PerformClick()
+        Dim m = ZENTATIX.My.MyProject.Forms.Кабель_редактор11
+        Assert.Equal("Расстановка муфт для трассы L=" & Format(300.0, "0.00") & "м", m.Text)
+        Assert.True(m.DataGridView1.RowCount > 0)
+        m.Hide()
+        Threading.Thread.CurrentThread.CurrentCulture = c
         f.Hide()
         Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", Nothing)
     End Sub
