@@ -85,4 +85,10 @@ Partial Public Class Кабель_редактор
         Next
         koff = 0
     End Sub
+
+    'ПРОВЕРКА ФАЙЛА: таблица блоков без номера (SplitContainer3.Panel2) открывается и закрывается
+    Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click
+        SplitContainer3.Panel2Collapsed = Not SplitContainer3.Panel2Collapsed
+        Button6.Text = If(SplitContainer3.Panel2Collapsed, "ОТКРЫТЬ", "ЗАКРЫТЬ") & " ПРОВЕРКУ ФАЙЛА"
+    End Sub
 End Class

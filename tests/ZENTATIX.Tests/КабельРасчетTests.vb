@@ -35,9 +35,9 @@ Public Class КабельРасчетTests
 
     <Fact>
     Public Sub Cable10kVGivesHeatingAndShortCircuit()
+        Dim f = Форма()
         Dim c = Threading.Thread.CurrentThread.CurrentCulture
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ru-RU")
-        Dim f = Форма()
         Assert.Equal("10", f.DataGridView1.Item(1, 3).Value)
         Assert.Equal("240", f.DataGridView1.Item(1, 5).Value)
         Входные(f)
@@ -63,9 +63,9 @@ Public Class КабельРасчетTests
     ' ПОДБОР passes over the 50 mm² cable (Iдоп below 300 A) and stops at 240 mm².
     <Fact>
     Public Sub SelectionPicksTheFirstCableThatCarriesTheLoad()
+        Dim f = Форма()
         Dim c = Threading.Thread.CurrentThread.CurrentCulture
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ru-RU")
-        Dim f = Форма()
         Входные(f)
         Assert.Equal("АПвПу2г 1x240/35-10 Завод", f.PODBOR())
         Assert.Equal("240", f.DataGridView1.Item(1, 5).Value)

@@ -40,6 +40,9 @@ Public Class КабельРедакторTests
         f.DataGridView1.Item(10, 0).Value = "150,2"
         f.ToolStripMenuItem11.PerformClick()
         Assert.Equal("2,3", String.Join(",", From r As DataGridViewRow In f.DataGridView1.Rows Where r.Cells(1).Value = True Select CStr(r.Cells(3).Value)))
+        f.SplitContainer3.Panel2Collapsed = True
+        f.Button6.PerformClick()
+        Assert.False(f.SplitContainer3.Panel2Collapsed)
         f.Hide()
     End Sub
 
@@ -62,8 +65,6 @@ Public Class КабельРедакторTests
     ' changed prefix goes back into the block at once, a changed number on СОХРАНИТЬ.
     <Fact>
     Public Sub RouteLoadsAndNumberGoesBack()
-        Dim c = Threading.Thread.CurrentThread.CurrentCulture
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ru-RU")
         Dim dwg = IO.Path.Combine(IO.Path.GetTempPath(), "kl1r.dwg")
         IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Файлы", "Шаблон_кабель.dwg"), dwg, True)
         Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", dwg)
@@ -80,6 +81,8 @@ Public Class КабельРедакторTests
             x += 100 * n
         Next
         Dim f = Редактор()
+        Dim c = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ru-RU")
         Dim ок = Threading.Tasks.Task.Run(Sub() Нажать("OK"))
         f.ToolStripButton1.PerformClick()
         Assert.Equal({"1|100,00", "2|200,00", "3|0"}, (From r As DataGridViewRow In f.DataGridView1.Rows Select r.Cells(3).Value & "|" & r.Cells(8).Value).ToArray())
