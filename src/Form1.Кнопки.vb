@@ -195,4 +195,33 @@ Partial Class Form1
         doc.SaveAs(path)
         doc.Close()
     End Sub
+
+    ' Route reversal: the poles keep their places, the numbers run the other way and each span goes to the next pole.
+    Private Sub ToolStripMenuItem17_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem17.Click
+        Dim op = OPORY(), nom = op.Select(Function(o) CStr(o.GetAttributes()(1).TextString).Split({"\P"}, 2, StringSplitOptions.None)(0)).ToList()
+        op.Reverse()
+        For k = 0 To op.Count - 1
+            Dim a = op(k).GetAttributes()(1), t As String = a.TextString, d = op(k).GetDynamicBlockProperties(), p = op(k).InsertionPoint
+            a.TextString = nom(k) & If(t.Contains("\P"), t.Substring(t.IndexOf("\P")), "")
+            Dim q = If(k < op.Count - 1, op(k + 1).InsertionPoint, p)
+            d(0).Value = Math.Sqrt((q(0) - p(0)) ^ 2 + (q(1) - p(1)) ^ 2)
+            If d.Length > 1 AndAlso k < op.Count - 1 Then d(1).Value = Math.Atan2(q(1) - p(1), q(0) - p(0))
+        Next
+    End Sub
+
+    ' Rows of the wire, circuit and earth-wire tables.
+    Private Sub STROKA(g As DataGridView, dobavit As Boolean, Optional r As Integer = -1)
+        If dobavit Then g.Rows.Add() : Exit Sub
+        If r < 0 AndAlso g.CurrentRow IsNot Nothing Then r = g.CurrentRow.Index
+        If r >= 0 AndAlso g.Rows.Count > 1 Then g.Rows.RemoveAt(r)
+    End Sub
+    Private Sub ToolStripMenuItem20_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem20.Click, ToolStripMenuItem21.Click
+        STROKA(DataGridView22, sender Is ToolStripMenuItem20)
+    End Sub
+    Private Sub ToolStripMenuItem57_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem57.Click, ToolStripMenuItem58.Click
+        STROKA(DataGridView3, sender Is ToolStripMenuItem57)
+    End Sub
+    Private Sub DataGridView22_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView22.CellContentClick
+        If e.RowIndex >= 0 AndAlso (e.ColumnIndex = 2 OrElse e.ColumnIndex = 3) Then STROKA(DataGridView22, e.ColumnIndex = 2, e.RowIndex)
+    End Sub
 End Class

@@ -7,10 +7,8 @@ Public Class Form1Tests
         Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", d & ".dwg")
         File.WriteAllLines(d & ".txt", picks) : Environment.SetEnvironmentVariable("ZENTATIX_CAD_PICKS", d & ".txt")
         Dim f = ZENTATIX.My.MyProject.Forms.Form1
-        If f.Database1DataSet1.Опора.Select("Имя = 'П10-1'").Length = 0 Then
-            Dim r = f.Database1DataSet1.Опора.NewRow() : r(1) = "П10-1" : r(11) = "ВЛ 0,4 кВ" : f.Database1DataSet1.Опора.Rows.Add(r)
-        End If
         f.ComboBox1.Items.Clear() : f.ComboBox1.Items.Add("ВЛ 0,4 кВ") : f.ComboBox1.SelectedIndex = 0
+        f.МаркаОпоры.Items.Add("П10-1") : f.МаркаОпоры.SelectedIndex = 0
         f.TextBox1.Text = "ВЛ-1"
         f.DataGridView2.Rows.Clear() : f.DataGridView2.Rows.Add("СИП-2 3х50", "1")
         Return f
@@ -82,6 +80,17 @@ Public Class Form1Tests
         Dim t = CreateObject("Word.Application").Documents.Open(doc).Tables(1)
         Assert.Equal(4, t.Rows.Count)
         Assert.StartsWith("ПК1+" & Format(80, "0.00"), CStr(t.Cell(4, 4).Range.Text))
+    End Sub
+
+    ' Reversal: numbers run the other way, the first pole now spans to the second.
+    <Fact>
+    Public Sub RouteReversal()
+        Dim f = Setup("0,0", "30,40", "60,40")
+        f.POSTROENIE(False)
+        f.ToolStripMenuItem17.PerformClick()
+        Dim p = Poles()
+        Assert.Equal({"3\PП10-1", "2\PП10-1", "1\PП10-1"}, p.Select(Function(o) CStr(o.GetAttributes()(1).TextString)))
+        Assert.Equal({0.0, 50.0, 30.0}, p.Select(Function(o) CDbl(o.GetDynamicBlockProperties()(0).Value)))
     End Sub
 
     ' Repeated wires become "n х(...)"; single ones stay as they are.
