@@ -92,6 +92,7 @@ Partial Public Class База_данных
         RichTextBox2.ReadOnly = False
         TextBox9.ReadOnly = False
         DataGridView5.ReadOnly = False
+        DataGridView5.ContextMenuStrip = ContextMenuStrip2
         ComboBox8.Enabled = True
         ToolStripSeparator14.Visible = True
         ToolStripButton19.Visible = True
@@ -116,7 +117,7 @@ Partial Public Class База_данных
         SplitContainer11.Panel1Collapsed = True
         TabShow(TabControl1, TabPage4, False)
         TabShow(TabControl1, TabPage5, False)
-        For Each c As Control In New Control() {Label36, CheckBox100, CheckBox101, CheckBox102, CheckBox103, CheckBox104, CheckBox105, CheckBox106, CheckBox107, ComboBox9, ComboBox2, TextBox27, ComboBox10, ComboBox11, TextBox10, ComboBox12, ComboBox13, TextBox28, ComboBox6, TextBox25, TextBox26, ComboBox5, TextBox30, TextBox31, TextBox32, TextBox33, TextBox34, DataGridView2, DataGridView100, DataGridView200}
+        For Each c As Control In New Control() {Label36, CheckBox100, CheckBox101, CheckBox102, CheckBox103, CheckBox104, CheckBox105, CheckBox106, CheckBox107, ComboBox9, ComboBox2, TextBox27, ComboBox10, ComboBox11, TextBox10, ComboBox12, ComboBox13, TextBox28, ComboBox6, ComboBox5, TextBox30, TextBox31, TextBox32, TextBox33, TextBox34, DataGridView2, DataGridView100, DataGridView200}
             c.Enabled = True
         Next
         For Each c As Control In New Control() {ToolStrip7, ToolStrip9, ToolStrip10, ToolStrip11, ToolStrip12, ToolStrip13, Button1, Button2, Button4, Button5}
@@ -130,6 +131,7 @@ Partial Public Class База_данных
         For k = 0 To 3
             DataGridView7.Columns(k).ReadOnly = False
         Next
+        ComboBox6_SelectedIndexChanged(ComboBox6, EventArgs.Empty)
         ToolStripSeparator15.Visible = True
         ToolStripButton14.Visible = True
     End Sub
@@ -200,5 +202,91 @@ Partial Public Class База_данных
     Private Sub ToolStripButton37_Click(sender As Object, e As EventArgs) Handles ToolStripButton37.Click
         CheckBox1.Checked = True
         OBNTAB()
+    End Sub
+
+    ' Work list (DataGridView7, read by the pole save): add a row, clear, copy to another pole and paste.
+    Private Shared Работы As New List(Of Object())
+
+    Private Sub ToolStripButton26_Click(sender As Object, e As EventArgs) Handles ToolStripButton26.Click
+        DataGridView7.Rows.Add()
+    End Sub
+
+    Private Sub ToolStripButton34_Click(sender As Object, e As EventArgs) Handles ToolStripButton34.Click
+        DataGridView7.Rows.Clear()
+    End Sub
+
+    Private Sub ToolStripMenuItem14_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem14.Click
+        Работы.Clear()
+        For Each r As DataGridViewRow In DataGridView7.Rows
+            If Not r.IsNewRow Then Работы.Add(r.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.Value).ToArray())
+        Next
+    End Sub
+
+    Private Sub ToolStripButton33_Click(sender As Object, e As EventArgs) Handles ToolStripButton33.Click
+        DataGridView7.Rows.Clear()
+        For Each v In Работы
+            DataGridView7.Rows.Add(v)
+        Next
+    End Sub
+
+    ' Guy sizes are entered only for a pole "С оттяжкой".
+    Private Sub ComboBox6_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox6.SelectedIndexChanged
+        TextBox25.Enabled = RedOpora <> 0 And ComboBox6.SelectedIndex = 1
+        TextBox26.Enabled = TextBox25.Enabled
+        If ComboBox6.SelectedIndex = 0 Then TextBox25.Text = "" : TextBox26.Text = ""
+    End Sub
+
+    ' The project's main poles per role (Опора col14 ОП, ОУП, ОУА, ОА), chosen under ToolStripMenuItem2–5.
+    Private ReadOnly Роли As String() = {"ОП", "ОУП", "ОУА", "ОА"}
+
+    Private Sub ToolStripSplitButton1_ButtonClick(sender As Object, e As EventArgs) Handles ToolStripSplitButton1.ButtonClick
+        Dim pr As String = If(ListBox1.SelectedItem, "").ToString.Replace("!", "")
+        Dim c = {ToolStripComboBox2, ToolStripComboBox3, ToolStripComboBox4, ToolStripComboBox5}
+        For k = 0 To 3
+            c(k).Items.Clear()
+            c(k).Items.AddRange(ListBox3.Items.Cast(Of Object).ToArray())
+            c(k).Text = ""
+            For Each r As DataRow In Form1.Database1DataSet1.Опора.Rows
+                If r(11).ToString = pr And r(14).ToString = Роли(k) Then c(k).Text = r(1).ToString
+            Next
+        Next
+        If ToolStripSplitButton1.Visible Then ToolStripSplitButton1.ShowDropDown()
+    End Sub
+
+    Private Sub ToolStripMenuItem6_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem6.Click
+        If ListBox1.SelectedIndex < 0 Then Exit Sub
+        Dim pr As String = ListBox1.SelectedItem.ToString.Replace("!", "")
+        Dim c = {ToolStripComboBox2.Text, ToolStripComboBox3.Text, ToolStripComboBox4.Text, ToolStripComboBox5.Text}
+        For Each r As DataRow In Form1.Database1DataSet1.Опора.Rows
+            If r(11).ToString <> pr Then Continue For
+            Dim n = Array.IndexOf(c, r(1).ToString)
+            If n >= 0 Then
+                r(14) = Роли(n)
+            ElseIf Array.IndexOf(Роли, r(14).ToString) >= 0 Then
+                r(14) = ""
+            End If
+        Next
+        Form1.ОпораTableAdapter1.Update(Form1.Database1DataSet1.Опора)
+        ListBox1.Items(ListBox1.SelectedIndex) = pr & If(Полный(pr), "", "!")
+    End Sub
+
+    ' Circuit rows: ContextMenuStrip2 on the project tension grid (DataGridView5, set in project edit), 6 and 7 on the wire grids.
+    Private Sub Цепь_Добавить(sender As ToolStripMenuItem, e As EventArgs) Handles ToolStripMenuItem19.Click, ToolStripMenuItem10.Click, ToolStripMenuItem12.Click
+        Dim g = Сетка(sender)
+        If g Is DataGridView5 Then g.Rows.Add(CStr(g.RowCount + 1), "") Else g.Rows.Add()
+    End Sub
+
+    Private Sub Цепь_Удалить(sender As ToolStripMenuItem, e As EventArgs) Handles ToolStripMenuItem20.Click, ToolStripMenuItem11.Click, ToolStripMenuItem13.Click
+        Dim g = Сетка(sender)
+        If g.RowCount > 0 Then g.Rows.RemoveAt(g.RowCount - 1)
+    End Sub
+
+    Private Function Сетка(i As ToolStripMenuItem) As DataGridView
+        Dim m As ContextMenuStrip = i.Owner
+        Return If(m.SourceControl, If(m Is ContextMenuStrip2, DataGridView5, If(m Is ContextMenuStrip6, DataGridView100, DataGridView200)))
+    End Function
+
+    Private Sub Провод_Добавить(sender As Object, e As EventArgs) Handles ToolStripButton35.Click, ToolStripButton36.Click
+        If sender Is ToolStripButton35 Then DataGridView100.Rows.Add() Else DataGridView200.Rows.Add()
     End Sub
 End Class

@@ -92,6 +92,13 @@ Public Class БазаДанныхTests
             Assert.True(g.Rows(0).Visible)
             Assert.False(g.Rows(1).Visible)
             f.ComboBox24.SelectedIndex = 0
+            f.DataGridView50_CellClick(g, New DataGridViewCellEventArgs(25, 0))
+            Dim i = ZENTATIX.My.MyProject.Forms.Редактор_БАЗЫ_Info
+            Assert.True(i.Visible)
+            Assert.Equal({"1", "2"}, {i.DataGridView1(1, 3).Value, i.DataGridView2(0, 3).Value})
+            Assert.Equal(Drawing.Color.Red, i.DataGridView1(1, 3).Style.ForeColor)
+            Assert.NotEqual(Drawing.Color.Red, i.DataGridView1(1, 0).Style.ForeColor)
+            i.Close()
             t = Отвечать()
             f.DataGridView50_CellClick(g, New DataGridViewCellEventArgs(26, 1))
             t.Stop()
@@ -284,6 +291,75 @@ Public Class БазаДанныхTests
             Assert.Equal(0L, Значение(own, "SELECT COUNT(*) FROM Проект"))
             Assert.Equal("", Значение(own, "SELECT Проект FROM Опора WHERE Номер = 1"))
             Assert.Equal(0, f.ListBox1.Items.Count)
+            f.Close()
+        Finally
+            AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
+        End Try
+    End Sub
+    ' A work list row copied from one pole is pasted in place of another pole's list.
+    <Fact>
+    Public Sub ВедомостьРаботКопируетсяИВставляется()
+        Dim own = База(П1, О1)
+        Try
+            Form1Из(own)
+            Dim f = ZENTATIX.My.MyProject.Forms.База_данных
+            f.Show()
+            f.ListBox1.SelectedIndex = 0
+            f.ListBox3.SelectedItem = "О1"
+            f.ToolStripButton13.PerformClick()
+            Dim g = f.DataGridView7
+            g.Rows.Clear()
+            f.ToolStripButton26.PerformClick()
+            g(0, 0).Value = "Установка опоры"
+            g(1, 0).Value = "1"
+            f.ToolStripMenuItem14.PerformClick()
+            f.ToolStripButton34.PerformClick()
+            Assert.Equal(0, g.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
+            f.ToolStripButton33.PerformClick()
+            Assert.Equal({"Установка опоры", "1"}, {g(0, 0).Value, g(1, 0).Value})
+            f.Close()
+        Finally
+            AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
+        End Try
+    End Sub
+    ' Main poles chosen per role are written to the poles; with ОП, ОУА and ОА set the project loses its "!".
+    <Fact>
+    Public Sub ОсновныеОпорыСохраняются()
+        Dim own = База(П1, О1, О1.Replace("(1, 'О1'", "(2, 'О2'").Replace("'ОП')", "'')"), О1.Replace("(1, 'О1'", "(3, 'О3'").Replace("'ОП')", "'')"))
+        Try
+            Form1Из(own)
+            Dim f = ZENTATIX.My.MyProject.Forms.База_данных
+            f.Show()
+            f.ListBox1.SelectedIndex = 0
+            f.ToolStripSplitButton1.PerformButtonClick()
+            Assert.Equal("О1", f.ToolStripComboBox2.Text)
+            f.ToolStripComboBox4.Text = "О3"
+            f.ToolStripComboBox5.Text = "О2"
+            f.ToolStripMenuItem6.PerformClick()
+            Assert.Equal({"П1"}, f.ListBox1.Items.Cast(Of String).ToArray())
+            Assert.Equal("ОА", Значение(own, "SELECT Выбор FROM Опора WHERE Имя = 'О2'"))
+            Assert.Equal("ОУА", Значение(own, "SELECT Выбор FROM Опора WHERE Имя = 'О3'"))
+            f.Close()
+        Finally
+            AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
+        End Try
+    End Sub
+    ' In project edit the tension grid's menu adds a circuit row numbered after the last and removes the last.
+    <Fact>
+    Public Sub ЦепьДобавляетсяИУдаляется()
+        Dim own = База(П1)
+        Try
+            Form1Из(own)
+            Dim f = ZENTATIX.My.MyProject.Forms.База_данных
+            f.Show()
+            f.ListBox1.SelectedIndex = 0
+            f.ToolStripButton18.PerformClick()
+            Dim g = f.DataGridView5
+            Assert.Same(f.ContextMenuStrip2, g.ContextMenuStrip)
+            f.ToolStripMenuItem19.PerformClick()
+            Assert.Equal({"1", "5", "2", ""}, {g(0, 0).Value, g(1, 0).Value, g(0, 1).Value, g(1, 1).Value})
+            f.ToolStripMenuItem20.PerformClick()
+            Assert.Equal(1, g.RowCount)
             f.Close()
         Finally
             AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
