@@ -60,6 +60,19 @@ Public Class СовместнаяTests
         Return r.ToArray
     End Function
 
+    ' The preliminary specification opens from the joint-work window; its project list comes from Проект.
+    <Fact>
+    Public Sub OpensPreliminarySpecification()
+        Dim z = ZENTATIX.My.MyProject.Forms.Совместная_работа_ZENTATIX
+        z.Show()
+        Wait(Function() z.ToolStripButton21.Text = "Обновить файл")
+        z.ToolStripButton6.PerformClick()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form200
+        Assert.True(f.Visible)
+        Assert.Equal(z.Database1DataSet1.Проект.Rows.Cast(Of DataRow).Select(Function(r) r(1).ToString), f.ComboBox100.Items.Cast(Of Object).Select(Function(o) o.ToString))
+        f.Hide() : z.Hide()
+    End Sub
+
     ' Route totals of a drawing with two cable lines list both with their lengths.
     <Fact>
     Public Sub RouteTotalsOfTwoCableLines()
@@ -153,7 +166,7 @@ Public Class СовместнаяTests
         ds.Проект.Rows.Add(1, pr, "Типовой проект", "ВЛИ 0,4кВ")
         For k = 1 To 3
             Dim r = ds.Опора.NewRow()
-            r(0) = k : r(1) = "П" & k : r(2) = "Промежуточная" : r(3) = If(k = 3, "2", "1") : r(4) = "СВ95-3*ЖБИ" : r(5) = "1" : r(11) = pr : r(12) = "Зажим ПС Завод*2*шт.^^^"
+            r(0) = k : r(1) = "П" & k : r(2) = "Промежуточная" : r(3) = If(k = 3, "2", "1") : r(4) = "СВ95-3*ЖБИ" : r(5) = "1" : r(11) = pr : r(12) = "Зажим ПС Завод*2*шт.^^^" : r(14) = {"ОП", "ОА", "ОУА"}(k - 1)
             ds.Опора.Rows.Add(r)
         Next
         f.ComboBox100.Items.Clear() : f.ComboBox100.Items.Add(pr)
@@ -198,6 +211,21 @@ Public Class СовместнаяTests
         Assert.Equal({pr, "П1", "П2"}, f.DataGridView2.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value))
         Assert.Equal("СВ95-3*ЖБИ*1*шт.*Зажим ПС Завод*2*шт.", f.DataGridView2(5, 1).Value)
         f.Hide()
+    End Sub
+
+    ' РАСЧЕТ: 1000 m of a simple route at 50 m spans: 21 poles, 2 anchor-angle and 1 crossing by complexity,
+    ' 2 end anchors; intermediates take the rest (17) where the project has no angle or crossing poles.
+    <Fact>
+    Public Sub RouteGivesPoleCounts()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form200
+        f.Show() : f.Hide()
+        Project(f)
+        f.TextBox101.Text = "1000" : f.TextBox102.Text = "50" : f.ComboBox103.Text = "Простая"
+        Assert.Equal({"2", "1"}, {f.TextBox104.Text, f.TextBox105.Text})
+        f.DataGridView3(0, 0).Value = "СИП-2 3х50"
+        Answer("Yes|Да|OK", 2)
+        GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.Button5, {EventArgs.Empty})
+        Assert.Equal({"17", "2"}, {f.DataGridView2(2, 1).Value, f.DataGridView2(2, 2).Value})
     End Sub
 
     ' Clicking a pole lists its main specification: the stand, then the positions with count and unit.
