@@ -228,6 +228,24 @@ Public Class СовместнаяTests
         Assert.Equal({"17", "2"}, {f.DataGridView2(2, 1).Value, f.DataGridView2(2, 2).Value})
     End Sub
 
+    ' Per-pole specification of 10 poles: count of poles, then each position with its total and its count a pole;
+    ' the bill of works opens with its cable-laying section.
+    <Fact>
+    Public Sub PerPoleSpecificationAndBillOfWorks()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form200
+        f.Show() : f.Hide()
+        Project(f)
+        f.DataGridView2(2, 1).Value = "10"
+        Answer()
+        f.ToolStripButton72.PerformClick()
+        Dim r5 = f.DataGridView500.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(1).Value & "|" & r.Cells(5).Value & "|" & r.Cells(r.Cells.Count - 1).Value).ToList
+        Assert.Equal("Количество опор:||10", r5(0))
+        Assert.Contains("Зажим поддерживающий|20|2", r5)
+        Answer()
+        f.ToolStripButton66.PerformClick()
+        Assert.Equal("Прокладка провода/кабеля:", f.DataGridView330(1, 0).Value)
+    End Sub
+
     ' Clicking a pole lists its main specification: the stand, then the positions with count and unit.
     <Fact>
     Public Sub PoleClickListsItsSpecification()
