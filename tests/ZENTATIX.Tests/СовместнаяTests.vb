@@ -174,7 +174,7 @@ Public Class СовместнаяTests
         Return pr
     End Function
 
-    ' The general specification of 10 poles of a typical project is exported to .xlsx with its rows.
+    ' The general specification of 10 poles of a typical project is exported to .xlsx and .docx with its rows.
     <Fact>
     Public Sub SpecificationExportsToXlsx()
         Dim f = ZENTATIX.My.MyProject.Forms.Form200
@@ -196,6 +196,12 @@ Public Class СовместнаяTests
         Dim ws = CreateObject("Excel.Application").Workbooks.Open(x).Sheets(1)
         Assert.Equal("Зажим ПС", ws.Range("C" & i + 3).Value)
         Assert.Equal("20", ws.Range("G" & i + 3).Value.ToString)
+        f.TabControl1.SelectedIndex = 1
+        Answer("Yes|Да|Save|Сохранить|OK", 3)
+        f.ToolStripButton11.PerformClick()
+        Assert.Equal("Спецификация.docx", Path.GetFileName(f.SaveFileDialog1.FileName))
+        Dim tb = CreateObject("Word.Application").Documents.Open(f.SaveFileDialog1.FileName).Tables(1)
+        Assert.Contains("Зажим ПС", tb.Cell(i + 1, 3).Range.Text)
         f.Hide()
     End Sub
 
