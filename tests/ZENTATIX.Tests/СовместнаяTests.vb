@@ -262,6 +262,23 @@ Public Class СовместнаяTests
         Assert.Equal({"СВ95-3 ЖБИ|1|шт.", "Зажим ПС Завод|2|шт."}, f.DataGridView4.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value & "|" & r.Cells(1).Value & "|" & r.Cells(2).Value))
     End Sub
 
+    ' The info column of a position shows its catalogue card in Инфо.
+    <Fact>
+    Public Sub PositionCardShowsCatalogueData()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form200
+        f.Show() : f.Hide()
+        Project(f)
+        Dim click = GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        click.Invoke(f.DataGridView2, {New DataGridViewCellEventArgs(0, 1)})
+        f.DataGridView4.CurrentCell = f.DataGridView4(4, 1)
+        click.Invoke(f.DataGridView4, {New DataGridViewCellEventArgs(4, 1)})
+        Dim i = ZENTATIX.My.MyProject.Forms.Инфо
+        Assert.True(i.Visible)
+        Assert.Equal({"Зажим ПС", "Зажим поддерживающий", "Завод"}, {i.DataGridView2(1, 0).Value, i.DataGridView2(1, 1).Value, i.DataGridView2(1, 2).Value})
+        Assert.Equal("шт.", i.DataGridView2(1, 8).Value)
+        Assert.Equal("Линейная арматура", i.ComboBox1.Text)
+    End Sub
+
     ' Adding a wire lists the project's poles for two wires.
     <Fact>
     Public Sub AddedWireListsPolesForTwoWires()
