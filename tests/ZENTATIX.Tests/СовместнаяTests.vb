@@ -60,6 +60,19 @@ Public Class СовместнаяTests
         Return r.ToArray
     End Function
 
+    ' The preliminary specification opens from the joint-work window; its project list comes from Проект.
+    <Fact>
+    Public Sub OpensPreliminarySpecification()
+        Dim z = ZENTATIX.My.MyProject.Forms.Совместная_работа_ZENTATIX
+        z.Show()
+        Wait(Function() z.ToolStripButton21.Text = "Обновить файл")
+        z.ToolStripButton6.PerformClick()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form200
+        Assert.True(f.Visible)
+        Assert.Equal(z.Database1DataSet1.Проект.Rows.Cast(Of DataRow).Select(Function(r) r(1).ToString), f.ComboBox100.Items.Cast(Of Object).Select(Function(o) o.ToString))
+        f.Hide() : z.Hide()
+    End Sub
+
     ' Route totals of a drawing with two cable lines list both with their lengths.
     <Fact>
     Public Sub RouteTotalsOfTwoCableLines()
@@ -153,7 +166,7 @@ Public Class СовместнаяTests
         ds.Проект.Rows.Add(1, pr, "Типовой проект", "ВЛИ 0,4кВ")
         For k = 1 To 3
             Dim r = ds.Опора.NewRow()
-            r(0) = k : r(1) = "П" & k : r(2) = "Промежуточная" : r(3) = If(k = 3, "2", "1") : r(4) = "СВ95-3*ЖБИ" : r(5) = "1" : r(11) = pr : r(12) = "Зажим ПС Завод*2*шт.^^^"
+            r(0) = k : r(1) = "П" & k : r(2) = "Промежуточная" : r(3) = If(k = 3, "2", "1") : r(4) = "СВ95-3*ЖБИ" : r(5) = "1" : r(11) = pr : r(12) = "Зажим ПС Завод*2*шт.^^^" : r(14) = {"ОП", "ОА", "ОУА"}(k - 1)
             ds.Опора.Rows.Add(r)
         Next
         f.ComboBox100.Items.Clear() : f.ComboBox100.Items.Add(pr)
@@ -161,7 +174,7 @@ Public Class СовместнаяTests
         Return pr
     End Function
 
-    ' The general specification of 10 poles of a typical project is exported to .xlsx with its rows.
+    ' The general specification of 10 poles of a typical project is exported to .xlsx and .docx with its rows.
     <Fact>
     Public Sub SpecificationExportsToXlsx()
         Dim f = ZENTATIX.My.MyProject.Forms.Form200
@@ -183,6 +196,12 @@ Public Class СовместнаяTests
         Dim ws = CreateObject("Excel.Application").Workbooks.Open(x).Sheets(1)
         Assert.Equal("Зажим ПС", ws.Range("C" & i + 3).Value)
         Assert.Equal("20", ws.Range("G" & i + 3).Value.ToString)
+        f.TabControl1.SelectedIndex = 1
+        Answer("Yes|Да|Save|Сохранить|OK", 3)
+        f.ToolStripButton11.PerformClick()
+        Assert.Equal("Спецификация.docx", Path.GetFileName(f.SaveFileDialog1.FileName))
+        Dim tb = CreateObject("Word.Application").Documents.Open(f.SaveFileDialog1.FileName).Tables(1)
+        Assert.Contains("Зажим ПС", tb.Cell(i + 1, 3).Range.Text)
         f.Hide()
     End Sub
 
@@ -200,6 +219,39 @@ Public Class СовместнаяTests
         f.Hide()
     End Sub
 
+    ' РАСЧЕТ: 1000 m of a simple route at 50 m spans: 21 poles, 2 anchor-angle and 1 crossing by complexity,
+    ' 2 end anchors; intermediates take the rest (17) where the project has no angle or crossing poles.
+    <Fact>
+    Public Sub RouteGivesPoleCounts()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form200
+        f.Show() : f.Hide()
+        Project(f)
+        f.TextBox101.Text = "1000" : f.TextBox102.Text = "50" : f.ComboBox103.Text = "Простая"
+        Assert.Equal({"2", "1"}, {f.TextBox104.Text, f.TextBox105.Text})
+        f.DataGridView3(0, 0).Value = "СИП-2 3х50"
+        Answer("Yes|Да|OK", 2)
+        GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.Button5, {EventArgs.Empty})
+        Assert.Equal({"17", "2"}, {f.DataGridView2(2, 1).Value, f.DataGridView2(2, 2).Value})
+    End Sub
+
+    ' Per-pole specification of 10 poles: count of poles, then each position with its total and its count a pole;
+    ' the bill of works opens with its cable-laying section.
+    <Fact>
+    Public Sub PerPoleSpecificationAndBillOfWorks()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form200
+        f.Show() : f.Hide()
+        Project(f)
+        f.DataGridView2(2, 1).Value = "10"
+        Answer()
+        f.ToolStripButton72.PerformClick()
+        Dim r5 = f.DataGridView500.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(1).Value & "|" & r.Cells(5).Value & "|" & r.Cells(r.Cells.Count - 1).Value).ToList
+        Assert.Equal("Количество опор:||10", r5(0))
+        Assert.Contains("Зажим поддерживающий|20|2", r5)
+        Answer()
+        f.ToolStripButton66.PerformClick()
+        Assert.Equal("Прокладка провода/кабеля:", f.DataGridView330(1, 0).Value)
+    End Sub
+
     ' Clicking a pole lists its main specification: the stand, then the positions with count and unit.
     <Fact>
     Public Sub PoleClickListsItsSpecification()
@@ -208,6 +260,23 @@ Public Class СовместнаяTests
         Project(f)
         GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.DataGridView2, {New DataGridViewCellEventArgs(0, 1)})
         Assert.Equal({"СВ95-3 ЖБИ|1|шт.", "Зажим ПС Завод|2|шт."}, f.DataGridView4.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value & "|" & r.Cells(1).Value & "|" & r.Cells(2).Value))
+    End Sub
+
+    ' The info column of a position shows its catalogue card in Инфо.
+    <Fact>
+    Public Sub PositionCardShowsCatalogueData()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form200
+        f.Show() : f.Hide()
+        Project(f)
+        Dim click = GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        click.Invoke(f.DataGridView2, {New DataGridViewCellEventArgs(0, 1)})
+        f.DataGridView4.CurrentCell = f.DataGridView4(4, 1)
+        click.Invoke(f.DataGridView4, {New DataGridViewCellEventArgs(4, 1)})
+        Dim i = ZENTATIX.My.MyProject.Forms.Инфо
+        Assert.True(i.Visible)
+        Assert.Equal({"Зажим ПС", "Зажим поддерживающий", "Завод"}, {i.DataGridView2(1, 0).Value, i.DataGridView2(1, 1).Value, i.DataGridView2(1, 2).Value})
+        Assert.Equal("шт.", i.DataGridView2(1, 8).Value)
+        Assert.Equal("Линейная арматура", i.ComboBox1.Text)
     End Sub
 
     ' Adding a wire lists the project's poles for two wires.
