@@ -10,7 +10,6 @@ Partial Public Class Редактор_траншеи
     ''' &amp;H1000 is the value of MsgBoxStyle.SystemModal, so adding it keeps the confirmation
     ''' above other windows.
     ''' </summary>
-    Const TopMostMsg = &H1000
     Dim MOZHNO1 As Integer
     '####################################################################################################################################################################################################################################################################################################################################################
     '#########################################################################СПЕЦИФИКАЦИЯ#######################################################################################################################################################################################################################################################################
@@ -75,7 +74,7 @@ Partial Public Class Редактор_траншеи
         End Try
     End Sub
 
-    Private Sub DataGridView2_CellClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub DataGridView2_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView2.CellClick
         Try
             ' Column 13 opens the catalogue entry, using the values in columns 1 and 10 of the
             ' clicked row.

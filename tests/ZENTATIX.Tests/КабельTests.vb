@@ -1,0 +1,307 @@
+Imports System.IO
+
+Public Class КабельTests
+    ' Кабель_основная opened from the start window on a new drawing, with the picks given.
+    Private Shared Function Открыть(picks As String) As ZENTATIX.Кабель_основная
+        Dim dir = Path.Combine(Path.GetTempPath(), "kl" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dir)
+        Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", Path.Combine(dir, "Трасса.dwg"))
+        File.WriteAllText(Path.Combine(dir, "picks.txt"), picks)
+        Environment.SetEnvironmentVariable("ZENTATIX_CAD_PICKS", Path.Combine(dir, "picks.txt"))
+        Dim p = ZENTATIX.My.MyProject.Forms.Первоначальная
+        p.MOZHNO10 = 1
+        If Not p.Visible Then p.Show()
+        p.Button7.PerformClick()
+        Dim f = ZENTATIX.My.MyProject.Forms.Кабель_основная
+        Ждать(f)
+        Return f
+    End Function
+
+    ' Answers the next message box with the given button (xdotool), or does что on the window so named.
+    Private Shared Sub Ответить(кнопка As String, Optional что As String = "mousemove --window %1 5 5 click 1")
+        Threading.Tasks.Task.Run(Sub()
+                                     For k = 1 To 100
+                                         Threading.Thread.Sleep(300)
+                                         Using p = Process.Start(New ProcessStartInfo("xdotool", "search --onlyvisible --name ^" & кнопка & "$ " & что) With {.UseShellExecute = False})
+                                             p.WaitForExit()
+                                             If p.ExitCode = 0 Then Exit For
+                                         End Using
+                                     Next
+                                 End Sub)
+    End Sub
+
+    Private Shared Sub Ждать(f As ZENTATIX.Кабель_основная)
+        While f.BackgroundWorker2.IsBusy : Application.DoEvents() : End While
+        Application.DoEvents()
+    End Sub
+
+    ' Three picked points, one cable line laid as blocks.
+    Private Shared Function Проложить(имя As String) As ZENTATIX.Кабель_основная
+        Dim f = Открыть("0,0" & vbLf & "100,0" & vbLf & "100,50" & vbLf)
+        f.TextBox1.Text = имя
+        f.TextBox3.Text = "1"
+        f.ComboBox12.SelectedIndex = 0
+        f.ToolStripButton4.PerformClick()
+        Return f
+    End Function
+
+    ' Job 1: "Кабельная линия" blocks on the line's layer, numbered, with the segment lengths.
+    <Fact>
+    Public Sub ЛинияПоТремТочкам()
+        Dim f = Проложить("КЛ-1")
+        Dim r As New List(Of String)
+        For Each o In f.Activdoc.ModelSpace
+            If o.ObjectName = "AcDbBlockReference" AndAlso o.EffectiveName = "Кабельная линия" Then
+                r.Add(o.Layer & " " & o.GetAttributes()(0).TextString & " " & CDbl(o.GetDynamicBlockProperties()(3).Value))
+            End If
+        Next
+        Assert.Equal({"КЛ-1 1 100", "КЛ-1 2 50"}, r)
+        f.Close()
+    End Sub
+
+    ' Job 12: the refresh lists the drawing's lines; the chosen one becomes the working line.
+    <Fact>
+    Public Sub ОбновлениеСпискаЛиний()
+        Dim f = Проложить("КЛ-7")
+        f.ToolStripButton21.PerformClick()
+        Ждать(f)
+        Assert.Contains("КЛ-7", f.ComboBox6.Items.Cast(Of String))
+        f.ComboBox6.SelectedItem = "КЛ-7"
+        Assert.Equal("КЛ-7", f.Namelinii)
+        Assert.Equal(Drawing.Color.Black, f.ToolStripStatusLabel1.ForeColor)
+        f.Close()
+    End Sub
+    ' Job 11: the route table of a line lists its segments with their plan lengths.
+    <Fact>
+    Public Sub ТаблицаТрассы()
+        Dim f = Проложить("КЛ-3")
+        f.DataGridView2.Rows.Clear()
+        f.MASSIVtab("КЛ-3")
+        Dim r As New List(Of String)
+        For Each row As DataGridViewRow In f.DataGridView2.Rows
+            If Not row.IsNewRow Then r.Add(row.Cells(4).Value & " " & row.Cells(6).Value & " " & row.Cells(8).Value)
+        Next
+        r.Sort()
+        Assert.Equal({"КЛ-3 Кабельная линия 100", "КЛ-3 Кабельная линия 50"}, r)
+        f.Close()
+    End Sub
+    ' Job 8: a pipe block picked in the drawing fills the Труба tab; an edit applied goes back into the block.
+    <Fact>
+    Public Sub КорректировкаТрубы()
+        Dim f = Открыть("")
+        f.InsertBlock1()
+        Dim pt() As Double = {10, 10, 0}
+        Dim b = f.Activdoc.ModelSpace.InsertBlock(pt, "Труба", 1, 1, 1, 0)
+        b.Layer = "0"
+        b.GetAttributes()(3).TextString = "2 ПНД %%C110"
+        b.GetAttributes()(6).TextString = "Проект#"
+        b.GetDynamicBlockProperties()(5).Value = "2) На 2 ЛИНИИ"
+        b.GetDynamicBlockProperties()(15).Value = 0.2
+        b.GetDynamicBlockProperties()(19).Value = 0.1
+        f.SVOISTVA_CHTENIE(b)
+        Assert.Equal(b.Handle, f.ObhandleKL)
+        Assert.Equal("2 ПНД Ø110", f.TextBox12T.Text)
+        Assert.Equal("200", f.TextBox40.Text)
+        Assert.True(f.CheckBox23.Checked)
+        Assert.False(f.CheckBox22.Checked)
+        f.TabControl1.SelectedTab = f.TabPage2
+        f.TextBox12T.Text = "3 ПНД Ø160"
+        f.Button21.PerformClick()
+        Assert.Equal("3 ПНД %%C160", b.GetAttributes()(3).TextString)
+        f.Close()
+    End Sub
+    ' Кабель_каталог: the list shows the catalogue items that pass the filters and the search.
+    <Fact>
+    Public Sub КаталогФильтр()
+        Открыть("").Close()
+        Dim t = CType(ZENTATIX.My.MyProject.Forms.Первоначальная_База.DataGridView6.DataSource, DataView).Table
+        For Each s In {"Труба ПНД 110*Труба*Завод А", "Труба ПНД 160*Труба*Завод Б", "Плита ПЗК*Плита*Завод А"}
+            Dim v = s.Split("*"c), r = t.NewRow()
+            r(1) = v(0) : r(2) = v(0) : r(3) = v(1) : r(9) = v(2)
+            t.Rows.Add(r)
+        Next
+        Dim k = ZENTATIX.My.MyProject.Forms.Кабель_каталог
+        k.Show()
+        k.ComboBox3.Text = "Завод А"
+        k.TextBox1.Text = "труба"
+        Assert.Equal(1, k.DataGridView1.RowCount)
+        Assert.Equal("Труба ПНД 110", k.DataGridView1.Item(0, 0).Value)
+        k.ComboBox3.SelectedIndex = 0
+        Assert.Equal(2, k.DataGridView1.RowCount)
+        k.Close()
+        t.RejectChanges()
+    End Sub
+    ' Кабель_нумерация: the elements picked one after another get prefix, number and suffix.
+    <Fact>
+    Public Sub НумерацияВручную()
+        Dim f = Проложить("КЛ-5")
+        Dim h As New List(Of String)
+        For Each o In f.Activdoc.ModelSpace : h.Add(o.Handle) : Next
+        File.WriteAllText(Environment.GetEnvironmentVariable("ZENTATIX_CAD_PICKS"), h(1) & vbLf & h(0) & vbLf)
+        Dim n = ZENTATIX.My.MyProject.Forms.Кабель_нумерация
+        n.Show()
+        n.TextBox1.Text = "КЛ-" : n.TextBox2.Text = "7" : n.TextBox3.Text = "а"
+        n.Button5.PerformClick()
+        Assert.Equal("КЛ-7а", f.Activdoc.HandleToObject(h(1)).GetAttributes()(0).TextString)
+        Assert.Equal("КЛ-8а", f.Activdoc.HandleToObject(h(0)).GetAttributes()(0).TextString)
+        Assert.Equal("9", n.TextBox2.Text)
+        n.Close()
+        f.Close()
+    End Sub
+    ' A 2024 segment's 27 fields go into its XData and come back; a block without them reads blank.
+    <Fact>
+    Public Sub ДанныеКЛ2024()
+        Dim f = Проложить("КЛ-9")
+        Dim b As Object = Nothing
+        For Each o In f.Activdoc.ModelSpace : b = o : Next
+        f.infoKL2024(b, 1001)
+        Assert.Equal("", f.masKABEL2024(1001, 5))
+        For i = 0 To 26 : f.masKABEL2024(0, i) = "v" & i : Next
+        f.SOHRAN2024(b, 0)
+        f.infoKL2024(b, 1001)
+        Assert.Equal("v5", f.masKABEL2024(1001, 5))
+        Assert.Equal("v26", f.masKABEL2024(1001, 26))
+        f.Close()
+    End Sub
+    ' Кабель_настройки: the clearance values are kept in the settings, a typed point becomes a comma.
+    <Fact>
+    Public Sub НастройкиГабарит()
+        Dim n = ZENTATIX.My.MyProject.Forms.Кабель_настройки
+        n.Show()
+        n.Text101.Text = "2.5"
+        n.Button1K.PerformClick()
+        Assert.StartsWith("2,5^1^", ZENTATIX.My.MySettings.Default.НастройкиГабарит)
+        n.Button2K.PerformClick()
+        Assert.Equal("1", n.Text101.Text)
+        n.Close()
+    End Sub
+    ' Кабель_проект2: the drawing's project is shown by line, variant and circuit; edits go back into "ПРОЕКТ".
+    <Fact>
+    Public Sub ПроектЛинии()
+        Dim f = Открыть("")
+        f.Activdoc.SummaryInfo.AddCustomInfo("ПРОЕКТ", "КЛ-1^В1*****" & "*В2******^Ц1*1*0*Ц2*0*1^10*1*2**3*0*0*4*0*5^М1*М2")
+        f.ToolStripButton24.PerformClick()
+        Dim p = ZENTATIX.My.MyProject.Forms.Кабель_проект2
+        Assert.Equal("КЛ-1", p.DataGridView1.Item(1, 0).Value)
+        Assert.Equal(2, p.DataGridView2.RowCount)
+        Assert.Equal({True, False}, {CBool(p.DataGridView3.Item(3, 0).Value), CBool(p.DataGridView3.Item(3, 1).Value)})
+        Assert.Equal("10", p.TextBox1.Text)
+        p.TextBox1.Text = "20"
+        p.DataGridView3.Item(3, 1).Value = True
+        p.Close()
+        Dim v As String = ""
+        f.Activdoc.SummaryInfo.GetCustomByKey("ПРОЕКТ", v)
+        Dim so = v.Split("^"c)
+        Assert.Equal("Ц1*1*0*Ц2*1*1", so(2))
+        Assert.StartsWith("20*1*2*", so(3))
+        Assert.Equal("М1*М2", so(4))
+        f.Close()
+    End Sub
+    ' Job 1 with the project: the variant's circuits go with the laid blocks and come back as the line's circuits.
+    <Fact>
+    Public Sub ЛинияСВариантомПроекта()
+        Dim f = Открыть("0,0" & vbLf & "100,0" & vbLf)
+        f.Activdoc.SummaryInfo.AddCustomInfo("ПРОЕКТ", "КЛ-2^В1*****" & "*В2******^Ц1*1*0*Ц2*0*1")
+        f.ToolStripButton21.PerformClick()
+        Ждать(f)
+        f.TextBox1.Text = "КЛ-2" : f.TextBox3.Text = "1"
+        Assert.Equal({"В1", "В2"}, f.ComboBox4.Items.Cast(Of String))
+        Assert.Equal("Ц1", f.DataGridView1.Item(1, 0).Value)
+        f.ComboBox12.SelectedIndex = 0
+        f.ToolStripButton4.PerformClick()
+        For Each o In f.Activdoc.ModelSpace : Assert.Equal("В1#Ц1*", o.GetAttributes()(5).TextString) : Next
+        f.ToolStripButton21.PerformClick()
+        Ждать(f)
+        f.ComboBox6.SelectedItem = "КЛ-2"
+        Assert.Contains("Ц1", f.ComboBox3.Items.Cast(Of String))
+        f.Close()
+    End Sub
+    ' Templates are found by their kind (Subject); the title block takes the drawing's custom properties.
+    <Fact>
+    Public Sub ШаблонИШтамп()
+        Dim f = Проложить("КЛ-4")
+        Dim dir = Path.Combine(Path.GetTempPath(), "sh" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dir)
+        File.WriteAllText(Path.Combine(dir, "a.dwg"), "ZENTATIX-CAD 1" & vbLf & "INFO" & vbTab & "Subject" & vbTab & "Профиль трассы" & vbLf)
+        File.WriteAllText(Path.Combine(dir, "b.dwg"), "ZENTATIX-CAD 1" & vbLf & "INFO" & vbTab & "Subject" & vbTab & "Профиль закрытого перехода" & vbLf & "CUSTOM" & vbTab & "Вариант скважины" & vbTab & "ГНБ-1" & vbLf)
+        f.VIBORshablon(dir & "/", "Профиль закрытого перехода")
+        Assert.Equal(Path.Combine(dir, "b.dwg"), f.ViborSh)
+        Dim p(100) As String
+        f.GetPropertiesTest(f.ViborSh, p)
+        Assert.Equal("ГНБ-1", p(6))
+        f.Activdoc.SummaryInfo.AddCustomInfo("НОМЕР", "Ш-1")
+        f.SHTAMPZapoln(f.Activdoc, 0)
+        For Each o In f.Activdoc.ModelSpace : Assert.Equal("Ш-1", o.GetAttributes()(0).TextString) : Next
+        f.Close()
+    End Sub
+    ' Job 4: a joint laid from picked points gives a "Муфта" block followed by the cable, on the line's layer.
+    <Fact>
+    Public Sub МуфтаИКабель()
+        Dim f = Открыть("0,0" & vbLf & "5,0" & vbLf & "60,0" & vbLf)
+        f.TextBox1M.Text = "КЛ-6" : f.TextBox3M.Text = "1" : f.TextBox24.Text = "2" : f.TextBox25.Text = "1"
+        f.ToolStripButton2.PerformClick()
+        Dim r As New List(Of String)
+        For Each o In f.Activdoc.ModelSpace
+            If o.ObjectName = "AcDbBlockReference" Then r.Add(o.EffectiveName & " " & o.Layer)
+        Next
+        Assert.Equal("Муфта КЛ-6", r(0))
+        Assert.Contains("Кабельная линия КЛ-6", r)
+        f.Close()
+    End Sub
+    ' Job 5: a closed crossing (ГНБ) laid from picked points gives a "ГНБ" block on the line's layer.
+    <Fact>
+    Public Sub ЗакрытыйПереход()
+        Dim f = Открыть("0,0" & vbLf & "40,0" & vbLf & "90,0" & vbLf)
+        f.TextBox1G.Text = "КЛ-8" : f.TextBox3G.Text = "1" : f.TextBox7G.Text = "720"
+        f.ToolStripButton7.PerformClick()
+        Dim r As New List(Of String)
+        For Each o In f.Activdoc.ModelSpace
+            If o.ObjectName = "AcDbBlockReference" Then r.Add(o.EffectiveName & " " & o.Layer)
+        Next
+        Assert.Equal("ГНБ КЛ-8", r(0))
+        f.Close()
+    End Sub
+    ' Job 6: a pipe block bound to a picked cable segment, between two picked points, on the line's layer.
+    <Fact>
+    Public Sub ТрубаНаКабеле()
+        Dim f = Проложить("КЛ-10")
+        Dim h As String = Nothing
+        For Each o In f.Activdoc.ModelSpace : If h Is Nothing Then h = o.Handle
+        Next
+        File.WriteAllText(Environment.GetEnvironmentVariable("ZENTATIX_CAD_PICKS"), h & " 50,0" & vbLf & "20,0" & vbLf & "30,0" & vbLf)
+        f.TextBox1T.Text = "КЛ-10" : f.TextBox100.Text = "Труба ПНД"
+        Ответить("No")
+        f.ToolStripButton17.PerformClick()
+        Dim r As New List(Of String)
+        For Each o In f.Activdoc.ModelSpace
+            If o.EffectiveName = "Труба" Then r.Add(o.Layer)
+        Next
+        Assert.Equal({"КЛ-10"}, r)
+        f.Close()
+    End Sub
+    ' Job 16: the coordinates statement of a line is written as a .docx, one row a point.
+    <Fact>
+    Public Sub ВедомостьКоординат()
+        Dim f = Проложить("КЛ-11")
+        f.ToolStripButton21.PerformClick()
+        Ждать(f)
+        f.ComboBox6.SelectedItem = "КЛ-11"
+        Dim dir = Path.GetDirectoryName(Environment.GetEnvironmentVariable("ZENTATIX_CAD_PICKS"))
+        f.SaveFileDialog1.InitialDirectory = dir
+        Ответить("Yes")
+        Ответить("OK")
+        Ответить("Save", "key Return")
+        f.ToolStripMenuItem29.PerformClick()
+        ' Under Mono the aborted status thread leaves its window (fStatus) open and modal.
+        For Each fr In Application.OpenForms.Cast(Of Form).ToList()
+            If TypeOf fr Is ZENTATIX.fStatus Then fr.Dispose() Else fr.Enabled = True
+        Next
+        Dim doc = Path.Combine(dir, "Ведомость координат.docx")
+        Assert.True(File.Exists(doc))
+        Using d = DocumentFormat.OpenXml.Packaging.WordprocessingDocument.Open(doc, False)
+            Dim tb = d.MainDocumentPart.Document.Body.Descendants(Of DocumentFormat.OpenXml.Wordprocessing.Table)().First()
+            Assert.Equal(4, tb.Elements(Of DocumentFormat.OpenXml.Wordprocessing.TableRow)().Count())
+        End Using
+        f.Close()
+    End Sub
+End Class

@@ -1,0 +1,340 @@
+Imports System.IO
+Imports ZENTATIX.Database1DataSet1TableAdapters
+
+Public Class СовместнаяTests
+    Implements IDisposable
+
+    ' Windows left by a test are disposed (Mono's X11 finalizers fail on forms left undisposed at exit).
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Name <> "Первоначальная").ToList
+            f.Dispose()
+        Next
+    End Sub
+
+    Private Shared Sub Wait(done As Func(Of Boolean))
+        For k = 1 To 400
+            Application.DoEvents()
+            If done() Then Exit Sub
+            Threading.Thread.Sleep(50)
+        Next
+    End Sub
+
+    ' Clicks "Yes" on the next message box (with more, the buttons named until none is left for a while).
+    Private Shared Sub Answer(Optional names As String = "Yes|Да", Optional times As Integer = 1)
+        Dim th As New Threading.Thread(Sub()
+                                           For k = 1 To 200
+                                               Dim p = Process.Start(New ProcessStartInfo("xdotool", "search --onlyvisible --name ^(" & names & ")$ mousemove --window %1 5 5 click 1") With {.UseShellExecute = False})
+                                               p.WaitForExit()
+                                               If p.ExitCode = 0 Then times -= 1 : k = 1
+                                               If times = 0 Then Exit Sub
+                                               Threading.Thread.Sleep(100)
+                                           Next
+                                       End Sub)
+        th.Start()
+    End Sub
+
+    ' The drawing's КЛ lines (layers of cable blocks) and ВЛ lines (layers of pole blocks) are listed.
+    <Fact>
+    Public Sub DrawingLinesAreListed()
+        Dim dwg = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".dwg")
+        File.WriteAllLines(dwg, {"ZENTATIX-CAD 1",
+            "ENT" & vbTab & "M" & vbTab & "AcDbBlockReference" & vbTab & "Name=Кабельная линия" & vbTab & "EffectiveName=Кабельная линия" & vbTab & "Layer=КЛ-1",
+            "ENT" & vbTab & "M" & vbTab & "AcDbBlockReference" & vbTab & "Name=Муфта" & vbTab & "EffectiveName=Муфта" & vbTab & "Layer=КЛ-2",
+            "ENT" & vbTab & "M" & vbTab & "AcDbBlockReference" & vbTab & "Name=Кабельная линия" & vbTab & "EffectiveName=Кабельная линия" & vbTab & "Layer=КЛ-2",
+            "ENT" & vbTab & "M" & vbTab & "AcDbBlockReference" & vbTab & "Name=Блок_Опора_Нилед" & vbTab & "EffectiveName=Блок_Опора_Нилед" & vbTab & "Layer=ВЛ-1"})
+        Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", dwg)
+        Dim z = ZENTATIX.My.MyProject.Forms.Совместная_работа_ZENTATIX
+        z.Show()
+        Wait(Function() z.CheckedListBox1.Items.Count > 0)
+        Assert.Equal({"КЛ-1", "КЛ-2"}, z.CheckedListBox1.Items.Cast(Of String))
+        Assert.Equal({"ВЛ-1"}, z.CheckedListBox2.Items.Cast(Of String))
+        Assert.Equal("Обновить файл", z.ToolStripButton21.Text)
+        z.Hide()
+    End Sub
+
+    ' A "Кабельная линия" block of plan length len on layer, its installed length inst ("" = plan).
+    Private Shared Function Cable(layer As String, x As Integer, len As Integer, inst As String, Optional brand As String = "", Optional n As String = "1") As String()
+        Dim t = vbTab, r As New List(Of String) From {"ENT" & t & "M" & t & "AcDbBlockReference" & t & "Name=Кабельная линия" & t & "EffectiveName=Кабельная линия" & t & "Layer=" & layer & t & "InsertionPoint=[" & x & ",0,0]"}
+        For Each a In {n, inst, "", "", "", brand} : r.Add("ATT" & t & "TextString=" & a) : Next
+        For k = 0 To 8 : r.Add("DYN" & t & "P" & k & t & If(k = 3, "#" & len, If(k = 8, "1) 1 Линия", "#0"))) : Next
+        Return r.ToArray
+    End Function
+
+    ' The preliminary specification opens from the joint-work window; its project list comes from Проект.
+    <Fact>
+    Public Sub OpensPreliminarySpecification()
+        Dim z = ZENTATIX.My.MyProject.Forms.Совместная_работа_ZENTATIX
+        z.Show()
+        Wait(Function() z.ToolStripButton21.Text = "Обновить файл")
+        z.ToolStripButton6.PerformClick()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form200
+        Assert.True(f.Visible)
+        Assert.Equal(z.Database1DataSet1.Проект.Rows.Cast(Of DataRow).Select(Function(r) r(1).ToString), f.ComboBox100.Items.Cast(Of Object).Select(Function(o) o.ToString))
+        f.Hide() : z.Hide()
+    End Sub
+
+    ' Route totals of a drawing with two cable lines list both with their lengths.
+    <Fact>
+    Public Sub RouteTotalsOfTwoCableLines()
+        Dim z = Drawing(Cable("КЛ-1", 0, 50, "").Concat(Cable("КЛ-1", 100, 30, "")).Concat(Cable("КЛ-2", 500, 120, "125")))
+        z.CheckedListBox1.SetItemChecked(0, True) : z.CheckedListBox1.SetItemChecked(1, True)
+        Answer()
+        z.ToolStripButton1.PerformClick()
+        Dim t = z.RichTextBox2.Text.Replace(vbCr, vbLf)
+        Assert.Contains("КЛ-1 (вся линия)" & vbLf & "Общая (установ.) длина: " & Format(80, "0.0") & " м" & vbLf & "Длина трассы по плану: " & Format(80, "0.0") & " м", t)
+        Assert.Contains("КЛ-2 (вся линия)" & vbLf & "Общая (установ.) длина: " & Format(125, "0.0") & " м" & vbLf & "Длина трассы по плану: " & Format(120, "0.0") & " м", t)
+        z.Hide()
+    End Sub
+
+    <Runtime.InteropServices.DllImport("libX11")> Private Shared Function XOpenDisplay(d As IntPtr) As IntPtr
+    End Function
+    <Runtime.InteropServices.DllImport("libX11")> Private Shared Function XDefaultRootWindow(d As IntPtr) As IntPtr
+    End Function
+    <Runtime.InteropServices.DllImport("libX11")> Private Shared Function XInternAtom(d As IntPtr, n As String, o As Boolean) As IntPtr
+    End Function
+    <Runtime.InteropServices.DllImport("libX11")> Private Shared Function XChangeProperty(d As IntPtr, w As IntPtr, p As IntPtr, t As IntPtr, f As Integer, m As Integer, ByRef v As IntPtr, n As Integer) As Integer
+    End Function
+    <Runtime.InteropServices.DllImport("libX11")> Private Shared Function XFlush(d As IntPtr) As Integer
+    End Function
+
+    ' Makes f the active window as a window manager would (_NET_ACTIVE_WINDOW); Xvfb has none.
+    Private Shared Sub Activate(f As Form)
+        Dim d = XOpenDisplay(IntPtr.Zero), h = f.Handle
+        XChangeProperty(d, XDefaultRootWindow(d), XInternAtom(d, "_NET_ACTIVE_WINDOW", False), New IntPtr(33), 32, 0, h, 1)
+        XFlush(d)
+        Wait(Function() Form.ActiveForm Is f)
+    End Sub
+
+    ' Opens the drawing in the CAD stand-in and waits for the lists of lines.
+    Private Shared Function Drawing(lines As IEnumerable(Of String)) As ZENTATIX.Совместная_работа_ZENTATIX
+        Dim dwg = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".dwg")
+        File.WriteAllLines(dwg, {"ZENTATIX-CAD 1"}.Concat(lines))
+        Dim z = ZENTATIX.My.MyProject.Forms.Совместная_работа_ZENTATIX
+        z.Show()
+        Wait(Function() z.ToolStripButton21.Text = "Обновить файл")
+        Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", dwg)
+        Answer()
+        z.ToolStripButton21.PerformClick()
+        Wait(Function() z.CheckedListBox1.Items.Count > 0 AndAlso z.ToolStripButton21.Text = "Обновить файл")
+        Return z
+    End Function
+
+    ' Pickets every 100 m along a cable line of 250 m.
+    <Fact>
+    Public Sub PicketsAlongCableLine()
+        Dim z = Drawing(Cable("КЛ-1", 0, 250, ""))
+        z.CheckedListBox1.SetItemChecked(0, True)
+        Activate(z)
+        Answer("Yes|Да|OK", 3)
+        z.ToolStripButton3.PerformClick()
+        Dim p As New List(Of String)
+        For Each o In z.Activdoc.ModelSpace
+            If o.ObjectName = "AcDbBlockReference" AndAlso o.EffectiveName = "Пикет" Then p.Add(o.Layer & "|" & o.GetAttributes()(0).TextString & "|" & o.InsertionPoint(0))
+        Next
+        Assert.Equal({"Кабель_Пикет|ПК0|0", "Кабель_Пикет|ПК1|100", "Кабель_Пикет|ПК2|200"}, p)
+        z.Hide()
+    End Sub
+
+    ' The cable journal of a line is written into the table of the journal template (first point in row 3) and saved as a drawing.
+    <Fact>
+    Public Sub CableJournalIsSaved()
+        Dim z = Drawing(Cable("КЛ-1", 0, 100, "", "АПвБбШп 4х240", "1").Concat(Cable("КЛ-1", 100, 150, "", "АПвБбШп 4х240", "2")))
+        z.CheckedListBox1.SetItemChecked(0, True)
+        Activate(z)
+        Dim dir = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
+        Environment.CurrentDirectory = dir
+        Answer("Yes|Да|OK|Save|Сохранить", 4)
+        z.ToolStripButton7.PerformClick()
+        Assert.Equal("Кабельный журнал.dwg", Path.GetFileName(z.SaveFileDialog1.FileName))
+        Dim t = File.ReadAllLines(z.SaveFileDialog1.FileName)
+        Assert.Contains("CELL" & vbTab & "0" & vbTab & "0" & vbTab & "Кабельный журнал", t)
+        Assert.Contains("CELL" & vbTab & "3" & vbTab & "1" & vbTab & "т.1", t)
+        z.Hide()
+    End Sub
+
+    ' Typical project "ТП-10" (poles П1, П2 for one wire, П3 for two) picked in Form200.
+    Private Shared Function Project(f As ZENTATIX.Form200) As String
+        Dim ds = ZENTATIX.My.MyProject.Forms.Совместная_работа_ZENTATIX.Database1DataSet1, pr = "ТП-10"
+        ds.Проект.Clear() : ds.Опора.Clear() : ds.Каталог.Clear()
+        For Each c In {({"СВ95-3", "Стойка", "Железобетонные элементы", "ЖБИ"}), ({"Зажим ПС", "Зажим поддерживающий", "Линейная арматура", "Завод"})}
+            Dim r = ds.Каталог.NewRow()
+            For j = 1 To 22 : If j <> 7 Then r(j) = ""
+            Next
+            r(0) = ds.Каталог.Rows.Count + 1 : r(1) = c(0) : r(2) = c(1) : r(4) = "1" : r(6) = c(2) : r(10) = c(3) : r(13) = "шт."
+            ds.Каталог.Rows.Add(r)
+        Next
+        ds.Проект.Rows.Add(1, pr, "Типовой проект", "ВЛИ 0,4кВ")
+        For k = 1 To 3
+            Dim r = ds.Опора.NewRow()
+            r(0) = k : r(1) = "П" & k : r(2) = "Промежуточная" : r(3) = If(k = 3, "2", "1") : r(4) = "СВ95-3*ЖБИ" : r(5) = "1" : r(11) = pr : r(12) = "Зажим ПС Завод*2*шт.^^^" : r(14) = {"ОП", "ОА", "ОУА"}(k - 1)
+            ds.Опора.Rows.Add(r)
+        Next
+        f.ComboBox100.Items.Clear() : f.ComboBox100.Items.Add(pr)
+        f.ComboBox100.SelectedIndex = -1 : f.ComboBox100.Text = pr
+        Return pr
+    End Function
+
+    ' The general specification of 10 poles of a typical project is exported to .xlsx and .docx with its rows.
+    <Fact>
+    Public Sub SpecificationExportsToXlsx()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form200
+        f.Show() : f.Hide()
+        Project(f)
+        f.DataGridView2(2, 1).Value = "10"
+        Answer()
+        f.ToolStripButton13.PerformClick()
+        Dim rows = f.DataGridView5.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(2).Value & "|" & r.Cells(5).Value).ToList
+        Dim i = rows.IndexOf("Зажим ПС|20")
+        Assert.True(i > 0)
+        Dim dir = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
+        Environment.CurrentDirectory = dir
+        Answer("Yes|Да|Save|Сохранить|OK", 3)
+        f.ToolStripButton44.PerformClick()
+        Dim x = f.SaveFileDialog1.FileName
+        Assert.Equal("Спецификация.xlsx", Path.GetFileName(x))
+        Assert.True(File.Exists(x))
+        Dim ws = CreateObject("Excel.Application").Workbooks.Open(x).Sheets(1)
+        Assert.Equal("Зажим ПС", ws.Range("C" & i + 3).Value)
+        Assert.Equal("20", ws.Range("G" & i + 3).Value.ToString)
+        f.TabControl1.SelectedIndex = 1
+        Answer("Yes|Да|Save|Сохранить|OK", 3)
+        f.ToolStripButton11.PerformClick()
+        Assert.Equal("Спецификация.docx", Path.GetFileName(f.SaveFileDialog1.FileName))
+        Dim tb = CreateObject("Word.Application").Documents.Open(f.SaveFileDialog1.FileName).Tables(1)
+        Assert.Contains("Зажим ПС", tb.Cell(i + 1, 3).Range.Text)
+        f.Hide()
+    End Sub
+
+    ' Picking a typical project lists its poles under the project row.
+    <Fact>
+    Public Sub TypicalProjectListsItsPoles()
+        Dim z = ZENTATIX.My.MyProject.Forms.Совместная_работа_ZENTATIX
+        Dim f = ZENTATIX.My.MyProject.Forms.Form200
+        f.Show()
+        Dim pr = Project(f)
+        Assert.Equal(pr, f.DataGridView2(0, 0).Value)
+        Assert.Equal("1", f.ComboBox37.Text)
+        Assert.Equal({pr, "П1", "П2"}, f.DataGridView2.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value))
+        Assert.Equal("СВ95-3*ЖБИ*1*шт.*Зажим ПС Завод*2*шт.", f.DataGridView2(5, 1).Value)
+        f.Hide()
+    End Sub
+
+    ' РАСЧЕТ: 1000 m of a simple route at 50 m spans: 21 poles, 2 anchor-angle and 1 crossing by complexity,
+    ' 2 end anchors; intermediates take the rest (17) where the project has no angle or crossing poles.
+    <Fact>
+    Public Sub RouteGivesPoleCounts()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form200
+        f.Show() : f.Hide()
+        Project(f)
+        f.TextBox101.Text = "1000" : f.TextBox102.Text = "50" : f.ComboBox103.Text = "Простая"
+        Assert.Equal({"2", "1"}, {f.TextBox104.Text, f.TextBox105.Text})
+        f.DataGridView3(0, 0).Value = "СИП-2 3х50"
+        Answer("Yes|Да|OK", 2)
+        GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.Button5, {EventArgs.Empty})
+        Assert.Equal({"17", "2"}, {f.DataGridView2(2, 1).Value, f.DataGridView2(2, 2).Value})
+    End Sub
+
+    ' Per-pole specification of 10 poles: count of poles, then each position with its total and its count a pole;
+    ' the bill of works opens with its cable-laying section.
+    <Fact>
+    Public Sub PerPoleSpecificationAndBillOfWorks()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form200
+        f.Show() : f.Hide()
+        Project(f)
+        f.DataGridView2(2, 1).Value = "10"
+        Answer()
+        f.ToolStripButton72.PerformClick()
+        Dim r5 = f.DataGridView500.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(1).Value & "|" & r.Cells(5).Value & "|" & r.Cells(r.Cells.Count - 1).Value).ToList
+        Assert.Equal("Количество опор:||10", r5(0))
+        Assert.Contains("Зажим поддерживающий|20|2", r5)
+        Answer()
+        f.ToolStripButton66.PerformClick()
+        Assert.Equal("Прокладка провода/кабеля:", f.DataGridView330(1, 0).Value)
+    End Sub
+
+    ' Clicking a pole lists its main specification: the stand, then the positions with count and unit.
+    <Fact>
+    Public Sub PoleClickListsItsSpecification()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form200
+        f.Show() : f.Hide()
+        Project(f)
+        GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.DataGridView2, {New DataGridViewCellEventArgs(0, 1)})
+        Assert.Equal({"СВ95-3 ЖБИ|1|шт.", "Зажим ПС Завод|2|шт."}, f.DataGridView4.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value & "|" & r.Cells(1).Value & "|" & r.Cells(2).Value))
+    End Sub
+
+    ' The info column of a position shows its catalogue card in Инфо.
+    <Fact>
+    Public Sub PositionCardShowsCatalogueData()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form200
+        f.Show() : f.Hide()
+        Project(f)
+        Dim click = GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        click.Invoke(f.DataGridView2, {New DataGridViewCellEventArgs(0, 1)})
+        f.DataGridView4.CurrentCell = f.DataGridView4(4, 1)
+        click.Invoke(f.DataGridView4, {New DataGridViewCellEventArgs(4, 1)})
+        Dim i = ZENTATIX.My.MyProject.Forms.Инфо
+        Assert.True(i.Visible)
+        Assert.Equal({"Зажим ПС", "Зажим поддерживающий", "Завод"}, {i.DataGridView2(1, 0).Value, i.DataGridView2(1, 1).Value, i.DataGridView2(1, 2).Value})
+        Assert.Equal("шт.", i.DataGridView2(1, 8).Value)
+        Assert.Equal("Линейная арматура", i.ComboBox1.Text)
+    End Sub
+
+    ' Adding a wire lists the project's poles for two wires.
+    <Fact>
+    Public Sub AddedWireListsPolesForTwoWires()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form200
+        f.Show() : f.Hide()
+        Project(f)
+        GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.Button26, {EventArgs.Empty})
+        Assert.Equal(2, f.DataGridView3.Rows.Count)
+        Assert.Equal({"ТП-10", "П3"}, f.DataGridView2.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value))
+    End Sub
+
+    ' A new position saved in Инфо is in the catalogue after a new Fill.
+    <Fact>
+    Public Sub NewCataloguePositionIsSaved()
+        Dim dir = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Database1.sdf"), Path.Combine(dir, "Database1.sdf"))
+        AppDomain.CurrentDomain.SetData("DataDirectory", dir)
+        Try
+            Dim f1 = ZENTATIX.My.MyProject.Forms.Form1
+            f1.Show() : f1.Hide()
+            Dim i = ZENTATIX.My.MyProject.Forms.Инфо
+            i.Text = "Создать позицию в каталоге"
+            i.DataGridView2.RowCount = 14
+            i.DataGridView2(1, 0).Value = "Зажим ТЕСТ-1"
+            i.DataGridView2(1, 2).Value = "Тест"
+            i.DataGridView2(1, 8).Value = "шт."
+            i.ComboBox1.Text = "Арматура"
+            Answer()
+            i.ToolStripButton2.PerformClick()
+            Dim ds As New ZENTATIX.Database1DataSet1
+            Call New КаталогTableAdapter().Fill(ds.Каталог)
+            Assert.Contains(ds.Каталог.Rows.Cast(Of DataRow), Function(r) r(1).ToString = "Зажим ТЕСТ-1" AndAlso r(10).ToString = "Тест" AndAlso r(6).ToString = "Арматура")
+            Assert.Equal(1, ZENTATIX.My.MyProject.Forms.Каталог.DataGridView1.Rows.Count)
+        Finally
+            AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
+        End Try
+    End Sub
+
+    ' НИЛЕД armature is refused: nothing reaches the catalogue.
+    <Fact>
+    Public Sub NiledArmatureIsRefused()
+        Dim f1 = ZENTATIX.My.MyProject.Forms.Form1
+        f1.Show() : f1.Hide()
+        Dim n = f1.Database1DataSet1.Каталог.Rows.Count
+        Dim i = ZENTATIX.My.MyProject.Forms.Инфо
+        i.Text = "Создать позицию в каталоге"
+        i.DataGridView2.RowCount = 14
+        i.DataGridView2(1, 0).Value = "Зажим ТЕСТ-2"
+        i.DataGridView2(1, 2).Value = "НИЛЕД"
+        i.DataGridView2(1, 8).Value = "шт."
+        i.ComboBox1.Text = "Арматура"
+        Answer("Yes|Да|OK", 2)
+        i.ToolStripButton2.PerformClick()
+        Assert.Equal(n, f1.Database1DataSet1.Каталог.Rows.Count)
+        Assert.True(i.ToolStripButton2.Available)
+        Assert.False(i.ToolStripTextBox1.Available)
+        i.Hide()
+    End Sub
+End Class

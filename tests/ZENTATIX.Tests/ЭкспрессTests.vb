@@ -1,0 +1,84 @@
+Imports System.IO
+
+Public Class ЭкспрессTests
+    ' Кабель_основная on a new drawing with one cable line laid by three picks, then the panel from its button.
+    Private Shared Function Панель(линия As String) As ZENTATIX.Экспресс_панель
+        Dim dir = Path.Combine(Path.GetTempPath(), "ep" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dir)
+        Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", Path.Combine(dir, "Трасса.dwg"))
+        File.WriteAllText(Path.Combine(dir, "picks.txt"), "0,0" & vbLf & "100,0" & vbLf & "100,50" & vbLf)
+        Environment.SetEnvironmentVariable("ZENTATIX_CAD_PICKS", Path.Combine(dir, "picks.txt"))
+        Dim p = ZENTATIX.My.MyProject.Forms.Первоначальная
+        p.MOZHNO10 = 1
+        If Not p.Visible Then p.Show()
+        p.Button7.PerformClick()
+        Dim k = ZENTATIX.My.MyProject.Forms.Кабель_основная
+        While k.BackgroundWorker2.IsBusy : Application.DoEvents() : End While
+        k.TextBox1.Text = линия
+        k.TextBox3.Text = "1"
+        k.ComboBox12.SelectedIndex = 0
+        k.ToolStripButton4.PerformClick()
+        k.ToolStripButton10.PerformClick()
+        Return ZENTATIX.My.MyProject.Forms.Экспресс_панель
+    End Function
+
+    ' Job 1: the chooser lists the drawing's lines; a chosen cable line becomes Namelinii.
+    <Fact>
+    Public Sub ВыборЛинии()
+        Dim f = Панель("КЛ-5")
+        Assert.True(f.Visible)
+        f.ToolStripSplitButton2.ShowDropDown()
+        Dim it = f.ToolStripSplitButton2.DropDownItems.Cast(Of ToolStripItem).Single(Function(i) i.Text = "КЛ-5")
+        f.ToolStripSplitButton2.DropDown.Items(f.ToolStripSplitButton2.DropDownItems.IndexOf(it)).PerformClick()
+        Assert.Equal("КЛ-5", f.Namelinii)
+        Assert.Equal("", f.NameliniiV)
+        Assert.Equal(1, f.linii)
+        Assert.Equal("КЛ-5", f.ToolStripSplitButton2.Text)
+        f.Close()
+    End Sub
+    ' Answers the program's dialogs from another thread: each step waits for a window of that name, then runs xdotool on it (ID).
+    Private Shared Sub Ответы(ParamArray шаги As String())
+        Dim t As New Threading.Thread(Sub()
+                                          For i = 0 To шаги.Length - 1 Step 2
+                                              Dim id = ""
+                                              While id = ""
+                                                  Threading.Thread.Sleep(300)
+                                                  id = Xdo("search --onlyvisible --name """ & шаги(i) & """").Split(ChrW(10))(0).Trim()
+                                              End While
+                                              Xdo(шаги(i + 1).Replace("ID", id))
+                                          Next
+                                      End Sub) With {.IsBackground = True}
+        t.Start()
+    End Sub
+
+    Private Shared Function Xdo(args As String) As String
+        Dim psi As New ProcessStartInfo("xdotool", args) With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Using p = Process.Start(psi)
+            Dim o = p.StandardOutput.ReadToEnd()
+            p.WaitForExit()
+            Return o
+        End Using
+    End Function
+
+    ' Job 6: the coordinate statement of the chosen line comes out as a .docx with one row a point.
+    <Fact>
+    Public Sub ВедомостьКоординат()
+        Dim f = Панель("КЛ-6")
+        f.Namelinii = "КЛ-6" : f.linii = 1
+        f.ToolStripComboBox6.SelectedIndex = 0
+        Dim doc = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Ведомость координат.docx")
+        File.Delete(doc)
+        Const Клик = "mousemove --window ID 5 5 click 1"
+        Ответы("^Yes$", Клик, "^Save$", Клик, "^OK$", Клик)
+        f.ToolStripMenuItem50.PerformClick()
+        Assert.True(File.Exists(doc))
+        Dim w = CreateObject("Word.Application")
+        Dim d = w.Documents.Open(doc)
+        Dim tb = d.Tables(1)
+        Assert.Equal(3, tb.Rows.Count)
+        Assert.StartsWith("т.1", tb.Cell(2, 1).Range.Text)
+        Assert.StartsWith("т.2", tb.Cell(3, 1).Range.Text)
+        d.Close()
+        f.Close()
+    End Sub
+End Class
