@@ -5,7 +5,7 @@ Partial Class Чужая_трасса
     ''' Checks the pole table and the project pole types, sets a code per point from the route's
     ''' turn angles, then draws pole by pole in the CAD named by Form1.progIDstr.
     ''' </summary>
-    Private Sub ToolStripButton9_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripButton9_Click(sender As Object, e As EventArgs) Handles ToolStripButton9.Click
 
         Try
             Dim MyButt As MsgBoxStyle
