@@ -29,6 +29,10 @@ Partial Class Form1
         База_данных.Show()
     End Sub
 
+    Private Sub Button10_Click(sender As Object, e As EventArgs) Handles Button10.Click
+        Длина_пролёта.Show()
+    End Sub
+
     Private Sub ToolStripButton2_Click(sender As Object, e As EventArgs) Handles ToolStripButton2.Click
         WindowState = FormWindowState.Minimized
     End Sub
