@@ -97,12 +97,9 @@ Public Class ЭкспрессTests
         f.ToolStripMenuItem116.PerformClick()
         Dim t = ZENTATIX.My.MyProject.Forms.Изменение_тома
         t.TextBox2.Text = "1" : t.TextBox1.Text = "-" : t.ComboBox1.SelectedIndex = 0 : t.TextBox4.Text = "17-24"
-        Dim cwd = Environment.CurrentDirectory
-        Environment.CurrentDirectory = dir
         Const Клик = "mousemove --window ID 5 5 click 1"
-        Ответы("^Yes$", Клик, "^Look in:$", "mousemove --window ID 100 45 click 1 key ctrl+a", "^File name:$", "mousemove --window ID 420 8 click 1", "^OK$", Клик)
+        Ответы("^Yes$", Клик, "^File name:$", "mousemove --window ID 150 8 click 1 sleep 0.5 type " & dir & "/", "^File name:$", "key Return sleep 1 mousemove --window ID 100 -250 click 1 key ctrl+a sleep 0.5 mousemove --window ID 420 8 click 1", "^OK$", Клик)
         t.ToolStripButton1.PerformClick()
-        Environment.CurrentDirectory = cwd
         For Each n In {"A.dwg", "B.dwg"}
             Dim ln = File.ReadAllLines(Path.Combine(dir, n)).Where(Function(l) l.StartsWith("CELL")).ToArray()
             Assert.Contains("CELL" & vbTab & "3" & vbTab & "0" & vbTab & "1", ln)
