@@ -142,7 +142,7 @@ Partial Public Class Экспресс_панель
         Catch ex As Exception
         End Try
     End Sub
-    Private Sub ToolStripMenuItem115_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripMenuItem115_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem115.Click
         Try
             Выбор_трубы.Show()
         Catch ex As Exception

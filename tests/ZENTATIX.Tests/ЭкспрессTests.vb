@@ -8,6 +8,7 @@ Public Class ЭкспрессTests
         Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", Path.Combine(dir, "Трасса.dwg"))
         File.WriteAllText(Path.Combine(dir, "picks.txt"), "0,0" & vbLf & "100,0" & vbLf & "100,50" & vbLf)
         Environment.SetEnvironmentVariable("ZENTATIX_CAD_PICKS", Path.Combine(dir, "picks.txt"))
+        For Each w In Application.OpenForms.OfType(Of ZENTATIX.Кабель_основная).ToList() : w.Close() : Next
         Dim p = ZENTATIX.My.MyProject.Forms.Первоначальная
         p.MOZHNO10 = 1
         If Not p.Visible Then p.Show()
@@ -97,12 +98,9 @@ Public Class ЭкспрессTests
         f.ToolStripMenuItem116.PerformClick()
         Dim t = ZENTATIX.My.MyProject.Forms.Изменение_тома
         t.TextBox2.Text = "1" : t.TextBox1.Text = "-" : t.ComboBox1.SelectedIndex = 0 : t.TextBox4.Text = "17-24"
-        Dim cwd = Environment.CurrentDirectory
-        Environment.CurrentDirectory = dir
         Const Клик = "mousemove --window ID 5 5 click 1"
-        Ответы("^Yes$", Клик, "^Look in:$", "mousemove --window ID 100 45 click 1 key ctrl+a", "^File name:$", "mousemove --window ID 420 8 click 1", "^OK$", Клик)
+        Ответы("^Yes$", Клик, "^File name:$", "mousemove --window ID 150 8 click 1 sleep 0.5 type " & dir & "/", "^File name:$", "key Return sleep 1 mousemove --window ID 100 -250 click 1 key ctrl+a sleep 0.5 mousemove --window ID 420 8 click 1", "^OK$", Клик)
         t.ToolStripButton1.PerformClick()
-        Environment.CurrentDirectory = cwd
         For Each n In {"A.dwg", "B.dwg"}
             Dim ln = File.ReadAllLines(Path.Combine(dir, n)).Where(Function(l) l.StartsWith("CELL")).ToArray()
             Assert.Contains("CELL" & vbTab & "3" & vbTab & "0" & vbTab & "1", ln)
