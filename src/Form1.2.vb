@@ -293,7 +293,7 @@ Partial Public Class Редактор
                         Try
                             'ИЗМЕНЯЕМ ПОЛОЖЕНИЕ ТОЧКИ ВСТАВКИ ЕСЛИ ИЗМЕНИЛАСЬ ПОЗИЦИЯ
                             If Izmgeo = 1 Then
-                                IZMGEO(u, Bobjdyn)
+                                Me.IZMGEO(u, Bobjdyn)
 
                             End If
                         Catch ex As Exception

@@ -325,7 +325,7 @@ Partial Public Class Редактор
                         DataGridView1.Item(8, l).ToolTipText = "На трассе: " + objAttribs(2).TextString
                         Dim strIN As String = ""
                         Try
-                            OBRVIN(objAttribs, objAttribs(2).TextString, strIN)
+                            Form1.OBRVIN(objAttribs, objAttribs(2).TextString, strIN)
                         Catch
                         End Try
                         DataGridView1.Item(9, l).Value = strIN

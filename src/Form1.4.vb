@@ -397,7 +397,7 @@ Obnovlenie:
         Try
             For i = 0 To DataGridView1.Rows.Count - 1
                 If DataGridView1.Rows(i).Visible = True And DataGridView1.Item(1, i).Value = True Then
-                    IZM(i)
+                    IZMENENIE(i)
                 End If
             Next
         Catch ex As Exception

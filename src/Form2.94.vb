@@ -346,7 +346,7 @@ Partial Public Class Редактор
                         Dim prov As String = ""
                         Try
                             ' prov stays empty if OBRVIN throws.
-                            OBRVIN(attEW, attEW(2).TextString, prov)
+                            Form1.OBRVIN(attEW, attEW(2).TextString, prov)
                         Catch ex As Exception
                         End Try
 

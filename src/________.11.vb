@@ -19,7 +19,7 @@ Partial Public Class Редактор
                 ' Columns 30 and above are the equipment checkboxes handled at the end, so IZM is
                 ' not called for them here. POSLKOF must also be 0.
                 If e.ColumnIndex < 30 And POSLKOF = 0 Then
-                    IZM(e.RowIndex)
+                    IZMENENIE(e.RowIndex)
                 End If
             Catch ex As Exception
 
@@ -433,7 +433,7 @@ Partial Public Class Редактор
                             End If
 
                             Try
-                                IZM(e.RowIndex)
+                                IZMENENIE(e.RowIndex)
                             Catch ex As Exception
 
                             End Try
@@ -507,7 +507,7 @@ Partial Public Class Редактор
                                 Next
 
                                 Try
-                                    IZM(e.RowIndex)
+                                    IZMENENIE(e.RowIndex)
                                 Catch ex As Exception
 
                                 End Try
@@ -564,7 +564,7 @@ Partial Public Class Редактор
                                 Next
 
                                 Try
-                                    IZM(e.RowIndex)
+                                    IZMENENIE(e.RowIndex)
                                 Catch ex As Exception
 
                                 End Try
@@ -648,7 +648,7 @@ Partial Public Class Редактор
                                     End If
                                 Next
                                 Try
-                                    IZM(e.RowIndex)
+                                    IZMENENIE(e.RowIndex)
                                 Catch ex As Exception
 
                                 End Try
@@ -1181,7 +1181,7 @@ Partial Public Class Редактор
                                                     End Try
                                                     ' IZM is called once for each synced branch row,
                                                     ' while koff is still 1.
-                                                    IZM(i1234)
+                                                    IZMENENIE(i1234)
                                                 End If
                                             End If
                                         Next
@@ -1327,7 +1327,7 @@ Partial Public Class Редактор
                                             If SpStr123.Length = 2 Then
                                                 DataGridView1(3, i1234).Value = CStr(NAZ) + "-" + SpStr123(1)
                                                 ' IZM runs for each renumbered branch row.
-                                                IZM(i1234)
+                                                IZMENENIE(i1234)
                                             End If
                                         End If
                                     End If

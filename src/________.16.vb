@@ -440,7 +440,7 @@ Partial Public Class Редактор
             For i As Integer = 0 To DataGridView1.Rows.Count - 1
                 If DataGridView1.Rows(i).Visible = True And DataGridView1.Item(1, i).Value = True Then
 
-                    IZM(i)
+                    IZMENENIE(i)
                 End If
             Next
         Catch ex As Exception

@@ -352,7 +352,7 @@ UpdateRows:
         Try
             For i2 = 0 To DataGridView1.Rows.Count - 1
                 If DataGridView1.Rows(i2).Visible = True And DataGridView1.Item(1, i2).Value = True Then
-                    IZM(i2)
+                    IZMENENIE(i2)
                 End If
             Next
         Catch ex As Exception

@@ -202,7 +202,7 @@ Partial Public Class Редактор
 1:
         Try
             For i1 = 0 To DataGridView1.Rows.Count - 1
-                If DataGridView1.Rows(i1).Visible And DataGridView1(1, i1).Value = True Then IZM(i1)
+                If DataGridView1.Rows(i1).Visible And DataGridView1(1, i1).Value = True Then IZMENENIE(i1)
             Next
         Catch ex As Exception
         End Try

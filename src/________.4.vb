@@ -71,7 +71,7 @@ Partial Public Class Редактор
 
     Private Sub Редактор_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
-            My.Forms.Спецификация.Close()
+            Редактор_спецификация.Close()
             ' All four timers are stopped so no tick runs against this form after it closes.
             Timer1.Enabled = False
             Timer2.Enabled = False

@@ -229,7 +229,7 @@ Partial Public Class Редактор
                         Dim D8$ = ""
                         Try
 
-                            OBRVIN(Atributs, Atributs(2).TextString, D8)
+                            Form1.OBRVIN(Atributs, Atributs(2).TextString, D8)
 
                         Catch ex As Exception
 
