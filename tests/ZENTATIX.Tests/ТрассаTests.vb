@@ -1,0 +1,98 @@
+Imports System.IO
+
+Public Class ТрассаTests
+    ' Answers the next message box by its button (xdotool).
+    Private Shared Sub Ответить(кнопка As String)
+        Threading.Tasks.Task.Run(Sub()
+                                     For k = 1 To 100
+                                         Threading.Thread.Sleep(300)
+                                         Using p = Process.Start(New ProcessStartInfo("xdotool", "search --onlyvisible --name ^" & кнопка & "$ mousemove --window %1 5 5 click 1") With {.UseShellExecute = False})
+                                             p.WaitForExit()
+                                             If p.ExitCode = 0 Then Exit For
+                                         End Using
+                                     Next
+                                 End Sub)
+    End Sub
+
+    ' Form1 set for project "ВЛ 0,4 кВ", pole П10-1, wire СИП-2 3х50, line ВЛ-1, on a new drawing.
+    Private Shared Function Form1() As ZENTATIX.Form1
+        Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".dwg"))
+        Dim f = ZENTATIX.My.MyProject.Forms.Form1
+        If f.Database1DataSet1.Опора.Select("Имя = 'П10-1'").Length = 0 Then
+            Dim r = f.Database1DataSet1.Опора.NewRow() : r(1) = "П10-1" : r(11) = "ВЛ 0,4 кВ" : f.Database1DataSet1.Опора.Rows.Add(r)
+        End If
+        f.ComboBox1.Items.Clear() : f.ComboBox1.Items.Add("ВЛ 0,4 кВ") : f.ComboBox1.SelectedIndex = 0
+        f.ComboBox7.SelectedIndex = 0 : f.TextBox1.Text = "ВЛ-1"
+        f.DataGridView2.Rows.Clear() : f.DataGridView2.Rows.Add("СИП-2 3х50", "1")
+        For i = 0 To 3 : f.MassivOpor(i, 0) = "П10-1" : f.MassivOpor(i, 5) = "90" : Next
+        Return f
+    End Function
+
+    ' Four points of someone else's route give four poles, each but the last with its span to the next.
+    <Fact>
+    Public Sub ЧужаяТрассаЧетыреТочкиТриПролёта()
+        Form1()
+        Dim t = ZENTATIX.My.MyProject.Forms.Чужая_трасса
+        t.DataGridView1.Rows.Clear()
+        For i = 0 To 3 : t.DataGridView1.Rows.Add(CStr(i + 1), "", "", New Double() {i * 30.0, i * 40.0, 0}) : Next
+        t.Show()
+        Ответить("Yes") : Ответить("OK")
+        t.ToolStripButton9.PerformClick()
+        t.Hide()
+        Dim p = CType(CreateObject("AutoCAD.Application").ActiveDocument.ModelSpace, IEnumerable).Cast(Of Object).Where(Function(o) o.EffectiveName = "Блок_Опора_Нилед").ToList()
+        Assert.Equal(4, p.Count)
+        Assert.Equal({50.0, 50.0, 50.0, 0.0}, p.Select(Function(o) Math.Round(CDbl(o.GetDynamicBlockProperties()(0).Value), 6)))
+        Assert.Equal(90.0, CDbl(p(3).InsertionPoint(0)), 6)
+    End Sub
+
+    ' An empty point table stops before the CAD is touched.
+    <Fact>
+    Public Sub ЧужаяТрассаПустаяТаблица()
+        Form1()
+        Dim t = ZENTATIX.My.MyProject.Forms.Чужая_трасса
+        t.DataGridView1.Rows.Clear()
+        t.Show()
+        Ответить("OK")
+        t.ToolStripButton9.PerformClick()
+        Assert.True(t.Visible)
+        t.Hide()
+    End Sub
+
+    ' The same length in every box is applied to all spans and shown on Form1's button.
+    <Fact>
+    Public Sub ДлинаПролётаОдинаковая()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form1
+        Dim d = New ZENTATIX.Длина_пролёта()
+        d.Show()
+        d.TextBox14.Text = "40"
+        d.Button1.PerformClick()
+        Assert.Equal(40.0, f.DLINAPROLET(0))
+        Assert.Equal(40.0, f.DLINAPROLET(10))
+        Assert.Equal("L=40 м", f.Button10.Text)
+    End Sub
+
+    ' One box changed: the spans differ and the button says so.
+    <Fact>
+    Public Sub ДлинаПролётаРазные()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form1
+        Dim d = New ZENTATIX.Длина_пролёта()
+        d.Show()
+        d.TextBox14.Text = "40"
+        d.TextBox2.Text = "35"
+        d.Button1.PerformClick()
+        Assert.Equal(35.0, f.DLINAPROLET(1))
+        Assert.Equal("Разные!", f.Button10.Text)
+    End Sub
+
+    ' Form1's "Длина пролёта!" and "Построение по чужой трассе" buttons open the two windows.
+    <Fact>
+    Public Sub ОткрываютсяИзForm1()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form1
+        f.ToolStripButton13.PerformClick()
+        f.ToolStripButton10.PerformClick()
+        Assert.True(ZENTATIX.My.MyProject.Forms.Длина_пролёта.Visible)
+        Assert.True(ZENTATIX.My.MyProject.Forms.Чужая_трасса.Visible)
+        ZENTATIX.My.MyProject.Forms.Длина_пролёта.Close()
+        ZENTATIX.My.MyProject.Forms.Чужая_трасса.Hide()
+    End Sub
+End Class
