@@ -13,4 +13,68 @@ Partial Public Class Механика
         If disposing AndAlso components IsNot Nothing Then components.Dispose()
         MyBase.Dispose(disposing)
     End Sub
+    ' Record of a wire in MASPROVODP (by row of DataGridView8P), fields by "^":
+    ' 0 name, 1 E МПа, 2 α 1/°C, 3 γ own weight, 4 γ with ice (Н/м·мм²), 5 σ allowed МПа, 16 spans of the section.
+    Sub IZM(i As Integer)
+        DataGridView1P.Columns(i).HeaderCell.Tag = 1
+        ToolStripButton18.Visible = False
+    End Sub
+
+    ' Span columns (even) of DataGridView1P get the distance between the pickets (row 12) of their supports.
+    Sub PERDLIN()
+        For c As Integer = 2 To DataGridView1P.ColumnCount - 2 Step 2
+            Dim a As Double, b As Double
+            If Double.TryParse(DataGridView1P(c - 1, 12).Value & "", a) And Double.TryParse(DataGridView1P(c + 1, 12).Value & "", b) Then DataGridView1P(c, 8).Value = Format(Math.Abs(b - a), "0.00")
+        Next
+    End Sub
+
+    Sub PROVERKIRASCHETALINIA(ByRef sErr As String)
+        If DataGridView8P.RowCount = 0 Then sErr = "Не выбраны провода/тросы!!!" : Exit Sub
+        If MASPROVODP.Length < DataGridView8P.RowCount Then sErr = "Не выполнен расчёт проводов!!!" : Exit Sub
+        For c As Integer = 2 To DataGridView2P.ColumnCount - 1 Step 2
+            If Not IsNumeric(DataGridView2P(c, 8).Value) Then sErr = "Не задана длина пролёта у опоры " & DataGridView2P(c - 1, 0).Value & "!!!" : Exit Sub
+        Next
+    End Sub
+
+    ' Anchored section from support column xx to yy: ruling span into row 9 of its spans, and per regime
+    ' (ComboBox50P order) σ and γ of each wire into rows 19+2m / 20+2m of its supports ("^" by wire).
+    ' xxx = 1 when a stress exceeds the allowed one.
+    Sub RASCHETPROVOD1(xx As Integer, yy As Integer, ByRef xxx As Integer)
+        xxx = 0
+        Dim s3 As Double = 0, s1 As Double = 0
+        For c As Integer = xx + 1 To yy - 1 Step 2
+            Dim l As Double = DataGridView2P(c, 8).Value
+            s3 += l ^ 3 : s1 += l
+        Next
+        Dim Lr As Double = Math.Sqrt(s3 / s1)
+        For c As Integer = xx + 1 To yy - 1 Step 2
+            DataGridView2P(c, 9).Value = Format(Lr, "0.00")
+        Next
+        Dim t() As Double = {TextBox34.Text, TextBox1.Text, TextBox2.Text, 15, 70, TextBox3.Text}
+        Dim r(11) As String
+        For k As Integer = 0 To DataGridView8P.RowCount - 1
+            Dim f() As String = MASPROVODP(k).Split("^")
+            Dim E As Double = f(1), a As Double = f(2), g1 As Double = f(3), g7 As Double = f(4), sd As Double = f(5)
+            For m As Integer = 0 To 5
+                Dim g As Double = If(m = 0, g7, g1)
+                Dim s As Double = SOST(sd, g7, t(0), g, t(m), E, a, Lr)
+                If s > sd * 1.0001 Then xxx = 1
+                r(2 * m) &= If(k = 0, "", "^") & Format(s, "0.000") : r(2 * m + 1) &= If(k = 0, "", "^") & Format(g, "0.000000")
+            Next
+        Next
+        For c As Integer = xx To yy Step 2
+            For j As Integer = 0 To 11
+                DataGridView2P(c, 19 + j).Value = r(j)
+            Next
+        Next
+    End Sub
+
+    ' State equation of a wire: stress at load g, temperature t from σm at gm, tm (Newton's method).
+    Shared Function SOST(sm As Double, gm As Double, tm As Double, g As Double, tt As Double, E As Double, a As Double, L As Double) As Double
+        Dim A0 As Double = sm - gm ^ 2 * E * L ^ 2 / (24 * sm ^ 2) - a * E * (tt - tm), B As Double = g ^ 2 * E * L ^ 2 / 24, s As Double = Math.Max(A0, 0) + B ^ (1 / 3) + 1
+        For i As Integer = 1 To 100
+            s -= (s ^ 3 - A0 * s ^ 2 - B) / (3 * s ^ 2 - 2 * A0 * s)
+        Next
+        Return s
+    End Function
 End Class
