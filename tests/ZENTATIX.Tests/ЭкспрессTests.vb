@@ -1,0 +1,132 @@
+Imports System.IO
+
+Public Class ЭкспрессTests
+    ' Кабель_основная on a new drawing with one cable line laid by three picks, then the panel from its button.
+    Private Shared Function Панель(линия As String) As ZENTATIX.Экспресс_панель
+        Dim dir = Path.Combine(Path.GetTempPath(), "ep" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dir)
+        Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", Path.Combine(dir, "Трасса.dwg"))
+        File.WriteAllText(Path.Combine(dir, "picks.txt"), "0,0" & vbLf & "100,0" & vbLf & "100,50" & vbLf)
+        Environment.SetEnvironmentVariable("ZENTATIX_CAD_PICKS", Path.Combine(dir, "picks.txt"))
+        Dim p = ZENTATIX.My.MyProject.Forms.Первоначальная
+        p.MOZHNO10 = 1
+        If Not p.Visible Then p.Show()
+        p.Button7.PerformClick()
+        Dim k = ZENTATIX.My.MyProject.Forms.Кабель_основная
+        While k.BackgroundWorker2.IsBusy : Application.DoEvents() : End While
+        k.TextBox1.Text = линия
+        k.TextBox3.Text = "1"
+        k.ComboBox12.SelectedIndex = 0
+        k.ToolStripButton4.PerformClick()
+        k.ToolStripButton10.PerformClick()
+        Return ZENTATIX.My.MyProject.Forms.Экспресс_панель
+    End Function
+
+    ' Job 1: the chooser lists the drawing's lines; a chosen cable line becomes Namelinii.
+    <Fact>
+    Public Sub ВыборЛинии()
+        Dim f = Панель("КЛ-5")
+        Assert.True(f.Visible)
+        f.ToolStripSplitButton2.ShowDropDown()
+        Dim it = f.ToolStripSplitButton2.DropDownItems.Cast(Of ToolStripItem).Single(Function(i) i.Text = "КЛ-5")
+        f.ToolStripSplitButton2.DropDown.Items(f.ToolStripSplitButton2.DropDownItems.IndexOf(it)).PerformClick()
+        Assert.Equal("КЛ-5", f.Namelinii)
+        Assert.Equal("", f.NameliniiV)
+        Assert.Equal(1, f.linii)
+        Assert.Equal("КЛ-5", f.ToolStripSplitButton2.Text)
+        f.Close()
+    End Sub
+    ' Answers the program's dialogs from another thread: each step waits for a window of that name, then runs xdotool on it (ID).
+    Private Shared Sub Ответы(ParamArray шаги As String())
+        Dim t As New Threading.Thread(Sub()
+                                          For i = 0 To шаги.Length - 1 Step 2
+                                              Dim id = ""
+                                              While id = ""
+                                                  Threading.Thread.Sleep(300)
+                                                  id = Xdo("search --onlyvisible --name """ & шаги(i) & """").Split(ChrW(10))(0).Trim()
+                                              End While
+                                              Xdo(шаги(i + 1).Replace("ID", id))
+                                          Next
+                                      End Sub) With {.IsBackground = True}
+        t.Start()
+    End Sub
+
+    Private Shared Function Xdo(args As String) As String
+        Dim psi As New ProcessStartInfo("xdotool", args) With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Using p = Process.Start(psi)
+            Dim o = p.StandardOutput.ReadToEnd()
+            p.WaitForExit()
+            Return o
+        End Using
+    End Function
+
+    ' Job 6: the coordinate statement of the chosen line comes out as a .docx with one row a point.
+    <Fact>
+    Public Sub ВедомостьКоординат()
+        Dim f = Панель("КЛ-6")
+        f.Namelinii = "КЛ-6" : f.linii = 1
+        f.ToolStripComboBox6.SelectedIndex = 0
+        Dim t0 = Now.AddSeconds(-1)
+        Const Клик = "mousemove --window ID 5 5 click 1"
+        Ответы("^Yes$", Клик, "^Save$", Клик, "^OK$", Клик)
+        f.ToolStripMenuItem50.PerformClick()
+        Dim doc = ZENTATIX.My.MyProject.Forms.Кабель_основная.SaveFileDialog1.FileName
+        Assert.EndsWith("Ведомость координат.docx", doc)
+        Assert.True(File.GetLastWriteTime(doc) > t0)
+        Dim w = CreateObject("Word.Application")
+        Dim d = w.Documents.Open(doc)
+        Dim tb = d.Tables(1)
+        Assert.Equal(3, tb.Rows.Count)
+        Assert.StartsWith("т.1", tb.Cell(2, 1).Range.Text)
+        Assert.StartsWith("т.2", tb.Cell(3, 1).Range.Text)
+        d.Close()
+        f.Close()
+    End Sub
+
+    ' Job 7: the volume stamp writes one revision row into the title-block table of every drawing chosen in a folder.
+    <Fact>
+    Public Sub ИзменениеТома()
+        Dim f = Панель("КЛ-7")
+        Dim dir = Path.Combine(Path.GetTempPath(), "tom" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dir)
+        For Each n In {"A.dwg", "B.dwg"}
+            File.WriteAllText(Path.Combine(dir, n), "ZENTATIX-CAD 1" & vbLf & "INFO" & vbTab & "Title" & vbTab & "Рабочий чертеж" & vbLf &
+                "ENT" & vbTab & "P" & vbTab & "AcDbBlockReference" & vbTab & "Name=Рамка" & vbTab & "EffectiveName=Рамка" & vbTab & "InsertionPoint=[0,0,0]" & vbLf &
+                "ENT" & vbTab & "P" & vbTab & "AcDbTable" & vbTab & "Width=#65" & vbTab & "Rows=%4" & vbTab & "Columns=%6" & vbTab & "InsertionPoint=[0,0,0]" & vbLf)
+        Next
+        f.ToolStripMenuItem116.PerformClick()
+        Dim t = ZENTATIX.My.MyProject.Forms.Изменение_тома
+        t.TextBox2.Text = "1" : t.TextBox1.Text = "-" : t.ComboBox1.SelectedIndex = 0 : t.TextBox4.Text = "17-24"
+        Dim cwd = Environment.CurrentDirectory
+        Environment.CurrentDirectory = dir
+        Const Клик = "mousemove --window ID 5 5 click 1"
+        Ответы("^Yes$", Клик, "^Look in:$", "mousemove --window ID 100 45 click 1 key ctrl+a", "^File name:$", "mousemove --window ID 420 8 click 1", "^OK$", Клик)
+        t.ToolStripButton1.PerformClick()
+        Environment.CurrentDirectory = cwd
+        For Each n In {"A.dwg", "B.dwg"}
+            Dim ln = File.ReadAllLines(Path.Combine(dir, n)).Where(Function(l) l.StartsWith("CELL")).ToArray()
+            Assert.Contains("CELL" & vbTab & "3" & vbTab & "0" & vbTab & "1", ln)
+            Assert.Contains("CELL" & vbTab & "3" & vbTab & "3" & vbTab & "17-24", ln)
+        Next
+        t.Close()
+        f.Close()
+    End Sub
+
+    ' Job 8: numbering the points of the chosen line writes prefix and number into its blocks, in the order of their numbers.
+    <Fact>
+    Public Sub НумерацияТочек()
+        Dim f = Панель("КЛ-8")
+        f.Namelinii = "КЛ-8" : f.linii = 1 : f.NameliniiV = ""
+        f.ToolStripMenuItem94.PerformClick()
+        Dim n = ZENTATIX.My.MyProject.Forms.Нумерация
+        n.TextBox1.Text = "т." : n.TextBox2.Text = "5"
+        n.Button1.PerformClick()
+        Dim r As New List(Of String)
+        For Each o In ZENTATIX.My.MyProject.Forms.Кабель_основная.Activdoc.ModelSpace
+            If o.ObjectName = "AcDbBlockReference" AndAlso o.EffectiveName = "Кабельная линия" Then r.Add(o.GetAttributes()(0).TextString & " " & CDbl(o.GetDynamicBlockProperties()(3).Value))
+        Next
+        Assert.Equal({"т.5 100", "т.6 50"}, r)
+        n.Close()
+        f.Close()
+    End Sub
+End Class
