@@ -77,4 +77,59 @@ Partial Public Class Механика
         Next
         Return s
     End Function
+    ' РАСЧЕТ (F5): the span is calculated by Form2's wire calculation (its ToolStripButton28) on the
+    ' same-named inputs of this page and the climate; its results (DataGridView11), stresses and sags (12)
+    ' and mounting table (15) come back into DataGridView1R, 3R and 4R.
+    Private Sub ToolStripButton28_Click(sender As Object, e As EventArgs) Handles ToolStripButton28.Click
+        Dim f = Form2, all As New List(Of Control)
+        VSE(TabPage1, all) : VSE(GroupBox1, all)
+        For Each k In {GetType(ComboBox), GetType(TextBox), GetType(DataGridView)}
+            For Each c In all.Where(Function(x) x.GetType() Is k)
+                Dim t = f.Controls.Find(c.Name, True)
+                If t.Length = 0 OrElse t(0).GetType() IsNot k Then Continue For
+                If k Is GetType(DataGridView) Then KOPIR(c, t(0), False) Else t(0).Text = c.Text
+            Next
+        Next
+        f.ToolStripButton28.PerformClick()
+        KOPIR(f.DataGridView11, DataGridView1R, True) : KOPIR(f.DataGridView12, DataGridView3R, True) : KOPIR(f.DataGridView15, DataGridView4R, True)
+    End Sub
+
+    Shared Sub VSE(c As Control, l As List(Of Control))
+        For Each x As Control In c.Controls
+            l.Add(x) : VSE(x, l)
+        Next
+    End Sub
+
+    ' Rows of a into b; with cols b takes a's columns, else values go by column index.
+    Shared Sub KOPIR(a As DataGridView, b As DataGridView, cols As Boolean)
+        b.Rows.Clear()
+        If cols Then
+            b.Columns.Clear()
+            For Each c As DataGridViewColumn In a.Columns
+                b.Columns.Add(c.Name, c.HeaderText)
+            Next
+        End If
+        For Each r As DataGridViewRow In a.Rows
+            If r.IsNewRow Then Continue For
+            Dim i = b.Rows.Add()
+            For j = 0 To Math.Min(a.ColumnCount, b.ColumnCount) - 1
+                b(j, i).Value = r.Cells(j).Value
+            Next
+        Next
+    End Sub
+    ' Редактор опоры: the supports (odd columns) of the route grid, the current one selected.
+    Private Sub ToolStripButton15_Click(sender As Object, e As EventArgs) Handles ToolStripButton15.Click, ToolStripButton25.Click, ToolStripMenuItem2.Click
+        Dim f = Механика_Редактор_опоры
+        f.ToolStripComboBox1.Items.Clear()
+        For k = 1 To DataGridView1P.ColumnCount - 1 Step 2
+            f.ToolStripComboBox1.Items.Add(DataGridView1P.Columns(k).HeaderText)
+        Next
+        f.Show()
+        Dim c = If(DataGridView1P.CurrentCell Is Nothing, 1, DataGridView1P.CurrentCell.ColumnIndex)
+        If f.ToolStripComboBox1.Items.Count > 0 Then f.ToolStripComboBox1.SelectedIndex = Math.Min(Math.Max(c - 1, 0) \ 2, f.ToolStripComboBox1.Items.Count - 1)
+    End Sub
+
+    Private Sub ToolStripButton21_Click(sender As Object, e As EventArgs) Handles ToolStripButton21.Click, ToolStripButton4.Click
+        Механика_редактор_профиля.Show()
+    End Sub
 End Class

@@ -22,6 +22,7 @@ Partial Public Class Механика_редактор_профиля
         ToolStripButton3 = New ToolStripButton("<") : ToolStripButton4 = New ToolStripButton(">") : ToolStripButton8 = New ToolStripButton("Перестроить")
         ToolStrip1.Items.AddRange(New ToolStripItem() {ToolStripLabel2, ToolStripComboBox1, ToolStripButton3, ToolStripButton4, ToolStripButton8})
         ContextMenuStrip1 = New ContextMenuStrip(components) : ToolStripMenuItem1 = New ToolStripMenuItem() : ToolStripComboBox2 = New ToolStripComboBox()
+        ToolStripComboBox2.Items.AddRange(New Object() {"мм", "см", "м"})
         ContextMenuStrip1.Items.AddRange(New ToolStripItem() {ToolStripMenuItem1, ToolStripComboBox2})
         Label1 = New Label() With {.Text = "Тип опоры:", .Location = New Point(8, 30)} : ComboBox1 = New ComboBox() With {.Location = New Point(120, 30), .Width = 200}
         Label2 = New Label() With {.Text = "Опора:", .Location = New Point(8, 56)} : ComboBox2 = New ComboBox() With {.Location = New Point(120, 56), .Width = 200}
