@@ -1,0 +1,368 @@
+Imports System.IO
+Imports System.Data.SQLite
+
+Public Class БазаДанныхTests
+    Implements IDisposable
+
+    ' Finalizers of closed forms run while the display is still there, not at domain unload where Mono's fail.
+    Public Sub Dispose() Implements IDisposable.Dispose
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
+    End Sub
+
+    ' A copy of the shipped Database1.sdf with the given SQL run on it.
+    Private Shared Function База(ParamArray sql As String()) As String
+        Dim p = Path.Combine(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName, "Database1.sdf")
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Database1.sdf"), p)
+        Using cn As New SQLiteConnection("Data Source=" & p)
+            cn.Open()
+            Dim t As New DataTable(), u As New List(Of String)
+            Call New SQLiteDataAdapter("SELECT name FROM sqlite_master WHERE type = 'table'", cn).Fill(t)
+            For Each r As DataRow In t.Rows
+                Dim p2 As New DataTable()
+                Call New SQLiteDataAdapter("PRAGMA table_info([" & r(0) & "])", cn).Fill(p2)
+                ' The program writes "" where a text field is empty, never NULL.
+                For Each c As DataRow In p2.Rows
+                    If CStr(c("type")) = "TEXT" Then u.Add("UPDATE [" & r(0) & "] SET [" & c("name") & "] = '' WHERE [" & c("name") & "] IS NULL")
+                Next
+            Next
+            For Each s In sql.Concat(u)
+                Using c As New SQLiteCommand(s, cn)
+                    c.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+        Return p
+    End Function
+
+    Private Shared Function Значение(p As String, sql As String) As Object
+        Using cn As New SQLiteConnection("Data Source=" & p)
+            cn.Open()
+            Using c As New SQLiteCommand(sql, cn)
+                Return c.ExecuteScalar()
+            End Using
+        End Using
+    End Function
+
+    Private Shared answered As New List(Of String)
+
+    ' Answers Yes to each message box, and OK with the given file to a file dialog (the timer ticks inside their modal loops).
+    Private Shared Function Отвечать(Optional d As FileDialog = Nothing, Optional file As String = Nothing) As Timer
+        Dim t As New Timer() With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each m As Form In Application.OpenForms
+                                   If m.GetType().Name.Contains("MessageBox") Then
+                                       answered.Add(m.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(m))
+                                       m.DialogResult = DialogResult.Yes : Exit For
+                                   ElseIf d IsNot Nothing AndAlso m.GetType().Namespace = "System.Windows.Forms" Then
+                                       Dim bf = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+                                       Dim fd = GetType(FileDialog)
+                                       CType(fd.GetField("fileNameComboBox", bf).GetValue(d), Control).Text = file
+                                       CType(fd.GetField("openSaveButton", bf).GetValue(d), Button).PerformClick()
+                                       Exit For
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    ' Редактор_БАЗЫ loads a second base: the changed catalogue row is marked ≠ (tag 0), the new one + (tag 2); adding it writes it to the own base.
+    <Fact>
+    Public Sub РедакторСравниваетИДобавляетНовуюПозицию()
+        Const R = "INSERT INTO Каталог (Номер, Позиция, Имя, Масса, Производитель) VALUES "
+        Dim own = База(R & "(1, 'A', 'Зажим', '1', 'M')")
+        Dim other = База(R & "(1, 'A', 'Зажим', '2', 'M')", R & "(2, 'B', 'Скоба', '3', 'M')")
+        AppDomain.CurrentDomain.SetData("DataDirectory", Path.GetDirectoryName(own))
+        Try
+            Dim f = ZENTATIX.My.MyProject.Forms.Редактор_БАЗЫ
+            f.Show()
+            Assert.Equal(1, f.DataGridView5.RowCount)
+            answered.Clear()
+            Dim t = Отвечать(f.OpenFileDialog1, other)
+            f.ToolStripButton14.PerformClick()
+            t.Stop()
+            Dim g = f.DataGridView50
+            Assert.Equal(2, g.RowCount)
+            Assert.Equal({"0", "2"}, {g(24, 0).Tag, g(24, 1).Tag})
+            f.ComboBox24.SelectedIndex = 2
+            Assert.False(g.Rows(0).Visible)
+            Assert.True(g.Rows(1).Visible)
+            f.ComboBox24.SelectedIndex = 3
+            Assert.True(g.Rows(0).Visible)
+            Assert.False(g.Rows(1).Visible)
+            f.ComboBox24.SelectedIndex = 0
+            f.DataGridView50_CellClick(g, New DataGridViewCellEventArgs(25, 0))
+            Dim i = ZENTATIX.My.MyProject.Forms.Редактор_БАЗЫ_Info
+            Assert.True(i.Visible)
+            Assert.Equal({"1", "2"}, {i.DataGridView1(1, 3).Value, i.DataGridView2(0, 3).Value})
+            Assert.Equal(Drawing.Color.Red, i.DataGridView1(1, 3).Style.ForeColor)
+            Assert.NotEqual(Drawing.Color.Red, i.DataGridView1(1, 0).Style.ForeColor)
+            i.Close()
+            t = Отвечать()
+            f.DataGridView50_CellClick(g, New DataGridViewCellEventArgs(26, 1))
+            t.Stop()
+            Assert.Equal("1", g(24, 1).Tag)
+            Assert.Equal("Скоба", Значение(own, "SELECT Имя FROM Каталог WHERE Позиция = 'B'"))
+            Assert.Equal("1", Значение(own, "SELECT Масса FROM Каталог WHERE Позиция = 'A'"))
+            ' Closing shows the start window again (here behind the licence check).
+            ZENTATIX.My.MyProject.Forms.Первоначальная.MOZHNO10 = 1
+            f.Close()
+            Assert.True(ZENTATIX.My.MyProject.Forms.Первоначальная.Visible)
+            ZENTATIX.My.MyProject.Forms.Первоначальная.Hide()
+        Finally
+            AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
+        End Try
+    End Sub
+    ' Form1's tables, which База_данных reads and writes, refilled from the base in DataDirectory.
+    Private Shared Function Form1Из(p As String) As ZENTATIX.Form1
+        AppDomain.CurrentDomain.SetData("DataDirectory", Path.GetDirectoryName(p))
+        Dim f = ZENTATIX.My.MyProject.Forms.Form1
+        f.Show()
+        f.Hide()
+        With f.Database1DataSet1
+            f.ПроектTableAdapter1.Fill(.Проект)
+            f.ОпораTableAdapter1.Fill(.Опора)
+            f.Провода_УнкомтехTableAdapter.Fill(.Провода_Ункомтех)
+        End With
+        Return f
+    End Function
+
+    Private Const П1 = "INSERT INTO Проект (Номер, Шифр, Тип, Напряжение, Тяжение) VALUES (1, 'П1', 'Описание', 'ВЛ 0,4кВ', '1*5')"
+    Private Const О1 = "INSERT INTO Опора (Номер, Имя, Тип, Цепь, Стойка, Nст, Hст, gст, Sст, Угол, Проект, Выбор) VALUES (1, 'О1', 'Промежуточная', '1', 'СВ105*1', '1', '0', '0', '0', '0', 'П1', 'ОП')"
+
+    ' A pole opened from its project, edited and saved is in Database1.sdf after a new Fill.
+    <Fact>
+    Public Sub ОпораПравитсяИСохраняется()
+        Dim own = База(П1, О1)
+        Try
+            Form1Из(own)
+            Dim f = ZENTATIX.My.MyProject.Forms.База_данных
+            f.Show()
+            Assert.Equal({"П1!"}, f.ListBox1.Items.Cast(Of String).ToArray())
+            f.ListBox1.SelectedIndex = 0
+            Assert.Equal("О1", f.DataGridView10(1, 0).Value)
+            f.ListBox3.SelectedItem = "О1"
+            f.ToolStripButton13.PerformClick()
+            Assert.Equal(1, f.TabControl1.TabPages.Count)
+            f.DataGridView2(1, 2).Value = "Промежуточная новая"
+            answered.Clear()
+            Dim t = Отвечать()
+            f.ToolStripButton14.PerformClick()
+            t.Stop()
+            Assert.Equal("Промежуточная новая", Значение(own, "SELECT Тип FROM Опора WHERE Номер = 1"))
+            Assert.Equal(3, f.TabControl1.TabPages.Count)
+            f.Close()
+        Finally
+            AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
+        End Try
+    End Sub
+    ' "Общие настройки" merges another DatabaseLEPPRO.db: its new project (status 1) is added to the local base with status 2.
+    <Fact>
+    Public Sub НастройкиДобавляютПроектИзДругойБазы()
+        Dim f = ZENTATIX.My.MyProject.Forms.Первоначальная
+        f.MOZHNO10 = 1
+        f.Show()
+        Dim local = f.SQLite_DB.Substring("Data Source=".Length)
+        Using cn As New SQLiteConnection(f.SQLite_DB)
+            cn.Open()
+            Call New SQLiteCommand("INSERT INTO Проект (Номер, Шифр, Доп1) VALUES (7, 'СВОЙ', '1')", cn).ExecuteNonQuery()
+        End Using
+        f.dsПроект.Tables(0).Clear()
+        f.daПроект.Fill(f.dsПроект.Tables(0))
+        Dim other = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".db")
+        File.Copy(local, other)
+        Using cn As New SQLiteConnection("Data Source=" & other)
+            cn.Open()
+            Call New SQLiteCommand("DELETE FROM Проект; INSERT INTO Проект (Номер, Шифр, Тип, Напряжение, Тяжение, Доп1, Доп2, Доп3, Поле8, Поле9, Поле10) VALUES (1, 'ИМП-1', 'Т', 'ВЛ 0,4кВ', '', '1', '', '', '', '', '')", cn).ExecuteNonQuery()
+        End Using
+        answered.Clear()
+        Dim t = Отвечать()
+        f.Button16.PerformClick()
+        ZENTATIX.My.MyProject.Forms.Первоначальная_настройки.Загрузить(other)
+        t.Stop()
+        ZENTATIX.My.MyProject.Forms.Первоначальная_настройки.Close()
+        Assert.Equal({"Команда выполнена УСПЕШНО!!!"}, answered.ToArray())
+        Assert.Equal("2", Значение(local, "SELECT Доп1 FROM Проект WHERE Номер = 8 AND Шифр = 'ИМП-1'"))
+        f.Hide()
+    End Sub
+
+    ' Two pasted lines mapped as Марка and Артикул fill two rows of BIG_DATA's table and show the Артикул column.
+    <Fact>
+    Public Sub БуферРаскладываетСтолбцы()
+        ZENTATIX.My.MyProject.Forms.BIG_DATA.BufObmen = "Зажим" & vbTab & "A-1" & vbCrLf & "Скоба" & vbTab & "A-2"
+        Dim f = ZENTATIX.My.MyProject.Forms.BIG_DATA__Буфер
+        f.Show()
+        Assert.Equal(2, f.DataGridView1.RowCount)
+        f.DataGridView1(2, 0).Value = "Марка"
+        f.DataGridView1(2, 1).Value = "Артикул"
+        f.ToolStripButton13.PerformClick()
+        Dim g = ZENTATIX.My.MyProject.Forms.BIG_DATA.DataGridView100
+        Assert.Equal(2, g.RowCount)
+        Assert.Equal({"Скоба", "A-2"}, {g(1, 1).Value, g(5, 1).Value})
+        Assert.True(g.Columns(5).Visible)
+        Assert.True(ZENTATIX.My.MyProject.Forms.BIG_DATA.ToolStripMenuItem37.Checked)
+        ZENTATIX.My.MyProject.Forms.BIG_DATA.Dispose()
+    End Sub
+    ' A typical project edited (description, wire ticked) and saved is in Database1.sdf; the wire's flag for it is set.
+    <Fact>
+    Public Sub ПроектПравитсяИСохраняется()
+        Dim own = База(П1, О1, "INSERT INTO [Провода Ункомтех] (Номер, СИП, [Марка провода], Проект) VALUES (1, 'СИП-2', 'СИП-2 3х50', '0')")
+        Try
+            Form1Из(own)
+            Dim f = ZENTATIX.My.MyProject.Forms.База_данных
+            f.Show()
+            f.ListBox1.SelectedIndex = 0
+            Assert.Equal("Описание", f.RichTextBox2.Text)
+            f.ToolStripButton18.PerformClick()
+            Assert.False(f.RichTextBox2.ReadOnly)
+            f.RichTextBox2.Text = "Новое описание"
+            f.CheckedListBox1.SetItemChecked(0, True)
+            answered.Clear()
+            Dim t = Отвечать()
+            f.ToolStripButton19.PerformClick()
+            t.Stop()
+            Assert.Equal("Новое описание", Значение(own, "SELECT Тип FROM Проект WHERE Шифр = 'П1'"))
+            Assert.Equal("1", Значение(own, "SELECT Проект FROM [Провода Ункомтех] WHERE Номер = 1"))
+            Assert.True(f.RichTextBox2.ReadOnly)
+            f.Close()
+        Finally
+            AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
+        End Try
+    End Sub
+    ' "Добавить новые Опоры!" adds every pole marked + in the loaded base, tied to its typical project.
+    <Fact>
+    Public Sub РедакторДобавляетНовыеОпоры()
+        Dim own = База(П1)
+        Dim other = База(П1, О1, О1.Replace("(1, 'О1'", "(2, 'О2'"))
+        AppDomain.CurrentDomain.SetData("DataDirectory", Path.GetDirectoryName(own))
+        Try
+            Dim f = ZENTATIX.My.MyProject.Forms.Редактор_БАЗЫ
+            f.Show()
+            Dim t = Отвечать(f.OpenFileDialog1, other)
+            f.ToolStripButton14.PerformClick()
+            Assert.Equal({"2", "2"}, {f.DataGridView30(27, 0).Tag, f.DataGridView30(27, 1).Tag})
+            f.ToolStripMenuItem3.PerformClick()
+            t.Stop()
+            Assert.Equal(2L, Значение(own, "SELECT COUNT(*) FROM Опора WHERE Проект = 'П1' AND Имя IN ('О1', 'О2')"))
+            Assert.Equal("1", f.DataGridView30(27, 1).Tag)
+            ZENTATIX.My.MyProject.Forms.Первоначальная.MOZHNO10 = 1
+            f.Close()
+            ZENTATIX.My.MyProject.Forms.Первоначальная.Hide()
+        Finally
+            AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
+        End Try
+    End Sub
+    ' Saving a pole outside edit mode only tells so and writes nothing.
+    <Fact>
+    Public Sub ОпораНеСохраняетсяВнеПравки()
+        Dim own = База(П1, О1)
+        Try
+            Form1Из(own)
+            Dim f = ZENTATIX.My.MyProject.Forms.База_данных
+            f.Show()
+            f.ListBox1.SelectedIndex = 0
+            f.ListBox3.SelectedItem = "О1"
+            f.DataGridView2(1, 2).Value = "Другой"
+            answered.Clear()
+            Dim t = Отвечать()
+            f.ToolStripButton14.PerformClick()
+            t.Stop()
+            Assert.Equal({"Сохранить опору можно только в режиме редактирования!!!"}, answered.ToArray())
+            Assert.Equal("Промежуточная", Значение(own, "SELECT Тип FROM Опора WHERE Номер = 1"))
+            f.Close()
+        Finally
+            AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
+        End Try
+    End Sub
+
+    ' Deleting a typical project removes its row; its poles stay, without a project.
+    <Fact>
+    Public Sub ПроектУдаляется()
+        Dim own = База(П1, О1)
+        Try
+            Form1Из(own)
+            Dim f = ZENTATIX.My.MyProject.Forms.База_данных
+            f.Show()
+            f.ListBox1.SelectedIndex = 0
+            Dim t = Отвечать()
+            f.ToolStripButton21.PerformClick()
+            t.Stop()
+            Assert.Equal(0L, Значение(own, "SELECT COUNT(*) FROM Проект"))
+            Assert.Equal("", Значение(own, "SELECT Проект FROM Опора WHERE Номер = 1"))
+            Assert.Equal(0, f.ListBox1.Items.Count)
+            f.Close()
+        Finally
+            AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
+        End Try
+    End Sub
+    ' A work list row copied from one pole is pasted in place of another pole's list.
+    <Fact>
+    Public Sub ВедомостьРаботКопируетсяИВставляется()
+        Dim own = База(П1, О1)
+        Try
+            Form1Из(own)
+            Dim f = ZENTATIX.My.MyProject.Forms.База_данных
+            f.Show()
+            f.ListBox1.SelectedIndex = 0
+            f.ListBox3.SelectedItem = "О1"
+            f.ToolStripButton13.PerformClick()
+            Dim g = f.DataGridView7
+            g.Rows.Clear()
+            f.ToolStripButton26.PerformClick()
+            g(0, 0).Value = "Установка опоры"
+            g(1, 0).Value = "1"
+            f.ToolStripMenuItem14.PerformClick()
+            f.ToolStripButton34.PerformClick()
+            Assert.Equal(0, g.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
+            f.ToolStripButton33.PerformClick()
+            Assert.Equal({"Установка опоры", "1"}, {g(0, 0).Value, g(1, 0).Value})
+            f.Close()
+        Finally
+            AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
+        End Try
+    End Sub
+    ' Main poles chosen per role are written to the poles; with ОП, ОУА and ОА set the project loses its "!".
+    <Fact>
+    Public Sub ОсновныеОпорыСохраняются()
+        Dim own = База(П1, О1, О1.Replace("(1, 'О1'", "(2, 'О2'").Replace("'ОП')", "'')"), О1.Replace("(1, 'О1'", "(3, 'О3'").Replace("'ОП')", "'')"))
+        Try
+            Form1Из(own)
+            Dim f = ZENTATIX.My.MyProject.Forms.База_данных
+            f.Show()
+            f.ListBox1.SelectedIndex = 0
+            f.ToolStripSplitButton1.PerformButtonClick()
+            Assert.Equal("О1", f.ToolStripComboBox2.Text)
+            f.ToolStripComboBox4.Text = "О3"
+            f.ToolStripComboBox5.Text = "О2"
+            f.ToolStripMenuItem6.PerformClick()
+            Assert.Equal({"П1"}, f.ListBox1.Items.Cast(Of String).ToArray())
+            Assert.Equal("ОА", Значение(own, "SELECT Выбор FROM Опора WHERE Имя = 'О2'"))
+            Assert.Equal("ОУА", Значение(own, "SELECT Выбор FROM Опора WHERE Имя = 'О3'"))
+            f.Close()
+        Finally
+            AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
+        End Try
+    End Sub
+    ' In project edit the tension grid's menu adds a circuit row numbered after the last and removes the last.
+    <Fact>
+    Public Sub ЦепьДобавляетсяИУдаляется()
+        Dim own = База(П1)
+        Try
+            Form1Из(own)
+            Dim f = ZENTATIX.My.MyProject.Forms.База_данных
+            f.Show()
+            f.ListBox1.SelectedIndex = 0
+            f.ToolStripButton18.PerformClick()
+            Dim g = f.DataGridView5
+            Assert.Same(f.ContextMenuStrip2, g.ContextMenuStrip)
+            f.ToolStripMenuItem19.PerformClick()
+            Assert.Equal({"1", "5", "2", ""}, {g(0, 0).Value, g(1, 0).Value, g(0, 1).Value, g(1, 1).Value})
+            f.ToolStripMenuItem20.PerformClick()
+            Assert.Equal(1, g.RowCount)
+            f.Close()
+        Finally
+            AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
+        End Try
+    End Sub
+End Class
