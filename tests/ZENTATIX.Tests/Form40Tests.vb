@@ -85,6 +85,25 @@ Public Class Form40Tests
         Assert.Equal(2, New PdfReader(Path.Combine(pdf, "!Сборка.pdf")).NumberOfPages)
     End Sub
 
+    ' One sheet printed: its PDF only, no merge is offered.
+    <Fact>
+    Public Sub OneSheetIsNotMerged()
+        Dim dir = Path.Combine(Path.GetTempPath(), "f40" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dir)
+        File.WriteAllLines(Path.Combine(dir, "A.dwg"), {"ZENTATIX-CAD 1"})
+        ZENTATIX.My.MyProject.Forms.Form10.put = dir & "\"
+        Dim f = Open({"Лист1|Чертеж|План|1|1|-|Ш|Т|1|П|A.dwg|"})
+        f.ToolStripMenuItem27.PerformClick()
+        f.DataGridView1.Rows(0).Cells("Принтер").Value = "DWG To PDF"
+        answered.Clear()
+        Dim t = AnswerYes()
+        f.ToolStripButton7.PerformClick()
+        t.Stop()
+        f.Close()
+        Assert.Equal(2, answered.Count)
+        Assert.Equal({"A - Лист1.pdf"}, Directory.GetFiles(Path.Combine(dir, "PDF")).Select(Function(p) Path.GetFileName(p)).ToArray())
+    End Sub
+
     ' Printing with nothing ticked stops at "Выберите файлы для печати!" and writes nothing.
     <Fact>
     Public Sub PrintNothingTickedWritesNothing()
