@@ -298,4 +298,10 @@ Partial Public Class Кабель_основная
         Dim t As New ToastForm(rng.Next(2000, 2000), "Выберите из списка...!!!") With {.Height = 100}
         t.Show()
     End Sub
+    Private Sub ToolStripMenuItem28_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem28.Click
+        Кабель_Расчет.Show()
+    End Sub
+    Private Sub ToolStripButton1_Click(sender As Object, e As EventArgs) Handles ToolStripButton1.Click
+        Кабель_редактор.Show()
+    End Sub
 End Class
