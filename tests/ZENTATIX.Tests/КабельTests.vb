@@ -115,6 +115,7 @@ Public Class КабельTests
     Public Sub КаталогФильтр()
         Открыть("").Close()
         Dim t = CType(ZENTATIX.My.MyProject.Forms.Первоначальная_База.DataGridView6.DataSource, DataView).Table
+        For Each r In t.Select() : r.Delete() : Next
         For Each s In {"Труба ПНД 110*Труба*Завод А", "Труба ПНД 160*Труба*Завод Б", "Плита ПЗК*Плита*Завод А"}
             Dim v = s.Split("*"c), r = t.NewRow()
             r(1) = v(0) : r(2) = v(0) : r(3) = v(1) : r(9) = v(2)

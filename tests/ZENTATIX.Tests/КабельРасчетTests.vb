@@ -29,6 +29,7 @@ Public Class КабельРасчетTests
         Dim f = ZENTATIX.My.MyProject.Forms.Кабель_Расчет
         f.Show()
         f.FILTR()
+        f.ToolStripComboBox3.SelectedItem = "Завод" : f.FILTR()
         f.ToolStripComboBox1.Text = "АПвПу2г 1x240/35-10 Завод"
         Return f
     End Function
