@@ -4,11 +4,12 @@ Public Class ТрассаTests
     ' Answers the next message box by its button (xdotool).
     Private Shared Sub Ответить(кнопка As String)
         Threading.Tasks.Task.Run(Sub()
+                                     Dim был = False
                                      For k = 1 To 100
                                          Threading.Thread.Sleep(300)
                                          Using p = Process.Start(New ProcessStartInfo("xdotool", "search --onlyvisible --name ^" & кнопка & "$ mousemove --window %1 5 5 click 1") With {.UseShellExecute = False})
                                              p.WaitForExit()
-                                             If p.ExitCode = 0 Then Exit For
+                                             If p.ExitCode = 0 Then был = True Else If был Then Exit For
                                          End Using
                                      Next
                                  End Sub)
