@@ -20,12 +20,11 @@ Public Class КабельTests
     ' Answers the next message box with the given button (xdotool), or does что on the window so named.
     Private Shared Sub Ответить(кнопка As String, Optional что As String = "mousemove --window %1 5 5 click 1")
         Threading.Tasks.Task.Run(Sub()
-                                     Dim был = False
                                      For k = 1 To 100
                                          Threading.Thread.Sleep(300)
                                          Using p = Process.Start(New ProcessStartInfo("xdotool", "search --onlyvisible --name ^" & кнопка & "$ " & что) With {.UseShellExecute = False})
                                              p.WaitForExit()
-                                             If p.ExitCode = 0 Then был = True Else If был Then Exit For
+                                             If p.ExitCode = 0 Then Exit For
                                          End Using
                                      Next
                                  End Sub)

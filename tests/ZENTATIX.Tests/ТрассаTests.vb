@@ -5,7 +5,7 @@ Public Class ТрассаTests
     Private Shared Sub Ответить(кнопка As String)
         Threading.Tasks.Task.Run(Sub()
                                      Dim был = False
-                                     For k = 1 To 100
+                                     For k = 1 To 300
                                          Threading.Thread.Sleep(300)
                                          Using p = Process.Start(New ProcessStartInfo("xdotool", "search --onlyvisible --name ^" & кнопка & "$ mousemove --window %1 5 5 click 1") With {.UseShellExecute = False})
                                              p.WaitForExit()
