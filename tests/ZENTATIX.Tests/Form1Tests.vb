@@ -1,6 +1,12 @@
 Imports System.IO
 
 Public Class Form1Tests
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", Nothing) : Environment.SetEnvironmentVariable("ZENTATIX_CAD_PICKS", Nothing)
+    End Sub
+
     ' A new drawing, the picks script and Form1 set for project "ВЛ 0,4 кВ", pole П10-1, wire СИП-2 3х50, line ВЛ-1.
     Private Shared Function Setup(ParamArray picks() As String) As ZENTATIX.Form1
         Dim d = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
@@ -106,7 +112,7 @@ Public Class Form1Tests
     Public Sub OpenedFromTheStart()
         Dim s = ZENTATIX.My.MyProject.Forms.Первоначальная
         s.MOZHNO10 = 1 : s.Show()
-        s.Button10.PerformClick()
+        GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(s.Button10, {EventArgs.Empty})
         Assert.True(ZENTATIX.My.MyProject.Forms.Form1.Visible)
         Assert.Equal("ЛЭП ПРО", ZENTATIX.My.MyProject.Forms.Form1.Text)
         ZENTATIX.My.MyProject.Forms.Form1.Hide() : s.Show()
