@@ -16,11 +16,17 @@ Partial Class Form1
         If ComboBox14.SelectedIndex >= 0 Then MASHTAB = {10.0, 5.0, 2.0, 1.0, 0.5, 0.2}(ComboBox14.SelectedIndex)
     End Sub
 
-    ' Pole brands of the typical project (Опора column 11 the project, column 1 the name).
+    ' Pole brands of the typical project (Опора column 11 the project, 1 the name, 9 the turn-angle limit, 14 the
+    ' main role): MassivOpor rows 0–3 the main poles ОП, ОУП, ОУА, ОА, the others from row 4.
     Private Sub ComboBox1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox1.SelectedIndexChanged
-        МаркаОпоры.Items.Clear()
+        МаркаОпоры.Items.Clear() : Array.Clear(MassivOpor, 0, MassivOpor.Length)
+        Dim n = 4
         For Each r As DataRow In Database1DataSet1.Опора.Rows
-            If r(11).ToString = ComboBox1.Text Then МаркаОпоры.Items.Add(r(1).ToString)
+            If r(11).ToString <> ComboBox1.Text Then Continue For
+            МаркаОпоры.Items.Add(r(1).ToString)
+            Dim k = Array.IndexOf({"ОП", "ОУП", "ОУА", "ОА"}, r(14).ToString)
+            If k < 0 Then k = n : n += 1
+            If k <= 200 Then MassivOpor(k, 0) = r(1).ToString : MassivOpor(k, 5) = r(9).ToString
         Next
         If МаркаОпоры.Items.Count > 0 Then МаркаОпоры.SelectedIndex = 0
     End Sub

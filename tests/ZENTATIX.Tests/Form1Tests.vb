@@ -99,6 +99,22 @@ Public Class Form1Tests
         Assert.Equal({0.0, 50.0, 30.0}, p.Select(Function(o) CDbl(o.GetDynamicBlockProperties()(0).Value)))
     End Sub
 
+    ' The typical project's poles: the main ones by role in MassivOpor rows 0–3 (name, turn-angle limit), others after.
+    <Fact>
+    Public Sub ProjectPolesByRole()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form1, t = f.Database1DataSet1.Опора
+        For Each x In {({"П1", "5", "ОП"}), ({"УА1", "90", "ОУА"}), ({"К1", "", "ОА"}), ({"ПП1", "30", ""})}
+            Dim r = t.NewRow() : r(1) = x(0) : r(9) = x(1) : r(14) = x(2) : r(11) = "Проект Т" : t.Rows.Add(r)
+        Next
+        Try
+            f.ComboBox1.Items.Clear() : f.ComboBox1.Items.Add("Проект Т") : f.ComboBox1.SelectedIndex = 0
+            Assert.Equal({"П1", "5", Nothing, "УА1", "К1", "ПП1"}, {f.MassivOpor(0, 0), f.MassivOpor(0, 5), f.MassivOpor(1, 0), f.MassivOpor(2, 0), f.MassivOpor(3, 0), f.MassivOpor(4, 0)})
+            Assert.Equal(4, f.МаркаОпоры.Items.Count)
+        Finally
+            t.RejectChanges()
+        End Try
+    End Sub
+
     ' Repeated wires become "n х(...)"; single ones stay as they are.
     <Fact>
     Public Sub WireCalloutGroupsRepeats()
