@@ -1,6 +1,12 @@
 Imports System.IO
 
 Public Class Form1Tests
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", Nothing) : Environment.SetEnvironmentVariable("ZENTATIX_CAD_PICKS", Nothing)
+    End Sub
+
     ' A new drawing, the picks script and Form1 set for project "ВЛ 0,4 кВ", pole П10-1, wire СИП-2 3х50, line ВЛ-1.
     Private Shared Function Setup(ParamArray picks() As String) As ZENTATIX.Form1
         Dim d = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
@@ -93,6 +99,22 @@ Public Class Form1Tests
         Assert.Equal({0.0, 50.0, 30.0}, p.Select(Function(o) CDbl(o.GetDynamicBlockProperties()(0).Value)))
     End Sub
 
+    ' The typical project's poles: the main ones by role in MassivOpor rows 0–3 (name, turn-angle limit), others after.
+    <Fact>
+    Public Sub ProjectPolesByRole()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form1, t = f.Database1DataSet1.Опора
+        For Each x In {({"П1", "5", "ОП"}), ({"УА1", "90", "ОУА"}), ({"К1", "", "ОА"}), ({"ПП1", "30", ""})}
+            Dim r = t.NewRow() : r(1) = x(0) : r(9) = x(1) : r(14) = x(2) : r(11) = "Проект Т" : t.Rows.Add(r)
+        Next
+        Try
+            f.ComboBox1.Items.Clear() : f.ComboBox1.Items.Add("Проект Т") : f.ComboBox1.SelectedIndex = 0
+            Assert.Equal({"П1", "5", Nothing, "УА1", "К1", "ПП1"}, {f.MassivOpor(0, 0), f.MassivOpor(0, 5), f.MassivOpor(1, 0), f.MassivOpor(2, 0), f.MassivOpor(3, 0), f.MassivOpor(4, 0)})
+            Assert.Equal(4, f.МаркаОпоры.Items.Count)
+        Finally
+            t.RejectChanges()
+        End Try
+    End Sub
+
     ' Repeated wires become "n х(...)"; single ones stay as they are.
     <Fact>
     Public Sub WireCalloutGroupsRepeats()
@@ -106,7 +128,7 @@ Public Class Form1Tests
     Public Sub OpenedFromTheStart()
         Dim s = ZENTATIX.My.MyProject.Forms.Первоначальная
         s.MOZHNO10 = 1 : s.Show()
-        s.Button10.PerformClick()
+        GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(s.Button10, {EventArgs.Empty})
         Assert.True(ZENTATIX.My.MyProject.Forms.Form1.Visible)
         Assert.Equal("ЛЭП ПРО", ZENTATIX.My.MyProject.Forms.Form1.Text)
         ZENTATIX.My.MyProject.Forms.Form1.Hide() : s.Show()
