@@ -67,13 +67,11 @@ Public Class ЭкспрессTests
         Dim f = Панель("КЛ-6")
         f.Namelinii = "КЛ-6" : f.linii = 1
         f.ToolStripComboBox6.SelectedIndex = 0
-        Dim t0 = Now.AddSeconds(-1)
         Const Клик = "mousemove --window ID 5 5 click 1"
-        Ответы("^Yes$", Клик, "^Save$", Клик, "^OK$", Клик)
+        Dim doc = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".docx")
+        Ответы("^Yes$", Клик, "^File name:$", "mousemove --window ID 150 8 click 1 key ctrl+a type " & doc, "^File name:$", "mousemove --window ID 420 8 click 1", "^OK$", Клик)
         f.ToolStripMenuItem50.PerformClick()
-        Dim doc = ZENTATIX.My.MyProject.Forms.Кабель_основная.SaveFileDialog1.FileName
-        Assert.EndsWith("Ведомость координат.docx", doc)
-        Assert.True(File.GetLastWriteTime(doc) > t0)
+        Assert.True(File.Exists(doc))
         Dim w = CreateObject("Word.Application")
         Dim d = w.Documents.Open(doc)
         Dim tb = d.Tables(1)
