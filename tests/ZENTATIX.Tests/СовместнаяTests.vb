@@ -4,9 +4,10 @@ Imports ZENTATIX.Database1DataSet1TableAdapters
 Public Class СовместнаяTests
     Implements IDisposable
 
-    ' Windows left by a test are disposed (Mono's X11 finalizers fail on forms left undisposed at exit).
+    ' Windows of this part left by a test are disposed (Mono's X11 finalizers fail on forms left undisposed at exit).
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Name <> "Первоначальная").ToList
+        Dim mine = {"Совместная_работа_ZENTATIX", "Form200", "Инфо", "Каталог", "Аналог", "ToastForm"}
+        For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) mine.Contains(x.GetType.Name)).ToList
             f.Dispose()
         Next
     End Sub
@@ -19,21 +20,30 @@ Public Class СовместнаяTests
         Next
     End Sub
 
-    ' Clicks "Yes" on the next message box (with more, the buttons named until none is left for a while).
+    Private Shared Function X(a As String) As String
+        Dim p = Process.Start(New ProcessStartInfo("xdotool", a) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim o = p.StandardOutput.ReadToEnd()
+        p.WaitForExit()
+        Return o
+    End Function
+
+    ' Clicks the buttons named (default "Yes") of the next message boxes or dialogs, times windows closed by a click.
     Private Shared Sub Answer(Optional names As String = "Yes|Да", Optional times As Integer = 1)
+        Dim q = "search --onlyvisible --name ^(" & names & ")$"
         Dim th As New Threading.Thread(Sub()
-                                           For k = 1 To 200
-                                               Dim p = Process.Start(New ProcessStartInfo("xdotool", "search --onlyvisible --name ^(" & names & ")$ mousemove --window %1 5 5 click 1") With {.UseShellExecute = False})
-                                               p.WaitForExit()
-                                               If p.ExitCode = 0 Then times -= 1 : k = 1
-                                               If times = 0 Then Exit Sub
+                                           For k = 1 To 300
+                                               For Each id In X(q).Split({ChrW(10)}, StringSplitOptions.RemoveEmptyEntries)
+                                                   X("mousemove --window " & id & " 5 5 click 1")
+                                                   Threading.Thread.Sleep(300)
+                                                   If Not X(q).Contains(id) Then times -= 1 : k = 1
+                                                   If times = 0 Then Exit Sub
+                                               Next
                                                Threading.Thread.Sleep(100)
                                            Next
                                        End Sub)
         th.Start()
     End Sub
 
-    ' The drawing's КЛ lines (layers of cable blocks) and ВЛ lines (layers of pole blocks) are listed.
     <Fact>
     Public Sub DrawingLinesAreListed()
         Dim dwg = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".dwg")
@@ -314,6 +324,7 @@ Public Class СовместнаяTests
             Assert.Equal(1, ZENTATIX.My.MyProject.Forms.Каталог.DataGridView1.Rows.Count)
         Finally
             AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
+            ZENTATIX.My.MyProject.Forms.Form1.Dispose()
         End Try
     End Sub
 
