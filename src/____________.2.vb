@@ -106,7 +106,7 @@ Partial Class Чужая_трасса
 
             Try
                 ' Activate throws once the document has been closed.
-                Activdoc.Activate()
+                Activdoc = AcadApp.ActiveDocument : Activdoc.Activate()
 
             Catch ex As Exception
                 MsgBox("Файл был закрыт!!!", vbCritical + vbSystemModal, "Ошибка")
@@ -592,7 +592,7 @@ Partial Class Чужая_трасса
                     Form1.TN = DataGridView1.Item(3, i).Value
                     ' PTConec now refers to the next row's own array, so zeroing its Z also
                     ' changes that cell's point.
-                    PTConec = DataGridView1.Item(3, i + 1).Value
+                    PTConec = DataGridView1.Item(3, i + 1).Value.Clone
 
                     PTConec(2) = 0.0#
                     Form1.VIDOP1 = CInt(MasTN(i))

@@ -1,17 +1,21 @@
 Imports System.IO
 
 Public Class ТрассаTests
-    ' Answers the next message box by its button (xdotool).
-    Private Shared Sub Ответить(кнопка As String)
-        Threading.Tasks.Task.Run(Sub()
-                                     For k = 1 To 100
+    ' Answers the next message boxes, one by one, by their buttons (xdotool), clicking until each is gone.
+    Private Shared Sub Ответить(ParamArray кнопки() As String)
+        Dim t As New Threading.Thread(Sub()
+                                     For Each кнопка In кнопки
+                                     Dim было = False
+                                     For k = 1 To 200
                                          Threading.Thread.Sleep(300)
                                          Using p = Process.Start(New ProcessStartInfo("xdotool", "search --onlyvisible --name ^" & кнопка & "$ mousemove --window %1 5 5 click 1") With {.UseShellExecute = False})
                                              p.WaitForExit()
-                                             If p.ExitCode = 0 Then Exit For
+                                             If p.ExitCode = 0 Then было = True Else If было Then Exit For
                                          End Using
                                      Next
-                                 End Sub)
+                                     Next
+                                 End Sub) With {.IsBackground = True}
+        t.Start()
     End Sub
 
     ' Form1 set for project "ВЛ 0,4 кВ", pole П10-1, wire СИП-2 3х50, line ВЛ-1, on a new drawing.
@@ -36,7 +40,7 @@ Public Class ТрассаTests
         t.DataGridView1.Rows.Clear()
         For i = 0 To 3 : t.DataGridView1.Rows.Add(CStr(i + 1), "", "", New Double() {i * 30.0, i * 40.0, 0}) : Next
         t.Show()
-        Ответить("Yes") : Ответить("OK")
+        Ответить("Yes", "OK")
         t.ToolStripButton9.PerformClick()
         t.Hide()
         Dim p = CType(CreateObject("AutoCAD.Application").ActiveDocument.ModelSpace, IEnumerable).Cast(Of Object).Where(Function(o) o.EffectiveName = "Блок_Опора_Нилед").ToList()
