@@ -147,4 +147,25 @@ Partial Public Class Редактор
         Dim a() As Double = {Val(p(0)) - 20, Val(p(1)) - 20, 0}, b() As Double = {Val(p(0)) + 20, Val(p(1)) + 20, 0}
         Activdoc.Application.ZoomWindow(a, b)
     End Sub
+
+    ' "Фильтр столбцов": each "Столбец-…" item shows or hides the column of that header.
+    Private Sub Столбец(sender As Object, e As EventArgs) Handles ToolStripMenuItem18.Click, ToolStripMenuItem19.Click, ToolStripMenuItem20.Click, ToolStripMenuItem21.Click, ToolStripMenuItem23.Click, ToolStripMenuItem24.Click, ToolStripMenuItem25.Click, ToolStripMenuItem26.Click, ToolStripMenuItem27.Click, ToolStripMenuItem28.Click, ToolStripMenuItem29.Click, ToolStripMenuItem30.Click, ToolStripMenuItem31.Click, ToolStripMenuItem32.Click, ToolStripMenuItem43.Click, ToolStripMenuItem44.Click, ToolStripMenuItem47.Click, ToolStripMenuItem48.Click, ToolStripMenuItem49.Click, ToolStripMenuItem50.Click, ToolStripMenuItem51.Click, ToolStripMenuItem52.Click
+        Dim m = CType(sender, ToolStripMenuItem)
+        m.Checked = Not m.Checked
+        For Each c As DataGridViewColumn In DataGridView1.Columns
+            If "Столбец-" & c.HeaderText = m.Text Then c.Visible = m.Checked
+        Next
+    End Sub
+
+    Private Sub ToolStripSplitButton1_DropDownOpened(sender As Object, e As EventArgs) Handles ToolStripSplitButton1.DropDownOpened
+        For Each m As ToolStripMenuItem In ToolStripSplitButton1.DropDownItems
+            For Each c As DataGridViewColumn In DataGridView1.Columns
+                If "Столбец-" & c.HeaderText = m.Text Then m.Checked = c.Visible
+            Next
+        Next
+    End Sub
+
+    Private Sub Раскрыть(sender As Object, e As EventArgs) Handles ToolStripSplitButton1.ButtonClick, ToolStripSplitButton4.ButtonClick, ToolStripSplitButton5.ButtonClick
+        CType(sender, ToolStripSplitButton).ShowDropDown()
+    End Sub
 End Class

@@ -1,0 +1,80 @@
+Imports System.IO
+
+Public Class РедакторTests
+    ' Clicks Yes/OK of every message box while the test runs.
+    Private Shared Function Отвечать() As Threading.CancellationTokenSource
+        Dim c As New Threading.CancellationTokenSource
+        Dim t As New Threading.Thread(Sub()
+                                          Do Until c.IsCancellationRequested
+                                              Threading.Thread.Sleep(300)
+                                              Using p = Process.Start(New ProcessStartInfo("xdotool", "search --onlyvisible --name ^(Yes|OK)$ mousemove --window %1 5 5 click 1") With {.UseShellExecute = False})
+                                                  p.WaitForExit()
+                                              End Using
+                                          Loop
+                                      End Sub) With {.IsBackground = True}
+        t.Start()
+        Return c
+    End Function
+
+    ' A line of three poles drawn by Form1, then loaded into Редактор.
+    Private Shared Function Загрузить() As ZENTATIX.Редактор
+        Dim d = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", d & ".dwg")
+        File.WriteAllLines(d & ".txt", {"0,0", "30,40", "60,40"}) : Environment.SetEnvironmentVariable("ZENTATIX_CAD_PICKS", d & ".txt")
+        Dim f = ZENTATIX.My.MyProject.Forms.Form1
+        For Each n In {"П10-1", "П10-2"}
+            If f.Database1DataSet1.Опора.Select("Имя = '" & n & "'").Length = 0 Then
+                Dim r0 = f.Database1DataSet1.Опора.NewRow() : r0(1) = n : r0(11) = "ВЛ 0,4 кВ" : f.Database1DataSet1.Опора.Rows.Add(r0)
+            End If
+        Next
+        f.ComboBox1.Items.Clear() : f.ComboBox1.Items.Add("ВЛ 0,4 кВ") : f.ComboBox1.SelectedIndex = 0
+        f.TextBox1.Text = "ВЛ-1"
+        f.DataGridView2.Rows.Clear() : f.DataGridView2.Rows.Add("СИП-2 3х50", "1")
+        f.POSTROENIE(False)
+        Dim r = ZENTATIX.My.MyProject.Forms.Редактор
+        r.Show()
+        r.ToolStripButton1.PerformClick()
+        Return r
+    End Function
+
+    ' Three pole blocks in the drawing fill three rows: number, line, project, wire, pole, start point.
+    <Fact>
+    Public Sub ТриОпорыТриСтроки()
+        Using Отвечать()
+            Dim r = Загрузить()
+            Assert.Equal(3, r.DataGridView1.RowCount)
+            Assert.Equal({"1", "2", "3"}, Enumerable.Range(0, 3).Select(Function(i) CStr(r.DataGridView1(3, i).Value)))
+            Assert.Equal("П10-1", r.DataGridView1(10, 1).Value)
+            Assert.Equal("30.0000; 40.0000", r.DataGridView1(11, 1).Value)
+            r.Hide()
+        End Using
+    End Sub
+
+    ' A pole's type changed in the grid and written back ("1. ВСЕ") changes that block's attribute.
+    <Fact>
+    Public Sub ТипОпорыЗаписываетсяВБлок()
+        Using Отвечать()
+            Dim r = Загрузить()
+            r.DataGridView1(10, 1).Value = "П10-2"
+            r.ToolStripMenuItem41.PerformClick()
+            Dim b = CreateObject("AutoCAD.Application").ActiveDocument.HandleToObject(r.DataGridView1(0, 1).Value)
+            Assert.EndsWith("\PП10-2", CStr(b.GetAttributes()(1).TextString))
+            r.Hide()
+        End Using
+    End Sub
+
+    ' Sorting by number puts the rows in pole order; renumbering numbers the ticked rows on from the box.
+    <Fact>
+    Public Sub СортировкаИНумерация()
+        Using Отвечать()
+            Dim r = Загрузить()
+            r.ToolStripButton9.PerformClick()
+            r.ToolStripMenuItem16.PerformClick()
+            Assert.Equal({"1", "2", "3"}, Enumerable.Range(0, 3).Select(Function(i) CStr(r.DataGridView1(3, i).Value)))
+            r.ToolStripTextBox3.Text = "10"
+            r.ToolStripMenuItem4.PerformClick()
+            Assert.Equal({"10", "11", "12"}, Enumerable.Range(0, 3).Select(Function(i) CStr(r.DataGridView1(3, i).Value)))
+            r.Hide()
+        End Using
+    End Sub
+End Class
