@@ -21,7 +21,8 @@ Public Class КабельРедакторTests
         Return String.Join(",", From r As DataGridViewRow In f.DataGridView1.Rows Where r.Visible Select CStr(r.Cells(3).Value))
     End Function
 
-    ' The filters leave the rows of the chosen line, circuit, element types and number range.
+    ' The filters leave the rows of the chosen line, circuit, element types and number range; "Без отметок Z" ticks
+    ' the rows with no ground level.
     <Fact>
     Public Sub FiltersHideOtherRows()
         Dim f = Редактор()
@@ -36,6 +37,12 @@ Public Class КабельРедакторTests
         Assert.Equal("2,3", Видимые(f))
         f.ComboBox3.SelectedIndex = 0
         Assert.Equal("1,2,3", Видимые(f))
+        f.DataGridView1.Item(10, 0).Value = "150,2"
+        f.ToolStripMenuItem11.PerformClick()
+        Assert.Equal("2,3", String.Join(",", From r As DataGridViewRow In f.DataGridView1.Rows Where r.Cells(1).Value = True Select CStr(r.Cells(3).Value)))
+        f.SplitContainer3.Panel2Collapsed = True
+        f.Button6.PerformClick()
+        Assert.False(f.SplitContainer3.Panel2Collapsed)
         f.Hide()
     End Sub
 
@@ -74,6 +81,8 @@ Public Class КабельРедакторTests
             x += 100 * n
         Next
         Dim f = Редактор()
+        Dim c = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ru-RU")
         Dim ок = Threading.Tasks.Task.Run(Sub() Нажать("OK"))
         f.ToolStripButton1.PerformClick()
         Assert.Equal({"1|100,00", "2|200,00", "3|0"}, (From r As DataGridViewRow In f.DataGridView1.Rows Select r.Cells(3).Value & "|" & r.Cells(8).Value).ToArray())
@@ -83,6 +92,15 @@ Public Class КабельРедакторTests
         Assert.Equal("2", d.HandleToObject(h(1)).GetAttributes()(0).TextString)
         f.ToolStripButton2.PerformClick()
         Assert.Equal("9", d.HandleToObject(h(1)).GetAttributes()(0).TextString)
+        f.DataGridView1.CurrentCell = f.DataGridView1.Item(3, 1)
+        f.ToolStripButton7.PerformClick()
+        f.ToolStripButton8.PerformClick()
+        f.ToolStripButton15.PerformClick()
+        Dim m = ZENTATIX.My.MyProject.Forms.Кабель_редактор11
+        Assert.Equal("Расстановка муфт для трассы L=" & Format(300.0, "0.00") & "м", m.Text)
+        Assert.True(m.DataGridView1.RowCount > 0)
+        m.Hide()
+        Threading.Thread.CurrentThread.CurrentCulture = c
         f.Hide()
         Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", Nothing)
     End Sub

@@ -1,6 +1,14 @@
 Imports System.IO
 
 Public Class РедакторTests
+    Implements IDisposable
+
+    ' Windows a test leaves are disposed (Mono's X11 finalizers fail on forms left undisposed at exit).
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Name <> "Первоначальная").ToList
+            f.Dispose()
+        Next
+    End Sub
     ' Clicks Yes/OK of every message box while the test runs.
     Private Shared Function Отвечать() As Threading.CancellationTokenSource
         Dim c As New Threading.CancellationTokenSource
