@@ -85,4 +85,28 @@ Public Class РедакторTests
             r.Hide()
         End Using
     End Sub
+
+    ' The pole-range filter leaves only poles 2…3 visible.
+    <Fact>
+    Public Sub ФильтрДиапазонаОпор()
+        Using Отвечать()
+            Dim r = Загрузить()
+            r.TextBox1.Text = "2" : r.TextBox2.Text = "3" : r.CheckBox1.Checked = True
+            Assert.Equal({False, True, True}, Enumerable.Range(0, 3).Select(Function(i) r.DataGridView1.Rows(i).Visible))
+            r.CheckBox1.Checked = False
+            Assert.True(r.DataGridView1.Rows(0).Visible)
+        End Using
+    End Sub
+
+    ' Z by three marks: the plane through them at a point inside; a point outside the triangle is refused.
+    <Fact>
+    Public Sub ОтметкаПоТрёмТочкам()
+        Dim r As New ZENTATIX.Редактор, z = ""
+        Dim a = {0.0, 0, 0}, b = {10.0, 0, 0}, c = {0.0, 10, 0}
+        Assert.True(r.IsPointInABC(a, b, c, {5.0, 5, 0}))
+        Assert.False(r.IsPointInABC(a, b, c, {6.0, 6, 0}))
+        r.Raschet(a, b, c, {5.0, 5, 0}, 100, 110, 120, z)
+        Assert.Equal(115.0, Val(z.Replace(",", ".")))
+        r.Dispose()
+    End Sub
 End Class
