@@ -36,7 +36,7 @@ Public Class Редактор_спецификация
             If ent = "" Then Continue For
             For i = 0 To g.RowCount - 1
                 If g.Rows(i).Visible And g(1, i).Value = True And CStr(g(10, i).Value) = m Then
-                    Dim c = CStr(g(21, i).Value)
+                    Dim c = g(21, i).Value & ""
                     If Not c.Contains(ent) Then g(21, i).Value = If(c = "" Or c = "0", ent, c & "^" & ent)
                 End If
             Next

@@ -109,4 +109,21 @@ Public Class РедакторTests
         Assert.Equal(115.0, Val(z.Replace(",", ".")))
         r.Dispose()
     End Sub
+
+    ' The specification chosen for the grounding of brand П10-1 is added to column 21 of the ticked poles of that brand.
+    <Fact>
+    Public Sub СпецификацияВыбраннаяВСтолбец21()
+        Using Отвечать()
+            Dim r = Загрузить()
+            Dim o = ZENTATIX.My.MyProject.Forms.Form1.Database1DataSet1.Опора.Select("Имя = 'П10-1'")(0)
+            o(16) = "1]ЗУ-1*Заземлитель^2]РВО*Разрядник"
+            Dim s = ZENTATIX.My.MyProject.Forms.Редактор_спецификация
+            s.Show() : s.DataGridView1.RowCount = 10
+            s.DataGridView1(0, 0).Value = "П10-1"
+            CType(s.DataGridView1(2, 0), DataGridViewComboBoxCell).Items.Add("ЗУ-1")
+            s.DataGridView1(2, 0).Value = "ЗУ-1"
+            s.Button1.PerformClick()
+            Assert.Equal({"1]ЗУ-1*Заземлитель", "1]ЗУ-1*Заземлитель", "1]ЗУ-1*Заземлитель"}, Enumerable.Range(0, 3).Select(Function(i) CStr(r.DataGridView1(21, i).Value).Split("^"c).Last()))
+        End Using
+    End Sub
 End Class
