@@ -9,20 +9,25 @@ Public Class РедакторTests
             f.Dispose()
         Next
     End Sub
-    ' Clicks Yes/OK of every message box while the test runs.
-    Private Shared Function Отвечать() As Threading.CancellationTokenSource
-        Dim c As New Threading.CancellationTokenSource
-        Dim t As New Threading.Thread(Sub()
-                                          Do Until c.IsCancellationRequested
-                                              Threading.Thread.Sleep(300)
-                                              Using p = Process.Start(New ProcessStartInfo("xdotool", "search --onlyvisible --name ^(Yes|OK)$ mousemove --window %1 5 5 click 1") With {.UseShellExecute = False})
-                                                  p.WaitForExit()
-                                              End Using
-                                          Loop
-                                      End Sub) With {.IsBackground = True}
-        t.Start()
-        Return c
-    End Function
+    ' Clicks Yes/OK of every message box until disposed.
+    Private Class Отвечать
+        Implements IDisposable
+        Dim стоп As Boolean
+        Sub New()
+            Dim t As New Threading.Thread(Sub()
+                                              Do Until стоп
+                                                  Threading.Thread.Sleep(300)
+                                                  Using p = Process.Start(New ProcessStartInfo("xdotool", "search --onlyvisible --name ^(Yes|OK)$ mousemove --window %1 5 5 click 1") With {.UseShellExecute = False})
+                                                      p.WaitForExit()
+                                                  End Using
+                                              Loop
+                                          End Sub) With {.IsBackground = True}
+            t.Start()
+        End Sub
+        Sub Dispose() Implements IDisposable.Dispose
+            стоп = True
+        End Sub
+    End Class
 
     ' A line of three poles drawn by Form1, then loaded into Редактор.
     Private Shared Function Загрузить() As ZENTATIX.Редактор
@@ -48,7 +53,7 @@ Public Class РедакторTests
     ' Three pole blocks in the drawing fill three rows: number, line, project, wire, pole, start point.
     <Fact>
     Public Sub ТриОпорыТриСтроки()
-        Using Отвечать()
+        Using New Отвечать()
             Dim r = Загрузить()
             Assert.Equal(3, r.DataGridView1.RowCount)
             Assert.Equal({"1", "2", "3"}, Enumerable.Range(0, 3).Select(Function(i) CStr(r.DataGridView1(3, i).Value)))
@@ -61,7 +66,7 @@ Public Class РедакторTests
     ' A pole's type changed in the grid and written back ("1. ВСЕ") changes that block's attribute.
     <Fact>
     Public Sub ТипОпорыЗаписываетсяВБлок()
-        Using Отвечать()
+        Using New Отвечать()
             Dim r = Загрузить()
             r.DataGridView1(10, 1).Value = "П10-2"
             r.ToolStripMenuItem41.PerformClick()
@@ -74,7 +79,7 @@ Public Class РедакторTests
     ' Sorting by number puts the rows in pole order; renumbering numbers the ticked rows on from the box.
     <Fact>
     Public Sub СортировкаИНумерация()
-        Using Отвечать()
+        Using New Отвечать()
             Dim r = Загрузить()
             r.ToolStripButton9.PerformClick()
             r.ToolStripMenuItem16.PerformClick()
@@ -89,7 +94,7 @@ Public Class РедакторTests
     ' The pole-range filter leaves only poles 2…3 visible.
     <Fact>
     Public Sub ФильтрДиапазонаОпор()
-        Using Отвечать()
+        Using New Отвечать()
             Dim r = Загрузить()
             r.TextBox1.Text = "2" : r.TextBox2.Text = "3" : r.CheckBox1.Checked = True
             Assert.Equal({False, True, True}, Enumerable.Range(0, 3).Select(Function(i) r.DataGridView1.Rows(i).Visible))
@@ -113,7 +118,7 @@ Public Class РедакторTests
     ' The specification chosen for the grounding of brand П10-1 is added to column 21 of the ticked poles of that brand.
     <Fact>
     Public Sub СпецификацияВыбраннаяВСтолбец21()
-        Using Отвечать()
+        Using New Отвечать()
             Dim r = Загрузить()
             Dim o = ZENTATIX.My.MyProject.Forms.Form1.Database1DataSet1.Опора.Select("Имя = 'П10-1'")(0)
             o(16) = "1]ЗУ-1*Заземлитель^2]РВО*Разрядник"
