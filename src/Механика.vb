@@ -78,17 +78,22 @@ Partial Public Class Механика
         Return s
     End Function
     ' РАСЧЕТ (F5): the span is calculated by Form2's wire calculation (its ToolStripButton28) on the
-    ' same-named inputs of this page and the climate; its results (DataGridView11), stresses and sags (12)
+    ' same-named inputs of this page and the climate panel; its results (DataGridView11), stresses and sags (12)
     ' and mounting table (15) come back into DataGridView1R, 3R and 4R.
     Private Sub ToolStripButton28_Click(sender As Object, e As EventArgs) Handles ToolStripButton28.Click
         Dim f = Form2, all As New List(Of Control)
-        VSE(TabPage1, all) : VSE(GroupBox1, all)
+        VSE(TabPage1, all) : VSE(SplitContainer10.Panel1, all)
         For Each k In {GetType(ComboBox), GetType(TextBox), GetType(DataGridView)}
-            For Each c In all.Where(Function(x) x.GetType() Is k)
+            For Each c In all.Where(Function(x) x.GetType() Is k AndAlso x IsNot DataGridView8)
                 Dim t = f.Controls.Find(c.Name, True)
                 If t.Length = 0 OrElse t(0).GetType() IsNot k Then Continue For
                 If k Is GetType(DataGridView) Then KOPIR(c, t(0), False) Else t(0).Text = c.Text
             Next
+        Next
+        ' Form2's wire list holds name, -, current tick, number (here columns 1, 3, 4).
+        f.DataGridView8.Rows.Clear() : f.DataGridView8.AllowUserToAddRows = False
+        For Each r As DataGridViewRow In DataGridView8.Rows
+            If Not r.IsNewRow Then f.DataGridView8.Rows.Add(r.Cells(1).Value, Nothing, CBool(If(r.Cells(3).Value, False)), r.Cells(4).Value)
         Next
         f.ToolStripButton28.PerformClick()
         KOPIR(f.DataGridView11, DataGridView1R, True) : KOPIR(f.DataGridView12, DataGridView3R, True) : KOPIR(f.DataGridView15, DataGridView4R, True)
@@ -102,7 +107,7 @@ Partial Public Class Механика
 
     ' Rows of a into b; with cols b takes a's columns, else values go by column index.
     Shared Sub KOPIR(a As DataGridView, b As DataGridView, cols As Boolean)
-        b.Rows.Clear()
+        b.Rows.Clear() : b.AllowUserToAddRows = a.AllowUserToAddRows
         If cols Then
             b.Columns.Clear()
             For Each c As DataGridViewColumn In a.Columns

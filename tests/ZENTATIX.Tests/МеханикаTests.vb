@@ -1,0 +1,43 @@
+Public Class МеханикаTests
+    ' Closes each message box as it comes up, keeping its text.
+    Private Shared Function Закрывать(seen As List(Of String)) As Timer
+        Dim t As New Timer() With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each m As Form In Application.OpenForms
+                                   If m.GetType().Name.Contains("MessageBox") Then seen.Add(m.Text & ": " & CStr(m.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(m))) : m.DialogResult = DialogResult.OK : Exit For
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    ' A span of 60 m of АС 50/8 at the climate given: Form2's calculation fills the results,
+    ' the stresses and sags and the mounting table of Механика.
+    <Fact>
+    Public Sub SpanOf60mGivesStressesAndSags()
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ru-RU")
+        Dim m = ZENTATIX.My.MyProject.Forms.Механика
+        m.TextBox4.Text = "25" : m.TextBox5.Text = "500" : m.TextBox6.Text = "10" : m.ComboBox1.SelectedIndex = 1
+        m.TextBox32.Text = "60" : m.TextBox20.Text = "9" : m.TextBox28.Text = "9" : m.TextBox26.Text = "0" : m.TextBox27.Text = "0" : m.TextBox30.Text = "1"
+        m.DataGridView8.Rows.Clear() : m.DataGridView8.Rows.Add(Nothing, "АС 50/8", Nothing, True, "1", "")
+        m.DataGridView50.Rows.Clear() : m.DataGridView50.Rows.Add("АС 50/8", "0", "300", "1")
+        Dim p = {"195", "9,6", "48,2", "8,04", "-60", "90", "-20", "82500", "0,0000192", "17,1", "135", "90"}
+        m.DataGridView9.Rows.Clear()
+        For i = 0 To 11 : m.DataGridView9.Rows.Add(If(i = 10, "Допустимое напряжение Gmax и Gtmin, МПа (ПУЭ т.2.5.7)", "п" & i), p(i)) : Next
+        Dim k = {"6", "1", "1", "1,1", "1", "1", "1,6", "1"}
+        m.DataGridView14.Rows.Clear()
+        For i = 0 To 7 : m.DataGridView14.Rows.Add("к" & i, k(i)) : Next
+        Dim seen As New List(Of String), t = Закрывать(seen)
+        m.ToolStripButton28.PerformClick()
+        t.Stop()
+        Assert.Equal({"Сообщение: РАСЧЕТ выполнен!!!"}, seen)
+        Dim r = Function(g As DataGridView, n As String) g.Rows.Cast(Of DataGridViewRow).First(Function(x) CStr(x.Cells(0).Value) = n)
+        ' At the lowest temperature the stress is the allowed one; at 40 °C the sag equals the
+        ' mounting table's sag at 40 °C.
+        Assert.Equal("135,00", r(m.DataGridView3R, "Минимальная температура").Cells(2).Value)
+        Dim hot = r(m.DataGridView3R, "Максимальная температура")
+        Assert.Equal("40", CStr(m.DataGridView4R.Columns(7).HeaderText))
+        Assert.Equal(hot.Cells(4).Value, r(m.DataGridView4R, "Монтажная стрела провеса, м").Cells(7).Value)
+        Assert.Equal(11, m.DataGridView1R.RowCount)
+    End Sub
+End Class
