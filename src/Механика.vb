@@ -17,16 +17,28 @@ Partial Public Class Механика
     ' 0 name, 1 E МПа, 2 α 1/°C, 3 γ own weight, 4 γ with ice (Н/м·мм²), 5 σ allowed МПа, 16 spans of the section.
     Sub IZM(i As Integer)
         DataGridView1P.Columns(i).HeaderCell.Tag = 1
-        ToolStripButton18.Visible = False
     End Sub
 
-    ' Span columns (even) of DataGridView1P get the distance between the pickets (row 12) of their supports.
+    ' Ruling span (row 9) of every span of the route grid, by anchored section: a section ends at
+    ' a support marked "А" (row 4) or at the last support; span lengths are in row 8.
     Sub PERDLIN()
-        For c As Integer = 2 To DataGridView1P.ColumnCount - 2 Step 2
-            Dim a As Double, b As Double
-            If Double.TryParse(DataGridView1P(c - 1, 12).Value & "", a) And Double.TryParse(DataGridView1P(c + 1, 12).Value & "", b) Then DataGridView1P(c, 8).Value = Format(Math.Abs(b - a), "0.00")
+        Dim a As Integer = 1
+        For c As Integer = 3 To DataGridView1P.ColumnCount - 1 Step 2
+            If c + 2 > DataGridView1P.ColumnCount - 1 OrElse CStr(DataGridView1P(c, 4).Value) = "А" Then PRIVPROLET(DataGridView1P, a, c) : a = c
         Next
     End Sub
+
+    Shared Function PRIVPROLET(g As DataGridView, xx As Integer, yy As Integer) As Double
+        Dim s3 As Double = 0, s1 As Double = 0, l As Double
+        For c As Integer = xx + 1 To yy - 1 Step 2
+            If Double.TryParse(CStr(g(c, 8).Value), l) Then s3 += l ^ 3 : s1 += l
+        Next
+        If s1 = 0 Then Return 0
+        For c As Integer = xx + 1 To yy - 1 Step 2
+            g(c, 9).Value = Format(Math.Sqrt(s3 / s1), "0.00")
+        Next
+        Return Math.Sqrt(s3 / s1)
+    End Function
 
     Sub PROVERKIRASCHETALINIA(ByRef sErr As String)
         If DataGridView8P.RowCount = 0 Then sErr = "Не выбраны провода/тросы!!!" : Exit Sub
@@ -41,15 +53,7 @@ Partial Public Class Механика
     ' xxx = 1 when a stress exceeds the allowed one.
     Sub RASCHETPROVOD1(xx As Integer, yy As Integer, ByRef xxx As Integer)
         xxx = 0
-        Dim s3 As Double = 0, s1 As Double = 0
-        For c As Integer = xx + 1 To yy - 1 Step 2
-            Dim l As Double = DataGridView2P(c, 8).Value
-            s3 += l ^ 3 : s1 += l
-        Next
-        Dim Lr As Double = Math.Sqrt(s3 / s1)
-        For c As Integer = xx + 1 To yy - 1 Step 2
-            DataGridView2P(c, 9).Value = Format(Lr, "0.00")
-        Next
+        Dim Lr As Double = PRIVPROLET(DataGridView2P, xx, yy)
         Dim t() As Double = {TextBox34.Text, TextBox1.Text, TextBox2.Text, 15, 70, TextBox3.Text}
         Dim r(11) As String
         For k As Integer = 0 To DataGridView8P.RowCount - 1

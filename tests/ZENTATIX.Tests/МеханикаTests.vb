@@ -41,3 +41,40 @@ Public Class МеханикаTests
         Assert.Equal(11, m.DataGridView1R.RowCount)
     End Sub
 End Class
+
+Public Class МеханикаРедакторTests
+    ' Route of three supports with spans of 50 and 30 m (rows 8), all intermediate.
+    Friend Shared Function Трасса() As ZENTATIX.Механика
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ru-RU")
+        Dim m = ZENTATIX.My.MyProject.Forms.Механика
+        Dim g = m.DataGridView1P
+        g.Columns.Clear()
+        For c = 0 To 5 : g.Columns.Add("c" & c, If(c Mod 2 = 1, CStr((c + 1) \ 2), "")) : Next
+        g.RowCount = 31
+        For c = 1 To 5 Step 2 : g(c, 0).Value = CStr((c + 1) \ 2) : g(c, 4).Value = "П" : Next
+        g(2, 8).Value = "50" : g(4, 8).Value = "30"
+        m.DataGridView81.Rows.Clear() : m.DataGridView81.Rows.Add(Nothing, "АС 50/8")
+        Return m
+    End Function
+
+    ' The middle support made an anchor in the editor is written back to the route grid, which
+    ' then has two anchored sections, each with its own ruling span.
+    <Fact>
+    Public Sub EditedSupportChangesTheRouteGrid()
+        Dim m = Трасса()
+        m.PERDLIN()
+        Assert.Equal("43,59", m.DataGridView1P(2, 9).Value)
+        m.DataGridView1P.CurrentCell = m.DataGridView1P(3, 1)
+        m.ToolStripButton15.PerformClick()
+        Dim f = ZENTATIX.My.MyProject.Forms.Механика_Редактор_опоры
+        Assert.Equal(3, f.ToolStripComboBox1.Items.Count)
+        Assert.Equal(1, f.ToolStripComboBox1.SelectedIndex)
+        f.Column42.Items.Add("АС 50/8 - №1")
+        f.DataGridView50.Rows.Add("АС", "8000", "300", "АС 50/8 - №1")
+        f.ComboBox2.Text = "П10-1" : f.ComboBox3.Text = "Анкерная" : f.TextBox1.Text = "8" : f.TextBox2.Text = "101" : f.TextBox1P.Text = "2А"
+        f.ToolStripButton8.PerformClick()
+        Dim g = m.DataGridView1P
+        Assert.Equal({"2А", "А", "ДА", "8", "101"}, {g.Columns(3).HeaderText, g(3, 4).Value, g(3, 5).Value, g(3, 6).Value, g(3, 12).Value})
+        Assert.Equal({"50,00", "30,00"}, {g(2, 9).Value, g(4, 9).Value})
+    End Sub
+End Class
