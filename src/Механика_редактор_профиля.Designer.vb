@@ -15,6 +15,24 @@ Partial Public Class Механика_редактор_профиля
         MyBase.Dispose(disposing)
     End Sub
 
+    ' The support chosen (odd column of the profile grid) is shown; its kind (row 4) decides the sections rebuilt.
+    Private Sub ToolStripComboBox1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ToolStripComboBox1.SelectedIndexChanged
+        Try
+        Dim g = Механика.DataGridView2P, c = ToolStripComboBox1.SelectedIndex * 2 + 1
+        ComboBox1.Text = CStr(g(c, 2).Value) : ComboBox2.Text = CStr(g(c, 3).Value) : ComboBox4.Text = CStr(g(c, 4).Value)
+        TextBox1.Text = CStr(g(c, 6).Value) : TextBox2.Text = CStr(g(c, 12).Value) : TextBox3.Text = If(c + 1 < g.ColumnCount, CStr(g(c + 1, 8).Value), "")
+        Catch
+        End Try
+    End Sub
+
+    Private Sub ToolStripButton3_Click(sender As Object, e As EventArgs) Handles ToolStripButton3.Click
+        If ToolStripComboBox1.SelectedIndex > 0 Then ToolStripComboBox1.SelectedIndex -= 1
+    End Sub
+
+    Private Sub ToolStripButton4_Click(sender As Object, e As EventArgs) Handles ToolStripButton4.Click
+        If ToolStripComboBox1.SelectedIndex < ToolStripComboBox1.Items.Count - 1 Then ToolStripComboBox1.SelectedIndex += 1
+    End Sub
+
     Private Sub InitializeComponent()
         components = New System.ComponentModel.Container()
         ToolTip1 = New ToolTip(components) : ToolStrip1 = New ToolStrip()
@@ -27,9 +45,9 @@ Partial Public Class Механика_редактор_профиля
         Label1 = New Label() With {.Text = "Тип опоры:", .Location = New Point(8, 30)} : ComboBox1 = New ComboBox() With {.Location = New Point(120, 30), .Width = 200}
         Label2 = New Label() With {.Text = "Опора:", .Location = New Point(8, 56)} : ComboBox2 = New ComboBox() With {.Location = New Point(120, 56), .Width = 200}
         Label3 = New Label() With {.Text = "Закрепление:", .Location = New Point(8, 82)} : ComboBox3 = New ComboBox() With {.Location = New Point(120, 82), .Width = 200}
-        Label7 = New Label() With {.Text = "Исполнение:", .Location = New Point(8, 108)} : ComboBox4 = New ComboBox() With {.Location = New Point(120, 108), .Width = 200}
-        Label4 = New Label() With {.Text = "Отметка, м:", .Location = New Point(8, 134)} : TextBox1 = New TextBox() With {.Location = New Point(120, 134)}
-        Label5 = New Label() With {.Text = "Пикет:", .Location = New Point(8, 160)} : TextBox2 = New TextBox() With {.Location = New Point(120, 160)}
+        Label7 = New Label() With {.Text = "Анкерная (А/П):", .Location = New Point(8, 108)} : ComboBox4 = New ComboBox() With {.Location = New Point(120, 108), .Width = 200}
+        Label4 = New Label() With {.Text = "До нижнего провода, м:", .Location = New Point(8, 134)} : TextBox1 = New TextBox() With {.Location = New Point(120, 134)}
+        Label5 = New Label() With {.Text = "Отметка земли, м:", .Location = New Point(8, 160)} : TextBox2 = New TextBox() With {.Location = New Point(120, 160)}
         Label6 = New Label() With {.Text = "Длина пролёта, м:", .Location = New Point(8, 186)} : TextBox3 = New TextBox() With {.Location = New Point(120, 186)}
         Label8 = New Label() With {.Text = "Стрела, м:", .Location = New Point(8, 212)} : TextBox5 = New TextBox() With {.Location = New Point(120, 212)}
         Label9 = New Label() With {.Text = "Габарит, м:", .Location = New Point(8, 238)} : TextBox6 = New TextBox() With {.Location = New Point(120, 238)}
