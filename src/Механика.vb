@@ -50,7 +50,8 @@ Partial Public Class Механика
 
     ' Anchored section from support column xx to yy: ruling span into row 9 of its spans, and per regime
     ' (ComboBox50P order) σ and γ of each wire into rows 19+2m / 20+2m of its supports ("^" by wire).
-    ' xxx = 1 when a stress exceeds the allowed one.
+    ' The allowed stress holds at ice or, when that overstresses the wire at the minimum temperature, there;
+    ' xxx = 1 when a stress still exceeds it.
     Sub RASCHETPROVOD1(xx As Integer, yy As Integer, ByRef xxx As Integer)
         xxx = 0
         Dim Lr As Double = PRIVPROLET(DataGridView2P, xx, yy)
@@ -59,9 +60,11 @@ Partial Public Class Механика
         For k As Integer = 0 To DataGridView8P.RowCount - 1
             Dim f() As String = MASPROVODP(k).Split("^")
             Dim E As Double = f(1), a As Double = f(2), g1 As Double = f(3), g7 As Double = f(4), sd As Double = f(5)
+            Dim g0 As Double = g7, t0 As Double = t(0)
+            If SOST(sd, g7, t(0), g1, t(2), E, a, Lr) > sd Then g0 = g1 : t0 = t(2)
             For m As Integer = 0 To 5
                 Dim g As Double = If(m = 0, g7, g1)
-                Dim s As Double = SOST(sd, g7, t(0), g, t(m), E, a, Lr)
+                Dim s As Double = SOST(sd, g0, t0, g, t(m), E, a, Lr)
                 If s > sd * 1.0001 Then xxx = 1
                 r(2 * m) &= If(k = 0, "", "^") & Format(s, "0.000") : r(2 * m + 1) &= If(k = 0, "", "^") & Format(g, "0.000000")
             Next

@@ -1,6 +1,6 @@
 Public Class МеханикаTests
     ' Closes each message box as it comes up, keeping its text.
-    Private Shared Function Закрывать(seen As List(Of String)) As Timer
+    Friend Shared Function Закрывать(seen As List(Of String)) As Timer
         Dim t As New Timer() With {.Interval = 200}
         AddHandler t.Tick, Sub()
                                For Each m As Form In Application.OpenForms
@@ -76,5 +76,51 @@ Public Class МеханикаРедакторTests
         Dim g = m.DataGridView1P
         Assert.Equal({"2А", "А", "ДА", "8", "101"}, {g.Columns(3).HeaderText, g(3, 4).Value, g(3, 5).Value, g(3, 6).Value, g(3, 12).Value})
         Assert.Equal({"50,00", "30,00"}, {g(2, 9).Value, g(4, 9).Value})
+    End Sub
+End Class
+
+Public Class МеханикаПрофильTests
+    ' Anchored section of three supports (x 0, 50, 80) in the profile drawing with an old wire line:
+    ' the rebuild deletes it and draws one wire polyline per span, sagging as the state equation gives.
+    <Fact>
+    Public Sub RebuildRedrawsTheWirePolylines()
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ru-RU")
+        Dim d = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName()) & ".dwg"
+        Dim l As New List(Of String) From {"ZENTATIX-CAD 1"}
+        For i = 0 To 2
+            l.Add(String.Join(vbTab, "ENT", "M", "AcDbBlockReference", "Handle=A" & i, "Name=Опора", "InsertionPoint=[" & {0, 50, 80}(i) & ",0,0]"))
+            For k = 0 To 7 : l.Add("DYN" & vbTab & "p" & k & vbTab & "#0") : Next
+        Next
+        l.Add(String.Join(vbTab, "ENT", "M", "AcDb2dPolyline", "Handle=B1", "Layer=Профиль ВЛ_Провод", "Coordinates=[0,16,0,50,16,0]"))
+        IO.File.WriteAllLines(d, l) : Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", d)
+        ZENTATIX.My.MyProject.Forms.Form1.progIDstr = "AutoCAD.Application"
+        Dim m = ZENTATIX.My.MyProject.Forms.Механика
+        m.Activdoc99 = CreateObject("AutoCAD.Application").ActiveDocument
+        Dim g = m.DataGridView2P
+        g.Columns.Clear()
+        For c = 0 To 5 : g.Columns.Add("c" & c, If(c Mod 2 = 1, CStr((c + 1) \ 2), "")) : Next
+        g.RowCount = 31
+        For c = 1 To 5 Step 2
+            g(c, 0).Tag = "A" & (c \ 2) : g(c, 4).Value = If(c = 3, "П", "А") : g(c, 5).Tag = "АС*8000*300*1" : g(c, 6).Value = "8" : g(c, 6).Tag = {0, 50, 80}(c \ 2) : g(c, 16).Tag = "0^0"
+        Next
+        g(2, 8).Value = "50" : g(4, 8).Value = "30" : g(2, 7).Value = "1" : g(4, 7).Value = "1"
+        m.DataGridView8P.Rows.Clear() : m.DataGridView8P.Rows.Add(True, "АС 50/8", Nothing, False, "1", "")
+        m.MASPROVODP = {"АС 50/8^82500^0,0000192^0,034^0,1^135^^^^^^^^^^^"}
+        m.ComboBox50P.SelectedIndex = 1 : m.ComboBox7.SelectedIndex = 0 : m.ComboBox8.SelectedIndex = 0
+        m.ToolStripButton21.PerformClick()
+        Dim f = ZENTATIX.My.MyProject.Forms.Механика_редактор_профиля
+        Assert.Equal(3, f.ToolStripComboBox1.Items.Count)
+        Dim seen As New List(Of String), t = МеханикаTests.Закрывать(seen)
+        f.ToolStripButton8.PerformClick()
+        t.Stop()
+        Dim ms = m.Activdoc99.ModelSpace, w As New List(Of Double())
+        For i = 0 To ms.Count - 1
+            If ms.Item(i).ObjectName = "AcDb2dPolyline" Then Assert.NotEqual("B1", CStr(ms.Item(i).Handle)) : w.Add(CType(ms.Item(i).Coordinates, Double()))
+        Next
+        Assert.Equal(2, w.Count)
+        ' Supports of equal height: the sag at mid-span is γ·L²/(8σ) below the suspension point (8 + 8 m).
+        Dim s = CDbl(g(1, 21).Value), y = CDbl(g(1, 22).Value)
+        Assert.Equal(16 - y * 50 ^ 2 / (8 * s), Enumerable.Range(0, w(0).Length \ 3).Min(Function(i) w(0)(3 * i + 1)), 2)
+        Assert.Equal({0.0, 16.0}, {w(0)(0), w(0)(1)})
     End Sub
 End Class
