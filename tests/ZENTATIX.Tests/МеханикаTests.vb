@@ -124,3 +124,20 @@ Public Class МеханикаПрофильTests
         Assert.Equal({0.0, 16.0}, {w(0)(0), w(0)(1)})
     End Sub
 End Class
+
+Public Class МеханикаПроверкаTests
+    ' The check before a rebuild: no wires, then a span without its length.
+    <Fact>
+    Public Sub CheckNamesWhatIsMissing()
+        Dim m = ZENTATIX.My.MyProject.Forms.Механика, e = ""
+        m.DataGridView8P.Rows.Clear()
+        m.PROVERKIRASCHETALINIA(e)
+        Assert.Equal("Не выбраны провода/тросы!!!", e)
+        m.DataGridView8P.Rows.Add(True, "АС 50/8", Nothing, False, "1", "") : m.MASPROVODP = {"x"}
+        m.DataGridView2P.Columns.Clear()
+        For c = 0 To 3 : m.DataGridView2P.Columns.Add("c" & c, "") : Next
+        m.DataGridView2P.RowCount = 31 : m.DataGridView2P(1, 0).Value = "7"
+        e = "" : m.PROVERKIRASCHETALINIA(e)
+        Assert.Equal("Не задана длина пролёта у опоры 7!!!", e)
+    End Sub
+End Class
