@@ -17,16 +17,28 @@ Partial Public Class Механика
     ' 0 name, 1 E МПа, 2 α 1/°C, 3 γ own weight, 4 γ with ice (Н/м·мм²), 5 σ allowed МПа, 16 spans of the section.
     Sub IZM(i As Integer)
         DataGridView1P.Columns(i).HeaderCell.Tag = 1
-        ToolStripButton18.Visible = False
     End Sub
 
-    ' Span columns (even) of DataGridView1P get the distance between the pickets (row 12) of their supports.
+    ' Ruling span (row 9) of every span of the route grid, by anchored section: a section ends at
+    ' a support marked "А" (row 4) or at the last support; span lengths are in row 8.
     Sub PERDLIN()
-        For c As Integer = 2 To DataGridView1P.ColumnCount - 2 Step 2
-            Dim a As Double, b As Double
-            If Double.TryParse(DataGridView1P(c - 1, 12).Value & "", a) And Double.TryParse(DataGridView1P(c + 1, 12).Value & "", b) Then DataGridView1P(c, 8).Value = Format(Math.Abs(b - a), "0.00")
+        Dim a As Integer = 1
+        For c As Integer = 3 To DataGridView1P.ColumnCount - 1 Step 2
+            If c + 2 > DataGridView1P.ColumnCount - 1 OrElse CStr(DataGridView1P(c, 4).Value) = "А" Then PRIVPROLET(DataGridView1P, a, c) : a = c
         Next
     End Sub
+
+    Shared Function PRIVPROLET(g As DataGridView, xx As Integer, yy As Integer) As Double
+        Dim s3 As Double = 0, s1 As Double = 0, l As Double
+        For c As Integer = xx + 1 To yy - 1 Step 2
+            If Double.TryParse(CStr(g(c, 8).Value), l) Then s3 += l ^ 3 : s1 += l
+        Next
+        If s1 = 0 Then Return 0
+        For c As Integer = xx + 1 To yy - 1 Step 2
+            g(c, 9).Value = Format(Math.Sqrt(s3 / s1), "0.00")
+        Next
+        Return Math.Sqrt(s3 / s1)
+    End Function
 
     Sub PROVERKIRASCHETALINIA(ByRef sErr As String)
         If DataGridView8P.RowCount = 0 Then sErr = "Не выбраны провода/тросы!!!" : Exit Sub
@@ -38,26 +50,21 @@ Partial Public Class Механика
 
     ' Anchored section from support column xx to yy: ruling span into row 9 of its spans, and per regime
     ' (ComboBox50P order) σ and γ of each wire into rows 19+2m / 20+2m of its supports ("^" by wire).
-    ' xxx = 1 when a stress exceeds the allowed one.
+    ' The allowed stress holds at ice or, when that overstresses the wire at the minimum temperature, there;
+    ' xxx = 1 when a stress still exceeds it.
     Sub RASCHETPROVOD1(xx As Integer, yy As Integer, ByRef xxx As Integer)
         xxx = 0
-        Dim s3 As Double = 0, s1 As Double = 0
-        For c As Integer = xx + 1 To yy - 1 Step 2
-            Dim l As Double = DataGridView2P(c, 8).Value
-            s3 += l ^ 3 : s1 += l
-        Next
-        Dim Lr As Double = Math.Sqrt(s3 / s1)
-        For c As Integer = xx + 1 To yy - 1 Step 2
-            DataGridView2P(c, 9).Value = Format(Lr, "0.00")
-        Next
+        Dim Lr As Double = PRIVPROLET(DataGridView2P, xx, yy)
         Dim t() As Double = {TextBox34.Text, TextBox1.Text, TextBox2.Text, 15, 70, TextBox3.Text}
         Dim r(11) As String
         For k As Integer = 0 To DataGridView8P.RowCount - 1
             Dim f() As String = MASPROVODP(k).Split("^")
             Dim E As Double = f(1), a As Double = f(2), g1 As Double = f(3), g7 As Double = f(4), sd As Double = f(5)
+            Dim g0 As Double = g7, t0 As Double = t(0)
+            If SOST(sd, g7, t(0), g1, t(2), E, a, Lr) > sd Then g0 = g1 : t0 = t(2)
             For m As Integer = 0 To 5
                 Dim g As Double = If(m = 0, g7, g1)
-                Dim s As Double = SOST(sd, g7, t(0), g, t(m), E, a, Lr)
+                Dim s As Double = SOST(sd, g0, t0, g, t(m), E, a, Lr)
                 If s > sd * 1.0001 Then xxx = 1
                 r(2 * m) &= If(k = 0, "", "^") & Format(s, "0.000") : r(2 * m + 1) &= If(k = 0, "", "^") & Format(g, "0.000000")
             Next
@@ -78,17 +85,22 @@ Partial Public Class Механика
         Return s
     End Function
     ' РАСЧЕТ (F5): the span is calculated by Form2's wire calculation (its ToolStripButton28) on the
-    ' same-named inputs of this page and the climate; its results (DataGridView11), stresses and sags (12)
+    ' same-named inputs of this page and the climate panel; its results (DataGridView11), stresses and sags (12)
     ' and mounting table (15) come back into DataGridView1R, 3R and 4R.
     Private Sub ToolStripButton28_Click(sender As Object, e As EventArgs) Handles ToolStripButton28.Click
         Dim f = Form2, all As New List(Of Control)
-        VSE(TabPage1, all) : VSE(GroupBox1, all)
+        VSE(TabPage1, all) : VSE(SplitContainer10.Panel1, all)
         For Each k In {GetType(ComboBox), GetType(TextBox), GetType(DataGridView)}
-            For Each c In all.Where(Function(x) x.GetType() Is k)
+            For Each c In all.Where(Function(x) x.GetType() Is k AndAlso x IsNot DataGridView8)
                 Dim t = f.Controls.Find(c.Name, True)
                 If t.Length = 0 OrElse t(0).GetType() IsNot k Then Continue For
                 If k Is GetType(DataGridView) Then KOPIR(c, t(0), False) Else t(0).Text = c.Text
             Next
+        Next
+        ' Form2's wire list holds name, -, current tick, number (here columns 1, 3, 4).
+        f.DataGridView8.Rows.Clear() : f.DataGridView8.AllowUserToAddRows = False
+        For Each r As DataGridViewRow In DataGridView8.Rows
+            If Not r.IsNewRow Then f.DataGridView8.Rows.Add(r.Cells(1).Value, Nothing, CBool(If(r.Cells(3).Value, False)), r.Cells(4).Value)
         Next
         f.ToolStripButton28.PerformClick()
         KOPIR(f.DataGridView11, DataGridView1R, True) : KOPIR(f.DataGridView12, DataGridView3R, True) : KOPIR(f.DataGridView15, DataGridView4R, True)
@@ -102,7 +114,7 @@ Partial Public Class Механика
 
     ' Rows of a into b; with cols b takes a's columns, else values go by column index.
     Shared Sub KOPIR(a As DataGridView, b As DataGridView, cols As Boolean)
-        b.Rows.Clear()
+        b.Rows.Clear() : b.AllowUserToAddRows = a.AllowUserToAddRows
         If cols Then
             b.Columns.Clear()
             For Each c As DataGridViewColumn In a.Columns
