@@ -93,14 +93,16 @@ Public Module Cad
         Return New COMException(msg, &H80020009)
     End Function
 
-    ''' <summary>The next line of the ZENTATIX_CAD_PICKS script; a cancelled pick throws when none is left.</summary>
-    Friend Function NextPick(Optional cancel As Boolean = True) As String
+    ''' <summary>The next line of the ZENTATIX_CAD_PICKS script; a cancelled pick throws when none is left.
+    ''' The pick-first set (first) takes only a line starting with "!", so polling it leaves other answers alone.</summary>
+    Friend Function NextPick(Optional cancel As Boolean = True, Optional first As Boolean = False) As String
         Dim f = If(Environment.GetEnvironmentVariable("ZENTATIX_CAD_PICKS"), "")
         Dim t = If(f <> "" AndAlso IO.File.Exists(f), IO.File.GetLastWriteTimeUtc(f), Date.MinValue)
         If f <> PicksFile OrElse t <> PicksTime Then
             PicksFile = f : PicksTime = t
             Picks = New Queue(Of String)(If(t = Date.MinValue, {}, IO.File.ReadAllLines(f)))
         End If
+        If first Then Return If(Picks.Count > 0 AndAlso Picks.Peek().TrimStart().StartsWith("!"), Picks.Dequeue().Trim().Substring(1), Nothing)
         If Picks.Count = 0 Then
             If cancel Then Throw Err("Pick cancelled")
             Return Nothing

@@ -96,9 +96,10 @@ Public Class Doc
 
     Public ReadOnly Property PickfirstSelectionSet As SelSet
         Get
-            If First Is Nothing Then First = Picked(If(Cad.NextPick(False), ""))
+            Dim a = If(First Is Nothing, Cad.NextPick(False, True), Nothing)
+            If a IsNot Nothing Then First = Picked(a)
             Dim s As New SelSet With {.D = Me}
-            s.L.AddRange(First)
+            If First IsNot Nothing Then s.L.AddRange(First)
             Return s
         End Get
     End Property
