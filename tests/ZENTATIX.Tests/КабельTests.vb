@@ -8,6 +8,7 @@ Public Class КабельTests
         Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", Path.Combine(dir, "Трасса.dwg"))
         File.WriteAllText(Path.Combine(dir, "picks.txt"), picks)
         Environment.SetEnvironmentVariable("ZENTATIX_CAD_PICKS", Path.Combine(dir, "picks.txt"))
+        For Each w In Application.OpenForms.OfType(Of ZENTATIX.Кабель_основная).ToList() : w.Close() : Next
         Dim p = ZENTATIX.My.MyProject.Forms.Первоначальная
         p.MOZHNO10 = 1
         If Not p.Visible Then p.Show()
