@@ -1,4 +1,17 @@
+' The program reads numbers in the Russian form; each test runs so and gives the culture back.
+Public MustInherit Class МеханикаБаза
+    Implements IDisposable
+    Private ReadOnly c As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+    Sub New()
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ru-RU")
+    End Sub
+    Sub Dispose() Implements IDisposable.Dispose
+        Threading.Thread.CurrentThread.CurrentCulture = c
+    End Sub
+End Class
+
 Public Class МеханикаTests
+    Inherits МеханикаБаза
     ' Closes each message box as it comes up, keeping its text.
     Friend Shared Function Закрывать(seen As List(Of String)) As Timer
         Dim t As New Timer() With {.Interval = 200}
@@ -15,7 +28,6 @@ Public Class МеханикаTests
     ' the stresses and sags and the mounting table of Механика.
     <Fact>
     Public Sub SpanOf60mGivesStressesAndSags()
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ru-RU")
         Dim m = ZENTATIX.My.MyProject.Forms.Механика
         m.TextBox4.Text = "25" : m.TextBox5.Text = "500" : m.TextBox6.Text = "10" : m.ComboBox1.SelectedIndex = 1
         m.TextBox32.Text = "60" : m.TextBox20.Text = "9" : m.TextBox28.Text = "9" : m.TextBox26.Text = "0" : m.TextBox27.Text = "0" : m.TextBox30.Text = "1"
@@ -43,9 +55,9 @@ Public Class МеханикаTests
 End Class
 
 Public Class МеханикаРедакторTests
+    Inherits МеханикаБаза
     ' Route of three supports with spans of 50 and 30 m (rows 8), all intermediate.
     Friend Shared Function Трасса() As ZENTATIX.Механика
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ru-RU")
         Dim m = ZENTATIX.My.MyProject.Forms.Механика
         Dim g = m.DataGridView1P
         g.Columns.Clear()
@@ -80,11 +92,11 @@ Public Class МеханикаРедакторTests
 End Class
 
 Public Class МеханикаПрофильTests
+    Inherits МеханикаБаза
     ' Anchored section of three supports (x 0, 50, 80) in the profile drawing with an old wire line:
     ' the rebuild deletes it and draws one wire polyline per span, sagging as the state equation gives.
     <Fact>
     Public Sub RebuildRedrawsTheWirePolylines()
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ru-RU")
         Dim d = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName()) & ".dwg"
         Dim l As New List(Of String) From {"ZENTATIX-CAD 1"}
         For i = 0 To 2
@@ -126,6 +138,7 @@ Public Class МеханикаПрофильTests
 End Class
 
 Public Class МеханикаПроверкаTests
+    Inherits МеханикаБаза
     ' The check before a rebuild: no wires, then a span without its length.
     <Fact>
     Public Sub CheckNamesWhatIsMissing()
