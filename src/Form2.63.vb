@@ -3,15 +3,15 @@ Partial Public Class Form2
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' This is a single CellClick handler for DataGridView13 that dispatches by column: 12 deletes,
+    ''' This is a single CellClick handler for DataGridView13 (and DataGridView130's delete) by column: 12 deletes,
     ''' 8 shows information and 11 splits an assembly. Each block swallows its own exceptions. Exit
     ''' Sub in any block ends the whole handler.
     ''' </summary>
-    Private Sub DataGridView13_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView13.CellClick
+    Private Sub DataGridView13_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView13.CellClick, DataGridView130.CellClick
         'УДАЛЕНИЕ СТРОКИ ИЗ ТАБЛИЦЫ
         Try
             ' Delete button.
-            If DataGridView13.CurrentCell.ColumnIndex = 12 Then 'если нажата кнопка удаления строки таблицы
+            If sender.CurrentCell.ColumnIndex = 12 Then 'если нажата кнопка удаления строки таблицы
 
                 ' VidSPEC 3 edits DataGridView130. The row to delete is taken from that grid's
                 ' current row, not from the clicked cell.

@@ -36,23 +36,53 @@ Partial Public Class Form2
     End Sub
 
     ''' <summary>
-    ''' Poles (blocks Блок_Опора_Нилед) of line lin in the drawing, or in ss when given, into
-    ''' DataGridView104: number, mark, wire, line; in range mode only numbers TextBox100..200.
+    ''' Poles (blocks Блок_Опора_Нилед) of line lin in the drawing, or in ss when given; with one line and
+    ''' CheckBox2 off only numbers TextBox100..200. A row of DataGridView100 each: tick, №, mark, project,
+    ''' the mark's Опора specification "stand*maker*count*шт.*items" fitted to its wires (SPEC), branches,
+    ''' header, extras of attribute 9 "N]name;line*items". Wires of the callout with the span lengths into
+    ''' DataGridView101; the line into ToolStripComboBox1, the optional extras of its marks (Опора 12
+    ''' parts 1–3, 16) as masdop1 rows "name^0" / items, as the preliminary list offers them.
     ''' NAIDENO is 1 when the line has such poles; SOOBSHENIE tells of marks missing in Опора.
     ''' </summary>
     Sub zapolnenie10(lin As String, ByRef NAIDENO As Integer, ByRef SOOBSHENIE As String, Optional ss As Object = Nothing)
-        Dim a = 0.0, z = Double.MaxValue
-        If TextBox100.Visible AndAlso IsNumeric(TextBox100.Text) Then a = CDbl(TextBox100.Text)
-        If TextBox200.Visible AndAlso IsNumeric(TextBox200.Text) Then z = CDbl(TextBox200.Text)
+        Dim a = 0.0, z = Double.MaxValue, T = Form1.Database1DataSet1, j = ToolStripComboBox1.Items.Count + 1, m = 0
+        If Button17.Text = "Выбрать несколько линий" And Not CheckBox2.Checked Then
+            If IsNumeric(TextBox100.Text) Then a = CDbl(TextBox100.Text)
+            If IsNumeric(TextBox200.Text) Then z = CDbl(TextBox200.Text)
+        End If
         For Each o In If(ss, Activdoc.ModelSpace)
             If o.ObjectName <> "AcDbBlockReference" OrElse o.EffectiveName <> "Блок_Опора_Нилед" OrElse o.Layer <> lin Then Continue For
             Dim at = o.GetAttributes(), nm = (at(1).TextString & "\P").Split({"\P"}, StringSplitOptions.None), n = nm(0)
             If IsNumeric(n) AndAlso (CDbl(n) < a OrElse CDbl(n) > z) Then Continue For
             NAIDENO = 1
-            DataGridView104.Rows.Add(n, nm(1), at(0).TextString, lin)
-            If Not Form1.Database1DataSet1.Опора.Rows.Cast(Of DataRow).Any(Function(r) r(1).ToString = nm(1)) Then
+            If ToolStripComboBox1.Items.IndexOf(lin) < 0 Then ToolStripComboBox1.Items.Add(lin)
+            Dim pr = "", sp = "0", rz = "", d = at(9).TextString & ""
+            Try : Form1.OBRVIN(at, at(2).TextString, pr) : Catch : End Try
+            Dim L = CDbl(o.GetDynamicBlockProperties()(0).Value) / Form1.MASHTAB
+            For Each w In pr.Split(";"c).Select(Function(x) x.Trim()).Where(Function(x) x <> "")
+                Dim k = DataGridView101.Rows.Cast(Of DataGridViewRow).FirstOrDefault(Function(x) x.Cells(1).Value & "" = w)
+                If k Is Nothing Then
+                    Dim p = T.Провода_Ункомтех.Rows.Cast(Of DataRow).FirstOrDefault(Function(x) x(1) & " " & x(2) = w)
+                    k = DataGridView101.Rows(DataGridView101.Rows.Add(True, w, "0", "", If(p Is Nothing, "", p(7) & "")))
+                End If
+                k.Cells(2).Value = CStr(CDbl(k.Cells(2).Value) + L)
+            Next
+            Dim r = T.Опора.Rows.Cast(Of DataRow).Where(Function(x) x(1).ToString = nm(1)).OrderBy(Function(x) If(x(11).ToString = at(2).TextString, 0, 1)).FirstOrDefault()
+            If r Is Nothing Then
                 SOOBSHENIE &= "На линии: " & lin & " опора №" & n & " (" & nm(1) & ") нет в базе!" & vbCr
+            Else
+                Dim v = (r(12) & "^^^").Split("^"c)
+                sp = r(4).ToString.Split("^"c)(0) & "*" & r(5) & "*шт." & If(v(0) <> "", "*" & v(0), "")
+                Try : Form1.SPEC(sp, pr, "", rz) : Catch : End Try
+                Dim ex = {"Абонентское ответвление (1-фазное)*" & v(1), "Абонентское ответвление (3-фазное)*" & v(2), "Магистральное ответвление*" & v(3)}.Concat(r(16).ToString.Split("^"c).Select(Function(x) x.Substring(x.IndexOf("]") + 1)))
+                For Each x In ex.Where(Function(q) q.Contains("*") AndAlso Not q.EndsWith("*"))
+                    Dim q = nm(1) & ": " & x.Remove(x.IndexOf("*")) & "^0"
+                    If m > 100 OrElse j > 20 OrElse Enumerable.Range(0, m).Any(Function(i) masdop1(j, i, 0) = q) Then Continue For
+                    masdop1(j, m, 0) = q : masdop1(j, m, 1) = x.Substring(x.IndexOf("*") + 1) : m += 1
+                Next
             End If
+            If d <> "" And d <> "0" Then d = String.Join("^", d.Split("^"c).Select(Function(x) If(x.Contains("*"), x.Insert(x.IndexOf("*"), ";" & lin), x & ";" & lin)))
+            DataGridView100.Rows.Add(True, n, nm(1), at(2).TextString, sp, "0", "№" & n, If(d = "", "0", d), "", "", "", "", rz)
         Next
     End Sub
 End Class
