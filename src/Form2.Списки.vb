@@ -24,6 +24,7 @@ Module Списки
     Sub Пронумеровать(g As DataGridView, вид As Integer, r0 As Integer)
         Dim a = 1, b = 1, c = 1, f = 0
         For i = r0 To g.RowCount - 1
+            If g.Rows(i).IsNewRow Then Continue For
             Dim v = "", p = g(0, i).Style.BackColor = Color.FromArgb(255, 192, 192), y = g(1, i).Style.BackColor = Color.Yellow
             If вид = 0 And Not p Then
                 v = CStr(a) : a += 1
@@ -61,7 +62,7 @@ Module Списки
         Dim i = 0
         Do While i < g.RowCount
             Dim k = i
-            Do While k < g.RowCount AndAlso Not h(k) : k += 1 : Loop
+            Do While k < g.RowCount AndAlso Not h(k) AndAlso Not g.Rows(k).IsNewRow : k += 1 : Loop
             Dim n = Enumerable.Range(i, k - i).Select(Function(x) g(0, x).Value).ToList()
             Dim r = Enumerable.Range(i, k - i).Select(Function(x) g.Rows(x)).OrderBy(Function(x) x.Cells(1).Value & "", StringComparer.CurrentCulture).ToList()
             For Each x In r : g.Rows.Remove(x) : Next

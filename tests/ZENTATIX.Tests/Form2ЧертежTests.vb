@@ -1,0 +1,145 @@
+Imports System.IO
+
+' Form2: specification from the drawing (J11, J12) and editing of the lists (J8).
+Public Class Form2ЧертежTests
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) TypeOf x Is ZENTATIX.ToastForm).ToList
+            f.Dispose()
+        Next
+    End Sub
+
+    ' Clicks Yes/OK of every message box until disposed.
+    Private Class Отвечать
+        Implements IDisposable
+        Dim стоп As Boolean
+        Sub New()
+            Dim t As New Threading.Thread(Sub()
+                                              Do Until стоп
+                                                  Threading.Thread.Sleep(300)
+                                                  Using p = Process.Start(New ProcessStartInfo("xdotool", "search --onlyvisible --name ^(Yes|OK)$ mousemove --window %1 5 5 click 1") With {.UseShellExecute = False})
+                                                      p.WaitForExit()
+                                                  End Using
+                                              Loop
+                                          End Sub) With {.IsBackground = True}
+            t.Start()
+        End Sub
+        Sub Dispose() Implements IDisposable.Dispose
+            стоп = True
+        End Sub
+    End Class
+
+    Private Shared Sub Строка(t As DataTable, ParamArray p() As Object)
+        Dim r = t.NewRow()
+        For i = 0 To p.Length - 1 Step 2 : r(CInt(p(i))) = p(i + 1) : Next
+        t.Rows.Add(r)
+    End Sub
+
+    ' A line ВЛ-1 of three poles П10-1 (spans 50 and 30 m) with wire СИП-2 3х50; each pole: stand СВ95-3
+    ' and 3 insulators ШН-1. Button4 reads it into the element lists.
+    Private Shared Function Линия() As ZENTATIX.Form2
+        Dim d = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", d & ".dwg")
+        File.WriteAllLines(d & ".txt", {"0,0", "30,40", "60,40"}) : Environment.SetEnvironmentVariable("ZENTATIX_CAD_PICKS", d & ".txt")
+        Dim f1 = ZENTATIX.My.MyProject.Forms.Form1, ds = f1.Database1DataSet1
+        If ds.Опора.Select("Имя = 'П10-1'").Length = 0 Then
+            Строка(ds.Опора, 1, "П10-1", 11, "ВЛ 0,4 кВ", 4, "СВ95-3*Завод", 5, "1", 12, "ШН-1 Завод*3*шт.", 16, "1]ЗУ-1*ЗУ Завод*1*шт.")
+            Строка(ds._Стойка_ж_б, 1, "СВ95-3", 2, "Стойка железобетонная", 5, "1", 10, "Железобетонные элементы", 11, "Завод", 12, "ГОСТ 1")
+            Строка(ds.Каталог, 1, "ШН-1", 2, "Изолятор штыревой", 4, "500", 6, "Линейная арматура", 10, "Завод", 12, "ГОСТ 2", 13, "шт.", 16, "")
+            Строка(ds.Провода_Ункомтех, 1, "СИП-2", 2, "3х50", 4, "200", 5, "Провод самонесущий", 7, "Завод", 16, "ГОСТ 3")
+        End If
+        f1.ComboBox1.Items.Clear() : f1.ComboBox1.Items.Add("ВЛ 0,4 кВ") : f1.ComboBox1.SelectedIndex = 0
+        f1.TextBox1.Text = "ВЛ-1" : f1.DataGridView2.Rows.Clear() : f1.DataGridView2.Rows.Add("СИП-2 3х50", "1")
+        f1.POSTROENIE(False)
+        Dim f = ZENTATIX.My.MyProject.Forms.Form2
+        f.Show()
+        For k = 1 To 200
+            Application.DoEvents()
+            If Not f.BackgroundWorker1.IsBusy AndAlso f.Activdoc IsNot Nothing Then Exit For
+            Threading.Thread.Sleep(50)
+        Next
+        Dim c As Control = f.Button4
+        Do Until c Is Nothing
+            If TypeOf c Is TabPage Then CType(c.Parent, TabControl).SelectedTab = c
+            c = c.Parent
+        Loop
+        Dim i = f.CheckedListBox1.Items.IndexOf("ВЛ-1")
+        f.CheckedListBox1.SetItemChecked(If(i < 0, f.CheckedListBox1.Items.Add("ВЛ-1"), i), True)
+        f.ComboBox10.Text = "ВЛ-1" : f.CheckBox2.Checked = True : f.TextBox19.Text = "5"
+        f.Button4.PerformClick()
+        Return f
+    End Function
+
+    Private Shared Function Строки(g As DataGridView) As IEnumerable(Of DataGridViewRow)
+        Return g.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow)
+    End Function
+
+    Private Shared Function Кол(g As DataGridView, имя As String, Optional c As Integer = 5) As String
+        Return Строки(g).First(Function(r) CStr(r.Cells(2).Value) = имя).Cells(c).Value
+    End Function
+
+    ' J11 + J12: the poles, wire length and extras of the line; the general list: 80 m + 5 % = 84 m of
+    ' wire, 3 stands, 3 × 3 = 9 insulators.
+    <Fact>
+    Public Sub ОбщаяСпецификацияПоЧертежу()
+        Using New Отвечать()
+            Dim f = Линия()
+            Assert.Equal({"1", "2", "3"}, Строки(f.DataGridView100).Select(Function(r) CStr(r.Cells(1).Value)))
+            Assert.Equal("СВ95-3*Завод*1*шт.*ШН-1 Завод*3*шт.", f.DataGridView100(4, 0).Value)
+            Assert.Equal(80.0, CDbl(f.DataGridView101(2, 0).Value), 3)
+            Assert.Equal("П10-1: ЗУ-1", f.DataGridView10(0, 0).Value)
+            f.ToolStripButton21.PerformClick()
+            Dim g = f.DataGridView13
+            Assert.Equal("84", Кол(g, "СИП-2 3х50"))
+            Assert.Equal("3", Кол(g, "СВ95-3"))
+            Assert.Equal("9", Кол(g, "ШН-1"))
+            f.Hide()
+        End Using
+    End Sub
+
+    ' J12: the per-pole list has a column for each pole with its 3 insulators.
+    <Fact>
+    Public Sub ПоопорнаяСпецификацияПоЧертежу()
+        Using New Отвечать()
+            Dim f = Линия()
+            f.ToolStripButton33.PerformClick()
+            Dim g = f.DataGridView130
+            Assert.Equal({"№1", "№2", "№3"}, Enumerable.Range(g.ColumnCount - 3, 3).Select(Function(c) g.Columns(c).HeaderText))
+            Assert.Equal({"3", "3", "3"}, Enumerable.Range(g.ColumnCount - 3, 3).Select(Function(c) CStr(Кол(g, "ШН-1", c))))
+            f.Hide()
+        End Using
+    End Sub
+
+    ' J8: numbering by sections (pink) and categories (yellow): 1, 1.1, 1.1.1, 1.1.2, 2, 2.1.
+    <Fact>
+    Public Sub НумерацияРазделов()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form2, g = f.DataGridView5
+        g.Rows.Clear()
+        For Each n In {"Р1", "К1", "а", "б", "Р2", "в"} : g.Rows.Add("", n) : Next
+        For Each i In {0, 4} : g(0, i).Style.BackColor = System.Drawing.Color.FromArgb(255, 192, 192) : Next
+        g(1, 1).Style.BackColor = System.Drawing.Color.Yellow
+        f.ToolStripMenuItem49.PerformClick()
+        Assert.Equal({"1", "1.1", "1.1.1", "1.1.2", "2", "2.1"}, Строки(g).Select(Function(r) CStr(r.Cells(0).Value)))
+        f.ToolStripMenuItem50.PerformClick()
+        Assert.Equal({"", "1", "1.1", "1.2", "", "1.3"}, Строки(g).Select(Function(r) CStr(r.Cells(0).Value)))
+    End Sub
+
+    ' J8: sorting keeps each category's rows under it, numbers stay in place; a row moves down and up.
+    <Fact>
+    Public Sub СортировкаИПеремещение()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form2, g = f.DataGridView5
+        g.Rows.Clear()
+        For Each n In {"К1", "в", "а", "К2", "б"} : g.Rows.Add("", n, n & "!") : Next
+        For Each i In {0, 3} : g(1, i).Style.BackColor = System.Drawing.Color.Yellow : Next
+        f.ToolStripMenuItem50.PerformClick()
+        ZENTATIX.Списки.Сортировать(g)
+        Dim v = Function() String.Join(" ", Строки(g).Select(Function(r) r.Cells(0).Value & r.Cells(1).Value & r.Cells(2).Value))
+        Assert.Equal("1К1К1! 1.1аа! 1.2вв! 2К2К2! 2.1бб!", v())
+        g.CurrentCell = g(1, 1)
+        f.ToolStripButton12.PerformClick()
+        Assert.Equal("1К1К1! 1.1вв! 1.2аа! 2К2К2! 2.1бб!", v())
+        f.ToolStripButton14.PerformClick()
+        Assert.Equal("1К1К1! 1.1аа! 1.2вв! 2К2К2! 2.1бб!", v())
+    End Sub
+End Class
