@@ -16,119 +16,7 @@ Partial Public Class Form2
                 ' VidSPEC 3 edits DataGridView130. The row to delete is taken from that grid's
                 ' current row, not from the clicked cell.
                 If VidSPEC = 3 Then 'монтажные таблицы отдельно
-
-                    Dim i As String()
-                    Dim itt = -1
-                    itt = DataGridView130.CurrentRow.Index
-
-                    ' Column 0 holds "N" for a group header and "N.M" for a member row. Two parts
-                    ' means only this single row is deleted.
-                    i = DataGridView130.Item(0, itt).Value.ToString.Split(".")
-                    If i.Length = 2 Then
-                        'удаляем строку
-                        DataGridView130.Rows.RemoveAt(itt)
-
-                        ' After the removal, itt points at the row that followed the deleted one.
-                        ' Each following member's second part is lowered by one. For example,
-                        ' deleting 3.2 from 3.1 to 3.4 turns 3.3 and 3.4 into 3.2 and 3.3.
-                        For ii = itt To DataGridView130.Rows.Count - 1
-                            'перенумеруем строки
-                            i = DataGridView130.Item(0, ii).Value.ToString.Split(".")
-                            ' The first row without a dot is the next group header, and rows from
-                            ' there on keep their numbers.
-                            If i.Length = 1 Then Exit For
-                            DataGridView130.Item(0, ii).Value = i(0) & "." & CStr(CInt(i(1) - 1))
-                        Next
-                    Else
-                        'удаляем строку
-
-
-                        Dim msg1 As String = ""
-                        Dim msg_about As String = ""
-                        msg1 = "Вы уверены, что хотите удалить всю группу из ТАБЛИЦЫ???"
-                        ' Dialog title.
-                        msg_about = "Сообщение"
-                        Dim Style4 = MsgBoxStyle.YesNoCancel
-                        ' Only Yes continues. Any other answer leaves the handler without changes.
-                        Dim Response4 = MsgBox(msg1, Style4 + MsgBoxStyle.Question + TopMostMsg, msg_about)
-                        ' Stop on No.
-                        If Response4 = MsgBoxResult.No Then Exit Sub
-                        If Response4 = MsgBoxResult.Cancel Then Exit Sub
-                        If Response4 = MsgBoxResult.Abort Then Exit Sub
-                        If Response4 = MsgBoxResult.Ignore Then Exit Sub
-                        ' Remove the group header first.
-                        DataGridView130.Rows.RemoveAt(itt)
-                        For ii = itt To DataGridView130.Rows.Count - 1
-                            i = DataGridView130.Item(0, ii).Value.ToString.Split(".")
-                            If i.Length = 1 Then
-                                ' itt records where the next group begins.
-                                itt = ii
-                                Exit For
-                            End If
-                            ' RemoveAt shifts the next row into index ii, so ii is stepped back
-                            ' and the same index is read again on the next pass. The loop removes
-                            ' member rows until it reaches the next row whose number has no dot,
-                            ' which is the next group header.
-                            DataGridView130.Rows.RemoveAt(ii)
-                            ii = ii - 1
-                        Next
-                        'перенумеруем строки
-                        Try
-                            ' Full renumbering. Green in column 0 marks a section row, which gets
-                            ' an empty number. Yellow in column 1 marks a group header, which gets
-                            ' N and resets the member counter. For example, yellow, plain, plain,
-                            ' yellow, plain become 1, 1.1, 1.2, 2, 2.1.
-                            Dim yy% = 1
-                            Dim yy2% = 1
-                            ' Scan every row.
-                            For item As Integer = 0 To DataGridView130.RowCount - 1
-                                With DataGridView130
-
-                                    ' Section rows carry no number.
-                                    If DataGridView130.Item(0, item).Style.BackColor <> Color.Green Then
-                                        If DataGridView130.Item(1, item).Style.BackColor = Color.Yellow Then
-                                            ' Number the header.
-                                            DataGridView130.Item(0, item).Value = CStr(yy)
-                                            ' Move to the next header number.
-                                            yy += 1
-                                            ' Restart the member count.
-                                            yy2 = 1
-                                        Else
-                                            ' yy has already moved past the current header, so yy
-                                            ' - 1 is that header's number. Rows before any header
-                                            ' get "0.M".
-                                            DataGridView130.Item(0, item).Value = CStr(yy - 1) & "." & CStr(yy2)
-                                            ' Next member number.
-                                            yy2 += 1
-                                        End If
-                                    Else
-                                        ' Section rows get an empty number.
-                                        DataGridView130.Item(0, item).Value = ""
-                                    End If
-                                End With
-
-                            Next
-
-                        Catch ex As Exception 'проверьте правильность названий имен компонентов
-                        End Try
-                    End If
-
-                    'если данных нет, то убираем из таблицы поле для разбивки
-                    Try
-                        ' Column 11 is the split button. It is hidden first and shown again only
-                        ' if some row has a split spec in column 10.
-                        DataGridView130.Columns(11).Visible = False
-                        ' Scan every row.
-                        For item As Integer = 0 To DataGridView130.Rows.Count - 1
-                            If DataGridView130.Item(10, item).Value <> "" And DataGridView130.Item(10, item).Value <> Nothing Then
-                                DataGridView130.Columns(11).Visible = True
-                                Exit For
-                            End If
-                        Next
-
-                    Catch ex As Exception 'проверьте правильность названий имен компонентов
-
-                    End Try
+                    Удалить_поопорно(DataGridView130)
                 Else
                     Dim i As String()
                     'если удялем строку не по узлу
@@ -928,6 +816,125 @@ promejytok:
 
         End Try
 
+    End Sub
+
+    ''' <summary>
+    ''' Delete button of a per-pole list (DataGridView130, DataGridView500): its position ("N.M"), or the whole group
+    ''' after asking, then numbered again.
+    ''' </summary>
+    Sub Удалить_поопорно(DataGridView130 As DataGridView)
+                    Dim i As String()
+                    Dim itt = -1
+                    itt = DataGridView130.CurrentRow.Index
+
+                    ' Column 0 holds "N" for a group header and "N.M" for a member row. Two parts
+                    ' means only this single row is deleted.
+                    i = DataGridView130.Item(0, itt).Value.ToString.Split(".")
+                    If i.Length = 2 Then
+                        'удаляем строку
+                        DataGridView130.Rows.RemoveAt(itt)
+
+                        ' After the removal, itt points at the row that followed the deleted one.
+                        ' Each following member's second part is lowered by one. For example,
+                        ' deleting 3.2 from 3.1 to 3.4 turns 3.3 and 3.4 into 3.2 and 3.3.
+                        For ii = itt To DataGridView130.Rows.Count - 1
+                            'перенумеруем строки
+                            i = DataGridView130.Item(0, ii).Value.ToString.Split(".")
+                            ' The first row without a dot is the next group header, and rows from
+                            ' there on keep their numbers.
+                            If i.Length = 1 Then Exit For
+                            DataGridView130.Item(0, ii).Value = i(0) & "." & CStr(CInt(i(1) - 1))
+                        Next
+                    Else
+                        'удаляем строку
+
+
+                        Dim msg1 As String = ""
+                        Dim msg_about As String = ""
+                        msg1 = "Вы уверены, что хотите удалить всю группу из ТАБЛИЦЫ???"
+                        ' Dialog title.
+                        msg_about = "Сообщение"
+                        Dim Style4 = MsgBoxStyle.YesNoCancel
+                        ' Only Yes continues. Any other answer leaves the handler without changes.
+                        Dim Response4 = MsgBox(msg1, Style4 + MsgBoxStyle.Question + TopMostMsg, msg_about)
+                        ' Stop on No.
+                        If Response4 = MsgBoxResult.No Then Exit Sub
+                        If Response4 = MsgBoxResult.Cancel Then Exit Sub
+                        If Response4 = MsgBoxResult.Abort Then Exit Sub
+                        If Response4 = MsgBoxResult.Ignore Then Exit Sub
+                        ' Remove the group header first.
+                        DataGridView130.Rows.RemoveAt(itt)
+                        For ii = itt To DataGridView130.Rows.Count - 1
+                            i = DataGridView130.Item(0, ii).Value.ToString.Split(".")
+                            If i.Length = 1 Then
+                                ' itt records where the next group begins.
+                                itt = ii
+                                Exit For
+                            End If
+                            ' RemoveAt shifts the next row into index ii, so ii is stepped back
+                            ' and the same index is read again on the next pass. The loop removes
+                            ' member rows until it reaches the next row whose number has no dot,
+                            ' which is the next group header.
+                            DataGridView130.Rows.RemoveAt(ii)
+                            ii = ii - 1
+                        Next
+                        'перенумеруем строки
+                        Try
+                            ' Full renumbering. Green in column 0 marks a section row, which gets
+                            ' an empty number. Yellow in column 1 marks a group header, which gets
+                            ' N and resets the member counter. For example, yellow, plain, plain,
+                            ' yellow, plain become 1, 1.1, 1.2, 2, 2.1.
+                            Dim yy% = 1
+                            Dim yy2% = 1
+                            ' Scan every row.
+                            For item As Integer = 0 To DataGridView130.RowCount - 1
+                                With DataGridView130
+
+                                    ' Section rows carry no number.
+                                    If DataGridView130.Item(0, item).Style.BackColor <> Color.Green Then
+                                        If DataGridView130.Item(1, item).Style.BackColor = Color.Yellow Then
+                                            ' Number the header.
+                                            DataGridView130.Item(0, item).Value = CStr(yy)
+                                            ' Move to the next header number.
+                                            yy += 1
+                                            ' Restart the member count.
+                                            yy2 = 1
+                                        Else
+                                            ' yy has already moved past the current header, so yy
+                                            ' - 1 is that header's number. Rows before any header
+                                            ' get "0.M".
+                                            DataGridView130.Item(0, item).Value = CStr(yy - 1) & "." & CStr(yy2)
+                                            ' Next member number.
+                                            yy2 += 1
+                                        End If
+                                    Else
+                                        ' Section rows get an empty number.
+                                        DataGridView130.Item(0, item).Value = ""
+                                    End If
+                                End With
+
+                            Next
+
+                        Catch ex As Exception 'проверьте правильность названий имен компонентов
+                        End Try
+                    End If
+
+                    'если данных нет, то убираем из таблицы поле для разбивки
+                    Try
+                        ' Column 11 is the split button. It is hidden first and shown again only
+                        ' if some row has a split spec in column 10.
+                        DataGridView130.Columns(11).Visible = False
+                        ' Scan every row.
+                        For item As Integer = 0 To DataGridView130.Rows.Count - 1
+                            If DataGridView130.Item(10, item).Value <> "" And DataGridView130.Item(10, item).Value <> Nothing Then
+                                DataGridView130.Columns(11).Visible = True
+                                Exit For
+                            End If
+                        Next
+
+                    Catch ex As Exception 'проверьте правильность названий имен компонентов
+
+                    End Try
     End Sub
 
 

@@ -9,6 +9,16 @@ Partial Public Class Form2
         Пронумеровать(DataGridView33, If(sender Is ToolStripMenuItem46, 0, 2), 0)
     End Sub
 
+    ' Mirror of DataGridView5's click for the per-pole list: 12 deletes as DataGridView130's delete, 8 opens the
+    ' catalogue card of mark (or name) and maker.
+    Private Sub DataGridView500_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView500.CellClick
+        Try
+            If e.ColumnIndex = 12 Then Удалить_поопорно(DataGridView500)
+            If e.ColumnIndex = 8 Then Form1.INFOKATALOG(If(DataGridView500(2, e.RowIndex).Value & "" <> "", DataGridView500(2, e.RowIndex).Value, DataGridView500(1, e.RowIndex).Value) & " " & DataGridView500(3, e.RowIndex).Value)
+        Catch
+        End Try
+    End Sub
+
     Private Sub ToolStripButton64_Click(sender As Object, e As EventArgs) Handles ToolStripButton64.Click
         If MsgBox("Отсортировать таблицу по алфавиту???", MsgBoxStyle.YesNoCancel + vbQuestion + TopMostMsg, "Сообщение") = MsgBoxResult.Yes Then Сортировать(DataGridView5)
     End Sub

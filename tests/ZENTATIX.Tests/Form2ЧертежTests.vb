@@ -89,6 +89,9 @@ Public Class Form2ЧертежTests
             Assert.Equal("СВ95-3*Завод*1*шт.*ШН-1 Завод*3*шт.", f.DataGridView100(4, 0).Value)
             Assert.Equal(80.0, CDbl(f.DataGridView101(2, 0).Value), 3)
             Assert.Equal("П10-1: ЗУ-1", f.DataGridView10(0, 0).Value)
+            ' The pole's button (column 3) lists its specification in DataGridView104.
+            GetType(ZENTATIX.Form2).GetMethod("DataGridView100_CellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f.DataGridView100, New DataGridViewCellEventArgs(3, 0)})
+            Assert.Equal({"ШН-1 Завод", "3", "шт."}, {f.DataGridView104(0, 0).Value, f.DataGridView104(1, 0).Value, f.DataGridView104(2, 0).Value})
             f.ToolStripButton21.PerformClick()
             Dim g = f.DataGridView13
             Assert.Equal("84", Кол(g, "СИП-2 3х50"))
@@ -107,6 +110,10 @@ Public Class Form2ЧертежTests
             Dim g = f.DataGridView130
             Assert.Equal({"№1", "№2", "№3"}, Enumerable.Range(g.ColumnCount - 3, 3).Select(Function(c) g.Columns(c).HeaderText))
             Assert.Equal({"3", "3", "3"}, Enumerable.Range(g.ColumnCount - 3, 3).Select(Function(c) CStr(Кол(g, "ШН-1", c))))
+            ' Its delete button removes a position without asking.
+            g.CurrentCell = Строки(g).First(Function(r) CStr(r.Cells(2).Value) = "ШН-1").Cells(1)
+            f.Удалить_поопорно(g)
+            Assert.DoesNotContain("ШН-1", Строки(g).Select(Function(r) CStr(r.Cells(2).Value)))
             f.Hide()
         End Using
     End Sub
