@@ -14,23 +14,7 @@ Partial Public Class Form2
     ''' 1.2, 2, 2.1. Rows before the first yellow row are numbered 0.1, 0.2.
     ''' </summary>
     Private Sub ToolStripMenuItem15_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem15.Click
-        Try
-            Dim i As Integer = 1
-            Dim d As Integer = 1
-            Dim k As Integer
-            For k = 0 To DataGridView5.RowCount - 1
-                If DataGridView5.Item(1, k).Style.BackColor = System.Drawing.Color.Yellow Then
-                    DataGridView5.Item(0, k).Value = CStr(i)
-                    i = i + 1
-                    ' Each new section restarts subsection numbering at 1.
-                    d = 1
-                Else
-                    DataGridView5.Item(0, k).Value = CStr(i - 1) & "." & CStr(d)
-                    d = d + 1
-                End If
-            Next
-        Catch ex As Exception
-        End Try
+        Двойники.ToolStripMenuItem15_Click(Me, sender, e)
     End Sub
 
     Private Sub TextBox104_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox104.KeyPress

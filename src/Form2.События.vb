@@ -43,21 +43,16 @@ Partial Public Class Form2
         pred = 0
     End Sub
 
-    ' A changed cable line clears results made before it.
     Private Sub DataGridView10K_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView10K.CellValueChanged
-        If pred = 0 Then
-            For Each g In {DataGridView5, DataGridView500, DataGridView330} : g.Rows.Clear() : g.Visible = False : Next
-        End If
+        Двойники.DataGridView10K_CellValueChanged(Me, pred)
     End Sub
 
     Private Sub ToolStripButton60_Click(sender As Object, e As EventArgs) Handles ToolStripButton60.Click
         SplitContainer14.Panel2Collapsed = True
     End Sub
 
-    ' Specification and photo, specification only, or photo only.
     Private Sub ToolStripComboBox3_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ToolStripComboBox3.SelectedIndexChanged
-        SplitContainer15.Panel1Collapsed = ToolStripComboBox3.SelectedIndex = 2
-        SplitContainer15.Panel2Collapsed = ToolStripComboBox3.SelectedIndex = 1
+        Двойники.ToolStripComboBox3_SelectedIndexChanged(Me)
     End Sub
 
     ' Hovered row green, as in DataGridView5; marked (yellow, pink) cells keep their colour.
@@ -99,11 +94,8 @@ Partial Public Class Form2
         DataGridView5.CurrentCell = DataGridView5(DataGridView5.CurrentCell.ColumnIndex, n)
     End Sub
 
-    ' Column 11 deletes the position (asked first) and numbers the rest again.
+    ' Column 11 deletes the position (asked first), 10 shows its card (as Form200).
     Private Sub DataGridView30_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView30.CellClick
-        If e.ColumnIndex <> 11 Or e.RowIndex < 0 Then Exit Sub
-        If MsgBox("Вы действительно хотите удалить позицию №" & DataGridView30(0, e.RowIndex).Value & "???", MsgBoxStyle.YesNoCancel + MsgBoxStyle.Question + TopMostMsg, "Сообщение") <> MsgBoxResult.Yes Then Exit Sub
-        DataGridView30.Rows.RemoveAt(e.RowIndex)
-        For i = 0 To DataGridView30.RowCount - 1 : DataGridView30(0, i).Value = CStr(i + 1) : Next
+        Двойники.DataGridView30_CellClick(Me, sender, e)
     End Sub
 End Class

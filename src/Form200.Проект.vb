@@ -79,20 +79,15 @@ Partial Public Class Form200
         pred = 0
     End Sub
 
-    ' A changed cable line clears results made before it.
     Private Sub DataGridView10K_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView10K.CellValueChanged
-        If pred = 0 Then
-            For Each g In {DataGridView5, DataGridView500, DataGridView330} : g.Rows.Clear() : g.Visible = False : Next
-        End If
+        Двойники.DataGridView10K_CellValueChanged(Me, pred)
     End Sub
 
     Private Sub ToolStripButton60_Click(sender As Object, e As EventArgs) Handles ToolStripButton60.Click
         SplitContainer14.Panel2Collapsed = True
     End Sub
 
-    ' Specification and photo, specification only, or photo only.
     Private Sub ToolStripComboBox3_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ToolStripComboBox3.SelectedIndexChanged
-        SplitContainer15.Panel1Collapsed = ToolStripComboBox3.SelectedIndex = 2
-        SplitContainer15.Panel2Collapsed = ToolStripComboBox3.SelectedIndex = 1
+        Двойники.ToolStripComboBox3_SelectedIndexChanged(Me)
     End Sub
 End Class
