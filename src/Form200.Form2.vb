@@ -1,4 +1,4 @@
-' Handlers of Form200 taken over from their twins in Form2.
+' Form200's handlers of its cable-line section; their bodies (Form2's) stand once in Двойники.
 Partial Public Class Form200
     Sub editStart12(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles DataGridView400.EditingControlShowing
         Двойники.editStart12(Me, sender, e)
@@ -24,9 +24,6 @@ Partial Public Class Form200
     Private Sub DataGridView400_CellValueChanged(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView400.CellValueChanged
         Двойники.DataGridView400_CellValueChanged(Me, sender, e, PRAZDELV, PRAZDELVgot, PSORTV2)
     End Sub
-    Private Sub DataGridView400_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles DataGridView400.KeyDown
-        Двойники.DataGridView400_KeyDown(Me, sender, e, PRAZDELV, PRAZDELVgot, PSORTV2)
-    End Sub
     Private Sub ToolStripButton59_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton59.Click
         Двойники.ToolStripButton59_Click(Me, sender, e, PRAZDEL, PRAZDELV, PRAZDELgot, PRAZDELVgot, PSORT2, PSORTV2)
     End Sub
@@ -47,5 +44,8 @@ Partial Public Class Form200
     End Sub
     Private Sub ToolStripButton61_Click(sender As Object, e As EventArgs) Handles ToolStripButton61.Click
         Двойники.ToolStripButton61_Click(Me, sender, e)
+    End Sub
+    Private Sub DataGridView400_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles DataGridView400.KeyDown
+        Двойники.DataGridView400_KeyDown(Me, sender, e, PRAZDELV, PRAZDELVgot, PSORTV2)
     End Sub
 End Class
