@@ -6,12 +6,27 @@ Module Окна
     Public F2 As Object
     Public trd As Threading.Thread
 
+    ' The window is pumped inside a Finally, which an abort does not break into: the run's closing
+    ' trd.Abort lands in the sleep, never inside the windowing driver (under Mono that loses its events).
     Sub Task_A()
+        Dim f As Form = Nothing
         Try
-            F2 = Form5
-            Application.Run(F2)
+            Try
+            Finally
+                f = Form5 : F2 = f : f.Show()
+            End Try
+            Do While f.Visible
+                Try
+                Finally
+                    Application.DoEvents()
+                End Try
+                Threading.Thread.Sleep(50)
+            Loop
+        Catch ex As Threading.ThreadAbortException
+            Threading.Thread.ResetAbort()
         Catch ex As Exception
         End Try
+        If f IsNot Nothing Then f.Dispose()
     End Sub
 
     ' The form whose public fields the settings dialogs (Пикет, Журнал, Отметки_ЗП) set: the calling

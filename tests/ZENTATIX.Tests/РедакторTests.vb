@@ -69,8 +69,11 @@ Public Class РедакторTests
         Using New Отвечать()
             Dim r = Загрузить()
             r.DataGridView1(10, 1).Value = "П10-2"
+            Dim h = r.DataGridView1(0, 1).Value
             r.ToolStripMenuItem41.PerformClick()
-            Dim b = CreateObject("AutoCAD.Application").ActiveDocument.HandleToObject(r.DataGridView1(0, 1).Value)
+            ' The run ends by aborting the thread of its cancel window; under Mono that may reset the grid, so the block is found by the handle read before.
+            ZENTATIX.trd.Join(10000)
+            Dim b = CreateObject("AutoCAD.Application").ActiveDocument.HandleToObject(h)
             Assert.EndsWith("\PП10-2", CStr(b.GetAttributes()(1).TextString))
             r.Hide()
         End Using
