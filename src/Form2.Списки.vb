@@ -24,7 +24,7 @@ Partial Public Class Form2
     End Sub
 End Class
 
-' Numbering and sorting of a specification grid, shared by Form2 and Form200.
+' Numbering and sorting of a specification grid (a grid passed in, so any form's lists).
 Module Списки
     ''' <summary>
     ''' Numbers column 0 from row r0; sections are pink in column 0, categories yellow in column 1 (as

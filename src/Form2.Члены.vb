@@ -45,7 +45,7 @@ Partial Public Class Form2
     ''' NAIDENO is 1 when the line has such poles; SOOBSHENIE tells of marks missing in Опора.
     ''' </summary>
     Sub zapolnenie10(lin As String, ByRef NAIDENO As Integer, ByRef SOOBSHENIE As String, Optional ss As Object = Nothing)
-        Dim a = 0.0, z = Double.MaxValue, T = Form1.Database1DataSet1, j = ToolStripComboBox1.Items.Count + 1, m = 0
+        Dim a = 0.0, z = Double.MaxValue, T = Form1.Database1DataSet1, j = 0
         If Button17.Text = "Выбрать несколько линий" And Not CheckBox2.Checked Then
             If IsNumeric(TextBox100.Text) Then a = CDbl(TextBox100.Text)
             If IsNumeric(TextBox200.Text) Then z = CDbl(TextBox200.Text)
@@ -56,6 +56,7 @@ Partial Public Class Form2
             If IsNumeric(n) AndAlso (CDbl(n) < a OrElse CDbl(n) > z) Then Continue For
             NAIDENO = 1
             If ToolStripComboBox1.Items.IndexOf(lin) < 0 Then ToolStripComboBox1.Items.Add(lin)
+            j = ToolStripComboBox1.Items.IndexOf(lin) + 1
             Dim pr = "", sp = "0", rz = "", d = at(9).TextString & ""
             Try : Form1.OBRVIN(at, at(2).TextString, pr) : Catch : End Try
             Dim L = CDbl(o.GetDynamicBlockProperties()(0).Value) / Form1.MASHTAB
@@ -76,9 +77,9 @@ Partial Public Class Form2
                 Try : Form1.SPEC(sp, pr, "", rz) : Catch : End Try
                 Dim ex = {"Абонентское ответвление (1-фазное)*" & v(1), "Абонентское ответвление (3-фазное)*" & v(2), "Магистральное ответвление*" & v(3)}.Concat(r(16).ToString.Split("^"c).Select(Function(x) x.Substring(x.IndexOf("]") + 1)))
                 For Each x In ex.Where(Function(q) q.Contains("*") AndAlso Not q.EndsWith("*"))
-                    Dim q = nm(1) & ": " & x.Remove(x.IndexOf("*")) & "^0"
-                    If m > 100 OrElse j > 20 OrElse Enumerable.Range(0, m).Any(Function(i) masdop1(j, i, 0) = q) Then Continue For
-                    masdop1(j, m, 0) = q : masdop1(j, m, 1) = x.Substring(x.IndexOf("*") + 1) : m += 1
+                    Dim q = nm(1) & ": " & x.Remove(x.IndexOf("*")) & "^0", m = 0
+                    Do While m <= 100 AndAlso j <= 20 AndAlso masdop1(j, m, 0) & "" <> "" AndAlso masdop1(j, m, 0) <> q : m += 1 : Loop
+                    If m <= 100 And j <= 20 Then masdop1(j, m, 0) = q : masdop1(j, m, 1) = x.Substring(x.IndexOf("*") + 1)
                 Next
             End If
             If d <> "" And d <> "0" Then d = String.Join("^", d.Split("^"c).Select(Function(x) If(x.Contains("*"), x.Insert(x.IndexOf("*"), ";" & lin), x & ";" & lin)))
