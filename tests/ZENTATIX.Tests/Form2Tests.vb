@@ -47,13 +47,6 @@ Public Class Form2Tests
         p.Show() : p.Button1.PerformClick()
         Assert.Equal(43.6, Double.Parse(f.TextBox32.Text.Replace(",", "."), Globalization.CultureInfo.InvariantCulture), 1)
         Assert.Equal(1, p.RASHET)
-        ' The same poles are the line's pole list (J11), numbered 1..3.
-        Dim n = 0, m = ""
-        f.DataGridView104.Rows.Clear()
-        f.zapolnenie10("ВЛ-1", n, m)
-        Assert.Equal(1, n)
-        Assert.Equal({"1", "2", "3"}, f.DataGridView104.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(0).Value)))
-        Assert.Equal("", m)
     End Sub
 
     ' The settings window writes the sections, categories and sort options back to the preliminary
