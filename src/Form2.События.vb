@@ -8,41 +8,6 @@ Partial Public Class Form2
         End Try
     End Sub
 
-    ' "Добавить цепь": one more wire, poles of the project for that many wires.
-    Private Sub Button26_Click(sender As Object, e As EventArgs) Handles Button26.Click
-        If ComboBox37.Visible Then MsgBox("Для ВЛН меняем количество проводов!!!", 0 + 64 + 4096, "Сообщение") : Exit Sub
-        DataGridView3.Rows.AddCopy(0) : DataGridView3(0, DataGridView3.Rows.Count - 1).Value = Nothing
-        DataGridView3.Columns(0).HeaderText = "Провод (" & DataGridView3.Rows.Count & " шт.)"
-        pred = 1 : ComboBox37.Items.Clear() : ComboBox37.Items.Add(CStr(DataGridView3.Rows.Count)) : ComboBox37.SelectedIndex = 0 : pred = 0
-        ComboBox37_SelectedIndexChanged(ComboBox37, e)
-    End Sub
-
-    Private Sub DataGridView3_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView3.CellValueChanged
-        If pred = 0 And e.ColumnIndex = 0 Then ComboBox37_SelectedIndexChanged(ComboBox37, e)
-    End Sub
-
-    Private Sub DataGridView3_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView3.CellClick
-        If e.ColumnIndex = 0 And e.RowIndex >= 0 Then DataGridView3.CurrentCell = DataGridView3(0, e.RowIndex) : DataGridView3.BeginEdit(True)
-    End Sub
-
-    ' The parts of the pole clicked (row stroka): stand and positions from column 5, sections from 7.
-    Private Sub DataGridView2_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView2.CellClick
-        If e.RowIndex < 0 Then Exit Sub
-        pred = 1
-        Try
-            stroka = e.RowIndex : DataGridView4.Rows.Clear()
-            Dim a = DataGridView2(5, stroka).Value.ToString.Split("*"), r = (DataGridView2(7, stroka).Value & "").Split("*")
-            For k = 0 To (a.Length - 4) \ 3
-                DataGridView4.Rows.Add()
-                DataGridView4(0, k).Value = If(k = 0, a(0) & " " & a(1), a(3 * k + 1))
-                DataGridView4(1, k).Value = a(3 * k + 2) : DataGridView4(2, k).Value = a(3 * k + 3)
-                If k < r.Length Then DataGridView4(3, k).Value = r(k)
-            Next
-        Catch ex As Exception
-        End Try
-        pred = 0
-    End Sub
-
     ' A changed cable line clears results made before it.
     Private Sub DataGridView10K_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView10K.CellValueChanged
         If pred = 0 Then

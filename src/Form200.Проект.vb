@@ -37,11 +37,8 @@ Partial Public Class Form200
     End Sub
     ' "Добавить провод": one more wire, poles of the project for that many wires.
     Private Sub Button26_Click(sender As Object, e As EventArgs) Handles Button26.Click
-        If ComboBox37.Visible Then MsgBox("Для ВЛН меняем количество проводов!!!", 0 + 64 + 4096, "Сообщение") : Exit Sub
-        DataGridView3.Rows.AddCopy(0) : DataGridView3(0, DataGridView3.Rows.Count - 1).Value = Nothing
-        DataGridView3.Columns(0).HeaderText = "Провод (" & DataGridView3.Rows.Count & " шт.)"
-        pred = 1 : ComboBox37.Items.Clear() : ComboBox37.Items.Add(CStr(DataGridView3.Rows.Count)) : ComboBox37.SelectedIndex = 0 : pred = 0
-        ComboBox37_SelectedIndexChanged(ComboBox37, e)
+        pred = 1 : Dim ok = ДобавитьЦепь(DataGridView3, ComboBox37) : pred = 0
+        If ok Then ComboBox37_SelectedIndexChanged(ComboBox37, e)
     End Sub
 
     ' A changed wire specifies the poles again.
@@ -50,33 +47,13 @@ Partial Public Class Form200
     End Sub
 
     Private Sub DataGridView3_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView3.CellClick
-        If e.ColumnIndex = 0 And e.RowIndex >= 0 Then DataGridView3.CurrentCell = DataGridView3(0, e.RowIndex) : DataGridView3.BeginEdit(True)
+        ПравкаПровода(DataGridView3, e)
     End Sub
 
     ' The main specification of the pole clicked: its stand (row 0, its alternatives in column 9) and positions.
     Private Sub DataGridView2_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView2.CellClick
         If e.RowIndex < 1 Then Exit Sub
-        pred = 1
-        Try
-            stroka = e.RowIndex : DataGridView4.Rows.Clear()
-            Dim a = DataGridView2(5, stroka).Value.ToString.Split("*"), r = DataGridView2(7, stroka).Value.ToString.Split("*"), ds = Совместная_работа_ZENTATIX.Database1DataSet1
-            For k = 0 To (a.Length - 4) \ 3
-                DataGridView4.Rows.Add()
-                Dim c As DataGridViewComboBoxCell = DataGridView4(0, k), v = If(k = 0, a(0) & " " & a(1), a(3 * k + 1))
-                If k = 0 Then
-                    For Each m In DataGridView2(9, stroka).Value.ToString.Split("^") : c.Items.Add(m.Replace("*", " ")) : Next
-                Else
-                    For Each x As DataRow In ds.Каталог.Rows
-                        If x(1) & " " & x(10) = v Then c.Items.AddRange(x(14).ToString.Split({"^"c}, StringSplitOptions.RemoveEmptyEntries))
-                    Next
-                End If
-                If Not c.Items.Contains(v) Then c.Items.Add(v)
-                c.Value = v : DataGridView4(1, k).Value = a(3 * k + 2) : DataGridView4(2, k).Value = a(3 * k + 3)
-                If k < r.Length Then DataGridView4(3, k).Value = r(k)
-            Next
-        Catch ex As Exception
-        End Try
-        pred = 0
+        pred = 1 : stroka = e.RowIndex : ЧастиОпоры(DataGridView2, DataGridView4, stroka, Совместная_работа_ZENTATIX.Database1DataSet1) : pred = 0
     End Sub
 
     ' A changed cable line clears results made before it.

@@ -1,0 +1,101 @@
+Public Class Form2СпецификацияTests
+    ' Answers the next message boxes or dialogs named (a click, or how), times windows closed.
+    Private Shared Sub Answer(names As String, times As Integer, Optional how As String = "mousemove --window {0} 5 5 click 1")
+        Dim x = Function(a As String)
+                    Using p = Process.Start(New ProcessStartInfo("xdotool", a) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+                        Dim o = p.StandardOutput.ReadToEnd() : p.WaitForExit() : Return o
+                    End Using
+                End Function
+        Dim q = "search --onlyvisible --name ^(" & names & ")$"
+        Call New Threading.Thread(Sub()
+                                      For k = 1 To 300
+                                          For Each id In x(q).Split({ChrW(10)}, StringSplitOptions.RemoveEmptyEntries)
+                                              x(String.Format(how, id)) : Threading.Thread.Sleep(300)
+                                              If Not x(q).Contains(id) Then times -= 1
+                                              If times = 0 Then Exit Sub
+                                          Next
+                                          Threading.Thread.Sleep(100)
+                                      Next
+                                  End Sub).Start()
+    End Sub
+
+    Private Shared Function Row(t As DataTable, ParamArray v() As String) As DataRow
+        Dim r = t.NewRow()
+        For j = 1 To t.Columns.Count - 1 : If t.Columns(j).DataType Is GetType(String) Then r(j) = ""
+        Next
+        r(0) = t.Rows.Count + 1
+        For j = 0 To v.Length - 2 Step 2 : r(CInt(v(j))) = v(j + 1) : Next
+        t.Rows.Add(r) : Return r
+    End Function
+
+    ' Typical project "ТП-5": for one wire intermediate pole П1 (2 clamps ПС) and end pole П2 (1 clamp НА), for two
+    ' wires П3, one stand СВ95-3 each; wire СИП-2 3х50; a route of 200 m at 50 m spans (5 poles), simple, with reserve %.
+    Private Shared Function Project(reserve As String) As ZENTATIX.Form2
+        Dim ds = ZENTATIX.My.MyProject.Forms.Form1.Database1DataSet1, f = ZENTATIX.My.MyProject.Forms.Form2
+        ds.Проект.Clear() : ds.Опора.Clear() : ds.Каталог.Clear() : ds._Стойка_ж_б.Clear() : ds.Провода_Ункомтех.Clear()
+        Row(ds.Проект, "1", "ТП-5", "2", "Типовой проект", "3", "ВЛИ 0,4кВ")
+        Row(ds.Провода_Ункомтех, "1", "СИП-2", "2", "3х50", "4", "600", "5", "Провод самонесущий", "10", "1")
+        Row(ds._Стойка_ж_б, "1", "СВ95-3", "2", "Стойка железобетонная", "5", "1", "10", "Железобетонные элементы", "11", "ЖБИ")
+        Row(ds.Каталог, "1", "Зажим ПС", "2", "Зажим поддерживающий", "6", "Линейная арматура", "10", "Завод", "13", "шт.")
+        Row(ds.Каталог, "1", "Зажим НА", "2", "Зажим натяжной", "6", "Линейная арматура", "10", "Завод", "13", "шт.")
+        Row(ds.Опора, "1", "П1", "2", "Промежуточная", "3", "1", "4", "СВ95-3*ЖБИ", "5", "1", "11", "ТП-5", "12", "Зажим ПС Завод*2*шт.^^^", "14", "ОП")
+        Row(ds.Опора, "1", "П2", "2", "Анкерная концевая", "3", "1", "4", "СВ95-3*ЖБИ", "5", "1", "11", "ТП-5", "12", "Зажим НА Завод*1*шт.^^^", "14", "ОА")
+        Row(ds.Опора, "1", "П3", "2", "Промежуточная", "3", "2", "4", "СВ95-3*ЖБИ", "5", "1", "11", "ТП-5", "12", "Зажим ПС Завод*4*шт.^^^", "14", "ОП")
+        f.Show() : f.Hide()
+        f.ComboBox100.Items.Clear() : f.ComboBox100.Items.Add("ТП-5")
+        f.ComboBox100.SelectedIndex = -1 : f.ComboBox100.Text = "ТП-5"
+        f.ComboBox103.Text = "Простая" : f.TextBox101.Text = "200" : f.TextBox102.Text = "50" : f.TextBox106.Text = reserve
+        f.DataGridView3(0, 0).Value = "СИП-2 3х50"
+        Answer("Yes|OK", 2)
+        GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.Button5, {EventArgs.Empty})
+        Return f
+    End Function
+
+    Private Shared Function List(f As ZENTATIX.Form2) As List(Of String)
+        Answer("Yes", 1)
+        f.ToolStripButton13.PerformClick()
+        Return f.DataGridView5.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value & "|" & r.Cells(2).Value & "|" & r.Cells(5).Value)).ToList
+    End Function
+
+    ' РАСЧЕТ gives 3 intermediate and 2 end poles; the general list numbers their materials: 200 m of wire + 5 %,
+    ' 5 stands, 2 × 1 clamps НА, 3 × 2 clamps ПС; it goes to Спецификация.xlsx from row 3.
+    <Fact>
+    Public Sub TypicalProjectOfFivePolesListsItsMaterials()
+        Dim f = Project("5")
+        Assert.Equal({"3", "2"}, {f.DataGridView2(2, 1).Value, f.DataGridView2(2, 2).Value})
+        Assert.Equal("Опоры ВЛ (всего - 5 шт.)", f.TextBox14.Text)
+        Assert.Equal({"1||", "1.1|СИП-2 3х50|210", "2||", "2.1|СВ95-3|5", "3||", "3.1|Зажим НА|2", "3.2|Зажим ПС|6"}, List(f))
+        Dim dir = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())).FullName
+        f.SaveFileDialog1.InitialDirectory = dir
+        Answer("Yes", 1) : Answer("Save", 1, "key --window {0} Return") : Answer("OK", 1)
+        f.ToolStripButton44.PerformClick()
+        For Each fr In Application.OpenForms.OfType(Of ZENTATIX.fStatus).ToList : fr.Dispose() : Next
+        Dim ws = CreateObject("Excel.Application").Workbooks.Open(IO.Path.Combine(dir, "Спецификация.xlsx")).Sheets(1)
+        Assert.Equal({"СВ95-3", "5", "Зажим ПС", "6"}, {ws.Range("C6").Value, ws.Range("G6").Value.ToString, ws.Range("C9").Value, ws.Range("G9").Value.ToString})
+    End Sub
+
+    ' The reserve % raises the wire only: 200 m + 10 %.
+    <Fact>
+    Public Sub ReserveRaisesTheWire()
+        Dim l = List(Project("10"))
+        Assert.Equal({"1.1|СИП-2 3х50|220", "2.1|СВ95-3|5"}, {l(1), l(3)})
+    End Sub
+
+    ' «Добавить цепь»: a second wire row, and the project's poles for two wires (П3) in place of those for one.
+    <Fact>
+    Public Sub AddCircuitListsPolesForTwoWires()
+        Dim f = Project("5")
+        GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.Button26, {EventArgs.Empty})
+        Assert.Equal("Провод (2 шт.)", f.DataGridView3.Columns(0).HeaderText)
+        Assert.Equal({"ТП-5", "П3"}, f.DataGridView2.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)))
+    End Sub
+
+    ' A click on a pole shows its parts: the stand, then each position with count and unit.
+    <Fact>
+    Public Sub PoleClickShowsItsParts()
+        Dim f = Project("5")
+        GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.DataGridView2, {New DataGridViewCellEventArgs(0, 1)})
+        Assert.Equal({"СВ95-3 ЖБИ|1|шт.", "Зажим ПС Завод|2|шт."}, f.DataGridView4.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value & "|" & r.Cells(1).Value & "|" & r.Cells(2).Value))
+        Assert.Equal(1, f.stroka)
+    End Sub
+End Class
