@@ -42,8 +42,13 @@ Partial Public Class Form2
     ' The project grids and the lists get rows from code only (it takes Rows.Count - 1 as the row just added);
     ' DataGridView23, the scratch grid of the lists, has the 11 columns PVIVKATEGORIA writes.
     Private Sub Спецификация_Load(sender As Object, e As EventArgs) Handles Me.Load
-        For Each g In {DataGridView2, DataGridView3, DataGridView4, DataGridView5, DataGridView23} : g.AllowUserToAddRows = False : Next
+        For Each g In {DataGridView2, DataGridView3, DataGridView4, DataGridView40, DataGridView60, DataGridView400, DataGridView5, DataGridView23} : g.AllowUserToAddRows = False : Next
         If DataGridView23.ColumnCount = 0 Then DataGridView23.ColumnCount = 11
+    End Sub
+
+    ' Image cells the code sets to DBNull show empty (Mono's grid cannot format DBNull as an image).
+    Private Sub Пусто(sender As Object, e As DataGridViewCellFormattingEventArgs) Handles DataGridView2.CellFormatting, DataGridView4.CellFormatting, DataGridView5.CellFormatting
+        If e.Value Is DBNull.Value AndAlso TypeOf sender.Columns(e.ColumnIndex) Is DataGridViewImageColumn Then e.Value = Nothing : e.FormattingApplied = True
     End Sub
 
     Private Sub Button26_Click(sender As Object, e As EventArgs) Handles Button26.Click
@@ -51,9 +56,13 @@ Partial Public Class Form2
         If ok Then ComboBox37_SelectedIndexChanged(ComboBox37, e)
     End Sub
 
-    ' A changed wire specifies the poles again, for as many wires as rows (ВЛН: the count in ComboBox37).
+    ' A changed wire specifies the poles again, for as many wires as rows (ВЛН: the count in ComboBox37);
+    ' the wires are the lines of ToolStripComboBox2, as on picking the project.
     Private Sub DataGridView3_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView3.CellValueChanged
         If pred <> 0 Or e.ColumnIndex <> 0 Then Exit Sub
+        ToolStripComboBox2.Items.Clear()
+        For l = 0 To DataGridView3.RowCount - 1 : If DataGridView3(0, l).Value <> "" Then ToolStripComboBox2.Items.Add(DataGridView3(0, l).Value)
+        Next
         If Not ComboBox37.Visible Then pred = 1 : ComboBox37.Text = CStr(DataGridView3.RowCount) : pred = 0
         ComboBox37_SelectedIndexChanged(ComboBox37, e)
     End Sub

@@ -37,11 +37,12 @@ Public Class Form2СпецификацияTests
         Row(ds.Провода_Ункомтех, "1", "СИП-2", "2", "3х50", "4", "600", "5", "Провод самонесущий", "10", "1")
         Row(ds._Стойка_ж_б, "1", "СВ95-3", "2", "Стойка железобетонная", "5", "1", "10", "Железобетонные элементы", "11", "ЖБИ")
         Row(ds.Каталог, "1", "Зажим ПС", "2", "Зажим поддерживающий", "6", "Линейная арматура", "10", "Завод", "13", "шт.")
+        Row(ds.Каталог, "1", "Разрядник РДИП", "2", "Разрядник", "6", "Электротехнические изделия и прочее", "10", "Завод", "13", "шт.")
         Row(ds.Каталог, "1", "Зажим НА", "2", "Зажим натяжной", "6", "Линейная арматура", "10", "Завод", "13", "шт.")
-        Row(ds.Опора, "1", "П1", "2", "Промежуточная", "3", "1", "4", "СВ95-3*ЖБИ", "5", "1", "11", "ТП-5", "12", "Зажим ПС Завод*2*шт.^^^", "14", "ОП")
+        Row(ds.Опора, "1", "П1", "2", "Промежуточная", "3", "1", "4", "СВ95-3*ЖБИ", "5", "1", "11", "ТП-5", "12", "Зажим ПС Завод*2*шт.^^^", "14", "ОП", "16", "Разрядник*Разрядник РДИП Завод*1*шт.")
         Row(ds.Опора, "1", "П2", "2", "Анкерная концевая", "3", "1", "4", "СВ95-3*ЖБИ", "5", "1", "11", "ТП-5", "12", "Зажим НА Завод*1*шт.^^^", "14", "ОА")
         Row(ds.Опора, "1", "П3", "2", "Промежуточная", "3", "2", "4", "СВ95-3*ЖБИ", "5", "1", "11", "ТП-5", "12", "Зажим ПС Завод*4*шт.^^^", "14", "ОП")
-        f.Show() : f.Hide()
+        f.Show()
         f.ComboBox100.Items.Clear() : f.ComboBox100.Items.Add("ТП-5")
         f.ComboBox100.SelectedIndex = -1 : f.ComboBox100.Text = "ТП-5"
         f.ComboBox103.Text = "Простая" : f.TextBox101.Text = "200" : f.TextBox102.Text = "50" : f.TextBox106.Text = reserve
@@ -90,12 +91,17 @@ Public Class Form2СпецификацияTests
         Assert.Equal({"ТП-5", "П3"}, f.DataGridView2.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)))
     End Sub
 
-    ' A click on a pole shows its parts: the stand, then each position with count and unit.
+    ' A click on a pole shows its parts: the stand, then each position with count and unit; its extra equipment
+    ' of line 1 (a surge arrester, none yet) set to 1 a pole goes into the list for the 3 poles П1.
     <Fact>
     Public Sub PoleClickShowsItsParts()
         Dim f = Project("5")
         GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.DataGridView2, {New DataGridViewCellEventArgs(0, 1)})
         Assert.Equal({"СВ95-3 ЖБИ|1|шт.", "Зажим ПС Завод|2|шт."}, f.DataGridView4.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value & "|" & r.Cells(1).Value & "|" & r.Cells(2).Value))
         Assert.Equal(1, f.stroka)
+        f.ToolStripComboBox2.SelectedIndex = 0
+        Assert.Equal({"Разрядник", "0"}, {f.DataGridView60(0, 0).Value, f.DataGridView60(1, 0).Value})
+        f.DataGridView60(1, 0).Value = "1"
+        Assert.Equal("4.1|Разрядник РДИП|3", List(f).Last)
     End Sub
 End Class
