@@ -1,0 +1,154 @@
+Imports System.IO
+
+' Form2: the drawing's lines (J1), the span profile in CAD (J17), the earthing calculation (J18).
+Public Class Form2ПрофильTests
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Name <> "Первоначальная").ToList
+            f.Dispose()
+        Next
+    End Sub
+
+    ' Answers every message box (Yes/OK) and the save dialog (Return) until disposed.
+    Private Class Отвечать
+        Implements IDisposable
+        Dim стоп As Boolean
+        Sub New()
+            Dim t As New Threading.Thread(Sub()
+                                              Do Until стоп
+                                                  Threading.Thread.Sleep(300)
+                                                  For Each a In {"^(Yes|OK)$ mousemove --window %1 5 5 click 1", "^Save$ key Return"}
+                                                      Using p = Process.Start(New ProcessStartInfo("xdotool", "search --onlyvisible --name " & a) With {.UseShellExecute = False})
+                                                          p.WaitForExit()
+                                                      End Using
+                                                  Next
+                                              Loop
+                                          End Sub) With {.IsBackground = True}
+            t.Start()
+        End Sub
+        Sub Dispose() Implements IDisposable.Dispose
+            стоп = True
+        End Sub
+    End Class
+
+    Private Shared Function Picks(ParamArray p() As String) As String
+        Dim d = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        File.WriteAllLines(d, p) : Environment.SetEnvironmentVariable("ZENTATIX_CAD_PICKS", d)
+        Return d
+    End Function
+
+    Private Shared Sub Drawing(ParamArray lines() As String)
+        Dim d = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName()) & ".dwg"
+        If lines.Length > 0 Then File.WriteAllLines(d, {"ZENTATIX-CAD 1"}.Concat(lines))
+        Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", d)
+    End Sub
+
+    Private Shared Sub Wait(done As Func(Of Boolean))
+        For k = 1 To 200
+            Application.DoEvents()
+            If done() Then Exit Sub
+            Threading.Thread.Sleep(50)
+        Next
+    End Sub
+
+    ' Form1 draws a line of two poles (Блок_Опора_Нилед) on layer name.
+    Private Shared Sub Линия(name As String, ParamArray p() As String)
+        Picks(p)
+        Dim f1 = ZENTATIX.My.MyProject.Forms.Form1
+        If f1.Database1DataSet1.Опора.Select("Имя = 'П10-1'").Length = 0 Then
+            Dim r = f1.Database1DataSet1.Опора.NewRow() : r(1) = "П10-1" : r(11) = "ВЛ 0,4 кВ" : f1.Database1DataSet1.Опора.Rows.Add(r)
+        End If
+        f1.ComboBox1.Items.Clear() : f1.ComboBox1.Items.Add("ВЛ 0,4 кВ") : f1.ComboBox1.SelectedIndex = 0
+        f1.TextBox1.Text = name : f1.DataGridView2.Rows.Clear() : f1.DataGridView2.Rows.Add("СИП-2 3х50", "1")
+        f1.POSTROENIE(False)
+    End Sub
+
+    Private Shared Sub Click(b As Button)
+        GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(b, {EventArgs.Empty})
+    End Sub
+
+    ' J1: the lines of the drawing fill the line lists at load, and «Обновить файл» reads a line drawn later.
+    <Fact>
+    Public Sub ЛинииЧертежа()
+        Using New Отвечать()
+            Drawing()
+            Линия("ВЛ-1", "0,0", "30,40")
+            Dim f = ZENTATIX.My.MyProject.Forms.Form2
+            f.Show()
+            Wait(Function() Not f.BackgroundWorker1.IsBusy AndAlso f.ComboBox6.Items.Contains("ВЛ-1"))
+            Assert.Equal({"ВЛ-1"}, f.CheckedListBox1.Items.Cast(Of String))
+            Линия("ВЛ-2", "100,0", "130,40")
+            f.ToolStripButton5.PerformClick()
+            Wait(Function() Not f.BackgroundWorker1.IsBusy AndAlso f.ComboBox9.Items.Contains("ВЛ-2"))
+            Assert.Equal({"ВЛ-1", "ВЛ-2"}, f.ComboBox10.Items.Cast(Of String))
+        End Using
+    End Sub
+
+    ' J17: Button19 draws the span from Профиль ВЛ.dwg and saves it: poles, ground marks, ground line, datum.
+    <Fact>
+    Public Sub ПрофильПролета()
+        Dim dir = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Directory.CreateDirectory(dir)
+        Using New Отвечать()
+            Drawing()
+            Dim f = ZENTATIX.My.MyProject.Forms.Form2
+            f.Show() : Wait(Function() Not f.BackgroundWorker1.IsBusy)
+            f.TextBox44.Text = "5" : f.TextBox20.Text = "0" : f.TextBox28.Text = "0" : f.TextBox26.Text = "100" : f.TextBox27.Text = "102"
+            f.TextBox32.Text = "50" : f.TextBox45.Text = "ВЛ-1" : f.TextBox30.Text = "1" : f.TextBox31.Text = "2"
+            f.SaveFileDialog1.InitialDirectory = dir
+            Click(f.Button19)
+            Wait(Function() Directory.GetFiles(dir).Length > 0)
+        End Using
+        Dim s = File.ReadAllLines(Directory.GetFiles(dir).Single())
+        Assert.Equal(2, s.Count(Function(l) l.StartsWith("ENT" & vbTab & "M" & vbTab & "AcDbBlockReference") AndAlso l.Contains("EffectiveName=Опора ВЛ")))
+        Assert.Equal(2, s.Count(Function(l) l.Contains("EffectiveName=Отметка земли")))
+        Assert.Contains(s, Function(l) l.StartsWith("LAYER" & vbTab & "Профиль ВЛ_Черные отметки"))
+        Assert.Contains(s, Function(l) l.StartsWith("ENT" & vbTab & "M" & vbTab & "AcDbLine") AndAlso l.Contains("StartPoint=[5,5,0]") AndAlso l.Contains("EndPoint=[55,7,0]"))
+        Assert.Contains("CUSTOM" & vbTab & "Точка отсчета" & vbTab & " 95.00", s)
+    End Sub
+
+    ' J17 rule: the ground drawn by Button20 (Построение) and a picked wire give the least clearance (Button23).
+    <Fact>
+    Public Sub ГабаритПровода()
+        Using New Отвечать()
+            Drawing("INFO" & vbTab & "Subject" & vbTab & "Профиль ВЛ", "CUSTOM" & vbTab & "Масштаб" & vbTab & "1")
+            Dim f = ZENTATIX.My.MyProject.Forms.Form2
+            f.Show() : Wait(Function() Not f.BackgroundWorker1.IsBusy)
+            Picks("0,0", "50,10")
+            Click(f.Button20)
+            Dim d = CreateObject("AutoCAD.Application").ActiveDocument
+            Dim w = d.ModelSpace.AddPolyline(New Double() {0, 10, 0, 25, 8, 0, 50, 16, 0})
+            w.Layer = "Профиль ВЛ_Провод"
+            Picks(CStr(w.Handle))
+            Click(f.Button23)
+            Dim t = Path.GetTempFileName() : d.SaveAs(t)
+            Dim m = File.ReadAllLines(t).Single(Function(l) l.Contains("AcDbRotatedDimension"))
+            Dim p = Function(n As String) Text.RegularExpressions.Regex.Match(m, n & "=\[([^,]+),([^,]+)").Groups.Cast(Of Text.RegularExpressions.Group).Skip(1).Select(Function(g) Double.Parse(g.Value, Globalization.CultureInfo.InvariantCulture)).ToArray()
+            Assert.Equal(3.0, p("ExtLine2Point")(1) - p("ExtLine1Point")(1), 2)
+            Assert.Equal(25.0, p("ExtLine1Point")(0), 1)
+        End Using
+    End Sub
+
+    ' J18: earthing of separate electrodes: rods 3 m Ø14 mm at 0,7 m in soil of 100 Ом·м, strip 10 m × 50 mm, Rн 10 Ом.
+    ' By hand: tc = 2,2; Rв = 0,366·100·(lg(6/0,014) + ½·lg(11,8/5,8))/3 = 33,99 Ом;
+    ' 5 rods (5·0,7·10 > 33,99), ηг 0,77: Rг = 0,366·100·lg(2·10²/(0,7·0,05))/(10·0,77) = 17,86 Ом.
+    <Fact>
+    Public Sub СопротивлениеЗаземления()
+        Dim c = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ru-RU")
+        Try
+            Dim f = ZENTATIX.My.MyProject.Forms.Form2
+            For Each b In {f.ComboBox35, f.ComboBox36, f.ComboBox350}
+                If b.Items.Count = 0 Then b.Items.AddRange({"0", "1", "2"})
+            Next
+            f.ComboBox35.SelectedIndex = 1 : f.ComboBox36.SelectedIndex = 1 : f.ComboBox350.SelectedIndex = 0
+            f.TextBox60.Text = "10" : f.TextBox61.Text = "2" : f.TextBox62.Text = "100" : f.TextBox63.Text = "100" : f.TextBox64.Text = "14"
+            f.TextBox70.Text = "3" : f.TextBox65.Text = "1" : f.TextBox68.Text = "0,7" : f.TextBox71.Text = "10" : f.TextBox67.Text = "50" : f.TextBox66.Text = "1"
+            f.ToolStripButton41.PerformClick()
+            Assert.Equal({"100,00 Ом·м", "33,99 Ом", "5", "17,86 Ом", "2"}, {f.Label232.Text, f.Label236.Text, f.Label239.Text, f.Label242.Text, f.Label248.Text})
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = c
+        End Try
+    End Sub
+End Class
