@@ -150,7 +150,7 @@ Partial Public Class Form2
                 ' taken as the end support.
                 Dim oldnumberGP As Double = 1000000
                 Try
-                    Dim psFilters = Activdoc.SelectionSets
+                    Dim psFilters = docObj.SelectionSets
                     ' SelectionSets.Add fails if the name already exists, so any earlier set with
                     ' this name is deleted first.
                     For Each ss In psFilters
@@ -163,7 +163,7 @@ Partial Public Class Form2
                     Dim FilterData(0) As Object
                     FilterType(0) = 0
                     FilterData(0) = "insert"
-                    Dim ssFilter = Activdoc.SelectionSets.Add("Brirolio12")
+                    Dim ssFilter = docObj.SelectionSets.Add("Brirolio12")
                     ' Mode 5 selects the whole drawing. Group code 0 with "insert" limits the set
                     ' to block references.
                     ssFilter.Select(5, , , FilterType, FilterData)

@@ -85,7 +85,7 @@ Public Class Form2ПрофильTests
         End Using
     End Sub
 
-    ' J17: Button19 draws the span from Профиль ВЛ.dwg and saves it: poles, ground marks, ground line, datum.
+    ' J17: Button19 draws the span from Профиль ВЛ.dwg with a road crossing and a communication, and saves it.
     <Fact>
     Public Sub ПрофильПролета()
         Dim dir = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
@@ -96,37 +96,45 @@ Public Class Form2ПрофильTests
             f.Show() : Wait(Function() Not f.BackgroundWorker1.IsBusy)
             f.TextBox44.Text = "5" : f.TextBox20.Text = "0" : f.TextBox28.Text = "0" : f.TextBox26.Text = "100" : f.TextBox27.Text = "102"
             f.TextBox32.Text = "50" : f.TextBox45.Text = "ВЛ-1" : f.TextBox30.Text = "1" : f.TextBox31.Text = "2"
+            f.ComboBox28.Text = "Автодорога" : f.TextBox47.Text = "101" : f.TextBox48.Text = "20" : f.TextBox52.Text = "10"
+            f.ComboBox32.Items.Add("Кабель связи") : f.ComboBox32.SelectedIndex = 0 : f.TextBox56.Text = "40" : f.TextBox55.Text = "110"
             f.SaveFileDialog1.InitialDirectory = dir
             Click(f.Button19)
             Wait(Function() Directory.GetFiles(dir).Length > 0)
         End Using
         Dim s = File.ReadAllLines(Directory.GetFiles(dir).Single())
-        Assert.Equal(2, s.Count(Function(l) l.StartsWith("ENT" & vbTab & "M" & vbTab & "AcDbBlockReference") AndAlso l.Contains("EffectiveName=Опора ВЛ")))
-        Assert.Equal(2, s.Count(Function(l) l.Contains("EffectiveName=Отметка земли")))
+        Dim n = Function(b As String) s.Count(Function(l) l.StartsWith("ENT" & vbTab & "M" & vbTab & "AcDbBlockReference") AndAlso l.Contains("EffectiveName=" & b & vbTab))
+        Assert.Equal({2, 1, 4, 1}, {n("Опора ВЛ"), n("Пересечение №1"), n("Отметка земли"), n("Коммуникация")})
+        Assert.Equal(2, s.Count(Function(l) l.StartsWith("ENT" & vbTab & "M" & vbTab & "AcDbLine") AndAlso l.Contains("Layer=Профиль ВЛ_Черные отметки")))
         Assert.Contains(s, Function(l) l.StartsWith("LAYER" & vbTab & "Профиль ВЛ_Черные отметки"))
-        Assert.Contains(s, Function(l) l.StartsWith("ENT" & vbTab & "M" & vbTab & "AcDbLine") AndAlso l.Contains("StartPoint=[5,5,0]") AndAlso l.Contains("EndPoint=[55,7,0]"))
         Assert.Contains("CUSTOM" & vbTab & "Точка отсчета" & vbTab & " 95.00", s)
     End Sub
 
-    ' J17 rule: the ground drawn by Button20 (Построение) and a picked wire give the least clearance (Button23).
+    ' J17 rule: on the ground drawn by Button20 (Построение) and a communication inserted by Button22 under a wire,
+    ' Button23 dimensions the least clearance to each: ground 14 − 5 = 9 m, communication 14 − (5 + 7) = 2 m.
     <Fact>
     Public Sub ГабаритПровода()
         Using New Отвечать()
-            Drawing("INFO" & vbTab & "Subject" & vbTab & "Профиль ВЛ", "CUSTOM" & vbTab & "Масштаб" & vbTab & "1")
+            Drawing(File.ReadAllLines(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Файлы", "Профиль ВЛ.dwg")).Skip(1).ToArray())
             Dim f = ZENTATIX.My.MyProject.Forms.Form2
             f.Show() : Wait(Function() Not f.BackgroundWorker1.IsBusy)
-            Picks("0,0", "50,10")
+            Picks("5,0", "55,10")
             Click(f.Button20)
             Dim d = CreateObject("AutoCAD.Application").ActiveDocument
-            Dim w = d.ModelSpace.AddPolyline(New Double() {0, 10, 0, 25, 8, 0, 50, 16, 0})
+            d.ModelSpace.InsertBlock(New Double() {5, 0, 0}, "Опора ВЛ")
+            Dim w = d.ModelSpace.AddPolyline(New Double() {5, 15, 0, 30, 14, 0, 55, 20, 0})
             w.Layer = "Профиль ВЛ_Провод"
+            f.ComboBox32.Items.Add("Кабель связи") : f.ComboBox32.SelectedIndex = 0 ' designer gives no items
+            f.TextBox56.Text = "25" : f.TextBox55.Text = "12"
+            Click(f.Button22)
             Picks(CStr(w.Handle))
             Click(f.Button23)
             Dim t = Path.GetTempFileName() : d.SaveAs(t)
-            Dim m = File.ReadAllLines(t).Single(Function(l) l.Contains("AcDbRotatedDimension"))
-            Dim p = Function(n As String) Text.RegularExpressions.Regex.Match(m, n & "=\[([^,]+),([^,]+)").Groups.Cast(Of Text.RegularExpressions.Group).Skip(1).Select(Function(g) Double.Parse(g.Value, Globalization.CultureInfo.InvariantCulture)).ToArray()
-            Assert.Equal(3.0, p("ExtLine2Point")(1) - p("ExtLine1Point")(1), 2)
-            Assert.Equal(25.0, p("ExtLine1Point")(0), 1)
+            Dim h = File.ReadAllLines(t).Where(Function(l) l.Contains("AcDbRotatedDimension")).Select(Function(m)
+                                                                                                     Dim p = Function(n As String) Double.Parse(Text.RegularExpressions.Regex.Match(m, n & "=\[[^,]+,([^,]+)").Groups(1).Value, Globalization.CultureInfo.InvariantCulture)
+                                                                                                     Return Math.Round(p("ExtLine2Point") - p("ExtLine1Point"), 2)
+                                                                                                 End Function)
+            Assert.Equal({2.0, 9.0}, h.OrderBy(Function(x) x))
         End Using
     End Sub
 
