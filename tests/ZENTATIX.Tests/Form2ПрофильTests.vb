@@ -138,6 +138,26 @@ Public Class Form2ПрофильTests
         End Using
     End Sub
 
+    ' J17 rule: a communication on a pole (RadioButton7) goes into the profile open now, 25 m from its first pole,
+    ' (bottom 3 − datum 0) high, though Form2 was loaded on another drawing.
+    <Fact>
+    Public Sub КоммуникацияНаОпореВПрофиле()
+        Using New Отвечать()
+            Drawing()
+            Dim f = ZENTATIX.My.MyProject.Forms.Form2
+            f.Show() : Wait(Function() Not f.BackgroundWorker1.IsBusy)
+            Dim t = Path.GetTempFileName()
+            File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Файлы", "Профиль ВЛ.dwg"), t, True)
+            Dim d = CreateObject("AutoCAD.Application").Documents.Open(t)
+            d.ModelSpace.InsertBlock(New Double() {5, 0, 0}, "Опора ВЛ")
+            f.ComboBox32.Items.Add("Кабель связи") : f.ComboBox32.SelectedIndex = 0
+            f.RadioButton7.Checked = True : f.TextBox51.Text = "3" : f.TextBox55.Text = "10" : f.TextBox56.Text = "25"
+            Click(f.Button22)
+            Dim c = CType(d.ModelSpace, IEnumerable).Cast(Of Object).Single(Function(x) x.ObjectName = "AcDbBlockReference" AndAlso x.EffectiveName = "Коммуникация")
+            Assert.Equal({30.0, 3.0}, {CDbl(c.InsertionPoint(0)), CDbl(c.InsertionPoint(1))})
+        End Using
+    End Sub
+
     ' J18: earthing of separate electrodes: rods 3 m Ø14 mm at 0,7 m in soil of 100 Ом·м, strip 10 m × 50 mm, Rн 10 Ом.
     ' By hand: tc = 2,2; Rв = 0,366·100·(lg(6/0,014) + ½·lg(11,8/5,8))/3 = 33,99 Ом;
     ' 5 rods (5·0,7·10 > 33,99), ηг 0,77: Rг = 0,366·100·lg(2·10²/(0,7·0,05))/(10·0,77) = 17,86 Ом.
