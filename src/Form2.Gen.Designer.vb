@@ -1060,12 +1060,15 @@ Partial Class Form2
         Me.Label39.Dock = DockStyle.Top
         Me.Label40.Dock = DockStyle.Top
         Me.DataGridView8.Dock = DockStyle.Top
+        Me.DataGridView8.AllowUserToAddRows = False
         Me.DataGridView9.Dock = DockStyle.Top
         Me.Button15.Dock = DockStyle.Top
         Me.PictureBox59.Dock = DockStyle.Top
         Me.ComboBox29.Dock = DockStyle.Top
         Me.DataGridView51.Dock = DockStyle.Top
+        Me.DataGridView51.AllowUserToAddRows = False
         Me.DataGridView50.Dock = DockStyle.Top
+        Me.DataGridView50.AllowUserToAddRows = False
         Me.Button1.Dock = DockStyle.Top
         Me.Label23.Dock = DockStyle.Top
         Me.Button25.Dock = DockStyle.Top
@@ -1736,7 +1739,7 @@ Partial Class Form2
         Me.DataGridView101.Columns.AddRange(New DataGridViewColumn() {Me.DataGridViewTextBoxColumn52, Me.Column52, Me.DataGridViewTextBoxColumn33, Me.DataGridViewTextBoxColumn32, Me.DataGridViewTextBoxColumn53})
         Me.DataGridView201.Columns.AddRange(New DataGridViewColumn() {Me.DataGridViewTextBoxColumn54, Me.Column26, Me.DataGridViewTextBoxColumn31, Me.DataGridViewTextBoxColumn30, Me.DataGridViewTextBoxColumn29})
         Me.DataGridView103.Columns.AddRange(New DataGridViewColumn() {Me.DataGridViewTextBoxColumn48, Me.Column22, Me.DataGridViewTextBoxColumn49})
-        Me.DataGridView8.Columns.AddRange(New DataGridViewColumn() {Me.Column23, Me.Column24, Me.Column25, Me.DataGridViewTextBoxColumn34})
+        Me.DataGridView8.Columns.AddRange(New DataGridViewColumn() {Me.DataGridViewComboBoxColumn4, Me.DataGridViewImageColumn15, Me.DataGridViewTextBoxColumn43, Me.DataGridViewTextBoxColumn34})
         Me.DataGridView1.Columns.AddRange(New DataGridViewColumn() {Me.DataGridViewTextBoxColumn28, Me.DataGridViewTextBoxColumn27, Me.DataGridViewTextBoxColumn26, Me.Column58, Me.Column57, Me.DataGridViewTextBoxColumn67, Me.DataGridViewTextBoxColumn13, Me.Column31, Me.Column32, Me.DataGridViewTextBoxColumn14, Me.DataGridViewTextBoxColumn61, Me.Column33, Me.Column34, Me.Column35, Me.Column36, Me.Column37, Me.Column38, Me.Column39, Me.DataGridViewTextBoxColumn65})
         Me.DataGridView6.Columns.AddRange(New DataGridViewColumn() {Me.DataGridViewTextBoxColumn23, Me.DataGridViewTextBoxColumn42, Me.DataGridViewImageColumn10})
         Me.DataGridView33.Columns.AddRange(New DataGridViewColumn() {Me.DataGridViewTextBoxColumn97, Me.DataGridViewTextBoxColumn95, Me.DataGridViewTextBoxColumn96, Me.DataGridViewComboBoxColumn7, Me.Column61, Me.DataGridViewImageColumn24})
@@ -2152,7 +2155,7 @@ Partial Class Form2
         Me.DataGridViewCheckBoxColumn2.Name = "DataGridViewCheckBoxColumn2"
         Me.DataGridViewCheckBoxColumn2.HeaderText = ""
         Me.DataGridViewTextBoxColumn34.Name = "DataGridViewTextBoxColumn34"
-        Me.DataGridViewTextBoxColumn34.HeaderText = "10"
+        Me.DataGridViewTextBoxColumn34.HeaderText = "№"
         Me.Label78.Name = "Label78"
         Me.PictureBox20.Name = "PictureBox20"
         Me.Label77.Name = "Label77"

@@ -77,14 +77,11 @@ Partial Public Class Form2
         Next
     End Sub
 
-    ' "Добавить цепь": one more wire row of the span (number in column 3), as ToolStripMenuItem20 removes one.
+    ' "Добавить цепь": one more wire row of the span (number in column 3) and its row in DataGridView17, as ToolStripMenuItem20 removes one.
     Private Sub ToolStripMenuItem19_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem19.Click
-        Try
-            DataGridView8.Rows.Add()
-            DataGridView8.Item(3, DataGridView8.RowCount - 1).Value = CStr(DataGridView8.RowCount)
-            DataGridView8.Columns(0).HeaderText = "Провод СИП (" & DataGridView8.Rows.Count & " шт.)"
-        Catch ex As Exception
-        End Try
+        DOBPROVOD() : DataGridView17.Rows.Add()
+        DataGridView8.Columns(0).HeaderText = "Провод СИП (" & DataGridView8.Rows.Count & " шт.)"
+        USTAREL()
     End Sub
 
     ' "Вниз" / "Вверх": the current row of the preliminary list swaps with its neighbour (values and colours).

@@ -98,9 +98,9 @@ Partial Public Class Механика
             Next
         Next
         ' Form2's wire list holds name, -, current tick, number (here columns 1, 3, 4).
-        f.DataGridView8.Rows.Clear() : f.DataGridView8.AllowUserToAddRows = False
+        f.DataGridView8.Rows.Clear()
         For Each r As DataGridViewRow In DataGridView8.Rows
-            If Not r.IsNewRow Then f.DataGridView8.Rows.Add(r.Cells(1).Value, Nothing, CBool(If(r.Cells(3).Value, False)), r.Cells(4).Value)
+            If Not r.IsNewRow Then f.DOBPROVOD(r.Cells(1).Value, CBool(If(r.Cells(3).Value, False)), r.Cells(4).Value)
         Next
         f.ToolStripButton28.PerformClick()
         KOPIR(f.DataGridView11, DataGridView1R, True) : KOPIR(f.DataGridView12, DataGridView3R, True) : KOPIR(f.DataGridView15, DataGridView4R, True)
