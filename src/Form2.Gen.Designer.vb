@@ -2069,6 +2069,7 @@ Partial Class Form2
         Me.ComboBox21.Name = "ComboBox21"
         Me.TextBox20.Name = "TextBox20"
         Me.ComboBox1.Name = "ComboBox1"
+        Me.ComboBox1.Items.AddRange(New Object() {"A", "B", "C"})
         Me.ComboBox2.Name = "ComboBox2"
         Me.TextBox3.Name = "TextBox3"
         Me.TextBox2.Name = "TextBox2"
@@ -2445,6 +2446,7 @@ Partial Class Form2
         Me.Column39.Name = "Column39"
         Me.Column39.HeaderText = "6"
         Me.ComboBox29.Name = "ComboBox29"
+        Me.ComboBox29.Items.AddRange(New Object() {"ВЛ 0,4кВ", "ВЛ 6-20кВ", "Совместная", "ВЛ 35кВ", "ВЛ 110кВ", "ВЛ 220кВ", "ВЛ 330кВ", "ВЛ 500кВ"})
         Me.Button23.Name = "Button23"
         Me.GroupBox19.Name = "GroupBox19"
         Me.TextBox49.Name = "TextBox49"
