@@ -1062,6 +1062,7 @@ Partial Class Form2
         Me.DataGridView8.Dock = DockStyle.Top
         Me.DataGridView8.AllowUserToAddRows = False
         Me.DataGridView9.Dock = DockStyle.Top
+        Me.DataGridView9.AllowUserToAddRows = False
         Me.Button15.Dock = DockStyle.Top
         Me.PictureBox59.Dock = DockStyle.Top
         Me.ComboBox29.Dock = DockStyle.Top
@@ -1193,6 +1194,7 @@ Partial Class Form2
         Me.GroupBox13.AutoSize = True
         Me.SplitContainer10.Panel1.Controls.AddRange(New Control() {Me.DataGridView14, Me.GroupBox16})
         Me.DataGridView14.Dock = DockStyle.Top
+        Me.DataGridView14.AllowUserToAddRows = False
         Me.GroupBox16.Dock = DockStyle.Top
         Me.SplitContainer10.Panel2.Controls.AddRange(New Control() {Me.Label30})
         Me.Label30.Dock = DockStyle.Fill
@@ -1251,9 +1253,12 @@ Partial Class Form2
         Me.TabPage14.AutoScroll = True
         Me.SplitContainer12.Panel1.Controls.AddRange(New Control() {Me.DataGridView12, Me.TextBox35, Me.DataGridView15, Me.DataGridView16, Me.Label33, Me.ComboBox12, Me.Label78, Me.Label77, Me.Label76, Me.ComboBox13, Me.Label74, Me.Label73, Me.Label72, Me.Label71})
         Me.DataGridView12.Dock = DockStyle.Top
+        Me.DataGridView12.AllowUserToAddRows = False
         Me.TextBox35.Dock = DockStyle.Top
         Me.DataGridView15.Dock = DockStyle.Top
+        Me.DataGridView15.AllowUserToAddRows = False
         Me.DataGridView16.Dock = DockStyle.Top
+        Me.DataGridView16.AllowUserToAddRows = False
         Me.Label33.Dock = DockStyle.Top
         Me.ComboBox12.Dock = DockStyle.Top
         Me.Label78.Dock = DockStyle.Top
@@ -1463,6 +1468,7 @@ Partial Class Form2
         Me.ComboBox26.Dock = DockStyle.Top
         Me.Button20.Dock = DockStyle.Top
         Me.DataGridView17.Dock = DockStyle.Top
+        Me.DataGridView17.AllowUserToAddRows = False
         Me.TextBox46.Dock = DockStyle.Top
         Me.TextBox48.Dock = DockStyle.Top
         Me.TextBox47.Dock = DockStyle.Top

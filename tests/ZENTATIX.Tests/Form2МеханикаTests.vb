@@ -1,0 +1,127 @@
+Imports System.IO
+
+Public Class Form2МеханикаTests
+    Inherits МеханикаБаза
+
+    ' Answers each message box Yes (an information box closes so too), keeping its text.
+    Private Shared Function Да(seen As List(Of String)) As Timer
+        Dim t As New Timer() With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each m As Form In Application.OpenForms
+                                   If m.GetType().Name.Contains("MessageBox") Then seen.Add(CStr(m.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(m))) : m.DialogResult = DialogResult.Yes : Exit For
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    ' Line ВЛ-1 of two poles П10-1 (numbers 1, 2), span 400 drawing units at 1:100; pole 1 has a road crossing.
+    ' Route section 1..2 is read in by ToolStripButton30.
+    Private Shared Function Участок(seen As List(Of String)) As ZENTATIX.Form2
+        Dim d = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName()) & ".dwg"
+        Dim l As New List(Of String) From {"ZENTATIX-CAD 1", "CUSTOM" & vbTab & "Масштаб_ЛЭП_ПРО" & vbTab & "1:100"}
+        For i = 1 To 2
+            l.Add(String.Join(vbTab, "ENT", "M", "AcDbBlockReference", "Handle=A" & i, "Name=Блок_Опора_Нилед", "EffectiveName=Блок_Опора_Нилед", "Layer=ВЛ-1"))
+            For Each a In {"", i & "\\PП10-1", "ВЛ 0,4 кВ", CStr(i + 4), "", "", "Магистральная линия", "Крюк*КН-16", "", "", "", "", "", "", If(i = 1, "3*Автодорога*1*2*3*4*5*6", "0")}
+                l.Add("ATT" & vbTab & "TextString=" & a)
+            Next
+            l.Add("DYN" & vbTab & "L" & vbTab & "#400")
+        Next
+        File.WriteAllLines(d, l) : Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", d)
+        Dim f1 = ZENTATIX.My.MyProject.Forms.Form1, o = f1.Database1DataSet1.Опора
+        f1.progIDstr = "AutoCAD.Application"
+        If o.Select("Имя = 'П10-1'").Length = 0 Then
+            Dim r = o.NewRow() : r(1) = "П10-1" : r(3) = "1" : r(4) = "Крюк*КН-16" : r(6) = "8000" : r(11) = "ВЛ 0,4 кВ" : o.Rows.Add(r)
+        End If
+        Dim f = ZENTATIX.My.MyProject.Forms.Form2
+        f.Activdoc = CreateObject("AutoCAD.Application").ActiveDocument
+        f.ComboBox9.Text = "ВЛ-1" : f.TextBox30.Text = "1" : f.TextBox31.Text = "2"
+        Dim t = Да(seen)
+        f.ToolStripButton30.PerformClick()
+        t.Stop()
+        Return f
+    End Function
+
+    ' J13: poles, span (400 / scale 10), project, pole type and its height, the crossing of pole 1.
+    <Fact>
+    Public Sub RouteSectionFromTheDrawing()
+        Dim seen As New List(Of String), f = Участок(seen)
+        Assert.Equal("Команда выполнена УСПЕШНО!!!", seen.Last())
+        Assert.Equal({"5", "6", "40", "ВЛ 0,4 кВ", "П10-1", "8", "8", "Автодорога", "1"},
+                     {f.TextBox26.Text, f.TextBox27.Text, f.TextBox32.Text, f.ComboBox11.Text, f.ComboBox30.Text, f.TextBox20.Text, f.TextBox28.Text, f.ComboBox28.Text, f.TextBox47.Text})
+    End Sub
+
+    ' J16: the crossing goes into attribute 14 of the pole read in (pole 1).
+    <Fact>
+    Public Sub CrossingSavedToThePole()
+        Dim seen As New List(Of String), f = Участок(seen)
+        f.ComboBox32.Text = "ВЛ 0,4кВ" : f.TextBox55.Text = "1" : f.TextBox56.Text = "2" : f.TextBox50.Text = "5"
+        Dim t = Да(seen)
+        ' The window is not shown, so the button is clicked as a click would (PerformClick needs it visible).
+        GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.Button24, {EventArgs.Empty})
+        t.Stop()
+        Assert.Equal("Вы уверены, что хотите сохранить параметры пересечения???", seen.Last())
+        Dim a = f.Activdoc.HandleToObject("A1").GetAttributes()
+        Assert.Equal("3*ВЛ 0,4кВ*1*2**5*" & f.TextBox49.Text & "*" & f.TextBox149.Text, CStr(a(14).TextString))
+        Assert.Equal("0", CStr(f.Activdoc.HandleToObject("A2").GetAttributes()(14).TextString))
+        For Each x In Application.OpenForms.OfType(Of ZENTATIX.ToastForm).ToList() : x.Dispose() : Next
+    End Sub
+
+    ' One wire on a pole 10 m above ground (hooks at 8 m), span 50 m, wind 500 Па, ice 10 mm, terrain A.
+    Private Shared Function Опора() As ZENTATIX.Form2
+        Dim f = ZENTATIX.My.MyProject.Forms.Form2
+        f.DataGridView8.Rows.Clear() : f.DOBPROVOD("СИП-2 3х50", True, "1")
+        f.MASPROVOD(0) = "600^20^50^54,6^-60^50^-20^70000^0,000021^15^80^30^^^0^1"
+        f.DataGridView50.Rows.Clear() : f.DataGridView50.Rows.Add("1", "0", "300", "1") : f.DataGridView51.Rows.Clear()
+        f.DataGridView14.Rows.Clear() : f.DataGridView14.RowCount = 19
+        Dim k = {"", "1", "1", "1", "1", "1", "1", "", "", "30", "10", "2", "", "0,5", "0,7", "0,001", "0,002", "5", "1000"}
+        For i = 0 To 18 : f.DataGridView14(1, i).Value = k(i) : Next
+        f.TextBox4.Text = "" : f.TextBox5.Text = "500" : f.TextBox6.Text = "10" : f.ComboBox1.SelectedIndex = 0
+        f.TextBox20.Text = "8" : f.TextBox32.Text = "50" : f.TextBox21.Text = "1,1" : f.TextBox29.Text = "1"
+        f.TextBox24.Text = "1000000" : f.TextBox33.Text = "1000000"
+        For Each x In {f.Label64, f.Label65, f.Label66, f.Label67} : x.Text = " = 100,00 Н" : Next
+        Return f
+    End Function
+
+    ' J14: pole wind load 1 · 200 · 0,7 · 0,5 (ice: a quarter of 500, at least 200); 30 кН·м holds.
+    <Fact>
+    Public Sub PoleAndFittingsCheck()
+        Dim f = Опора(), seen As New List(Of String), t = Да(seen)
+        f.ToolStripButton8.PerformClick()
+        t.Stop()
+        Assert.StartsWith("Проверка окончена!!!", seen.Single())
+        Assert.Equal(" = 1 · 200 · 0,7 · 0,5 = 70,00 Н", f.Label92.Text)
+        Assert.Contains("УСЛОВИЕ ВЫПОЛНЯЕТСЯ", f.Label137.Text)
+        ' The attachment point shown (ComboBox17) has the deflection factor its weight is summed with.
+        Assert.Equal(1, f.ComboBox17.Items.Count)
+        Dim n = Function(s As String) CDbl(System.Text.RegularExpressions.Regex.Match(s, "= ([-\d ,]+) (м|Н)$").Groups(1).Value)
+        Dim mver = CDbl(f.Label134.Text.Split({" = ", " + "}, StringSplitOptions.None)(1))
+        Assert.Equal(mver / n(f.Label105.Text), n(f.Label127.Text), 3)
+        ' A new Kp makes the results stale.
+        f.TextBox21.Text = "1,2"
+        Assert.Equal({"=", ""}, {f.Label92.Text, f.Label127.Text})
+        Assert.Empty(f.ComboBox17.Items)
+    End Sub
+
+    ' A fitting chosen from the catalogue gives its load as the rating compared with.
+    <Fact>
+    Public Sub FittingGivesItsRating()
+        Dim f = Опора(), c = ZENTATIX.My.MyProject.Forms.Form1.Database1DataSet1.Каталог
+        Dim r = c.NewRow() : r(1) = "Зажим ПЗ" : r(10) = "ЗАВОД" : r(5) = "12000" : c.Rows.Add(r)
+        f.ComboBox25.Items.Clear() : f.ComboBox25.Items.Add("Зажим ПЗ ЗАВОД") : f.ComboBox25.SelectedIndex = 0
+        Assert.Equal({"12000", "1000000"}, {f.TextBox33.Text, f.TextBox24.Text})
+    End Sub
+
+    ' «Добавить цепь» adds a wire row offering row 0's wires, numbered 2; a click on a tick moves it there.
+    <Fact>
+    Public Sub AddedWireAndTick()
+        Dim f = Опора()
+        f.ToolStripMenuItem19.PerformClick()
+        Dim g = f.DataGridView8
+        Assert.Equal({"2", "Провод СИП (2 шт.)"}, {CStr(g(3, 1).Value), g.Columns(0).HeaderText})
+        Assert.True(CType(g(0, 1), DataGridViewComboBoxCell).Items.Contains("СИП-2 3х50"))
+        GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(2, 1)})
+        Assert.Equal({False, True}, {CBool(g(2, 0).Value), CBool(g(2, 1).Value)})
+        Assert.Equal(1, f.rr)
+    End Sub
+End Class
