@@ -15,21 +15,22 @@ Public Class Form2МеханикаTests
         Return t
     End Function
 
-    ' Line ВЛ-1 of two poles П10-1 (numbers 1, 2), span 400 drawing units at 1:100; pole 1 has a road crossing.
+    ' Line ВЛ-1 of two poles with wire СИП-2 3х50 (not in the catalogue) П10-1 (numbers 1, 2), span 400 drawing units at 1:100; pole 1 has a road crossing.
     ' Route section 1..2 is read in by ToolStripButton30.
     Private Shared Function Участок(seen As List(Of String)) As ZENTATIX.Form2
         Dim d = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName()) & ".dwg"
         Dim l As New List(Of String) From {"ZENTATIX-CAD 1", "CUSTOM" & vbTab & "Масштаб_ЛЭП_ПРО" & vbTab & "1:100"}
         For i = 1 To 2
             l.Add(String.Join(vbTab, "ENT", "M", "AcDbBlockReference", "Handle=A" & i, "Name=Блок_Опора_Нилед", "EffectiveName=Блок_Опора_Нилед", "Layer=ВЛ-1"))
-            For Each a In {"", i & "\\PП10-1", "ВЛ 0,4 кВ", CStr(i + 4), "", "", "Магистральная линия", "Крюк*КН-16", "", "", "", "", "", "", If(i = 1, "3*Автодорога*1*2*3*4*5*6", "0")}
+            For Each a In {"СИП-2 3х50", i & "\\PП10-1", "ВЛ 0,4 кВ", CStr(i + 4), "", "", "Магистральная линия", "Крюк*КН-16", "", "", "", "", "", "", If(i = 1, "3*Автодорога*1*2*3*4*5*6", "0")}
                 l.Add("ATT" & vbTab & "TextString=" & a)
             Next
             l.Add("DYN" & vbTab & "L" & vbTab & "#400")
         Next
         File.WriteAllLines(d, l) : Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", d)
-        Dim f1 = ZENTATIX.My.MyProject.Forms.Form1, o = f1.Database1DataSet1.Опора
+        Dim f1 = ZENTATIX.My.MyProject.Forms.Form1, o = f1.Database1DataSet1.Опора, p = f1.Database1DataSet1.Проект
         f1.progIDstr = "AutoCAD.Application"
+        If p.Rows.Count = 0 Then p.Rows.Add(p.NewRow()) : p.Rows(0)(1) = "ВЛ 0,4 кВ"
         If o.Select("Имя = 'П10-1'").Length = 0 Then
             Dim r = o.NewRow() : r(1) = "П10-1" : r(3) = "1" : r(4) = "Крюк*КН-16" : r(6) = "8000" : r(11) = "ВЛ 0,4 кВ" : o.Rows.Add(r)
         End If
@@ -42,13 +43,14 @@ Public Class Form2МеханикаTests
         Return f
     End Function
 
-    ' J13: poles, span (400 / scale 10), project, pole type and its height, the crossing of pole 1.
+    ' J13: wire, poles, span (400 / scale 10), project, pole type and its height, the crossing of pole 1.
     <Fact>
     Public Sub RouteSectionFromTheDrawing()
         Dim seen As New List(Of String), f = Участок(seen)
         Assert.Equal("Команда выполнена УСПЕШНО!!!", seen.Last())
         Assert.Equal({"5", "6", "40", "ВЛ 0,4 кВ", "П10-1", "8", "8", "Автодорога", "1"},
                      {f.TextBox26.Text, f.TextBox27.Text, f.TextBox32.Text, f.ComboBox11.Text, f.ComboBox30.Text, f.TextBox20.Text, f.TextBox28.Text, f.ComboBox28.Text, f.TextBox47.Text})
+        Assert.Equal({"СИП-2 3х50", "1", "Провод СИП (1 шт.)"}, {f.DataGridView8(0, 0).Value, f.DataGridView8(3, 0).Value, f.DataGridView8.Columns(0).HeaderText})
     End Sub
 
     ' J16: the crossing goes into attribute 14 of the pole read in (pole 1).
