@@ -8,56 +8,16 @@ Partial Public Class Form2
         End Try
     End Sub
 
-    ' "Добавить цепь": one more wire, poles of the project for that many wires.
-    Private Sub Button26_Click(sender As Object, e As EventArgs) Handles Button26.Click
-        If ComboBox37.Visible Then MsgBox("Для ВЛН меняем количество проводов!!!", 0 + 64 + 4096, "Сообщение") : Exit Sub
-        DataGridView3.Rows.AddCopy(0) : DataGridView3(0, DataGridView3.Rows.Count - 1).Value = Nothing
-        DataGridView3.Columns(0).HeaderText = "Провод (" & DataGridView3.Rows.Count & " шт.)"
-        pred = 1 : ComboBox37.Items.Clear() : ComboBox37.Items.Add(CStr(DataGridView3.Rows.Count)) : ComboBox37.SelectedIndex = 0 : pred = 0
-        ComboBox37_SelectedIndexChanged(ComboBox37, e)
-    End Sub
-
-    Private Sub DataGridView3_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView3.CellValueChanged
-        If pred = 0 And e.ColumnIndex = 0 Then ComboBox37_SelectedIndexChanged(ComboBox37, e)
-    End Sub
-
-    Private Sub DataGridView3_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView3.CellClick
-        If e.ColumnIndex = 0 And e.RowIndex >= 0 Then DataGridView3.CurrentCell = DataGridView3(0, e.RowIndex) : DataGridView3.BeginEdit(True)
-    End Sub
-
-    ' The parts of the pole clicked (row stroka): stand and positions from column 5, sections from 7.
-    Private Sub DataGridView2_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView2.CellClick
-        If e.RowIndex < 0 Then Exit Sub
-        pred = 1
-        Try
-            stroka = e.RowIndex : DataGridView4.Rows.Clear()
-            Dim a = DataGridView2(5, stroka).Value.ToString.Split("*"), r = (DataGridView2(7, stroka).Value & "").Split("*")
-            For k = 0 To (a.Length - 4) \ 3
-                DataGridView4.Rows.Add()
-                DataGridView4(0, k).Value = If(k = 0, a(0) & " " & a(1), a(3 * k + 1))
-                DataGridView4(1, k).Value = a(3 * k + 2) : DataGridView4(2, k).Value = a(3 * k + 3)
-                If k < r.Length Then DataGridView4(3, k).Value = r(k)
-            Next
-        Catch ex As Exception
-        End Try
-        pred = 0
-    End Sub
-
-    ' A changed cable line clears results made before it.
     Private Sub DataGridView10K_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView10K.CellValueChanged
-        If pred = 0 Then
-            For Each g In {DataGridView5, DataGridView500, DataGridView330} : g.Rows.Clear() : g.Visible = False : Next
-        End If
+        Двойники.DataGridView10K_CellValueChanged(Me, pred)
     End Sub
 
     Private Sub ToolStripButton60_Click(sender As Object, e As EventArgs) Handles ToolStripButton60.Click
         SplitContainer14.Panel2Collapsed = True
     End Sub
 
-    ' Specification and photo, specification only, or photo only.
     Private Sub ToolStripComboBox3_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ToolStripComboBox3.SelectedIndexChanged
-        SplitContainer15.Panel1Collapsed = ToolStripComboBox3.SelectedIndex = 2
-        SplitContainer15.Panel2Collapsed = ToolStripComboBox3.SelectedIndex = 1
+        Двойники.ToolStripComboBox3_SelectedIndexChanged(Me)
     End Sub
 
     ' Hovered row green, as in DataGridView5; marked (yellow, pink) cells keep their colour.
@@ -96,11 +56,8 @@ Partial Public Class Form2
         DataGridView5.CurrentCell = DataGridView5(DataGridView5.CurrentCell.ColumnIndex, n)
     End Sub
 
-    ' Column 11 deletes the position (asked first) and numbers the rest again.
+    ' Column 11 deletes the position (asked first), 10 shows its card (as Form200).
     Private Sub DataGridView30_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView30.CellClick
-        If e.ColumnIndex <> 11 Or e.RowIndex < 0 Then Exit Sub
-        If MsgBox("Вы действительно хотите удалить позицию №" & DataGridView30(0, e.RowIndex).Value & "???", MsgBoxStyle.YesNoCancel + MsgBoxStyle.Question + TopMostMsg, "Сообщение") <> MsgBoxResult.Yes Then Exit Sub
-        DataGridView30.Rows.RemoveAt(e.RowIndex)
-        For i = 0 To DataGridView30.RowCount - 1 : DataGridView30(0, i).Value = CStr(i + 1) : Next
+        Двойники.DataGridView30_CellClick(Me, sender, e)
     End Sub
 End Class
