@@ -1,4 +1,9 @@
 Partial Public Class Form2
+    ' The electrical table holds only the rows the code adds: RowCount 0 is an empty table.
+    Private Sub Электрика_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        DataGridView1.AllowUserToAddRows = False
+    End Sub
+
     ' Shows the circuit chosen (or typed: a new one) in ComboBox8, or "Все" as blocks of kol rows.
     ' The shown rows go to Tablica(row, circuit, slot) first (grid 15→13, 18→14, 9→16, 10→17, as
     ' the loader stores them); spans and, where a circuit has none of its own, the wire come from
