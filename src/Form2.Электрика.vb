@@ -1,7 +1,10 @@
 Partial Public Class Form2
-    ' The electrical table holds only the rows the code adds: RowCount 0 is an empty table.
+    ' The electrical table holds only the rows the code adds (RowCount 0 is an empty table); the
+    ' temperature and Tmax choices are the names of poprkof and plotnost.
     Private Sub Электрика_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         DataGridView1.AllowUserToAddRows = False
+        For i = 0 To poprkof.GetUpperBound(0) : ComboBox5.Items.Add(poprkof(i, 0)) : Next
+        For i = 0 To plotnost.GetUpperBound(0) : ComboBox7.Items.Add(plotnost(i, 0)) : Next
     End Sub
 
     ' Shows the circuit chosen (or typed: a new one) in ComboBox8, or "Все" as blocks of kol rows.
