@@ -7,13 +7,13 @@ Partial Public Class Form2
         For i = 0 To plotnost.GetUpperBound(0) : ComboBox7.Items.Add(plotnost(i, 0)) : Next
     End Sub
 
-    ' Shows the circuit chosen (or typed: a new one) in ComboBox8, or "Все" as blocks of kol rows.
+    ' Shows the circuit chosen (or typed: the next new one) in ComboBox8, or "Все" as blocks of kol rows.
     ' The shown rows go to Tablica(row, circuit, slot) first (grid 15→13, 18→14, 9→16, 10→17, as
     ' the loader stores them); spans and, where a circuit has none of its own, the wire come from
     ' circuit 1.
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
         Dim c = ComboBox8.Text
-        If DataGridView1.RowCount = 0 OrElse chep = "" OrElse (c <> "Все" AndAlso Not (IsNumeric(c) AndAlso Val(c) >= 1 AndAlso Val(c) <= 11)) Then Exit Sub
+        If DataGridView1.RowCount = 0 OrElse chep = "" OrElse Not (ComboBox8.Items.Contains(c) OrElse (c = CStr(ComboBox8.Items.Count) AndAlso c <> "12")) Then Exit Sub
         Dim g = {0, 1, 2, 3, 4, 5, 6, 7, 9, 10, 15, 18}, m = {0, 1, 2, 3, 4, 5, 6, 7, 16, 17, 13, 14}
         If chep <> "Все" Then kol = DataGridView1.RowCount
         For b = 0 To DataGridView1.RowCount \ kol - 1

@@ -82,6 +82,8 @@ Public Class Form2ЭлектрикаTests
         Assert.Equal({"0,00", "1,27", "", "1,70"}, {g(14, 1).Value, g(14, 2).Value, g(14, 4).Value & "", g(14, 5).Value})
         Assert.Equal({"48,11", "64,15", "СИП-2 3х50"}, {g(11, 2).Value, g(11, 5).Value, g(4, 5).Value})
         Assert.Equal("РАСЧЕТ ВЫПОЛНЕН", f.Button1.Text)
+        f.ComboBox8.Text = "2" : f.Button3.PerformClick()
+        Assert.Equal({"Цепь №2", "", "40", "80"}, {g(0, 0).Value, g(1, 1).Value, g(1, 2).Value, g(3, 2).Value})
         f.Hide()
     End Sub
 
