@@ -1,0 +1,115 @@
+Imports System.IO
+
+' Form2: cost estimate (J9) and the exports of the preliminary list (J10) and of the list from the drawing (J12).
+Public Class Form2СтоимостьTests
+    ' Answers the next message boxes or dialogs named (a click, or how), times windows closed.
+    Private Shared Sub Answer(names As String, times As Integer, Optional how As String = "mousemove --window {0} 5 5 click 1")
+        Dim x = Function(a As String)
+                    Using p = Process.Start(New ProcessStartInfo("xdotool", a) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+                        Dim o = p.StandardOutput.ReadToEnd() : p.WaitForExit() : Return o
+                    End Using
+                End Function
+        Dim q = "search --onlyvisible --name ^(" & names & ")$"
+        Call New Threading.Thread(Sub()
+                                      For k = 1 To 300
+                                          For Each id In x(q).Split({ChrW(10)}, StringSplitOptions.RemoveEmptyEntries)
+                                              x(String.Format(how, id)) : Threading.Thread.Sleep(300)
+                                              If Not x(q).Contains(id) Then times -= 1
+                                              If times = 0 Then Exit Sub
+                                          Next
+                                          Threading.Thread.Sleep(100)
+                                      Next
+                                  End Sub).Start()
+    End Sub
+
+    ' A list of 5 rows (№, name, brand, supplier, unit, quantity): 210 m of wire, clamps ПС 6 + 4, 5 stands, 2 clamps НА.
+    Private Shared Function Список(g As DataGridView) As ZENTATIX.Form2
+        Dim f = ZENTATIX.My.MyProject.Forms.Form2
+        f.Show() : f.Enabled = True
+        g.Rows.Clear()
+        For Each r In {"1|Провод|СИП-2 3х50|НИЛЕД|м|210", "2|Зажим|Зажим ПС|НИЛЕД|шт.|6", "3|Зажим|Зажим ПС|НИЛЕД|шт.|4", "4|Стойка|СВ95-3|ЖБИ|шт.|5", "5|Зажим|Зажим НА|ВК|шт.|2"}
+            g.Rows.Add(r.Split("|"c).Concat({"", "", Nothing, "ГОСТ"}).ToArray())
+        Next
+        Return f
+    End Function
+
+    Private Shared Sub Клик(b As ToolStripItem)
+        GetType(ToolStripItem).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(b, {EventArgs.Empty})
+        For Each fr In Application.OpenForms.OfType(Of ZENTATIX.fStatus).ToList : fr.Dispose() : Next
+    End Sub
+
+    ' Confirms, saves into a new folder and closes the final message; gives the folder.
+    Private Shared Function Сохранить(f As ZENTATIX.Form2, b As ToolStripItem) As String
+        Dim dir = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
+        f.SaveFileDialog1.InitialDirectory = dir
+        Answer("Yes", 1) : Answer("Save", 1, "key --window {0} Return") : Answer("OK", 1)
+        Клик(b)
+        Return dir
+    End Function
+
+    Private Shared Function Лист() As String()
+        Return ZENTATIX.My.MyProject.Forms.Стоимость.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.Value))).ToArray()
+    End Function
+
+    ' J9: the НИЛЕД and ВК rows only, same items summed, Каталог's «Стоимость, руб.» and +20 % VAT:
+    ' 10 × 150,5 + 2 × 300 = 2105; 10 × 180,6 + 2 × 360 = 2526. The list from the drawing gives the same sheet.
+    <Fact>
+    Public Sub СтоимостьПоСпецификации()
+        Dim ds = ZENTATIX.My.MyProject.Forms.Form1.Database1DataSet1, c = Threading.Thread.CurrentThread.CurrentCulture
+        ds.Каталог.Clear()
+        For Each p In {({"Зажим ПС", "НИЛЕД", "Масса, кг^Стоимость, руб.", "0.2^150.5"}), ({"Зажим НА", "ВК", "Стоимость, руб.", "300"})}
+            Dim r = ds.Каталог.NewRow()
+            For j = 1 To ds.Каталог.Columns.Count - 1 : If ds.Каталог.Columns(j).DataType Is GetType(String) Then r(j) = ""
+            Next
+            r(1) = p(0) : r(10) = p(1) : r(8) = p(2) : r(9) = p(3) : ds.Каталог.Rows.Add(r)
+        Next
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ru-RU")
+        Try
+            Dim f = Список(ZENTATIX.My.MyProject.Forms.Form2.DataGridView5)
+            Dim v = {"1|СИП-2 3х50|НИЛЕД|210||", "2|Зажим ПС|НИЛЕД|10|150,5|180,60", "3|Зажим НА|ВК|2|300|360,00", "|ИТОГО|||2105,00|2526,00"}
+            f.PVidSPEC = 1 : Клик(f.ToolStripButton40)
+            Assert.Equal(v, Лист())
+            Список(f.DataGridView13) : f.VidSPEC = 1 : Клик(f.ToolStripButton39)
+            Assert.Equal(v, Лист())
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = c
+            ZENTATIX.My.MyProject.Forms.Стоимость.Hide() : ZENTATIX.My.MyProject.Forms.Form2.Enabled = True
+        End Try
+    End Sub
+
+    ' J10: the preliminary list in Word's table (Спецификация.docx), one row a position; the same through Word to PDF.
+    <Fact>
+    Public Sub ПредварительнаяВWordИPdf()
+        Dim f = Список(ZENTATIX.My.MyProject.Forms.Form2.DataGridView5)
+        f.PVidSPEC = 1 : f.TabControl1.SelectedIndex = 1
+        Dim d = Сохранить(f, f.ToolStripButton11)
+        Dim t = CreateObject("Word.Application").Documents.Open(Path.Combine(d, "Спецификация.docx")).Tables(1)
+        Assert.Equal(5, t.Rows.Count)
+        Assert.Equal({"Зажим ПС", "ГОСТ", "НИЛЕД", "шт.", "4"}, Enumerable.Range(3, 5).Select(Function(j) CStr(t.Cell(3, j).Range.Text).TrimEnd(Chr(7), Chr(13))))
+        d = Сохранить(f, f.ToolStripButton10)
+        Assert.Equal("%PDF", Text.Encoding.ASCII.GetString(File.ReadAllBytes(Path.Combine(d, "Спецификация.pdf")), 0, 4))
+    End Sub
+
+    ' J10: the preliminary list in the table of Спецификация.dwg, from its row 1.
+    <Fact>
+    Public Sub ПредварительнаяВDwg()
+        Dim f = Список(ZENTATIX.My.MyProject.Forms.Form2.DataGridView5)
+        f.PVidSPEC = 1
+        Dim d = Сохранить(f, f.ToolStripButton31)
+        Dim t = CreateObject("AutoCAD.Application").Documents.Open(Path.Combine(d, "Спецификация.dwg")).ModelSpace.Item(0)
+        Assert.Equal({"Спецификация", "СИП-2 3х50", "210", "Зажим НА", "ВК"}, {t.GetText(0, 0), t.GetText(1, 2), t.GetText(1, 6), t.GetText(5, 2), t.GetText(5, 4)})
+    End Sub
+
+    ' J12: the list from the drawing to Спецификация.xlsx (from row 3) and to Спецификация.dwg.
+    <Fact>
+    Public Sub ПоЧертежуВExcelИDwg()
+        Dim f = Список(ZENTATIX.My.MyProject.Forms.Form2.DataGridView13)
+        f.VidSPEC = 1
+        Dim d = Сохранить(f, f.ToolStripButton45)
+        Dim ws = CreateObject("Excel.Application").Workbooks.Open(Path.Combine(d, "Спецификация.xlsx")).Sheets(1)
+        Assert.Equal({"СИП-2 3х50", "210", "Зажим НА", "2"}, {ws.Range("C3").Value, ws.Range("G3").Value.ToString, ws.Range("C7").Value, ws.Range("G7").Value.ToString})
+        d = Сохранить(f, f.ToolStripButton20)
+        Dim t = CreateObject("AutoCAD.Application").Documents.Open(Path.Combine(d, "Спецификация.dwg")).ModelSpace.Item(0)
+        Assert.Equal({"СИП-2 3х50", "Зажим ПС", "4", "Зажим НА"}, {t.GetText(1, 2), t.GetText(3, 2), t.GetText(3, 6), t.GetText(5, 2)})
+    End Sub
+End Class
