@@ -112,4 +112,21 @@ Public Class Form2СтоимостьTests
         Dim t = CreateObject("AutoCAD.Application").Documents.Open(Path.Combine(d, "Спецификация.dwg")).ModelSpace.Item(0)
         Assert.Equal({"СИП-2 3х50", "Зажим ПС", "4", "Зажим НА"}, {t.GetText(1, 2), t.GetText(3, 2), t.GetText(3, 6), t.GetText(5, 2)})
     End Sub
+
+    ' J12: the per-pole list to Поопорная спецификация.dwg: a column for each pole (№1, №2) after the 9 fixed ones.
+    <Fact>
+    Public Sub ПоопорнаяВDwg()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form2, g = f.DataGridView130
+        f.Show() : g.Rows.Clear()
+        For Each n In {"№1", "№2"} : g.Columns.Add("", n) : Next
+        Try
+            g.Rows.Add("1", "Провод", "СИП-2 3х50", "НИЛЕД", "м", "80", "", "", Nothing, "ГОСТ", "", Nothing, Nothing, "50", "30")
+            f.VidSPEC = 3
+            Dim d = Сохранить(f, f.ToolStripButton20)
+            Dim t = CreateObject("AutoCAD.Application").Documents.Open(Path.Combine(d, "Поопорная спецификация.dwg")).ModelSpace.Item(0)
+            Assert.Equal({"11", "№1", "№2", "СИП-2 3х50", "50", "30"}, {CStr(t.Columns), t.GetText(0, 9), t.GetText(0, 10), t.GetText(1, 2), t.GetText(1, 9), t.GetText(1, 10)})
+        Finally
+            g.Columns.RemoveAt(14) : g.Columns.RemoveAt(13)
+        End Try
+    End Sub
 End Class
