@@ -2,6 +2,12 @@ Imports System.IO
 
 ' Form2: cost estimate (J9) and the exports of the preliminary list (J10) and of the list from the drawing (J12).
 Public Class Form2СтоимостьTests
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        ZENTATIX.My.MyProject.Forms.Стоимость.Hide() : ZENTATIX.My.MyProject.Forms.Form2.Enabled = True : ZENTATIX.My.MyProject.Forms.Form2.Hide()
+    End Sub
+
     ' Answers the next message boxes or dialogs named (a click, or how), times windows closed.
     Private Shared Sub Answer(names As String, times As Integer, Optional how As String = "mousemove --window {0} 5 5 click 1")
         Dim x = Function(a As String)
@@ -73,7 +79,6 @@ Public Class Form2СтоимостьTests
             Assert.Equal(v, Лист())
         Finally
             Threading.Thread.CurrentThread.CurrentCulture = c
-            ZENTATIX.My.MyProject.Forms.Стоимость.Hide() : ZENTATIX.My.MyProject.Forms.Form2.Enabled = True
         End Try
     End Sub
 
@@ -88,6 +93,20 @@ Public Class Form2СтоимостьTests
         Assert.Equal({"Зажим ПС", "ГОСТ", "НИЛЕД", "шт.", "4"}, Enumerable.Range(3, 5).Select(Function(j) CStr(t.Cell(3, j).Range.Text).TrimEnd(Chr(7), Chr(13))))
         d = Сохранить(f, f.ToolStripButton10)
         Assert.Equal("%PDF", Text.Encoding.ASCII.GetString(File.ReadAllBytes(Path.Combine(d, "Спецификация.pdf")), 0, 4))
+    End Sub
+
+    ' J10: the works list (other tab) fills Ведомость объемов работ ВЛ.docx under its 2 header rows: work, unit, quantity.
+    <Fact>
+    Public Sub ОбъемыРаботВWord()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form2
+        f.Show() : f.TabControl1.SelectedIndex = 3 : f.DataGridView330.Rows.Clear()
+        f.DataGridView330.AllowUserToAddRows = False ' as Form200's designer has it; Form2's generated one lacks it
+        f.DataGridView330.Rows.Add("1", "Прокладка провода", "210", "м", "")
+        f.DataGridView330.Rows.Add("2", "Установка опор", "5", "шт.", "")
+        Dim d = Сохранить(f, f.ToolStripButton11)
+        Dim t = CreateObject("Word.Application").Documents.Open(Path.Combine(d, "Ведомость объемов работ.docx")).Tables(1)
+        Assert.Equal(4, t.Rows.Count)
+        Assert.Equal({"Установка опор", "шт.", "5"}, Enumerable.Range(2, 3).Select(Function(j) CStr(t.Cell(4, j).Range.Text).TrimEnd(Chr(7), Chr(13))))
     End Sub
 
     ' J10: the preliminary list in the table of Спецификация.dwg, from its row 1.
