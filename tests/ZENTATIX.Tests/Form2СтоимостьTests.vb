@@ -2,7 +2,15 @@ Imports System.IO
 
 ' Form2: cost estimate (J9) and the exports of the preliminary list (J10) and of the list from the drawing (J12).
 Public Class Form2СтоимостьTests
-    Implements IDisposable
+    Implements IDisposable, IClassFixture(Of Form2СтоимостьTests.Закрыть)
+
+    ' Form2 and the price sheet are disposed after the class, before Mono's shutdown finalizers reach their tool strips.
+    Public Class Закрыть
+        Implements IDisposable
+        Public Sub Dispose() Implements IDisposable.Dispose
+            ZENTATIX.My.MyProject.Forms.Стоимость.Dispose() : ZENTATIX.My.MyProject.Forms.Form2.Dispose()
+        End Sub
+    End Class
 
     Public Sub Dispose() Implements IDisposable.Dispose
         ZENTATIX.My.MyProject.Forms.Стоимость.Hide() : ZENTATIX.My.MyProject.Forms.Form2.Enabled = True : ZENTATIX.My.MyProject.Forms.Form2.Hide()
