@@ -1060,12 +1060,16 @@ Partial Class Form2
         Me.Label39.Dock = DockStyle.Top
         Me.Label40.Dock = DockStyle.Top
         Me.DataGridView8.Dock = DockStyle.Top
+        Me.DataGridView8.AllowUserToAddRows = False
         Me.DataGridView9.Dock = DockStyle.Top
+        Me.DataGridView9.AllowUserToAddRows = False
         Me.Button15.Dock = DockStyle.Top
         Me.PictureBox59.Dock = DockStyle.Top
         Me.ComboBox29.Dock = DockStyle.Top
         Me.DataGridView51.Dock = DockStyle.Top
+        Me.DataGridView51.AllowUserToAddRows = False
         Me.DataGridView50.Dock = DockStyle.Top
+        Me.DataGridView50.AllowUserToAddRows = False
         Me.Button1.Dock = DockStyle.Top
         Me.Label23.Dock = DockStyle.Top
         Me.Button25.Dock = DockStyle.Top
@@ -1190,6 +1194,7 @@ Partial Class Form2
         Me.GroupBox13.AutoSize = True
         Me.SplitContainer10.Panel1.Controls.AddRange(New Control() {Me.DataGridView14, Me.GroupBox16})
         Me.DataGridView14.Dock = DockStyle.Top
+        Me.DataGridView14.AllowUserToAddRows = False
         Me.GroupBox16.Dock = DockStyle.Top
         Me.SplitContainer10.Panel2.Controls.AddRange(New Control() {Me.Label30})
         Me.Label30.Dock = DockStyle.Fill
@@ -1248,9 +1253,12 @@ Partial Class Form2
         Me.TabPage14.AutoScroll = True
         Me.SplitContainer12.Panel1.Controls.AddRange(New Control() {Me.DataGridView12, Me.TextBox35, Me.DataGridView15, Me.DataGridView16, Me.Label33, Me.ComboBox12, Me.Label78, Me.Label77, Me.Label76, Me.ComboBox13, Me.Label74, Me.Label73, Me.Label72, Me.Label71})
         Me.DataGridView12.Dock = DockStyle.Top
+        Me.DataGridView12.AllowUserToAddRows = False
         Me.TextBox35.Dock = DockStyle.Top
         Me.DataGridView15.Dock = DockStyle.Top
+        Me.DataGridView15.AllowUserToAddRows = False
         Me.DataGridView16.Dock = DockStyle.Top
+        Me.DataGridView16.AllowUserToAddRows = False
         Me.Label33.Dock = DockStyle.Top
         Me.ComboBox12.Dock = DockStyle.Top
         Me.Label78.Dock = DockStyle.Top
@@ -1460,6 +1468,7 @@ Partial Class Form2
         Me.ComboBox26.Dock = DockStyle.Top
         Me.Button20.Dock = DockStyle.Top
         Me.DataGridView17.Dock = DockStyle.Top
+        Me.DataGridView17.AllowUserToAddRows = False
         Me.TextBox46.Dock = DockStyle.Top
         Me.TextBox48.Dock = DockStyle.Top
         Me.TextBox47.Dock = DockStyle.Top
@@ -1736,7 +1745,7 @@ Partial Class Form2
         Me.DataGridView101.Columns.AddRange(New DataGridViewColumn() {Me.DataGridViewTextBoxColumn52, Me.Column52, Me.DataGridViewTextBoxColumn33, Me.DataGridViewTextBoxColumn32, Me.DataGridViewTextBoxColumn53})
         Me.DataGridView201.Columns.AddRange(New DataGridViewColumn() {Me.DataGridViewTextBoxColumn54, Me.Column26, Me.DataGridViewTextBoxColumn31, Me.DataGridViewTextBoxColumn30, Me.DataGridViewTextBoxColumn29})
         Me.DataGridView103.Columns.AddRange(New DataGridViewColumn() {Me.DataGridViewTextBoxColumn48, Me.Column22, Me.DataGridViewTextBoxColumn49})
-        Me.DataGridView8.Columns.AddRange(New DataGridViewColumn() {Me.Column23, Me.Column24, Me.Column25, Me.DataGridViewTextBoxColumn34})
+        Me.DataGridView8.Columns.AddRange(New DataGridViewColumn() {Me.DataGridViewComboBoxColumn4, Me.DataGridViewImageColumn15, Me.DataGridViewTextBoxColumn43, Me.DataGridViewTextBoxColumn34})
         Me.DataGridView1.Columns.AddRange(New DataGridViewColumn() {Me.DataGridViewTextBoxColumn28, Me.DataGridViewTextBoxColumn27, Me.DataGridViewTextBoxColumn26, Me.Column58, Me.Column57, Me.DataGridViewTextBoxColumn67, Me.DataGridViewTextBoxColumn13, Me.Column31, Me.Column32, Me.DataGridViewTextBoxColumn14, Me.DataGridViewTextBoxColumn61, Me.Column33, Me.Column34, Me.Column35, Me.Column36, Me.Column37, Me.Column38, Me.Column39, Me.DataGridViewTextBoxColumn65})
         Me.DataGridView6.Columns.AddRange(New DataGridViewColumn() {Me.DataGridViewTextBoxColumn23, Me.DataGridViewTextBoxColumn42, Me.DataGridViewImageColumn10})
         Me.DataGridView33.Columns.AddRange(New DataGridViewColumn() {Me.DataGridViewTextBoxColumn97, Me.DataGridViewTextBoxColumn95, Me.DataGridViewTextBoxColumn96, Me.DataGridViewComboBoxColumn7, Me.Column61, Me.DataGridViewImageColumn24})
@@ -2066,6 +2075,7 @@ Partial Class Form2
         Me.ComboBox21.Name = "ComboBox21"
         Me.TextBox20.Name = "TextBox20"
         Me.ComboBox1.Name = "ComboBox1"
+        Me.ComboBox1.Items.AddRange(New Object() {"A", "B", "C"})
         Me.ComboBox2.Name = "ComboBox2"
         Me.TextBox3.Name = "TextBox3"
         Me.TextBox2.Name = "TextBox2"
@@ -2152,7 +2162,7 @@ Partial Class Form2
         Me.DataGridViewCheckBoxColumn2.Name = "DataGridViewCheckBoxColumn2"
         Me.DataGridViewCheckBoxColumn2.HeaderText = ""
         Me.DataGridViewTextBoxColumn34.Name = "DataGridViewTextBoxColumn34"
-        Me.DataGridViewTextBoxColumn34.HeaderText = "10"
+        Me.DataGridViewTextBoxColumn34.HeaderText = "№"
         Me.Label78.Name = "Label78"
         Me.PictureBox20.Name = "PictureBox20"
         Me.Label77.Name = "Label77"
@@ -2442,6 +2452,7 @@ Partial Class Form2
         Me.Column39.Name = "Column39"
         Me.Column39.HeaderText = "6"
         Me.ComboBox29.Name = "ComboBox29"
+        Me.ComboBox29.Items.AddRange(New Object() {"ВЛ 0,4кВ", "ВЛ 6-20кВ", "Совместная", "ВЛ 35кВ", "ВЛ 110кВ", "ВЛ 220кВ", "ВЛ 330кВ", "ВЛ 500кВ"})
         Me.Button23.Name = "Button23"
         Me.GroupBox19.Name = "GroupBox19"
         Me.TextBox49.Name = "TextBox49"
