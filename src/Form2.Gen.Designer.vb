@@ -1104,6 +1104,7 @@ Partial Class Form2
         Me.Label47.Dock = DockStyle.Top
         Me.Label50.Dock = DockStyle.Top
         Me.DataGridView3.Dock = DockStyle.Top
+        Me.DataGridView3.AllowUserToAddRows = False
         Me.Label52.Dock = DockStyle.Top
         Me.GroupBox7.AutoSize = True
         Me.GroupBox10.Controls.AddRange(New Control() {Me.Button5, Me.TextBox102, Me.Label19, Me.TextBox101, Me.ComboBox100})
@@ -1121,13 +1122,17 @@ Partial Class Form2
         Me.SplitContainer4.Dock = DockStyle.Top
         Me.SplitContainer6.Dock = DockStyle.Top
         Me.DataGridView2.Dock = DockStyle.Top
+        Me.DataGridView2.AllowUserToAddRows = False
         Me.TextBox14.Dock = DockStyle.Top
         Me.DataGridView23.Dock = DockStyle.Top
+        Me.DataGridView23.AllowUserToAddRows = False
+        Me.DataGridView23.ColumnCount = 11
         Me.SplitContainer5.Panel2.Controls.AddRange(New Control() {Me.DataGridView7, Me.TabControl8})
         Me.DataGridView7.Dock = DockStyle.Top
         Me.TabControl8.Dock = DockStyle.Top
         Me.SplitContainer4.Panel1.Controls.AddRange(New Control() {Me.ComboBox5})
         Me.ComboBox5.Dock = DockStyle.Fill
+        Me.ComboBox5.Items.AddRange(New Object() {"-5 и ниже", "0", "5", "10", "15", "20", "25", "30", "35", "40", "45", "50"})
         Me.SplitContainer4.Panel2.Controls.AddRange(New Control() {Me.DataGridView6, Me.TabControl4})
         Me.DataGridView6.Dock = DockStyle.Top
         Me.TabControl4.Dock = DockStyle.Top
@@ -1136,11 +1141,13 @@ Partial Class Form2
         Me.CheckBox5.Dock = DockStyle.Top
         Me.DataGridView500.Dock = DockStyle.Top
         Me.DataGridView5.Dock = DockStyle.Top
+        Me.DataGridView5.AllowUserToAddRows = False
         Me.GroupBox8.Dock = DockStyle.Top
         Me.TabPage6.AutoScroll = True
         Me.GroupBox8.Controls.AddRange(New Control() {Me.ComboBox8, Me.ComboBox7, Me.TextBox16, Me.RichTextBox2, Me.ToolStrip7, Me.Label54, Me.TextBox18, Me.TextBox11})
         Me.ComboBox8.Dock = DockStyle.Top
         Me.ComboBox7.Dock = DockStyle.Top
+        Me.ComboBox7.Items.AddRange(New Object() {"1000-3000", "3000-5000", "более 5000"})
         Me.TextBox16.Dock = DockStyle.Top
         Me.RichTextBox2.Dock = DockStyle.Top
         Me.Label54.Dock = DockStyle.Top
@@ -1157,12 +1164,15 @@ Partial Class Form2
         Me.TabControl5.Dock = DockStyle.Fill
         Me.SplitContainer7.Panel2.Controls.AddRange(New Control() {Me.DataGridView10})
         Me.DataGridView10.Dock = DockStyle.Fill
+        Me.DataGridView10.AllowUserToAddRows = False
+        Me.DataGridView10.ColumnCount = 3
         Me.TabPage9.Controls.AddRange(New Control() {Me.ToolStrip5})
         Me.ToolStrip5.Dock = DockStyle.Fill
         Me.TabPage9.AutoScroll = True
         Me.GroupBox9.Controls.AddRange(New Control() {Me.ToolStrip6, Me.GroupBox11, Me.DataGridView1})
         Me.GroupBox11.Dock = DockStyle.Top
         Me.DataGridView1.Dock = DockStyle.Top
+        Me.DataGridView1.AllowUserToAddRows = False
         Me.GroupBox9.AutoSize = True
         Me.GroupBox11.Controls.AddRange(New Control() {Me.Button4, Me.TextBox200, Me.TextBox100, Me.Label36, Me.Label37})
         Me.Button4.Dock = DockStyle.Top
@@ -1174,8 +1184,11 @@ Partial Class Form2
         Me.SplitContainer8.Panel1.Controls.AddRange(New Control() {Me.GroupBox9, Me.DataGridView100, Me.DataGridView101, Me.DataGridView200})
         Me.GroupBox9.Dock = DockStyle.Top
         Me.DataGridView100.Dock = DockStyle.Top
+        Me.DataGridView100.AllowUserToAddRows = False
         Me.DataGridView101.Dock = DockStyle.Top
+        Me.DataGridView101.AllowUserToAddRows = False
         Me.DataGridView200.Dock = DockStyle.Top
+        Me.DataGridView200.Visible = False
         Me.SplitContainer8.Panel2.Controls.AddRange(New Control() {Me.DataGridView11, Me.TextBox23, Me.DataGridView201, Me.SplitContainer9})
         Me.DataGridView11.Dock = DockStyle.Top
         Me.TextBox23.Dock = DockStyle.Top
@@ -1183,6 +1196,7 @@ Partial Class Form2
         Me.SplitContainer9.Dock = DockStyle.Top
         Me.SplitContainer9.Panel1.Controls.AddRange(New Control() {Me.DataGridView103, Me.GroupBox13})
         Me.DataGridView103.Dock = DockStyle.Top
+        Me.DataGridView103.AllowUserToAddRows = False
         Me.GroupBox13.Dock = DockStyle.Top
         Me.SplitContainer9.Panel2.Controls.AddRange(New Control() {Me.TextBox25})
         Me.TextBox25.Dock = DockStyle.Fill
@@ -1275,6 +1289,7 @@ Partial Class Form2
         Me.Button7.Dock = DockStyle.Top
         Me.CheckBox2.Dock = DockStyle.Top
         Me.DataGridView104.Dock = DockStyle.Top
+        Me.DataGridView104.AllowUserToAddRows = False
         Me.CheckBox3.Dock = DockStyle.Top
         Me.PictureBox20.Dock = DockStyle.Top
         Me.TextBox38.Dock = DockStyle.Top
@@ -1627,11 +1642,15 @@ Partial Class Form2
         Me.TabPage27.Controls.AddRange(New Control() {Me.Button26, Me.DataGridView130, Me.DataGridView13})
         Me.Button26.Dock = DockStyle.Top
         Me.DataGridView130.Dock = DockStyle.Top
+        Me.DataGridView130.AllowUserToAddRows = False
         Me.DataGridView13.Dock = DockStyle.Top
+        Me.DataGridView13.AllowUserToAddRows = False
+        Me.DataGridView13.Columns.AddRange(New DataGridViewColumn() {New DataGridViewTextBoxColumn() With {.HeaderText = "№"}, New DataGridViewTextBoxColumn() With {.HeaderText = "Наименование"}, New DataGridViewTextBoxColumn() With {.HeaderText = "Марка"}, New DataGridViewTextBoxColumn() With {.HeaderText = "Изготовитель"}, New DataGridViewTextBoxColumn() With {.HeaderText = "Ед. изм."}, New DataGridViewTextBoxColumn() With {.HeaderText = "Кол-во"}, New DataGridViewTextBoxColumn() With {.HeaderText = "Масса ед., кг"}, New DataGridViewTextBoxColumn() With {.HeaderText = "Примечание"}, New DataGridViewImageColumn(), New DataGridViewTextBoxColumn() With {.HeaderText = "Код продукции/Артикул"}, New DataGridViewTextBoxColumn() With {.HeaderText = "Сборочный узел"}, New DataGridViewImageColumn(), New DataGridViewImageColumn()})
         Me.TabPage27.AutoScroll = True
         Me.TabControl8.Controls.AddRange(New Control() {Me.TabPage3, Me.TabPage29, Me.TabPage30})
         Me.TabPage3.Controls.AddRange(New Control() {Me.DataGridView4, Me.TextBox22, Me.Button27})
         Me.DataGridView4.Dock = DockStyle.Top
+        Me.DataGridView4.AllowUserToAddRows = False
         Me.TextBox22.Dock = DockStyle.Top
         Me.Button27.Dock = DockStyle.Top
         Me.TabPage3.AutoScroll = True
@@ -1642,14 +1661,17 @@ Partial Class Form2
         Me.TabPage30.Controls.AddRange(New Control() {Me.Button29, Me.DataGridView400, Me.TextBox7})
         Me.Button29.Dock = DockStyle.Top
         Me.DataGridView400.Dock = DockStyle.Top
+        Me.DataGridView400.AllowUserToAddRows = False
         Me.TextBox7.Dock = DockStyle.Top
         Me.TabPage30.AutoScroll = True
         Me.SplitContainer1.Panel1.Controls.AddRange(New Control() {Me.DataGridView60, Me.ToolStrip14})
         Me.DataGridView60.Dock = DockStyle.Top
+        Me.DataGridView60.AllowUserToAddRows = False
         Me.ToolStrip14.Dock = DockStyle.Top
         Me.SplitContainer1.Panel2.Controls.AddRange(New Control() {Me.Button28, Me.DataGridView40})
         Me.Button28.Dock = DockStyle.Top
         Me.DataGridView40.Dock = DockStyle.Top
+        Me.DataGridView40.AllowUserToAddRows = False
         Me.TabControl9.Controls.AddRange(New Control() {Me.TabPage31, Me.TabPage32})
         Me.TabPage31.Controls.AddRange(New Control() {Me.SplitContainer5})
         Me.SplitContainer5.Dock = DockStyle.Fill
@@ -1661,12 +1683,14 @@ Partial Class Form2
         Me.SplitContainer14.Panel1.Controls.AddRange(New Control() {Me.ToolStrip10, Me.DataGridView10K})
         Me.ToolStrip10.Dock = DockStyle.Top
         Me.DataGridView10K.Dock = DockStyle.Top
+        Me.DataGridView10K.AllowUserToAddRows = False
         Me.SplitContainer14.Panel2.Controls.AddRange(New Control() {Me.ToolStrip15, Me.SplitContainer15})
         Me.ToolStrip15.Dock = DockStyle.Top
         Me.SplitContainer15.Dock = DockStyle.Top
         Me.SplitContainer15.Panel1.Controls.AddRange(New Control() {Me.DataGridView100K, Me.DataGridView30})
         Me.DataGridView100K.Dock = DockStyle.Top
         Me.DataGridView30.Dock = DockStyle.Top
+        Me.DataGridView30.AllowUserToAddRows = False
         Me.SplitContainer15.Panel2.Controls.AddRange(New Control() {Me.PictureBox72})
         Me.PictureBox72.Dock = DockStyle.Fill
         Me.TabPage33.Controls.AddRange(New Control() {Me.DataGridView33, Me.DataGridView330, Me.GroupBox12, Me.ToolStrip16})
@@ -2897,6 +2921,7 @@ Partial Class Form2
         Me.ToolStripButton52.Name = "ToolStripButton52"
         Me.ToolStripButton60.Name = "ToolStripButton60"
         Me.ToolStripComboBox3.Name = "ToolStripComboBox3"
+        Me.ToolStripComboBox3.Items.AddRange(New Object() {"Спецификация и фото", "Только спецификация", "Только фото"})
         Me.ToolStripButton61.Name = "ToolStripButton61"
         Me.ToolStripButton63.Name = "ToolStripButton63"
         Me.SplitContainer15.Name = "SplitContainer15"

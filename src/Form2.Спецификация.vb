@@ -39,13 +39,6 @@ Module Типовой_проект
 End Module
 
 Partial Public Class Form2
-    ' The project grids and the lists get rows from code only (it takes Rows.Count - 1 as the row just added);
-    ' DataGridView23, the scratch grid of the lists, has the 11 columns PVIVKATEGORIA writes.
-    Private Sub Спецификация_Load(sender As Object, e As EventArgs) Handles Me.Load
-        For Each g In {DataGridView2, DataGridView3, DataGridView4, DataGridView40, DataGridView60, DataGridView400, DataGridView5, DataGridView23} : g.AllowUserToAddRows = False : Next
-        If DataGridView23.ColumnCount = 0 Then DataGridView23.ColumnCount = 11
-    End Sub
-
     ' Image cells the code sets to DBNull show empty (Mono's grid cannot format DBNull as an image).
     Private Sub Пусто(sender As Object, e As DataGridViewCellFormattingEventArgs) Handles DataGridView2.CellFormatting, DataGridView4.CellFormatting, DataGridView5.CellFormatting
         If e.Value Is DBNull.Value AndAlso TypeOf sender.Columns(e.ColumnIndex) Is DataGridViewImageColumn Then e.Value = Nothing : e.FormattingApplied = True

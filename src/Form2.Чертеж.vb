@@ -1,23 +1,5 @@
-' Specification from the drawing (J11, J12): grids the designer leaves without columns, the pole's specification.
+' Specification from the drawing (J11, J12): the pole's specification.
 Partial Public Class Form2
-    ' DataGridView13 laid out as DataGridView500 (images at 8, 11, 12), DataGridView10: element, quantity, its items,
-    ' the scratch grid DataGridView23 its 11 columns;
-    ' DataGridView200, which no code fills, hidden (a grid without columns stops Mono's painting); the grids the code
-    ' fills by "Rows.Add() : g(c, RowCount - 1)" without the user's new row. Before Form2_Load, which styles them.
-    Protected Overrides Sub OnLoad(e As EventArgs)
-        If DataGridView13.ColumnCount = 0 Then
-            For i = 0 To 12
-                DataGridView13.Columns.Add(If(i = 8 Or i > 10, New DataGridViewImageColumn, New DataGridViewTextBoxColumn))
-                DataGridView13.Columns(i).HeaderText = DataGridView500.Columns(i).HeaderText
-            Next
-        End If
-        If DataGridView10.ColumnCount = 0 Then DataGridView10.ColumnCount = 3
-        If DataGridView23.ColumnCount = 0 Then DataGridView23.ColumnCount = 11
-        DataGridView200.Visible = False
-        For Each g In {DataGridView10, DataGridView23, DataGridView13, DataGridView130, DataGridView100, DataGridView101, DataGridView103, DataGridView104} : g.AllowUserToAddRows = False : Next
-        MyBase.OnLoad(e)
-    End Sub
-
     ' Column 3: the pole's specification (column 4), extras (7) and extra lines (7's Tag) into ComboBox12,
     ' whose entry lists its items in DataGridView104.
     Private Sub DataGridView100_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView100.CellContentClick

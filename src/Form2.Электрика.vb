@@ -1,12 +1,4 @@
 Partial Public Class Form2
-    ' The electrical table holds only the rows the code adds (RowCount 0 is an empty table); the
-    ' temperature and Tmax choices are the names of poprkof and plotnost.
-    Private Sub Электрика_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        DataGridView1.AllowUserToAddRows = False
-        For i = 0 To poprkof.GetUpperBound(0) : ComboBox5.Items.Add(poprkof(i, 0)) : Next
-        For i = 0 To plotnost.GetUpperBound(0) : ComboBox7.Items.Add(plotnost(i, 0)) : Next
-    End Sub
-
     ' Shows the circuit chosen (or typed: the next new one) in ComboBox8, or "Все" as blocks of kol rows.
     ' The shown rows go to Tablica(row, circuit, slot) first (grid 15→13, 18→14, 9→16, 10→17, as
     ' the loader stores them); spans and, where a circuit has none of its own, the wire come from

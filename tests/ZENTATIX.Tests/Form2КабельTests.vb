@@ -23,9 +23,6 @@ Public Class Form2КабельTests
             If Not f.BackgroundWorker1.IsBusy Then Exit For
             Threading.Thread.Sleep(50)
         Next
-        ' As Form200's twin designer has them (Form2's generated designer lacks these).
-        f.DataGridView10K.AllowUserToAddRows = False : f.DataGridView30.AllowUserToAddRows = False
-        If f.ToolStripComboBox3.Items.Count = 0 Then f.ToolStripComboBox3.Items.AddRange({"Спецификация и фото", "Только спецификация", "Только фото"})
         f.DataGridView10K.Rows.Clear()
         Return f
     End Function
