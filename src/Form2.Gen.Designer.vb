@@ -15,6 +15,8 @@ Partial Class Form2
     Friend WithEvents TextBox39 As TextBox
     Friend WithEvents TextBox40 As TextBox
     Friend WithEvents ToolStrip1 As ToolStrip
+    Friend WithEvents TabPage1 As TabPage
+    Friend WithEvents TabPage4 As TabPage
     Private components As System.ComponentModel.IContainer
 
     Protected Overrides Sub Dispose(disposing As Boolean)
@@ -53,6 +55,8 @@ Partial Class Form2
         Me.Label12 = New Label()
         Me.ToolStripButton9 = New ToolStripButton()
         Me.TabPage2 = New TabPage()
+        Me.TabPage1 = New TabPage()
+        Me.TabPage4 = New TabPage()
         Me.GroupBox7 = New GroupBox()
         Me.TextBox105 = New TextBox()
         Me.Label18 = New Label()
@@ -1118,9 +1122,10 @@ Partial Class Form2
         Me.TabPage5.Controls.AddRange(New Control() {Me.TabControl9})
         Me.TabControl9.Dock = DockStyle.Fill
         Me.TabPage5.AutoScroll = True
-        Me.SplitContainer5.Panel1.Controls.AddRange(New Control() {Me.SplitContainer4, Me.SplitContainer6, Me.DataGridView2, Me.TextBox14, Me.DataGridView23})
+        Me.SplitContainer5.Panel1.Controls.AddRange(New Control() {Me.DataGridView2, Me.TextBox14, Me.DataGridView23})
+        Me.TabPage4.Controls.AddRange(New Control() {Me.SplitContainer6, Me.SplitContainer4})
         Me.SplitContainer4.Dock = DockStyle.Top
-        Me.SplitContainer6.Dock = DockStyle.Top
+        Me.SplitContainer6.Dock = DockStyle.Fill
         Me.DataGridView2.Dock = DockStyle.Top
         Me.DataGridView2.AllowUserToAddRows = False
         Me.TextBox14.Dock = DockStyle.Top
@@ -1729,7 +1734,7 @@ Partial Class Form2
         Me.TextBox39.Dock = DockStyle.Top
         Me.TextBox40.Dock = DockStyle.Top
         Me.GroupBox12.AutoSize = True
-        Me.TabControl2.Controls.AddRange(New Control() {Me.TabPage2})
+        Me.TabControl2.Controls.AddRange(New Control() {Me.TabPage2, Me.TabPage1, Me.TabPage4})
         Me.TabControl6.Controls.AddRange(New Control() {Me.TabPage16, Me.TabPage18})
         Me.ContextMenuStrip3.Items.AddRange(New ToolStripItem() {Me.ToolStripMenuItem3, Me.ToolStripMenuItem4, Me.ToolStripMenuItem5, Me.ToolStripMenuItem6})
         Me.ContextMenuStrip4.Items.AddRange(New ToolStripItem() {Me.ToolStripMenuItem7, Me.ToolStripMenuItem8, Me.ToolStripMenuItem9, Me.ToolStripMenuItem10, Me.ToolStripMenuItem11, Me.ToolStripMenuItem12})
@@ -1846,6 +1851,9 @@ Partial Class Form2
         Me.ToolStripButton9.Text = "Очистить расчёт"
         Me.TabPage2.Name = "TabPage2"
         Me.TabPage2.Text = "   Расчёт предварительной спецификации ZENTATIX   "
+        Me.TabPage1.Name = "TabPage1"
+        Me.TabPage4.Name = "TabPage4"
+        Me.TabPage4.Text = "Механический расчет"
         Me.GroupBox7.Name = "GroupBox7"
         Me.GroupBox7.Text = "Ввод"
         Me.TextBox105.Name = "TextBox105"
@@ -2563,6 +2571,7 @@ Partial Class Form2
         InitializeComponentPart2()
         Me.ClientSize = New System.Drawing.Size(1200, 760)
         Me.Name = "Form2"
+        Me.KeyPreview = True
         Me.Text = "Расчеты для файла"
         Me.ResumeLayout(False)
     End Sub
