@@ -1,24 +1,10 @@
 Imports System.IO
 
 Public Class Form2Tests
-    Private Shared Sub Drawing(ParamArray lines() As String)
-        Dim d = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName()) & ".dwg"
-        If lines.Length > 0 Then File.WriteAllLines(d, {"ZENTATIX-CAD 1"}.Concat(lines))
-        Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", d)
-    End Sub
-
-    Private Shared Sub Wait(done As Func(Of Boolean))
-        For k = 1 To 200
-            Application.DoEvents()
-            If done() Then Exit Sub
-            Threading.Thread.Sleep(50)
-        Next
-    End Sub
-
     ' Climate data saved into the drawing (key Данные_НИЛЕД, as ToolStripButton1 writes them) load back.
     <Fact>
     Public Sub ClimateDataLoadBackFromTheDrawing()
-        Drawing("CUSTOM" & vbTab & "Данные_НИЛЕД" & vbTab & "ВЛ-1^12^3^4^-35^2^Минск^II^III^10^100^5")
+        НовыйЧертеж("CUSTOM" & vbTab & "Данные_НИЛЕД" & vbTab & "ВЛ-1^12^3^4^-35^2^Минск^II^III^10^100^5")
         Dim f = ZENTATIX.My.MyProject.Forms.Form2
         f.Show()
         Wait(Function() f.TextBox6.Text = "5")
@@ -30,7 +16,7 @@ Public Class Form2Tests
     ' Ruling span of a line of three poles with spans 50 and 30 m: √((50³+30³)/80).
     <Fact>
     Public Sub RulingSpanOfALine()
-        Drawing()
+        НовыйЧертеж()
         Dim d = Path.ChangeExtension(Environment.GetEnvironmentVariable("ZENTATIX_CAD_DRAWING"), ".txt")
         File.WriteAllLines(d, {"0,0", "30,40", "60,40"}) : Environment.SetEnvironmentVariable("ZENTATIX_CAD_PICKS", d)
         Dim f1 = ZENTATIX.My.MyProject.Forms.Form1
@@ -65,7 +51,7 @@ Public Class Form2Tests
     ' Opened from Form1's «.СО» (Спецификация), titled with a drawing.
     <Fact>
     Public Sub OpenedFromForm1()
-        Drawing()
+        НовыйЧертеж()
         Dim f1 = ZENTATIX.My.MyProject.Forms.Form1, f = ZENTATIX.My.MyProject.Forms.Form2
         f1.Show()
         f1.ToolStripButton24.PerformClick()
@@ -100,7 +86,7 @@ Public Class Form2Tests
     ' The preliminary specification (a section and two positions) goes to Спецификация.xlsx from row 3.
     <Fact>
     Public Sub PreliminarySpecificationToExcel()
-        Drawing()
+        НовыйЧертеж()
         Dim f = ZENTATIX.My.MyProject.Forms.Form2, dir = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
         Directory.CreateDirectory(dir)
         f.Show() : Wait(Function() Not f.BackgroundWorker1.IsBusy)

@@ -5,52 +5,17 @@ Public Class Form2ПрофильTests
     Implements IDisposable
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Name <> "Первоначальная").ToList
-            f.Dispose()
-        Next
+        ЗакрытьОкна()
     End Sub
 
-    ' Answers every message box (Yes/OK) and the save dialog (Return) until disposed.
-    Private Class Отвечать
-        Implements IDisposable
-        Dim стоп As Boolean
-        Sub New()
-            Dim t As New Threading.Thread(Sub()
-                                              Do Until стоп
-                                                  Threading.Thread.Sleep(300)
-                                                  For Each a In {"^(Yes|OK)$ mousemove --window %1 5 5 click 1", "^Save$ key Return"}
-                                                      Using p = Process.Start(New ProcessStartInfo("xdotool", "search --onlyvisible --name " & a) With {.UseShellExecute = False})
-                                                          p.WaitForExit()
-                                                      End Using
-                                                  Next
-                                              Loop
-                                          End Sub) With {.IsBackground = True}
-            t.Start()
-        End Sub
-        Sub Dispose() Implements IDisposable.Dispose
-            стоп = True
-        End Sub
-    End Class
+    ' Every message box (Yes/OK) and the save dialog (Return).
+    Private Shared ReadOnly Ответы As String() = {"^(Yes|OK)$ mousemove --window %1 5 5 click 1", "^Save$ key Return"}
 
     Private Shared Function Picks(ParamArray p() As String) As String
         Dim d = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
         File.WriteAllLines(d, p) : Environment.SetEnvironmentVariable("ZENTATIX_CAD_PICKS", d)
         Return d
     End Function
-
-    Private Shared Sub Drawing(ParamArray lines() As String)
-        Dim d = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName()) & ".dwg"
-        If lines.Length > 0 Then File.WriteAllLines(d, {"ZENTATIX-CAD 1"}.Concat(lines))
-        Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", d)
-    End Sub
-
-    Private Shared Sub Wait(done As Func(Of Boolean))
-        For k = 1 To 200
-            Application.DoEvents()
-            If done() Then Exit Sub
-            Threading.Thread.Sleep(50)
-        Next
-    End Sub
 
     ' Form1 draws a line of two poles (Блок_Опора_Нилед) on layer name.
     Private Shared Sub Линия(name As String, ParamArray p() As String)
@@ -71,8 +36,8 @@ Public Class Form2ПрофильTests
     ' J1: the lines of the drawing fill the line lists at load, and «Обновить файл» reads a line drawn later.
     <Fact>
     Public Sub ЛинииЧертежа()
-        Using New Отвечать()
-            Drawing()
+        Using New Отвечать(Ответы)
+            НовыйЧертеж()
             Линия("ВЛ-1", "0,0", "30,40")
             Dim f = ZENTATIX.My.MyProject.Forms.Form2
             f.Show()
@@ -90,8 +55,8 @@ Public Class Form2ПрофильTests
     Public Sub ПрофильПролета()
         Dim dir = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
         Directory.CreateDirectory(dir)
-        Using New Отвечать()
-            Drawing()
+        Using New Отвечать(Ответы)
+            НовыйЧертеж()
             Dim f = ZENTATIX.My.MyProject.Forms.Form2
             f.Show() : Wait(Function() Not f.BackgroundWorker1.IsBusy)
             f.TextBox44.Text = "5" : f.TextBox20.Text = "0" : f.TextBox28.Text = "0" : f.TextBox26.Text = "100" : f.TextBox27.Text = "102"
@@ -114,8 +79,8 @@ Public Class Form2ПрофильTests
     ' Button23 dimensions the least clearance to each: ground 14 − 5 = 9 m, communication 14 − (5 + 7) = 2 m.
     <Fact>
     Public Sub ГабаритПровода()
-        Using New Отвечать()
-            Drawing(File.ReadAllLines(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Файлы", "Профиль ВЛ.dwg")).Skip(1).ToArray())
+        Using New Отвечать(Ответы)
+            НовыйЧертеж(File.ReadAllLines(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Файлы", "Профиль ВЛ.dwg")).Skip(1).ToArray())
             Dim f = ZENTATIX.My.MyProject.Forms.Form2
             f.Show() : Wait(Function() Not f.BackgroundWorker1.IsBusy)
             Picks("5,0", "55,10")
@@ -142,8 +107,8 @@ Public Class Form2ПрофильTests
     ' (bottom 3 − datum 0) high, though Form2 was loaded on another drawing.
     <Fact>
     Public Sub КоммуникацияНаОпореВПрофиле()
-        Using New Отвечать()
-            Drawing()
+        Using New Отвечать(Ответы)
+            НовыйЧертеж()
             Dim f = ZENTATIX.My.MyProject.Forms.Form2
             f.Show() : Wait(Function() Not f.BackgroundWorker1.IsBusy)
             Dim t = Path.GetTempFileName()

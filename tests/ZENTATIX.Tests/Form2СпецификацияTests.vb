@@ -1,24 +1,4 @@
 Public Class Form2СпецификацияTests
-    ' Answers the next message boxes or dialogs named (a click, or how), times windows closed.
-    Private Shared Sub Answer(names As String, times As Integer, Optional how As String = "mousemove --window {0} 5 5 click 1")
-        Dim x = Function(a As String)
-                    Using p = Process.Start(New ProcessStartInfo("xdotool", a) With {.UseShellExecute = False, .RedirectStandardOutput = True})
-                        Dim o = p.StandardOutput.ReadToEnd() : p.WaitForExit() : Return o
-                    End Using
-                End Function
-        Dim q = "search --onlyvisible --name ^(" & names & ")$"
-        Call New Threading.Thread(Sub()
-                                      For k = 1 To 300
-                                          For Each id In x(q).Split({ChrW(10)}, StringSplitOptions.RemoveEmptyEntries)
-                                              x(String.Format(how, id)) : Threading.Thread.Sleep(300)
-                                              If Not x(q).Contains(id) Then times -= 1
-                                              If times = 0 Then Exit Sub
-                                          Next
-                                          Threading.Thread.Sleep(100)
-                                      Next
-                                  End Sub).Start()
-    End Sub
-
     Private Shared Function Row(t As DataTable, ParamArray v() As String) As DataRow
         Dim r = t.NewRow()
         For j = 1 To t.Columns.Count - 1 : If t.Columns(j).DataType Is GetType(String) Then r(j) = ""

@@ -16,26 +16,6 @@ Public Class Form2СтоимостьTests
         ZENTATIX.My.MyProject.Forms.Стоимость.Hide() : ZENTATIX.My.MyProject.Forms.Form2.Enabled = True : ZENTATIX.My.MyProject.Forms.Form2.Hide()
     End Sub
 
-    ' Answers the next message boxes or dialogs named (a click, or how), times windows closed.
-    Private Shared Sub Answer(names As String, times As Integer, Optional how As String = "mousemove --window {0} 5 5 click 1")
-        Dim x = Function(a As String)
-                    Using p = Process.Start(New ProcessStartInfo("xdotool", a) With {.UseShellExecute = False, .RedirectStandardOutput = True})
-                        Dim o = p.StandardOutput.ReadToEnd() : p.WaitForExit() : Return o
-                    End Using
-                End Function
-        Dim q = "search --onlyvisible --name ^(" & names & ")$"
-        Call New Threading.Thread(Sub()
-                                      For k = 1 To 300
-                                          For Each id In x(q).Split({ChrW(10)}, StringSplitOptions.RemoveEmptyEntries)
-                                              x(String.Format(how, id)) : Threading.Thread.Sleep(300)
-                                              If Not x(q).Contains(id) Then times -= 1
-                                              If times = 0 Then Exit Sub
-                                          Next
-                                          Threading.Thread.Sleep(100)
-                                      Next
-                                  End Sub).Start()
-    End Sub
-
     ' A list of 5 rows (№, name, brand, supplier, unit, quantity): 210 m of wire, clamps ПС 6 + 4, 5 stands, 2 clamps НА.
     Private Shared Function Список(g As DataGridView) As ZENTATIX.Form2
         Dim f = ZENTATIX.My.MyProject.Forms.Form2

@@ -10,26 +10,6 @@ Public Class Form2ЧертежTests
         Next
     End Sub
 
-    ' Clicks Yes/OK of every message box until disposed.
-    Private Class Отвечать
-        Implements IDisposable
-        Dim стоп As Boolean
-        Sub New()
-            Dim t As New Threading.Thread(Sub()
-                                              Do Until стоп
-                                                  Threading.Thread.Sleep(300)
-                                                  Using p = Process.Start(New ProcessStartInfo("xdotool", "search --onlyvisible --name ^(Yes|OK)$ mousemove --window %1 5 5 click 1") With {.UseShellExecute = False})
-                                                      p.WaitForExit()
-                                                  End Using
-                                              Loop
-                                          End Sub) With {.IsBackground = True}
-            t.Start()
-        End Sub
-        Sub Dispose() Implements IDisposable.Dispose
-            стоп = True
-        End Sub
-    End Class
-
     Private Shared Sub Строка(t As DataTable, ParamArray p() As Object)
         Dim r = t.NewRow()
         For i = 0 To p.Length - 1 Step 2 : r(CInt(p(i))) = p(i + 1) : Next

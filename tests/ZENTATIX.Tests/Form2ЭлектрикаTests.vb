@@ -1,14 +1,6 @@
 Imports System.IO
 
 Public Class Form2ЭлектрикаTests
-    Private Shared Sub Wait(done As Func(Of Boolean))
-        For k = 1 To 200
-            Application.DoEvents()
-            If done() Then Exit Sub
-            Threading.Thread.Sleep(50)
-        Next
-    End Sub
-
     ' Runs xdotool (after the window named w is on screen) with each argument list in turn.
     Private Shared Sub Answer(w As String, ParamArray steps() As String)
         Threading.Tasks.Task.Run(Sub()

@@ -5,30 +5,8 @@ Public Class РедакторTests
 
     ' Windows a test leaves are disposed (Mono's X11 finalizers fail on forms left undisposed at exit).
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Name <> "Первоначальная").ToList
-            f.Dispose()
-        Next
+        ЗакрытьОкна()
     End Sub
-    ' Clicks Yes/OK of every message box until disposed.
-    Private Class Отвечать
-        Implements IDisposable
-        Dim стоп As Boolean
-        Sub New()
-            Dim t As New Threading.Thread(Sub()
-                                              Do Until стоп
-                                                  Threading.Thread.Sleep(300)
-                                                  Using p = Process.Start(New ProcessStartInfo("xdotool", "search --onlyvisible --name ^(Yes|OK)$ mousemove --window %1 5 5 click 1") With {.UseShellExecute = False})
-                                                      p.WaitForExit()
-                                                  End Using
-                                              Loop
-                                          End Sub) With {.IsBackground = True}
-            t.Start()
-        End Sub
-        Sub Dispose() Implements IDisposable.Dispose
-            стоп = True
-        End Sub
-    End Class
-
     ' A line of three poles drawn by Form1, then loaded into Редактор.
     Private Shared Function Загрузить() As ZENTATIX.Редактор
         Dim d = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
