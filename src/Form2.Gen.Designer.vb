@@ -1046,7 +1046,7 @@ Partial Class Form2
         Me.ToolStrip1 = New ToolStrip()
         Me.Controls.Add(Me.TabControl2)
         Me.TabControl2.Dock = DockStyle.Fill
-        Me.GroupBox5.Controls.AddRange(New Control() {Me.Button3, Me.TextBox13, Me.TextBox12, Me.Label20, Me.Label21, Me.Label22, Me.Label26, Me.Label25, Me.Label24, Me.ComboBox10, Me.TextBox17, Me.Label27, Me.ComboBox9, Me.TextBox32, Me.Label39, Me.Label40, Me.DataGridView8, Me.DataGridView9, Me.Button15, Me.PictureBox59, Me.ComboBox29, Me.DataGridView51, Me.DataGridView50, Me.Button1, Me.Label23, Me.Button25, Me.TextBox10})
+        Me.GroupBox5.Controls.AddRange(New Control() {Me.Button3, Me.TextBox13, Me.TextBox12, Me.Label20, Me.Label21, Me.Label22, Me.Label26, Me.Label25, Me.Label24, Me.ComboBox10, Me.TextBox17, Me.Label27, Me.ComboBox9, Me.Label39, Me.Label40, Me.Button1, Me.Label23, Me.Button25, Me.TextBox10, Me.ComboBox5, Me.ComboBox7, Me.ComboBox8, Me.TextBox57})
         Me.Button3.Dock = DockStyle.Top
         Me.TextBox13.Dock = DockStyle.Top
         Me.TextBox12.Dock = DockStyle.Top
@@ -1091,6 +1091,8 @@ Partial Class Form2
         Me.Label44.Dock = DockStyle.Top
         Me.Label45.Dock = DockStyle.Top
         Me.GroupBox6.AutoSize = True
+        Me.TabPage1.Controls.AddRange(New Control() {Me.GroupBox9, Me.GroupBox6, Me.TextBox34, Me.ComboBox1, Me.ComboBox2, Me.TextBox3, Me.TextBox2, Me.TextBox1, Me.RadioButton3, Me.RadioButton2, Me.RadioButton1, Me.ComboBox3, Me.ComboBox4, Me.TextBox4, Me.TextBox5, Me.TextBox6, Me.RichTextBox1})
+        Me.TabPage1.AutoScroll = True
         Me.TabPage2.Controls.AddRange(New Control() {Me.GroupBox7, Me.ToolStrip3, Me.TabControl1})
         Me.GroupBox7.Dock = DockStyle.Top
         Me.TabControl1.Dock = DockStyle.Top
@@ -1135,7 +1137,7 @@ Partial Class Form2
         Me.SplitContainer5.Panel2.Controls.AddRange(New Control() {Me.DataGridView7, Me.TabControl8})
         Me.DataGridView7.Dock = DockStyle.Top
         Me.TabControl8.Dock = DockStyle.Top
-        Me.SplitContainer4.Panel1.Controls.AddRange(New Control() {Me.ComboBox5})
+        Me.SplitContainer4.Panel1.Controls.AddRange(New Control() {Me.SplitContainer8})
         Me.ComboBox5.Dock = DockStyle.Fill
         Me.ComboBox5.Items.AddRange(New Object() {"-5 и ниже", "0", "5", "10", "15", "20", "25", "30", "35", "40", "45", "50"})
         Me.SplitContainer4.Panel2.Controls.AddRange(New Control() {Me.DataGridView6, Me.TabControl4})
@@ -1149,7 +1151,7 @@ Partial Class Form2
         Me.DataGridView5.AllowUserToAddRows = False
         Me.GroupBox8.Dock = DockStyle.Top
         Me.TabPage6.AutoScroll = True
-        Me.GroupBox8.Controls.AddRange(New Control() {Me.ComboBox8, Me.ComboBox7, Me.TextBox16, Me.RichTextBox2, Me.ToolStrip7, Me.Label54, Me.TextBox18, Me.TextBox11})
+        Me.GroupBox8.Controls.AddRange(New Control() {Me.TextBox16, Me.RichTextBox2, Me.ToolStrip7, Me.Label54, Me.TextBox18, Me.TextBox11})
         Me.ComboBox8.Dock = DockStyle.Top
         Me.ComboBox7.Dock = DockStyle.Top
         Me.ComboBox7.Items.AddRange(New Object() {"1000-3000", "3000-5000", "более 5000"})
@@ -1159,10 +1161,11 @@ Partial Class Form2
         Me.TextBox18.Dock = DockStyle.Top
         Me.TextBox11.Dock = DockStyle.Top
         Me.GroupBox8.AutoSize = True
-        Me.TabPage7.Controls.AddRange(New Control() {Me.TabControl3, Me.ToolStrip1})
+        Me.TabPage7.Controls.AddRange(New Control() {Me.TabControl3, Me.ToolStrip1, Me.GroupBox11, Me.DataGridView100, Me.DataGridView101, Me.DataGridView200, Me.DataGridView201, Me.DataGridView103, Me.DataGridView104, Me.SplitContainer7, Me.DataGridView1003, Me.TextBox19, Me.TextBox25, Me.Button21})
         Me.TabControl3.Dock = DockStyle.Top
         Me.TabPage7.AutoScroll = True
         Me.TabControl3.Controls.AddRange(New Control() {Me.TabPage8, Me.TabPage9})
+        Me.TabPage8.Controls.Add(Me.DataGridView13)
         Me.SplitContainer6.Panel1.Controls.AddRange(New Control() {Me.TabControl6})
         Me.TabControl6.Dock = DockStyle.Fill
         Me.SplitContainer6.Panel2.Controls.AddRange(New Control() {Me.TabControl5})
@@ -1171,10 +1174,10 @@ Partial Class Form2
         Me.DataGridView10.Dock = DockStyle.Fill
         Me.DataGridView10.AllowUserToAddRows = False
         Me.DataGridView10.ColumnCount = 3
-        Me.TabPage9.Controls.AddRange(New Control() {Me.ToolStrip5})
+        Me.TabPage9.Controls.AddRange(New Control() {Me.ToolStrip5, Me.DataGridView130})
         Me.ToolStrip5.Dock = DockStyle.Fill
         Me.TabPage9.AutoScroll = True
-        Me.GroupBox9.Controls.AddRange(New Control() {Me.ToolStrip6, Me.GroupBox11, Me.DataGridView1})
+        Me.GroupBox9.Controls.AddRange(New Control() {Me.ToolStrip6, Me.DataGridView1})
         Me.GroupBox11.Dock = DockStyle.Top
         Me.DataGridView1.Dock = DockStyle.Top
         Me.DataGridView1.AllowUserToAddRows = False
@@ -1186,7 +1189,7 @@ Partial Class Form2
         Me.Label36.Dock = DockStyle.Top
         Me.Label37.Dock = DockStyle.Top
         Me.GroupBox11.AutoSize = True
-        Me.SplitContainer8.Panel1.Controls.AddRange(New Control() {Me.GroupBox9, Me.DataGridView100, Me.DataGridView101, Me.DataGridView200})
+        Me.SplitContainer8.Panel1.Controls.AddRange(New Control() {Me.DataGridView8, Me.DataGridView9, Me.DataGridView51, Me.DataGridView50, Me.TextBox32})
         Me.GroupBox9.Dock = DockStyle.Top
         Me.DataGridView100.Dock = DockStyle.Top
         Me.DataGridView100.AllowUserToAddRows = False
@@ -1194,18 +1197,17 @@ Partial Class Form2
         Me.DataGridView101.AllowUserToAddRows = False
         Me.DataGridView200.Dock = DockStyle.Top
         Me.DataGridView200.Visible = False
-        Me.SplitContainer8.Panel2.Controls.AddRange(New Control() {Me.DataGridView11, Me.TextBox23, Me.DataGridView201, Me.SplitContainer9})
+        Me.SplitContainer8.Panel2.Controls.AddRange(New Control() {Me.DataGridView11, Me.TextBox23, Me.SplitContainer9})
         Me.DataGridView11.Dock = DockStyle.Top
         Me.TextBox23.Dock = DockStyle.Top
         Me.DataGridView201.Dock = DockStyle.Top
         Me.SplitContainer9.Dock = DockStyle.Top
-        Me.SplitContainer9.Panel1.Controls.AddRange(New Control() {Me.DataGridView103, Me.GroupBox13})
+        Me.SplitContainer9.Panel1.Controls.AddRange(New Control() {Me.GroupBox13})
         Me.DataGridView103.Dock = DockStyle.Top
         Me.DataGridView103.AllowUserToAddRows = False
         Me.GroupBox13.Dock = DockStyle.Top
-        Me.SplitContainer9.Panel2.Controls.AddRange(New Control() {Me.TextBox25})
         Me.TextBox25.Dock = DockStyle.Fill
-        Me.GroupBox13.Controls.AddRange(New Control() {Me.Label29, Me.TextBox19, Me.Label28, Me.SplitContainer10})
+        Me.GroupBox13.Controls.AddRange(New Control() {Me.Label29, Me.Label28, Me.SplitContainer10})
         Me.Label29.Dock = DockStyle.Top
         Me.TextBox19.Dock = DockStyle.Top
         Me.Label28.Dock = DockStyle.Top
@@ -1227,7 +1229,7 @@ Partial Class Form2
         Me.PictureBox1.Dock = DockStyle.Top
         Me.GroupBox17.Dock = DockStyle.Top
         Me.GroupBox15.AutoSize = True
-        Me.GroupBox17.Controls.AddRange(New Control() {Me.TextBox26, Me.ComboBox30, Me.Label49, Me.TextBox30, Me.Label51, Me.ComboBox11, Me.ComboBox21, Me.TextBox20, Me.ComboBox1, Me.ComboBox2, Me.TextBox3, Me.TextBox2, Me.TextBox1, Me.RadioButton3, Me.RadioButton2, Me.RadioButton1, Me.ComboBox3, Me.ComboBox4, Me.TextBox4, Me.TextBox5, Me.TextBox6, Me.RichTextBox1})
+        Me.GroupBox17.Controls.AddRange(New Control() {Me.TextBox26, Me.ComboBox30, Me.Label49, Me.TextBox30, Me.Label51, Me.ComboBox11, Me.ComboBox21, Me.TextBox20})
         Me.TextBox26.Dock = DockStyle.Top
         Me.ComboBox30.Dock = DockStyle.Top
         Me.Label49.Dock = DockStyle.Top
@@ -1251,7 +1253,7 @@ Partial Class Form2
         Me.TextBox6.Dock = DockStyle.Top
         Me.RichTextBox1.Dock = DockStyle.Top
         Me.GroupBox17.AutoSize = True
-        Me.TabPage15.Controls.AddRange(New Control() {Me.Label31, Me.Label32, Me.ComboBox22})
+        Me.TabPage15.Controls.AddRange(New Control() {Me.Label31, Me.Label32, Me.ComboBox22, Me.Button15})
         Me.Label31.Dock = DockStyle.Top
         Me.Label32.Dock = DockStyle.Top
         Me.ComboBox22.Dock = DockStyle.Top
@@ -1266,7 +1268,7 @@ Partial Class Form2
         Me.TextBox45.Dock = DockStyle.Top
         Me.TabPage10.AutoScroll = True
         Me.TabControl5.Controls.AddRange(New Control() {Me.TabPage15, Me.TabPage12, Me.TabPage13, Me.TabPage14, Me.TabPage17, Me.TabPage19, Me.TabPage20, Me.TabPage21, Me.TabPage22, Me.TabPage23})
-        Me.TabPage14.Controls.AddRange(New Control() {Me.TextBox34, Me.SplitContainer12})
+        Me.TabPage14.Controls.AddRange(New Control() {Me.SplitContainer12})
         Me.TextBox34.Dock = DockStyle.Top
         Me.SplitContainer12.Dock = DockStyle.Top
         Me.TabPage14.AutoScroll = True
@@ -1288,7 +1290,7 @@ Partial Class Form2
         Me.Label73.Dock = DockStyle.Top
         Me.Label72.Dock = DockStyle.Top
         Me.Label71.Dock = DockStyle.Top
-        Me.SplitContainer12.Panel2.Controls.AddRange(New Control() {Me.TrackBar1, Me.TextBox36, Me.Button7, Me.CheckBox2, Me.DataGridView104, Me.CheckBox3, Me.PictureBox20, Me.TextBox38, Me.PictureBox19, Me.Label75, Me.PictureBox18, Me.TextBox37, Me.PictureBox17, Me.PictureBox16})
+        Me.SplitContainer12.Panel2.Controls.AddRange(New Control() {Me.TrackBar1, Me.TextBox36, Me.Button7, Me.CheckBox2, Me.CheckBox3, Me.PictureBox20, Me.TextBox38, Me.PictureBox19, Me.Label75, Me.PictureBox18, Me.TextBox37, Me.PictureBox17, Me.PictureBox16})
         Me.TrackBar1.Dock = DockStyle.Top
         Me.TextBox36.Dock = DockStyle.Top
         Me.Button7.Dock = DockStyle.Top
@@ -1304,7 +1306,7 @@ Partial Class Form2
         Me.TextBox37.Dock = DockStyle.Top
         Me.PictureBox17.Dock = DockStyle.Top
         Me.PictureBox16.Dock = DockStyle.Top
-        Me.TabPage16.Controls.AddRange(New Control() {Me.GroupBox6, Me.SplitContainer7, Me.Label90, Me.Label94, Me.Label92, Me.Label91, Me.PictureBox23, Me.Label89, Me.TextBox21, Me.Label99, Me.Label98, Me.PictureBox25, Me.Label93, Me.ComboBox14, Me.Label97, Me.PictureBox24, Me.Label96, Me.Label95, Me.Label103, Me.Label102, Me.ComboBox15, Me.Label101, Me.PictureBox26, Me.Label100, Me.Label119, Me.Button8, Me.Label105, Me.ComboBox16, Me.Label106, Me.TextBox29, Me.Label104, Me.PictureBox27})
+        Me.TabPage16.Controls.AddRange(New Control() {Me.Label90, Me.Label94, Me.Label92, Me.Label91, Me.PictureBox23, Me.Label89, Me.TextBox21, Me.Label99, Me.Label98, Me.PictureBox25, Me.Label93, Me.ComboBox14, Me.Label97, Me.PictureBox24, Me.Label96, Me.Label95, Me.Label103, Me.Label102, Me.ComboBox15, Me.Label101, Me.PictureBox26, Me.Label100, Me.Label119, Me.Button8, Me.Label105, Me.ComboBox16, Me.Label106, Me.TextBox29, Me.Label104, Me.PictureBox27})
         Me.GroupBox6.Dock = DockStyle.Top
         Me.SplitContainer7.Dock = DockStyle.Top
         Me.Label90.Dock = DockStyle.Top
@@ -1360,7 +1362,7 @@ Partial Class Form2
         Me.Button9.Dock = DockStyle.Top
         Me.Label107.Dock = DockStyle.Top
         Me.TabPage17.AutoScroll = True
-        Me.TabPage18.Controls.AddRange(New Control() {Me.SplitContainer8, Me.Label131, Me.Label130, Me.Label129, Me.PictureBox34, Me.Label126, Me.Label127, Me.ComboBox17, Me.Label128, Me.Label125, Me.Label124, Me.Label123, Me.PictureBox33, Me.Label122, Me.Label121, Me.Button11, Me.Label137, Me.PictureBox37, Me.Label136, Me.Label135, Me.Label134, Me.PictureBox36, Me.Label133, Me.Label132, Me.PictureBox35, Me.PictureBox38, Me.PictureBox39})
+        Me.TabPage18.Controls.AddRange(New Control() {Me.Label131, Me.Label130, Me.Label129, Me.PictureBox34, Me.Label126, Me.Label127, Me.ComboBox17, Me.Label128, Me.Label125, Me.Label124, Me.Label123, Me.PictureBox33, Me.Label122, Me.Label121, Me.Button11, Me.Label137, Me.PictureBox37, Me.Label136, Me.Label135, Me.Label134, Me.PictureBox36, Me.Label133, Me.Label132, Me.PictureBox35, Me.PictureBox38, Me.PictureBox39})
         Me.SplitContainer8.Dock = DockStyle.Top
         Me.Label131.Dock = DockStyle.Top
         Me.Label130.Dock = DockStyle.Top
@@ -1514,7 +1516,7 @@ Partial Class Form2
         Me.Button23.Dock = DockStyle.Top
         Me.GroupBox19.Dock = DockStyle.Top
         Me.GroupBox14.AutoSize = True
-        Me.GroupBox19.Controls.AddRange(New Control() {Me.TextBox49, Me.Label193, Me.TextBox50, Me.Label194, Me.TextBox51, Me.Label196, Me.Label197, Me.Label198, Me.ComboBox32, Me.TextBox55, Me.TextBox56, Me.RadioButton7, Me.RadioButton6, Me.PictureBox61, Me.PictureBox60, Me.PictureBox100, Me.PictureBox101, Me.PictureBox200, Me.PictureBox201, Me.TextBox149, Me.TextBox154, Me.TextBox106, Me.Label195, Me.Button21, Me.SplitContainer13})
+        Me.GroupBox19.Controls.AddRange(New Control() {Me.TextBox49, Me.Label193, Me.TextBox50, Me.Label194, Me.TextBox51, Me.Label196, Me.Label197, Me.Label198, Me.ComboBox32, Me.TextBox55, Me.TextBox56, Me.RadioButton7, Me.RadioButton6, Me.PictureBox61, Me.PictureBox60, Me.PictureBox100, Me.PictureBox101, Me.PictureBox200, Me.PictureBox201, Me.TextBox149, Me.TextBox154, Me.TextBox106, Me.Label195, Me.SplitContainer13, Me.PictureBox59, Me.ComboBox29})
         Me.TextBox49.Dock = DockStyle.Top
         Me.Label193.Dock = DockStyle.Top
         Me.TextBox50.Dock = DockStyle.Top
@@ -1543,7 +1545,7 @@ Partial Class Form2
         Me.GroupBox19.AutoSize = True
         Me.SplitContainer13.Panel1.Controls.AddRange(New Control() {Me.GroupBox20})
         Me.GroupBox20.Dock = DockStyle.Fill
-        Me.GroupBox20.Controls.AddRange(New Control() {Me.PictureBox62, Me.TextBox57, Me.TextBox58, Me.Label205, Me.Label206, Me.TextBox59, Me.Label207, Me.CheckBox4, Me.Button24})
+        Me.GroupBox20.Controls.AddRange(New Control() {Me.PictureBox62, Me.TextBox58, Me.Label205, Me.Label206, Me.TextBox59, Me.Label207, Me.CheckBox4, Me.Button24})
         Me.PictureBox62.Dock = DockStyle.Top
         Me.TextBox57.Dock = DockStyle.Top
         Me.TextBox58.Dock = DockStyle.Top
@@ -1644,7 +1646,7 @@ Partial Class Form2
         Me.TabControl7.Dock = DockStyle.Top
         Me.GroupBox25.AutoSize = True
         Me.TabControl7.Controls.AddRange(New Control() {Me.TabPage26, Me.TabPage27})
-        Me.TabPage27.Controls.AddRange(New Control() {Me.Button26, Me.DataGridView130, Me.DataGridView13})
+        Me.TabPage27.Controls.AddRange(New Control() {Me.Button26})
         Me.Button26.Dock = DockStyle.Top
         Me.DataGridView130.Dock = DockStyle.Top
         Me.DataGridView130.AllowUserToAddRows = False
@@ -1703,7 +1705,7 @@ Partial Class Form2
         Me.DataGridView330.Dock = DockStyle.Top
         Me.GroupBox12.Dock = DockStyle.Top
         Me.TabPage33.AutoScroll = True
-        Me.GroupBox12.Controls.AddRange(New Control() {Me.TextBox8, Me.RichTextBox3, Me.TextBox72, Me.DataGridView1003, Me.PictureBox2, Me.Label62, Me.Label61, Me.PictureBox10, Me.PictureBox8, Me.Label63, Me.Label66, Me.PictureBox9, Me.PictureBox11, Me.Label67, Me.PictureBox14, Me.PictureBox15, Me.Label65, Me.PictureBox12, Me.PictureBox13, Me.Label64, Me.TextBox24, Me.TextBox33, Me.Label85, Me.Label88, Me.TextBox15, Me.TextBox41, Me.Button2, Me.TextBox39, Me.TextBox40})
+        Me.GroupBox12.Controls.AddRange(New Control() {Me.TextBox8, Me.RichTextBox3, Me.TextBox72, Me.PictureBox2, Me.Label62, Me.Label61, Me.PictureBox10, Me.PictureBox8, Me.Label63, Me.Label66, Me.PictureBox9, Me.PictureBox11, Me.Label67, Me.PictureBox14, Me.PictureBox15, Me.Label65, Me.PictureBox12, Me.PictureBox13, Me.Label64, Me.TextBox24, Me.TextBox33, Me.Label85, Me.Label88, Me.TextBox15, Me.TextBox41, Me.Button2, Me.TextBox39, Me.TextBox40})
         Me.TextBox8.Dock = DockStyle.Top
         Me.RichTextBox3.Dock = DockStyle.Top
         Me.TextBox72.Dock = DockStyle.Top
@@ -1743,11 +1745,11 @@ Partial Class Form2
         Me.ContextMenuStrip5.Items.AddRange(New ToolStripItem() {Me.ToolStripMenuItem13, Me.ToolStripMenuItem14, Me.ToolStripMenuItem32, Me.ToolStripMenuItem33, Me.ToolStripMenuItem34, Me.ToolStripMenuItem35, Me.ToolStripMenuItem36, Me.ToolStripMenuItem37, Me.ToolStripMenuItem38, Me.ToolStripMenuItem39})
         Me.ToolStrip4.Items.AddRange(New ToolStripItem() {Me.ToolStripSeparator41, Me.ToolStripButton13, Me.ToolStripSeparator5, Me.ToolStripButton12, Me.ToolStripButton14, Me.ToolStripButton15, Me.ToolStripButton16, Me.ToolStripSeparator6, Me.ToolStripButton18, Me.ToolStripSeparator8, Me.ToolStripSeparator9, Me.ToolStripSeparator12, Me.ToolStripButton40, Me.ToolStripSeparator23, Me.ToolStripButton62, Me.ToolStripSeparator36, Me.ToolStripButton64, Me.ToolStripButton6})
         Me.ContextMenuStrip6.Items.AddRange(New ToolStripItem() {Me.ToolStripMenuItem15})
-        Me.ToolStrip6.Items.AddRange(New ToolStripItem() {Me.ToolStripButton20})
-        Me.ToolStrip5.Items.AddRange(New ToolStripItem() {Me.ToolStripSeparator10, Me.ToolStripSeparator11, Me.ToolStripButton19})
+        Me.ToolStrip6.Items.AddRange(New ToolStripItem() {Me.ToolStripButton32, Me.ToolStripSeparator15, Me.ToolStripSeparator19, Me.ToolStripLabel1, Me.ToolStripButton27, Me.ToolStripSeparator20, Me.ToolStripButton34, Me.ToolStripButton35, Me.ToolStripButton36, Me.ToolStripButton37, Me.ToolStripSeparator21})
+        Me.ToolStrip5.Items.AddRange(New ToolStripItem() {Me.ToolStripSeparator10, Me.ToolStripSeparator11, Me.ToolStripButton19, Me.ToolStripButton33, Me.ToolStripButton38, Me.ToolStripButton39, Me.ToolStripSeparator22, Me.ToolStripButton20})
         Me.ContextMenuStrip7.Items.AddRange(New ToolStripItem() {Me.ToolStripMenuItem16, Me.ToolStripMenuItem17, Me.ToolStripMenuItem18})
         Me.ToolStrip7.Items.AddRange(New ToolStripItem() {Me.ToolStripButton22, Me.ToolStripButton23, Me.ToolStripButton24, Me.ToolStripButton25, Me.ToolStripButton26})
-        Me.ToolStrip8.Items.AddRange(New ToolStripItem() {Me.ToolStripButton30, Me.ToolStripButton28, Me.ToolStripTextBox1, Me.ToolStripButton29, Me.ToolStripSeparator14, Me.ToolStripButton32, Me.ToolStripSeparator15, Me.ToolStripSeparator19, Me.ToolStripLabel1, Me.ToolStripButton27, Me.ToolStripButton33, Me.ToolStripSeparator20, Me.ToolStripButton34, Me.ToolStripButton35, Me.ToolStripButton36, Me.ToolStripButton37, Me.ToolStripSeparator21, Me.ToolStripButton38, Me.ToolStripButton39, Me.ToolStripSeparator22})
+        Me.ToolStrip8.Items.AddRange(New ToolStripItem() {Me.ToolStripButton30, Me.ToolStripButton28, Me.ToolStripTextBox1, Me.ToolStripButton29, Me.ToolStripSeparator14})
         Me.ContextMenuStrip8.Items.AddRange(New ToolStripItem() {Me.ToolStripMenuItem19, Me.ToolStripMenuItem20})
         Me.ContextMenuStrip9.Items.AddRange(New ToolStripItem() {Me.ToolStripMenuItem21})
         Me.ContextMenuStrip12.Items.AddRange(New ToolStripItem() {Me.ToolStripMenuItem22, Me.ToolStripMenuItem23})

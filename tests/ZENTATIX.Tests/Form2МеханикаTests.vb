@@ -126,4 +126,15 @@ Public Class Form2МеханикаTests
         Assert.Equal({False, True}, {CBool(g(2, 0).Value), CBool(g(2, 1).Value)})
         Assert.Equal(1, f.rr)
     End Sub
+
+    ' Button8–18 swap TabControl4's pages; the electrical Button1 and the drawing-list Button4 stay on the window.
+    <Fact>
+    Public Sub PagePickKeepsOtherAreas()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form2, c = GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        For Each b In {f.Button8, f.Button11, f.Button18}
+            c.Invoke(b, {EventArgs.Empty})
+            Assert.Same(f, f.Button1.FindForm()) : Assert.Same(f, f.Button4.FindForm())
+        Next
+    End Sub
+
 End Class

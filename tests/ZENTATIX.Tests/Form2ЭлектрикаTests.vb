@@ -36,7 +36,7 @@ Public Class Form2ЭлектрикаTests
         End If
         Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", Path.Combine(Path.GetTempPath(), Path.GetRandomFileName()))
         Dim f = ZENTATIX.My.MyProject.Forms.Form2
-        f.Show() : f.TabControl2.SelectedIndex = 2 : Wait(Function() Not f.BackgroundWorker1.IsBusy)
+        f.Show() : f.TabControl2.SelectedIndex = 1 : Wait(Function() Not f.BackgroundWorker1.IsBusy)
         f.koff = 1 : f.DataGridView1.Rows.Clear() : f.ComboBox8.Items.Clear() : f.koff = 0 : f.RasEl = 0
         For Each s In {"1|100", "2|80"}
             f.ToolStripButton34.PerformClick()
