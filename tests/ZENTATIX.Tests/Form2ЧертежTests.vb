@@ -77,7 +77,6 @@ Public Class Form2ЧертежTests
             Assert.Equal("84", Кол(g, "СИП-2 3х50"))
             Assert.Equal("3", Кол(g, "СВ95-3"))
             Assert.Equal("9", Кол(g, "ШН-1"))
-            f.TabControl3.SelectedIndex = 1 ' Mono cannot paint the DBNull in DataGridView13's image cells
             f.Hide()
         End Using
     End Sub
