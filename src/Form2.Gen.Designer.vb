@@ -1147,6 +1147,7 @@ Partial Class Form2
         Me.Button30.Dock = DockStyle.Top
         Me.CheckBox5.Dock = DockStyle.Top
         Me.DataGridView500.Dock = DockStyle.Top
+        Me.DataGridView500.AllowUserToAddRows = False
         Me.DataGridView5.Dock = DockStyle.Top
         Me.DataGridView5.AllowUserToAddRows = False
         Me.GroupBox8.Dock = DockStyle.Top
@@ -1486,8 +1487,10 @@ Partial Class Form2
         Me.PictureBox58.Dock = DockStyle.Top
         Me.Label191.Dock = DockStyle.Top
         Me.ComboBox27.Dock = DockStyle.Top
+        Me.ComboBox27.Items.AddRange(New Object() {"M 1:100", "М 1:200"})
         Me.Label190.Dock = DockStyle.Top
         Me.ComboBox26.Dock = DockStyle.Top
+        Me.ComboBox26.Items.AddRange(New Object() {"M 1:100", "М 1:200", "М 1:500", "М 1:1000"})
         Me.Button20.Dock = DockStyle.Top
         Me.DataGridView17.Dock = DockStyle.Top
         Me.DataGridView17.AllowUserToAddRows = False
@@ -1702,7 +1705,9 @@ Partial Class Form2
         Me.PictureBox72.Dock = DockStyle.Fill
         Me.TabPage33.Controls.AddRange(New Control() {Me.DataGridView33, Me.DataGridView330, Me.GroupBox12, Me.ToolStrip16})
         Me.DataGridView33.Dock = DockStyle.Top
+        Me.DataGridView33.AllowUserToAddRows = False
         Me.DataGridView330.Dock = DockStyle.Top
+        Me.DataGridView330.AllowUserToAddRows = False
         Me.GroupBox12.Dock = DockStyle.Top
         Me.TabPage33.AutoScroll = True
         Me.GroupBox12.Controls.AddRange(New Control() {Me.TextBox8, Me.RichTextBox3, Me.TextBox72, Me.PictureBox2, Me.Label62, Me.Label61, Me.PictureBox10, Me.PictureBox8, Me.Label63, Me.Label66, Me.PictureBox9, Me.PictureBox11, Me.Label67, Me.PictureBox14, Me.PictureBox15, Me.Label65, Me.PictureBox12, Me.PictureBox13, Me.Label64, Me.TextBox24, Me.TextBox33, Me.Label85, Me.Label88, Me.TextBox15, Me.TextBox41, Me.Button2, Me.TextBox39, Me.TextBox40})

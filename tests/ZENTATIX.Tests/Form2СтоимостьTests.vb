@@ -88,7 +88,6 @@ Public Class Form2СтоимостьTests
     Public Sub ОбъемыРаботВWord()
         Dim f = ZENTATIX.My.MyProject.Forms.Form2
         f.Show() : f.TabControl1.SelectedIndex = 3 : f.DataGridView330.Rows.Clear()
-        f.DataGridView330.AllowUserToAddRows = False ' as Form200's designer has it; Form2's generated one lacks it
         f.DataGridView330.Rows.Add("1", "Прокладка провода", "210", "м", "")
         f.DataGridView330.Rows.Add("2", "Установка опор", "5", "шт.", "")
         Dim d = Сохранить(f, f.ToolStripButton11)
