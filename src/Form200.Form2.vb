@@ -1,4 +1,4 @@
-' Form200's handlers of its cable-line section; their bodies (Form2's) stand once in Двойники.
+' Form200's handlers of its cable-line section, price sheet, pole and КЛ-item dialogs; their bodies (Form2's) stand once in Двойники.
 Partial Public Class Form200
     Sub editStart12(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles DataGridView400.EditingControlShowing
         Двойники.editStart12(Me, sender, e)
@@ -47,5 +47,14 @@ Partial Public Class Form200
     End Sub
     Private Sub DataGridView400_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles DataGridView400.KeyDown
         Двойники.DataGridView400_KeyDown(Me, sender, e, PRAZDELV, PRAZDELVgot, PSORTV2)
+    End Sub
+    Private Sub ToolStripButton63_Click(sender As Object, e As EventArgs) Handles ToolStripButton63.Click
+        Двойники.ToolStripButton63_Click(Me, sender, e, MOZHNOK)
+    End Sub
+    Private Sub ToolStripButton40_Click(sender As Object, e As EventArgs) Handles ToolStripButton40.Click
+        Двойники.ToolStripButton40_Click(Me, sender, e)
+    End Sub
+    Private Sub Button25_Click(sender As Object, e As EventArgs) Handles Button25.Click
+        Двойники.Button25_Click(Me, sender, e, dobopor)
     End Sub
 End Class

@@ -1,4 +1,4 @@
-' The bodies Form2 and Form200 share (the cable-line section and PVIVOD1), each standing once: a routine works on
+' The bodies Form2 and Form200 share (the cable-line section, PVIVOD1, price sheet, pole and КЛ-item dialogs), each standing once: a routine works on
 ' the calling form f, whose controls and fields it binds at its top to locals of the same names.
 Module Двойники
     Const TopMostMsg As Integer = &H1000
@@ -2065,6 +2065,251 @@ Module Двойники
 
         Catch ex As Exception
 
+        End Try
+    End Sub
+    Sub ToolStripButton63_Click(f As Form, sender As Object, e As EventArgs, ByRef MOZHNOK As Integer)
+        Try
+
+            ' The category list is built only on the first open. Later opens reuse it, so catalog
+            ' rows added afterwards do not appear. Varint is set on every open.
+            If MOZHNOK = 0 Then
+                Добавить_КЛ.Varint = 80
+
+                Добавить_КЛ.ComboBox1.Items.Clear()
+                Добавить_КЛ.ComboBox1.Items.Add("!Все")
+                Добавить_КЛ.ComboBox1.Items.Add("!Кабельная продукция")
+                For i As Integer = 0 To Данные(f).Каталог_для_КЛ.Rows.Count - 1
+                    ' Categories come from catalog column 3. Contains keeps each one listed once,
+                    ' after the two fixed entries.
+                    If Not Добавить_КЛ.ComboBox1.Items.Contains(Данные(f).Каталог_для_КЛ.Rows(i).Item(3)) Then
+                        Добавить_КЛ.ComboBox1.Items.Add(Данные(f).Каталог_для_КЛ.Rows(i).Item(3))
+                    End If
+                Next
+                Добавить_КЛ.ComboBox1.SelectedItem = "!Все"
+                MOZHNOK = 1
+                Добавить_КЛ.ShowDialog()
+            Else
+                Добавить_КЛ.Varint = 80
+
+                Добавить_КЛ.ShowDialog()
+            End If
+
+        Catch ex As Exception
+
+        End Try
+
+    End Sub
+    Sub ToolStripButton40_Click(f As Form, sender As Object, e As EventArgs)
+        Dim PVidSPEC As Integer = Поле(f, "PVidSPEC"), DataGridView5 As DataGridView = Поле(f, "DataGridView5"), DataGridView500 As DataGridView = Поле(f, "DataGridView500")
+        Try
+            ' PVidSPEC = 1 takes rows from DataGridView5, any other value from DataGridView500;
+            ' both branches then do the same work.
+            If PVidSPEC = 1 Then
+                If DataGridView5.Rows.Count = 0 Then
+                    MsgBox("Заполните марку провода!!!", vbCritical + vbSystemModal, "Ошибка")
+                    Exit Sub
+                Else
+                    Стоимость.Show()
+
+                    Стоимость.DataGridView1.RowCount = 0
+                    Стоимость.DataGridView1.Visible = False
+
+                    For i = 0 To DataGridView5.RowCount - 1
+                        ' Only brands НИЛЕД and ВК go into the summary; other rows are ignored.
+                        If DataGridView5.Item(3, i).Value = "НИЛЕД" Or DataGridView5.Item(3, i).Value = "ВК" Then
+                            Dim voyti = 0
+                            For j = 0 To Стоимость.DataGridView1.RowCount - 1
+                                ' Rows with the same brand (column 3) and name (column 2) merge
+                                ' into one line with summed quantities, e.g. 100 and 50 become
+                                ' 150.
+                                If DataGridView5.Item(3, i).Value = Стоимость.DataGridView1.Item(2, j).Value And DataGridView5.Item(2, i).Value = Стоимость.DataGridView1.Item(1, j).Value Then
+                                    Стоимость.DataGridView1.Item(3, j).Value = CStr(CDbl(Стоимость.DataGridView1.Item(3, j).Value) + CDbl(DataGridView5.Item(5, i).Value))
+                                    voyti = 1
+                                    Exit For
+                                End If
+                            Next
+                            ' A new line gets a 1-based number equal to the row count after the
+                            ' add.
+                            If voyti = 0 Then
+                                Стоимость.DataGridView1.Rows.Add()
+                                Стоимость.DataGridView1.Item(0, Стоимость.DataGridView1.RowCount - 1).Value = CStr(Стоимость.DataGridView1.RowCount)
+                                Стоимость.DataGridView1.Item(1, Стоимость.DataGridView1.RowCount - 1).Value = DataGridView5.Item(2, i).Value
+                                Стоимость.DataGridView1.Item(2, Стоимость.DataGridView1.RowCount - 1).Value = DataGridView5.Item(3, i).Value
+                                Стоимость.DataGridView1.Item(3, Стоимость.DataGridView1.RowCount - 1).Value = CStr(CDbl(DataGridView5.Item(5, i).Value))
+                            End If
+                        End If
+                    Next
+
+
+                    'находим цену
+                    Try
+                        For i = 0 To Стоимость.DataGridView1.RowCount - 1
+                            For j = 0 To Данные(f).Каталог.Rows.Count - 1
+                                ' A catalogue row matches on name (column 1) and brand (column
+                                ' 10); only the first match is used.
+                                If Данные(f).Каталог.Rows(j)(1) = Стоимость.DataGridView1.Item(1, i).Value And Данные(f).Каталог.Rows(j)(10) = Стоимость.DataGridView1.Item(2, i).Value Then
+                                    ' Column 8 holds field names and column 9 the values, both
+                                    ' split on "^", so index k pairs a name with its value.
+                                    Dim massivskolkosovpadeny As String() = Данные(f).Каталог.Rows(j)(8).ToString.Split("^")
+                                    Dim massivilizn As String() = Данные(f).Каталог.Rows(j)(9).ToString.Split("^")
+                                    For k = 0 To massivskolkosovpadeny.Length - 1
+                                        ' The price is the value paired with the field "Стоимость,
+                                        ' руб.".
+                                        If massivskolkosovpadeny(k) = "Стоимость, руб." Then
+                                            Стоимость.DataGridView1.Item(4, i).Value = massivilizn(k).Replace(".", ",")
+                                            Стоимость.DataGridView1.Item(5, i).Value = Format(CDbl(Стоимость.DataGridView1.Item(4, i).Value) * 1.2, "0.00")
+                                            Exit For
+                                        End If
+                                    Next
+                                    Exit For
+                                End If
+                            Next
+                        Next
+                    Catch
+                    End Try
+
+                    ' The ИТОГО row is added before summing and is included in the loop. Its price
+                    ' cells are still empty, so CDbl reads them as 0 and they add nothing; the
+                    ' same holds for lines with no catalogue price.
+                    Try
+                        Стоимость.DataGridView1.Rows.Add()
+                        Стоимость.DataGridView1.Item(1, Стоимость.DataGridView1.RowCount - 1).Value = "ИТОГО"
+                        Dim itog As Double = 0
+                        Dim itogsnds As Double = 0
+                        For i = 0 To Стоимость.DataGridView1.RowCount - 1
+                            ' Each line contributes price times quantity, without VAT into itog
+                            ' and with VAT into itogsnds.
+                            itog += CDbl(Стоимость.DataGridView1.Item(4, i).Value) * CDbl(Стоимость.DataGridView1.Item(3, i).Value)
+                            itogsnds += CDbl(Стоимость.DataGridView1.Item(5, i).Value) * CDbl(Стоимость.DataGridView1.Item(3, i).Value)
+                        Next
+                        Стоимость.DataGridView1.Item(4, Стоимость.DataGridView1.RowCount - 1).Value = Format(itog, "0.00")
+                        Стоимость.DataGridView1.Item(5, Стоимость.DataGridView1.RowCount - 1).Value = Format(itogsnds, "0.00")
+                        For j = 0 To Стоимость.DataGridView1.ColumnCount - 1
+                            Стоимость.DataGridView1.Item(j, Стоимость.DataGridView1.RowCount - 1).Style.BackColor = Color.Green
+                            Стоимость.DataGridView1.Item(j, Стоимость.DataGridView1.RowCount - 1).Style.ForeColor = Color.White
+                        Next
+                    Catch
+                    End Try
+
+                    Стоимость.DataGridView1.Visible = True
+                    Стоимость.DataGridView1.CurrentCell = Nothing
+                    Стоимость.DataGridView1.ClearSelection()
+
+                    ' This form stays locked while the summary is shown.
+                    f.Enabled = False
+                End If
+            Else
+                If DataGridView500.Rows.Count = 0 Then
+                    MsgBox("Заполните марку провода!!!", vbCritical + vbSystemModal, "Ошибка")
+                    Exit Sub
+                Else
+                    Стоимость.Show()
+
+                    Стоимость.DataGridView1.RowCount = 0
+                    Стоимость.DataGridView1.Visible = False
+
+                    For i = 0 To DataGridView500.RowCount - 1
+                        If DataGridView500.Item(3, i).Value = "НИЛЕД" Or DataGridView500.Item(3, i).Value = "ВК" Then
+                            Dim voyti = 0
+                            For j = 0 To Стоимость.DataGridView1.RowCount - 1
+                                If DataGridView500.Item(3, i).Value = Стоимость.DataGridView1.Item(2, j).Value And DataGridView500.Item(2, i).Value = Стоимость.DataGridView1.Item(1, j).Value Then
+                                    Стоимость.DataGridView1.Item(3, j).Value = CStr(CDbl(Стоимость.DataGridView1.Item(3, j).Value) + CDbl(DataGridView500.Item(5, i).Value))
+                                    voyti = 1
+                                    Exit For
+                                End If
+                            Next
+                            If voyti = 0 Then
+                                Стоимость.DataGridView1.Rows.Add()
+                                Стоимость.DataGridView1.Item(0, Стоимость.DataGridView1.RowCount - 1).Value = CStr(Стоимость.DataGridView1.RowCount)
+                                Стоимость.DataGridView1.Item(1, Стоимость.DataGridView1.RowCount - 1).Value = DataGridView500.Item(2, i).Value
+                                Стоимость.DataGridView1.Item(2, Стоимость.DataGridView1.RowCount - 1).Value = DataGridView500.Item(3, i).Value
+                                Стоимость.DataGridView1.Item(3, Стоимость.DataGridView1.RowCount - 1).Value = CStr(CDbl(DataGridView500.Item(5, i).Value))
+                            End If
+                        End If
+                    Next
+
+
+                    'находим цену
+                    Try
+                        For i = 0 To Стоимость.DataGridView1.RowCount - 1
+                            For j = 0 To Данные(f).Каталог.Rows.Count - 1
+                                If Данные(f).Каталог.Rows(j)(1) = Стоимость.DataGridView1.Item(1, i).Value And Данные(f).Каталог.Rows(j)(10) = Стоимость.DataGridView1.Item(2, i).Value Then
+                                    Dim massivskolkosovpadeny As String() = Данные(f).Каталог.Rows(j)(8).ToString.Split("^")
+                                    Dim massivilizn As String() = Данные(f).Каталог.Rows(j)(9).ToString.Split("^")
+                                    For k = 0 To massivskolkosovpadeny.Length - 1
+                                        If massivskolkosovpadeny(k) = "Стоимость, руб." Then
+                                            Стоимость.DataGridView1.Item(4, i).Value = massivilizn(k).Replace(".", ",")
+                                            Стоимость.DataGridView1.Item(5, i).Value = Format(CDbl(Стоимость.DataGridView1.Item(4, i).Value) * 1.2, "0.00")
+                                            Exit For
+                                        End If
+                                    Next
+                                    Exit For
+                                End If
+                            Next
+                        Next
+                    Catch
+                    End Try
+
+                    Try
+                        Стоимость.DataGridView1.Rows.Add()
+                        Стоимость.DataGridView1.Item(1, Стоимость.DataGridView1.RowCount - 1).Value = "ИТОГО"
+                        Dim itog As Double = 0
+                        Dim itogsnds As Double = 0
+                        For i = 0 To Стоимость.DataGridView1.RowCount - 1
+                            itog += CDbl(Стоимость.DataGridView1.Item(4, i).Value) * CDbl(Стоимость.DataGridView1.Item(3, i).Value)
+                            itogsnds += CDbl(Стоимость.DataGridView1.Item(5, i).Value) * CDbl(Стоимость.DataGridView1.Item(3, i).Value)
+                        Next
+                        Стоимость.DataGridView1.Item(4, Стоимость.DataGridView1.RowCount - 1).Value = Format(itog, "0.00")
+                        Стоимость.DataGridView1.Item(5, Стоимость.DataGridView1.RowCount - 1).Value = Format(itogsnds, "0.00")
+                        For j = 0 To Стоимость.DataGridView1.ColumnCount - 1
+                            Стоимость.DataGridView1.Item(j, Стоимость.DataGridView1.RowCount - 1).Style.BackColor = Color.Green
+                            Стоимость.DataGridView1.Item(j, Стоимость.DataGridView1.RowCount - 1).Style.ForeColor = Color.White
+                        Next
+                    Catch
+                    End Try
+
+                    Стоимость.DataGridView1.Visible = True
+                    Стоимость.DataGridView1.CurrentCell = Nothing
+                    Стоимость.DataGridView1.ClearSelection()
+
+                    f.Enabled = False
+                End If
+            End If
+
+
+        Catch
+            ' Errors outside the inner Try blocks, such as a quantity in column 5 that CDbl cannot
+            ' read, land here: the half-built summary is closed and the user is asked to check the
+            ' positions.
+            Try
+                Стоимость.Close()
+                MsgBox("Проверьте количество позиций в спецификации!!!", vbCritical + vbSystemModal, "Ошибка")
+                Exit Sub
+            Catch
+            End Try
+        End Try
+    End Sub
+    Sub Button25_Click(f As Form, sender As Object, e As EventArgs, ByRef dobopor As Integer)
+        Dim DataGridView3 As DataGridView = Поле(f, "DataGridView3")
+        Try
+            For i = 0 To DataGridView3.RowCount - 1
+                If DataGridView3.Rows(i).Cells(0).Value = "" Or DataGridView3.Rows(i).Cells(0).Value = Nothing Then
+                    MsgBox("Заполните марку провода!!!", vbCritical + vbSystemModal, "Ошибка")
+                    Exit Sub
+                End If
+            Next
+
+            ' dobopor is public and stays 1 only while the modal support dialog is open, so that
+            ' dialog can see it was opened from here. It is reset to 0 whatever the dialog
+            ' returns.
+            dobopor = 1
+            Dim Панорама As New Добавить_опору
+            If Панорама.ShowDialog(f) = Windows.Forms.DialogResult.OK Then
+            Else
+            End If
+            dobopor = 0
+
+        Catch
         End Try
     End Sub
 End Module
