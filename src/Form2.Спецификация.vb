@@ -41,7 +41,7 @@ End Module
 Partial Public Class Form2
     ' Image cells the code sets to DBNull show empty (Mono's grid cannot format DBNull as an image).
     Private Sub Пусто(sender As Object, e As DataGridViewCellFormattingEventArgs) Handles DataGridView2.CellFormatting, DataGridView4.CellFormatting, DataGridView5.CellFormatting, DataGridView500.CellFormatting, DataGridView13.CellFormatting
-        If e.Value Is DBNull.Value AndAlso TypeOf sender.Columns(e.ColumnIndex) Is DataGridViewImageColumn Then e.Value = Nothing : e.FormattingApplied = True
+        ПустоеИзображение(sender, e)
     End Sub
 
     Private Sub Button26_Click(sender As Object, e As EventArgs) Handles Button26.Click

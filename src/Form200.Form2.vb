@@ -57,4 +57,8 @@ Partial Public Class Form200
     Private Sub Button25_Click(sender As Object, e As EventArgs) Handles Button25.Click
         Двойники.Button25_Click(Me, sender, e, dobopor)
     End Sub
+
+    Private Sub Пусто(sender As Object, e As DataGridViewCellFormattingEventArgs) Handles DataGridView2.CellFormatting, DataGridView4.CellFormatting, DataGridView5.CellFormatting, DataGridView500.CellFormatting
+        ПустоеИзображение(sender, e)
+    End Sub
 End Class

@@ -11,6 +11,11 @@ Module Двойники
         Return If(p IsNot Nothing, p.GetValue(f), f.GetType.GetField(имя, b).GetValue(f))
     End Function
 
+    ' Image cells the code leaves DBNull show empty (Mono's grid cannot format DBNull as an image).
+    Sub ПустоеИзображение(sender As Object, e As DataGridViewCellFormattingEventArgs)
+        If e.Value Is DBNull.Value AndAlso TypeOf sender.Columns(e.ColumnIndex) Is DataGridViewImageColumn Then e.Value = Nothing : e.FormattingApplied = True
+    End Sub
+
     ' The window whose catalogues the form uses: Form1 for Form2, Совместная_работа_ZENTATIX for Form200.
     Function Главная(f As Form) As Object
         If TypeOf f Is Form2 Then Return Form1
