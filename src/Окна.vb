@@ -33,16 +33,7 @@ Module Окна
     ' Совместная_работа_ZENTATIX, else Кабель_основная.
     Friend Function Цель() As Object
         If TypeName(Form.ActiveForm) = "Совместная_работа_ZENTATIX" Then Return Form.ActiveForm
-        Return Форма("Кабель_основная")
-    End Function
-
-    ' The default instance of a form named имя, late-bound: its class may be outside the build.
-    Friend Function Форма(имя As String) As Object
-        Try
-            Return CallByName(My.Forms, имя, CallType.Get)
-        Catch ex As Exception
-            Return Nothing
-        End Try
+        Return My.Forms.Кабель_основная
     End Function
 
     ' A control of form f by name (controls are Friend, so late binding cannot reach them).

@@ -29,7 +29,7 @@ Public Class Отметка
 
     Private ReadOnly Property Вызвал As Object
         Get
-            Return Форма(If(Mykoff = 6, "Кабель_редактор", "Кабель_основная"))
+            Return If(Mykoff = 6, CObj(My.Forms.Кабель_редактор), My.Forms.Кабель_основная)
         End Get
     End Property
 
