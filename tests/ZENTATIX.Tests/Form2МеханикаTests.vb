@@ -1,7 +1,6 @@
 Imports System.IO
 
 Public Class Form2МеханикаTests
-    Inherits МеханикаБаза
 
     ' Answers each message box Yes (an information box closes so too), keeping its text.
     Private Shared Function Да(seen As List(Of String)) As Timer

@@ -128,20 +128,14 @@ Public Class Form2ПрофильTests
     ' 5 rods (5·0,7·10 > 33,99), ηг 0,77: Rг = 0,366·100·lg(2·10²/(0,7·0,05))/(10·0,77) = 17,86 Ом.
     <Fact>
     Public Sub СопротивлениеЗаземления()
-        Dim c = Threading.Thread.CurrentThread.CurrentCulture
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ru-RU")
-        Try
-            Dim f = ZENTATIX.My.MyProject.Forms.Form2
-            For Each b In {f.ComboBox35, f.ComboBox36, f.ComboBox350}
-                If b.Items.Count = 0 Then b.Items.AddRange({"0", "1", "2"})
-            Next
-            f.ComboBox35.SelectedIndex = 1 : f.ComboBox36.SelectedIndex = 1 : f.ComboBox350.SelectedIndex = 0
-            f.TextBox60.Text = "10" : f.TextBox61.Text = "2" : f.TextBox62.Text = "100" : f.TextBox63.Text = "100" : f.TextBox64.Text = "14"
-            f.TextBox70.Text = "3" : f.TextBox65.Text = "1" : f.TextBox68.Text = "0,7" : f.TextBox71.Text = "10" : f.TextBox67.Text = "50" : f.TextBox66.Text = "1"
-            f.ToolStripButton41.PerformClick()
-            Assert.Equal({"100,00 Ом·м", "33,99 Ом", "5", "17,86 Ом", "2"}, {f.Label232.Text, f.Label236.Text, f.Label239.Text, f.Label242.Text, f.Label248.Text})
-        Finally
-            Threading.Thread.CurrentThread.CurrentCulture = c
-        End Try
+        Dim f = ZENTATIX.My.MyProject.Forms.Form2
+        For Each b In {f.ComboBox35, f.ComboBox36, f.ComboBox350}
+            If b.Items.Count = 0 Then b.Items.AddRange({"0", "1", "2"})
+        Next
+        f.ComboBox35.SelectedIndex = 1 : f.ComboBox36.SelectedIndex = 1 : f.ComboBox350.SelectedIndex = 0
+        f.TextBox60.Text = "10" : f.TextBox61.Text = "2" : f.TextBox62.Text = "100" : f.TextBox63.Text = "100" : f.TextBox64.Text = "14"
+        f.TextBox70.Text = "3" : f.TextBox65.Text = "1" : f.TextBox68.Text = "0,7" : f.TextBox71.Text = "10" : f.TextBox67.Text = "50" : f.TextBox66.Text = "1"
+        f.ToolStripButton41.PerformClick()
+        Assert.Equal({"100,00 Ом·м", "33,99 Ом", "5", "17,86 Ом", "2"}, {f.Label232.Text, f.Label236.Text, f.Label239.Text, f.Label242.Text, f.Label248.Text})
     End Sub
 End Class

@@ -49,7 +49,7 @@ Public Class Form2СтоимостьTests
     ' 10 × 150,5 + 2 × 300 = 2105; 10 × 180,6 + 2 × 360 = 2526. The list from the drawing gives the same sheet.
     <Fact>
     Public Sub СтоимостьПоСпецификации()
-        Dim ds = ZENTATIX.My.MyProject.Forms.Form1.Database1DataSet1, c = Threading.Thread.CurrentThread.CurrentCulture
+        Dim ds = ZENTATIX.My.MyProject.Forms.Form1.Database1DataSet1
         ds.Каталог.Clear()
         For Each p In {({"Зажим ПС", "НИЛЕД", "Масса, кг^Стоимость, руб.", "0.2^150.5"}), ({"Зажим НА", "ВК", "Стоимость, руб.", "300"})}
             Dim r = ds.Каталог.NewRow()
@@ -57,17 +57,12 @@ Public Class Form2СтоимостьTests
             Next
             r(1) = p(0) : r(10) = p(1) : r(8) = p(2) : r(9) = p(3) : ds.Каталог.Rows.Add(r)
         Next
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ru-RU")
-        Try
-            Dim f = Список(ZENTATIX.My.MyProject.Forms.Form2.DataGridView5)
-            Dim v = {"1|СИП-2 3х50|НИЛЕД|210||", "2|Зажим ПС|НИЛЕД|10|150,5|180,60", "3|Зажим НА|ВК|2|300|360,00", "|ИТОГО|||2105,00|2526,00"}
-            f.PVidSPEC = 1 : Клик(f.ToolStripButton40)
-            Assert.Equal(v, Лист())
-            Список(f.DataGridView13) : f.VidSPEC = 1 : Клик(f.ToolStripButton39)
-            Assert.Equal(v, Лист())
-        Finally
-            Threading.Thread.CurrentThread.CurrentCulture = c
-        End Try
+        Dim f = Список(ZENTATIX.My.MyProject.Forms.Form2.DataGridView5)
+        Dim v = {"1|СИП-2 3х50|НИЛЕД|210||", "2|Зажим ПС|НИЛЕД|10|150,5|180,60", "3|Зажим НА|ВК|2|300|360,00", "|ИТОГО|||2105,00|2526,00"}
+        f.PVidSPEC = 1 : Клик(f.ToolStripButton40)
+        Assert.Equal(v, Лист())
+        Список(f.DataGridView13) : f.VidSPEC = 1 : Клик(f.ToolStripButton39)
+        Assert.Equal(v, Лист())
     End Sub
 
     ' J10: the preliminary list in Word's table (Спецификация.docx), one row a position; the same through Word to PDF.

@@ -21,7 +21,6 @@ Public Class Form2ЭлектрикаTests
     ' Circuit 1 of the line: spans 1 (100 m) and 2 (80 m) of СИП-2 3х50 (R0 0,641, X0 0,08 Ом/км)
     ' with 20 and 30 kW at cos φ 0,9 (through Пролет and Нагрузка), 400 V, ΔU limit limit %.
     Private Shared Function Line(limit As String) As ZENTATIX.Form2
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ru-RU")
         Dim t = ZENTATIX.My.MyProject.Forms.Form1.Database1DataSet1.Провода_Ункомтех
         If t.Select("СИП = 'СИП-2'").Length = 0 Then
             Dim r = t.NewRow() : r(1) = "СИП-2" : r(2) = "3х50" : r(11) = "50" : r(12) = "0,641" : r(13) = "0,08" : r(14) = "195" : r(21) = "4" : t.Rows.Add(r)

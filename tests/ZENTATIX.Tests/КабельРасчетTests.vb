@@ -37,8 +37,6 @@ Public Class КабельРасчетTests
     <Fact>
     Public Sub Cable10kVGivesHeatingAndShortCircuit()
         Dim f = Форма()
-        Dim c = Threading.Thread.CurrentThread.CurrentCulture
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ru-RU")
         Assert.Equal("10", f.DataGridView1.Item(1, 3).Value)
         Assert.Equal("240", f.DataGridView1.Item(1, 5).Value)
         Входные(f)
@@ -49,7 +47,6 @@ Public Class КабельРасчетTests
         Assert.InRange(CDbl(f.TextBox102.Text), 15, 90)
         Assert.True(CDbl(f.TextBox104.Text) > 10 AndAlso CDbl(f.TextBox105.Text) > 1)
         f.TRAN = 0 : f.Hide()
-        Threading.Thread.CurrentThread.CurrentCulture = c
     End Sub
 
     Private Shared Sub Входные(f As ZENTATIX.Кабель_Расчет)
@@ -65,15 +62,12 @@ Public Class КабельРасчетTests
     <Fact>
     Public Sub SelectionPicksTheFirstCableThatCarriesTheLoad()
         Dim f = Форма()
-        Dim c = Threading.Thread.CurrentThread.CurrentCulture
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ru-RU")
         Входные(f)
         Assert.Equal("АПвПу2г 1x240/35-10 Завод", f.PODBOR())
         Assert.Equal("240", f.DataGridView1.Item(1, 5).Value)
         f.TextBox4.Text = "5000"
         Assert.Equal("", f.PODBOR())
         f.Hide()
-        Threading.Thread.CurrentThread.CurrentCulture = c
     End Sub
 
     ' The voltage filter keeps only the catalogue rows of that voltage.

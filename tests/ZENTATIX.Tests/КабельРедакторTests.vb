@@ -81,8 +81,6 @@ Public Class КабельРедакторTests
             x += 100 * n
         Next
         Dim f = Редактор()
-        Dim c = Threading.Thread.CurrentThread.CurrentCulture
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ru-RU")
         Dim ок = Threading.Tasks.Task.Run(Sub() Нажать("OK"))
         f.ToolStripButton1.PerformClick()
         Assert.Equal({"1|100,00", "2|200,00", "3|0"}, (From r As DataGridViewRow In f.DataGridView1.Rows Select r.Cells(3).Value & "|" & r.Cells(8).Value).ToArray())
@@ -100,7 +98,6 @@ Public Class КабельРедакторTests
         Assert.Equal("Расстановка муфт для трассы L=" & Format(300.0, "0.00") & "м", m.Text)
         Assert.True(m.DataGridView1.RowCount > 0)
         m.Hide()
-        Threading.Thread.CurrentThread.CurrentCulture = c
         f.Hide()
         Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", Nothing)
     End Sub

@@ -1,17 +1,4 @@
-' The program reads numbers in the Russian form; each test runs so and gives the culture back.
-Public MustInherit Class МеханикаБаза
-    Implements IDisposable
-    Private ReadOnly c As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
-    Sub New()
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ru-RU")
-    End Sub
-    Sub Dispose() Implements IDisposable.Dispose
-        Threading.Thread.CurrentThread.CurrentCulture = c
-    End Sub
-End Class
-
 Public Class МеханикаTests
-    Inherits МеханикаБаза
     ' Closes each message box as it comes up, keeping its text.
     Friend Shared Function Закрывать(seen As List(Of String)) As Timer
         Dim t As New Timer() With {.Interval = 200}
@@ -55,7 +42,6 @@ Public Class МеханикаTests
 End Class
 
 Public Class МеханикаРедакторTests
-    Inherits МеханикаБаза
     ' Route of three supports with spans of 50 and 30 m (rows 8), all intermediate.
     Friend Shared Function Трасса() As ZENTATIX.Механика
         Dim m = ZENTATIX.My.MyProject.Forms.Механика
@@ -92,7 +78,6 @@ Public Class МеханикаРедакторTests
 End Class
 
 Public Class МеханикаПрофильTests
-    Inherits МеханикаБаза
     ' Anchored section of three supports (x 0, 50, 80) in the profile drawing with an old wire line:
     ' the rebuild deletes it and draws one wire polyline per span, sagging as the state equation gives.
     <Fact>
@@ -138,7 +123,6 @@ Public Class МеханикаПрофильTests
 End Class
 
 Public Class МеханикаПроверкаTests
-    Inherits МеханикаБаза
     ' The check before a rebuild: no wires, then a span without its length.
     <Fact>
     Public Sub CheckNamesWhatIsMissing()

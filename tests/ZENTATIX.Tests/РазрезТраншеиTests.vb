@@ -3,7 +3,6 @@ Imports ZENTATIX
 Public Class РазрезТраншеиTests
 
     Private Shared Sub Старт()
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ru-RU")
         Dim f = ZENTATIX.My.MyProject.Forms.Первоначальная
         If Not f.Visible Then f.MOZHNO10 = 1 : f.Show()
     End Sub

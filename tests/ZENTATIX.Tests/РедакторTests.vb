@@ -36,7 +36,7 @@ Public Class РедакторTests
             Assert.Equal(3, r.DataGridView1.RowCount)
             Assert.Equal({"1", "2", "3"}, Enumerable.Range(0, 3).Select(Function(i) CStr(r.DataGridView1(3, i).Value)))
             Assert.Equal("П10-1", r.DataGridView1(10, 1).Value)
-            Assert.Equal("30.0000; 40.0000", r.DataGridView1(11, 1).Value)
+            Assert.Equal("30,0000; 40,0000", r.DataGridView1(11, 1).Value)
             r.Hide()
         End Using
     End Sub

@@ -351,19 +351,18 @@ Public Class СовместнаяTests
     ' Form200's ToolStripButton40 (Form2's body): НИЛЕД and ВК rows of its list summed, priced from its catalogue, +20 % VAT.
     <Fact>
     Public Sub PriceSheetOfTheList()
-        Dim f = ZENTATIX.My.MyProject.Forms.Form200, s = ZENTATIX.My.MyProject.Forms.Стоимость, c = Threading.Thread.CurrentThread.CurrentCulture
+        Dim f = ZENTATIX.My.MyProject.Forms.Form200, s = ZENTATIX.My.MyProject.Forms.Стоимость
         f.Show() : f.Hide() : Project(f)
         Dim k = ZENTATIX.My.MyProject.Forms.Совместная_работа_ZENTATIX.Database1DataSet1.Каталог.Rows(1)
         k(10) = "НИЛЕД" : k(8) = "Масса, кг^Стоимость, руб." : k(9) = "0.2^150.5"
         f.DataGridView5.Rows.Clear()
         For Each r In {"1|Зажим|Зажим ПС|НИЛЕД|шт.|6", "2|Стойка|СВ95-3|ЖБИ|шт.|5", "3|Зажим|Зажим ПС|НИЛЕД|шт.|4"} : f.DataGridView5.Rows.Add(r.Split("|"c)) : Next
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ru-RU")
         Try
             f.PVidSPEC = 1 : GetType(ToolStripItem).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.ToolStripButton40, {EventArgs.Empty})
             Assert.Equal({"1|Зажим ПС|НИЛЕД|10|150,5|180,60", "|ИТОГО|||1505,00|1806,00"}, s.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell).Select(Function(x) x.Value))))
             Assert.False(f.Enabled)
         Finally
-            Threading.Thread.CurrentThread.CurrentCulture = c : s.Dispose() : f.Enabled = True : f.Hide()
+            s.Dispose() : f.Enabled = True : f.Hide()
         End Try
     End Sub
 End Class

@@ -75,16 +75,16 @@ Public Class ТрассаTests
         Assert.Equal("L=40 м", f.Button10.Text)
     End Sub
 
-    ' One box changed: the spans differ and the button says so.
+    ' One box changed (typed with a point, kept in the program's number format): the spans differ and the button says so.
     <Fact>
     Public Sub ДлинаПролётаРазные()
         Dim f = ZENTATIX.My.MyProject.Forms.Form1
         Dim d = New ZENTATIX.Длина_пролёта()
         d.Show()
         d.TextBox14.Text = "40"
-        d.TextBox2.Text = "35"
+        d.TextBox2.Text = "60.5"
         d.Button1.PerformClick()
-        Assert.Equal(35.0, f.DLINAPROLET(1))
+        Assert.Equal(60.5, f.DLINAPROLET(1))
         Assert.Equal("Разные!", f.Button10.Text)
     End Sub
 
