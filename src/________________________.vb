@@ -699,6 +699,10 @@ Partial Public Class Первоначальная_настройки
                 Next
             Catch ex As Exception
             End Try
+            ' A grid's current row keeps its cell writes as a pending edit, which Update would skip: end them first.
+            For Each g In {Первоначальная_База.DataGridView1, Первоначальная_База.DataGridView2, Первоначальная_База.DataGridView3, Первоначальная_База.DataGridView4, Первоначальная_База.DataGridView5}
+                g.BindingContext(g.DataSource, g.DataMember).EndCurrentEdit()
+            Next
             ' Values copied into matched rows are written only to the grid cells. They reach the
             ' database through these Updates, which run only for tables whose flag was set, or
             ' through an insert's Update on the same table.

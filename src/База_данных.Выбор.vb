@@ -207,8 +207,15 @@ Partial Public Class База_данных
     ' Work list (DataGridView7, read by the pole save): add a row, clear, copy to another pole and paste.
     Private Shared Работы As New List(Of Object())
 
+    ' A row is made as a loaded list's rows are: row 0 carries the six units, later rows are copies of it.
     Private Sub ToolStripButton26_Click(sender As Object, e As EventArgs) Handles ToolStripButton26.Click
-        DataGridView7.Rows.Add()
+        If DataGridView7.Rows.Count = 0 Then
+            DataGridView7.Rows.Add()
+            CType(DataGridView7.Item(2, 0), DataGridViewComboBoxCell).Items.AddRange("шт.", "кг", "м", "м²", "м³", "компл.")
+        Else
+            DataGridView7.Rows.AddCopy(0)
+        End If
+        DataGridView7.Rows(DataGridView7.Rows.Count - 1).SetValues("", "", Nothing, "")
     End Sub
 
     Private Sub ToolStripButton34_Click(sender As Object, e As EventArgs) Handles ToolStripButton34.Click

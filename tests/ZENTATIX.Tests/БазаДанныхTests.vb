@@ -14,6 +14,12 @@ Public Class БазаДанныхTests
     Private Shared Function База(ParamArray sql As String()) As String
         Dim p = Path.Combine(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName, "Database1.sdf")
         File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Database1.sdf"), p)
+        Выполнить(p, sql)
+        Return p
+    End Function
+
+    ' Runs the SQL on base p, then writes "" into its empty text fields.
+    Private Shared Sub Выполнить(p As String, ParamArray sql As String())
         Using cn As New SQLiteConnection("Data Source=" & p)
             cn.Open()
             Dim t As New DataTable(), u As New List(Of String)
@@ -32,8 +38,7 @@ Public Class БазаДанныхTests
                 End Using
             Next
         End Using
-        Return p
-    End Function
+    End Sub
 
     Private Shared Function Значение(p As String, sql As String) As Object
         Using cn As New SQLiteConnection("Data Source=" & p)
@@ -187,6 +192,36 @@ Public Class БазаДанныхTests
         f.Hide()
     End Sub
 
+    ' The merge keeps what it writes into the first row of a table: the wire's project flags get an entry for each of the
+    ' two new projects, and the matched project СВОЙ-1 its new description (read back with a new connection).
+    <Fact>
+    Public Sub НастройкиСохраняютПервуюСтроку()
+        Dim f = ZENTATIX.My.MyProject.Forms.Первоначальная
+        f.MOZHNO10 = 1
+        f.Show()
+        Dim local = f.SQLite_DB.Substring("Data Source=".Length), other = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".db")
+        Выполнить(local, "DELETE FROM Проект; DELETE FROM Опора; DELETE FROM Провод",
+                  "INSERT INTO Проект (Номер, Шифр, Тип, Доп1) VALUES (1, 'СВОЙ-1', 'Старое', '1')",
+                  "INSERT INTO Опора (Номер, Имя, Доп3) VALUES (1, 'О1', '1')",
+                  "INSERT INTO Провод (Номер, СИП, [Марка провода], Изготовитель, Проект, Доп3) VALUES (1, 'СИП-2', '3х50', 'З', '1', '1')")
+        File.Copy(local, other)
+        Выполнить(other, "DELETE FROM Проект; DELETE FROM Опора; DELETE FROM Провод",
+                  "INSERT INTO Проект (Номер, Шифр, Тип, Доп1) VALUES (1, 'СВОЙ-1', 'Новое', '1'), (2, 'НОВ-1', 'А', '1'), (3, 'НОВ-2', 'Б', '1')",
+                  "INSERT INTO Опора (Номер, Имя, Доп3) VALUES (1, 'НП-1', '1'), (2, 'НП-2', '1')")
+        For Each x In {(f.dsПроект, f.daПроект), (f.dsОпора, f.daОпора), (f.dsПровод, f.daПровод)}
+            x.Item1.Tables(0).Clear() : x.Item2.Fill(x.Item1.Tables(0))
+        Next
+        Dim t = Отвечать()
+        f.Button16.PerformClick()
+        ZENTATIX.My.MyProject.Forms.Первоначальная_настройки.Загрузить(other)
+        t.Stop()
+        ZENTATIX.My.MyProject.Forms.Первоначальная_настройки.Close()
+        Assert.Equal("1^0^0", Значение(local, "SELECT Проект FROM Провод"))
+        Assert.Equal("Новое", Значение(local, "SELECT Тип FROM Проект WHERE Шифр = 'СВОЙ-1'"))
+        Assert.Equal(3L, Значение(local, "SELECT COUNT(*) FROM Опора"))
+        f.Hide()
+    End Sub
+
     ' Two pasted lines mapped as Марка and Артикул fill two rows of BIG_DATA's table and show the Артикул column.
     <Fact>
     Public Sub БуферРаскладываетСтолбцы()
@@ -322,6 +357,41 @@ Public Class БазаДанныхTests
             AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
         End Try
     End Sub
+    ' Two work rows added with «Добавить» offer the list's units, are saved with the pole and shown again on reopening.
+    <Fact>
+    Public Sub ВедомостьРаботСохраняетсяСОпорой()
+        Dim own = База(П1, О1, "UPDATE Опора SET Спецификация = '^^^'")
+        Try
+            Dim f = Опора(own)
+            Dim g = f.DataGridView7
+            g.Rows.Clear()
+            For Each w In {({"Установка опоры", "1", "шт."}), ({"Рытьё котлована", "2,5", "м³"})}
+                f.ToolStripButton26.PerformClick()
+                Assert.True(CType(g(2, g.Rows.Count - 1), DataGridViewComboBoxCell).Items.Contains(w(2)))
+                g.Rows(g.Rows.Count - 1).SetValues(w)
+            Next
+            answered.Clear()
+            Dim t = Отвечать()
+            f.ToolStripButton14.PerformClick()
+            t.Stop()
+            f.Close()
+            g = Опора(own).DataGridView7
+            Assert.Equal({"Установка опоры|1|шт.|", "Рытьё котлована|2,5|м³|"}, g.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("|", Enumerable.Range(0, 4).Select(Function(c) r.Cells(c).Value))))
+            ZENTATIX.My.MyProject.Forms.База_данных.Close()
+        Finally
+            AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
+        End Try
+    End Sub
+    ' База_данных opened on pole О1 of project П1 (base p), in edit mode.
+    Private Shared Function Опора(p As String) As ZENTATIX.База_данных
+        Form1Из(p)
+        Dim f = ZENTATIX.My.MyProject.Forms.База_данных
+        f.Show()
+        f.ListBox1.SelectedIndex = 0
+        f.ListBox3.SelectedItem = "О1"
+        f.ToolStripButton13.PerformClick()
+        Return f
+    End Function
     ' Main poles chosen per role are written to the poles; with ОП, ОУА and ОА set the project loses its "!".
     <Fact>
     Public Sub ОсновныеОпорыСохраняются()
