@@ -58,9 +58,13 @@ Partial Public Class Редактор_траншеи_и_скважины
                 If ComboBox1K.Items.Contains(Первоначальная_База.DataGridView7.Item(4, I).Value) = False Then ComboBox1K.Items.Add(Первоначальная_База.DataGridView7.Item(4, I).Value)
             Next
             ComboBox1K.SelectedIndex = 0
-            ' ComboBox2K and ComboBox3K are not filled here, so they depend on items they already
-            ' hold. With no items, this line throws, the Catch swallows it, and ComboBox3K keeps
-            ' no selection.
+            ' Voltage (column 5) and material (column 7), the columns FILTR compares, with "!Все" first.
+            ComboBox2K.Items.Clear() : ComboBox2K.Items.Add("!Все")
+            ComboBox3K.Items.Clear() : ComboBox3K.Items.Add("!Все")
+            For I = 0 To Первоначальная_База.DataGridView7.Rows.Count - 1
+                If ComboBox2K.Items.Contains(Первоначальная_База.DataGridView7.Item(5, I).Value) = False Then ComboBox2K.Items.Add(Первоначальная_База.DataGridView7.Item(5, I).Value)
+                If ComboBox3K.Items.Contains(Первоначальная_База.DataGridView7.Item(7, I).Value) = False Then ComboBox3K.Items.Add(Первоначальная_База.DataGridView7.Item(7, I).Value)
+            Next
             ComboBox2K.SelectedIndex = 0
             ComboBox3K.SelectedIndex = 0
         Catch ex As Exception

@@ -31,4 +31,19 @@ Public Class РазрезТраншеиTests
         Assert.Contains("Песок мелкий*5", ZENTATIX.My.Settings.Штриховка)
         r.Hide()
     End Sub
+
+    ' Job: the cross-section lists the catalogue's cables (all voltages and materials) and places one.
+    <Fact>
+    Public Sub КабельВРазрезТраншеи()
+        Старт()
+        Dim r = ZENTATIX.My.MyProject.Forms.Редактор_траншеи_и_скважины
+        r.Show()
+        Assert.Equal("!Все", r.ComboBox2K.Text) : Assert.Equal("!Все", r.ComboBox3K.Text)
+        r.ComboBox4K.SelectedItem = "АПвБбШв 4х240-1"
+        r.ComboBox5K.SelectedIndex = 1 : r.TextBox1K.Text = "200" : r.TextBox2K.Text = "600"
+        Клик(r.Button3)
+        Assert.Equal("АПвБбШв 4х240-1", r.DataGridView1K.Item(1, 0).ToolTipText)
+        Assert.Equal("№2", r.DataGridView1K.Item(4, 0).Value)
+        r.Hide()
+    End Sub
 End Class
