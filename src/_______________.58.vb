@@ -166,14 +166,21 @@ Partial Public Class Кабель_основная
     ''' This is the same as Button27 but for ComboBox10, and it starts no helper thread.
     ''' </summary>
     Private Sub Button28_Click(sender As System.Object, e As System.EventArgs) Handles Button28.Click
+        МуфтаВРедакторе(ComboBox10.Text)
+    End Sub
+
+    ''' <summary>
+    ''' Opens Редактор_траншеи's joint tab on the joint variant v (Button28 here and in Корректировка_Муфта).
+    ''' </summary>
+    Friend Sub МуфтаВРедакторе(v As String)
         Try
             Try
-                If ComboBox10.Text <> "" Then
+                If v <> "" Then
                     Редактор_траншеи.Show()
                     Редактор_траншеи.WindowState = FormWindowState.Maximized
                     Редактор_траншеи.TabControl100.SelectedIndex = 1
-                    If Редактор_траншеи.ComboBox1U.Items.Contains(ComboBox10.Text) Then
-                        Редактор_траншеи.ComboBox1U.Text = ComboBox10.Text
+                    If Редактор_траншеи.ComboBox1U.Items.Contains(v) Then
+                        Редактор_траншеи.ComboBox1U.Text = v
                     Else
                         MsgBox("Такой спецификации нет в базе данных!!!", MsgBoxStyle.Information + MsgBoxStyle.SystemModal, "Сообщение")
                     End If

@@ -88,5 +88,9 @@ Partial Public Class Корректировка_Муфта
     ''' </summary>
     Dim rng As New Random
 
+    ' Opens Редактор_траншеи's joint tab on the chosen joint variant, as Кабель_основная's Button28 does.
+    Private Sub Button28_Click(sender As Object, e As EventArgs) Handles Button28.Click
+        Кабель_основная.МуфтаВРедакторе(ComboBox10.Text)
+    End Sub
 
 End Class
