@@ -86,23 +86,26 @@ Partial Public Class Редактор_траншеи
         End Try
     End Sub
 
-    Private Sub ContextMenuStrip1s_Opening(sender As Object, e As CancelEventArgs) Handles ContextMenuStrip1S.Opening
+    Private Sub ContextMenuStrip1s_Opening(sender As Object, e As CancelEventArgs) Handles ContextMenuStrip1S.Opening, ContextMenuStrip2S.Opening
         ' While koffs is 1, both TextChanged handlers do nothing, so filling the boxes here does
         ' not write the Tag back or call BAZAIZM.
         koffs = 1
+        ' ContextMenuStrip2S is the same menu on DataGridView1T (boxes 3 and 4): the menu's grid and its two boxes.
+        Dim m As ContextMenuStrip = sender
+        Dim g As DataGridView = m.SourceControl
         Try
             ' The boxes are filled only when stroka11 is 2; otherwise they keep whatever text they
             ' had.
             If stroka11 = 2 Then
-                If DataGridView1.Item(2, stroka10).Tag <> "" Then
+                If g.Item(2, stroka10).Tag <> "" Then
                     ' The Tag holds the two size values as "first*second", for example "1,5*0,8"
                     ' gives 1,5 and 0,8.
-                    Dim mas As String() = DataGridView1.Item(2, stroka10).Tag.ToString.Split("*")
-                    ToolStripTextBox1.Text = mas(0)
-                    ToolStripTextBox2.Text = mas(1)
+                    Dim mas As String() = g.Item(2, stroka10).Tag.ToString.Split("*")
+                    m.Items(1).Text = mas(0)
+                    m.Items(3).Text = mas(1)
                 Else
-                    ToolStripTextBox1.Text = ""
-                    ToolStripTextBox2.Text = ""
+                    m.Items(1).Text = ""
+                    m.Items(3).Text = ""
                 End If
             End If
         Catch ex As Exception
@@ -113,26 +116,30 @@ Partial Public Class Редактор_траншеи
         koffs = 0
     End Sub
 
-    Private Sub ToolStripTextBox1_TextChanged(sender As Object, e As EventArgs) Handles ToolStripTextBox1.TextChanged
+    Private Sub ToolStripTextBox1_TextChanged(sender As Object, e As EventArgs) Handles ToolStripTextBox1.TextChanged, ToolStripTextBox3.TextChanged, ToolStripTextBox4.TextChanged
+        ' Boxes 3 and 4 are the same pair in ContextMenuStrip2S on DataGridView1T: the box, its menu's pair and grid.
+        Dim t As ToolStripTextBox = sender
+        Dim t1 As ToolStripTextBox = t.Owner.Items(1), t2 As ToolStripTextBox = t.Owner.Items(3)
         Try
             If koffs = 0 Then
                 Try
                     ' Setting Text moves the caret, so its position is saved and restored. The
                     ' replacement keeps the length, so the saved position stays valid.
-                    Dim m As Integer = Me.ToolStripTextBox1.SelectionStart
-                    If ToolStripTextBox1.Text.Contains(".") Then
-                        ToolStripTextBox1.Text = ToolStripTextBox1.Text.Replace(".", ",")
-                        Me.ToolStripTextBox1.SelectionStart = m
+                    Dim m As Integer = t.SelectionStart
+                    If t.Text.Contains(".") Then
+                        t.Text = t.Text.Replace(".", ",")
+                        t.SelectionStart = m
                     End If
                 Catch ex As Exception
 
                 End Try
                 ' The Tag keeps a pair only when both boxes have text; if either is empty, the
                 ' row's pair is cleared.
-                If ToolStripTextBox1.Text = "" Or ToolStripTextBox2.Text = "" Then
-                    DataGridView1.Item(2, stroka10).Tag = ""
+                Dim g As DataGridView = CType(t.Owner, ContextMenuStrip).SourceControl
+                If t1.Text = "" Or t2.Text = "" Then
+                    g.Item(2, stroka10).Tag = ""
                 Else
-                    DataGridView1.Item(2, stroka10).Tag = ToolStripTextBox1.Text & "*" & ToolStripTextBox2.Text
+                    g.Item(2, stroka10).Tag = t1.Text & "*" & t2.Text
                 End If
                 Dim kst As Integer = -1
                 BAZAIZM(kst)
@@ -170,7 +177,7 @@ Partial Public Class Редактор_траншеи
         End Try
     End Sub
 
-    Private Sub TToolStripTextBox1_KeyPress(sender As Object, e As KeyPressEventArgs) Handles ToolStripTextBox1.KeyPress
+    Private Sub TToolStripTextBox1_KeyPress(sender As Object, e As KeyPressEventArgs) Handles ToolStripTextBox1.KeyPress, ToolStripTextBox3.KeyPress, ToolStripTextBox4.KeyPress
         ' Only digits, comma, dot and Backspace get through; a dot is turned into a comma on
         ' TextChanged.
         If Not Char.IsDigit(e.KeyChar) AndAlso e.KeyChar <> "," AndAlso e.KeyChar <> "." Then

@@ -168,23 +168,27 @@ Partial Public Class Редактор_траншеи
         End Try
     End Sub
 
-    Private Sub DataGridView2D_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView2D.CellClick
+    Private Sub DataGridView2D_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView2D.CellClick, DataGridView2G.CellClick, DataGridView2M.CellClick, DataGridView2O.CellClick, DataGridView2P.CellClick, DataGridView2U.CellClick
+        ' The other sections' grids of the same layout: the grid clicked.
+        Dim g As DataGridView = sender
         Try
             ' Column 13 acts as a button and passes the values of columns 1 and 10 of the clicked
             ' row.
-            If e.ColumnIndex = 13 Then Кабель_основная.INFOKATALOGKL(DataGridView2D.Item(1, e.RowIndex).Value, DataGridView2D.Item(10, e.RowIndex).Value) 'инфо каталог юл
+            If e.ColumnIndex = 13 Then Кабель_основная.INFOKATALOGKL(g.Item(1, e.RowIndex).Value, g.Item(10, e.RowIndex).Value) 'инфо каталог юл
 
         Catch ex As Exception
 
         End Try
     End Sub
 
-    Private Sub ToolStripMenuItem4_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem4.Click
+    Private Sub ToolStripMenuItem4_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem4.Click, ToolStripMenuItem2.Click
+        ' ToolStripMenuItem2 is the same item in ContextMenuStrip10 on DataGridView1T: the item's grid.
+        Dim g As DataGridView = CType(CType(sender, ToolStripItem).Owner, ContextMenuStrip).SourceControl
         Try
             ' Removing the "/тр.бл." mark makes the quantity in column 5 editable again.
-            If DataGridView1D.Item(4, stroka10D).Value.ToString.Contains("/тр.бл.") Then
-                DataGridView1D.Item(4, stroka10D).Value = DataGridView1D.Item(4, stroka10D).Value.ToString.Replace("/тр.бл.", "")
-                DataGridView1D.Item(5, stroka10D).ReadOnly = False
+            If g.Item(4, stroka10D).Value.ToString.Contains("/тр.бл.") Then
+                g.Item(4, stroka10D).Value = g.Item(4, stroka10D).Value.ToString.Replace("/тр.бл.", "")
+                g.Item(5, stroka10D).ReadOnly = False
             End If
 
         Catch ex As Exception
@@ -193,19 +197,21 @@ Partial Public Class Редактор_траншеи
 
     End Sub
 
-    Private Sub ToolStripMenuItem5_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem5.Click
+    Private Sub ToolStripMenuItem5_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem5.Click, ToolStripMenuItem3.Click
+        ' ToolStripMenuItem3 is the same item in ContextMenuStrip10 on DataGridView1T: the item's grid.
+        Dim g As DataGridView = CType(CType(sender, ToolStripItem).Owner, ContextMenuStrip).SourceControl
         Try
             ' Area units, and piece units on cable or pipe rows, cannot be marked as pipe-block.
-            If DataGridView1D.Item(4, stroka10D).Value = "м²" Or (DataGridView1D.Item(8, stroka10D).Value = "Кабель" And DataGridView1D.Item(4, stroka10D).Value = "шт.") Or (DataGridView1D.Item(8, stroka10D).Value = "Труба" And DataGridView1D.Item(4, stroka10D).Value = "шт.") Then
+            If g.Item(4, stroka10D).Value = "м²" Or (g.Item(8, stroka10D).Value = "Кабель" And g.Item(4, stroka10D).Value = "шт.") Or (g.Item(8, stroka10D).Value = "Труба" And g.Item(4, stroka10D).Value = "шт.") Then
                 MsgBox("Для площади/кабеля/трубы изменить нельзя!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                 Exit Sub
             End If
             ' The Contains check keeps the mark from being appended twice. The quantity is cleared
             ' and locked while the mark is present.
-            If DataGridView1D.Item(4, stroka10D).Value.ToString.Contains("/тр.бл.") = False Then
-                DataGridView1D.Item(4, stroka10D).Value = DataGridView1D.Item(4, stroka10D).Value + "/тр.бл."
-                DataGridView1D.Item(5, stroka10D).Value = ""
-                DataGridView1D.Item(5, stroka10D).ReadOnly = True
+            If g.Item(4, stroka10D).Value.ToString.Contains("/тр.бл.") = False Then
+                g.Item(4, stroka10D).Value = g.Item(4, stroka10D).Value + "/тр.бл."
+                g.Item(5, stroka10D).Value = ""
+                g.Item(5, stroka10D).ReadOnly = True
             End If
 
         Catch ex As Exception

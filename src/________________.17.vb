@@ -244,7 +244,7 @@ Partial Public Class Редактор_траншеи
     ''' This field takes integers only. Digits and Backspace get through, and every other key
     ''' character is discarded.
     ''' </summary>
-    Private Sub TextBox4_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox4.KeyPress
+    Private Sub TextBox4_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox4.KeyPress, TextBox14.KeyPress
         If Not Char.IsDigit(e.KeyChar) Then
             If e.KeyChar <> ControlChars.Back Then
                 e.Handled = True
@@ -322,12 +322,13 @@ Partial Public Class Редактор_траншеи
     End Sub
 
     ''' <summary>
-    ''' Enter in this field acts as a click on Button7.
+    ''' Enter in this field acts as a click on Button7, in the other sections' fields on the add
+    ''' button of the field's own row.
     ''' </summary>
-    Private Sub TextBox4_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox4.KeyDown
+    Private Sub TextBox4_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox4.KeyDown, TextBox4D.KeyDown, TextBox5D.KeyDown, TextBox6D.KeyDown, TextBox4G.KeyDown, TextBox5G.KeyDown, TextBox11G.KeyDown, TextBox4U.KeyDown, TextBox5U.KeyDown, TextBox6U.KeyDown, TextBox7U.KeyDown, TextBox9M.KeyDown, TextBox13M.KeyDown, TextBox16M.KeyDown
         Try
             If e.KeyCode = Keys.Enter Then
-                Button7.PerformClick()
+                CType(sender, Control).Parent.Controls.OfType(Of Button)().First().PerformClick()
             End If
         Catch ex As Exception
 

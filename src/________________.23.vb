@@ -224,14 +224,14 @@ Partial Public Class Редактор_траншеи
         End Try
     End Sub
 
-    Private Sub Button12D_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button12D.MouseHover
+    Private Sub Button12D_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button12D.MouseHover, Button12P.MouseHover
         Try
-            ' The hint follows DataGridView2D's visibility: while the grid is shown, the button
-            ' offers to expand the image.
-            If DataGridView2D.Visible = True Then
-                ToolTip1.SetToolTip(Button12D, "Развернуть изображение!")
+            ' The hint follows DataGridView2D's visibility (DataGridView2P's for Button12P): while the
+            ' grid is shown, the button offers to expand the image.
+            If If(sender Is Button12P, DataGridView2P, DataGridView2D).Visible = True Then
+                ToolTip1.SetToolTip(sender, "Развернуть изображение!")
             Else
-                ToolTip1.SetToolTip(Button12D, "Свернуть изображение!")
+                ToolTip1.SetToolTip(sender, "Свернуть изображение!")
             End If
         Catch ex As Exception
 

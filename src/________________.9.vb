@@ -323,16 +323,20 @@ Partial Public Class Редактор_траншеи
         End Try
     End Sub
 
-    Private Sub ContextMenuStrip1_Opening(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles ContextMenuStrip1.Opening
+    Private Sub ContextMenuStrip1_Opening(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles ContextMenuStrip1.Opening, ContextMenuStrip3.Opening, ContextMenuStrip6.Opening, ContextMenuStrip7.Opening, ContextMenuStrip8.Opening, ContextMenuStrip9.Opening, ContextMenuStrip16.Opening, ContextMenuStrip17.Opening, ContextMenuStrip1O.Opening, ContextMenuStrip2O.Opening, ContextMenuStrip3O.Opening, ContextMenuStrip1P.Opening, ContextMenuStrip2P.Opening, ContextMenuStrip3P.Opening
+        ' The same menu hangs on the columns of the other sections' grids: the menu opened and its grid.
+        Dim m As ContextMenuStrip = sender
+        Dim g As DataGridView = m.SourceControl
         Try
-            ContextMenuStrip1.Items.Clear()
-            If stroka11 = 6 Then
+            m.Items.Clear()
+            If g.Columns(stroka11).HeaderText = "Объемы работ" Then
                 ' The menu is rebuilt on every opening. It lists the variants of the last clicked
-                ' row, and only when that click was on column 6.
-                Dim stroka() As String = DataGridView1(9, stroka10).Value.ToString.Split("^")
+                ' row, and only when that click was on the «Объемы работ» column (6 in DataGridView1);
+                ' the variants are in the column headed «Column5» (9 in DataGridView1).
+                Dim stroka() As String = g(g.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.HeaderText = "Column5").Index, stroka10).Value.ToString.Split("^")
                 If stroka.Length > 0 Then
                     For i = 0 To stroka.Length - 1
-                        ContextMenuStrip1.Items.Add(stroka(i))
+                        m.Items.Add(stroka(i))
                     Next
                 End If
             End If
@@ -341,19 +345,21 @@ Partial Public Class Редактор_траншеи
         End Try
     End Sub
 
-    Private Sub DataGridView1_CellMouseDown(sender As Object, e As DataGridViewCellMouseEventArgs) Handles DataGridView1.CellMouseDown
+    Private Sub DataGridView1_CellMouseDown(sender As Object, e As DataGridViewCellMouseEventArgs) Handles DataGridView1.CellMouseDown, DataGridView1T.CellMouseDown, DataGridView1D.CellMouseDown, DataGridView2G.CellMouseDown, DataGridView2M.CellMouseDown, DataGridView2O.CellMouseDown, DataGridView2P.CellMouseDown, DataGridView2U.CellMouseDown
+        ' The grids whose columns carry the joined context menus report their clicks here too.
+        Dim g As DataGridView = sender
         Try
-            DataGridView1.ClearSelection()
+            g.ClearSelection()
             If e.ColumnIndex = 3 Then
-                If DataGridView1(8, e.RowIndex).Value = "Плита" Then
+                If g(8, e.RowIndex).Value = "Плита" Then
                     ' Saves the quantity before the edit so CellValueChanged can rescale the area.
                     ' Only slab rows keep a value; all other rows get an empty string.
-                    pam = DataGridView1(3, e.RowIndex).Value
+                    pam = g(3, e.RowIndex).Value
                 Else
                     pam = ""
                 End If
             End If
-            DataGridView1(e.ColumnIndex, e.RowIndex).Selected = True
+            g(e.ColumnIndex, e.RowIndex).Selected = True
             ' The last clicked row and column are used later by the context menu and by the
             ' dirty-state handler.
             stroka10 = e.RowIndex
@@ -363,11 +369,11 @@ Partial Public Class Редактор_траншеи
         End Try
     End Sub
 
-    Private Sub ContextMenuStrip1_Click(sender As Object, e As ToolStripItemClickedEventArgs) Handles ContextMenuStrip1.Click
+    Private Sub ContextMenuStrip1_Click(sender As Object, e As ToolStripItemClickedEventArgs) Handles ContextMenuStrip1.ItemClicked, ContextMenuStrip3.ItemClicked, ContextMenuStrip6.ItemClicked, ContextMenuStrip7.ItemClicked, ContextMenuStrip8.ItemClicked, ContextMenuStrip9.ItemClicked, ContextMenuStrip16.ItemClicked, ContextMenuStrip17.ItemClicked, ContextMenuStrip1O.ItemClicked, ContextMenuStrip2O.ItemClicked, ContextMenuStrip3O.ItemClicked, ContextMenuStrip1P.ItemClicked, ContextMenuStrip2P.ItemClicked, ContextMenuStrip3P.ItemClicked
         Try
-            ' The chosen variant replaces column 6 of the row that was last clicked, not of the
-            ' row under the menu.
-            DataGridView1(6, stroka10).Value = e.ClickedItem.Text
+            ' The chosen variant replaces the «Объемы работ» cell (the column the menu was opened
+            ' on, 6 in DataGridView1) of the row that was last clicked, not of the row under the menu.
+            CType(CType(sender, ContextMenuStrip).SourceControl, DataGridView)(stroka11, stroka10).Value = e.ClickedItem.Text
         Catch ex As Exception
 
         End Try
