@@ -1,7 +1,7 @@
 Imports System.Reflection
 Imports ZENTATIX
 
-' Redactor_траншеи's events joined to their twins' bodies, and Корректировка_Муфта's joint button.
+' Редактор_траншеи's events joined to their twins' bodies, and Корректировка_Муфта's joint button.
 Public Class ТраншеяСобытияTests
 
     Private Shared Function Редактор() As Редактор_траншеи
