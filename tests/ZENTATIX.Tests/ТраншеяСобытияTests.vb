@@ -43,7 +43,6 @@ Public Class ТраншеяСобытияTests
             If TypeOf c Is TabPage Then CType(c.Parent, TabControl).SelectedTab = c
             c = c.Parent
         Loop
-        b.Enabled = True
         AddHandler b.Click, Sub() n += 1
         Вызвать(t, "OnKeyDown", New KeyEventArgs(Keys.Enter))
         Assert.Equal(1, n)
