@@ -44,7 +44,9 @@ Public Class ТраншеяСобытияTests
             c = c.Parent
         Loop
         AddHandler b.Click, Sub() n += 1
-        Вызвать(t, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+        Using New Отвечать() ' the add button's own checks may ask
+            Вызвать(t, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+        End Using
         Assert.Equal(1, n)
         r.Hide()
     End Sub
@@ -81,7 +83,7 @@ Public Class ТраншеяСобытияTests
         Dim k As New KeyPressEventArgs("a"c)
         Вызвать(r.TextBox14, "OnKeyPress", k)
         Assert.True(k.Handled)
-        r.Hide()
+        ЗакрытьОкна()
     End Sub
 
     ' Job: Корректировка_Муфта's Button28 opens the joint tab on the chosen joint variant.
