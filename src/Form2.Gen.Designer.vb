@@ -2123,7 +2123,9 @@ Partial Class Form2
         Me.RadioButton2.Name = "RadioButton2"
         Me.RadioButton1.Name = "RadioButton1"
         Me.ComboBox3.Name = "ComboBox3"
+        Me.ComboBox3.Items.AddRange(New Object() {"I", "II", "III", "IV", "V", "VI", "VII", "Особый"})
         Me.ComboBox4.Name = "ComboBox4"
+        Me.ComboBox4.Items.AddRange(New Object() {"I", "II", "III", "IV", "V", "VI", "VII", "Особый"})
         Me.TextBox4.Name = "TextBox4"
         Me.TextBox5.Name = "TextBox5"
         Me.TextBox6.Name = "TextBox6"

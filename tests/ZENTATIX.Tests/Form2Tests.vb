@@ -13,6 +13,18 @@ Public Class Form2Tests
         f.Hide()
     End Sub
 
+    ' J2: a city gives its wind and ice districts (Анапа: V, VI) and their values.
+    <Fact>
+    Public Sub ClimateByCity()
+        НовыйЧертеж()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form2
+        f.Show() : Wait(Function() Not f.BackgroundWorker1.IsBusy)
+        f.RadioButton1.Checked = True
+        f.ComboBox2.SelectedIndex = f.ComboBox2.Items.IndexOf("Анапа")
+        Assert.Equal({"V", "VI", "40", "1000", "35"}, {f.ComboBox4.Text, f.ComboBox3.Text, f.TextBox4.Text, f.TextBox5.Text, f.TextBox6.Text})
+        f.Hide()
+    End Sub
+
     ' Ruling span of a line of three poles with spans 50 and 30 m: √((50³+30³)/80).
     <Fact>
     Public Sub RulingSpanOfALine()
