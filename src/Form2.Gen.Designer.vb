@@ -1200,6 +1200,7 @@ Partial Class Form2
         Me.DataGridView200.Visible = False
         Me.SplitContainer8.Panel2.Controls.AddRange(New Control() {Me.DataGridView11, Me.TextBox23, Me.SplitContainer9})
         Me.DataGridView11.Dock = DockStyle.Top
+        Me.DataGridView11.AllowUserToAddRows = False
         Me.TextBox23.Dock = DockStyle.Top
         Me.DataGridView201.Dock = DockStyle.Top
         Me.SplitContainer9.Dock = DockStyle.Top

@@ -50,7 +50,11 @@ Public Class МеханикаTests
         Dim hot = r(m.DataGridView3R, "Максимальная температура")
         Assert.Equal("40", CStr(m.DataGridView4R.Columns(7).HeaderText))
         Assert.Equal(hot.Cells(4).Value, r(m.DataGridView4R, "Монтажная стрела провеса, м").Cells(7).Value)
-        Assert.Equal(11, m.DataGridView1R.RowCount)
+        ' Form2's results (no new-row line) come over whole: every row has its name and value.
+        Dim f2 = ZENTATIX.My.MyProject.Forms.Form2.DataGridView11
+        Assert.Equal({10, 10}, {f2.RowCount, m.DataGridView1R.RowCount})
+        Assert.All(m.DataGridView1R.Rows.Cast(Of DataGridViewRow), Sub(x) Assert.Equal(f2(1, x.Index).Value, x.Cells(1).Value))
+        Assert.All(m.DataGridView1R.Rows.Cast(Of DataGridViewRow), Sub(x) Assert.NotEmpty(CStr(x.Cells(1).Value)))
     End Sub
 End Class
 
