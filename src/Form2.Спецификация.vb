@@ -40,7 +40,7 @@ End Module
 
 Partial Public Class Form2
     ' Image cells the code sets to DBNull show empty (Mono's grid cannot format DBNull as an image).
-    Private Sub Пусто(sender As Object, e As DataGridViewCellFormattingEventArgs) Handles DataGridView2.CellFormatting, DataGridView4.CellFormatting, DataGridView5.CellFormatting, DataGridView500.CellFormatting, DataGridView13.CellFormatting
+    Private Sub Пусто(sender As Object, e As DataGridViewCellFormattingEventArgs) Handles DataGridView2.CellFormatting, DataGridView4.CellFormatting, DataGridView5.CellFormatting, DataGridView500.CellFormatting, DataGridView13.CellFormatting, DataGridView10K.CellFormatting
         ПустоеИзображение(sender, e)
     End Sub
 

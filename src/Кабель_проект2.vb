@@ -75,6 +75,11 @@ Partial Public Class Кабель_проект2
         MASSIV = String.Join("#", s)
     End Sub
 
+    ' Image cells the code leaves DBNull show empty (Mono's grid cannot format DBNull as an image), as in Form2.
+    Private Sub Пусто(sender As Object, e As DataGridViewCellFormattingEventArgs) Handles DataGridView1.CellFormatting, DataGridView2.CellFormatting
+        ПустоеИзображение(sender, e)
+    End Sub
+
     Private Sub TextBox6_TextChanged(sender As Object, e As EventArgs) Handles TextBox6.TextChanged, TextBox7.TextChanged, TextBox8.TextChanged, TextBox9.TextChanged
         Dim t As TextBox = sender
         If t.Text.Contains(".") Then

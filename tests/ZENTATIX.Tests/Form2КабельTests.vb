@@ -50,6 +50,21 @@ Public Class Form2КабельTests
         f.Hide()
     End Sub
 
+    ' J6: on the shown cable page, the sections' image cells the code leaves DBNull paint empty, and so does the make-up.
+    <Fact>
+    Public Sub CablePagePaints()
+        Dim f = Открыть()
+        f.TabControl1.SelectedTab = f.TabPage5 : f.TabControl9.SelectedTab = f.TabPage32
+        f.ToolStripButton53.PerformClick()
+        Assert.Same(DBNull.Value, f.DataGridView10K(3, 0).Value)
+        f.DataGridView10K(2, 1).Value = "ТР-1" : f.DataGridView10K(5, 1).Value = "Песок Карьер*0*0,2*100*м3*1*Подсыпка*0*Материал"
+        Click.Invoke(f.DataGridView10K, {New DataGridViewCellEventArgs(3, 1)})
+        For Each g In {f.DataGridView10K, f.DataGridView30}
+            Using b As New Drawing.Bitmap(g.Width, g.Height) : g.DrawToBitmap(b, New Drawing.Rectangle(0, 0, g.Width, g.Height)) : End Using
+        Next
+        f.Hide()
+    End Sub
+
     ' The card column of a cable in the make-up shows the cable's card from Кабель.
     <Fact>
     Public Sub CableCardOfMakeUpRow()

@@ -188,6 +188,10 @@ Public Class КабельTests
         Assert.Equal(2, p.DataGridView2.RowCount)
         Assert.Equal({True, False}, {CBool(p.DataGridView3.Item(3, 0).Value), CBool(p.DataGridView3.Item(3, 1).Value)})
         Assert.Equal("10", p.TextBox1.Text)
+        ' Its grids paint: image cells the code leaves DBNull show empty.
+        For Each g In {p.DataGridView1, p.DataGridView2}
+            Using b As New Drawing.Bitmap(g.Width, g.Height) : g.DrawToBitmap(b, New Drawing.Rectangle(0, 0, g.Width, g.Height)) : End Using
+        Next
         p.TextBox1.Text = "20"
         p.DataGridView3.Item(3, 1).Value = True
         p.Close()
