@@ -2455,6 +2455,7 @@ Partial Class Form2
         Me.TextBox48.Name = "TextBox48"
         Me.TextBox47.Name = "TextBox47"
         Me.ComboBox28.Name = "ComboBox28"
+        Me.ComboBox28.Items.AddRange(New Object() {"Земля", "Автодорога", "Водное препятствие"})
         Me.GroupBox18.Name = "GroupBox18"
         Me.TextBox54.Name = "TextBox54"
         Me.Label204.Name = "Label204"
@@ -2506,6 +2507,7 @@ Partial Class Form2
         Me.Label197.Name = "Label197"
         Me.Label198.Name = "Label198"
         Me.ComboBox32.Name = "ComboBox32"
+        Me.ComboBox32.Items.AddRange(New Object() {"ВЛ 0,4кВ", "ВЛ 6-20кВ", "ВЛ более 20кВ"})
         Me.TextBox55.Name = "TextBox55"
         Me.TextBox56.Name = "TextBox56"
         Me.RadioButton7.Name = "RadioButton7"

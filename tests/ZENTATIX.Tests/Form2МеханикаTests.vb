@@ -53,18 +53,34 @@ Public Class Form2МеханикаTests
         Assert.Equal({"СИП-2 3х50", "1", "Провод СИП (1 шт.)"}, {f.DataGridView8(0, 0).Value, f.DataGridView8(3, 0).Value, f.DataGridView8.Columns(0).HeaderText})
     End Sub
 
-    ' J16: the crossing goes into attribute 14 of the pole read in (pole 1).
+    ' J16: after РАСЧЕТ of the span read in, the road of pole 1 (ComboBox28) and a 0,4 kV line chosen in ComboBox32,
+    ' 1 m high at 2 m from pole 1, have their clearances; Button24 saves both into attribute 14 of pole 1.
     <Fact>
     Public Sub CrossingSavedToThePole()
         Dim seen As New List(Of String), f = Участок(seen)
-        f.ComboBox32.Text = "ВЛ 0,4кВ" : f.TextBox55.Text = "1" : f.TextBox56.Text = "2" : f.TextBox50.Text = "5"
+        f.ComboBox29.SelectedIndex = 0 : f.ComboBox32.SelectedIndex = 0 : f.TextBox55.Text = "1" : f.TextBox56.Text = "2"
+        f.DataGridView8.Rows.Clear() : f.DOBPROVOD("АС 50/8", True, "1")
+        GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.DataGridView8, {New DataGridViewCellEventArgs(2, 0)})
+        f.DataGridView50.Rows.Clear() : f.DataGridView50.Rows.Add("1", "0", "300", "1")
+        Dim p = {"195", "9,6", "48,2", "8,04", "-60", "90", "-20", "82500", "0,0000192", "17,1", "135", "90"}
+        f.DataGridView9.Rows.Clear()
+        For i = 0 To 11 : f.DataGridView9.Rows.Add(If(i = 10, "Допустимое напряжение Gmax и Gtmin, МПа (ПУЭ т.2.5.7)", "п" & i), p(i)) : Next
+        Dim k = {"6", "1", "1", "1,1", "1", "1", "1,6", "1"}
+        f.DataGridView14.Rows.Clear()
+        For i = 0 To 7 : f.DataGridView14.Rows.Add("к" & i, k(i)) : Next
+        f.TextBox1.Text = "40" : f.TextBox2.Text = "-50" : f.TextBox3.Text = "10" : f.TextBox34.Text = "-5" : f.TextBox15.Text = "-5"
+        f.TextBox4.Text = "25" : f.TextBox5.Text = "500" : f.TextBox6.Text = "10" : f.ComboBox1.SelectedIndex = 1
         Dim t = Да(seen)
+        f.ToolStripButton28.PerformClick()
         ' The window is not shown, so the button is clicked as a click would (PerformClick needs it visible).
         GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.Button24, {EventArgs.Empty})
         t.Stop()
         Assert.Equal("Вы уверены, что хотите сохранить параметры пересечения???", seen.Last())
         Dim a = f.Activdoc.HandleToObject("A1").GetAttributes()
-        Assert.Equal("3*ВЛ 0,4кВ*1*2**5*" & f.TextBox49.Text & "*" & f.TextBox149.Text, CStr(a(14).TextString))
+        ' Norms for 0,4 kV over a road (Gabar) and over a 0,4 kV line (GabarK); clearances and sags are computed.
+        Assert.Equal({"6", "2"}, {f.TextBox53.Text, f.TextBox50.Text})
+        Assert.All({f.TextBox54, f.TextBox154, f.TextBox49, f.TextBox149}, Sub(x) Assert.True(CDbl(x.Text) > 0))
+        Assert.Equal("3*Автодорога*1*2*3*" & f.TextBox53.Text & "*" & f.TextBox54.Text & "*" & f.TextBox154.Text & "^3*ВЛ 0,4кВ*1*2**2*" & f.TextBox49.Text & "*" & f.TextBox149.Text, CStr(a(14).TextString))
         Assert.Equal("0", CStr(f.Activdoc.HandleToObject("A2").GetAttributes()(14).TextString))
         For Each x In Application.OpenForms.OfType(Of ZENTATIX.ToastForm).ToList() : x.Dispose() : Next
     End Sub
