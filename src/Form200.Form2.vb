@@ -58,7 +58,7 @@ Partial Public Class Form200
         Двойники.Button25_Click(Me, sender, e, dobopor)
     End Sub
 
-    Private Sub Пусто(sender As Object, e As DataGridViewCellFormattingEventArgs) Handles DataGridView2.CellFormatting, DataGridView4.CellFormatting, DataGridView5.CellFormatting, DataGridView500.CellFormatting
+    Private Sub Пусто(sender As Object, e As DataGridViewCellFormattingEventArgs) Handles DataGridView2.CellFormatting, DataGridView4.CellFormatting, DataGridView5.CellFormatting, DataGridView500.CellFormatting, DataGridView10K.CellFormatting
         ПустоеИзображение(sender, e)
     End Sub
 End Class
