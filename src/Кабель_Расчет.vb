@@ -138,9 +138,9 @@ Partial Public Class Кабель_Расчет
     End Sub
 
     Public Sub PDF(f As String)
-        iTextSharp.text.FontFactory.RegisterDirectories()
-        Dim shr = If(iTextSharp.text.FontFactory.IsRegistered("times new roman"), "times new roman", "dejavu serif")
-        Dim fnt = iTextSharp.text.FontFactory.GetFont(shr, iTextSharp.text.pdf.BaseFont.IDENTITY_H, iTextSharp.text.pdf.BaseFont.EMBEDDED, 10)
+        'шрифт с кириллицей по пути к файлу: Times New Roman (Windows) или DejaVu Serif (пакет fonts-dejavu-core)
+        Dim fp = {IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Fonts), "times.ttf"), "/usr/share/fonts/truetype/dejavu/DejaVuSerif.ttf"}.FirstOrDefault(AddressOf IO.File.Exists)
+        Dim fnt = If(fp Is Nothing, New iTextSharp.text.Font(), New iTextSharp.text.Font(iTextSharp.text.pdf.BaseFont.CreateFont(fp, iTextSharp.text.pdf.BaseFont.IDENTITY_H, iTextSharp.text.pdf.BaseFont.EMBEDDED), 10))
         Dim doc As New iTextSharp.text.Document()
         Using s As New IO.FileStream(f, IO.FileMode.Create)
             iTextSharp.text.pdf.PdfWriter.GetInstance(doc, s)

@@ -89,7 +89,7 @@ Public Class КабельРасчетTests
         f.Hide()
     End Sub
 
-    ' A saved calculation loads back into the fields and tables; the PDF is written.
+    ' A saved calculation loads back into the fields and tables; the PDF keeps its Cyrillic text.
     <Fact>
     Public Sub SaveLoadAndPdf()
         Dim f = Форма()
@@ -102,7 +102,7 @@ Public Class КабельРасчетTests
         Assert.Equal("1000", f.DataGridView10.Item(1, 0).Value)
         Assert.Equal("240", f.DataGridView1.Item(1, 5).Value)
         f.PDF(p)
-        Assert.True(New iTextSharp.text.pdf.PdfReader(p).NumberOfPages >= 1)
+        Assert.Contains("РАСЧЕТ кабеля: АПвПу2г 1x240/35-10 Завод", ТекстPdf(p))
         f.Hide()
     End Sub
 
@@ -175,6 +175,24 @@ Public Class КабельРасчетTests
         Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", Nothing)
         f.Hide()
     End Sub
+
+    ' The first page's text: the glyph codes of its strings read through the font's ToUnicode table.
+    Private Shared Function ТекстPdf(p As String) As String
+        Dim r As New iTextSharp.text.pdf.PdfReader(p)
+        Dim шрифты = r.GetPageN(1).GetAsDict(iTextSharp.text.pdf.PdfName.Resources).GetAsDict(iTextSharp.text.pdf.PdfName.Font)
+        Dim шрифт = шрифты.GetAsDict(шрифты.Keys.Cast(Of iTextSharp.text.pdf.PdfName).First())
+        Dim cmap = Text.Encoding.ASCII.GetString(iTextSharp.text.pdf.PdfReader.GetStreamBytes(CType(iTextSharp.text.pdf.PdfReader.GetPdfObject(шрифт.Get(iTextSharp.text.pdf.PdfName.Tounicode)), iTextSharp.text.pdf.PrStream)))
+        Dim коды = Text.RegularExpressions.Regex.Matches(cmap, "<(\w{4})>\s*<\w{4}>\s*<(\w{4})>").Cast(Of Text.RegularExpressions.Match).ToDictionary(Function(m) Convert.ToInt32(m.Groups(1).Value, 16), Function(m) ChrW(Convert.ToInt32(m.Groups(2).Value, 16)))
+        Dim t As New iTextSharp.text.pdf.PrTokeniser(r.GetPageContent(1)), s As New Text.StringBuilder
+        Do While t.NextToken()
+            If t.TokenType <> iTextSharp.text.pdf.PrTokeniser.TK_STRING Then Continue Do
+            For i = 0 To t.StringValue.Length - 2 Step 2
+                s.Append(коды(AscW(t.StringValue(i)) * 256 + AscW(t.StringValue(i + 1))))
+            Next
+            s.AppendLine()
+        Loop
+        Return s.ToString()
+    End Function
 
     ' Clicks Yes in the program's question box, as the user would.
     Private Shared Sub Да()
