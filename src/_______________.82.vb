@@ -28,6 +28,10 @@ Partial Public Class Кабель_редактор
                     ' Columns 12 and 13 hold the start and end points as "x;y" text. Column 8
                     ' holds the length, and column 9, when not empty, overrides it.
                     If DataGridView1.Item(6, m).Value = "Кабельная линия" Or DataGridView1.Item(6, m).Value = "Муфта" Then
+                        ' A joint of the route gets a row of zero length marked "МУФТА" before its own
+                        ' stretch, so РАССТАВИТЬ places its marker at the end of the stretch before it,
+                        ' the joint's insertion point.
+                        If DataGridView1.Item(6, m).Value = "Муфта" Then Кабель_редактор11.DataGridView1.Rows.Add("", "", "Муфта", Format(0, "0.00"), "МУФТА " & DataGridView1.Item(14, m).Value)
                         Кабель_редактор11.DataGridView1.Rows.Add()
                         Кабель_редактор11.DataGridView1.Item(1, Кабель_редактор11.DataGridView1.RowCount - 1).Value = DataGridView1.Item(3, m).Value
                         Кабель_редактор11.DataGridView1.Item(2, Кабель_редактор11.DataGridView1.RowCount - 1).Value = "Кабельная линия"
@@ -488,8 +492,9 @@ Partial Public Class Кабель_редактор
             Кабель_редактор11.Text = "Расстановка муфт для трассы L=" + Format(LL, "0.00") + "м"
             Кабель_редактор11.DataGridView1.CurrentCell = Nothing
             Кабель_редактор11.DataGridView1.ClearSelection()
-            Кабель_редактор11.ToolStripButton1.Visible = False
-            Кабель_редактор11.ToolStripButton2.Visible = False
+            ' РАССТАВИТЬ and УДАЛИТЬ are offered when the route has joints to place.
+            Кабель_редактор11.ToolStripButton1.Visible = Кабель_редактор11.DataGridView1.Rows.Cast(Of DataGridViewRow).Any(Function(r) (r.Cells(4).Value & "").Contains("МУФТА"))
+            Кабель_редактор11.ToolStripButton2.Visible = Кабель_редактор11.ToolStripButton1.Visible
             Кабель_редактор11.Show(Me)
         Catch ex As Exception
         End Try

@@ -65,21 +65,8 @@ Public Class КабельРедакторTests
     ' changed prefix goes back into the block at once, a changed number on СОХРАНИТЬ.
     <Fact>
     Public Sub RouteLoadsAndNumberGoesBack()
-        Dim dwg = IO.Path.Combine(IO.Path.GetTempPath(), "kl1r.dwg")
-        IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Файлы", "Шаблон_кабель.dwg"), dwg, True)
-        Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", dwg)
-        Dim d = CreateObject("AutoCAD.Application").ActiveDocument
-        d.Layers.Add("КЛ1")
-        Dim x = 0.0, h As New List(Of String)
-        For Each n In {1, 2, 3}
-            Dim b = d.ModelSpace.InsertBlock(New Double() {x, 0, 0}, "Кабельная линия", 1, 1, 1, 0)
-            b.Layer = "КЛ1"
-            b.GetAttributes()(0).TextString = CStr(n)
-            b.GetDynamicBlockProperties()(3).Value = If(n = 3, 0, 100.0 * n)
-            b.GetDynamicBlockProperties()(8).Value = If(n = 3, "15) Точка", "1) 1 Линия")
-            h.Add(b.Handle)
-            x += 100 * n
-        Next
+        Dim h As New List(Of String)
+        Dim d = Трасса(h, "Кабельная линия")
         Dim f = Редактор()
         Dim c = Threading.Thread.CurrentThread.CurrentCulture
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ru-RU")
@@ -102,6 +89,51 @@ Public Class КабельРедакторTests
         m.Hide()
         Threading.Thread.CurrentThread.CurrentCulture = c
         f.Hide()
+        Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", Nothing)
+    End Sub
+
+    ' A drawing from the cable template with line КЛ1: spans of 100 and 200 m (the second one a block of that
+    ' type) and its end point; h gets the blocks' handles.
+    Private Shared Function Трасса(h As List(Of String), второй As String) As Object
+        Dim dwg = IO.Path.Combine(IO.Path.GetTempPath(), второй & ".dwg")
+        IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Файлы", "Шаблон_кабель.dwg"), dwg, True)
+        Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", dwg)
+        Dim d = CreateObject("AutoCAD.Application").ActiveDocument
+        d.Layers.Add("КЛ1")
+        Dim x = 0.0
+        For Each n In {1, 2, 3}
+            Dim b = d.ModelSpace.InsertBlock(New Double() {x, 0, 0}, If(n = 2, второй, "Кабельная линия"), 1, 1, 1, 0)
+            b.Layer = "КЛ1"
+            b.GetAttributes()(0).TextString = CStr(n)
+            b.GetDynamicBlockProperties()(3).Value = If(n = 3, 0, 100.0 * n)
+            b.GetDynamicBlockProperties()(8).Value = If(n = 3, "15) Точка", "1) 1 Линия")
+            h.Add(b.Handle)
+            x += 100 * n
+        Next
+        Return d
+    End Function
+
+    ' A joint of the route (a "Муфта" block starting the second span) shows in the joint layout as a row
+    ' "МУФТА", and РАССТАВИТЬ puts its marker at the joint, the end of the first span.
+    <Fact>
+    Public Sub RouteJointIsPlaced()
+        Dim h As New List(Of String)
+        Dim d = Трасса(h, "Муфта")
+        d.HandleToObject(h(1)).GetAttributes()(5).TextString = "М-1"
+        Dim f = Редактор()
+        Answer("OK", 1)
+        f.ToolStripButton1.PerformClick()
+        f.ToolStripButton15.PerformClick()
+        Dim m = ZENTATIX.My.MyProject.Forms.Кабель_редактор11
+        Dim r = m.DataGridView1.Rows.Cast(Of DataGridViewRow).Single(Function(x) (x.Cells(4).Value & "").Contains("МУФТА"))
+        Assert.Equal("МУФТА М-1", r.Cells(4).Value)
+        Assert.True(m.ToolStripButton1.Visible)
+        m.ToolStripTextBox1.Text = "4"
+        Answer("Yes", 1)
+        m.ToolStripButton1.PerformClick()
+        Dim c = d.HandleToObject(r.Cells(6).Value)
+        Assert.Equal({"Кабельные муфты", "100", "0", "2"}, {c.Layer, Format(c.Center(0), "0"), Format(c.Center(1), "0"), Format(c.Radius, "0")})
+        m.Hide() : f.Hide()
         Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", Nothing)
     End Sub
 
