@@ -5,7 +5,7 @@ Partial Class Кабель_основная
     ''' Writes the form's edits into the block with handle ObhandleKL in the active drawing. Most
     ''' steps sit in their own Try, so a failing step is skipped and the rest still run.
     ''' </summary>
-    Private Sub PRIMENIT()
+    Friend Sub PRIMENIT()
 
 
 

@@ -4,7 +4,7 @@ Imports System.Math
 Partial Public Class Кабель_основная
     Inherits System.Windows.Forms.Form
 
-    Private Sub PRIMENITTR()
+    Friend Sub PRIMENITTR()
         ' AutoCAD is re-attached only for this progIDstr. Otherwise the existing AcadApp and
         ' Activdoc are used.
         If progIDstr = "AutoCAD.Application" Then

@@ -22,7 +22,10 @@ Partial Public Class Кабель_редактор
     ''' Sets koff to 1 for the run; the only reset is at the end, which the GoTo 1 exits and the
     ''' outer catch also reach.
     ''' </summary>
-    Private Sub ToolStripMenuItem35_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem35.Click
+    Private Sub ToolStripMenuItem35_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem35.Click, ToolStripMenuItem2.Click
+        'ПРОНУМЕРОВАТЬ ЗП (с ToolStripTextBox5) и Пронумеровать муфты (ToolStripMenuItem2, с ToolStripTextBox6): номер в выноске
+        '(столбец 14) и в её атрибуте; у муфты это атрибут 5, ширина выноски ЗП её не касается
+        Dim тип = If(sender Is ToolStripMenuItem2, "Муфта", "Закрытый переход"), номер = If(sender Is ToolStripMenuItem2, ToolStripTextBox6, ToolStripTextBox5)
         koff = 1
         Try
 
@@ -37,8 +40,8 @@ Partial Public Class Кабель_редактор
 
             ' An empty start number becomes 1. A non-numeric one fails at the first CInt inside
             ' the loop, after earlier rows were already changed.
-            If ToolStripTextBox5.Text = "" Then ToolStripTextBox5.Text = "1"
-            Dim ntek As String = ToolStripTextBox5.Text
+            If номер.Text = "" Then номер.Text = "1"
+            Dim ntek As String = номер.Text
 
             Dim error_AutoCAD As Integer = 0
             Кабель_основная.FunCADminus(error_AutoCAD, AcadApp) 'проверка запущен ли AutoCAD
@@ -56,7 +59,7 @@ Partial Public Class Кабель_редактор
             ' Starts at row stroka, not 0. Rows above it are never numbered.
             For i2 = stroka To DataGridView1.Rows.Count - 1
                 If DataGridView1(1, i2).Value = True And DataGridView1.Rows(i2).Visible = True Then 'только для тех, что видны и выделены
-                    If DataGridView1(6, i2).Value = "Закрытый переход" Then
+                    If DataGridView1(6, i2).Value = тип Then
                         nomer_zak_per = 1
                         Dim num1 As Integer = 0
                         Dim num2 As Integer = 0
@@ -111,7 +114,7 @@ Partial Public Class Кабель_редактор
 
                             ' The curved type keeps its label in attribute 5 as MText, so line
                             ' breaks become "\P". All other types use attribute 6.
-                            If vardynamicblockpropertiesBlPAM(13).value <> "7) Кривое ГНБ" Then
+                            If тип <> "Муфта" AndAlso vardynamicblockpropertiesBlPAM(13).value <> "7) Кривое ГНБ" Then
                                 varAttributesBlPAM(6).TextString = DataGridView1.Rows(i2).Cells(14).Value 'атрибуты
                             Else
                                 varAttributesBlPAM(5).TextString = DataGridView1.Rows(i2).Cells(14).Value.ToString.Replace(vbCrLf, "\P")
@@ -129,6 +132,7 @@ Partial Public Class Кабель_редактор
                             ' measured on X only and depend on this. If this fails partway, the
                             ' restore below still writes whatever was saved, possibly 0.
                             Try
+                                If тип = "Муфта" Then Exit Try
 
                                 smmnsdfm = vardynamicblockpropertiesBlPAM(16).value
                                 vardynamicblockpropertiesBlPAM(16).value = CShort(0)
@@ -142,6 +146,7 @@ Partial Public Class Кабель_редактор
                             End Try
 
                             Try
+                                If тип = "Муфта" Then Exit Try
 
                                 ' Property 60 is twice the larger X half-width of the label or the
                                 ' last crossing attribute (8, 9 or 10 for 1, 2 or 3 crossings),
@@ -219,7 +224,7 @@ Partial Public Class Кабель_редактор
             Next
             If nomer_zak_per = 0 Then
                 Try
-                    Dim okno As New ToastForm(rng.Next(2000, 2000), "Закрытые переходы отсутствуют!!!") With {
+                    Dim okno As New ToastForm(rng.Next(2000, 2000), If(тип = "Муфта", "Муфты", "Закрытые переходы") & " отсутствуют!!!") With {
                                 .Height = rng.Next(100, 100)
                             }
                     okno.Show()
@@ -229,7 +234,7 @@ Partial Public Class Кабель_редактор
 
             Else
                 Try
-                    Dim okno As New ToastForm(rng.Next(2000, 2000), "Закрытые переходы пронумерованы!!!") With {
+                    Dim okno As New ToastForm(rng.Next(2000, 2000), If(тип = "Муфта", "Муфты", "Закрытые переходы") & " пронумерованы!!!") With {
                                 .Height = rng.Next(100, 100)
                             }
                     okno.Show()

@@ -364,7 +364,7 @@ Finish:
 
     End Sub
 
-    Private Sub ToolStripMenuItem12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem12.Click
+    Private Sub ToolStripMenuItem12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem12.Click, ToolStripMenuItem13.Click
         Try
             ' This inner Catch lets the dialog still open if any prefill step fails, for example
             ' on a Nothing in column 18. Only the fields filled before the failure are set.

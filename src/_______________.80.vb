@@ -19,7 +19,7 @@ Partial Public Class Кабель_редактор
     ''' Opens or closes the splice overhang editor. The button caption holds the state, so the
     ''' strings set on the close and reopen paths must match the one tested here exactly.
     ''' </summary>
-    Private Sub ToolStripButton19_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton19.Click
+    Private Sub ToolStripButton19_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton19.Click, ToolStripMenuItem1.Click
         koff = 1
         If ToolStripButton19.Text = "Редактор выноски МУФТЫ" Then
             Try
@@ -371,6 +371,22 @@ route:
                 Next
                 DataGridView3(kolvo, 0).Value = CStr(Math.Round(alldist))
             End If
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' 4. ЗАКАЗНАЯ ДЛИНА: row 1 of every ПЛАН column that Button2 filled gets the order length of its plan length L
+    ''' by the panel's labels, «2. Заказная длина = TextBox3 · L + TextBox4» for each of «3. N фаз» (TextBox5):
+    ''' N · (1,05 · L + 15), rounded as Button2 rounds L.
+    ''' </summary>
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
+        Try
+            For i As Integer = 0 To DataGridView3.Columns.Count - 1
+                If DataGridView3.Columns(i).HeaderText = "ПЛАН" AndAlso DataGridView3(i, 0).Value & "" <> "" Then
+                    DataGridView3(i, 1).Value = CStr(Math.Round(CDbl(TextBox5.Text) * (CDbl(TextBox3.Text) * CDbl(DataGridView3(i, 0).Value) + CDbl(TextBox4.Text))))
+                End If
+            Next
         Catch ex As Exception
         End Try
     End Sub

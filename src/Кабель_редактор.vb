@@ -86,6 +86,32 @@ Partial Public Class Кабель_редактор
         koff = 0
     End Sub
 
+    'ПРИМЕНИТЬ окон 2, 3, 4: блок текущей строки читается во вкладку Кабель_основная (ObhandleKL), одноимённые поля
+    'окна переходят в её поля, и её применение (PRIMENIT, PRIMENITG, PRIMENITTR) пишет их в блок; строка обновляется из чертежа
+    Friend Sub PRIMENITOKNO(okno As Form)
+        Dim rez As Integer, i = DataGridView1.CurrentCell.RowIndex
+        Кабель_основная.FunCAD(rez, AcadApp, Activdoc)
+        If rez = 1 Then Exit Sub
+        Try
+            Кабель_основная.SVOISTVA_CHTENIE(Activdoc.HandleToObject(DataGridView1(0, i).Value))
+            For Each c As Control In okno.Controls(0).Controls
+                Dim t = Кабель_основная.Controls.Find(c.Name, True)
+                If t.Length = 0 Then Continue For
+                If TypeOf c Is CheckBox Then CType(t(0), CheckBox).Checked = CType(c, CheckBox).Checked
+                If TypeOf c Is TextBox Then t(0).Text = c.Text
+                If TypeOf c Is Button AndAlso c.Tag IsNot Nothing Then t(0).Tag = c.Tag
+            Next
+            If TypeOf okno Is Кабель_редактор2 Then Кабель_основная.PRIMENIT()
+            If TypeOf okno Is Кабель_редактор3 Then Кабель_основная.PRIMENITG()
+            If TypeOf okno Is Кабель_редактор4 Then Кабель_основная.PRIMENITTR()
+            Obnkof = 1
+            OBNOVLENIE(i)
+        Catch ex As Exception
+        End Try
+        Obnkof = 0
+        okno.Close()
+    End Sub
+
     'ПРОВЕРКА ФАЙЛА: таблица блоков без номера (SplitContainer3.Panel2) открывается и закрывается
     Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click
         SplitContainer3.Panel2Collapsed = Not SplitContainer3.Panel2Collapsed

@@ -1,7 +1,20 @@
 'Окна редактора трассы (Кабель_редактор): поля, которые заполняет редактор
 
-Public Class Кабель_редактор2
+'Окно редактора: пока оно открыто, редактор закрыт (Enabled = False); закрытие окна снова открывает редактор.
+'ПРИМЕНИТЬ окон 2, 3, 4 передаёт их поля применению Кабель_основная (Кабель_редактор.PRIMENITOKNO).
+Public Class Кабель_редактор_окно
     Inherits Form
+    Friend WithEvents ButtonПРИМЕНИТЬ As New Button With {.Name = "ButtonПРИМЕНИТЬ", .Text = "Применить"}
+    Private Sub Закрытие(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        Кабель_редактор.Enabled = True
+    End Sub
+    Private Sub ButtonПРИМЕНИТЬ_Click(sender As Object, e As EventArgs) Handles ButtonПРИМЕНИТЬ.Click
+        Кабель_редактор.PRIMENITOKNO(Me)
+    End Sub
+End Class
+
+Public Class Кабель_редактор2
+    Inherits Кабель_редактор_окно
     Friend WithEvents CheckBox8 As New CheckBox With {.Name = "CheckBox8"}
     Friend WithEvents CheckBox9 As New CheckBox With {.Name = "CheckBox9"}
     Friend WithEvents CheckBox10 As New CheckBox With {.Name = "CheckBox10"}
@@ -19,13 +32,13 @@ Public Class Кабель_редактор2
         Text = "Параметры трассы"
         ClientSize = New Size(360, 300)
         Dim p As New FlowLayoutPanel With {.Dock = DockStyle.Fill, .FlowDirection = FlowDirection.TopDown}
-        p.Controls.AddRange({CheckBox8, CheckBox9, CheckBox10, CheckBox11, CheckBox12, TextBox17, TextBox18, TextBox19, TextBox20, TextBox21, Button4, Button5, Button6})
+        p.Controls.AddRange({CheckBox8, CheckBox9, CheckBox10, CheckBox11, CheckBox12, TextBox17, TextBox18, TextBox19, TextBox20, TextBox21, Button4, Button5, Button6, ButtonПРИМЕНИТЬ})
         Controls.Add(p)
     End Sub
 End Class
 
 Public Class Кабель_редактор3
-    Inherits Form
+    Inherits Кабель_редактор_окно
     Friend WithEvents CheckBox1GS As New CheckBox With {.Name = "CheckBox1GS"}
     Friend WithEvents CheckBox3GS As New CheckBox With {.Name = "CheckBox3GS"}
     Friend WithEvents TextBox4GS As New TextBox With {.Name = "TextBox4GS"}
@@ -38,13 +51,13 @@ Public Class Кабель_редактор3
         Text = "Параметры трассы"
         ClientSize = New Size(360, 300)
         Dim p As New FlowLayoutPanel With {.Dock = DockStyle.Fill, .FlowDirection = FlowDirection.TopDown}
-        p.Controls.AddRange({CheckBox1GS, CheckBox3GS, TextBox4GS, TextBox5GS, TextBox6GS, TextBox7GS, TextBox8GS})
+        p.Controls.AddRange({CheckBox1GS, CheckBox3GS, TextBox4GS, TextBox5GS, TextBox6GS, TextBox7GS, TextBox8GS, ButtonПРИМЕНИТЬ})
         Controls.Add(p)
     End Sub
 End Class
 
 Public Class Кабель_редактор4
-    Inherits Form
+    Inherits Кабель_редактор_окно
     Friend WithEvents ComboBox1 As New ComboBox With {.Name = "ComboBox1"}
     Friend WithEvents CheckBox22 As New CheckBox With {.Name = "CheckBox22"}
     Friend WithEvents CheckBox23 As New CheckBox With {.Name = "CheckBox23"}
@@ -61,14 +74,14 @@ Public Class Кабель_редактор4
         Text = "Параметры трассы"
         ClientSize = New Size(360, 300)
         Dim p As New FlowLayoutPanel With {.Dock = DockStyle.Fill, .FlowDirection = FlowDirection.TopDown}
-        p.Controls.AddRange({ComboBox1, CheckBox22, CheckBox23, TextBox40, TextBox41, TextBox42, TextBox43, TextBox45, TextBox46, TextBox47, TextBox48})
+        p.Controls.AddRange({ComboBox1, CheckBox22, CheckBox23, TextBox40, TextBox41, TextBox42, TextBox43, TextBox45, TextBox46, TextBox47, TextBox48, ButtonПРИМЕНИТЬ})
         Controls.Add(p)
         ComboBox1.Items.AddRange({"Трубный блок", "Труба под дорогой", "Труба с футляром"})
     End Sub
 End Class
 
 Public Class Кабель_редактор8
-    Inherits Form
+    Inherits Кабель_редактор_окно
     Friend WithEvents Label1 As New Label With {.Name = "Label1"}
     Friend WithEvents TextBox1 As New TextBox With {.Name = "TextBox1"}
     Friend WithEvents ComboBox1 As New ComboBox With {.Name = "ComboBox1"}

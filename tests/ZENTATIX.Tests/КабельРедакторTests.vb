@@ -95,7 +95,7 @@ Public Class КабельРедакторTests
     ' A drawing from the cable template with line КЛ1: spans of 100 and 200 m (the second one a block of that
     ' type) and its end point; h gets the blocks' handles.
     Private Shared Function Трасса(h As List(Of String), второй As String) As Object
-        Dim dwg = IO.Path.Combine(IO.Path.GetTempPath(), второй & ".dwg")
+        Dim dwg = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName() & ".dwg")
         IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Файлы", "Шаблон_кабель.dwg"), dwg, True)
         Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", dwg)
         Dim d = CreateObject("AutoCAD.Application").ActiveDocument
@@ -134,6 +134,102 @@ Public Class КабельРедакторTests
         Dim c = d.HandleToObject(r.Cells(6).Value)
         Assert.Equal({"Кабельные муфты", "100", "0", "2"}, {c.Layer, Format(c.Center(0), "0"), Format(c.Center(1), "0"), Format(c.Radius, "0")})
         m.Hide() : f.Hide()
+        Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", Nothing)
+    End Sub
+
+    ' The editor's rows of line КЛ1 ticked: a span of 100 m, then joint М-1 with its span of 200 m.
+    Private Shared Function СМуфтой() As ZENTATIX.Кабель_редактор
+        Dim f = Редактор()
+        For Each r As DataGridViewRow In f.DataGridView1.Rows
+            r.Cells(1).Value = True : r.Cells(8).Value = CStr(100 * (r.Index + 1))
+            r.Cells(12).Value = 100 * r.Index & ";0" : r.Cells(13).Value = 100 * (r.Index + 1) & ";0"
+        Next
+        f.DataGridView1.Item(14, 1).Value = "М-1"
+        f.DataGridView1.Item(23, 1).Value = String.Join("^", Enumerable.Range(1, 12))
+        f.DataGridView1.Item(23, 1).ToolTipText = "На трассе: " & f.DataGridView1.Item(23, 1).Value
+        f.CheckBox2.Checked = True : f.CheckBox3.Checked = True
+        f.ComboBox1.SelectedItem = "КЛ1" : f.ComboBox2.SelectedItem = "!Все"
+        Return f
+    End Function
+
+    ' "Редактор выноски" of the context menu opens the joints' overhang editor as ToolStripButton19 does.
+    <Fact>
+    Public Sub OverhangEditorOpensFromTheMenu()
+        Dim f = СМуфтой()
+        f.ToolStripMenuItem1.PerformClick()
+        Assert.False(f.SplitContainer2.Panel2Collapsed)
+        Assert.Equal("Закрыть редактор выноски МУФТЫ", f.ToolStripButton19.Text)
+        Assert.Equal({"М-1", "1", "2"}, {f.DataGridView3.Columns(2).HeaderText, f.DataGridView3(2, 0).Value, f.DataGridView3(3, 0).Value})
+        f.ToolStripButton19.PerformClick()
+        f.Hide()
+    End Sub
+
+    ' 4. ЗАКАЗНАЯ ДЛИНА: N фаз · (1,05 · L + 15) under each plan length, 3 · (1,05 · 100 + 15) = 360 before the joint.
+    <Fact>
+    Public Sub OrderLengthFollowsTheLabels()
+        Dim f = СМуфтой()
+        f.ToolStripButton19.PerformClick()
+        f.Button2.PerformClick()
+        f.Button4.PerformClick()
+        Assert.Equal({"100", "360", "200", "675"}, {f.DataGridView3(1, 0).Value, f.DataGridView3(1, 1).Value, f.DataGridView3(4, 0).Value, f.DataGridView3(4, 1).Value})
+        f.ToolStripButton19.PerformClick()
+        f.Hide()
+    End Sub
+
+    ' "ПРИМЕНИТЬ" of the joint menu opens "Вставить муфту в файл" as ToolStripMenuItem12 does, with the proposed distance.
+    <Fact>
+    Public Sub InsertJointWindowOpensFromApply()
+        Dim f = СМуфтой()
+        f.stroka = 1
+        f.DataGridView1.Item(19, 1).ToolTipText = "Муфту соединительную ставим на расстоянии, м - 25 от начала участка!"
+        f.ToolStripMenuItem13.PerformClick()
+        Dim w = ZENTATIX.My.MyProject.Forms.Кабель_редактор8
+        Assert.Equal({"25", "М-1"}, {w.TextBox1.Text, w.TextBox4.Text})
+        Assert.False(f.Enabled)
+        w.Close()
+        Assert.True(f.Enabled)
+        f.Hide()
+    End Sub
+
+    ' Window 2 (СВОЙСТВА of a span) applied: Кабель_основная's apply writes its two lines of 600 mm into the block,
+    ' and the row reads the block back.
+    <Fact>
+    Public Sub SpanWindowAppliesThroughTheCableWindow()
+        Dim h As New List(Of String)
+        Dim d = Трасса(h, "Кабельная линия")
+        Dim k = ZENTATIX.My.MyProject.Forms.Кабель_основная ' the editor's opener, loaded
+        k.Show() : k.Hide()
+        Dim f = Редактор()
+        Answer("OK", 1)
+        f.ToolStripButton1.PerformClick()
+        f.DataGridView1.CurrentCell = f.DataGridView1.Item(7, 0)
+        GetType(DataGridView).GetMethod("OnCellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.DataGridView1, {New DataGridViewCellEventArgs(7, 0)})
+        Dim w = ZENTATIX.My.MyProject.Forms.Кабель_редактор2
+        Assert.True(w.Visible)
+        w.CheckBox12.Checked = True : w.TextBox21.Text = "600"
+        w.ButtonПРИМЕНИТЬ.PerformClick()
+        Dim p = d.HandleToObject(h(0)).GetDynamicBlockProperties()
+        Assert.Equal({"3) 2 Линии", "300", "300", "1"}, {p(8).Value, CStr(p(24).Value), CStr(p(26).Value), d.HandleToObject(h(0)).GetAttributes()(0).TextString})
+        Assert.StartsWith("3) 2 Линии", f.DataGridView1.Item(17, 0).Value)
+        Assert.True(f.Enabled)
+        f.Hide()
+        Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", Nothing)
+    End Sub
+
+    ' "Пронумеровать муфты" numbers the joints from ToolStripTextBox6 in the table and in their blocks, as the
+    ' closed crossings are numbered.
+    <Fact>
+    Public Sub JointsAreNumbered()
+        Dim h As New List(Of String)
+        Dim d = Трасса(h, "Муфта")
+        d.HandleToObject(h(1)).GetAttributes()(5).TextString = "М-1"
+        Dim f = Редактор()
+        Answer("OK", 1)
+        f.ToolStripButton1.PerformClick()
+        f.ToolStripTextBox6.Text = "7"
+        f.ToolStripMenuItem2.PerformClick()
+        Assert.Equal({"М-7", "М-7"}, {f.DataGridView1.Item(14, 1).Value, d.HandleToObject(h(1)).GetAttributes()(5).TextString})
+        f.Hide()
         Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", Nothing)
     End Sub
 
