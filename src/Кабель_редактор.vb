@@ -87,12 +87,32 @@ Partial Public Class Кабель_редактор
     End Sub
 
     'ПРИМЕНИТЬ окон 2, 3, 4: блок текущей строки читается во вкладку Кабель_основная (ObhandleKL), одноимённые поля
-    'окна переходят в её поля, и её применение (PRIMENIT, PRIMENITG, PRIMENITTR) пишет их в блок; строка обновляется из чертежа
+    'окна переходят в её поля, и её применение (PRIMENIT, PRIMENITG, PRIMENITTR) пишет их в блок; строка обновляется из чертежа.
+    'Окно 8 (строка stroka): муфта вставляется, как на вкладке «Муфта» Кабель_основная (RISOVANIEM), в точке на расстоянии
+    'TextBox1 от начала участка строки по его направлению; конец её участка указывают в чертеже
     Friend Sub PRIMENITOKNO(okno As Form)
-        Dim rez As Integer, i = DataGridView1.CurrentCell.RowIndex
+        Dim rez As Integer, i = If(TypeOf okno Is Кабель_редактор8, stroka, DataGridView1.CurrentCell.RowIndex)
         Кабель_основная.FunCAD(rez, AcadApp, Activdoc)
         If rez = 1 Then Exit Sub
         Try
+            If TypeOf okno Is Кабель_редактор8 Then
+                Dim w As Кабель_редактор8 = okno, b = Activdoc.HandleToObject(DataGridView1(0, i).Value)
+                Dim t As Double() = b.InsertionPoint, u As Double = b.GetDynamicBlockProperties()(4).Value, l As Double = w.TextBox1.Text
+                Dim m = System.Text.RegularExpressions.Regex.Match(w.TextBox4.Text, "^(.*?)([0-9]*)$")
+                With Кабель_основная
+                    .TextBox1M.Text = b.Layer : .CheckBox14.Checked = w.CheckBox15.Checked : .ComboBox8.Text = w.varia : .ComboBox9.Text = w.ComboBox1.Text
+                    .TextBox22.Text = m.Groups(1).Value : .TextBox23.Text = m.Groups(2).Value
+                    If w.naim <> "" Then
+                        .DataGridView3.Rows.Clear()
+                        For Each n In w.naim.Split("^"c)
+                            .DataGridView3.Item(1, .DataGridView3.Rows.Add()).Value = n.Split("*"c)(0)
+                        Next
+                    End If
+                    .RISOVANIEM(Activdoc, New Double() {t(0) + l * Math.Cos(u), t(1) + l * Math.Sin(u), 0}, .UGOL, "", b)
+                End With
+                okno.Close()
+                Exit Sub
+            End If
             Кабель_основная.SVOISTVA_CHTENIE(Activdoc.HandleToObject(DataGridView1(0, i).Value))
             For Each c As Control In okno.Controls(0).Controls
                 Dim t = Кабель_основная.Controls.Find(c.Name, True)

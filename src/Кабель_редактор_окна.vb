@@ -1,7 +1,7 @@
 'Окна редактора трассы (Кабель_редактор): поля, которые заполняет редактор
 
 'Окно редактора: пока оно открыто, редактор закрыт (Enabled = False); закрытие окна снова открывает редактор.
-'ПРИМЕНИТЬ окон 2, 3, 4 передаёт их поля применению Кабель_основная (Кабель_редактор.PRIMENITOKNO).
+'ПРИМЕНИТЬ окон 2, 3, 4 передаёт их поля применению Кабель_основная, окна 8 вставляет муфту (Кабель_редактор.PRIMENITOKNO).
 Public Class Кабель_редактор_окно
     Inherits Form
     Friend WithEvents ButtonПРИМЕНИТЬ As New Button With {.Name = "ButtonПРИМЕНИТЬ", .Text = "Применить"}
@@ -92,7 +92,7 @@ Public Class Кабель_редактор8
         Text = "Вставить муфту в файл"
         ClientSize = New Size(360, 300)
         Dim p As New FlowLayoutPanel With {.Dock = DockStyle.Fill, .FlowDirection = FlowDirection.TopDown}
-        p.Controls.AddRange({Label1, TextBox1, ComboBox1, CheckBox15, TextBox4})
+        p.Controls.AddRange({Label1, TextBox1, ComboBox1, CheckBox15, TextBox4, ButtonПРИМЕНИТЬ})
         Controls.Add(p)
         Label1.AutoSize = True : CheckBox15.Text = "Муфта транспозиции"
     End Sub

@@ -216,6 +216,31 @@ Public Class КабельРедакторTests
         Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", Nothing)
     End Sub
 
+    ' Window 8 applied: a joint М-1 is laid as Кабель_основная's joint tab lays it, 50 m into the second span (at 150;0)
+    ' up to the point picked (170;0).
+    <Fact>
+    Public Sub JointWindowInsertsAJoint()
+        Dim h As New List(Of String), picks = IO.Path.GetTempFileName()
+        IO.File.WriteAllText(picks, "170,0" & vbLf)
+        Environment.SetEnvironmentVariable("ZENTATIX_CAD_PICKS", picks)
+        Dim d = Трасса(h, "Кабельная линия")
+        Dim k = ZENTATIX.My.MyProject.Forms.Кабель_основная
+        k.Show() : k.Hide()
+        Dim f = Редактор()
+        Answer("OK", 1)
+        f.ToolStripButton1.PerformClick()
+        f.stroka = 1
+        f.DataGridView1.Item(19, 1).ToolTipText = "Муфту соединительную ставим на расстоянии, м - 50 от начала участка!"
+        f.ToolStripMenuItem12.PerformClick()
+        ZENTATIX.My.MyProject.Forms.Кабель_редактор8.ButtonПРИМЕНИТЬ.PerformClick()
+        Dim m = (From o In CType(d.ModelSpace, IEnumerable).Cast(Of Object)() Where o.ObjectName = "AcDbBlockReference" AndAlso o.EffectiveName = "Муфта").Single()
+        Assert.Equal({"КЛ1", "150", "0", "20", "М-1"}, {m.Layer, Format(m.InsertionPoint(0), "0"), Format(m.InsertionPoint(1), "0"), Format(m.GetDynamicBlockProperties()(3).Value, "0"), m.GetAttributes()(5).TextString})
+        Assert.True(f.Enabled)
+        f.Hide()
+        Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", Nothing)
+        Environment.SetEnvironmentVariable("ZENTATIX_CAD_PICKS", Nothing)
+    End Sub
+
     ' "Пронумеровать муфты" numbers the joints from ToolStripTextBox6 in the table and in their blocks, as the
     ' closed crossings are numbered.
     <Fact>
