@@ -8,7 +8,7 @@ Partial Public Class Кабель_основная
     ''' Applies the form's edits to the crossing block whose handle is ObhandleKL. Each step has its
     ''' own silent Try, so one failure does not stop the later steps.
     ''' </summary>
-    Friend Sub PRIMENITG()
+    Private Sub PRIMENITG()
 
         If progIDstr = "AutoCAD.Application" Then
             Try

@@ -86,8 +86,9 @@ Partial Public Class Кабель_редактор
         koff = 0
     End Sub
 
-    'ПРИМЕНИТЬ окон 2, 3, 4: блок текущей строки читается во вкладку Кабель_основная (ObhandleKL), одноимённые поля
-    'окна переходят в её поля, и её применение (PRIMENIT, PRIMENITG, PRIMENITTR) пишет их в блок; строка обновляется из чертежа.
+    'ПРИМЕНИТЬ окон 2 и 4: блок текущей строки читается во вкладку Кабель_основная (ObhandleKL), одноимённые поля окна
+    'переходят в её поля, и её применение (PRIMENIT, PRIMENITTR) пишет их в блок; строка обновляется из чертежа. Кабель_основная
+    'читает во вкладки только кабельную линию и трубу (SVOISTVA_CHTENIE): муфте окна 2 и ГНБ окна 3 её применение не передаётся.
     'Окно 8 (строка stroka): муфта вставляется, как на вкладке «Муфта» Кабель_основная (RISOVANIEM), в точке на расстоянии
     'TextBox1 от начала участка строки по его направлению; конец её участка указывают в чертеже
     Friend Sub PRIMENITOKNO(okno As Form)
@@ -113,7 +114,9 @@ Partial Public Class Кабель_редактор
                 okno.Close()
                 Exit Sub
             End If
-            Кабель_основная.SVOISTVA_CHTENIE(Activdoc.HandleToObject(DataGridView1(0, i).Value))
+            Dim blok = Activdoc.HandleToObject(DataGridView1(0, i).Value)
+            If blok.EffectiveName <> If(TypeOf okno Is Кабель_редактор4, "Труба", "Кабельная линия") Then Exit Try
+            Кабель_основная.SVOISTVA_CHTENIE(blok)
             For Each c As Control In okno.Controls(0).Controls
                 Dim t = Кабель_основная.Controls.Find(c.Name, True)
                 If t.Length = 0 Then Continue For
@@ -122,7 +125,6 @@ Partial Public Class Кабель_редактор
                 If TypeOf c Is Button AndAlso c.Tag IsNot Nothing Then t(0).Tag = c.Tag
             Next
             If TypeOf okno Is Кабель_редактор2 Then Кабель_основная.PRIMENIT()
-            If TypeOf okno Is Кабель_редактор3 Then Кабель_основная.PRIMENITG()
             If TypeOf okno Is Кабель_редактор4 Then Кабель_основная.PRIMENITTR()
             Obnkof = 1
             OBNOVLENIE(i)

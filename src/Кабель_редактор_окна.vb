@@ -1,7 +1,7 @@
 'Окна редактора трассы (Кабель_редактор): поля, которые заполняет редактор
 
 'Окно редактора: пока оно открыто, редактор закрыт (Enabled = False); закрытие окна снова открывает редактор.
-'ПРИМЕНИТЬ окон 2, 3, 4 передаёт их поля применению Кабель_основная, окна 8 вставляет муфту (Кабель_редактор.PRIMENITOKNO).
+'ПРИМЕНИТЬ окон 2 и 4 передаёт их поля применению Кабель_основная, окна 8 вставляет муфту (Кабель_редактор.PRIMENITOKNO).
 Public Class Кабель_редактор_окно
     Inherits Form
     Friend WithEvents ButtonПРИМЕНИТЬ As New Button With {.Name = "ButtonПРИМЕНИТЬ", .Text = "Применить"}
@@ -51,7 +51,7 @@ Public Class Кабель_редактор3
         Text = "Параметры трассы"
         ClientSize = New Size(360, 300)
         Dim p As New FlowLayoutPanel With {.Dock = DockStyle.Fill, .FlowDirection = FlowDirection.TopDown}
-        p.Controls.AddRange({CheckBox1GS, CheckBox3GS, TextBox4GS, TextBox5GS, TextBox6GS, TextBox7GS, TextBox8GS, ButtonПРИМЕНИТЬ})
+        p.Controls.AddRange({CheckBox1GS, CheckBox3GS, TextBox4GS, TextBox5GS, TextBox6GS, TextBox7GS, TextBox8GS})
         Controls.Add(p)
     End Sub
 End Class
