@@ -112,8 +112,8 @@ Partial Public Class Кабель_редактор
                             varAttributesBlPAM = BlockPAM.GetAttributes 'получитьатрибуты Тип Variant
                             vardynamicblockpropertiesBlPAM = BlockPAM.GetDynamicBlockProperties 'Получить динамические свойства 
 
-                            ' The curved type keeps its label in attribute 5 as MText, so line
-                            ' breaks become "\P". All other types use attribute 6.
+                            ' A joint, and the curved type as MText, keep the label in attribute 5,
+                            ' so line breaks become "\P". All other types use attribute 6.
                             If тип <> "Муфта" AndAlso vardynamicblockpropertiesBlPAM(13).value <> "7) Кривое ГНБ" Then
                                 varAttributesBlPAM(6).TextString = DataGridView1.Rows(i2).Cells(14).Value 'атрибуты
                             Else
