@@ -86,6 +86,54 @@ Partial Public Class Кабель_редактор
         koff = 0
     End Sub
 
+    'ПРИМЕНИТЬ окон 2 и 4: блок текущей строки читается во вкладку Кабель_основная (ObhandleKL), одноимённые поля окна
+    'переходят в её поля, и её применение (PRIMENIT, PRIMENITTR) пишет их в блок; строка обновляется из чертежа. Кабель_основная
+    'читает во вкладки только кабельную линию и трубу (SVOISTVA_CHTENIE): муфте окна 2 и ГНБ окна 3 её применение не передаётся.
+    'Окно 8 (строка stroka): муфта вставляется, как на вкладке «Муфта» Кабель_основная (RISOVANIEM), в точке на расстоянии
+    'TextBox1 от начала участка строки по его направлению; конец её участка указывают в чертеже
+    Friend Sub PRIMENITOKNO(okno As Form)
+        Dim rez As Integer, i = If(TypeOf okno Is Кабель_редактор8, stroka, DataGridView1.CurrentCell.RowIndex)
+        Кабель_основная.FunCAD(rez, AcadApp, Activdoc)
+        If rez = 1 Then Exit Sub
+        Try
+            If TypeOf okno Is Кабель_редактор8 Then
+                Dim w As Кабель_редактор8 = okno, b = Activdoc.HandleToObject(DataGridView1(0, i).Value)
+                Dim t As Double() = b.InsertionPoint, u As Double = b.GetDynamicBlockProperties()(4).Value, l As Double = w.TextBox1.Text
+                Dim m = System.Text.RegularExpressions.Regex.Match(w.TextBox4.Text, "^(.*?)([0-9]*)$")
+                With Кабель_основная
+                    .TextBox1M.Text = b.Layer : .CheckBox14.Checked = w.CheckBox15.Checked : .ComboBox8.Text = w.varia : .ComboBox9.Text = w.ComboBox1.Text
+                    .TextBox22.Text = m.Groups(1).Value : .TextBox23.Text = m.Groups(2).Value
+                    If w.naim <> "" Then
+                        .DataGridView3.Rows.Clear()
+                        For Each n In w.naim.Split("^"c)
+                            .DataGridView3.Item(1, .DataGridView3.Rows.Add()).Value = n.Split("*"c)(0)
+                        Next
+                    End If
+                    .RISOVANIEM(Activdoc, New Double() {t(0) + l * Math.Cos(u), t(1) + l * Math.Sin(u), 0}, .UGOL, "", b)
+                End With
+                okno.Close()
+                Exit Sub
+            End If
+            Dim blok = Activdoc.HandleToObject(DataGridView1(0, i).Value)
+            If blok.EffectiveName <> If(TypeOf okno Is Кабель_редактор4, "Труба", "Кабельная линия") Then Exit Try
+            Кабель_основная.SVOISTVA_CHTENIE(blok)
+            For Each c As Control In okno.Controls(0).Controls
+                Dim t = Кабель_основная.Controls.Find(c.Name, True)
+                If t.Length = 0 Then Continue For
+                If TypeOf c Is CheckBox Then CType(t(0), CheckBox).Checked = CType(c, CheckBox).Checked
+                If TypeOf c Is TextBox Then t(0).Text = c.Text
+                If TypeOf c Is Button AndAlso c.Tag IsNot Nothing Then t(0).Tag = c.Tag
+            Next
+            If TypeOf okno Is Кабель_редактор2 Then Кабель_основная.PRIMENIT()
+            If TypeOf okno Is Кабель_редактор4 Then Кабель_основная.PRIMENITTR()
+            Obnkof = 1
+            OBNOVLENIE(i)
+        Catch ex As Exception
+        End Try
+        Obnkof = 0
+        okno.Close()
+    End Sub
+
     'ПРОВЕРКА ФАЙЛА: таблица блоков без номера (SplitContainer3.Panel2) открывается и закрывается
     Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click
         SplitContainer3.Panel2Collapsed = Not SplitContainer3.Panel2Collapsed
