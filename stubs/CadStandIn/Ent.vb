@@ -265,12 +265,15 @@ Public Class Ent
     Public Function Explode() As Object()
         Dim r As New List(Of Ent)
         If ObjectName = "AcDbBlockReference" Then
-            Dim def = D.Blocks(EffectiveName), o = P("InsertionPoint"), k = XScaleFactor, cs = Math.Cos(Rotation), sn = Math.Sin(Rotation)
-            Dim f = Function(p As Double()) New Double() {o(0) + k * (p(0) * cs - p(1) * sn), o(1) + k * (p(0) * sn + p(1) * cs), o(2) + k * p(2)}
+            ' Dynamic properties named Длина and Угол stretch the geometry along the block's x axis (drawn at unit
+            ' length) and turn it (radians), as the block's length and angle parameters do.
+            Dim dv = Function(n As String, d As Double) Dyns.Where(Function(y) y.PropertyName = n).Select(Function(y) CDbl(y.V)).DefaultIfEmpty(d).First()
+            Dim def = D.Blocks(EffectiveName), o = P("InsertionPoint"), k = XScaleFactor, ln = dv("Длина", 1), rt = Rotation + dv("Угол", 0), cs = Math.Cos(rt), sn = Math.Sin(rt)
+            Dim f = Function(p As Double()) New Double() {o(0) + k * (p(0) * ln * cs - p(1) * sn), o(1) + k * (p(0) * ln * sn + p(1) * cs), o(2) + k * p(2)}
             For Each g In def.Ents
                 Dim e = g.Clone(Own)
-                e.Xf(f, Function(p) New Double() {k * (p(0) * cs - p(1) * sn), k * (p(0) * sn + p(1) * cs), k * p(2)})
-                e.Radius *= k : e.Height *= k : e.StartAngle += Rotation : e.EndAngle += Rotation : e.Rotation += Rotation
+                e.Xf(f, Function(p) New Double() {k * (p(0) * ln * cs - p(1) * sn), k * (p(0) * ln * sn + p(1) * cs), k * p(2)})
+                e.Radius *= k : e.Height *= k : e.StartAngle += rt : e.EndAngle += rt : e.Rotation += rt
                 r.Add(e)
             Next
             For Each a In def.Atts
@@ -298,9 +301,11 @@ Public Class Ent
             Dim a = P("StartPoint"), b = P("EndPoint"), l = Dist(a, b), nx = (b(1) - a(1)) / l * d, ny = -(b(0) - a(0)) / l * d
             e.Move({0, 0, 0}, {nx, ny, 0})
         Else
-            Dim v = Verts(), n = v.Count
-            For i = 0 To n - 1
-                Dim p0 = v(If(i > 0, i - 1, If(Closed, n - 1, i))), p1 = v(i), p2 = v(If(i < n - 1, i + 1, If(Closed, 0, i)))
+            ' Coincident vertices (a zero-length segment) share the offset point of one vertex u(j).
+            Dim v = Verts(), u = v.Where(Function(p, i) i = 0 OrElse Dist(v(i - 1), p) > 0).ToList(), n = u.Count, j = -1
+            For i = 0 To v.Count - 1
+                If i = 0 OrElse Dist(v(i - 1), v(i)) > 0 Then j += 1
+                Dim p0 = u(If(j > 0, j - 1, If(Closed, n - 1, j))), p1 = u(j), p2 = u(If(j < n - 1, j + 1, If(Closed, 0, j)))
                 Dim n1 = Nrm(p0, p1, p1, p2), n2 = Nrm(p1, p2, p0, p1)
                 Dim mx = n1(0) + n2(0), my = n1(1) + n2(1), m = Math.Sqrt(mx * mx + my * my)
                 Dim c = (mx / m) * n1(0) + (my / m) * n1(1)

@@ -2,7 +2,7 @@ Imports System.IO
 
 Public Class КабельTests
     ' Кабель_основная opened from the start window on a new drawing, with the picks given.
-    Private Shared Function Открыть(picks As String) As ZENTATIX.Кабель_основная
+    Friend Shared Function Открыть(picks As String) As ZENTATIX.Кабель_основная
         Dim dir = Path.Combine(Path.GetTempPath(), "kl" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(dir)
         Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", Path.Combine(dir, "Трасса.dwg"))
@@ -31,13 +31,13 @@ Public Class КабельTests
                                  End Sub)
     End Sub
 
-    Private Shared Sub Ждать(f As ZENTATIX.Кабель_основная)
+    Friend Shared Sub Ждать(f As ZENTATIX.Кабель_основная)
         While f.BackgroundWorker2.IsBusy : Application.DoEvents() : End While
         Application.DoEvents()
     End Sub
 
     ' Three picked points, one cable line laid as blocks.
-    Private Shared Function Проложить(имя As String) As ZENTATIX.Кабель_основная
+    Friend Shared Function Проложить(имя As String) As ZENTATIX.Кабель_основная
         Dim f = Открыть("0,0" & vbLf & "100,0" & vbLf & "100,50" & vbLf)
         f.TextBox1.Text = имя
         f.TextBox3.Text = "1"
@@ -46,7 +46,7 @@ Public Class КабельTests
         Return f
     End Function
 
-    ' Job 1: "Кабельная линия" blocks on the line's layer, numbered, with the segment lengths.
+    ' Job 1: "Кабельная линия" blocks on the line's layer, numbered, with the segment lengths, and the end point.
     <Fact>
     Public Sub ЛинияПоТремТочкам()
         Dim f = Проложить("КЛ-1")
@@ -56,7 +56,7 @@ Public Class КабельTests
                 r.Add(o.Layer & " " & o.GetAttributes()(0).TextString & " " & CDbl(o.GetDynamicBlockProperties()(3).Value))
             End If
         Next
-        Assert.Equal({"КЛ-1 1 100", "КЛ-1 2 50"}, r)
+        Assert.Equal({"КЛ-1 1 100", "КЛ-1 2 50", "КЛ-1 3 0"}, r)
         f.Close()
     End Sub
 
@@ -83,7 +83,7 @@ Public Class КабельTests
             If Not row.IsNewRow Then r.Add(row.Cells(4).Value & " " & row.Cells(6).Value & " " & row.Cells(8).Value)
         Next
         r.Sort()
-        Assert.Equal({"КЛ-3 Кабельная линия 100", "КЛ-3 Кабельная линия 50"}, r)
+        Assert.Equal({"КЛ-3 Кабельная линия 0", "КЛ-3 Кабельная линия 100", "КЛ-3 Кабельная линия 50"}, r)
         f.Close()
     End Sub
     ' Job 8: a pipe block picked in the drawing fills the Труба tab; an edit applied goes back into the block.
@@ -302,7 +302,7 @@ Public Class КабельTests
         Assert.True(File.Exists(doc))
         Using d = DocumentFormat.OpenXml.Packaging.WordprocessingDocument.Open(doc, False)
             Dim tb = d.MainDocumentPart.Document.Body.Descendants(Of DocumentFormat.OpenXml.Wordprocessing.Table)().First()
-            Assert.Equal(4, tb.Elements(Of DocumentFormat.OpenXml.Wordprocessing.TableRow)().Count())
+            Assert.Equal(5, tb.Elements(Of DocumentFormat.OpenXml.Wordprocessing.TableRow)().Count())
         End Using
         f.Close()
     End Sub

@@ -75,9 +75,9 @@ Public Class ЭкспрессTests
         Dim w = CreateObject("Word.Application")
         Dim d = w.Documents.Open(doc)
         Dim tb = d.Tables(1)
-        Assert.Equal(3, tb.Rows.Count)
+        Assert.Equal(4, tb.Rows.Count)
         Assert.StartsWith("т.1", tb.Cell(2, 1).Range.Text)
-        Assert.StartsWith("т.2", tb.Cell(3, 1).Range.Text)
+        Assert.StartsWith("т.3", tb.Cell(4, 1).Range.Text)
         d.Close()
         f.Close()
     End Sub
@@ -121,7 +121,7 @@ Public Class ЭкспрессTests
         For Each o In ZENTATIX.My.MyProject.Forms.Кабель_основная.Activdoc.ModelSpace
             If o.ObjectName = "AcDbBlockReference" AndAlso o.EffectiveName = "Кабельная линия" Then r.Add(o.GetAttributes()(0).TextString & " " & CDbl(o.GetDynamicBlockProperties()(3).Value))
         Next
-        Assert.Equal({"т.5 100", "т.6 50"}, r)
+        Assert.Equal({"т.5 100", "т.6 50", "т.7 0"}, r)
         n.Close()
         f.Close()
     End Sub

@@ -1,0 +1,40 @@
+Imports System.IO
+
+' Кабель_основная on a laid line КЛ: protection zone, axis and labels of the route, catalogue, closed-crossing profile.
+Public Class КабельЛинияTests
+    ' The line laid from (0,0), (100,0), (100,50), refreshed and chosen in ComboBox6.
+    Private Shared Function Линия(имя As String) As ZENTATIX.Кабель_основная
+        Dim f = КабельTests.Проложить(имя)
+        f.ToolStripButton21.PerformClick()
+        КабельTests.Ждать(f)
+        f.ComboBox6.SelectedItem = имя
+        Return f
+    End Function
+
+    Private Shared Function НаСлое(f As ZENTATIX.Кабель_основная, слой As String) As List(Of Object)
+        Dim r As New List(Of Object)
+        For Each o In f.Activdoc.ModelSpace
+            If o.Layer = слой Then r.Add(o)
+        Next
+        Return r
+    End Function
+
+    ' ToolStripMenuItem12, 13, 35: the zone 1 m either side of the route, the axis polyline and the point labels
+    ' cover the route up to its end point.
+    <Fact>
+    Public Sub ЗонаОсьИПодписи()
+        Dim f = Линия("КЛ-21")
+        Answer("Yes|OK", 5)
+        f.ToolStripMenuItem12.PerformClick()
+        Dim z = CType(НаСлое(f, "Кабель_Охранная зона").Single().Coordinates, Double()).Select(Function(x) Math.Round(x, 6)).ToArray()
+        Assert.Equal({"0 1", "99 1", "99 50", "101 50", "101 -1", "0 -1"}, Enumerable.Range(0, z.Length \ 2).Select(Function(i) z(2 * i) & " " & z(2 * i + 1)).Distinct())
+        f.ToolStripMenuItem13.PerformClick()
+        Dim ось = НаСлое(f, "0").Single(Function(o) o.ObjectName = "AcDbPolyline")
+        Assert.Equal({0, 0, 100, 0, 100, 50}, CType(ось.Coordinates, Double()))
+        f.ToolStripMenuItem35.PerformClick()
+        Assert.Contains("X: " & Format(50, "0.0000") & vbCrLf & "Y: " & Format(100, "0.0000"), НаСлое(f, "Кабель_Координаты").Select(Function(o) CStr(o.TextString)))
+        Assert.Equal(3, НаСлое(f, "Кабель_Координаты").Count)
+        ЗакрытьОкна()
+    End Sub
+
+End Class
