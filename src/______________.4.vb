@@ -252,10 +252,11 @@ Partial Public Class Кабель_каталог
                     Try
                         For k = 0 To Первоначальная_База.DataGridView6.Rows.Count - 1
                             ' Uses the same position and manufacturer match as the details view.
-                            ' Only the first match is removed. The adapter then writes table 0 of
-                            ' the catalog dataset back to the database.
+                            ' Only the first match is removed, as a deleted row of the bound
+                            ' table (a grid row removed under Mono leaves it), so the adapter
+                            ' then deletes it from the database.
                             If Первоначальная_База.DataGridView6.Item(1, k).Value = DataGridView1.Item(0, e.RowIndex).Value And Первоначальная_База.DataGridView6.Item(9, k).Value = DataGridView1.Item(2, e.RowIndex).Value Then
-                                Первоначальная_База.DataGridView6.Rows.RemoveAt(k)
+                                CType(Первоначальная_База.DataGridView6.Rows(k).DataBoundItem, DataRowView).Delete()
                                 Первоначальная.daКаталогКЛ.Update(Первоначальная.dsКаталогКЛ.Tables(0))
                                 Exit For
                             End If

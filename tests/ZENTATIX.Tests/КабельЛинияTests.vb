@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Data.SQLite
 
 ' Кабель_основная on a laid line КЛ: protection zone, axis and labels of the route, catalogue, closed-crossing profile.
 Public Class КабельЛинияTests
@@ -37,4 +38,27 @@ Public Class КабельЛинияTests
         ЗакрытьОкна()
     End Sub
 
+    ' Кабель_каталог (ToolStripMenuItem25): an item deleted from the list (column 4, «Yes») is gone from the base.
+    <Fact>
+    Public Sub КаталогУдаление()
+        Dim f = КабельTests.Открыть("")
+        Dim p = ZENTATIX.My.MyProject.Forms.Первоначальная
+        Dim Сколько = Function()
+                          Using cn As New SQLiteConnection(p.SQLite_DBKL), c As New SQLiteCommand("SELECT COUNT(*) FROM Каталог WHERE Поле1 = 'Плита ПЗК'", cn)
+                              cn.Open()
+                              Return CInt(c.ExecuteScalar())
+                          End Using
+                      End Function
+        Using cn As New SQLiteConnection(p.SQLite_DBKL), c As New SQLiteCommand("INSERT INTO Каталог (Поле1, Поле2, Поле3, Поле9) VALUES ('Плита ПЗК', 'Плита', 'Плита', 'Завод А')", cn)
+            cn.Open() : c.ExecuteNonQuery()
+        End Using
+        p.daКаталогКЛ.Fill(p.dsКаталогКЛ)
+        f.ToolStripMenuItem25.PerformClick()
+        Dim k = ZENTATIX.My.MyProject.Forms.Кабель_каталог
+        Dim i = k.DataGridView1.Rows.Cast(Of DataGridViewRow).Single(Function(r) r.Cells(0).Value = "Плита ПЗК").Index
+        Answer("Yes", 1)
+        GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(k.DataGridView1, {New DataGridViewCellEventArgs(4, i)})
+        Assert.Equal(0, Сколько())
+        ЗакрытьОкна()
+    End Sub
 End Class
