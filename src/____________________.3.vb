@@ -126,27 +126,27 @@ Partial Public Class Расстановка_размеров
                 Dim blkrefObj = b.Explode
                 ' Pieces that are neither lines nor arcs add no row, but they are still deleted.
                 For i = 0 To blkrefObj.length - 1
-                    If (blkrefObj.Item(i)).ObjectName = "AcDbLine" Then
+                    If (blkrefObj(i)).ObjectName = "AcDbLine" Then
                         Mas(npolyl, 0) = 0
-                        Mas(npolyl, 1) = blkrefObj.Item(i).Length
-                        Mas(npolyl, 2) = blkrefObj.Item(i).StartPoint
-                        Mas(npolyl, 3) = blkrefObj.Item(i).EndPoint
+                        Mas(npolyl, 1) = blkrefObj(i).Length
+                        Mas(npolyl, 2) = blkrefObj(i).StartPoint
+                        Mas(npolyl, 3) = blkrefObj(i).EndPoint
                         npolyl = npolyl + 1
                     End If
-                    If (blkrefObj.Item(i)).ObjectName = "AcDbArc" Then
+                    If (blkrefObj(i)).ObjectName = "AcDbArc" Then
                         Mas(npolyl, 0) = 1
-                        Mas(npolyl, 1) = blkrefObj.Item(i).ArcLength
+                        Mas(npolyl, 1) = blkrefObj(i).ArcLength
                         ' Arc ends come from the polyline vertices, not from the arc's StartPoint
                         ' and EndPoint. An arc entity always runs counterclockwise, so its ends
                         ' can be swapped against the polyline direction. This relies on exploded
                         ' item i being segment i of the polyline.
                         Mas(npolyl, 2) = b.Coordinate(i)
                         Mas(npolyl, 3) = b.Coordinate(i + 1)
-                        Mas(npolyl, 4) = blkrefObj.Item(i).Center
-                        Mas(npolyl, 5) = blkrefObj.Item(i).Radius
+                        Mas(npolyl, 4) = blkrefObj(i).Center
+                        Mas(npolyl, 5) = blkrefObj(i).Radius
                         npolyl = npolyl + 1
                     End If
-                    blkrefObj.Item(i).Delete()
+                    blkrefObj(i).Delete()
                 Next
 
                 Try
@@ -447,23 +447,23 @@ Partial Public Class Расстановка_размеров
                 Dim npolyl As Integer = 0
                 Dim blkrefObj = b.Explode
                 For i = 0 To blkrefObj.length - 1
-                    If (blkrefObj.Item(i)).ObjectName = "AcDbLine" Then
+                    If (blkrefObj(i)).ObjectName = "AcDbLine" Then
                         Mas(npolyl, 0) = 0
-                        Mas(npolyl, 1) = blkrefObj.Item(i).Length
-                        Mas(npolyl, 2) = blkrefObj.Item(i).StartPoint
-                        Mas(npolyl, 3) = blkrefObj.Item(i).EndPoint
+                        Mas(npolyl, 1) = blkrefObj(i).Length
+                        Mas(npolyl, 2) = blkrefObj(i).StartPoint
+                        Mas(npolyl, 3) = blkrefObj(i).EndPoint
                         npolyl = npolyl + 1
                     End If
-                    If (blkrefObj.Item(i)).ObjectName = "AcDbArc" Then
+                    If (blkrefObj(i)).ObjectName = "AcDbArc" Then
                         Mas(npolyl, 0) = 1
-                        Mas(npolyl, 1) = blkrefObj.Item(i).ArcLength
+                        Mas(npolyl, 1) = blkrefObj(i).ArcLength
                         Mas(npolyl, 2) = b.Coordinate(i)
                         Mas(npolyl, 3) = b.Coordinate(i + 1)
-                        Mas(npolyl, 4) = blkrefObj.Item(i).Center
-                        Mas(npolyl, 5) = blkrefObj.Item(i).Radius
+                        Mas(npolyl, 4) = blkrefObj(i).Center
+                        Mas(npolyl, 5) = blkrefObj(i).Radius
                         npolyl = npolyl + 1
                     End If
-                    blkrefObj.Item(i).Delete()
+                    blkrefObj(i).Delete()
                 Next
 
                 Try

@@ -61,4 +61,44 @@ Public Class КабельЛинияTests
         Assert.Equal(0, Сколько())
         ЗакрытьОкна()
     End Sub
+
+    ' Express panel item 74 «Пикетаж дороги»: three «Опора» blocks read into the table, then «Расставить» with the Пикет
+    ' fields set (100 m, «ПК») labels each with its chainage along the picked road axis.
+    <Fact>
+    Public Sub ПикетажДороги()
+        Dim f = КабельTests.Открыть("")
+        Dim dir = Path.GetDirectoryName(Environment.GetEnvironmentVariable("ZENTATIX_CAD_PICKS"))
+        File.WriteAllLines(Path.Combine(dir, "Опора.dwg"), {"ZENTATIX-CAD 1", "BLOCK" & vbTab & "Опора", "ATTDEF" & vbTab & "НОМЕР", "ENDBLOCK"})
+        Dim h As New List(Of String)
+        For x = 50 To 250 Step 100
+            Dim b = f.Activdoc.ModelSpace.InsertBlock(New Double() {x, 0, 0}, Path.Combine(dir, "Опора.dwg"), 1, 1, 1, 0)
+            b.GetAttributes()(0).TextString = CStr(x \ 100 + 1)
+            h.Add(b.Handle)
+        Next
+        Dim дорога = f.Activdoc.ModelSpace.AddLightweightPolyline(New Double() {0, -20, 300, -20})
+        File.WriteAllText(Environment.GetEnvironmentVariable("ZENTATIX_CAD_PICKS"), h(0) & vbLf & дорога.Handle & vbLf)
+        f.ToolStripButton10.PerformClick()
+        ZENTATIX.My.MyProject.Forms.Экспресс_панель.ToolStripMenuItem74.PerformClick()
+        Dim r = ZENTATIX.My.MyProject.Forms.Расстановка_размеров
+        Answer("Yes", 2)
+        r.ToolStripButton1.PerformClick()
+        Assert.Equal(3, r.DataGridView1.RowCount)
+        Using t As New Timer With {.Interval = 200}
+            AddHandler t.Tick, Sub()
+                                   For Each п In Application.OpenForms.OfType(Of ZENTATIX.Пикет).ToList()
+                                       t.Stop()
+                                       п.CheckBox2.Checked = True : п.TextBox1.Text = "100" : п.TextBox2.Text = "ПК" : п.TextBox3.Text = "0"
+                                       п.Button1.PerformClick()
+                                   Next
+                               End Sub
+            t.Start()
+            r.ToolStripButton6.PerformClick()
+        End Using
+        Dim м As New List(Of String)
+        For Each o In f.Activdoc.ModelSpace
+            If o.ObjectName = "AcDbBlockReference" AndAlso o.EffectiveName = "Пикетаж_дорога" Then м.Add(o.Layer & " " & o.GetAttributes()(0).TextString)
+        Next
+        Assert.Equal({"Кабель_Пикетаж дороги ПК0+50", "Кабель_Пикетаж дороги ПК1+50", "Кабель_Пикетаж дороги ПК2+50"}, м)
+        ЗакрытьОкна()
+    End Sub
 End Class
