@@ -246,12 +246,16 @@ Partial Public Class Кабель_основная
 
     ''' <summary>
     ''' Same flow as ToolStripMenuItem21_Click, using the route profile template; the lookup key and
-    ''' file name are both "Профиль трассы".
+    ''' file name are both "Профиль трассы". Item 24 makes the closed-crossing profile the same way:
+    ''' key and file name "Профиль закрытого перехода", template "Профиль ГНБ.dwg".
     ''' </summary>
-    Private Sub ToolStripMenuItem23_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem23.Click
+    Private Sub ToolStripMenuItem23_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem23.Click, ToolStripMenuItem24.Click
         ' Обрабатывающий процедурный код
+        Dim gnb As Boolean = sender Is ToolStripMenuItem24
+        Dim vid As String = If(gnb, "Профиль закрытого перехода", "Профиль трассы")
+        Dim shablon As String = If(gnb, "Профиль ГНБ.dwg", "Профиль трассы.dwg")
 
-        Dim msg As String = "Вы уверены, что хотите ОТКРЫТЬ шаблон профиля открытой прокладки???"
+        Dim msg As String = "Вы уверены, что хотите ОТКРЫТЬ шаблон профиля " & If(gnb, "закрытого перехода", "открытой прокладки") & "???"
         Dim style As Microsoft.VisualBasic.MsgBoxStyle
 
         Dim title As String
@@ -270,7 +274,7 @@ Partial Public Class Кабель_основная
 
             Dim vNew2 As Integer
             vNew2 = 0
-            SaveFileDialog1.FileName = "Профиль трассы"
+            SaveFileDialog1.FileName = vid
 
 
             SaveFileDialog1.Filter = "(*.dwg)|*.dwg|All files (*.*)|*.*"
@@ -295,14 +299,14 @@ Partial Public Class Кабель_основная
 
                     Try
                         ' Same lookup order: ViborSh, then put1, then the Файлы folder.
-                        VIBORshablon(put1, "Профиль трассы")
+                        VIBORshablon(put1, vid)
 
                         If ViborSh = "" Then
-                            If System.IO.File.Exists(put1 & "Профиль трассы.dwg") Then
-                                Activdoc = AcadApp.Documents.Open(put1 & "Профиль трассы.dwg", True)
+                            If System.IO.File.Exists(put1 & shablon) Then
+                                Activdoc = AcadApp.Documents.Open(put1 & shablon, True)
 
                             Else
-                                Activdoc = AcadApp.Documents.Open(Application.StartupPath & "\Файлы\" & "Профиль трассы.dwg", True)
+                                Activdoc = AcadApp.Documents.Open(Application.StartupPath & "\Файлы\" & shablon, True)
                             End If
 
                         Else

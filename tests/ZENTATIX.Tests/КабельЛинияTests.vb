@@ -101,4 +101,18 @@ Public Class КабельЛинияTests
         Assert.Equal({"Кабель_Пикетаж дороги ПК0+50", "Кабель_Пикетаж дороги ПК1+50", "Кабель_Пикетаж дороги ПК2+50"}, м)
         ЗакрытьОкна()
     End Sub
+
+    ' ToolStripMenuItem24: the closed-crossing profile drawing is saved from its template (kind «Профиль закрытого перехода»).
+    <Fact>
+    Public Sub ПрофильЗакрытогоПерехода()
+        Dim f = КабельTests.Открыть("")
+        Dim dir = Path.GetDirectoryName(Environment.GetEnvironmentVariable("ZENTATIX_CAD_PICKS"))
+        f.SaveFileDialog1.InitialDirectory = dir
+        Answer("Yes|OK", 2)
+        Answer("Save", 1, "key Return")
+        f.ToolStripMenuItem24.PerformClick()
+        Dim dwg = Path.Combine(dir, "Профиль закрытого перехода.dwg")
+        Assert.Contains("INFO" & vbTab & "Subject" & vbTab & "Профиль закрытого перехода", File.ReadAllLines(dwg))
+        ЗакрытьОкна()
+    End Sub
 End Class
