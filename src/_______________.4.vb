@@ -259,8 +259,10 @@ Partial Public Class Кабель_основная
                 Catch ex As Exception
                     ' If the very first point is cancelled and no support block was given, one
                     ' point-type block is placed at T2 so that the start is still marked. After
-                    ' a span (RIS = 1) it is the route's end point, linked to the last block.
-                    If RIS = 0 And opora$ = "" Or RIS = 1 Then
+                    ' a span laid in this call (START set) it is the route's end point, linked
+                    ' to the last block.
+                    Dim konec As Boolean = START IsNot Nothing
+                    If RIS = 0 And opora$ = "" Or konec Then
                         Try
                             START = Activdoc.ModelSpace.InsertBlock(T2, "Кабельная линия", 1, 1, 1, 0)
                             Dim StartAttr = START.GetAttributes
@@ -326,12 +328,12 @@ Partial Public Class Кабель_основная
                                 MassivPoleya(2) = 1000
                                 MassivPoleya(3) = 1000
                                 ЗначениеДанных(0) = "KVL_proekt"
-                                ЗначениеДанных(1) = If(RIS = 1, starBlock.Handle, "0")
+                                ЗначениеДанных(1) = If(konec, starBlock.Handle, "0")
                                 ЗначениеДанных(2) = "0"
                                 ЗначениеДанных(3) = "0"
                                 START.SetXData(MassivPoleya, ЗначениеДанных)
                                 START.Update()
-                                If RIS = 1 Then
+                                If konec Then
                                     Dim ПолеПред As Object = Nothing, ДанныеПред As Object = Nothing
                                     starBlock.GetXData("KVL_proekt", ПолеПред, ДанныеПред)
                                     ДанныеПред(2) = START.Handle
