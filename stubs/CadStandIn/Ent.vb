@@ -18,7 +18,17 @@ Public Class Ent
     Public Property ObjectName As String
     Public Property Name As String
     Public Property EffectiveName As String
-    Public Property Layer As String = "0"
+    Private Lay As String = "0"
+    ' Like the CAD, an entity in a drawing takes only a layer of the drawing's layers (one read from a file keeps its own).
+    Public Property Layer As String
+        Get
+            Return Lay
+        End Get
+        Set(v As String)
+            If Own IsNot Nothing AndAlso D.Layers.Find(v) Is Nothing Then Throw Cad.Err("Unknown layer " & v)
+            Lay = v
+        End Set
+    End Property
     Public Property Color As Integer = 256
     Public Property Linetype As String = "ByLayer"
     Public Property Lineweight As Integer = -1

@@ -41,7 +41,8 @@ Public Class РедакторTests
         End Using
     End Sub
 
-    ' A pole's type changed in the grid and written back ("1. ВСЕ") changes that block's attribute.
+    ' A pole's type changed in the grid and written back ("1. ВСЕ") changes that block's attribute; each block stays on
+    ' its line's layer.
     <Fact>
     Public Sub ТипОпорыЗаписываетсяВБлок()
         Using New Отвечать()
@@ -51,8 +52,9 @@ Public Class РедакторTests
             r.ToolStripMenuItem41.PerformClick()
             ' The run ends by aborting the thread of its cancel window; under Mono that may reset the grid, so the block is found by the handle read before.
             ZENTATIX.trd.Join(10000)
-            Dim b = CreateObject("AutoCAD.Application").ActiveDocument.HandleToObject(h)
+            Dim m = CreateObject("AutoCAD.Application").ActiveDocument, b = m.HandleToObject(h)
             Assert.EndsWith("\PП10-2", CStr(b.GetAttributes()(1).TextString))
+            Assert.All(CType(m.ModelSpace, IEnumerable).Cast(Of Object).Where(Function(o) o.ObjectName = "AcDbBlockReference"), Sub(o) Assert.Equal("ВЛ-1", o.Layer))
             r.Hide()
         End Using
     End Sub
