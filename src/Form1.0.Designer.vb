@@ -427,6 +427,7 @@ Partial Class Form1
         TabPage7.Controls.Add(DataGridView22)
         DataGridView2.Dock = DockStyle.Fill
         DataGridView2.ColumnCount = 2
+        DataGridView2.AllowUserToAddRows = False
         DataGridView22.Dock = DockStyle.Fill
         DataGridView22.Columns.AddRange({DataGridViewImageColumn5, DataGridViewTextBoxColumn4, Column6, Column7})
         InitializeComponentPart2()

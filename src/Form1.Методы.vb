@@ -82,6 +82,7 @@ Partial Class Form1
 
     ' One pole "Блок_Опора_Нилед" at TN on the line's layer, its span (dynamic length and angle) toward PTConec;
     ' the end pole (VIDOP2 = 5) has none. UGOL and starBlock become this span's heading and this pole.
+    ' A pole with no brand (opora "") takes the one of its type, MassivOpor's row VIDOP1.
     Public Sub RISOVANIE1(ByVal Activdoc As Object, ByRef TN As Double(), ByRef UGOL As Double, ByRef opora As String, ByRef starBlock As Object, ByRef PTConec As Double(), Optional ByRef MasMassivOpor As Object = Nothing, Optional ByRef Mameroper As Integer = 0)
         Dim p() As Double = {TN(0), TN(1), 0}, b As Object
         Dim a = Math.Atan2(PTConec(1) - TN(1), PTConec(0) - TN(0)), L = Math.Sqrt((PTConec(0) - TN(0)) ^ 2 + (PTConec(1) - TN(1)) ^ 2)
@@ -98,7 +99,7 @@ Partial Class Form1
         End If
         Dim at = b.GetAttributes, d = b.GetDynamicBlockProperties
         at(0).TextString = VINOSKA
-        at(1).TextString = (Mameroper + 1) & "\P" & opora
+        at(1).TextString = (Mameroper + 1) & "\P" & If(opora <> "", opora, MassivOpor(VIDOP1, 0))
         at(2).TextString = ComboBox1.Text
         at(4).TextString = TextBox1.Text
         d(0).Value = If(VIDOP2 = 5, 0.0, L)

@@ -727,7 +727,16 @@ Partial Class Чужая_трасса
 
     End Sub
 
+    ' Column 3 holds the point as the Double() {X, Y, Z} the routine reads: a typed «X;Y» (or «X;Y;Z») becomes it, shown so.
+    Private Sub DataGridView1_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellValueChanged
+        If e.ColumnIndex <> 3 OrElse e.RowIndex < 0 OrElse TypeOf DataGridView1(3, e.RowIndex).Value IsNot String Then Exit Sub
+        Dim p = (DataGridView1(3, e.RowIndex).Value & ";0;0").Split(";"c)
+        DataGridView1(3, e.RowIndex).Value = New Double() {CDbl(p(0)), CDbl(p(1)), CDbl(p(2))}
+    End Sub
 
+    Private Sub DataGridView1_CellFormatting(sender As Object, e As DataGridViewCellFormattingEventArgs) Handles DataGridView1.CellFormatting
+        If e.ColumnIndex = 3 AndAlso TypeOf e.Value Is Double() Then e.Value = CDbl(e.Value(0)) & ";" & CDbl(e.Value(1)) : e.FormattingApplied = True
+    End Sub
 
 
 End Class
