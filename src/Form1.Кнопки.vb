@@ -77,6 +77,8 @@ Partial Class Form1
 
     ' Poles at pts (the first one already drawn when prodolzhit), each span toward the next point.
     Private Sub LINIYA(pts As List(Of Double()), prodolzhit As Boolean)
+        pts = PROLETY(pts)
+        If pts Is Nothing Then Exit Sub
         If Not prodolzhit Then starBlock = Nothing : NOMER = 0 : UGOL = 1000.0
         For i = If(prodolzhit, 1, 0) To pts.Count - 1
             Dim TN = pts(i), PT = If(i < pts.Count - 1, pts(i + 1), {2 * TN(0) - pts(Math.Max(i - 1, 0))(0), 2 * TN(1) - pts(Math.Max(i - 1, 0))(1), 0})
@@ -89,6 +91,27 @@ Partial Class Form1
             RISOVANIE1(Activdoc, TN, UGOL, МаркаОпоры.Text, starBlock, PT, Nothing, NOMER)
         Next
     End Sub
+
+    ' Span limits (ComboBox7) of Длина_пролёта (DLINAPROLET) for the pair of poles placed, both МаркаОпоры (its type by
+    ' MassivOpor rows 0–3 ОП, ОУП, ОУА, ОА; another brand as ОП), in metres of plan (drawing length / MASHTAB):
+    ' «Пролёт не более (строго)» refuses a longer span, «Делить на пролёты не более» puts equal spans within the limit,
+    ' «Делить на пролёты (строго)» spans of the limit with the rest last.
+    Private Function PROLETY(pts As List(Of Double())) As List(Of Double())
+        Dim k = Math.Max(0, Array.IndexOf({MassivOpor(0, 0), MassivOpor(1, 0), MassivOpor(2, 0), MassivOpor(3, 0)}, МаркаОпоры.Text))
+        Dim L = DLINAPROLET({0, 1, 3, 2}(k)) * MASHTAB, r = pts.Take(1).ToList()
+        If ComboBox7.SelectedIndex <= 0 OrElse L <= 0 Then Return pts
+        For i = 1 To pts.Count - 1
+            Dim a = pts(i - 1), b = pts(i), D = Math.Sqrt((b(0) - a(0)) ^ 2 + (b(1) - a(1)) ^ 2)
+            If ComboBox7.SelectedIndex = 1 AndAlso D > L + 0.000001 Then
+                MsgBox("Пролёт " & Format(D / MASHTAB, "0.0") & " м больше допустимого (" & L / MASHTAB & " м)!!!", vbCritical + vbSystemModal, "Ошибка")
+                Return Nothing
+            End If
+            Dim s = If(ComboBox7.SelectedIndex = 2, D / Math.Max(1, Math.Ceiling(D / L - 0.000001)), If(ComboBox7.SelectedIndex = 3, L, D))
+            For t = s To D - 0.000001 Step s : r.Add({a(0) + (b(0) - a(0)) * t / D, a(1) + (b(1) - a(1)) * t / D, 0}) : Next
+            r.Add(b)
+        Next
+        Return r
+    End Function
 
     ' The route along a picked polyline: a pole at each vertex.
     Private Sub ToolStripButton15_Click(sender As Object, e As EventArgs) Handles ToolStripButton15.Click

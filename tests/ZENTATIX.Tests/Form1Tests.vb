@@ -15,7 +15,7 @@ Public Class Form1Tests
         Dim f = ZENTATIX.My.MyProject.Forms.Form1
         f.ComboBox1.Items.Clear() : f.ComboBox1.Items.Add("ВЛ 0,4 кВ") : f.ComboBox1.SelectedIndex = 0
         f.МаркаОпоры.Items.Add("П10-1") : f.МаркаОпоры.SelectedIndex = 0
-        f.TextBox1.Text = "ВЛ-1"
+        f.TextBox1.Text = "ВЛ-1" : f.ComboBox7.SelectedIndex = 0
         f.DataGridView2.Rows.Clear() : f.DataGridView2.Rows.Add("СИП-2 3х50", "1")
         Return f
     End Function
@@ -34,6 +34,22 @@ Public Class Form1Tests
         Assert.All(p, Sub(o) Assert.Equal("ВЛ-1", o.Layer))
         Assert.Equal("СИП-2 3х50", p(0).GetAttributes()(0).TextString)
         Assert.Equal({50.0, 30.0, 0.0}, p.Select(Function(o) CDbl(o.GetDynamicBlockProperties()(0).Value)))
+    End Sub
+
+    ' L=40 m (Длина_пролёта) on a 100 m leg: equal spans within it, spans of it with the rest last; «строго» refuses it.
+    <Theory>
+    <InlineData(2, "33,3 33,3 33,3")>
+    <InlineData(3, "40,0 40,0 20,0")>
+    <InlineData(1, "")>
+    Public Sub SpanLimits(mode As Integer, spans As String)
+        Dim f = Setup("0,0", "60,80")
+        f.ToolStripButton13.PerformClick()
+        ZENTATIX.My.MyProject.Forms.Длина_пролёта.TextBox14.Text = "40" : ZENTATIX.My.MyProject.Forms.Длина_пролёта.Button1.PerformClick()
+        f.ComboBox14.SelectedIndex = 3 : f.ComboBox7.SelectedIndex = mode
+        If mode = 1 Then Answer("OK", 1)
+        f.ToolStripButton4.PerformClick()
+        Dim p = Poles()
+        Assert.Equal(spans, String.Join(" ", p.Take(p.Count - 1).Select(Function(o) Format(o.GetDynamicBlockProperties()(0).Value, "0.0"))))
     End Sub
 
     ' Continuing the line: the last pole's span reaches the first new pole; numbers go on.
