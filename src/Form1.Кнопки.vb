@@ -31,6 +31,16 @@ Partial Class Form1
         If МаркаОпоры.Items.Count > 0 Then МаркаОпоры.SelectedIndex = 0
     End Sub
 
+    ' The typical-project menu of ComboBox1 (ContextMenuStrip5): filled by the body of Form2's ContextMenuStrip50, a
+    ' click picks the project.
+    Private Sub ContextMenuStrip5_Opening(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles ContextMenuStrip5.Opening
+        Form2.МенюПроектов(ComboBox1, ToolStripMenuItem30, ToolStripMenuItem31, ToolStripMenuItem32, ToolStripMenuItem33, ToolStripMenuItem34, ToolStripMenuItem35, ToolStripMenuItem36, ToolStripMenuItem37, ToolStripMenuItem38, ToolStripMenuItem39, ToolStripMenuItem40, ToolStripMenuItem41, ToolStripMenuItem42, ToolStripMenuItem49, ToolStripMenuItem50, ToolStripMenuItem52, ToolStripMenuItem53)
+    End Sub
+
+    Private Sub ToolStripMenuItem30_DropDownItemClicked(sender As Object, e As ToolStripItemClickedEventArgs) Handles ToolStripMenuItem30.DropDownItemClicked, ToolStripMenuItem31.DropDownItemClicked, ToolStripMenuItem32.DropDownItemClicked, ToolStripMenuItem33.DropDownItemClicked, ToolStripMenuItem34.DropDownItemClicked, ToolStripMenuItem35.DropDownItemClicked, ToolStripMenuItem36.DropDownItemClicked, ToolStripMenuItem37.DropDownItemClicked, ToolStripMenuItem38.DropDownItemClicked, ToolStripMenuItem39.DropDownItemClicked, ToolStripMenuItem40.DropDownItemClicked, ToolStripMenuItem41.DropDownItemClicked, ToolStripMenuItem42.DropDownItemClicked, ToolStripMenuItem49.DropDownItemClicked, ToolStripMenuItem50.DropDownItemClicked, ToolStripMenuItem52.DropDownItemClicked, ToolStripMenuItem53.DropDownItemClicked
+        ComboBox1.Text = e.ClickedItem.Text
+    End Sub
+
     Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click
         База_данных.Show()
     End Sub

@@ -1,13 +1,18 @@
 Partial Public Class Form2
     Inherits Form
 
+    Private Sub ContextMenuStrip50_Opening(sender As System.Object, e As System.ComponentModel.CancelEventArgs) Handles ContextMenuStrip50.Opening
+        МенюПроектов(ComboBox100, ToolStripMenuItem300, ToolStripMenuItem310, ToolStripMenuItem320, ToolStripMenuItem330, ToolStripMenuItem340, ToolStripMenuItem350, ToolStripMenuItem360, ToolStripMenuItem370, ToolStripMenuItem380, ToolStripMenuItem390, ToolStripMenuItem400, ToolStripMenuItem410, ToolStripMenuItem420, ToolStripMenuItem490, ToolStripMenuItem500, ToolStripMenuItem520, ToolStripMenuItem530)
+    End Sub
+
     ''' <summary>
     ''' Rebuilds every project submenu each time the menu opens, so the lists follow the current
     ''' project table and ComboBox100. A project can appear in several submenus at once: one
     ''' fittings maker, one voltage class, one country and any number of wire types. If the project
-    ''' table is empty, every submenu is left empty.
+    ''' table is empty, every submenu is left empty. Form1's ContextMenuStrip5 on its ComboBox1 runs it too, with its
+    ''' items 30–42, 49, 50, 52, 53 in place of 300–530.
     ''' </summary>
-    Private Sub ContextMenuStrip50_Opening(sender As System.Object, e As System.ComponentModel.CancelEventArgs) Handles ContextMenuStrip50.Opening
+    Friend Shared Sub МенюПроектов(ComboBox100 As ComboBox, ToolStripMenuItem300 As ToolStripMenuItem, ToolStripMenuItem310 As ToolStripMenuItem, ToolStripMenuItem320 As ToolStripMenuItem, ToolStripMenuItem330 As ToolStripMenuItem, ToolStripMenuItem340 As ToolStripMenuItem, ToolStripMenuItem350 As ToolStripMenuItem, ToolStripMenuItem360 As ToolStripMenuItem, ToolStripMenuItem370 As ToolStripMenuItem, ToolStripMenuItem380 As ToolStripMenuItem, ToolStripMenuItem390 As ToolStripMenuItem, ToolStripMenuItem400 As ToolStripMenuItem, ToolStripMenuItem410 As ToolStripMenuItem, ToolStripMenuItem420 As ToolStripMenuItem, ToolStripMenuItem490 As ToolStripMenuItem, ToolStripMenuItem500 As ToolStripMenuItem, ToolStripMenuItem520 As ToolStripMenuItem, ToolStripMenuItem530 As ToolStripMenuItem)
         Try
 
             ' Clearing first is what stops items from piling up, because this handler runs on

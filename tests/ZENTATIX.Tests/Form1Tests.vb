@@ -131,6 +131,23 @@ Public Class Form1Tests
         End Try
     End Sub
 
+    ' The typical-project menu of ComboBox1 lists the projects by voltage (column 3) and picks one.
+    <Fact>
+    Public Sub TypicalProjectMenu()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form1, t = f.Database1DataSet1.Проект
+        Dim r = t.NewRow() : r.ItemArray = {Nothing, "Проект М", "", "ВЛ 0,4кВ", "", "", "", ""} : t.Rows.Add(r)
+        Try
+            f.ComboBox1.Items.Clear() : f.ComboBox1.Items.AddRange({"Проект М", "Проект Н"})
+            f.ContextMenuStrip5.Show(f.ComboBox1, 0, 0)
+            Assert.Equal({"Проект М"}, f.ToolStripMenuItem31.DropDownItems.Cast(Of ToolStripItem).Select(Function(i) i.Text))
+            f.ToolStripMenuItem31.DropDownItems(0).PerformClick()
+            f.ContextMenuStrip5.Close()
+            Assert.Equal("Проект М", f.ComboBox1.Text)
+        Finally
+            t.RejectChanges()
+        End Try
+    End Sub
+
     ' Repeated wires become "n х(...)"; single ones stay as they are.
     <Fact>
     Public Sub WireCalloutGroupsRepeats()
