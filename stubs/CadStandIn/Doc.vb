@@ -261,6 +261,7 @@ Public Class Space : Implements IEnumerable
         Dim bn = Name
         If Name.EndsWith(".dwg", StringComparison.OrdinalIgnoreCase) Then
             Dim src = Doc.Load(Name)
+            For Each l As Ent In src.Layers.L : D.Layers.Add(l.Name) : Next ' a drawing inserted brings its layers, as in the CAD
             For Each b In src.Blocks.Values : If Not D.Blocks.ContainsKey(b.Name) Then D.Blocks(b.Name) = b
             Next
             bn = Name.Substring(Name.LastIndexOfAny({"\"c, "/"c}) + 1) : bn = bn.Substring(0, bn.Length - 4)

@@ -88,7 +88,7 @@ Public Class Form2ПрофильTests
             Dim d = CreateObject("AutoCAD.Application").ActiveDocument
             d.ModelSpace.InsertBlock(New Double() {5, 0, 0}, "Опора ВЛ")
             Dim w = d.ModelSpace.AddPolyline(New Double() {5, 15, 0, 30, 14, 0, 55, 20, 0})
-            w.Layer = "Профиль ВЛ_Провод"
+            d.Layers.Add("Профиль ВЛ_Провод") : w.Layer = "Профиль ВЛ_Провод"
             f.ComboBox32.Items.Add("Кабель связи") : f.ComboBox32.SelectedIndex = 0 ' designer gives no items
             f.TextBox56.Text = "25" : f.TextBox55.Text = "12"
             Click(f.Button22)
