@@ -168,13 +168,17 @@ Partial Public Class Form2
         End If
     End Sub
 
+    Private Sub PictureBox59_Click(sender As Object, e As EventArgs) Handles PictureBox59.Click
+        PRIVEDPROLET(Me, ComboBox9)
+    End Sub
+
     ''' <summary>
     ''' ShowDialog is modal, so RASHET and the ComboBox6 items below are set only after the dialog
-    ''' has closed, ready for its next opening.
+    ''' has closed, ready for its next opening. Механика's PictureBox59 opens it too, with its own lines.
     ''' </summary>
-    Private Sub PictureBox59_Click(sender As Object, e As EventArgs) Handles PictureBox59.Click
+    Friend Shared Sub PRIVEDPROLET(f As Form, ComboBox9 As ComboBox)
         Try
-            ПРдлина.ShowDialog(Me)
+            ПРдлина.ShowDialog(f)
             ПРдлина.RASHET = 0
             ПРдлина.ComboBox6.Items.Clear()
             For I = 0 To ComboBox9.Items.Count - 1

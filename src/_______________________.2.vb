@@ -42,11 +42,15 @@ Partial Public Class Механика_Редактор_опоры
         End Try
     End Sub
 
+    Private Sub Button12_Click(sender As Object, e As EventArgs) Handles Button12.Click
+        DOBPERESECH(ComboBox6, DataGridView51R)
+    End Sub
+
     ''' <summary>
     ''' Adds one crossing row for the object named in ComboBox6. Text that matches none of the seven
-    ''' names adds nothing and shows no message.
+    ''' names adds nothing and shows no message. Механика's own ComboBox6 and DataGridView51R come here too.
     ''' </summary>
-    Private Sub Button12_Click(sender As Object, e As EventArgs) Handles Button12.Click
+    Friend Sub DOBPERESECH(ComboBox6 As ComboBox, DataGridView51R As DataGridView)
         Try
             If ComboBox6.Text = "" Or ComboBox6.Text = Nothing Then
                 MsgBox("Выберите объект пересечения", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
@@ -312,9 +316,10 @@ Partial Public Class Механика_Редактор_опоры
 
     ''' <summary>
     ''' Column 10 acts as the delete button. A header click reports row -1, RemoveAt throws, and the
-    ''' outer Catch swallows the exception, so nothing is removed.
+    ''' outer Catch swallows the exception, so nothing is removed. The grid is the sender (here or Механика's).
     ''' </summary>
-    Private Sub DataGridView51R_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView51R.CellClick
+    Friend Sub DataGridView51R_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView51R.CellClick
+        Dim DataGridView51R As DataGridView = sender
         Try
             If e.ColumnIndex = 10 Then
                 DataGridView51R.Rows.RemoveAt(e.RowIndex)
@@ -332,8 +337,10 @@ Partial Public Class Механика_Редактор_опоры
     ''' <summary>
     ''' Attaches the numeric filter only when an edit starts in columns 3 to 9. The same editing
     ''' control can be reused later for other columns, so the handler checks the column again.
+    ''' The grid is the sender (here or Механика's).
     ''' </summary>
     Sub editStart3(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView51R.EditingControlShowing
+        Dim DataGridView51R As DataGridView = sender
         Try
             If DataGridView51R.RowCount > 0 Then
                 ' CurrentCell is Nothing when no cell is current. The exception this raises is
@@ -351,11 +358,12 @@ Partial Public Class Механика_Редактор_опоры
     ''' </summary>
     Sub CellEditing3(ByVal sender As Object, ByVal e As EventArgs)
         Try
+            ' The grid (here or Механика's) is the editing control's. The cast throws for a non-text
+            ' editing control. The Catch then leaves the text as it is.
+            Dim DataGridView51R = CType(sender, DataGridViewTextBoxEditingControl).EditingControlDataGridView, f = DataGridView51R.FindForm()
             ' This check stops the filter from stripping text in columns 0 to 2 or 10 when the
             ' editing control has been reused there.
             If DataGridView51R.CurrentCell.ColumnIndex > 2 And DataGridView51R.CurrentCell.ColumnIndex < 10 Then
-                ' The cast throws for a non-text editing control. The Catch then leaves the text
-                ' as it is.
                 Dim ctlEdit As DataGridViewTextBoxEditingControl = CType(sender, DataGridViewTextBoxEditingControl)
                 Dim pattern As String = "[^0-9,-]"
                 If Regex.IsMatch(ctlEdit.Text, pattern) Then
@@ -369,14 +377,14 @@ Partial Public Class Механика_Редактор_опоры
 
                     ' The tooltip is placed at the middle of the form in form coordinates. An
                     ' 800×600 form shows it at (400, 300) for 3000 ms.
-                    Dim rndHight As Integer = CInt(Me.Height / 2)
-                    Dim rndwidth As Integer = CInt(Me.Width / 2)
+                    Dim rndHight As Integer = CInt(f.Height / 2)
+                    Dim rndwidth As Integer = CInt(f.Width / 2)
 
                     Tt.ForeColor = Color.White
                     Tt.ToolTipIcon = ToolTipIcon.Info
                     Tt.ToolTipTitle = "Ошибка!"
                     Tt.BackColor = Color.DarkRed
-                    Tt.Show("Введите целое число (с запятой)!!!", Me, rndwidth, rndHight, 3000)
+                    Tt.Show("Введите целое число (с запятой)!!!", f, rndwidth, rndHight, 3000)
                 End If
             End If
         Catch ex As Exception

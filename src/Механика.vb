@@ -106,6 +106,85 @@ Partial Public Class Механика
         KOPIR(f.DataGridView11, DataGridView1R, True) : KOPIR(f.DataGridView12, DataGridView3R, True) : KOPIR(f.DataGridView15, DataGridView4R, True)
     End Sub
 
+    ' F5 runs РАСЧЕТ while its page is shown, as F5 does in Form2 (its Form1_KeyDown).
+    Private Sub Механика_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+        If e.KeyCode = Keys.F5 AndAlso TabControl1.SelectedTab Is TabPage1 Then ToolStripButton28.PerformClick()
+    End Sub
+
+    ' What Form2 fills for a project: voltage, pole marks, stands and heights, wire choices, wire data, coefficients.
+    Shared ReadOnly PROEKTPOLYA As String() = {"ComboBox29", "ComboBox30", "ComboBox31", "ComboBox21", "ComboBox22", "TextBox20", "TextBox28", "DataGridView8", "DataGridView9", "DataGridView14"}
+    Dim PEREDACHA As Boolean
+
+    ' ЗАПОЛНИТЬ: Form2's ToolStripButton30 reads the route section (poles TextBox30–31 of ComboBox9's line) from
+    ' its drawing; the poles, span, project and what goes with it, and the crossing number come back.
+    Private Sub ToolStripButton30_Click(sender As Object, e As EventArgs) Handles ToolStripButton30.Click
+        Dim f = Form2
+        f.ComboBox9.Text = ComboBox9.Text : f.TextBox30.Text = TextBox30.Text : f.TextBox31.Text = TextBox31.Text
+        f.ToolStripButton30.PerformClick()
+        IZFORM2(f, "TextBox26", "TextBox27", "TextBox32", "TextBox45", "ComboBox11") : IZFORM2(f, PROEKTPOLYA)
+    End Sub
+
+    ' A project chosen: Form2's ComboBox11_SelectedIndexChanged fills what goes with it, which comes back.
+    Private Sub ComboBox11_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox11.SelectedIndexChanged
+        If PEREDACHA Then Exit Sub
+        Dim f = Form2
+        f.TextBox6.Text = TextBox6.Text
+        If Not f.ComboBox11.Items.Contains(ComboBox11.Text) Then f.ComboBox11.Items.Add(ComboBox11.Text)
+        f.ComboBox11.Text = ComboBox11.Text
+        IZFORM2(f, PROEKTPOLYA)
+    End Sub
+
+    ' The voltage goes to Form2's, whose handler sets the clearances by it (Gabar, GabarK).
+    Private Sub ComboBox29_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox29.SelectedIndexChanged
+        If Not PEREDACHA Then Form2.ComboBox29.Text = ComboBox29.Text
+    End Sub
+
+    ' Same-named boxes and grids of Form2 into this window (a list box with its list); its wire list
+    ' (name, -, tick, number) into columns 1, 3, 4 here. This window's own handlers keep still meanwhile.
+    Sub IZFORM2(f As Form2, ParamArray names() As String)
+        PEREDACHA = True
+        Try
+            For Each n In names
+                Dim t = f.Controls.Find(n, True)
+                If t.Length = 0 Then Continue For
+                Dim a = t(0), b = Controls.Find(n, True)(0)
+                If a Is f.DataGridView8 Then
+                    DataGridView8.Rows.Clear()
+                    For Each r As DataGridViewRow In f.DataGridView8.Rows
+                        Dim i = DataGridView8.Rows.Add()
+                        CType(DataGridView8(1, i), DataGridViewComboBoxCell).Items.AddRange(CType(r.Cells(0), DataGridViewComboBoxCell).Items.Cast(Of Object).ToArray())
+                        DataGridView8(1, i).Value = r.Cells(0).Value : DataGridView8(3, i).Value = r.Cells(2).Value : DataGridView8(4, i).Value = r.Cells(3).Value
+                    Next
+                ElseIf TypeOf a Is DataGridView Then
+                    KOPIR(a, b, False)
+                Else
+                    If TypeOf a Is ComboBox Then CType(b, ComboBox).Items.Clear() : CType(b, ComboBox).Items.AddRange(CType(a, ComboBox).Items.Cast(Of Object).ToArray())
+                    b.Text = a.Text : b.ForeColor = a.ForeColor
+                End If
+            Next
+        Finally
+            PEREDACHA = False
+        End Try
+    End Sub
+
+    ' Приведённый пролёт: Form2's routine, with this window's lines; the result comes into this TextBox32.
+    Private Sub PictureBox59_Click(sender As Object, e As EventArgs) Handles PictureBox59.Click
+        Form2.PRIVEDPROLET(Me, ComboBox9)
+    End Sub
+
+    ' Crossings (Параметры пересечений) are added, deleted and edited by Механика_Редактор_опоры's routines.
+    Private Sub Button12_Click(sender As Object, e As EventArgs) Handles Button12.Click
+        Механика_Редактор_опоры.DOBPERESECH(ComboBox6, DataGridView51R)
+    End Sub
+
+    Private Sub DataGridView51R_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView51R.CellClick
+        Механика_Редактор_опоры.DataGridView51R_CellClick(sender, e)
+    End Sub
+
+    Private Sub DataGridView51R_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView51R.EditingControlShowing
+        Механика_Редактор_опоры.editStart3(sender, e)
+    End Sub
+
     Shared Sub VSE(c As Control, l As List(Of Control))
         For Each x As Control In c.Controls
             l.Add(x) : VSE(x, l)

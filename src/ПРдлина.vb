@@ -1,7 +1,7 @@
 ''' <summary>
 ''' Ruling span of a line (Form2's crossing clearance): the poles (Блок_Опора_Нилед) of the line
 ''' chosen in ComboBox6, in the order of their numbers, give the spans l; √(Σl³/Σl) goes into
-''' Form2.TextBox32 and RASHET becomes 1.
+''' TextBox32 of the window that opened it (Form2 or Механика) and RASHET becomes 1.
 ''' </summary>
 Public Class ПРдлина
     Inherits System.Windows.Forms.Form
@@ -34,7 +34,7 @@ Public Class ПРдлина
             s1 += l : s3 += l ^ 3
         Next
         If s1 = 0 Then MsgBox("На линии нет пролётов!!!", vbCritical + vbSystemModal, "Ошибка") : Exit Sub
-        Form2.TextBox32.Text = Format(Math.Sqrt(s3 / s1), "0.0")
+        Owner.Controls.Find("TextBox32", True)(0).Text = Format(Math.Sqrt(s3 / s1), "0.0")
         RASHET = 1
         Me.Close()
     End Sub

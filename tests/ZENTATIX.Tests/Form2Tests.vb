@@ -13,7 +13,7 @@ Public Class Form2Tests
         f.Hide()
     End Sub
 
-    ' Ruling span of a line of three poles with spans 50 and 30 m: √((50³+30³)/80).
+    ' Ruling span of a line of three poles with spans 50 and 30 m: √((50³+30³)/80), into its owner Form2.
     <Fact>
     Public Sub RulingSpanOfALine()
         НовыйЧертеж()
@@ -30,7 +30,7 @@ Public Class Form2Tests
         f.Activdoc = CreateObject("AutoCAD.Application").ActiveDocument
         Dim p = ZENTATIX.My.MyProject.Forms.ПРдлина
         p.ComboBox6.Items.Add("ВЛ-1") : p.ComboBox6.SelectedIndex = 0
-        p.Show() : p.Button1.PerformClick()
+        p.Show(f) : p.Button1.PerformClick()
         Assert.Equal(43.6, Double.Parse(f.TextBox32.Text.Replace(",", "."), Globalization.CultureInfo.InvariantCulture), 1)
         Assert.Equal(1, p.RASHET)
     End Sub

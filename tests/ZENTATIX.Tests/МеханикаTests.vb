@@ -12,22 +12,20 @@ End Class
 
 Public Class МеханикаTests
     Inherits МеханикаБаза
-    ' Closes each message box as it comes up, keeping its text.
-    Friend Shared Function Закрывать(seen As List(Of String)) As Timer
+    ' Closes each message box as it comes up (with the answer given), keeping its text.
+    Friend Shared Function Закрывать(seen As List(Of String), Optional answer As DialogResult = DialogResult.OK) As Timer
         Dim t As New Timer() With {.Interval = 200}
         AddHandler t.Tick, Sub()
                                For Each m As Form In Application.OpenForms
-                                   If m.GetType().Name.Contains("MessageBox") Then seen.Add(m.Text & ": " & CStr(m.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(m))) : m.DialogResult = DialogResult.OK : Exit For
+                                   If m.GetType().Name.Contains("MessageBox") Then seen.Add(m.Text & ": " & CStr(m.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(m))) : m.DialogResult = answer : Exit For
                                Next
                            End Sub
         t.Start()
         Return t
     End Function
 
-    ' A span of 60 m of АС 50/8 at the climate given: Form2's calculation fills the results,
-    ' the stresses and sags and the mounting table of Механика.
-    <Fact>
-    Public Sub SpanOf60mGivesStressesAndSags()
+    ' A span of 60 m of АС 50/8 at the climate given.
+    Private Shared Function Пролёт60() As ZENTATIX.Механика
         Dim m = ZENTATIX.My.MyProject.Forms.Механика
         m.TextBox4.Text = "25" : m.TextBox5.Text = "500" : m.TextBox6.Text = "10" : m.ComboBox1.SelectedIndex = 1
         m.TextBox32.Text = "60" : m.TextBox20.Text = "9" : m.TextBox28.Text = "9" : m.TextBox26.Text = "0" : m.TextBox27.Text = "0" : m.TextBox30.Text = "1"
@@ -39,7 +37,13 @@ Public Class МеханикаTests
         Dim k = {"6", "1", "1", "1,1", "1", "1", "1,6", "1"}
         m.DataGridView14.Rows.Clear()
         For i = 0 To 7 : m.DataGridView14.Rows.Add("к" & i, k(i)) : Next
-        Dim seen As New List(Of String), t = Закрывать(seen)
+        Return m
+    End Function
+
+    ' Form2's calculation fills the results, the stresses and sags and the mounting table of Механика.
+    <Fact>
+    Public Sub SpanOf60mGivesStressesAndSags()
+        Dim m = Пролёт60(), seen As New List(Of String), t = Закрывать(seen)
         m.ToolStripButton28.PerformClick()
         t.Stop()
         Assert.Equal({"Сообщение: РАСЧЕТ выполнен!!!"}, seen)
@@ -51,6 +55,48 @@ Public Class МеханикаTests
         Assert.Equal("40", CStr(m.DataGridView4R.Columns(7).HeaderText))
         Assert.Equal(hot.Cells(4).Value, r(m.DataGridView4R, "Монтажная стрела провеса, м").Cells(7).Value)
         Assert.Equal(11, m.DataGridView1R.RowCount)
+    End Sub
+
+    ' F5 (the window previews keys) runs РАСЧЕТ.
+    <Fact>
+    Public Sub F5RunsTheCalculation()
+        Dim m = Пролёт60(), seen As New List(Of String), t = Закрывать(seen)
+        GetType(Form).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(m, {New KeyEventArgs(Keys.F5)})
+        t.Stop()
+        Assert.Equal({"Сообщение: РАСЧЕТ выполнен!!!"}, seen)
+        Assert.Equal("135,00", m.DataGridView3R.Rows.Cast(Of DataGridViewRow).First(Function(x) CStr(x.Cells(0).Value) = "Минимальная температура").Cells(2).Value)
+    End Sub
+End Class
+
+Public Class МеханикаУчастокTests
+    Inherits МеханикаБаза
+    ' ЗАПОЛНИТЬ: line ВЛ-1 of four poles П10-1 (numbers 1–4, attribute 3 = number + 4, span 400 units at
+    ' 1:100) with wire СИП-2 3х50, as Form1 draws them; section 2..3 is read in through Form2.
+    <Fact>
+    Public Sub RouteSectionFromTheDrawing()
+        Dim l As New List(Of String) From {"CUSTOM" & vbTab & "Масштаб_ЛЭП_ПРО" & vbTab & "1:100"}
+        For i = 1 To 4
+            l.Add(String.Join(vbTab, "ENT", "M", "AcDbBlockReference", "Handle=A" & i, "Name=Блок_Опора_Нилед", "EffectiveName=Блок_Опора_Нилед", "Layer=ВЛ-1"))
+            For Each a In {"СИП-2 3х50", i & "\\PП10-1", "ВЛ 0,4 кВ", CStr(i + 4), "", "", "Магистральная линия", "Крюк*КН-16", "", "", "", "", "", "", "0"}
+                l.Add("ATT" & vbTab & "TextString=" & a)
+            Next
+            l.Add("DYN" & vbTab & "L" & vbTab & "#400")
+        Next
+        НовыйЧертеж(l.ToArray())
+        Dim f1 = ZENTATIX.My.MyProject.Forms.Form1, o = f1.Database1DataSet1.Опора, p = f1.Database1DataSet1.Проект
+        f1.progIDstr = "AutoCAD.Application"
+        p.Rows.Add(p.NewRow()) : p.Rows(0)(1) = "ВЛ 0,4 кВ"
+        Dim r = o.NewRow() : r(1) = "П10-1" : r(3) = "1" : r(4) = "Крюк*КН-16" : r(6) = "8000" : r(11) = "ВЛ 0,4 кВ" : o.Rows.Add(r)
+        ZENTATIX.My.MyProject.Forms.Form2.Activdoc = CreateObject("AutoCAD.Application").ActiveDocument
+        Dim m = ZENTATIX.My.MyProject.Forms.Механика
+        m.ComboBox9.Items.Add("ВЛ-1") : m.ComboBox9.SelectedIndex = 0 : m.TextBox30.Text = "2" : m.TextBox31.Text = "3"
+        Dim seen As New List(Of String), t = МеханикаTests.Закрывать(seen, DialogResult.Yes)
+        m.ToolStripButton30.PerformClick()
+        t.Stop()
+        Assert.Equal("Сообщение: Команда выполнена УСПЕШНО!!!", seen.Last())
+        Assert.Equal({"6", "7", "40", "ВЛ 0,4 кВ", "П10-1", "П10-1", "8", "8"},
+                     {m.TextBox26.Text, m.TextBox27.Text, m.TextBox32.Text, m.ComboBox11.Text, m.ComboBox30.Text, m.ComboBox31.Text, m.TextBox20.Text, m.TextBox28.Text})
+        Assert.Equal({"СИП-2 3х50", "1"}, {m.DataGridView8(1, 0).Value, m.DataGridView8(4, 0).Value})
     End Sub
 End Class
 
@@ -88,6 +134,19 @@ Public Class МеханикаРедакторTests
         Dim g = m.DataGridView1P
         Assert.Equal({"2А", "А", "ДА", "8", "101"}, {g.Columns(3).HeaderText, g(3, 4).Value, g(3, 5).Value, g(3, 6).Value, g(3, 12).Value})
         Assert.Equal({"50,00", "30,00"}, {g(2, 9).Value, g(4, 9).Value})
+    End Sub
+
+    ' A road crossing added on «Параметры пересечений» by the editor's routine, then deleted by a
+    ' click on its column 10.
+    <Fact>
+    Public Sub CrossingAddedAndDeleted()
+        Dim m = ZENTATIX.My.MyProject.Forms.Механика, g = m.DataGridView51R
+        g.Rows.Clear() : m.ComboBox6.SelectedItem = "Автодорога"
+        GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(m.Button12, {EventArgs.Empty})
+        Assert.Equal({"Автодорога", "0", "0"}, {g(0, 0).Value, g(3, 0).Value, g(8, 0).Value})
+        GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(10, 0)})
+        Assert.Equal(0, g.RowCount)
+        For Each x In Application.OpenForms.OfType(Of ZENTATIX.ToastForm).ToList() : x.Dispose() : Next
     End Sub
 End Class
 
