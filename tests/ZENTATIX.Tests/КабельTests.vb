@@ -306,4 +306,68 @@ Public Class КабельTests
         End Using
         f.Close()
     End Sub
+
+    ' Answers the program's modal windows while it waits in them: a message box Yes, a file dialog its default, ours by заполнить.
+    Private Shared Function Диалоги(заполнить As Action(Of Form)) As Timer
+        Dim t As New Timer() With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each o As Form In Application.OpenForms
+                                   If o.GetType().Name.Contains("MessageBox") Then o.DialogResult = DialogResult.Yes : Exit For
+                                   If TypeOf o.AcceptButton Is Button AndAlso o.GetType().Namespace = "System.Windows.Forms" Then CType(o.AcceptButton, Button).PerformClick() : Exit For
+                                   If o.Modal AndAlso o.GetType().Namespace = "ZENTATIX" AndAlso Not TypeOf o Is ZENTATIX.fStatus Then заполнить(o) : Exit For
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    ' Issue 23.1: pickets every 50 m from the Пикет dialog, «ПК» and their numbers, along the chosen line.
+    <Fact>
+    Public Sub ПикетыИзДиалога()
+        Dim f = Проложить("КЛ-12")
+        f.ToolStripButton21.PerformClick()
+        Ждать(f)
+        f.ComboBox6.SelectedItem = "КЛ-12"
+        Using t = Диалоги(Sub(o)
+                              Dim d = CType(o, ZENTATIX.Пикет)
+                              d.CheckBox1.Checked = True : d.TextBox1.Text = "50" : d.TextBox2.Text = "ПК" : d.TextBox3.Text = "0"
+                              d.Button1.PerformClick()
+                          End Sub)
+            f.ToolStripMenuItem7.PerformClick()
+        End Using
+        Dim r As New List(Of String)
+        For Each o In f.Activdoc.ModelSpace
+            If o.EffectiveName = "Пикет" Then r.Add(o.Layer & " " & o.GetAttributes()(0).TextString & " " & o.InsertionPoint(0) & ";" & o.InsertionPoint(1))
+        Next
+        Assert.Equal({"Кабель_Пикет ПК0 0;0", "Кабель_Пикет ПК1 50;0", "Кабель_Пикет ПК2 100;0", "Кабель_Пикет ПК3 100;50"}, r)
+        f.Close()
+    End Sub
+
+    ' Issue 23.1: the cable journal with the reserves of the Журнал dialog (2 %, 3 %) is saved as a drawing: 150 m + 2 %.
+    <Fact>
+    Public Sub ЖурналИзДиалога()
+        Dim f = Открыть("0,0" & vbLf & "100,0" & vbLf & "100,50" & vbLf)
+        f.Activdoc.SummaryInfo.AddCustomInfo("ПРОЕКТ", "КЛ-13^В1*****" & "*В2******^Ц1*1*0*Ц2*0*1")
+        f.ToolStripButton21.PerformClick()
+        Ждать(f)
+        f.TextBox1.Text = "КЛ-13" : f.TextBox3.Text = "1" : f.ComboBox12.SelectedIndex = 0
+        f.ToolStripButton4.PerformClick()
+        f.ToolStripButton21.PerformClick()
+        Ждать(f)
+        f.ComboBox6.SelectedItem = "КЛ-13"
+        Dim dir = Path.GetDirectoryName(Environment.GetEnvironmentVariable("ZENTATIX_CAD_PICKS"))
+        f.SaveFileDialog1.InitialDirectory = dir
+        Using t = Диалоги(Sub(o)
+                              Dim d = CType(o, ZENTATIX.Журнал)
+                              d.TextBox1.Text = "2" : d.TextBox2.Text = "3"
+                              d.Button1.PerformClick()
+                          End Sub)
+            f.ToolStripMenuItem37.PerformClick()
+        End Using
+        For Each fr In Application.OpenForms.OfType(Of ZENTATIX.fStatus).ToList : fr.Dispose() : Next
+        Dim j = File.ReadAllLines(Path.Combine(dir, "Кабельный журнал.dwg"))
+        Assert.Contains("CELL" & vbTab & "3" & vbTab & "0" & vbTab & "Ц1", j)
+        Assert.Contains("CELL" & vbTab & "3" & vbTab & "5" & vbTab & "0x153,00", j)
+        f.Close()
+    End Sub
 End Class
