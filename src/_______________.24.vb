@@ -146,8 +146,8 @@ Partial Public Class Кабель_основная
                         Me.Hide()
                         pik = kabel.InsertionPoint
                         pik(2) = 0
-                        uav(0) = p.Item(15).value + pik(0)
-                        uav(1) = p.Item(16).value + pik(1)
+                        uav(0) = p(15).value + pik(0)
+                        uav(1) = p(16).value + pik(1)
                         uav(2) = 0
                         starBlock = kabel
                         Try
@@ -155,7 +155,7 @@ Partial Public Class Кабель_основная
                             ' into R. If there are fewer than three fields, or any conversion
                             ' fails, the whole property update is skipped by the empty Catch.
                             Dim myStrings() As String = My.Settings.Кабель2024.Split("^")
-                            Dim LL As Double = p.Item(DISTANCE).value
+                            Dim LL As Double = p(DISTANCE).value
                             Dim radius As Double = masKABEL2024(1001, 13)
                             Dim R As Double = myStrings(2) / 2
                             Dim leng As Double
@@ -165,9 +165,9 @@ Partial Public Class Кабель_основная
                             ' becomes LL - 4. When radius / 2 >= R, leng stays 0 instead of taking
                             ' a root of a negative number.
                             If radius / 2 < R Then leng = Math.Sqrt(R * R - radius * radius / 4)
-                            p.Item(4).value = radius
-                            p.Item(2).value = R
-                            p.Item(6).value = LL - leng
+                            p(4).value = radius
+                            p(2).value = R
+                            p(6).value = LL - leng
 
                             kabel.Update()
                         Catch ex As Exception
@@ -192,7 +192,7 @@ Partial Public Class Кабель_основная
                             If effName = "Кабельная линия" Then ComboBox12.SelectedIndex = 0
 
 
-                            If p.Item(8).value = "15) Точка" Then
+                            If p(8).value = "15) Точка" Then
                                 Try
                                     Dim xdataType As Object = Nothing
                                     Dim xdataValue As Object = Nothing
@@ -311,15 +311,15 @@ Partial Public Class Кабель_основная
                                     ' ("(1 шт.в)" and "(1 шт. в)" are different). One layout can
                                     ' match several of the blocks below. For example, "8) 3 Линии
                                     ' с ВОЛС" fills TextBox4, 5, 6, 7 and 8.
-                                    If p.Item(8).value = "2) 1 Линия с ВОЛС" Or p.Item(8).value = "8) 3 Линии с ВОЛС" Or p.Item(8).value = "10) 3 Линии с ВОЛС (1 шт. ср)" Or p.Item(8).value = "12) 3 Линии с ВОЛС (2 шт.нет в)" Or p.Item(8).value = "14) 3 Линии с ВОЛС (2 шт.нет н)" Then
+                                    If p(8).value = "2) 1 Линия с ВОЛС" Or p(8).value = "8) 3 Линии с ВОЛС" Or p(8).value = "10) 3 Линии с ВОЛС (1 шт. ср)" Or p(8).value = "12) 3 Линии с ВОЛС (2 шт.нет в)" Or p(8).value = "14) 3 Линии с ВОЛС (2 шт.нет н)" Then
                                         CheckBox4.Checked = True
                                         ' The decimal point is shown as a comma whatever separator
                                         ' CStr produced.
-                                        TextBox7.Text = CStr(p.Item(13).value).Replace(".", ",")
+                                        TextBox7.Text = CStr(p(13).value).Replace(".", ",")
                                         ' The button Tag holds the inverse of the block's flag: a
                                         ' value of 1 gives the Forward image and Tag "0", anything
                                         ' else gives Back and Tag "1".
-                                        If p.Item(15).value = 1 Then
+                                        If p(15).value = 1 Then
                                             Button2.BackgroundImage = My.Resources.Forward.ToBitmap
                                             Button2.Tag = "0"
                                         Else
@@ -327,27 +327,27 @@ Partial Public Class Кабель_основная
                                             Button2.Tag = "1"
                                         End If
                                     End If
-                                    If p.Item(8).value = "3) 2 Линии" Or p.Item(8).value = "4) 2 Линии с ВОЛС (2 шт.)" Or p.Item(8).value = "5) 2 Линии с ВОЛС (1 шт.в)" Or p.Item(8).value = "6) 2 Линии с ВОЛС (1 шт.н)" Then
+                                    If p(8).value = "3) 2 Линии" Or p(8).value = "4) 2 Линии с ВОЛС (2 шт.)" Or p(8).value = "5) 2 Линии с ВОЛС (1 шт.в)" Or p(8).value = "6) 2 Линии с ВОЛС (1 шт.н)" Then
                                         CheckBox1.Checked = True
                                         ' Two-line layouts show the sum of properties 24 and 26 in
                                         ' one field. Example: 1.5 + 2 shows "3,5". Three-line
                                         ' layouts show them separately in TextBox4 and TextBox5.
-                                        TextBox4.Text = CStr(p.Item(24).value + p.Item(26).value).Replace(".", ",")
+                                        TextBox4.Text = CStr(p(24).value + p(26).value).Replace(".", ",")
                                     End If
 
 
-                                    If p.Item(8).value = "7) 3 Линии" Or p.Item(8).value = "8) 3 Линии с ВОЛС" Or p.Item(8).value = "9) 3 Линии с ВОЛС (1 шт. в)" Or p.Item(8).value = "10) 3 Линии с ВОЛС (1 шт. ср)" Or p.Item(8).value = "11) 3 Линии с ВОЛС (1 шт. н)" Or p.Item(8).value = "12) 3 Линии с ВОЛС (2 шт.нет в)" Or p.Item(8).value = "13) 3 Линии с ВОЛС (2 шт.нет ср)" Or p.Item(8).value = "14) 3 Линии с ВОЛС (2 шт.нет н)" Then
+                                    If p(8).value = "7) 3 Линии" Or p(8).value = "8) 3 Линии с ВОЛС" Or p(8).value = "9) 3 Линии с ВОЛС (1 шт. в)" Or p(8).value = "10) 3 Линии с ВОЛС (1 шт. ср)" Or p(8).value = "11) 3 Линии с ВОЛС (1 шт. н)" Or p(8).value = "12) 3 Линии с ВОЛС (2 шт.нет в)" Or p(8).value = "13) 3 Линии с ВОЛС (2 шт.нет ср)" Or p(8).value = "14) 3 Линии с ВОЛС (2 шт.нет н)" Then
                                         CheckBox1.Checked = True
                                         CheckBox3.Checked = True
-                                        TextBox4.Text = CStr(p.Item(24).value).Replace(".", ",")
-                                        TextBox5.Text = CStr(p.Item(26).value).Replace(".", ",")
+                                        TextBox4.Text = CStr(p(24).value).Replace(".", ",")
+                                        TextBox5.Text = CStr(p(26).value).Replace(".", ",")
                                     End If
 
 
-                                    If p.Item(8).value = "4) 2 Линии с ВОЛС (2 шт.)" Or p.Item(8).value = "5) 2 Линии с ВОЛС (1 шт.в)" Then
+                                    If p(8).value = "4) 2 Линии с ВОЛС (2 шт.)" Or p(8).value = "5) 2 Линии с ВОЛС (1 шт.в)" Then
                                         CheckBox5.Checked = True
-                                        TextBox6.Text = CStr(p.Item(32).value).Replace(".", ",")
-                                        If p.Item(40).value = 1 Then
+                                        TextBox6.Text = CStr(p(32).value).Replace(".", ",")
+                                        If p(40).value = 1 Then
                                             Button1.BackgroundImage = My.Resources.Forward.ToBitmap
                                             Button1.Tag = "0"
                                         Else
@@ -355,10 +355,10 @@ Partial Public Class Кабель_основная
                                             Button1.Tag = "1"
                                         End If
                                     End If
-                                    If p.Item(8).value = "4) 2 Линии с ВОЛС (2 шт.)" Or p.Item(8).value = "6) 2 Линии с ВОЛС (1 шт.н)" Then
+                                    If p(8).value = "4) 2 Линии с ВОЛС (2 шт.)" Or p(8).value = "6) 2 Линии с ВОЛС (1 шт.н)" Then
                                         CheckBox4.Checked = True
-                                        TextBox7.Text = CStr(p.Item(38).value).Replace(".", ",")
-                                        If p.Item(41).value = 1 Then
+                                        TextBox7.Text = CStr(p(38).value).Replace(".", ",")
+                                        If p(41).value = 1 Then
                                             Button2.BackgroundImage = My.Resources.Forward.ToBitmap
                                             Button2.Tag = "0"
                                         Else
@@ -368,10 +368,10 @@ Partial Public Class Кабель_основная
                                     End If
 
 
-                                    If p.Item(8).value = "8) 3 Линии с ВОЛС" Or p.Item(8).value = "13) 3 Линии с ВОЛС (2 шт.нет ср)" Or p.Item(8).value = "14) 3 Линии с ВОЛС (2 шт.нет н)" Then
+                                    If p(8).value = "8) 3 Линии с ВОЛС" Or p(8).value = "13) 3 Линии с ВОЛС (2 шт.нет ср)" Or p(8).value = "14) 3 Линии с ВОЛС (2 шт.нет н)" Then
                                         CheckBox5.Checked = True
-                                        TextBox6.Text = CStr(p.Item(32).value).Replace(".", ",")
-                                        If p.Item(40).value = 1 Then
+                                        TextBox6.Text = CStr(p(32).value).Replace(".", ",")
+                                        If p(40).value = 1 Then
                                             Button1.BackgroundImage = My.Resources.Forward.ToBitmap
                                             Button1.Tag = "0"
                                         Else
@@ -379,10 +379,10 @@ Partial Public Class Кабель_основная
                                             Button1.Tag = "1"
                                         End If
                                     End If
-                                    If p.Item(8).value = "8) 3 Линии с ВОЛС" Or p.Item(8).value = "13) 3 Линии с ВОЛС (2 шт.нет ср)" Or p.Item(8).value = "12) 3 Линии с ВОЛС (2 шт.нет в)" Then
+                                    If p(8).value = "8) 3 Линии с ВОЛС" Or p(8).value = "13) 3 Линии с ВОЛС (2 шт.нет ср)" Or p(8).value = "12) 3 Линии с ВОЛС (2 шт.нет в)" Then
                                         CheckBox6.Checked = True
-                                        TextBox8.Text = CStr(p.Item(38).value).Replace(".", ",")
-                                        If p.Item(41).value = 1 Then
+                                        TextBox8.Text = CStr(p(38).value).Replace(".", ",")
+                                        If p(41).value = 1 Then
                                             Button3.BackgroundImage = My.Resources.Forward.ToBitmap
                                             Button3.Tag = "0"
                                         Else
@@ -399,7 +399,7 @@ Partial Public Class Кабель_основная
                                 ' A point block that reaches here had no linked handle. It starts
                                 ' no drawing and becomes the start object for the menu. per stays
                                 ' 0, so the panel remains hidden.
-                                If p.Item(8).value = "15) Точка" Then
+                                If p(8).value = "15) Точка" Then
                                     starBlock = kabel
                                     Call Кабель_меню.Show()
                                     Кабель_меню.Location = New Point(Cursor.Position.X, Cursor.Position.Y)
@@ -416,11 +416,11 @@ Partial Public Class Кабель_основная
                                 ' from the insertion point. КЛ and Муфта blocks use properties 3
                                 ' and 4, ГНБ uses 4 and 5. Example: insertion (10,0), length 5,
                                 ' angle π/2 give (10,5).
-                                uav(0) = pik(0) + p.Item(3).Value * Math.Cos(p.Item(4).Value)
-                                uav(1) = pik(1) + p.Item(3).Value * Math.Sin(p.Item(4).Value)
+                                uav(0) = pik(0) + p(3).Value * Math.Cos(p(4).Value)
+                                uav(1) = pik(1) + p(3).Value * Math.Sin(p(4).Value)
                             Else
-                                uav(0) = pik(0) + p.Item(4).Value * Math.Cos(p.Item(5).Value)
-                                uav(1) = pik(1) + p.Item(4).Value * Math.Sin(p.Item(5).Value)
+                                uav(0) = pik(0) + p(4).Value * Math.Cos(p(5).Value)
+                                uav(1) = pik(1) + p(4).Value * Math.Sin(p(5).Value)
                             End If
 
                             uav(2) = 0
@@ -450,7 +450,7 @@ Partial Public Class Кабель_основная
                         ' label 200, so the panel stays hidden after the message.
                         If Экспресс_панель.ToolStripLabel1.Text = "КП" Then
                             Dim objStart(2) As Double
-                            If p.Item(8).value = "15) Точка" Then
+                            If p(8).value = "15) Точка" Then
                                 Dim mask As Object = kabel.Insertionpoint
                                 objStart(0) = mask(0)
                                 objStart(1) = mask(1)

@@ -370,4 +370,20 @@ Public Class КабельTests
         Assert.Contains("CELL" & vbTab & "3" & vbTab & "5" & vbTab & "0x153,00", j)
         f.Close()
     End Sub
+
+    ' Issue 23.2: «Продолжить» (ToolStripButton5) on a picked segment lays the next one from its end.
+    <Fact>
+    Public Sub ПродолжитьОтСегмента()
+        Dim f = Проложить("КЛ-14")
+        Dim h As String = Nothing
+        For Each o In f.Activdoc.ModelSpace : h = o.Handle : Next
+        File.WriteAllText(Environment.GetEnvironmentVariable("ZENTATIX_CAD_PICKS"), h & " 100,40" & vbLf & "150,50" & vbLf)
+        f.ToolStripButton5.PerformClick()
+        Dim r As New List(Of String)
+        For Each o In f.Activdoc.ModelSpace
+            If o.EffectiveName = "Кабельная линия" Then r.Add(o.Layer & " " & o.GetAttributes()(0).TextString & " " & CDbl(o.GetDynamicBlockProperties()(3).Value))
+        Next
+        Assert.Equal({"КЛ-14 1 100", "КЛ-14 2 50", "КЛ-14 3 50"}, r)
+        f.Close()
+    End Sub
 End Class
