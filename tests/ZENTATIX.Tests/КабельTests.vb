@@ -364,7 +364,9 @@ Public Class КабельTests
                           End Sub)
             f.ToolStripMenuItem37.PerformClick()
         End Using
-        For Each fr In Application.OpenForms.OfType(Of ZENTATIX.fStatus).ToList : fr.Dispose() : Next
+        For Each fr In Application.OpenForms.Cast(Of Form).ToList()
+            If TypeOf fr Is ZENTATIX.fStatus Then fr.Dispose() Else fr.Enabled = True
+        Next
         Dim j = File.ReadAllLines(Path.Combine(dir, "Кабельный журнал.dwg"))
         Assert.Contains("CELL" & vbTab & "3" & vbTab & "0" & vbTab & "Ц1", j)
         Assert.Contains("CELL" & vbTab & "3" & vbTab & "5" & vbTab & "0x153,00", j)
@@ -384,6 +386,26 @@ Public Class КабельTests
             If o.EffectiveName = "Кабельная линия" Then r.Add(o.Layer & " " & o.GetAttributes()(0).TextString & " " & CDbl(o.GetDynamicBlockProperties()(3).Value))
         Next
         Assert.Equal({"КЛ-14 1 100", "КЛ-14 2 50", "КЛ-14 3 50"}, r)
+        f.Close()
+    End Sub
+
+    ' Issue 23.3: a join (ToolStripButton13) of two picked segments draws the bend arc of radius 10 on the line's layer.
+    ' The main line's end points (43, 45) are given as a CAD's dynamic block reports them; the stand-in keeps no parameters.
+    <Fact>
+    Public Sub СопряжениеРадиусом()
+        Dim f = Проложить("КЛ-15")
+        Dim b As New List(Of Object)
+        For Each o In f.Activdoc.ModelSpace : b.Add(o) : Next
+        b(0).GetDynamicBlockProperties()(45).Value = New Double() {100, 0, 0}
+        b(1).GetDynamicBlockProperties()(45).Value = New Double() {0, 50, 0}
+        File.WriteAllText(Environment.GetEnvironmentVariable("ZENTATIX_CAD_PICKS"), b(0).Handle & vbLf & b(1).Handle & vbLf)
+        f.ComboBox1.SelectedIndex = 1 : f.TextBox9.Text = "10"
+        f.ToolStripButton13.PerformClick()
+        Dim r As New List(Of String)
+        For Each o In f.Activdoc.ModelSpace
+            If o.ObjectName = "AcDbArc" Then r.Add(o.Layer & " " & o.Center(0) & ";" & o.Center(1) & " " & o.Radius)
+        Next
+        Assert.Equal({"КЛ-15 90;10 10"}, r)
         f.Close()
     End Sub
 End Class
