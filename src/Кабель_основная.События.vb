@@ -140,6 +140,8 @@ Partial Public Class Кабель_основная
         Select Case b.EffectiveName
             Case "Кабельная линия"
                 TabControl3.SelectedTab = TabPage8
+                ' Its «Применить» (Button12, PRIMENIT) stands hidden on the Муфта tab: brought onto the Кабель tab.
+                Button12.Parent = TabPage8 : Button12.Visible = True
                 TextBox10.Text = b.Layer : TextBox12.Text = a(0).TextString : TextBox14.Text = a(1).TextString
                 TextBox15.Text = a(3).TextString : TextBox16.Text = a(4).TextString
             Case "Труба"

@@ -408,4 +408,23 @@ Public Class КабельTests
         Assert.Equal({"КЛ-15 90;10 10"}, r)
         f.Close()
     End Sub
+
+    ' Issue 23.4: a segment picked in the drawing shows on the Кабель tab; «Применить» writes its edited fields into its block.
+    <Fact>
+    Public Sub КорректировкаСегмента()
+        Dim f = Проложить("КЛ-16")
+        Dim b As Object = Nothing
+        For Each o In f.Activdoc.ModelSpace : b = o : Next
+        File.WriteAllText(Environment.GetEnvironmentVariable("ZENTATIX_CAD_PICKS"), "!" & b.Handle & vbLf)
+        Wait(Function() f.ObhandleKL = b.Handle)
+        f.Show()
+        f.TabControl1.SelectedTab = f.TabPage2
+        Assert.Equal(f.TabPage8, f.TabControl3.SelectedTab)
+        Assert.Equal("2", f.TextBox12.Text)
+        f.TextBox12.Text = "7" : f.TextBox14.Text = "ПК1" : f.TextBox15.Text = "1,5" : f.TextBox16.Text = "2,5"
+        f.Button12.PerformClick()
+        Assert.Equal({"7", "ПК1", "1,5", "2,5"}, {0, 1, 3, 4}.Select(Function(i) CStr(b.GetAttributes()(i).TextString)))
+        Assert.Equal("КЛ-16", b.Layer)
+        f.Close()
+    End Sub
 End Class
