@@ -134,7 +134,7 @@ Partial Public Class Кабель_основная
     Friend Sub SVOISTVA_CHTENIE(ByVal b As Object)
         If b.ObjectName <> "AcDbBlockReference" Then Exit Sub
         Dim a = b.GetAttributes, p = b.GetDynamicBlockProperties
-        CHISTKA()
+        koff = 1 : CHISTKA() : koff = 0 ' the fields clear without writing into the element read before
         ObhandleKL = b.Handle : TabControl3.Visible = True
         For i = 0 To 42 : svoistva(i) = "" : Next
         Select Case b.EffectiveName

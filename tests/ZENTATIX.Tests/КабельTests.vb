@@ -427,4 +427,19 @@ Public Class КабельTests
         Assert.Equal("КЛ-16", b.Layer)
         f.Close()
     End Sub
+
+    ' Issue 23.5: reading the line's elements one after another (picked in the drawing) changes no layer.
+    <Fact>
+    Public Sub ЧтениеНеМеняетСлой()
+        Dim f = Проложить("КЛ-17")
+        Dim b As New List(Of Object)
+        For Each o In f.Activdoc.ModelSpace : b.Add(o) : Next
+        For Each x In b
+            f.Activdoc.SendCommand("_SELECT (handent """ & x.Handle & """)" & vbCr)
+            Wait(Function() f.ObhandleKL = x.Handle)
+            Assert.Equal(x.Handle, f.ObhandleKL)
+        Next
+        Assert.Equal({"КЛ-17", "КЛ-17"}, b.Select(Function(x) CStr(x.Layer)))
+        f.Close()
+    End Sub
 End Class
