@@ -417,7 +417,7 @@ Public Class КабельTests
         For Each o In f.Activdoc.ModelSpace : b = o : Next
         File.WriteAllText(Environment.GetEnvironmentVariable("ZENTATIX_CAD_PICKS"), "!" & b.Handle & vbLf)
         Wait(Function() f.ObhandleKL = b.Handle)
-        f.Show()
+        f.Show() ' back in the window, which the lay left hidden behind Кабель_меню
         f.TabControl1.SelectedTab = f.TabPage2
         Assert.Equal(f.TabPage8, f.TabControl3.SelectedTab)
         Assert.Equal("2", f.TextBox12.Text)
