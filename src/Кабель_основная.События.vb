@@ -134,12 +134,14 @@ Partial Public Class Кабель_основная
     Friend Sub SVOISTVA_CHTENIE(ByVal b As Object)
         If b.ObjectName <> "AcDbBlockReference" Then Exit Sub
         Dim a = b.GetAttributes, p = b.GetDynamicBlockProperties
-        CHISTKA()
+        koff = 1 : CHISTKA() : koff = 0 ' the fields clear without writing into the element read before
         ObhandleKL = b.Handle : TabControl3.Visible = True
         For i = 0 To 42 : svoistva(i) = "" : Next
         Select Case b.EffectiveName
             Case "Кабельная линия"
                 TabControl3.SelectedTab = TabPage8
+                ' Its «Применить» (Button12, PRIMENIT) stands hidden on the Муфта tab: brought onto the Кабель tab.
+                Button12.Parent = TabPage8 : Button12.Visible = True
                 TextBox10.Text = b.Layer : TextBox12.Text = a(0).TextString : TextBox14.Text = a(1).TextString
                 TextBox15.Text = a(3).TextString : TextBox16.Text = a(4).TextString
             Case "Труба"

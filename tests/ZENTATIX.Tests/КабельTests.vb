@@ -310,4 +310,140 @@ Public Class КабельTests
         End Using
         f.Close()
     End Sub
+
+    ' Answers the program's modal windows while it waits in them: a message box Yes, a file dialog its default, ours by заполнить.
+    Private Shared Function Диалоги(заполнить As Action(Of Form)) As Timer
+        Dim t As New Timer() With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each o As Form In Application.OpenForms
+                                   If o.GetType().Name.Contains("MessageBox") Then o.DialogResult = DialogResult.Yes : Exit For
+                                   If TypeOf o.AcceptButton Is Button AndAlso o.GetType().Namespace = "System.Windows.Forms" Then CType(o.AcceptButton, Button).PerformClick() : Exit For
+                                   If o.Modal AndAlso o.GetType().Namespace = "ZENTATIX" AndAlso Not TypeOf o Is ZENTATIX.fStatus Then заполнить(o) : Exit For
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    ' Issue 23.1: pickets every 50 m from the Пикет dialog, «ПК» and their numbers, along the chosen line.
+    <Fact>
+    Public Sub ПикетыИзДиалога()
+        Dim f = Проложить("КЛ-12")
+        f.ToolStripButton21.PerformClick()
+        Ждать(f)
+        f.ComboBox6.SelectedItem = "КЛ-12"
+        Using t = Диалоги(Sub(o)
+                              Dim d = CType(o, ZENTATIX.Пикет)
+                              d.CheckBox1.Checked = True : d.TextBox1.Text = "50" : d.TextBox2.Text = "ПК" : d.TextBox3.Text = "0"
+                              d.Button1.PerformClick()
+                          End Sub)
+            f.ToolStripMenuItem7.PerformClick()
+        End Using
+        Dim r As New List(Of String)
+        For Each o In f.Activdoc.ModelSpace
+            If o.EffectiveName = "Пикет" Then r.Add(o.Layer & " " & o.GetAttributes()(0).TextString & " " & o.InsertionPoint(0) & ";" & o.InsertionPoint(1))
+        Next
+        Assert.Equal({"Кабель_Пикет ПК0 0;0", "Кабель_Пикет ПК1 50;0", "Кабель_Пикет ПК2 100;0", "Кабель_Пикет ПК3 100;50"}, r)
+        f.Close()
+    End Sub
+
+    ' Issue 23.1: the cable journal with the reserves of the Журнал dialog (2 %, 3 %) is saved as a drawing: 150 m + 2 %.
+    <Fact>
+    Public Sub ЖурналИзДиалога()
+        Dim f = Открыть("0,0" & vbLf & "100,0" & vbLf & "100,50" & vbLf)
+        f.Activdoc.SummaryInfo.AddCustomInfo("ПРОЕКТ", "КЛ-13^В1*****" & "*В2******^Ц1*1*0*Ц2*0*1")
+        f.ToolStripButton21.PerformClick()
+        Ждать(f)
+        f.TextBox1.Text = "КЛ-13" : f.TextBox3.Text = "1" : f.ComboBox12.SelectedIndex = 0
+        f.ToolStripButton4.PerformClick()
+        f.ToolStripButton21.PerformClick()
+        Ждать(f)
+        f.ComboBox6.SelectedItem = "КЛ-13"
+        Dim dir = Path.GetDirectoryName(Environment.GetEnvironmentVariable("ZENTATIX_CAD_PICKS"))
+        f.SaveFileDialog1.InitialDirectory = dir
+        Using t = Диалоги(Sub(o)
+                              Dim d = CType(o, ZENTATIX.Журнал)
+                              d.TextBox1.Text = "2" : d.TextBox2.Text = "3"
+                              d.Button1.PerformClick()
+                          End Sub)
+            f.ToolStripMenuItem37.PerformClick()
+        End Using
+        For Each fr In Application.OpenForms.Cast(Of Form).ToList()
+            If TypeOf fr Is ZENTATIX.fStatus Then fr.Dispose() Else fr.Enabled = True
+        Next
+        Dim j = File.ReadAllLines(Path.Combine(dir, "Кабельный журнал.dwg"))
+        Assert.Contains("CELL" & vbTab & "3" & vbTab & "0" & vbTab & "Ц1", j)
+        Assert.Contains("CELL" & vbTab & "3" & vbTab & "5" & vbTab & "0x153,00", j)
+        f.Close()
+    End Sub
+
+    ' Issue 23.2: «Продолжить» (ToolStripButton5) on a picked segment lays the next one from its end.
+    <Fact>
+    Public Sub ПродолжитьОтСегмента()
+        Dim f = Проложить("КЛ-14")
+        Dim h As String = Nothing
+        For Each o In f.Activdoc.ModelSpace : h = o.Handle : Next
+        File.WriteAllText(Environment.GetEnvironmentVariable("ZENTATIX_CAD_PICKS"), h & " 100,40" & vbLf & "150,50" & vbLf)
+        f.ToolStripButton5.PerformClick()
+        Dim r As New List(Of String)
+        For Each o In f.Activdoc.ModelSpace
+            If o.EffectiveName = "Кабельная линия" Then r.Add(o.Layer & " " & o.GetAttributes()(0).TextString & " " & CDbl(o.GetDynamicBlockProperties()(3).Value))
+        Next
+        Assert.Equal({"КЛ-14 1 100", "КЛ-14 2 50", "КЛ-14 3 50"}, r)
+        f.Close()
+    End Sub
+
+    ' Issue 23.3: a join (ToolStripButton13) of two picked segments draws the bend arc of radius 10 on the line's layer.
+    ' The main line's end points (43, 45) are given as a CAD's dynamic block reports them; the stand-in keeps no parameters.
+    <Fact>
+    Public Sub СопряжениеРадиусом()
+        Dim f = Проложить("КЛ-15")
+        Dim b As New List(Of Object)
+        For Each o In f.Activdoc.ModelSpace : b.Add(o) : Next
+        b(0).GetDynamicBlockProperties()(45).Value = New Double() {100, 0, 0}
+        b(1).GetDynamicBlockProperties()(45).Value = New Double() {0, 50, 0}
+        File.WriteAllText(Environment.GetEnvironmentVariable("ZENTATIX_CAD_PICKS"), b(0).Handle & vbLf & b(1).Handle & vbLf)
+        f.ComboBox1.SelectedIndex = 1 : f.TextBox9.Text = "10"
+        f.ToolStripButton13.PerformClick()
+        Dim r As New List(Of String)
+        For Each o In f.Activdoc.ModelSpace
+            If o.ObjectName = "AcDbArc" Then r.Add(o.Layer & " " & o.Center(0) & ";" & o.Center(1) & " " & o.Radius)
+        Next
+        Assert.Equal({"КЛ-15 90;10 10"}, r)
+        f.Close()
+    End Sub
+
+    ' Issue 23.4: a segment picked in the drawing shows on the Кабель tab; «Применить» writes its edited fields into its block.
+    <Fact>
+    Public Sub КорректировкаСегмента()
+        Dim f = Проложить("КЛ-16")
+        Dim b As Object = Nothing
+        For Each o In f.Activdoc.ModelSpace : b = o : Next
+        File.WriteAllText(Environment.GetEnvironmentVariable("ZENTATIX_CAD_PICKS"), "!" & b.Handle & vbLf)
+        Wait(Function() f.ObhandleKL = b.Handle)
+        f.Show() ' back in the window, which the lay left hidden behind Кабель_меню
+        f.TabControl1.SelectedTab = f.TabPage2
+        Assert.Equal(f.TabPage8, f.TabControl3.SelectedTab)
+        Assert.Equal("2", f.TextBox12.Text)
+        f.TextBox12.Text = "7" : f.TextBox14.Text = "ПК1" : f.TextBox15.Text = "1,5" : f.TextBox16.Text = "2,5"
+        f.Button12.PerformClick()
+        Assert.Equal({"7", "ПК1", "1,5", "2,5"}, {0, 1, 3, 4}.Select(Function(i) CStr(b.GetAttributes()(i).TextString)))
+        Assert.Equal("КЛ-16", b.Layer)
+        f.Close()
+    End Sub
+
+    ' Issue 23.5: reading the line's elements one after another (picked in the drawing) changes no layer.
+    <Fact>
+    Public Sub ЧтениеНеМеняетСлой()
+        Dim f = Проложить("КЛ-17")
+        Dim b As New List(Of Object)
+        For Each o In f.Activdoc.ModelSpace : b.Add(o) : Next
+        For Each x In b
+            f.Activdoc.SendCommand("_SELECT (handent """ & x.Handle & """)" & vbCr)
+            Wait(Function() f.ObhandleKL = x.Handle)
+            Assert.Equal(x.Handle, f.ObhandleKL)
+        Next
+        Assert.Equal({"КЛ-17", "КЛ-17"}, b.Select(Function(x) CStr(x.Layer)))
+        f.Close()
+    End Sub
 End Class
