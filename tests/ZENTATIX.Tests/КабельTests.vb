@@ -389,7 +389,8 @@ Public Class КабельTests
         For Each o In f.Activdoc.ModelSpace
             If o.EffectiveName = "Кабельная линия" Then r.Add(o.Layer & " " & o.GetAttributes()(0).TextString & " " & CDbl(o.GetDynamicBlockProperties()(3).Value))
         Next
-        Assert.Equal({"КЛ-14 1 100", "КЛ-14 2 50", "КЛ-14 3 50"}, r)
+        ' The picked end point goes on as the third segment, and the line gets its new end point.
+        Assert.Equal({"КЛ-14 1 100", "КЛ-14 2 50", "КЛ-14 3 50", "КЛ-14 4 0"}, r)
         f.Close()
     End Sub
 
@@ -417,8 +418,9 @@ Public Class КабельTests
     <Fact>
     Public Sub КорректировкаСегмента()
         Dim f = Проложить("КЛ-16")
-        Dim b As Object = Nothing
-        For Each o In f.Activdoc.ModelSpace : b = o : Next
+        Dim l As New List(Of Object)
+        For Each o In f.Activdoc.ModelSpace : l.Add(o) : Next
+        Dim b = l(1) ' the second segment (the end point follows it)
         File.WriteAllText(Environment.GetEnvironmentVariable("ZENTATIX_CAD_PICKS"), "!" & b.Handle & vbLf)
         Wait(Function() f.ObhandleKL = b.Handle)
         f.Show() ' back in the window, which the lay left hidden behind Кабель_меню
@@ -443,7 +445,7 @@ Public Class КабельTests
             Wait(Function() f.ObhandleKL = x.Handle)
             Assert.Equal(x.Handle, f.ObhandleKL)
         Next
-        Assert.Equal({"КЛ-17", "КЛ-17"}, b.Select(Function(x) CStr(x.Layer)))
+        Assert.All(b, Sub(x) Assert.Equal("КЛ-17", CStr(x.Layer)))
         f.Close()
     End Sub
 End Class
