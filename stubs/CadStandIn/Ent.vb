@@ -469,6 +469,12 @@ Public Class DynProp
     Friend V As Object, Owner As Ent
     Public Property Value As Object
         Get
+            ' A point parameter named Конец follows the block's length (Длина) along its angle (Угол, radians), as the
+            ' CAD keeps a dynamic block's end point relative to its insertion point.
+            If PropertyName = "Конец" Then
+                Dim d = Function(n As String) CDbl(Owner.Dyns.First(Function(y) y.PropertyName = n).V)
+                Return New Double() {d("Длина") * Math.Cos(d("Угол")), d("Длина") * Math.Sin(d("Угол")), 0}
+            End If
             Return V
         End Get
         Set(x As Object)

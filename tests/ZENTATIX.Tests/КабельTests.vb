@@ -395,14 +395,11 @@ Public Class КабельTests
     End Sub
 
     ' Issue 23.3: a join (ToolStripButton13) of two picked segments draws the bend arc of radius 10 on the line's layer.
-    ' The main line's end points (43, 45) are given as a CAD's dynamic block reports them; the stand-in keeps no parameters.
     <Fact>
     Public Sub СопряжениеРадиусом()
         Dim f = Проложить("КЛ-15")
         Dim b As New List(Of Object)
         For Each o In f.Activdoc.ModelSpace : b.Add(o) : Next
-        b(0).GetDynamicBlockProperties()(45).Value = New Double() {100, 0, 0}
-        b(1).GetDynamicBlockProperties()(45).Value = New Double() {0, 50, 0}
         File.WriteAllText(Environment.GetEnvironmentVariable("ZENTATIX_CAD_PICKS"), b(0).Handle & vbLf & b(1).Handle & vbLf)
         f.ComboBox1.SelectedIndex = 1 : f.TextBox9.Text = "10"
         f.ToolStripButton13.PerformClick()
