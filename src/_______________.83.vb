@@ -322,14 +322,22 @@ Partial Public Class Редактор_траншеи
         End Try
     End Sub
 
-    Private Sub Button1D_Click(sender As Object, e As EventArgs) Handles Button1D.Click
+    Private Sub Button1D_Click(sender As Object, e As EventArgs) Handles Button1D.Click, Button1U.Click
+        If sender Is Button1U Then
+            НоваяЗапись(ComboBox1U, MOZHNOU, NaimenU, 4, "Муфта", "", "^^^^^^^^", 3)
+        Else
+            НоваяЗапись(ComboBox1D, MOZHNOD, NaimenD, 3, "Дорога", "0^0^0^0^0^^", "^^^^", 2)
+        End If
+    End Sub
+    ' A new record of the road crossing (Varint 3) or the joint pit (Varint 4): kind, empty fields 3 and 5, status index.
+    Private Sub НоваяЗапись(ComboBox1D As ComboBox, ByRef MOZHNOD As Integer, ByRef NaimenD As String, Вариант As Integer, Вид As String, Поле3 As String, Поле5 As String, св As Integer)
         ' The form stays disabled while the name dialog is open. Every exit goes through Vihod,
         ' which enables it again.
         Me.Enabled = False
         Try
             MOZHNOD = 0
             NaimenD = ""
-            Varint = 3 'Добавление алиаса траншеи
+            Varint = Вариант 'Добавление алиаса траншеи
             Dim FORMA = New Кабель_название
             If FORMA.ShowDialog() = DialogResult.OK Then
             Else
@@ -363,13 +371,13 @@ Partial Public Class Редактор_траншеи
                 ' grid this throws and nothing is saved.
                 NewDataRow(0) = Первоначальная_База.DataGridView8.Item(0, Первоначальная_База.DataGridView8.Rows.Count - 1).Value + 1
                 NewDataRow(1) = NaimenD
-                NewDataRow(2) = "Дорога"
-                ' One empty section: five zero fields and an empty sixth field, with no works, so
-                ' no table rows are created.
-                NewDataRow(3) = "0^0^0^0^0^^"
+                NewDataRow(2) = Вид
+                ' The empty field 3 of the kind: for the road one section of five zero fields and an
+                ' empty sixth field, with no works, so no table rows are created.
+                NewDataRow(3) = Поле3
                 NewDataRow(4) = ""
-                ' Five empty fields, matching the five boxes filled from column 5.
-                NewDataRow(5) = "^^^^"
+                ' Empty fields, matching the boxes filled from column 5 (five for the road).
+                NewDataRow(5) = Поле5
                 NewDataRow(6) = "" 'Файл DWG
                 NewDataRow(7) = "" 'Закрытие траншеи
                 NewDataRow(8) = "" 'Закрытие перехода
@@ -384,7 +392,7 @@ Partial Public Class Редактор_траншеи
 
                 Первоначальная.daТраншея.Update(Первоначальная.dsТраншея.Tables(0)) 'Сохраняем
                 ToolStripLabel1.Text = "Данные добавлены пользователем!"
-                SVOISTVA(2) = ToolStripLabel1.Text
+                SVOISTVA(св) = ToolStripLabel1.Text
             Catch
             End Try
 

@@ -10,7 +10,11 @@ Partial Public Class Редактор_траншеи
     Public stroka10D As Integer   'текущая строка в поиске 
     Public stroka11D As Integer   'текущая строка в РЕЗУЛЬТАТЕ поиск
 
-    Private Sub Button12D_Click(sender As Object, e As EventArgs) Handles Button12D.Click
+    ' Shows or hides the list of all sections of the open trench (Button12) or the road crossing (Button12D).
+    Private Sub Button12D_Click(sender As Object, e As EventArgs) Handles Button12D.Click, Button12.Click
+        If sender Is Button12 Then СписокПоказать(DataGridView2, TabControl3) Else СписокПоказать(DataGridView2D, TabControl6)
+    End Sub
+    Private Sub СписокПоказать(DataGridView2D As DataGridView, TabControl6 As TabControl)
         Try
             If DataGridView2D.Visible = False Then
                 ' While the cable list is shown, the tabs dock to the top and leave it the
@@ -26,7 +30,8 @@ Partial Public Class Редактор_траншеи
         End Try
     End Sub
 
-    Private Sub Button10D_Click(sender As Object, e As EventArgs) Handles Button10D.Click
+    ' Picture of the record (every tab through КартинкаУбрать / КартинкаВыбрать): clear, or take a file (copied on save).
+    Private Sub КартинкаОчистить(ComboBox1D As ComboBox, PictureBox1D As PictureBox, ByRef PamkartinkaD As String)
         'ОЧИСТКА
         Try
 
@@ -45,7 +50,7 @@ Partial Public Class Редактор_траншеи
 
     End Sub
 
-    Private Sub Button11D_Click(sender As Object, e As EventArgs) Handles Button11D.Click
+    Private Sub КартинкаОбзор(ComboBox1D As ComboBox, PictureBox1D As PictureBox, ByRef PamkartinkaD As String, ByRef PamkartinkaDOLD As String)
         'ОБЗОР
         Try
 

@@ -293,6 +293,13 @@ Partial Public Class Редактор_траншеи
     ''' an exception ends the fill early.
     ''' </summary>
     Private Sub CPECIZM()
+        СписокУчастков(DataGridView2, ComboBox2, Baza, MOZHNOIZM)
+    End Sub
+    Private Sub CPECIZMD()
+        СписокУчастков(DataGridView2D, ComboBox2D, BazaD, MOZHNOIZMD)
+    End Sub
+    ' The list of all sections of the open trench (CPECIZM) or the road crossing (CPECIZMD).
+    Private Sub СписокУчастков(DataGridView2 As DataGridView, ComboBox2 As ComboBox, Baza(,) As Object, ByRef MOZHNOIZM As Integer)
         ' Other code can read MOZHNOIZM; 0 here marks that the grid is still being filled.
         MOZHNOIZM = 0
         Try

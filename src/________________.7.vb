@@ -31,7 +31,18 @@ Partial Public Class Редактор_траншеи
     ''' Writes the edited trench back into row bnomer of DataGridView8 and sends the table to the
     ''' database through daТраншея.
     ''' </summary>
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click, Button2D.Click
+        If sender Is Button2D Then
+            Сохранить(ComboBox1D, TextBox30D, bnomerD, PamkartinkaD, PamkartinkaDOLD, ComboBox2D, BazaD, ПараметрыДороги(), Nothing, ComboBox31D, TextBox32D, TextBox33D, TextBox34D, 2)
+        Else
+            Сохранить(ComboBox1, TextBox30, bnomer, Pamkartinka, PamkartinkaOLD, ComboBox2, Baza, ПараметрыТраншеи(), DataGridView4, ComboBox31, TextBox32, TextBox33, TextBox34, 0)
+        End If
+    End Sub
+    ''' <summary>
+    ''' The save of the open trench (Button2) and the road crossing (Button2D): the tab's controls, record row, picture,
+    ''' sections, field 5 (its parameters), marking grid (none for the road) and the SVOISTVA index of its status.
+    ''' </summary>
+    Private Sub Сохранить(ComboBox1 As ComboBox, TextBox30 As TextBox, bnomer As Integer, ByRef Pamkartinka As String, ByRef PamkartinkaOLD As String, ComboBox2 As ComboBox, Baza(,) As Object, Поле5 As String, DataGridView4 As DataGridView, ComboBox31 As ComboBox, TextBox32 As TextBox, TextBox33 As TextBox, TextBox34 As TextBox, св As Integer)
         If Первоначальная.DEMO <> 0 Then
             MsgBox("Сохранить можно только для полной версии!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "DEMO версия")
             Exit Sub
@@ -113,28 +124,8 @@ Partial Public Class Редактор_траншеи
             Next
             Первоначальная_База.DataGridView8.Item(3, bnomer).Value = tt
 
-            ' Field 5 is seventeen "^"-separated values in fixed order: six checkbox flags,
-            ' TextBox4M to TextBox8M, three button flags, then TextBox8 to TextBox10. Adding or
-            ' moving a value shifts every later position.
-            tt = ""
-            If CheckBox1M.Checked = True Then tt = "1" Else tt = "0"
-            If CheckBox2M.Checked = True Then tt = tt + "^1" Else tt = tt + "^0"
-            If CheckBox3M.Checked = True Then tt = tt + "^1" Else tt = tt + "^0"
-            If CheckBox4M.Checked = True Then tt = tt + "^1" Else tt = tt + "^0"
-            If CheckBox5M.Checked = True Then tt = tt + "^1" Else tt = tt + "^0"
-            If CheckBox6M.Checked = True Then tt = tt + "^1" Else tt = tt + "^0"
-            tt = tt + "^" + TextBox4M.Text
-            tt = tt + "^" + TextBox5M.Text
-            tt = tt + "^" + TextBox6M.Text
-            tt = tt + "^" + TextBox7M.Text
-            tt = tt + "^" + TextBox8M.Text
-            ' Any Tag other than "0" is written as 1.
-            If Button1M.Tag = "0" Then tt = tt + "^0" Else tt = tt + "^1"
-            If Button2M.Tag = "0" Then tt = tt + "^0" Else tt = tt + "^1"
-            If Button3M.Tag = "0" Then tt = tt + "^0" Else tt = tt + "^1"
-            tt = tt + "^" + TextBox8.Text
-            tt = tt + "^" + TextBox9.Text
-            tt = tt + "^" + TextBox10.Text
+            ' Field 5: the tab's parameters (ПараметрыТраншеи / ПараметрыДороги).
+            tt = Поле5
 
             Первоначальная_База.DataGridView8.Item(5, bnomer).Value = tt
 
@@ -176,7 +167,7 @@ Partial Public Class Редактор_траншеи
 
             Try
                 ' Field 9 becomes "1" unless it already holds "2", the mark given to rows created
-                ' by Save As. The label changes only when "1" is written, but SVOISTVA(0) always
+                ' by Save As. The label changes only when "1" is written, but SVOISTVA(св) always
                 ' takes the label's current text.
                 If Первоначальная_База.DataGridView8.Item(9, bnomer).Value Is DBNull.Value Then
                     Первоначальная_База.DataGridView8.Item(9, bnomer).Value = "1"
@@ -187,7 +178,7 @@ Partial Public Class Редактор_траншеи
                         ToolStripLabel1.Text = "Данные откорректированы пользователем!"
                     End If
                 End If
-                SVOISTVA(0) = ToolStripLabel1.Text
+                SVOISTVA(св) = ToolStripLabel1.Text
             Catch ex As Exception
 
             End Try
@@ -241,7 +232,15 @@ Partial Public Class Редактор_траншеи
     ''' Adds the current settings as a new trench row under a name taken from the Кабель_название
     ''' dialog.
     ''' </summary>
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click, Button3D.Click
+        If sender Is Button3D Then
+            СохранитьКак(ComboBox1D, MOZHNOD, NaimenD, 3, "Дорога", PamkartinkaD, ComboBox2D, BazaD, ПараметрыДороги(), Nothing, ComboBox31D, TextBox32D, TextBox33D, TextBox34D, 2)
+        Else
+            СохранитьКак(ComboBox1, MOZHNO, Naimen, 1, "Открытая траншея", Pamkartinka, ComboBox2, Baza, ПараметрыТраншеи(), DataGridView4, ComboBox31, TextBox32, TextBox33, TextBox34, 0)
+        End If
+    End Sub
+    ' Save as of the open trench and the road crossing: as Сохранить, and the name dialog's Varint and the record kind.
+    Private Sub СохранитьКак(ComboBox1 As ComboBox, ByRef MOZHNO As Integer, ByRef Naimen As String, Вариант As Integer, Вид As String, Pamkartinka As String, ComboBox2 As ComboBox, Baza(,) As Object, Поле5 As String, DataGridView4 As DataGridView, ComboBox31 As ComboBox, TextBox32 As TextBox, TextBox33 As TextBox, TextBox34 As TextBox, св As Integer)
         Try
             If Первоначальная.DEMO <> 0 Then
                 MsgBox("Сохранить можно только для полной версии!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "DEMO версия")
@@ -266,7 +265,7 @@ Partial Public Class Редактор_траншеи
                 ' empty. The dialog's own result is not checked.
                 MOZHNO = 0
                 Naimen = ""
-                Varint = 1
+                Varint = Вариант
                 Dim fr As New Кабель_название
                 If fr.ShowDialog = Windows.Forms.DialogResult.OK Then
                 End If
@@ -311,24 +310,7 @@ Partial Public Class Редактор_траншеи
                     ttt = ttt + "#" + Baza(iy, 0) + "^" + Baza(iy, 1) + "^" + Baza(iy, 2) + "^" + Baza(iy, 3) + "^" + Baza(iy, 4) + "^" + Baza(iy, 5) + "^" + Baza(iy, 6)
                 End If
             Next
-            Dim tt As String = ""
-            If CheckBox1M.Checked = True Then tt = "1" Else tt = "0"
-            If CheckBox2M.Checked = True Then tt = tt + "^1" Else tt = tt + "^0"
-            If CheckBox3M.Checked = True Then tt = tt + "^1" Else tt = tt + "^0"
-            If CheckBox4M.Checked = True Then tt = tt + "^1" Else tt = tt + "^0"
-            If CheckBox5M.Checked = True Then tt = tt + "^1" Else tt = tt + "^0"
-            If CheckBox6M.Checked = True Then tt = tt + "^1" Else tt = tt + "^0"
-            tt = tt + "^" + TextBox4M.Text
-            tt = tt + "^" + TextBox5M.Text
-            tt = tt + "^" + TextBox6M.Text
-            tt = tt + "^" + TextBox7M.Text
-            tt = tt + "^" + TextBox8M.Text
-            If Button1M.Tag = "0" Then tt = tt + "^0" Else tt = tt + "^1"
-            If Button2M.Tag = "0" Then tt = tt + "^0" Else tt = tt + "^1"
-            If Button3M.Tag = "0" Then tt = tt + "^0" Else tt = tt + "^1"
-            tt = tt + "^" + TextBox8.Text
-            tt = tt + "^" + TextBox9.Text
-            tt = tt + "^" + TextBox10.Text
+            Dim tt As String = Поле5
 
             Try
                 With Первоначальная.dsТраншея.Tables(0)
@@ -340,7 +322,7 @@ Partial Public Class Редактор_траншеи
                     ' 18. The grid must have at least one row.
                     NewRow.Item(0) = Первоначальная_База.DataGridView8.Item(0, Первоначальная_База.DataGridView8.Rows.Count - 1).Value + 1
                     NewRow.Item(1) = Naimen
-                    NewRow.Item(2) = "Открытая траншея"
+                    NewRow.Item(2) = Вид
                     NewRow.Item(3) = ttt
                     NewRow.Item(4) = nimkartinki
                     NewRow.Item(5) = tt
@@ -391,7 +373,7 @@ Partial Public Class Редактор_траншеи
                     .Rows.Add(NewRow)
                     Первоначальная_База.DataGridView8.DataSource = Первоначальная.dsТраншея.Tables(0)
                     ToolStripLabel1.Text = "Данные добавлены пользователем!"
-                    SVOISTVA(0) = ToolStripLabel1.Text
+                    SVOISTVA(св) = ToolStripLabel1.Text
 
                     Первоначальная.daТраншея.Update(Первоначальная.dsТраншея.Tables(0))
                 End With
@@ -411,6 +393,39 @@ Partial Public Class Редактор_траншеи
             MsgBox("Траншея не сохранена, обратитесь к разработчику!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Field 5 of the open trench: seventeen "^"-separated values in fixed order: six checkbox flags,
+    ''' TextBox4M to TextBox8M, three button flags, then TextBox8 to TextBox10. Adding or
+    ''' moving a value shifts every later position.
+    ''' </summary>
+    Private Function ПараметрыТраншеи() As String
+        Dim tt As String
+            tt = ""
+            If CheckBox1M.Checked = True Then tt = "1" Else tt = "0"
+            If CheckBox2M.Checked = True Then tt = tt + "^1" Else tt = tt + "^0"
+            If CheckBox3M.Checked = True Then tt = tt + "^1" Else tt = tt + "^0"
+            If CheckBox4M.Checked = True Then tt = tt + "^1" Else tt = tt + "^0"
+            If CheckBox5M.Checked = True Then tt = tt + "^1" Else tt = tt + "^0"
+            If CheckBox6M.Checked = True Then tt = tt + "^1" Else tt = tt + "^0"
+            tt = tt + "^" + TextBox4M.Text
+            tt = tt + "^" + TextBox5M.Text
+            tt = tt + "^" + TextBox6M.Text
+            tt = tt + "^" + TextBox7M.Text
+            tt = tt + "^" + TextBox8M.Text
+            ' Any Tag other than "0" is written as 1.
+            If Button1M.Tag = "0" Then tt = tt + "^0" Else tt = tt + "^1"
+            If Button2M.Tag = "0" Then tt = tt + "^0" Else tt = tt + "^1"
+            If Button3M.Tag = "0" Then tt = tt + "^0" Else tt = tt + "^1"
+            tt = tt + "^" + TextBox8.Text
+            tt = tt + "^" + TextBox9.Text
+            tt = tt + "^" + TextBox10.Text
+        Return tt
+    End Function
+    ' Field 5 of the road crossing: its five boxes as PEREKLD reads them.
+    Private Function ПараметрыДороги() As String
+        Return String.Join("^", TextBox21D.Text, TextBox22D.Text, TextBox24D.Text, TextBox25D.Text, TextBox26D.Text)
+    End Function
 
 #Enable Warning BC42105 ' Функция не все пути возвращает значение
 #Enable Warning BC42105 ' Функция не все пути возвращает значение

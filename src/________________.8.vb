@@ -7,7 +7,15 @@ Partial Public Class Редактор_траншеи
     ''' Deletes the selected trench from the list and from the stored trench table after a Yes
     ''' confirmation.
     ''' </summary>
-    Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
+    Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click, Button4D.Click, Button4U.Click
+        Select Case True
+            Case sender Is Button4D : Удалить(ComboBox1D, "Дорога", AddressOf PEREKLD)
+            Case sender Is Button4U : Удалить(ComboBox1U, "Муфта", AddressOf PEREKLU)
+            Case Else : Удалить(ComboBox1, "Открытая траншея", AddressOf ОчиститьТраншею)
+        End Select
+    End Sub
+    ' Delete of the record of kind Вид named in the tab's ComboBox1; with none left, Очистить empties the tab.
+    Private Sub Удалить(ComboBox1 As ComboBox, Вид As String, Очистить As Action)
         Try
 
             If ComboBox1.Text = "" Then
@@ -23,12 +31,13 @@ Partial Public Class Редактор_траншеи
             If result = MsgBoxResult.No Or result = MsgBoxResult.Cancel Or result = MsgBoxResult.Abort Or result = MsgBoxResult.Ignore Then Exit Sub
 
             Dim ik As Integer = 0
-            ' Only the first row whose name matches and whose kind is "Открытая траншея" is
+            ' Only the first row whose name matches and whose kind is Вид is
             ' removed. Exit For is required: RemoveAt shifts later rows up, but the loop's upper
             ' bound was fixed at the start, so continuing would read past the end.
             For ik = 0 To Первоначальная_База.DataGridView8.Rows.Count - 1
-                If Первоначальная_База.DataGridView8.Item(1, ik).Value = ComboBox1.Text And Первоначальная_База.DataGridView8.Item(2, ik).Value = "Открытая траншея" Then
-                    Первоначальная_База.DataGridView8.Rows.RemoveAt(ik)
+                If Первоначальная_База.DataGridView8.Item(1, ik).Value = ComboBox1.Text And Первоначальная_База.DataGridView8.Item(2, ik).Value = Вид Then
+                    ' The grid's row goes through its bound record (Mono's grid drops only its own row on RemoveAt).
+                    Первоначальная_База.DataGridView8.Rows(ik).DataBoundItem.Delete()
                     Первоначальная.daТраншея.Update(Первоначальная.dsТраншея.Tables(0))
                     Exit For
 
@@ -39,30 +48,7 @@ Partial Public Class Редактор_траншеи
             If ComboBox1.Items.Count > 0 Then
                 ComboBox1.SelectedIndex = 0
             Else
-                ComboBox2.Items.Clear()
-                ComboBox3.SelectedItem = Nothing
-                ComboBox8.SelectedItem = Nothing
-                Label2.Text = "Вид участка:"
-                DataGridView2.Rows.Clear()
-                DataGridView1.Rows.Clear()
-                Plita = ""
-                ComboBox4.SelectedItem = Nothing
-                ComboBox6.SelectedItem = Nothing
-                ComboBox7.SelectedItem = Nothing
-                TextBox6.Text = ""
-                TextBox7.Text = ""
-                ComboBox5.SelectedItem = Nothing
-                TextBox5.Text = ""
-                TextBox4.Text = ""
-
-                PictureBox1.Image = Nothing
-                Pamkartinka = ""
-
-                CheckBox1M.Checked = False
-                CheckBox3M.Checked = False
-                ToolStripLabel1.Text = ""
-                ' SVOISTVA(0) mirrors the label, here empty.
-                SVOISTVA(0) = ToolStripLabel1.Text
+                Очистить()
             End If
 
             ' Toast errors are swallowed here so that they never reach the outer "not deleted"
@@ -82,10 +68,46 @@ Partial Public Class Редактор_траншеи
         End Try
     End Sub
 
+    ' The open trench's inputs emptied when its last record is deleted.
+    Private Sub ОчиститьТраншею()
+        ComboBox2.Items.Clear()
+        ComboBox3.SelectedItem = Nothing
+        ComboBox8.SelectedItem = Nothing
+        Label2.Text = "Вид участка:"
+        DataGridView2.Rows.Clear()
+        DataGridView1.Rows.Clear()
+        Plita = ""
+        ComboBox4.SelectedItem = Nothing
+        ComboBox6.SelectedItem = Nothing
+        ComboBox7.SelectedItem = Nothing
+        TextBox6.Text = ""
+        TextBox7.Text = ""
+        ComboBox5.SelectedItem = Nothing
+        TextBox5.Text = ""
+        TextBox4.Text = ""
+
+        PictureBox1.Image = Nothing
+        Pamkartinka = ""
+
+        CheckBox1M.Checked = False
+        CheckBox3M.Checked = False
+        ToolStripLabel1.Text = ""
+        ' SVOISTVA(0) mirrors the label, here empty.
+        SVOISTVA(0) = ToolStripLabel1.Text
+    End Sub
+
     ''' <summary>
     ''' Adds an empty section with type index 0 and zero values, and makes it current.
     ''' </summary>
-    Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
+    Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click, Button5D.Click
+        If sender Is Button5D Then
+            ДобавитьУчасток(ComboBox1D, ComboBox2D, ComboBox3D, TextBox1D, TextBox2D, TextBox3D, Label2D, BazaD, TextBox4D, PlitaD, ComboBox6D, ComboBox7D, TextBox6D, TextBox7D, ComboBox5D, TextBox5D, ComboBox4D, ComboBox8D, GroupBox1D)
+        Else
+            ДобавитьУчасток(ComboBox1, ComboBox2, ComboBox3, TextBox1, TextBox2, TextBox3, Label2, Baza, TextBox4, Plita, ComboBox6, ComboBox7, TextBox6, TextBox7, ComboBox5, TextBox5, ComboBox4, ComboBox8, GroupBox1)
+        End If
+    End Sub
+    ' A new section of the open trench or the road crossing, for that tab's controls.
+    Private Sub ДобавитьУчасток(ComboBox1 As ComboBox, ComboBox2 As ComboBox, ComboBox3 As ComboBox, TextBox1 As TextBox, TextBox2 As TextBox, TextBox3 As TextBox, Label2 As Label, Baza(,) As Object, TextBox4 As TextBox, ByRef Plita As String, ComboBox6 As ComboBox, ComboBox7 As ComboBox, TextBox6 As TextBox, TextBox7 As TextBox, ComboBox5 As ComboBox, TextBox5 As TextBox, ComboBox4 As ComboBox, ComboBox8 As ComboBox, GroupBox1 As GroupBox)
         Try
 
             If ComboBox1.Text = "" Then
@@ -172,7 +194,14 @@ Partial Public Class Редактор_траншеи
     ''' <summary>
     ''' Reloads the section inputs and item grid from Baza for the selected section.
     ''' </summary>
-    Private Sub ComboBox2_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox2.SelectedIndexChanged
+    Private Sub ComboBox2_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox2.SelectedIndexChanged, ComboBox2D.SelectedIndexChanged
+        If sender Is ComboBox2D Then
+            УчастокПоказать(MOZHNOIZMD, PlitaD, ComboBox6D, ComboBox7D, TextBox6D, TextBox7D, ComboBox5D, ComboBox4D, TextBox5D, TextBox4D, ComboBox8D, DataGridView1D, ComboBox3D, ComboBox2D, BazaD, TextBox1D, TextBox2D, TextBox3D)
+        Else
+            УчастокПоказать(MOZHNOIZM, Plita, ComboBox6, ComboBox7, TextBox6, TextBox7, ComboBox5, ComboBox4, TextBox5, TextBox4, ComboBox8, DataGridView1, ComboBox3, ComboBox2, Baza, TextBox1, TextBox2, TextBox3)
+        End If
+    End Sub
+    Private Sub УчастокПоказать(ByRef MOZHNOIZM As Integer, ByRef Plita As String, ComboBox6 As ComboBox, ComboBox7 As ComboBox, TextBox6 As TextBox, TextBox7 As TextBox, ComboBox5 As ComboBox, ComboBox4 As ComboBox, TextBox5 As TextBox, TextBox4 As TextBox, ComboBox8 As ComboBox, DataGridView1 As DataGridView, ComboBox3 As ComboBox, ComboBox2 As ComboBox, Baza(,) As Object, TextBox1 As TextBox, TextBox2 As TextBox, TextBox3 As TextBox)
         ' MOZHNOIZM stays 0 while the section is reloaded. It returns to 1 at the end even if
         ' loading fails, because every failure inside is caught.
         MOZHNOIZM = 0
@@ -269,6 +298,29 @@ Partial Public Class Редактор_траншеи
                             End Try
                             DataGridView1.Item(8, DataGridView1.RowCount - 1).Value = "Слой"
                         End If
+                        ' Pipes come back as Button14 writes them: area, count, "шт." and length fixed.
+                        If massa1(8) = "Труба" Then
+                            DataGridView1.Rows.Add()
+                            DataGridView1.Item(0, DataGridView1.RowCount - 1).Value = CStr(DataGridView1.RowCount)
+                            DataGridView1.Item(1, DataGridView1.RowCount - 1).Value = massa1(0)
+                            DataGridView1.Item(1, DataGridView1.RowCount - 1).Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                            DataGridView1.Item(2, DataGridView1.RowCount - 1).Value = massa1(2)
+                            DataGridView1.Item(3, DataGridView1.RowCount - 1).Value = massa1(3)
+                            DataGridView1.Item(4, DataGridView1.RowCount - 1).Value = massa1(4)
+                            DataGridView1.Item(4, DataGridView1.RowCount - 1).ReadOnly = True
+                            DataGridView1.Item(5, DataGridView1.RowCount - 1).Value = massa1(5)
+                            DataGridView1.Item(5, DataGridView1.RowCount - 1).ReadOnly = True
+                            DataGridView1.Item(6, DataGridView1.RowCount - 1).Value = massa1(6)
+                            DataGridView1.Item(6, DataGridView1.RowCount - 1).Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                            For kk = 0 To Первоначальная_База.DataGridView6.Rows.Count - 1
+                                If massa1(0) = Первоначальная_База.DataGridView6.Item(1, kk).Value & " " & Первоначальная_База.DataGridView6.Item(9, kk).Value Then
+                                    DataGridView1.Item(1, DataGridView1.RowCount - 1).ToolTipText = Первоначальная_База.DataGridView6.Item(2, kk).Value
+                                    DataGridView1.Item(9, DataGridView1.RowCount - 1).Value = Первоначальная_База.DataGridView6.Item(12, kk).Value
+                                    Exit For
+                                End If
+                            Next
+                            DataGridView1.Item(8, DataGridView1.RowCount - 1).Value = "Труба"
+                        End If
 
                         If massa1(8) = "Кабель" Then
                             DataGridView1.Rows.Add()
@@ -362,7 +414,14 @@ Partial Public Class Редактор_траншеи
     ''' <summary>
     ''' Deletes the selected section, renumbers the rest and shifts their Baza rows up.
     ''' </summary>
-    Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click
+    Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click, Button6D.Click
+        If sender Is Button6D Then
+            УдалитьУчасток(ComboBox1D, ComboBox2D, GroupBox1D, DataGridView1D, DataGridView2D, ComboBox8D, TextBox1D, TextBox2D, TextBox3D, ComboBox3D, Label2D, BazaD, AddressOf CPECIZMD)
+        Else
+            УдалитьУчасток(ComboBox1, ComboBox2, GroupBox1, DataGridView1, DataGridView2, ComboBox8, TextBox1, TextBox2, TextBox3, ComboBox3, Label2, Baza, AddressOf CPECIZM)
+        End If
+    End Sub
+    Private Sub УдалитьУчасток(ComboBox1 As ComboBox, ComboBox2 As ComboBox, GroupBox1 As GroupBox, DataGridView1 As DataGridView, DataGridView2 As DataGridView, ComboBox8 As ComboBox, TextBox1 As TextBox, TextBox2 As TextBox, TextBox3 As TextBox, ComboBox3 As ComboBox, Label2 As Label, Baza(,) As Object, CPECIZM As Action)
         Try
 
             If ComboBox1.Text = "" Then
@@ -425,7 +484,10 @@ Partial Public Class Редактор_траншеи
     ''' <summary>
     ''' Looks up the chosen slab in the catalogue to set Plita.
     ''' </summary>
-    Private Sub ComboBox6_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox6.SelectedIndexChanged
+    Private Sub ComboBox6_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox6.SelectedIndexChanged, ComboBox6D.SelectedIndexChanged
+        If sender Is ComboBox6D Then ПлитаВыбрать(PlitaD, ComboBox6D, ComboBox7D) Else ПлитаВыбрать(Plita, ComboBox6, ComboBox7)
+    End Sub
+    Private Sub ПлитаВыбрать(ByRef Plita As String, ComboBox6 As ComboBox, ComboBox7 As ComboBox)
         Try
 
             Dim i As Integer

@@ -14,7 +14,10 @@ Partial Public Class Редактор_траншеи
 
     Public stroka10, stroka11 As Integer
 
-    Private Sub ComboBox7_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox7.SelectedIndexChanged
+    Private Sub ComboBox7_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox7.SelectedIndexChanged, ComboBox7D.SelectedIndexChanged
+        If sender Is ComboBox7D Then ПлитаРазмер(PlitaD, Label13D, ComboBox7D, TextBox7D) Else ПлитаРазмер(Plita, Label13, ComboBox7, TextBox7)
+    End Sub
+    Private Sub ПлитаРазмер(Plita As String, Label13 As Label, ComboBox7 As ComboBox, TextBox7 As TextBox)
         Try
             If Plita <> "" Then 'Если выбранная плита в списке
                 Dim stroka() As String = Plita.Split("^")
@@ -50,7 +53,15 @@ Partial Public Class Редактор_траншеи
         End Try
     End Sub
 
-    Private Sub Button9_Click(sender As Object, e As EventArgs) Handles Button9.Click
+    Private Sub Button9_Click(sender As Object, e As EventArgs) Handles Button9.Click, Button9D.Click
+        If sender Is Button9D Then
+            ДобавитьПлиту(ComboBox1D, ComboBox2D, ComboBox6D, TextBox6D, DataGridView1D, TextBox7D, PlitaD, ComboBox7D, AddressOf PLOSHADD, Label13D)
+        Else
+            ДобавитьПлиту(ComboBox1, ComboBox2, ComboBox6, TextBox6, DataGridView1, TextBox7, Plita, ComboBox7, AddressOf PLOSHAD, Label13)
+        End If
+    End Sub
+    ' Adds a slab, a pipe (ДобавитьТрубу) or a layer (ДобавитьСлой) to the section of the open trench or the road crossing.
+    Private Sub ДобавитьПлиту(ComboBox1 As ComboBox, ComboBox2 As ComboBox, ComboBox6 As ComboBox, TextBox6 As TextBox, DataGridView1 As DataGridView, TextBox7 As TextBox, ByRef Plita As String, ComboBox7 As ComboBox, PLOSHAD As Action, Label13 As Label)
         Try
             If ComboBox1.Text = "" Then
                 MsgBox("Выберите траншею!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
@@ -160,7 +171,14 @@ Partial Public Class Редактор_траншеи
 
     End Sub
 
-    Private Sub Button14_Click(sender As Object, e As EventArgs) Handles Button14.Click
+    Private Sub Button14_Click(sender As Object, e As EventArgs) Handles Button14.Click, Button15D.Click
+        If sender Is Button15D Then
+            ДобавитьТрубу(ComboBox2D, ComboBox9D, TextBox11D, DataGridView1D, AddressOf PLOSHADD)
+        Else
+            ДобавитьТрубу(ComboBox2, ComboBox11, TextBox14, DataGridView1, AddressOf PLOSHAD)
+        End If
+    End Sub
+    Private Sub ДобавитьТрубу(ComboBox2 As ComboBox, ComboBox11 As ComboBox, TextBox14 As TextBox, DataGridView1 As DataGridView, PLOSHAD As Action)
         Try
             If ComboBox2.Text = "" Then
                 MsgBox("Выберите участок траншеи!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
@@ -256,7 +274,14 @@ Partial Public Class Редактор_траншеи
     End Sub
 
 
-    Private Sub Button8_Click(sender As Object, e As EventArgs) Handles Button8.Click
+    Private Sub Button8_Click(sender As Object, e As EventArgs) Handles Button8.Click, Button8D.Click
+        If sender Is Button8D Then
+            ДобавитьСлой(ComboBox2D, ComboBox5D, TextBox5D, DataGridView1D, AddressOf PLOSHADD)
+        Else
+            ДобавитьСлой(ComboBox2, ComboBox5, TextBox5, DataGridView1, AddressOf PLOSHAD)
+        End If
+    End Sub
+    Private Sub ДобавитьСлой(ComboBox2 As ComboBox, ComboBox5 As ComboBox, TextBox5 As TextBox, DataGridView1 As DataGridView, PLOSHAD As Action)
         Try
             If ComboBox2.Text = "" Then
                 MsgBox("Выберите участок траншеи!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
@@ -415,7 +440,11 @@ Partial Public Class Редактор_траншеи
         End Try
     End Sub
 
-    Private Sub DataGridView1_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellValueChanged
+    Private Sub DataGridView1_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellValueChanged, DataGridView1D.CellValueChanged
+        If sender Is DataGridView1D Then ЯчейкаИзменена(DataGridView1D, AddressOf PLOSHADD, AddressOf BAZAIZMD, e) Else ЯчейкаИзменена(DataGridView1, AddressOf PLOSHAD, AddressOf BAZAIZM, e)
+    End Sub
+    ' A cell of the section's item grid (open trench or road crossing) changed: the remainder and the section's record follow.
+    Private Sub ЯчейкаИзменена(DataGridView1 As DataGridView, PLOSHAD As Action, BAZAIZM As Action(Of Integer), e As DataGridViewCellEventArgs)
         Try
             'Пересчет площади
             If e.ColumnIndex = 2 And DataGridView1(1, e.RowIndex).ToolTipText <> "Остаток" Then

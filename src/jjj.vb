@@ -5,10 +5,11 @@ Partial Public Class Редактор_траншеи
     Private components As System.ComponentModel.IContainer
 
     ''' <summary>
-    ''' Ends with a backslash so a picture file name can be appended directly. The folder is found
-    ''' beside the executable, not in the working directory.
+    ''' Ends with the path separator so a picture file name can be appended directly. The folder is found
+    ''' beside the executable, not in the working directory. (The system's separator: under Mono the picture
+    ''' loader, GDI+, takes no backslash paths.)
     ''' </summary>
-    Public put As String = Application.StartupPath & "\Картинки\"
+    Public put As String = IO.Path.Combine(Application.StartupPath, "Картинки") & IO.Path.DirectorySeparatorChar
     ''' <summary>
     ''' VB array bounds are inclusive, so this holds 201 rows (0–200) by 7 columns (0–6). Object
     ''' cells accept a value of any type.

@@ -42,7 +42,9 @@ Partial Public Class Редактор_траншеи
         CPECIZM()
     End Sub
     Private Sub BAZAIZMD(k As Integer)
-        If ComboBox2D.SelectedIndex >= 0 Then BazaD(ComboBox2D.SelectedIndex, 6) = СпецСтрока(DataGridView1D)
+        If MOZHNOIZMD = 0 Or ComboBox2D.SelectedIndex < 0 Then Exit Sub
+        BazaD(ComboBox2D.SelectedIndex, 6) = СпецСтрока(DataGridView1D)
+        CPECIZMD()
     End Sub
 
     ' Record of type typ named nm in the Траншея grid: its row, name box, picture and owner fields (column 10).
@@ -156,41 +158,32 @@ Partial Public Class Редактор_траншеи
         DataGridView1T.Item(0, i).Value = DataGridView1T.Item(0, j).Value : DataGridView1T.Item(0, j).Value = n
         DataGridView1T.CurrentCell = DataGridView1T.Item(1, j)
     End Sub
-    ' Picture of the record in the joint, closed-crossing, metal, lighting and substation tabs: 10 clears it, 11 takes a file
-    ' (copied on save as in the road tab), 12 shows or hides the spec grid.
-    Private Sub КартинкаУбрать(sender As Object, e As EventArgs) Handles Button10U.Click, Button10G.Click, Button10M.Click, Button10O.Click, Button10P.Click
-        Dim i = Array.IndexOf({Button10U, Button10G, Button10M, Button10O, Button10P}, sender)
-        If {ComboBox1U, ComboBox1G, ComboBox1M, ComboBox1O, ComboBox1P}(i).SelectedItem Is Nothing Then MsgBox("Выберите траншею!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка") : Exit Sub
-        Dim pb = {PictureBox1U, PictureBox1G, PictureBox1M, PictureBox1O, PictureBox1P}(i) : pb.Image = Nothing
-        Select Case i
-            Case 0 : PamkartinkaU = ""
-            Case 1 : PamkartinkaG = ""
-            Case 2 : PamkartinkaM = ""
-            Case 3 : PamkartinkaO = ""
-            Case 4 : PamkartinkaP = ""
+    ' Picture of the record in every tab: 10 clears it, 11 takes a file (copied on save), through the road tab's bodies.
+    Private Sub КартинкаУбрать(sender As Object, e As EventArgs) Handles Button10.Click, Button10D.Click, Button10U.Click, Button10G.Click, Button10M.Click, Button10O.Click, Button10P.Click
+        Select Case True
+            Case sender Is Button10 : КартинкаОчистить(ComboBox1, PictureBox1, Pamkartinka)
+            Case sender Is Button10D : КартинкаОчистить(ComboBox1D, PictureBox1D, PamkartinkaD)
+            Case sender Is Button10U : КартинкаОчистить(ComboBox1U, PictureBox1U, PamkartinkaU)
+            Case sender Is Button10G : КартинкаОчистить(ComboBox1G, PictureBox1G, PamkartinkaG)
+            Case sender Is Button10M : КартинкаОчистить(ComboBox1M, PictureBox1M, PamkartinkaM)
+            Case sender Is Button10O : КартинкаОчистить(ComboBox1O, PictureBox1O, PamkartinkaO)
+            Case sender Is Button10P : КартинкаОчистить(ComboBox1P, PictureBox1P, PamkartinkaP)
         End Select
     End Sub
-    Private Sub КартинкаВыбрать(sender As Object, e As EventArgs) Handles Button11U.Click, Button11G.Click, Button11M.Click, Button11O.Click, Button11P.Click
-        Dim i = Array.IndexOf({Button11U, Button11G, Button11M, Button11O, Button11P}, sender)
-        If {ComboBox1U, ComboBox1G, ComboBox1M, ComboBox1O, ComboBox1P}(i).SelectedItem Is Nothing Then MsgBox("Выберите траншею!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка") : Exit Sub
-        Dim d As New OpenFileDialog() With {.Filter = "Файлы изображения|*.jpg;*.gif;*.png;*.bmp;"}
-        If d.ShowDialog() <> DialogResult.OK Then Exit Sub
-        Dim pb = {PictureBox1U, PictureBox1G, PictureBox1M, PictureBox1O, PictureBox1P}(i) : pb.Image = Image.FromFile(d.FileName)
-        Select Case i
-            Case 0 : PamkartinkaU = d.FileName : PamkartinkaUOLD = ""
-            Case 1 : PamkartinkaG = d.FileName : PamkartinkaGOLD = ""
-            Case 2 : PamkartinkaM = d.FileName : PamkartinkaMOLD = ""
-            Case 3 : PamkartinkaO = d.FileName : PamkartinkaOOLD = ""
-            Case 4 : PamkartinkaP = d.FileName : PamkartinkaPOLD = ""
+    Private Sub КартинкаВыбрать(sender As Object, e As EventArgs) Handles Button11.Click, Button11D.Click, Button11U.Click, Button11G.Click, Button11M.Click, Button11O.Click, Button11P.Click
+        Select Case True
+            Case sender Is Button11 : КартинкаОбзор(ComboBox1, PictureBox1, Pamkartinka, PamkartinkaOLD)
+            Case sender Is Button11D : КартинкаОбзор(ComboBox1D, PictureBox1D, PamkartinkaD, PamkartinkaDOLD)
+            Case sender Is Button11U : КартинкаОбзор(ComboBox1U, PictureBox1U, PamkartinkaU, PamkartinkaUOLD)
+            Case sender Is Button11G : КартинкаОбзор(ComboBox1G, PictureBox1G, PamkartinkaG, PamkartinkaGOLD)
+            Case sender Is Button11M : КартинкаОбзор(ComboBox1M, PictureBox1M, PamkartinkaM, PamkartinkaMOLD)
+            Case sender Is Button11O : КартинкаОбзор(ComboBox1O, PictureBox1O, PamkartinkaO, PamkartinkaOOLD)
+            Case sender Is Button11P : КартинкаОбзор(ComboBox1P, PictureBox1P, PamkartinkaP, PamkartinkaPOLD)
         End Select
     End Sub
+    ' The spec grid of the joint, closed-crossing, metal, lighting and substation tabs (no section tabs beside it).
     Private Sub СпецПоказать(sender As Object, e As EventArgs) Handles Button12U.Click, Button12G.Click, Button12M.Click, Button12O.Click, Button12P.Click
         Dim g = {DataGridView2U, DataGridView2G, DataGridView2M, DataGridView2O, DataGridView2P}(Array.IndexOf({Button12U, Button12G, Button12M, Button12O, Button12P}, sender))
         g.Visible = Not g.Visible
-    End Sub
-    ' Revert of the joint and closed-crossing records: reload them as stored.
-    Private Sub Отменить(sender As Object, e As EventArgs) Handles Button13U.Click, Button13G.Click
-        If MsgBox("Вы уверены, что хотите ОТМЕНИТЬ все изменения???", MsgBoxStyle.YesNo + MsgBoxStyle.Question + TopMostMsg, "Сообщение") <> MsgBoxResult.Yes Then Exit Sub
-        If sender Is Button13U Then PEREKLU() Else PEREKLG()
     End Sub
 End Class

@@ -147,4 +147,98 @@ Public Class ТраншеяTests
         Assert.Equal("q", r.DataGridView2U.Item(10, 0).Value)
         r.Hide() : row.Delete()
     End Sub
+    ' A picture file for the record, answered in the file dialog that the tab's Button11 opens.
+    Private Shared Sub Картинка(r As Редактор_траншеи, b As Button)
+        IO.Directory.CreateDirectory(IO.Path.Combine(Application.StartupPath, "Картинки"))
+        Dim png = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName() & ".png")
+        Using bmp As New Drawing.Bitmap(4, 4) : bmp.Save(png, Drawing.Imaging.ImageFormat.Png) : End Using
+        Dim bf = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Ответить(Function(o) o.GetType().Name = "DialogForm", Sub(o)
+                                                                Dim d = o.GetType().GetField("owner", bf).GetValue(o)
+                                                                CType(GetType(FileDialog).GetField("fileNameComboBox", bf).GetValue(d), Control).Text = png
+                                                                CType(GetType(FileDialog).GetField("openSaveButton", bf).GetValue(d), Button).PerformClick()
+                                                            End Sub)
+        Клик(b)
+    End Sub
+    ' The name dialog (Кабель_название) of the next "add" or "save as" answered with n.
+    Private Shared Sub Назвать(n As String)
+        Ответить(Function(o) TypeOf o Is Кабель_название, Sub(o)
+                                                           CType(o, Кабель_название).TextBox1.Text = n
+                                                           CType(o, Кабель_название).Button1.PerformClick()
+                                                       End Sub)
+    End Sub
+    Private Shared Function Имя(r As Редактор_траншеи, nm As String) As Control
+        Return r.Controls.Find(nm, True).First()
+    End Function
+    Private Shared Function Поле(nm As String, вид As String, n As Integer) As Object
+        Using cn As New SQLiteConnection(ZENTATIX.My.MyProject.Forms.Первоначальная.SQLite_DBKL)
+            cn.Open()
+            Dim c As New SQLiteCommand("SELECT Поле" & n & " FROM Траншея WHERE Поле1=@n AND Поле2=@v", cn)
+            c.Parameters.AddWithValue("@n", nm) : c.Parameters.AddWithValue("@v", вид)
+            Return c.ExecuteScalar()
+        End Using
+    End Function
+
+    ' Job: an open trench with a layer, two pipes and a picture, saved, comes back with all of them.
+    <Fact>
+    Public Sub ТраншеяСТрубамиИКартинкойПереоткрывается()
+        Старт()
+        Dim r = ZENTATIX.My.MyProject.Forms.Редактор_траншеи
+        r.Show()
+        Dim nm = "Т-" & IO.Path.GetRandomFileName()
+        Назвать(nm) : Клик(r.Button1)
+        r.TextBox1.Text = "1" : r.TextBox2.Text = "1" : r.TextBox3.Text = "1"
+        r.ComboBox5.SelectedItem = "Песок мелкий" : r.TextBox5.Text = "0,3" : Клик(r.Button8)
+        For k = 1 To 2
+            r.ComboBox11.SelectedItem = "Труба ПНД 110" : r.TextBox14.Text = "1" : Клик(r.Button14)
+        Next
+        Картинка(r, r.Button11)
+        Assert.NotNull(r.PictureBox1.Image)
+        Да() : Клик(r.Button2)
+        r.ComboBox1.SelectedItem = "Траншея типовая" : r.ComboBox1.SelectedItem = nm
+        Dim g = r.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(x) x.Cells(8).Value).ToList()
+        Assert.Equal({"Слой", "Труба", "Труба"}, g)
+        Assert.NotNull(r.PictureBox1.Image)
+        Assert.EndsWith(".png", CStr(Поле(nm, "Открытая траншея", 4)))
+        r.Hide()
+    End Sub
+
+    ' The road crossing (D) and the joint pit (U): added, given rows and a picture, saved, reopened, saved as, deleted.
+    <Theory>
+    <InlineData("D", "Дорога", "DataGridView1D")>
+    <InlineData("U", "Муфта", "DataGridView2U")>
+    Public Sub ВидСохраняетсяИПереоткрывается(x As String, вид As String, сетка As String)
+        Старт()
+        Dim r = ZENTATIX.My.MyProject.Forms.Редактор_траншеи
+        r.Show()
+        Dim nm = x & "-" & IO.Path.GetRandomFileName(), nm2 = nm & "-2"
+        Dim c1 = CType(Имя(r, "ComboBox1" & x), ComboBox), g = CType(Имя(r, сетка), DataGridView)
+        c1.SelectedIndex = -1 : Назвать(nm) : Клик(Имя(r, "Button1" & x))
+        Assert.Equal(nm, c1.Text)
+        If x = "D" Then
+            r.TextBox1D.Text = "1" : r.TextBox2D.Text = "1" : r.TextBox3D.Text = "1"
+            r.ComboBox5D.SelectedItem = "Песок мелкий" : r.TextBox5D.Text = "0,3" : Клик(r.Button8D)
+            r.ComboBox9D.SelectedItem = "Труба ПНД 110" : r.TextBox11D.Text = "2" : Клик(r.Button15D)
+        Else
+            For Each p In {"Плита|Плита ПЗК", "!Кабельная продукция|АПвБбШв 4х240-1"}
+                r.ToolStripButton20.PerformClick()
+                Dim d = ZENTATIX.My.MyProject.Forms.Добавить_КЛ
+                d.ComboBox1.SelectedItem = p.Split("|")(0) : d.ComboBox3.Text = p.Split("|")(1) : d.TextBox5.Text = "1" : d.Button1.PerformClick()
+            Next
+        End If
+        Assert.Equal(2, g.RowCount)
+        Картинка(r, Имя(r, "Button11" & x))
+        Да() : Клик(Имя(r, "Button2" & x))
+        c1.SelectedIndex = -1 : c1.SelectedItem = nm
+        Assert.Equal(2, g.RowCount)
+        Assert.NotNull(CType(Имя(r, "PictureBox1" & x), PictureBox).Image)
+        Assert.EndsWith(".png", CStr(Поле(nm, вид, 4)))
+        Назвать(nm2) : Да() : Клик(Имя(r, "Button3" & x))
+        Assert.Equal(nm2, c1.Text)
+        Assert.Equal(Поле(nm, вид, 3), Поле(nm2, вид, 3))
+        Да() : Клик(Имя(r, "Button4" & x))
+        Assert.Null(Поле(nm2, вид, 1))
+        Assert.False(c1.Items.Contains(nm2))
+        r.Hide()
+    End Sub
 End Class
