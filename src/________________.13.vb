@@ -20,7 +20,18 @@ Partial Public Class Редактор_траншеи
     ''' <summary>
     ''' Saves the form back into the selected record, then writes the table through daТраншея.
     ''' </summary>
-    Private Sub Button2U_Click(sender As Object, e As EventArgs) Handles Button2U.Click
+    Private Sub Button2U_Click(sender As Object, e As EventArgs) Handles Button2U.Click, Button2G.Click
+        If sender Is Button2G Then
+            СохранитьСпец(ComboBox1G, TextBox30G, bnomerG, PamkartinkaG, PamkartinkaGOLD, DataGridView2G, ПараметрыПерехода(), ComboBox31G, TextBox32G, TextBox33G, TextBox34G, 4)
+        Else
+            СохранитьСпец(ComboBox1U, TextBox30U, bnomerU, PamkartinkaU, PamkartinkaUOLD, DataGridView2U, ПараметрыМуфты(), ComboBox31U, TextBox32U, TextBox33U, TextBox34U, 3)
+        End If
+    End Sub
+    ''' <summary>
+    ''' The save of a record whose items are one spec grid (the joint pit, the closed crossing): the tab's controls, record
+    ''' row, picture, grid, field 5 (its parameters) and the SVOISTVA index of its status.
+    ''' </summary>
+    Private Sub СохранитьСпец(ComboBox1U As ComboBox, TextBox30U As TextBox, bnomerU As Integer, ByRef PamkartinkaU As String, ByRef PamkartinkaUOLD As String, DataGridView2U As DataGridView, Поле5 As String, ComboBox31U As ComboBox, TextBox32U As TextBox, TextBox33U As TextBox, TextBox34U As TextBox, св As Integer)
 
         ' Demo mode blocks saving before any checks run.
         If Первоначальная.DEMO <> 0 Then
@@ -127,23 +138,7 @@ Partial Public Class Редактор_траншеи
             Первоначальная_База.DataGridView8.Item(3, bnomerU).Value = strokakabel
 
 
-            ' Nine fields joined with "^" in this fixed order. Whatever reads column 5 splits them
-            ' by position, so the order must not change.
-            Dim strokakabelbase = ""
-            strokakabelbase = TextBox20U.Text                                      'номер котлована
-            strokakabelbase = strokakabelbase & "^" & TextBox21U.Text              'тип котлована
-            strokakabelbase = strokakabelbase & "^" & TextBox22U.Text             'координаты
-            If CheckBox1U.Checked = True Then
-                strokakabelbase = strokakabelbase & "^" & "1"  'готов
-            Else
-                strokakabelbase = strokakabelbase & "^" & "0"  'не готов
-            End If
-            strokakabelbase = strokakabelbase & "^" & TextBox23U.Text       'высота мин
-            strokakabelbase = strokakabelbase & "^" & TextBox24U.Text     ' ширина мин
-            strokakabelbase = strokakabelbase & "^" & TextBox25U.Text    'длина с/ка
-            strokakabelbase = strokakabelbase & "^" & TextBox26U.Text    'глубина
-            strokakabelbase = strokakabelbase & "^" & TextBox27U.Text    'комментарий
-            Первоначальная_База.DataGridView8.Item(5, bnomerU).Value = strokakabelbase
+            Первоначальная_База.DataGridView8.Item(5, bnomerU).Value = Поле5
 
             ' Column 6 keeps its value unless it is DBNull, which becomes "". Columns 7 and 8 are
             ' always cleared.
@@ -168,7 +163,7 @@ Partial Public Class Редактор_траншеи
                     ToolStripLabel1.Text = "Данные откорректированы пользователем!"
                 End If
                 ' The status text is also kept in SVOISTVA(3).
-                SVOISTVA(3) = ToolStripLabel1.Text
+                SVOISTVA(св) = ToolStripLabel1.Text
             Catch EX As Exception
 
             End Try
@@ -254,7 +249,15 @@ Partial Public Class Редактор_траншеи
     ''' <summary>
     ''' Saves the form as a new record under a name entered in Кабель_название.
     ''' </summary>
-    Private Sub Button3U_Click(sender As Object, e As EventArgs) Handles Button3U.Click
+    Private Sub Button3U_Click(sender As Object, e As EventArgs) Handles Button3U.Click, Button3G.Click
+        If sender Is Button3G Then
+            СохранитьСпецКак(ComboBox1G, MOZHNOG, NaimenG, 7, "Закрытый переход", PamkartinkaG, DataGridView2G, ПараметрыПерехода(), ComboBox31G, TextBox32G, TextBox33G, TextBox34G, 4)
+        Else
+            СохранитьСпецКак(ComboBox1U, MOZHNOU, NaimenU, 4, "Муфта", PamkartinkaU, DataGridView2U, ПараметрыМуфты(), ComboBox31U, TextBox32U, TextBox33U, TextBox34U, 3)
+        End If
+    End Sub
+    ' Save as of the joint pit and the closed crossing: as СохранитьСпец, and the name dialog's Varint and the record kind.
+    Private Sub СохранитьСпецКак(ComboBox1U As ComboBox, ByRef MOZHNOU As Integer, ByRef NaimenU As String, Вариант As Integer, Вид As String, PamkartinkaU As String, DataGridView2U As DataGridView, Поле5 As String, ComboBox31U As ComboBox, TextBox32U As TextBox, TextBox33U As TextBox, TextBox34U As TextBox, св As Integer)
         If Первоначальная.DEMO <> 0 Then
             MsgBox("Сохранить можно только для полной версии!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "DEMO версия")
             Exit Sub
@@ -278,7 +281,7 @@ Partial Public Class Редактор_траншеи
                 Me.Enabled = False
                 MOZHNOU = 0
                 NaimenU = ""
-                Varint = 4
+                Varint = Вариант
                 Dim KabelName As New Кабель_название
                 KabelName.ShowDialog()
                 If MOZHNOU = 0 Then
@@ -346,22 +349,7 @@ Partial Public Class Редактор_траншеи
 
             Next
 
-            Dim strokakabelbase = ""
-            Dim strokakabelbaseold = ""
-            Dim strokakabelbaseNEW = ""
-            strokakabelbaseNEW = TextBox20U.Text                                      'номер котлована
-            strokakabelbaseNEW = strokakabelbaseNEW & "^" & TextBox21U.Text              'тип котлована
-            strokakabelbaseNEW = strokakabelbaseNEW & "^" & TextBox22U.Text            'координаты
-            If CheckBox1U.Checked = True Then
-                strokakabelbaseNEW = strokakabelbaseNEW & "^" & "1"  'готов
-            Else
-                strokakabelbaseNEW = strokakabelbaseNEW & "^" & "0"  'не готов
-            End If
-            strokakabelbaseNEW = strokakabelbaseNEW & "^" & TextBox23U.Text       'высота мин
-            strokakabelbaseNEW = strokakabelbaseNEW & "^" & TextBox24U.Text     ' ширина мин
-            strokakabelbaseNEW = strokakabelbaseNEW & "^" & TextBox25U.Text    'длина с/ка
-            strokakabelbaseNEW = strokakabelbaseNEW & "^" & TextBox26U.Text    'глубина
-            strokakabelbaseNEW = strokakabelbaseNEW & "^" & TextBox27U.Text    'комментарий
+            Dim strokakabelbaseNEW = Поле5
 
             Try
                 Dim dTable As DataTable = Первоначальная.dsТраншея.Tables(0)
@@ -373,7 +361,7 @@ Partial Public Class Редактор_траншеи
                 newRow(1) = NaimenU
                 ' New records are always of type "Муфта", so they appear in the lists rebuilt from
                 ' that type.
-                newRow(2) = "Муфта"
+                newRow(2) = Вид
                 newRow(3) = strokakabel
                 ' Only the file name is stored. This handler copies no picture file into put.
                 newRow(4) = mestonahZU
@@ -402,7 +390,7 @@ Partial Public Class Редактор_траншеи
                 dTable.Rows.Add(newRow)
                 Первоначальная_База.DataGridView8.DataSource = dTable
                 ToolStripLabel1.Text = "Данные добавлены пользователем!"
-                SVOISTVA(3) = ToolStripLabel1.Text
+                SVOISTVA(св) = ToolStripLabel1.Text
                 Первоначальная.daТраншея.Update(Первоначальная.dsТраншея.Tables(0))
             Catch ex As Exception
 
@@ -426,5 +414,30 @@ Partial Public Class Редактор_траншеи
 
 
     End Sub
+
+    ' Field 5 of the joint pit.
+    Private Function ПараметрыМуфты() As String
+        ' Nine fields joined with "^" in this fixed order. Whatever reads column 5 splits them
+        ' by position, so the order must not change.
+        Dim strokakabelbase = ""
+        strokakabelbase = TextBox20U.Text                                      'номер котлована
+        strokakabelbase = strokakabelbase & "^" & TextBox21U.Text              'тип котлована
+        strokakabelbase = strokakabelbase & "^" & TextBox22U.Text             'координаты
+        If CheckBox1U.Checked = True Then
+            strokakabelbase = strokakabelbase & "^" & "1"  'готов
+        Else
+            strokakabelbase = strokakabelbase & "^" & "0"  'не готов
+        End If
+        strokakabelbase = strokakabelbase & "^" & TextBox23U.Text       'высота мин
+        strokakabelbase = strokakabelbase & "^" & TextBox24U.Text     ' ширина мин
+        strokakabelbase = strokakabelbase & "^" & TextBox25U.Text    'длина с/ка
+        strokakabelbase = strokakabelbase & "^" & TextBox26U.Text    'глубина
+        strokakabelbase = strokakabelbase & "^" & TextBox27U.Text    'комментарий
+        Return strokakabelbase
+    End Function
+    ' Field 5 of the closed crossing, as PEREKLG reads it: flags 1G, 2G, 3G, TextBox1G, 2G, 6G, 7G, 8G, flag of the chambers.
+    Private Function ПараметрыПерехода() As String
+        Return String.Join("^", If(CheckBox1G.Checked, "1", "0"), If(CheckBox2G.Checked, "1", "0"), If(CheckBox3G.Checked, "1", "0"), TextBox1G.Text, TextBox2G.Text, TextBox6G.Text, TextBox7G.Text, TextBox8G.Text, If(CheckBox16.Checked, "1", "0"))
+    End Function
 
 End Class

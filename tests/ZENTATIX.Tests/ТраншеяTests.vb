@@ -207,6 +207,7 @@ Public Class ТраншеяTests
     <Theory>
     <InlineData("D", "Дорога", "DataGridView1D")>
     <InlineData("U", "Муфта", "DataGridView2U")>
+    <InlineData("G", "Закрытый переход", "DataGridView2G")>
     Public Sub ВидСохраняетсяИПереоткрывается(x As String, вид As String, сетка As String)
         Старт()
         Dim r = ZENTATIX.My.MyProject.Forms.Редактор_траншеи
@@ -221,7 +222,7 @@ Public Class ТраншеяTests
             r.ComboBox9D.SelectedItem = "Труба ПНД 110" : r.TextBox11D.Text = "2" : Клик(r.Button15D)
         Else
             For Each p In {"Плита|Плита ПЗК", "!Кабельная продукция|АПвБбШв 4х240-1"}
-                r.ToolStripButton20.PerformClick()
+                Call If(x = "U", r.ToolStripButton20, r.ToolStripButton16).PerformClick()
                 Dim d = ZENTATIX.My.MyProject.Forms.Добавить_КЛ
                 d.ComboBox1.SelectedItem = p.Split("|")(0) : d.ComboBox3.Text = p.Split("|")(1) : d.TextBox5.Text = "1" : d.Button1.PerformClick()
             Next
