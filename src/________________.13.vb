@@ -417,22 +417,22 @@ Partial Public Class Редактор_траншеи
 
     ' Field 5 of the joint pit.
     Private Function ПараметрыМуфты() As String
-        ' Nine fields joined with "^" in this fixed order. Whatever reads column 5 splits them
-        ' by position, so the order must not change.
-        Dim strokakabelbase = ""
-        strokakabelbase = TextBox20U.Text                                      'номер котлована
-        strokakabelbase = strokakabelbase & "^" & TextBox21U.Text              'тип котлована
-        strokakabelbase = strokakabelbase & "^" & TextBox22U.Text             'координаты
-        If CheckBox1U.Checked = True Then
-            strokakabelbase = strokakabelbase & "^" & "1"  'готов
-        Else
-            strokakabelbase = strokakabelbase & "^" & "0"  'не готов
-        End If
-        strokakabelbase = strokakabelbase & "^" & TextBox23U.Text       'высота мин
-        strokakabelbase = strokakabelbase & "^" & TextBox24U.Text     ' ширина мин
-        strokakabelbase = strokakabelbase & "^" & TextBox25U.Text    'длина с/ка
-        strokakabelbase = strokakabelbase & "^" & TextBox26U.Text    'глубина
-        strokakabelbase = strokakabelbase & "^" & TextBox27U.Text    'комментарий
+            ' Nine fields joined with "^" in this fixed order. Whatever reads column 5 splits them
+            ' by position, so the order must not change.
+            Dim strokakabelbase = ""
+            strokakabelbase = TextBox20U.Text                                      'номер котлована
+            strokakabelbase = strokakabelbase & "^" & TextBox21U.Text              'тип котлована
+            strokakabelbase = strokakabelbase & "^" & TextBox22U.Text             'координаты
+            If CheckBox1U.Checked = True Then
+                strokakabelbase = strokakabelbase & "^" & "1"  'готов
+            Else
+                strokakabelbase = strokakabelbase & "^" & "0"  'не готов
+            End If
+            strokakabelbase = strokakabelbase & "^" & TextBox23U.Text       'высота мин
+            strokakabelbase = strokakabelbase & "^" & TextBox24U.Text     ' ширина мин
+            strokakabelbase = strokakabelbase & "^" & TextBox25U.Text    'длина с/ка
+            strokakabelbase = strokakabelbase & "^" & TextBox26U.Text    'глубина
+            strokakabelbase = strokakabelbase & "^" & TextBox27U.Text    'комментарий
         Return strokakabelbase
     End Function
     ' Field 5 of the closed crossing, as PEREKLG reads it: flags 1G, 2G, 3G, TextBox1G, 2G, 6G, 7G, 8G, flag of the chambers.

@@ -401,25 +401,25 @@ Partial Public Class Редактор_траншеи
     ''' </summary>
     Private Function ПараметрыТраншеи() As String
         Dim tt As String
-        tt = ""
-        If CheckBox1M.Checked = True Then tt = "1" Else tt = "0"
-        If CheckBox2M.Checked = True Then tt = tt + "^1" Else tt = tt + "^0"
-        If CheckBox3M.Checked = True Then tt = tt + "^1" Else tt = tt + "^0"
-        If CheckBox4M.Checked = True Then tt = tt + "^1" Else tt = tt + "^0"
-        If CheckBox5M.Checked = True Then tt = tt + "^1" Else tt = tt + "^0"
-        If CheckBox6M.Checked = True Then tt = tt + "^1" Else tt = tt + "^0"
-        tt = tt + "^" + TextBox4M.Text
-        tt = tt + "^" + TextBox5M.Text
-        tt = tt + "^" + TextBox6M.Text
-        tt = tt + "^" + TextBox7M.Text
-        tt = tt + "^" + TextBox8M.Text
-        ' Any Tag other than "0" is written as 1.
-        If Button1M.Tag = "0" Then tt = tt + "^0" Else tt = tt + "^1"
-        If Button2M.Tag = "0" Then tt = tt + "^0" Else tt = tt + "^1"
-        If Button3M.Tag = "0" Then tt = tt + "^0" Else tt = tt + "^1"
-        tt = tt + "^" + TextBox8.Text
-        tt = tt + "^" + TextBox9.Text
-        tt = tt + "^" + TextBox10.Text
+            tt = ""
+            If CheckBox1M.Checked = True Then tt = "1" Else tt = "0"
+            If CheckBox2M.Checked = True Then tt = tt + "^1" Else tt = tt + "^0"
+            If CheckBox3M.Checked = True Then tt = tt + "^1" Else tt = tt + "^0"
+            If CheckBox4M.Checked = True Then tt = tt + "^1" Else tt = tt + "^0"
+            If CheckBox5M.Checked = True Then tt = tt + "^1" Else tt = tt + "^0"
+            If CheckBox6M.Checked = True Then tt = tt + "^1" Else tt = tt + "^0"
+            tt = tt + "^" + TextBox4M.Text
+            tt = tt + "^" + TextBox5M.Text
+            tt = tt + "^" + TextBox6M.Text
+            tt = tt + "^" + TextBox7M.Text
+            tt = tt + "^" + TextBox8M.Text
+            ' Any Tag other than "0" is written as 1.
+            If Button1M.Tag = "0" Then tt = tt + "^0" Else tt = tt + "^1"
+            If Button2M.Tag = "0" Then tt = tt + "^0" Else tt = tt + "^1"
+            If Button3M.Tag = "0" Then tt = tt + "^0" Else tt = tt + "^1"
+            tt = tt + "^" + TextBox8.Text
+            tt = tt + "^" + TextBox9.Text
+            tt = tt + "^" + TextBox10.Text
         Return tt
     End Function
     ' Field 5 of the road crossing: its five boxes as PEREKLD reads them.
