@@ -10,9 +10,18 @@ Partial Public Class Редактор_траншеи
     Public stroka10D As Integer   'текущая строка в поиске 
     Public stroka11D As Integer   'текущая строка в РЕЗУЛЬТАТЕ поиск
 
-    ' Shows or hides the list of all sections of the open trench (Button12) or the road crossing (Button12D).
-    Private Sub Button12D_Click(sender As Object, e As EventArgs) Handles Button12D.Click, Button12.Click
-        If sender Is Button12 Then СписокПоказать(DataGridView2, TabControl3) Else СписокПоказать(DataGridView2D, TabControl6)
+    ' Shows or hides the list under the tab's section tabs: all sections of the open trench (Button12) or the road
+    ' crossing (Button12D), the spec grid of the joint, closed-crossing, metal, lighting and substation tabs.
+    Private Sub Button12D_Click(sender As Object, e As EventArgs) Handles Button12D.Click, Button12.Click, Button12U.Click, Button12G.Click, Button12M.Click, Button12O.Click, Button12P.Click
+        Select Case True
+            Case sender Is Button12 : СписокПоказать(DataGridView2, TabControl3)
+            Case sender Is Button12U : СписокПоказать(DataGridView2U, TabControl12)
+            Case sender Is Button12G : СписокПоказать(DataGridView2G, TabControl8)
+            Case sender Is Button12M : СписокПоказать(DataGridView2M, TabControl10)
+            Case sender Is Button12O : СписокПоказать(DataGridView2O, TabControl16)
+            Case sender Is Button12P : СписокПоказать(DataGridView2P, TabControl18)
+            Case Else : СписокПоказать(DataGridView2D, TabControl6)
+        End Select
     End Sub
     Private Sub СписокПоказать(DataGridView2D As DataGridView, TabControl6 As TabControl)
         Try

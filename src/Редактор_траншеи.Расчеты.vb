@@ -181,9 +181,4 @@ Partial Public Class Редактор_траншеи
             Case sender Is Button11P : КартинкаОбзор(ComboBox1P, PictureBox1P, PamkartinkaP, PamkartinkaPOLD)
         End Select
     End Sub
-    ' The spec grid of the joint, closed-crossing, metal, lighting and substation tabs (no section tabs beside it).
-    Private Sub СпецПоказать(sender As Object, e As EventArgs) Handles Button12U.Click, Button12G.Click, Button12M.Click, Button12O.Click, Button12P.Click
-        Dim g = {DataGridView2U, DataGridView2G, DataGridView2M, DataGridView2O, DataGridView2P}(Array.IndexOf({Button12U, Button12G, Button12M, Button12O, Button12P}, sender))
-        g.Visible = Not g.Visible
-    End Sub
 End Class
