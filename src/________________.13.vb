@@ -20,15 +20,18 @@ Partial Public Class Редактор_траншеи
     ''' <summary>
     ''' Saves the form back into the selected record, then writes the table through daТраншея.
     ''' </summary>
-    Private Sub Button2U_Click(sender As Object, e As EventArgs) Handles Button2U.Click, Button2G.Click
+    Private Sub Button2U_Click(sender As Object, e As EventArgs) Handles Button2U.Click, Button2G.Click, Button29.Click
         If sender Is Button2G Then
             СохранитьСпец(ComboBox1G, TextBox30G, bnomerG, PamkartinkaG, PamkartinkaGOLD, DataGridView2G, ПараметрыПерехода(), ComboBox31G, TextBox32G, TextBox33G, TextBox34G, 4)
+        ElseIf sender Is Button29 Then
+            ' The metal record's field 5 stays as stored (nothing reads or builds it).
+            СохранитьСпец(ComboBox1M, TextBox30M, bnomerM, PamkartinkaM, PamkartinkaMOLD, DataGridView2M, Первоначальная_База.DataGridView8.Item(5, bnomerM).Value & "", ComboBox31M, TextBox32M, TextBox33M, TextBox34M, 7)
         Else
             СохранитьСпец(ComboBox1U, TextBox30U, bnomerU, PamkartinkaU, PamkartinkaUOLD, DataGridView2U, ПараметрыМуфты(), ComboBox31U, TextBox32U, TextBox33U, TextBox34U, 3)
         End If
     End Sub
     ''' <summary>
-    ''' The save of a record whose items are one spec grid (the joint pit, the closed crossing): the tab's controls, record
+    ''' The save of a record whose items are one spec grid (the joint pit, the closed crossing, the metal): the tab's controls, record
     ''' row, picture, grid, field 5 (its parameters) and the SVOISTVA index of its status.
     ''' </summary>
     Private Sub СохранитьСпец(ComboBox1U As ComboBox, TextBox30U As TextBox, bnomerU As Integer, ByRef PamkartinkaU As String, ByRef PamkartinkaUOLD As String, DataGridView2U As DataGridView, Поле5 As String, ComboBox31U As ComboBox, TextBox32U As TextBox, TextBox33U As TextBox, TextBox34U As TextBox, св As Integer)
@@ -162,7 +165,7 @@ Partial Public Class Редактор_траншеи
                     Первоначальная_База.DataGridView8.Item(9, bnomerU).Value = "1"
                     ToolStripLabel1.Text = "Данные откорректированы пользователем!"
                 End If
-                ' The status text is also kept in SVOISTVA(3).
+                ' The status text is also kept in SVOISTVA(св).
                 SVOISTVA(св) = ToolStripLabel1.Text
             Catch EX As Exception
 

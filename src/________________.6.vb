@@ -558,7 +558,7 @@ Partial Public Class Редактор_траншеи
         Me.Enabled = True
     End Sub
 
-    Private Sub Button13_Click(sender As Object, e As EventArgs) Handles Button13.Click, Button13D.Click, Button13U.Click, Button13G.Click
+    Private Sub Button13_Click(sender As Object, e As EventArgs) Handles Button13.Click, Button13D.Click, Button13U.Click, Button13G.Click, Button25.Click
         Try
             Dim MESSAGE As String = "Вы уверены, что хотите ОТМЕНИТЬ все изменения???"
             Dim TITLE As String
@@ -572,11 +572,12 @@ Partial Public Class Редактор_траншеи
             End If
             ' Reloading from DataGridView8 replaces every field on the form and discards edits
             ' that were not saved.
-            ' The tab's record reloads as stored (open trench, road crossing, joint pit, closed crossing).
+            ' The tab's record reloads as stored (open trench, road crossing, joint pit, closed crossing, metal).
             Select Case True
                 Case sender Is Button13D : PEREKLD()
                 Case sender Is Button13U : PEREKLU()
                 Case sender Is Button13G : PEREKLG()
+                Case sender Is Button25 : PEREKLM()
                 Case Else : PEREKL()
             End Select
 

@@ -7,11 +7,12 @@ Partial Public Class Редактор_траншеи
     ''' Deletes the selected trench from the list and from the stored trench table after a Yes
     ''' confirmation.
     ''' </summary>
-    Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click, Button4D.Click, Button4U.Click, Button4G.Click
+    Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click, Button4D.Click, Button4U.Click, Button4G.Click, Button27.Click
         Select Case True
             Case sender Is Button4D : Удалить(ComboBox1D, "Дорога", AddressOf PEREKLD)
             Case sender Is Button4U : Удалить(ComboBox1U, "Муфта", AddressOf PEREKLU)
             Case sender Is Button4G : Удалить(ComboBox1G, "Закрытый переход", AddressOf PEREKLG)
+            Case sender Is Button27 : Удалить(ComboBox1M, "Металлоконструкции", AddressOf PEREKLM)
             Case Else : Удалить(ComboBox1, "Открытая траншея", AddressOf ОчиститьТраншею)
         End Select
     End Sub

@@ -92,10 +92,11 @@ Partial Public Class Редактор_траншеи
         TextBox23U.Text = p(4) : TextBox24U.Text = p(5) : TextBox25U.Text = p(6) : TextBox26U.Text = p(7) : TextBox27U.Text = p(8)
         Спец(DataGridView2U, Первоначальная_База.DataGridView8.Item(3, bnomerU).Value & "")
     End Sub
+    Dim bnomerM As Integer
     Private Sub PEREKLM()
         DataGridView2M.Rows.Clear()
-        Dim st = Запись(ComboBox1M.Text, "Металлоконструкции", TextBox30M, PictureBox1M, ComboBox31M, TextBox32M, TextBox33M, TextBox34M)
-        If st >= 0 Then Спец(DataGridView2M, Первоначальная_База.DataGridView8.Item(3, st).Value & "")
+        bnomerM = Запись(ComboBox1M.Text, "Металлоконструкции", TextBox30M, PictureBox1M, ComboBox31M, TextBox32M, TextBox33M, TextBox34M)
+        If bnomerM >= 0 Then Спец(DataGridView2M, Первоначальная_База.DataGridView8.Item(3, bnomerM).Value & "")
     End Sub
     Private Sub Спец(g As DataGridView, s As String)
         If s = "" Then Exit Sub
