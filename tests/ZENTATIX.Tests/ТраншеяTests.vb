@@ -4,7 +4,6 @@ Imports ZENTATIX
 Public Class ТраншеяTests
 
     Private Shared Function Старт() As Первоначальная
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ru-RU")
         Dim f = ZENTATIX.My.MyProject.Forms.Первоначальная
         If Not f.Visible Then f.MOZHNO10 = 1 : f.Show()
         Return f
