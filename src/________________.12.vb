@@ -10,7 +10,20 @@ Partial Public Class Редактор_траншеи
     Public stroka10D As Integer   'текущая строка в поиске 
     Public stroka11D As Integer   'текущая строка в РЕЗУЛЬТАТЕ поиск
 
-    Private Sub Button12D_Click(sender As Object, e As EventArgs) Handles Button12D.Click
+    ' Shows or hides the list under the tab's section tabs: all sections of the open trench (Button12) or the road
+    ' crossing (Button12D), the spec grid of the joint, closed-crossing, metal, lighting and substation tabs.
+    Private Sub Button12D_Click(sender As Object, e As EventArgs) Handles Button12D.Click, Button12.Click, Button12U.Click, Button12G.Click, Button12M.Click, Button12O.Click, Button12P.Click
+        Select Case True
+            Case sender Is Button12 : СписокПоказать(DataGridView2, TabControl3)
+            Case sender Is Button12U : СписокПоказать(DataGridView2U, TabControl12)
+            Case sender Is Button12G : СписокПоказать(DataGridView2G, TabControl8)
+            Case sender Is Button12M : СписокПоказать(DataGridView2M, TabControl10)
+            Case sender Is Button12O : СписокПоказать(DataGridView2O, TabControl16)
+            Case sender Is Button12P : СписокПоказать(DataGridView2P, TabControl18)
+            Case Else : СписокПоказать(DataGridView2D, TabControl6)
+        End Select
+    End Sub
+    Private Sub СписокПоказать(DataGridView2D As DataGridView, TabControl6 As TabControl)
         Try
             If DataGridView2D.Visible = False Then
                 ' While the cable list is shown, the tabs dock to the top and leave it the
@@ -26,7 +39,8 @@ Partial Public Class Редактор_траншеи
         End Try
     End Sub
 
-    Private Sub Button10D_Click(sender As Object, e As EventArgs) Handles Button10D.Click
+    ' Picture of the record (every tab through КартинкаУбрать / КартинкаВыбрать): clear, or take a file (copied on save).
+    Private Sub КартинкаОчистить(ComboBox1D As ComboBox, PictureBox1D As PictureBox, ByRef PamkartinkaD As String)
         'ОЧИСТКА
         Try
 
@@ -45,7 +59,7 @@ Partial Public Class Редактор_траншеи
 
     End Sub
 
-    Private Sub Button11D_Click(sender As Object, e As EventArgs) Handles Button11D.Click
+    Private Sub КартинкаОбзор(ComboBox1D As ComboBox, PictureBox1D As PictureBox, ByRef PamkartinkaD As String, ByRef PamkartinkaDOLD As String)
         'ОБЗОР
         Try
 
