@@ -148,7 +148,6 @@ Public Class ТраншеяTests
     End Sub
     ' A picture file for the record, answered in the file dialog that the tab's Button11 opens.
     Private Shared Sub Картинка(r As Редактор_траншеи, b As Button)
-        IO.Directory.CreateDirectory(IO.Path.Combine(Application.StartupPath, "Картинки"))
         Dim png = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName() & ".png")
         Using bmp As New Drawing.Bitmap(4, 4) : bmp.Save(png, Drawing.Imaging.ImageFormat.Png) : End Using
         Dim bf = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
