@@ -300,29 +300,6 @@ Partial Public Class Редактор_траншеи
                             End Try
                             DataGridView1.Item(8, DataGridView1.RowCount - 1).Value = "Слой"
                         End If
-                        ' Pipes come back as Button14 writes them: area, count, "шт." and length fixed.
-                        If massa1(8) = "Труба" Then
-                            DataGridView1.Rows.Add()
-                            DataGridView1.Item(0, DataGridView1.RowCount - 1).Value = CStr(DataGridView1.RowCount)
-                            DataGridView1.Item(1, DataGridView1.RowCount - 1).Value = massa1(0)
-                            DataGridView1.Item(1, DataGridView1.RowCount - 1).Style.Alignment = DataGridViewContentAlignment.MiddleLeft
-                            DataGridView1.Item(2, DataGridView1.RowCount - 1).Value = massa1(2)
-                            DataGridView1.Item(3, DataGridView1.RowCount - 1).Value = massa1(3)
-                            DataGridView1.Item(4, DataGridView1.RowCount - 1).Value = massa1(4)
-                            DataGridView1.Item(4, DataGridView1.RowCount - 1).ReadOnly = True
-                            DataGridView1.Item(5, DataGridView1.RowCount - 1).Value = massa1(5)
-                            DataGridView1.Item(5, DataGridView1.RowCount - 1).ReadOnly = True
-                            DataGridView1.Item(6, DataGridView1.RowCount - 1).Value = massa1(6)
-                            DataGridView1.Item(6, DataGridView1.RowCount - 1).Style.Alignment = DataGridViewContentAlignment.MiddleLeft
-                            For kk = 0 To Первоначальная_База.DataGridView6.Rows.Count - 1
-                                If massa1(0) = Первоначальная_База.DataGridView6.Item(1, kk).Value & " " & Первоначальная_База.DataGridView6.Item(9, kk).Value Then
-                                    DataGridView1.Item(1, DataGridView1.RowCount - 1).ToolTipText = Первоначальная_База.DataGridView6.Item(2, kk).Value
-                                    DataGridView1.Item(9, DataGridView1.RowCount - 1).Value = Первоначальная_База.DataGridView6.Item(12, kk).Value
-                                    Exit For
-                                End If
-                            Next
-                            DataGridView1.Item(8, DataGridView1.RowCount - 1).Value = "Труба"
-                        End If
 
                         If massa1(8) = "Кабель" Then
                             DataGridView1.Rows.Add()
@@ -355,7 +332,8 @@ Partial Public Class Редактор_траншеи
                             DataGridView1.Item(8, DataGridView1.RowCount - 1).Value = "Кабель"
                         End If
 
-                        If massa1(8) = "Дополнительно!" Then
+                        ' Pipes (Button14) come back as the extra items do, with their kind; their length stays fixed.
+                        If massa1(8) = "Дополнительно!" Or massa1(8) = "Труба" Then
                             DataGridView1.Rows.Add()
                             DataGridView1.Item(0, DataGridView1.RowCount - 1).Value = CStr(DataGridView1.RowCount)
                             DataGridView1.Item(1, DataGridView1.RowCount - 1).Value = massa1(0)
@@ -381,6 +359,7 @@ Partial Public Class Редактор_траншеи
                             DataGridView1.Item(4, DataGridView1.RowCount - 1).ReadOnly = True
                             DataGridView1.Item(5, DataGridView1.RowCount - 1).Value = massa1(5)
                             DataGridView1.Item(8, DataGridView1.RowCount - 1).Value = "Дополнительно!"
+                            If massa1(8) = "Труба" Then DataGridView1.Item(5, DataGridView1.RowCount - 1).ReadOnly = True : DataGridView1.Item(8, DataGridView1.RowCount - 1).Value = "Труба"
                         End If
                         ' "Остаток" adds no row. It writes into the last row already added, so it
                         ' must follow another item. As the first item the index is -1, and the
