@@ -330,7 +330,7 @@ Partial Class Чужая_трасса
                             ' exist.
                             If UG1 <> 1000.0# Then
 
-                                If DataGridView1.Item(1, r).Tag = "" Then
+                                If DataGridView1.Item(1, r - 1).Tag = "" Then
 
                                     ' Turn at the previous point, from two headings in radians
                                     ' converted to degrees. This branch covers heading pairs whose

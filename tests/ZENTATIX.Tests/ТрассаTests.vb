@@ -33,15 +33,16 @@ Public Class ТрассаTests
     End Function
 
     ' Four typed points of someone else's route give four poles, each but the last with its span to the next, branded by
-    ' their type from the project's poles (the ends anchors, the straight ones intermediate).
+    ' their type from the project's poles (the ends anchors, the straight ones intermediate), the third by its typed brand.
     <Fact>
     Public Sub ЧужаяТрассаЧетыреТочкиТриПролёта()
-        Form1().MassivOpor(3, 0) = "А10-1"
+        Dim f = Form1()
+        f.MassivOpor(3, 0) = "А10-1" : f.MassivOpor(4, 0) = "ОА10-1" : f.MassivOpor(5, 0) = "УП10-1" : f.MassivOpor(5, 5) = "90"
         Dim t = ZENTATIX.My.MyProject.Forms.Чужая_трасса, g = t.DataGridView1
         g.Rows.Clear()
         t.Show()
         For i = 0 To 3
-            g.Rows.Add(CStr(i + 1), "", "")
+            g.Rows.Add(CStr(i + 1), If(i = 2, "УП10-1", ""), "")
             g.CurrentCell = g(3, i) : g.BeginEdit(True) : g.EditingControl.Text = (i * 30) & ";" & (i * 40) : g.EndEdit()
         Next
         Ответить("Yes", "OK")
@@ -51,7 +52,7 @@ Public Class ТрассаTests
         Assert.Equal(4, p.Count)
         Assert.Equal({50.0, 50.0, 50.0, 0.0}, p.Select(Function(o) Math.Round(CDbl(o.GetDynamicBlockProperties()(0).Value), 6)))
         Assert.Equal(90.0, CDbl(p(3).InsertionPoint(0)), 6)
-        Assert.Equal({"1\PА10-1", "2\PП10-1", "3\PП10-1", "4\PА10-1"}, p.Select(Function(o) CStr(o.GetAttributes()(1).TextString)))
+        Assert.Equal({"1\PА10-1", "2\PП10-1", "3\PУП10-1", "4\PА10-1"}, p.Select(Function(o) CStr(o.GetAttributes()(1).TextString)))
     End Sub
 
     ' An empty point table stops before the CAD is touched.
