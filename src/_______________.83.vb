@@ -322,14 +322,16 @@ Partial Public Class Редактор_траншеи
         End Try
     End Sub
 
-    Private Sub Button1D_Click(sender As Object, e As EventArgs) Handles Button1D.Click, Button1U.Click
+    Private Sub Button1D_Click(sender As Object, e As EventArgs) Handles Button1D.Click, Button1U.Click, Button26.Click
         If sender Is Button1U Then
             НоваяЗапись(ComboBox1U, MOZHNOU, NaimenU, 4, "Муфта", "", "^^^^^^^^", 3)
+        ElseIf sender Is Button26 Then
+            НоваяЗапись(ComboBox1M, MOZHNOM, NaimenM, 9, "Металлоконструкции", "", "", 7)
         Else
             НоваяЗапись(ComboBox1D, MOZHNOD, NaimenD, 3, "Дорога", "0^0^0^0^0^^", "^^^^", 2)
         End If
     End Sub
-    ' A new record of the road crossing (Varint 3) or the joint pit (Varint 4): kind, empty fields 3 and 5, status index.
+    ' A new record of the road crossing (Varint 3), the joint pit (Varint 4) or the metal (Varint 9): kind, empty fields 3 and 5, status index.
     Private Sub НоваяЗапись(ComboBox1D As ComboBox, ByRef MOZHNOD As Integer, ByRef NaimenD As String, Вариант As Integer, Вид As String, Поле3 As String, Поле5 As String, св As Integer)
         ' The form stays disabled while the name dialog is open. Every exit goes through Vihod,
         ' which enables it again.

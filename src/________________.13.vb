@@ -101,9 +101,10 @@ Partial Public Class Редактор_траншеи
             End Try
 
             ' Cable rows are joined with "^" and their fields with "*". The order is
-            ' col1*flag*col4*col5*col6*flag*col8*col10, where the flags are 1 or 0. Two rows give
+            ' col1*flag*N*unit*col6*flag*col8*col10, where the flags are 1 or 0. Two rows give
             ' "A*1*x*y*z*0*p*q^B*0*...". The first row is handled apart so the string has no
             ' leading "^". An empty grid gives "".
+            Dim кN = If(DataGridView2U Is DataGridView2M, 3, 4) ' N and unit: columns 3/4 in the metal grid, 4/5 in the others
             Dim strokakabel As String = ""
             For el = 0 To DataGridView2U.RowCount - 1
                 If el = 0 Then
@@ -113,7 +114,7 @@ Partial Public Class Редактор_траншеи
                     Else
                         strokakabel = strokakabel & "*0" 'не выведен
                     End If
-                    strokakabel = strokakabel + "*" + DataGridView2U.Item(4, el).Value + "*" + DataGridView2U.Item(5, el).Value + "*" + DataGridView2U.Item(6, el).Value
+                    strokakabel = strokakabel + "*" + DataGridView2U.Item(кN, el).Value + "*" + DataGridView2U.Item(кN + 1, el).Value + "*" + DataGridView2U.Item(6, el).Value
                     If DataGridView2U.Item(7, el).Value = True Then
                         strokakabel = strokakabel & "*1"   'выведен заказчиком
                     Else
@@ -127,7 +128,7 @@ Partial Public Class Редактор_траншеи
                     Else
                         strokakabel = strokakabel & "*0" 'не выведен
                     End If
-                    strokakabel = strokakabel + "*" + DataGridView2U.Item(4, el).Value + "*" + DataGridView2U.Item(5, el).Value + "*" + DataGridView2U.Item(6, el).Value
+                    strokakabel = strokakabel + "*" + DataGridView2U.Item(кN, el).Value + "*" + DataGridView2U.Item(кN + 1, el).Value + "*" + DataGridView2U.Item(6, el).Value
                     If DataGridView2U.Item(7, el).Value = True Then
                         strokakabel = strokakabel & "*1"   'выведен заказчиком
                     Else
@@ -252,14 +253,16 @@ Partial Public Class Редактор_траншеи
     ''' <summary>
     ''' Saves the form as a new record under a name entered in Кабель_название.
     ''' </summary>
-    Private Sub Button3U_Click(sender As Object, e As EventArgs) Handles Button3U.Click, Button3G.Click
+    Private Sub Button3U_Click(sender As Object, e As EventArgs) Handles Button3U.Click, Button3G.Click, Button28.Click
         If sender Is Button3G Then
             СохранитьСпецКак(ComboBox1G, MOZHNOG, NaimenG, 7, "Закрытый переход", PamkartinkaG, DataGridView2G, ПараметрыПерехода(), ComboBox31G, TextBox32G, TextBox33G, TextBox34G, 4)
+        ElseIf sender Is Button28 Then
+            СохранитьСпецКак(ComboBox1M, MOZHNOM, NaimenM, 9, "Металлоконструкции", PamkartinkaM, DataGridView2M, Первоначальная_База.DataGridView8.Item(5, bnomerM).Value & "", ComboBox31M, TextBox32M, TextBox33M, TextBox34M, 7)
         Else
             СохранитьСпецКак(ComboBox1U, MOZHNOU, NaimenU, 4, "Муфта", PamkartinkaU, DataGridView2U, ПараметрыМуфты(), ComboBox31U, TextBox32U, TextBox33U, TextBox34U, 3)
         End If
     End Sub
-    ' Save as of the joint pit and the closed crossing: as СохранитьСпец, and the name dialog's Varint and the record kind.
+    ' Save as of the joint pit, the closed crossing and the metal: as СохранитьСпец, and the name dialog's Varint and the record kind.
     Private Sub СохранитьСпецКак(ComboBox1U As ComboBox, ByRef MOZHNOU As Integer, ByRef NaimenU As String, Вариант As Integer, Вид As String, PamkartinkaU As String, DataGridView2U As DataGridView, Поле5 As String, ComboBox31U As ComboBox, TextBox32U As TextBox, TextBox33U As TextBox, TextBox34U As TextBox, св As Integer)
         If Первоначальная.DEMO <> 0 Then
             MsgBox("Сохранить можно только для полной версии!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "DEMO версия")
@@ -318,6 +321,7 @@ Partial Public Class Редактор_траншеи
 
             End Try
 
+            Dim кN = If(DataGridView2U Is DataGridView2M, 3, 4) ' N and unit: columns 3/4 in the metal grid, 4/5 in the others
             Dim strokakabel As String = ""
             For i = 0 To DataGridView2U.RowCount - 1
                 If i = 0 Then
@@ -327,7 +331,7 @@ Partial Public Class Редактор_траншеи
                     Else
                         strokakabel = strokakabel & "*0" 'не выведен
                     End If
-                    strokakabel = strokakabel + "*" + DataGridView2U.Item(4, i).Value + "*" + DataGridView2U.Item(5, i).Value + "*" + DataGridView2U.Item(6, i).Value
+                    strokakabel = strokakabel + "*" + DataGridView2U.Item(кN, i).Value + "*" + DataGridView2U.Item(кN + 1, i).Value + "*" + DataGridView2U.Item(6, i).Value
                     If DataGridView2U.Item(7, i).Value = True Then
                         strokakabel = strokakabel & "*1"   'выведен заказчиком
                     Else
@@ -341,7 +345,7 @@ Partial Public Class Редактор_траншеи
                     Else
                         strokakabel = strokakabel & "*0" 'не выведен
                     End If
-                    strokakabel = strokakabel + "*" + DataGridView2U.Item(4, i).Value + "*" + DataGridView2U.Item(5, i).Value + "*" + DataGridView2U.Item(6, i).Value
+                    strokakabel = strokakabel + "*" + DataGridView2U.Item(кN, i).Value + "*" + DataGridView2U.Item(кN + 1, i).Value + "*" + DataGridView2U.Item(6, i).Value
                     If DataGridView2U.Item(7, i).Value = True Then
                         strokakabel = strokakabel & "*1"   'выведен заказчиком
                     Else

@@ -65,6 +65,7 @@ Partial Public Class Редактор_траншеи
     Dim PamkartinkaGOLD As String = ""
     Dim PampostroenieG As String = ""
     Public NaimenM As String = ""
+    Public MOZHNOM As Integer = 0
     Public MOZHNOIZMM As Integer = 0
     Dim PamkartinkaM As String = ""
     Dim PamkartinkaMOLD As String = ""

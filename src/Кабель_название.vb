@@ -1,4 +1,4 @@
-''' <summary>Name of a new record for Редактор_траншеи: by its Varint the name goes to Naimen/NaimenD/NaimenU/NaimenG and the matching MOZHNO* becomes 1.</summary>
+''' <summary>Name of a new record for Редактор_траншеи: by its Varint the name goes to Naimen/NaimenD/NaimenU/NaimenG/NaimenM and the matching MOZHNO* becomes 1.</summary>
 Public Class Кабель_название
     Inherits System.Windows.Forms.Form
     Friend WithEvents TextBox1 As New TextBox() With {.Location = New Point(12, 12), .Width = 360}
@@ -20,6 +20,7 @@ Public Class Кабель_название
                 Case 3 : .NaimenD = TextBox1.Text : .MOZHNOD = 1
                 Case 4 : .NaimenU = TextBox1.Text : .MOZHNOU = 1
                 Case 7 : .NaimenG = TextBox1.Text : .MOZHNOG = 1
+                Case 9 : .NaimenM = TextBox1.Text : .MOZHNOM = 1
             End Select
         End With
     End Sub

@@ -100,12 +100,13 @@ Partial Public Class Редактор_траншеи
     End Sub
     Private Sub Спец(g As DataGridView, s As String)
         If s = "" Then Exit Sub
+        Dim кN = If(g Is DataGridView2M, 3, 4) ' N and unit: columns 3/4 in the metal grid, 4/5 in the others
         For Each z In s.Split("^")
             Dim m() As String = (z & "*******").Split("*")
             g.Rows.Add()
             Dim i = g.RowCount - 1
-            g.Item(0, i).Value = CStr(i + 1) : g.Item(1, i).Value = m(0) : g.Item(2, i).Value = m(1) <> "0" : g.Item(4, i).Value = m(2)
-            g.Item(5, i).Value = m(3) : g.Item(6, i).Value = m(4) : g.Item(7, i).Value = m(5) <> "0" : g.Item(8, i).Value = m(6) : g.Item(10, i).Value = m(7)
+            g.Item(0, i).Value = CStr(i + 1) : g.Item(1, i).Value = m(0) : g.Item(2, i).Value = m(1) <> "0" : g.Item(кN, i).Value = m(2)
+            g.Item(кN + 1, i).Value = m(3) : g.Item(6, i).Value = m(4) : g.Item(7, i).Value = m(5) <> "0" : g.Item(8, i).Value = m(6) : g.Item(10, i).Value = m(7)
         Next
     End Sub
 

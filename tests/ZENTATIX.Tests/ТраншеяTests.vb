@@ -240,27 +240,27 @@ Public Class ТраншеяTests
         Assert.False(c1.Items.Contains(nm2))
         r.Hide()
     End Sub
-    ' Job: a metal record (the program adds none: no name dialog for it) takes a spec row, is saved, reopened and deleted.
+    ' Job: a metal record made (Button26) takes a slab with N 3, is saved, reopens with N 3, is saved as (Button28) and deleted.
     <Fact>
     Public Sub МеталлСохраняетсяИУдаляется()
-        Dim f = Старт()
-        Dim nm = "M-" & IO.Path.GetRandomFileName()
-        Dim t = f.dsТраншея.Tables(0)
-        t.Rows.Add(t.Rows.Cast(Of DataRow).Max(Function(x) CInt(x(0))) + 1, nm, "Металлоконструкции", "", "", "", "", "", "", "2", "", "", "", "", "")
-        f.daТраншея.Update(t)
+        Старт()
         Dim r = ZENTATIX.My.MyProject.Forms.Редактор_траншеи
         r.Show()
-        r.ToolStripComboBox2.SelectedIndex = -1 : r.ToolStripComboBox2.SelectedItem = "!Все"
-        r.ComboBox1M.SelectedItem = nm
+        Dim nm = "M-" & IO.Path.GetRandomFileName(), nm2 = nm & "-2"
+        r.ComboBox1M.SelectedIndex = -1 : Назвать(nm) : Клик(r.Button26)
+        Assert.Equal(nm, r.ComboBox1M.Text)
         r.ToolStripButton18.PerformClick()
         Dim d = ZENTATIX.My.MyProject.Forms.Добавить_КЛ
         d.ComboBox1.SelectedItem = "Плита" : d.ComboBox3.Text = "Плита ПЗК" : d.TextBox5.Text = "3" : d.Button1.PerformClick()
         Да() : Клик(r.Button29)
         r.ComboBox1M.SelectedIndex = -1 : r.ComboBox1M.SelectedItem = nm
-        Assert.Equal("Плита ПЗК", r.DataGridView2M.Item(1, 0).Value)
-        Assert.StartsWith("Плита ПЗК*", CStr(Поле(nm, "Металлоконструкции", 3)))
+        Assert.Equal("3", r.DataGridView2M.Item(3, 0).Value)
+        Assert.StartsWith("Плита ПЗК*1*3*", CStr(Поле(nm, "Металлоконструкции", 3)))
+        Назвать(nm2) : Да() : Клик(r.Button28)
+        Assert.Equal(nm2, r.ComboBox1M.Text)
+        Assert.Equal(Поле(nm, "Металлоконструкции", 3), Поле(nm2, "Металлоконструкции", 3))
         Да() : Клик(r.Button27)
-        Assert.Null(Поле(nm, "Металлоконструкции", 1))
+        Assert.Null(Поле(nm2, "Металлоконструкции", 1))
         r.Hide()
     End Sub
 End Class
