@@ -1410,6 +1410,12 @@ Partial Public Class Кабель_основная
                                 MassivPoleya2 = Nothing
                                 ЗначениеДанных2 = Nothing
                                 starBlock.GetXData("KVL_proekt", MassivPoleya2, ЗначениеДанных2)
+                                ' The route's end point that starBlock led to is dropped, as a picked one is.
+                                Try
+                                    Dim konec = Activdoc.HandleToObject(ЗначениеДанных2(2))
+                                    If konec.GetDynamicBlockProperties(8).value = "15) Точка" Then konec.Delete()
+                                Catch ex As Exception
+                                End Try
                                 ЗначениеДанных1(0) = "KVL_proekt"
                                 ЗначениеДанных1(1) = ЗначениеДанных2(1)
                                 ЗначениеДанных1(2) = START.Handle

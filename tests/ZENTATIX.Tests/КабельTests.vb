@@ -445,4 +445,20 @@ Public Class КабельTests
         Assert.All(b, Sub(x) Assert.Equal("КЛ-17", CStr(x.Layer)))
         f.Close()
     End Sub
+
+    ' Issue 29.1: «Продолжить» from the picked last segment drops the old end point: one end point, at the new end.
+    <Fact>
+    Public Sub ПродолжитьОтПоследнегоСегмента()
+        Dim f = Проложить("КЛ-18")
+        Dim b As New List(Of Object)
+        For Each o In f.Activdoc.ModelSpace : b.Add(o) : Next
+        File.WriteAllText(Environment.GetEnvironmentVariable("ZENTATIX_CAD_PICKS"), b(1).Handle & " 100,25" & vbLf & "160,50" & vbLf)
+        f.ToolStripButton5.PerformClick()
+        Dim r As New List(Of String)
+        For Each o In f.Activdoc.ModelSpace
+            If o.EffectiveName = "Кабельная линия" Then r.Add(o.GetAttributes()(0).TextString & " " & CDbl(o.GetDynamicBlockProperties()(3).Value) & " " & o.InsertionPoint(0) & ";" & o.InsertionPoint(1))
+        Next
+        Assert.Equal({"1 100 0;0", "2 50 100;0", "3 60 100;50", "4 0 160;50"}, r)
+        f.Close()
+    End Sub
 End Class
