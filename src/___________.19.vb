@@ -159,54 +159,9 @@ Partial Public Class Кабель_меню
 
                             If name = "Кабельная линия" Then
                                 If starAtt(8).value = "15) Точка" Then
-
-                                    ' obj keeps the point itself, because starBlock is overwritten
-                                    ' with the linked block before the point is deleted.
-                                    Dim obj = New Object
-                                    obj = Кабель_основная.starBlock
-
-                                    Try
-                                        Dim xdSubType As Object = Nothing
-                                        Dim xdData As Object = Nothing
-                                        ' Element 1 of the "KVL_proekt" XData holds the handle of
-                                        ' the linked block. A point without this XData throws on
-                                        ' indexing and ends in the catch below.
-                                        obj.GetXData("KVL_proekt", xdSubType, xdData)
-                                        Dim proverka As Boolean = ((xdData(1) <> "") And (xdData(1) <> "0"))
-                                        If proverka = True Then
-                                            Кабель_основная.starBlock = Кабель_основная.Activdoc.HandleToObject(xdData(1))
-                                        Else
-                                            ' An unlinked point starts a new line instead. The
-                                            ' point is removed, and the number incremented above
-                                            ' is taken back, never below 1.
-                                            obj.Delete
-                                            Try
-                                                ' Double is used for the conversion, since the text
-                                                ' is only compared to "1".
-                                                Dim ND As Boolean = Кабель_основная.TextBox3.Text <> "1"
-                                                If ND = True Then
-                                                    Кабель_основная.TextBox3.Text = CType(Кабель_основная.TextBox3.Text, Double) - 1
-                                                End If
-                                            Catch ex As System.Exception
-
-                                            End Try
-
-                                            Me.Hide()
-
-                                            Кабель_основная.ToolStripButton4.PerformClick()
-                                            ' Metka2 shows the form again after the new line
-                                            ' command returns.
-                                            GoTo Metka2
-                                        End If
-                                    Catch ex As System.Exception
-
-                                        MsgBox("От этой точки продолжить НЕЛЬЗЯ (удалите её)!!!", vbCritical + vbSystemModal, "Ошибка")
-                                        GoTo Metka2
-                                    End Try
-                                    ' Reached only for a linked point: delete it and rerun the
-                                    ' loop from the linked block.
-                                    obj.Delete
-                                    Continue Do
+                                    ' A linked point is dropped and the loop reruns from its linked block.
+                                    If UBRAT_TOCHKU() Then Continue Do
+                                    GoTo Metka2
                                 End If
 
                                 ' When both Smesh and Smeshdlina are non-zero, TN keeps its
@@ -386,5 +341,59 @@ Metka2:
 ' Leaves the form as it is.
 Metka1:
     End Sub
+
+    ''' <summary>
+    ''' Drops the route's end point ("15) Точка") held in starBlock, for «Кабель» and «Муфта».
+    ''' True: starBlock is now the point's linked block. False: the caller shows the menu again.
+    ''' </summary>
+    Private Function UBRAT_TOCHKU() As Boolean
+        ' obj keeps the point itself, because starBlock is overwritten
+        ' with the linked block before the point is deleted.
+        Dim obj = New Object
+        obj = Кабель_основная.starBlock
+
+        Try
+            Dim xdSubType As Object = Nothing
+            Dim xdData As Object = Nothing
+            ' Element 1 of the "KVL_proekt" XData holds the handle of
+            ' the linked block. A point without this XData throws on
+            ' indexing and ends in the catch below.
+            obj.GetXData("KVL_proekt", xdSubType, xdData)
+            Dim proverka As Boolean = ((xdData(1) <> "") And (xdData(1) <> "0"))
+            If proverka = True Then
+                Кабель_основная.starBlock = Кабель_основная.Activdoc.HandleToObject(xdData(1))
+            Else
+                ' An unlinked point starts a new line instead. The
+                ' point is removed, and the line number is taken back
+                ' by one, never below 1.
+                obj.Delete
+                Try
+                    ' Double is used for the conversion, since the text
+                    ' is only compared to "1".
+                    Dim ND As Boolean = Кабель_основная.TextBox3.Text <> "1"
+                    If ND = True Then
+                        Кабель_основная.TextBox3.Text = CType(Кабель_основная.TextBox3.Text, Double) - 1
+                    End If
+                Catch ex As System.Exception
+
+                End Try
+
+                Me.Hide()
+
+                Кабель_основная.ToolStripButton4.PerformClick()
+                ' The caller shows the form again after the new line
+                ' command returns.
+                Return False
+            End If
+        Catch ex As System.Exception
+
+            MsgBox("От этой точки продолжить НЕЛЬЗЯ (удалите её)!!!", vbCritical + vbSystemModal, "Ошибка")
+            Return False
+        End Try
+        ' Reached only for a linked point: delete it; the caller goes
+        ' on from the linked block.
+        obj.Delete
+        Return True
+    End Function
 
 End Class

@@ -77,6 +77,8 @@ Partial Public Class Кабель_меню
                 If Кабель_основная.starBlock.ObjectName = "AcDbBlockReference" Then
                     Dim NameBlock As String = Кабель_основная.starBlock.EffectiveName
                     If NameBlock = "Кабельная линия" Or NameBlock = "Муфта" Then
+                        ' The route's end point is dropped and the joint goes on from its linked block, as «Кабель» does.
+                        If NameBlock = "Кабельная линия" AndAlso Кабель_основная.starBlock.GetDynamicBlockProperties(8).value = "15) Точка" AndAlso Not UBRAT_TOCHKU() Then GoTo ShowMenu
                         Dim attribute As Object
                         Dim property0 As Object
                         Dim ip As Object

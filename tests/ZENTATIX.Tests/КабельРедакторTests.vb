@@ -255,6 +255,29 @@ Public Class КабельРедакторTests
         Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", Nothing)
     End Sub
 
+    ' Issue 29.2: a joint from Кабель_меню «Муфта» right after a lay, then a span: the route has no 0 m row in its
+    ' middle, and РАССТАВИТЬ marks the joint at its insertion point, the end of span 2 (100;50).
+    <Fact>
+    Public Sub MenuJointAfterALayIsPlaced()
+        Dim k = КабельTests.Проложить("КЛ1")
+        IO.File.WriteAllText(Environment.GetEnvironmentVariable("ZENTATIX_CAD_PICKS"), "100,60" & vbLf & "100,100" & vbLf)
+        k.TextBox24.Text = "2" : k.TextBox25.Text = "1"
+        ZENTATIX.My.MyProject.Forms.Кабель_меню.Button2.PerformClick()
+        Dim f = Редактор()
+        Answer("OK", 1)
+        f.ToolStripButton1.PerformClick()
+        Assert.Equal({"100,00", "50,00", "10,00", "40,00", "0"}, From r As DataGridViewRow In f.DataGridView1.Rows Select CStr(r.Cells(8).Value))
+        f.ToolStripButton15.PerformClick()
+        Dim m = ZENTATIX.My.MyProject.Forms.Кабель_редактор11
+        m.ToolStripTextBox1.Text = "4"
+        Answer("Yes", 1)
+        m.ToolStripButton1.PerformClick()
+        Dim c = k.Activdoc.HandleToObject(m.DataGridView1.Rows.Cast(Of DataGridViewRow).Single(Function(x) (x.Cells(4).Value & "").Contains("МУФТА")).Cells(6).Value)
+        Assert.Equal({"100", "50"}, {Format(c.Center(0), "0"), Format(c.Center(1), "0")})
+        m.Hide() : f.Hide() : k.Close()
+        Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", Nothing)
+    End Sub
+
     ' Clicks the button of that caption in the program's message box, as the user would.
     Private Shared Sub Нажать(caption As String)
         For k = 1 To 100
