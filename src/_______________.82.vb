@@ -493,8 +493,8 @@ Partial Public Class Кабель_редактор
             Кабель_редактор11.DataGridView1.CurrentCell = Nothing
             Кабель_редактор11.DataGridView1.ClearSelection()
             ' РАССТАВИТЬ and УДАЛИТЬ are offered when the route has joints to place.
-            Кабель_редактор11.ToolStripButton1.Visible = Кабель_редактор11.DataGridView1.Rows.Cast(Of DataGridViewRow).Any(Function(r) (r.Cells(4).Value & "").Contains("МУФТА"))
-            Кабель_редактор11.ToolStripButton2.Visible = Кабель_редактор11.ToolStripButton1.Visible
+            Dim Mufty As Boolean = Кабель_редактор11.DataGridView1.Rows.Cast(Of DataGridViewRow).Any(Function(r) (r.Cells(4).Value & "").Contains("МУФТА"))
+            Кабель_редактор11.ToolStripButton1.Visible = Mufty : Кабель_редактор11.ToolStripButton2.Visible = Mufty
             Кабель_редактор11.Show(Me)
         Catch ex As Exception
         End Try

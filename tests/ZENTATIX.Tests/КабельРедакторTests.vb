@@ -125,6 +125,7 @@ Public Class КабельРедакторTests
         Dim r = m.DataGridView1.Rows.Cast(Of DataGridViewRow).Single(Function(x) (x.Cells(4).Value & "").Contains("МУФТА"))
         Assert.Equal("МУФТА М-1", r.Cells(4).Value)
         Assert.True(m.ToolStripButton1.Visible)
+        Assert.True(m.ToolStripButton2.Visible) ' УДАЛИТЬ too (issue 29.4)
         m.ToolStripTextBox1.Text = "4"
         Answer("Yes", 1)
         m.ToolStripButton1.PerformClick()
