@@ -144,6 +144,18 @@ Partial Public Class Кабель_основная
                 Button12.Parent = TabPage8 : Button12.Visible = True
                 TextBox10.Text = b.Layer : TextBox12.Text = a(0).TextString : TextBox14.Text = a(1).TextString
                 TextBox15.Text = a(3).TextString : TextBox16.Text = a(4).TextString
+                ' Its lines as Кабель_редактор's «СВОЙСТВА» reads them (Кабель_редактор2), for PRIMENIT to write back; svoistva(38) is its type.
+                svoistva(38) = p(8).Value : Dim n = Val(svoistva(38))
+                Dim z = Sub(c As CheckBox, t As TextBox, k As Button, v As Object, f As Object)
+                            c.Checked = True : t.Text = CStr(v).Replace(".", ",") : k.Tag = If(f = 1, "0", "1") : k.BackgroundImage = If(f = 1, My.Resources.Forward, My.Resources.Back).ToBitmap
+                        End Sub
+                For Each c In {CheckBox8, CheckBox9, CheckBox10, CheckBox11, CheckBox12} : c.Checked = False : Next
+                If n = 2 Or n = 8 Or n = 10 Or n = 12 Or n = 14 Then z(CheckBox10, TextBox18, Button5, p(13).Value, p(15).Value)
+                If n = 4 Or n = 6 Then z(CheckBox10, TextBox18, Button5, p(38).Value, p(41).Value)
+                If n = 4 Or n = 5 Or n = 8 Or n = 13 Or n = 14 Then z(CheckBox9, TextBox19, Button6, p(32).Value, p(40).Value)
+                If n = 8 Or n = 12 Or n = 13 Then z(CheckBox8, TextBox17, Button4, p(38).Value, p(41).Value)
+                If n >= 3 And n <= 14 Then CheckBox12.Checked = True : TextBox21.Text = If(n < 7, p(24).Value + p(26).Value, p(24).Value)
+                If n >= 7 And n <= 14 Then CheckBox11.Checked = True : TextBox20.Text = p(26).Value
             Case "Труба"
                 TabControl3.SelectedTab = TabPage9
                 Dim v As String = p(5).Value, n = Val(v)

@@ -431,6 +431,26 @@ Public Class КабельTests
         f.Close()
     End Sub
 
+    ' Issue 29.3: a two-line segment and the end point, picked, renumbered and applied, keep their types.
+    <Fact>
+    Public Sub КорректировкаСохраняетТип()
+        Dim f = Открыть("0,0" & vbLf & "100,0" & vbLf)
+        f.TextBox1.Text = "КЛ-18" : f.TextBox3.Text = "1" : f.ComboBox12.SelectedIndex = 0
+        f.CheckBox1.Checked = True : f.TextBox4.Text = "600"
+        f.ToolStripButton4.PerformClick()
+        Dim l As New List(Of Object)
+        For Each o In f.Activdoc.ModelSpace : l.Add(o) : Next
+        For Each b In l
+            f.Activdoc.SendCommand("_SELECT (handent """ & b.Handle & """)" & vbCr)
+            Wait(Function() f.ObhandleKL = b.Handle)
+            f.Show() : f.TabControl1.SelectedTab = f.TabPage2 ' back in the window, as КорректировкаСегмента
+            f.TextBox12.Text = b.GetAttributes()(0).TextString & "а"
+            f.Button12.PerformClick()
+        Next
+        Assert.Equal({"1а 3) 2 Линии", "2а 15) Точка"}, l.Select(Function(b) b.GetAttributes()(0).TextString & " " & b.GetDynamicBlockProperties()(8).Value))
+        f.Close()
+    End Sub
+
     ' Issue 23.5: reading the line's elements one after another (picked in the drawing) changes no layer.
     <Fact>
     Public Sub ЧтениеНеМеняетСлой()
