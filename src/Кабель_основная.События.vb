@@ -154,7 +154,7 @@ Partial Public Class Кабель_основная
                 If n = 4 Or n = 6 Then z(CheckBox10, TextBox18, Button5, p(38).Value, p(41).Value)
                 If n = 4 Or n = 5 Or n = 8 Or n = 13 Or n = 14 Then z(CheckBox9, TextBox19, Button6, p(32).Value, p(40).Value)
                 If n = 8 Or n = 12 Or n = 13 Then z(CheckBox8, TextBox17, Button4, p(38).Value, p(41).Value)
-                If n >= 3 And n <= 14 Then CheckBox12.Checked = True : TextBox21.Text = If(n < 7, p(24).Value + p(26).Value, p(24).Value)
+                If n >= 3 And n <= 14 Then CheckBox12.Checked = True : TextBox21.Text = If(n < 7, CDbl(p(24).Value) + CDbl(p(26).Value), p(24).Value)
                 If n >= 7 And n <= 14 Then CheckBox11.Checked = True : TextBox20.Text = p(26).Value
             Case "Труба"
                 TabControl3.SelectedTab = TabPage9
