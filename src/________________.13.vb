@@ -70,23 +70,7 @@ Partial Public Class Редактор_траншеи
                 ' had one, only the file name is written to column 4 and no file is copied.
                 If PamkartinkaUOLD = "" Then
                     If PamkartinkaU <> "" Then
-                        If IO.File.Exists(put & FileIO.FileSystem.GetName(PamkartinkaU)) Then
-                            Dim ch As Integer = 1
-                            Dim chimy As String = FileIO.FileSystem.GetName(PamkartinkaU)
-                            ' Looks for a free name by prefixing a counter to the picture's file
-                            ' name. For example, if "a.jpg" exists it tries "1a.jpg", then
-                            ' "2a.jpg", and so on, so an existing file in put is not overwritten.
-                            Do While IO.File.Exists(put & FileIO.FileSystem.GetName(chimy))
-                                chimy = ch & FileIO.FileSystem.GetName(PamkartinkaU)
-                                ch = ch + 1
-                            Loop
-                            IO.File.Copy(PamkartinkaU, put & chimy)
-                            Первоначальная_База.DataGridView8.Item(4, bnomerU).Value = FileIO.FileSystem.GetName(put & chimy)
-                            Первоначальная_База.DataGridView8.Item(4, bnomerU).Value = FileIO.FileSystem.GetName(PamkartinkaU)
-                        Else
-                            IO.File.Copy(PamkartinkaU, put & FileIO.FileSystem.GetName(PamkartinkaU), True)
-                            Первоначальная_База.DataGridView8.Item(4, bnomerU).Value = FileIO.FileSystem.GetName(PamkartinkaU)
-                        End If
+                        Первоначальная_База.DataGridView8.Item(4, bnomerU).Value = КартинкаВПапку(PamkartinkaU)
                     Else
                         Первоначальная_База.DataGridView8.Item(4, bnomerU).Value = ""
                     End If
@@ -310,7 +294,7 @@ Partial Public Class Редактор_траншеи
             Dim mestonahZU As String = ""
             Try
                 If PamkartinkaU <> "" Then
-                    mestonahZU = FileIO.FileSystem.GetName(PamkartinkaU)
+                    mestonahZU = КартинкаВПапку(PamkartinkaU)
                 Else
                     mestonahZU = ""
                 End If
@@ -366,7 +350,6 @@ Partial Public Class Редактор_траншеи
                 ' that type.
                 newRow(2) = Вид
                 newRow(3) = strokakabel
-                ' Only the file name is stored. This handler copies no picture file into put.
                 newRow(4) = mestonahZU
                 newRow(5) = strokakabelbaseNEW
                 newRow(6) = ""
@@ -413,6 +396,8 @@ Partial Public Class Редактор_траншеи
             MsgBox("Котлован не сохранен, обратитесь к разработчику!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
 
 
+        Finally
+            Me.Enabled = True ' disabled for the name dialog: every way out enables it again
         End Try
 
 

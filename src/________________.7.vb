@@ -74,28 +74,8 @@ Partial Public Class Редактор_траншеи
                 ' first save it holds the same path, so later saves only record the file name.
                 If PamkartinkaOLD = "" Then
                     If Pamkartinka <> "" Then
-                        ' put is joined to the file name with no separator, so it must end with
-                        ' one.
-                        If System.IO.File.Exists(put & FileIO.FileSystem.GetName(Pamkartinka)) Then
-                            Dim cc As Integer = 1
-                            Dim gggg As String = FileIO.FileSystem.GetName(Pamkartinka)
-                            ' If the name is taken, a counter is put in front until a free name is
-                            ' found. For example, if pic.png and 1pic.png exist, the file is
-                            ' copied as 2pic.png.
-                            While System.IO.File.Exists(put & FileIO.FileSystem.GetName(gggg))
-                                'добавлять к полуимени файла +1 
-                                gggg = cc & FileIO.FileSystem.GetName(Pamkartinka)
-                                cc = cc + 1
-                            End While
-                            System.IO.File.Copy(Pamkartinka, put & gggg)
-                            'ОТМЕЧАЕМ в ПОЛЕ 4 из Первоначальная_База Таблица Трасса в первом файле ИМЯ КАРТИНКИ, КОТОРУЮ НАДО ПОКАЗЫВАТЬ 
-                            Первоначальная_База.DataGridView8.Item(4, bnomer).Value = FileIO.FileSystem.GetName(put & gggg)
-                            Первоначальная_База.DataGridView8.Item(4, bnomer).Value = FileIO.FileSystem.GetName(Pamkartinka)
-                        Else
-                            System.IO.File.Copy(Pamkartinka, put & FileIO.FileSystem.GetName(Pamkartinka), True)
-                            'ОТМЕЧАЕМ в ПОЛЕ 4 из Блок таблицы ИМЯ КАРТИНКИ, КОТОРУЮ НАДО ПОКАЗЫВАТЬ 
-                            Первоначальная_База.DataGridView8.Item(4, bnomer).Value = FileIO.FileSystem.GetName(Pamkartinka)
-                        End If
+                        'ОТМЕЧАЕМ в ПОЛЕ 4 из Блок таблицы ИМЯ КАРТИНКИ, КОТОРУЮ НАДО ПОКАЗЫВАТЬ 
+                        Первоначальная_База.DataGridView8.Item(4, bnomer).Value = КартинкаВПапку(Pamkartinka)
                     Else
                         'ОТМЕЧАЕМ в ПОЛЕ 4 из Блок таблицы ИМЯ КАРТИНКИ, КОТОРУЮ НАДО ПОКАЗЫВАТЬ 
                         Первоначальная_База.DataGridView8.Item(4, bnomer).Value = ""
@@ -227,6 +207,29 @@ Partial Public Class Редактор_траншеи
             MsgBox("Траншея не сохранена, обратитесь к разработчику!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
         End Try
     End Sub
+    ''' <summary>
+    ''' Copies a newly chosen picture into put and gives the copy's file name, the name field 4 keeps (Сохранить and
+    ''' Сохранить как of every tab). Pamkartinka then points at the copy, as for a record read back.
+    ''' </summary>
+    Private Function КартинкаВПапку(ByRef Pamkartinka As String) As String
+        ' put is joined to the file name with no separator, so it must end with one.
+        Dim gggg As String = FileIO.FileSystem.GetName(Pamkartinka)
+        If System.IO.File.Exists(put & gggg) Then
+            Dim cc As Integer = 1
+            ' If the name is taken, a counter is put in front until a free name is found. For
+            ' example, if pic.png and 1pic.png exist, the file is copied as 2pic.png.
+            While System.IO.File.Exists(put & FileIO.FileSystem.GetName(gggg))
+                'добавлять к полуимени файла +1 
+                gggg = cc & FileIO.FileSystem.GetName(Pamkartinka)
+                cc = cc + 1
+            End While
+            System.IO.File.Copy(Pamkartinka, put & gggg)
+        Else
+            System.IO.File.Copy(Pamkartinka, put & gggg, True)
+        End If
+        Pamkartinka = put & gggg
+        Return gggg
+    End Function
 
     ''' <summary>
     ''' Adds the current settings as a new trench row under a name taken from the Кабель_название
@@ -293,8 +296,7 @@ Partial Public Class Редактор_траншеи
             Dim nimkartinki As String = ""
             Try
                 If Pamkartinka <> "" Then
-                    ' Only the file name is stored, and no copy into put is made here.
-                    nimkartinki = FileIO.FileSystem.GetName(Pamkartinka)
+                    nimkartinki = КартинкаВПапку(Pamkartinka)
                 Else
                     nimkartinki = ""
                 End If
@@ -391,6 +393,8 @@ Partial Public Class Редактор_траншеи
 
         Catch ex As Exception
             MsgBox("Траншея не сохранена, обратитесь к разработчику!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+        Finally
+            Me.Enabled = True ' disabled for the name dialog: every way out enables it again
         End Try
     End Sub
 
