@@ -146,10 +146,10 @@ Public Class ТраншеяTests
         Assert.Equal("q", r.DataGridView2U.Item(10, 0).Value)
         r.Hide() : row.Delete()
     End Sub
-    ' A picture file for the record, answered in the file dialog that the tab's Button11 opens.
-    Private Shared Sub Картинка(r As Редактор_траншеи, b As Button)
-        Dim png = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName() & ".png")
-        Using bmp As New Drawing.Bitmap(4, 4) : bmp.Save(png, Drawing.Imaging.ImageFormat.Png) : End Using
+    ' A picture file for the record (png, w pixels wide), answered in the file dialog that the tab's Button11 opens.
+    Private Shared Sub Картинка(r As Редактор_траншеи, b As Button, Optional png As String = Nothing, Optional w As Integer = 4)
+        If png Is Nothing Then png = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName() & ".png")
+        Using bmp As New Drawing.Bitmap(w, w) : bmp.Save(png, Drawing.Imaging.ImageFormat.Png) : End Using
         Dim bf = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
         Ответить(Function(o) o.GetType().Name = "DialogForm", Sub(o)
                                                                 Dim d = o.GetType().GetField("owner", bf).GetValue(o)
@@ -198,6 +198,45 @@ Public Class ТраншеяTests
         Assert.Equal({"Слой", "Труба", "Труба"}, g)
         Assert.NotNull(r.PictureBox1.Image)
         Assert.EndsWith(".png", CStr(Поле(nm, "Открытая траншея", 4)))
+        r.Hide()
+    End Sub
+
+    ' Job: an open trench and a joint pit given pictures of one file name from two folders each reopen with their own.
+    <Fact>
+    Public Sub КартинкиОдногоИмениПереоткрываютсяСвоими()
+        Старт()
+        Dim r = ZENTATIX.My.MyProject.Forms.Редактор_траншеи
+        r.Show()
+        Dim nm = "К-" & IO.Path.GetRandomFileName(), pic = nm & ".png"
+        Dim d1 = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), nm & "1")).FullName
+        Dim d2 = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), nm & "2")).FullName
+        Назвать(nm) : Клик(r.Button1)
+        Картинка(r, r.Button11, IO.Path.Combine(d1, pic), 4)
+        Да() : Клик(r.Button2)
+        r.ComboBox1U.SelectedIndex = -1 : Назвать(nm) : Клик(r.Button1U)
+        Картинка(r, r.Button11U, IO.Path.Combine(d2, pic), 6)
+        Да() : Клик(r.Button2U)
+        Assert.Equal(pic, Поле(nm, "Открытая траншея", 4)) : Assert.Equal("1" & pic, Поле(nm, "Муфта", 4))
+        Assert.True(IO.File.Exists(r.put & "1" & pic))
+        r.ComboBox1.SelectedItem = "Траншея типовая" : r.ComboBox1.SelectedItem = nm
+        r.ComboBox1U.SelectedIndex = -1 : r.ComboBox1U.SelectedItem = nm
+        Assert.Equal(4, r.PictureBox1.Image.Width) : Assert.Equal(6, r.PictureBox1U.Image.Width)
+        r.Hide()
+    End Sub
+    ' Job: «Сохранить как» with a newly chosen picture leaves the editor usable; the new record reopens with the picture.
+    <Fact>
+    Public Sub СохранитьКакСНовойКартинкой()
+        Старт()
+        Dim r = ZENTATIX.My.MyProject.Forms.Редактор_траншеи
+        r.Show()
+        Dim nm = "Т-" & IO.Path.GetRandomFileName()
+        r.ComboBox1.SelectedItem = "Траншея типовая"
+        Картинка(r, r.Button11, Nothing, 5)
+        Назвать(nm) : Да() : Клик(r.Button3)
+        Assert.True(r.Enabled)
+        Assert.True(IO.File.Exists(r.put & CStr(Поле(nm, "Открытая траншея", 4))))
+        r.ComboBox1.SelectedItem = "Траншея типовая" : r.ComboBox1.SelectedItem = nm
+        Assert.Equal(5, r.PictureBox1.Image.Width)
         r.Hide()
     End Sub
 
