@@ -212,6 +212,8 @@ Partial Public Class Редактор_траншеи
     ''' Сохранить как of every tab). Pamkartinka then points at the copy, as for a record read back.
     ''' </summary>
     Private Function КартинкаВПапку(ByRef Pamkartinka As String) As String
+        ' A record's own picture, read back from put, is not copied again.
+        If Pamkartinka = put & FileIO.FileSystem.GetName(Pamkartinka) Then Return FileIO.FileSystem.GetName(Pamkartinka)
         ' put is joined to the file name with no separator, so it must end with one.
         Dim gggg As String = FileIO.FileSystem.GetName(Pamkartinka)
         If System.IO.File.Exists(put & gggg) Then
