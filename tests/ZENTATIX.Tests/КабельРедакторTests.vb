@@ -114,12 +114,8 @@ Public Class КабельРедакторTests
     ' "МУФТА", and РАССТАВИТЬ puts its marker at the joint, the end of the first span.
     <Fact>
     Public Sub RouteJointIsPlaced()
-        Dim h As New List(Of String)
-        Dim d = Трасса(h, "Муфта")
-        d.HandleToObject(h(1)).GetAttributes()(5).TextString = "М-1"
-        Dim f = Редактор()
-        Answer("OK", 1)
-        f.ToolStripButton1.PerformClick()
+        Dim h As New List(Of String), d As Object = Nothing
+        Dim f = ТрассаСМуфтой(h, d)
         f.ToolStripButton15.PerformClick()
         Dim m = ZENTATIX.My.MyProject.Forms.Кабель_редактор11
         Dim r = m.DataGridView1.Rows.Cast(Of DataGridViewRow).Single(Function(x) (x.Cells(4).Value & "").Contains("МУФТА"))
@@ -134,6 +130,16 @@ Public Class КабельРедакторTests
         m.Hide() : f.Hide()
         Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", Nothing)
     End Sub
+
+    ' The route of КЛ1 with joint М-1 starting its second span (d, h as Трасса gives them), loaded into the editor.
+    Private Shared Function ТрассаСМуфтой(h As List(Of String), ByRef d As Object) As ZENTATIX.Кабель_редактор
+        d = Трасса(h, "Муфта")
+        d.HandleToObject(h(1)).GetAttributes()(5).TextString = "М-1"
+        Dim f = Редактор()
+        Answer("OK", 1)
+        f.ToolStripButton1.PerformClick()
+        Return f
+    End Function
 
     ' The editor's rows of line КЛ1 ticked: a span of 100 m, then joint М-1 with its span of 200 m.
     Private Shared Function СМуфтой() As ZENTATIX.Кабель_редактор
@@ -243,12 +249,8 @@ Public Class КабельРедакторTests
     ' closed crossings are numbered.
     <Fact>
     Public Sub JointsAreNumbered()
-        Dim h As New List(Of String)
-        Dim d = Трасса(h, "Муфта")
-        d.HandleToObject(h(1)).GetAttributes()(5).TextString = "М-1"
-        Dim f = Редактор()
-        Answer("OK", 1)
-        f.ToolStripButton1.PerformClick()
+        Dim h As New List(Of String), d As Object = Nothing
+        Dim f = ТрассаСМуфтой(h, d)
         f.ToolStripTextBox6.Text = "7"
         f.ToolStripMenuItem2.PerformClick()
         Assert.Equal({"М-7", "М-7"}, {f.DataGridView1.Item(14, 1).Value, d.HandleToObject(h(1)).GetAttributes()(5).TextString})

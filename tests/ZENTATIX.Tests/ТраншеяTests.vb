@@ -8,6 +8,13 @@ Public Class ТраншеяTests
         If Not f.Visible Then f.MOZHNO10 = 1 : f.Show()
         Return f
     End Function
+    ' Редактор_траншеи shown, from the program's start.
+    Private Shared Function ОткрытьРедактор() As Редактор_траншеи
+        Старт()
+        Dim r = ZENTATIX.My.MyProject.Forms.Редактор_траншеи
+        r.Show()
+        Return r
+    End Function
 
     ' Answers the next modal window (a form for which w is true) with a while the caller waits in it.
     Private Shared Sub Ответить(w As Func(Of Form, Boolean), a As Action(Of Form))
@@ -62,9 +69,7 @@ Public Class ТраншеяTests
     ' Remainder of a 1 m × 1 m section after 0,3 m² of layer and two 110 mm pipes.
     <Fact>
     Public Sub ОстатокПлощади()
-        Старт()
-        Dim r = ZENTATIX.My.MyProject.Forms.Редактор_траншеи
-        r.Show()
+        Dim r = ОткрытьРедактор()
         r.ComboBox1.SelectedItem = "Траншея типовая"
         r.ComboBox8.SelectedItem = "Грунт местный" : r.TextBox1.Text = "1,0"
         r.ComboBox5.SelectedItem = "Песок мелкий" : r.TextBox5.Text = "0,3" : Клик(r.Button8)
@@ -94,9 +99,7 @@ Public Class ТраншеяTests
     ' A layer of area goes to the trench spec as м² in column 2; the group list narrows the items.
     <Fact>
     Public Sub СлойПлощадьюВСпецификациюТраншеи()
-        Старт()
-        Dim r = ZENTATIX.My.MyProject.Forms.Редактор_траншеи
-        r.Show()
+        Dim r = ОткрытьРедактор()
         r.ComboBox1.SelectedItem = "Траншея типовая"
         r.ToolStripButton3.PerformClick()
         Dim d = ZENTATIX.My.MyProject.Forms.Добавить_КЛ
@@ -113,9 +116,7 @@ Public Class ТраншеяTests
     ' "ДОБАВИТЬ" of the joint section sends the item to its spec grid (Varint 4) and the editor is enabled again.
     <Fact>
     Public Sub ПозицияВСпецификациюМуфты()
-        Старт()
-        Dim r = ZENTATIX.My.MyProject.Forms.Редактор_траншеи
-        r.Show()
+        Dim r = ОткрытьРедактор()
         Dim n = r.DataGridView2U.RowCount
         r.ToolStripButton20.PerformClick()
         Dim d = ZENTATIX.My.MyProject.Forms.Добавить_КЛ
@@ -180,9 +181,7 @@ Public Class ТраншеяTests
     ' Job: an open trench with a layer, two pipes and a picture, saved, comes back with all of them.
     <Fact>
     Public Sub ТраншеяСТрубамиИКартинкойПереоткрывается()
-        Старт()
-        Dim r = ZENTATIX.My.MyProject.Forms.Редактор_траншеи
-        r.Show()
+        Dim r = ОткрытьРедактор()
         Dim nm = "Т-" & IO.Path.GetRandomFileName()
         Назвать(nm) : Клик(r.Button1)
         r.TextBox1.Text = "1" : r.TextBox2.Text = "1" : r.TextBox3.Text = "1"
@@ -204,9 +203,7 @@ Public Class ТраншеяTests
     ' Job: an open trench and a joint pit given pictures of one file name from two folders each reopen with their own.
     <Fact>
     Public Sub КартинкиОдногоИмениПереоткрываютсяСвоими()
-        Старт()
-        Dim r = ZENTATIX.My.MyProject.Forms.Редактор_траншеи
-        r.Show()
+        Dim r = ОткрытьРедактор()
         Dim nm = "К-" & IO.Path.GetRandomFileName(), pic = nm & ".png"
         Dim d1 = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), nm & "1")).FullName
         Dim d2 = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), nm & "2")).FullName
@@ -226,9 +223,7 @@ Public Class ТраншеяTests
     ' Job: «Сохранить как» with a newly chosen picture leaves the editor usable; the new record reopens with the picture.
     <Fact>
     Public Sub СохранитьКакСНовойКартинкой()
-        Старт()
-        Dim r = ZENTATIX.My.MyProject.Forms.Редактор_траншеи
-        r.Show()
+        Dim r = ОткрытьРедактор()
         Dim nm = "Т-" & IO.Path.GetRandomFileName()
         r.ComboBox1.SelectedItem = "Траншея типовая"
         Картинка(r, r.Button11, Nothing, 5)
@@ -246,9 +241,7 @@ Public Class ТраншеяTests
     <InlineData("U", "Муфта", "DataGridView2U")>
     <InlineData("G", "Закрытый переход", "DataGridView2G")>
     Public Sub ВидСохраняетсяИПереоткрывается(x As String, вид As String, сетка As String)
-        Старт()
-        Dim r = ZENTATIX.My.MyProject.Forms.Редактор_траншеи
-        r.Show()
+        Dim r = ОткрытьРедактор()
         Dim nm = x & "-" & IO.Path.GetRandomFileName(), nm2 = nm & "-2"
         Dim c1 = CType(Имя(r, "ComboBox1" & x), ComboBox), g = CType(Имя(r, сетка), DataGridView)
         c1.SelectedIndex = -1 : Назвать(nm) : Клик(Имя(r, "Button1" & x))
@@ -282,9 +275,7 @@ Public Class ТраншеяTests
     ' Job: a metal record made (Button26) takes a slab with N 3, is saved, reopens with N 3, is saved as (Button28) and deleted.
     <Fact>
     Public Sub МеталлСохраняетсяИУдаляется()
-        Старт()
-        Dim r = ZENTATIX.My.MyProject.Forms.Редактор_траншеи
-        r.Show()
+        Dim r = ОткрытьРедактор()
         Dim nm = "M-" & IO.Path.GetRandomFileName(), nm2 = nm & "-2"
         r.ComboBox1M.SelectedIndex = -1 : Назвать(nm) : Клик(r.Button26)
         Assert.Equal(nm, r.ComboBox1M.Text)
