@@ -342,7 +342,8 @@ Partial Public Class Кабель_основная
                             Catch
                             End Try
                             START.Update()
-                            TextBox3.Text = CInt(TextBox3.Text) + 1 'Счетчик размещенных блоков
+                            ' The end point takes the current number and leaves the counter where it is.
+                            If Not konec Then TextBox3.Text = CInt(TextBox3.Text) + 1 'Счетчик размещенных блоков
                             TextBox3M.Text = TextBox3.Text
                             TextBox3G.Text = TextBox3.Text
                             starBlock = START 'Обработка текущего блока

@@ -270,6 +270,8 @@ Public Class КабельРедакторTests
         Answer("OK", 1)
         f.ToolStripButton1.PerformClick()
         Assert.Equal({"100,00", "50,00", "10,00", "40,00", "0"}, From r As DataGridViewRow In f.DataGridView1.Rows Select CStr(r.Cells(8).Value))
+        ' The joint takes number 3, the one the lay's end point held: the route reads 1 to 5 without a gap.
+        Assert.Equal("1,2,3,4,5", String.Join(",", From r As DataGridViewRow In f.DataGridView1.Rows Select CStr(r.Cells(3).Value)))
         f.ToolStripButton15.PerformClick()
         Dim m = ZENTATIX.My.MyProject.Forms.Кабель_редактор11
         m.ToolStripTextBox1.Text = "4"
