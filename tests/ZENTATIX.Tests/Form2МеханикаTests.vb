@@ -61,12 +61,7 @@ Public Class Form2МеханикаTests
         f.DataGridView8.Rows.Clear() : f.DOBPROVOD("АС 50/8", True, "1")
         GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.DataGridView8, {New DataGridViewCellEventArgs(2, 0)})
         f.DataGridView50.Rows.Clear() : f.DataGridView50.Rows.Add("1", "0", "300", "1")
-        Dim p = {"195", "9,6", "48,2", "8,04", "-60", "90", "-20", "82500", "0,0000192", "17,1", "135", "90"}
-        f.DataGridView9.Rows.Clear()
-        For i = 0 To 11 : f.DataGridView9.Rows.Add(If(i = 10, "Допустимое напряжение Gmax и Gtmin, МПа (ПУЭ т.2.5.7)", "п" & i), p(i)) : Next
-        Dim k = {"6", "1", "1", "1,1", "1", "1", "1,6", "1"}
-        f.DataGridView14.Rows.Clear()
-        For i = 0 To 7 : f.DataGridView14.Rows.Add("к" & i, k(i)) : Next
+        МеханикаTests.АС50(f.DataGridView9, f.DataGridView14)
         f.TextBox1.Text = "40" : f.TextBox2.Text = "-50" : f.TextBox3.Text = "10" : f.TextBox34.Text = "-5" : f.TextBox15.Text = "-5"
         f.TextBox4.Text = "25" : f.TextBox5.Text = "500" : f.TextBox6.Text = "10" : f.ComboBox1.SelectedIndex = 1
         Dim t = Да(seen)

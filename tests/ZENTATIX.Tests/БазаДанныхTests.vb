@@ -336,12 +336,7 @@ Public Class БазаДанныхTests
     Public Sub ВедомостьРаботКопируетсяИВставляется()
         Dim own = База(П1, О1)
         Try
-            Form1Из(own)
-            Dim f = ZENTATIX.My.MyProject.Forms.База_данных
-            f.Show()
-            f.ListBox1.SelectedIndex = 0
-            f.ListBox3.SelectedItem = "О1"
-            f.ToolStripButton13.PerformClick()
+            Dim f = Опора(own)
             Dim g = f.DataGridView7
             g.Rows.Clear()
             f.ToolStripButton26.PerformClick()

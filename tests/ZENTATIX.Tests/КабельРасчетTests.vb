@@ -137,20 +137,7 @@ Public Class КабельРасчетTests
     ' Line КЛ1 in the drawing (spans of 100 and 200 m and its end point) gives the section lengths.
     <Fact>
     Public Sub RouteLengthsFromTheDrawing()
-        Dim dwg = IO.Path.Combine(IO.Path.GetTempPath(), "kl1.dwg")
-        IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Файлы", "Шаблон_кабель.dwg"), dwg, True)
-        Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", dwg)
-        Dim d = CreateObject("AutoCAD.Application").ActiveDocument
-        d.Layers.Add("КЛ1")
-        Dim x = 0.0
-        For Each n In {1, 2, 3}
-            Dim b = d.ModelSpace.InsertBlock(New Double() {x, 0, 0}, "Кабельная линия", 1, 1, 1, 0)
-            b.Layer = "КЛ1"
-            b.GetAttributes()(0).TextString = CStr(n)
-            b.GetDynamicBlockProperties()(3).Value = 100.0 * n
-            b.GetDynamicBlockProperties()(8).Value = If(n = 3, "15) Точка", "1) 1 Линия")
-            x += 100 * n
-        Next
+        КабельРедакторTests.Трасса(New List(Of String), "Кабельная линия")
         Dim f = Форма()
         Dim p As Control = f.Button2
         Do While p IsNot Nothing

@@ -91,7 +91,7 @@ Public Class КабельРедакторTests
 
     ' A drawing from the cable template with line КЛ1: spans of 100 and 200 m (the second one a block of that
     ' type) and its end point; h gets the blocks' handles.
-    Private Shared Function Трасса(h As List(Of String), второй As String) As Object
+    Friend Shared Function Трасса(h As List(Of String), второй As String) As Object
         Dim dwg = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName() & ".dwg")
         IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Файлы", "Шаблон_кабель.dwg"), dwg, True)
         Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", dwg)

@@ -18,14 +18,18 @@ Public Class МеханикаTests
         m.TextBox32.Text = "60" : m.TextBox20.Text = "9" : m.TextBox28.Text = "9" : m.TextBox26.Text = "0" : m.TextBox27.Text = "0" : m.TextBox30.Text = "1"
         m.DataGridView8.Rows.Clear() : m.DataGridView8.Rows.Add(Nothing, "АС 50/8", Nothing, True, "1", "")
         m.DataGridView50.Rows.Clear() : m.DataGridView50.Rows.Add("АС 50/8", "0", "300", "1")
-        Dim p = {"195", "9,6", "48,2", "8,04", "-60", "90", "-20", "82500", "0,0000192", "17,1", "135", "90"}
-        m.DataGridView9.Rows.Clear()
-        For i = 0 To 11 : m.DataGridView9.Rows.Add(If(i = 10, "Допустимое напряжение Gmax и Gtmin, МПа (ПУЭ т.2.5.7)", "п" & i), p(i)) : Next
-        Dim k = {"6", "1", "1", "1,1", "1", "1", "1,6", "1"}
-        m.DataGridView14.Rows.Clear()
-        For i = 0 To 7 : m.DataGridView14.Rows.Add("к" & i, k(i)) : Next
+        АС50(m.DataGridView9, m.DataGridView14)
         Return m
     End Function
+    ' АС 50/8's data (DataGridView9) and the load factors (DataGridView14), for Механика's and Form2's grids alike.
+    Friend Shared Sub АС50(g9 As DataGridView, g14 As DataGridView)
+        Dim p = {"195", "9,6", "48,2", "8,04", "-60", "90", "-20", "82500", "0,0000192", "17,1", "135", "90"}
+        g9.Rows.Clear()
+        For i = 0 To 11 : g9.Rows.Add(If(i = 10, "Допустимое напряжение Gmax и Gtmin, МПа (ПУЭ т.2.5.7)", "п" & i), p(i)) : Next
+        Dim k = {"6", "1", "1", "1,1", "1", "1", "1,6", "1"}
+        g14.Rows.Clear()
+        For i = 0 To 7 : g14.Rows.Add("к" & i, k(i)) : Next
+    End Sub
 
     ' Form2's calculation fills the results, the stresses and sags and the mounting table of Механика.
     <Fact>
