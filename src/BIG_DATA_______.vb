@@ -121,6 +121,7 @@ Public Class BIG_DATA__Буфер
             BIG_DATA.DataGridView100.Columns(4).Visible = True
             BIG_DATA.DataGridView100.Columns(5).Visible = False
             BIG_DATA.DataGridView100.Columns(7).Visible = False
+            BIG_DATA.DataGridView100.Columns(8).Visible = False
             BIG_DATA.DataGridView100.Columns(34).Visible = False
             BIG_DATA.DataGridView100.Columns(35).Visible = False
             BIG_DATA.DataGridView100.Columns(36).Visible = False
