@@ -199,9 +199,9 @@ Partial Public Class База_данных
                         PictureBox_4T.Visible = True
                     End If
                     ' Comparing a String with a Double converts the text to Double and compares
-                    ' the numbers. Empty or non-numeric text throws here, so the outer catch
-                    ' leaves Label43 in its previous colour.
-                    If TextBox32.Text < TextBox28.Text * 1000 Then
+                    ' the numbers. Empty text turns the label red. Non-numeric text throws here,
+                    ' so the outer catch leaves Label43 in its previous colour.
+                    If TextBox32.Text = "" OrElse TextBox32.Text < TextBox28.Text * 1000 Then
                         Label43.ForeColor = Color.DarkRed
                     Else
                         Label43.ForeColor = Color.Black
@@ -217,7 +217,7 @@ Partial Public Class База_данных
                     End If
                     ' Single-length types use TextBox28 * 1000 as the minimum. For example, "2"
                     ' gives 2000.
-                    If TextBox32.Text < TextBox28.Text * 1000 Then
+                    If TextBox32.Text = "" OrElse TextBox32.Text < TextBox28.Text * 1000 Then
                         Label43.ForeColor = Color.DarkRed
                     Else
                         Label43.ForeColor = Color.Black
@@ -230,7 +230,7 @@ Partial Public Class База_данных
                     Else
                         PictureBox_6K.Visible = True
                     End If
-                    If TextBox32.Text < TextBox28.Text * 1000 Then
+                    If TextBox32.Text = "" OrElse TextBox32.Text < TextBox28.Text * 1000 Then
                         Label43.ForeColor = Color.DarkRed
                     Else
                         Label43.ForeColor = Color.Black
@@ -255,7 +255,7 @@ Partial Public Class База_данных
                     End If
                     ' Type 6 uses the same (TextBox28 + TextBox10) * 500 minimum as the two-length
                     ' types, but checks only the first length.
-                    If TextBox32.Text < TextBox28.Text * 500 + TextBox10.Text * 500 Then
+                    If TextBox32.Text = "" OrElse TextBox32.Text < TextBox28.Text * 500 + TextBox10.Text * 500 Then
                         Label43.ForeColor = Color.DarkRed
                     Else
                         Label43.ForeColor = Color.Black
@@ -268,7 +268,7 @@ Partial Public Class База_данных
                     Else
                         PictureBox_7K.Visible = True
                     End If
-                    If TextBox32.Text < TextBox28.Text * 1000 Then
+                    If TextBox32.Text = "" OrElse TextBox32.Text < TextBox28.Text * 1000 Then
                         Label43.ForeColor = Color.DarkRed
                     Else
                         Label43.ForeColor = Color.Black
@@ -281,7 +281,7 @@ Partial Public Class База_данных
                     Else
                         PictureBox_8K.Visible = True
                     End If
-                    If TextBox32.Text < TextBox28.Text * 1000 Then
+                    If TextBox32.Text = "" OrElse TextBox32.Text < TextBox28.Text * 1000 Then
                         Label43.ForeColor = Color.DarkRed
                     Else
                         Label43.ForeColor = Color.Black
@@ -294,7 +294,7 @@ Partial Public Class База_данных
                     Else
                         PictureBox_9K.Visible = True
                     End If
-                    If TextBox32.Text < TextBox28.Text * 1000 Then
+                    If TextBox32.Text = "" OrElse TextBox32.Text < TextBox28.Text * 1000 Then
                         Label43.ForeColor = Color.DarkRed
                     Else
                         Label43.ForeColor = Color.Black
@@ -342,9 +342,9 @@ Partial Public Class База_данных
                             PictureBox_11TK.Visible = True
                         End If
                     End If
-                    ' The label turns red if either length is below the minimum. Unlike type 10,
-                    ' an empty box here throws instead of turning the label red.
-                    If TextBox32.Text < TextBox28.Text * 500 + TextBox10.Text * 500 Or TextBox33.Text < TextBox28.Text * 500 + TextBox10.Text * 500 Then
+                    ' The label turns red if either length is below the minimum. As with type 10,
+                    ' an empty box turns the label red.
+                    If TextBox32.Text = "" OrElse (TextBox32.Text < TextBox28.Text * 500 + TextBox10.Text * 500 Or TextBox33.Text < TextBox28.Text * 500 + TextBox10.Text * 500) Then
                         Label43.ForeColor = Color.DarkRed
                     Else
                         Label43.ForeColor = Color.Black
@@ -365,7 +365,7 @@ Partial Public Class База_данных
                             PictureBox_12TK.Visible = True
                         End If
                     End If
-                    If TextBox32.Text < TextBox28.Text * 500 + TextBox10.Text * 500 Then
+                    If TextBox32.Text = "" OrElse TextBox32.Text < TextBox28.Text * 500 + TextBox10.Text * 500 Then
                         Label43.ForeColor = Color.DarkRed
                     Else
                         Label43.ForeColor = Color.Black
@@ -380,7 +380,7 @@ Partial Public Class База_данных
                     End If
                     ' Type 13 checks both lengths against the single-length minimum of TextBox28 *
                     ' 1000.
-                    If TextBox32.Text < TextBox28.Text * 1000 Or TextBox33.Text < TextBox28.Text * 1000 Then
+                    If TextBox32.Text = "" OrElse (TextBox32.Text < TextBox28.Text * 1000 Or TextBox33.Text < TextBox28.Text * 1000) Then
                         Label43.ForeColor = Color.DarkRed
                     Else
                         Label43.ForeColor = Color.Black
