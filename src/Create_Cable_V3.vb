@@ -777,7 +777,7 @@ Partial Public Class Экспресс_панель
                     Try
                         ' Here column 3 is both compared and reported.
                         For N1 = 0 To DataGridView10.RowCount - 2
-                            If ITOG_STRING_3.Contains(" " + DataGridView10.Item(2, N1).Value + " ") = False Then
+                            If ITOG_STRING_3.Contains(" " + DataGridView10.Item(3, N1).Value + " ") = False Then
                                 For N2 = N1 + 1 To DataGridView10.RowCount - 1
                                     If DataGridView10.Item(3, N1).Value = DataGridView10.Item(3, N2).Value Then
                                         ITOG_STRING_3 = ITOG_STRING_3 + " " + DataGridView10.Item(3, N1).Value + " "
