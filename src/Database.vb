@@ -88,13 +88,16 @@ Partial Public Class База_данных
                             Catch ex As Exception
 
                             End Try
+                            Dim oldImage2 As Image = PictureBox2.Image
+                            Dim oldImage3 As Image = PictureBox3.Image
                             Try
-                                ' Both picture boxes load the same file, each with its own
-                                ' Image.FromFile call, and kartinka keeps the full path. Any load
+                                ' Both picture boxes show the same image, loaded once from the
+                                ' file, and kartinka keeps the full path. Any load
                                 ' failure clears both boxes and kartinka together, so they never
                                 ' disagree.
-                                PictureBox2.Image = Image.FromFile(put + Form1.Database1DataSet1.Опора.Rows(i).Item(13))
-                                PictureBox3.Image = Image.FromFile(put + Form1.Database1DataSet1.Опора.Rows(i).Item(13))
+                                Dim img As Image = Image.FromFile(put + Form1.Database1DataSet1.Опора.Rows(i).Item(13))
+                                PictureBox2.Image = img
+                                PictureBox3.Image = img
                                 kartinka = put + Form1.Database1DataSet1.Опора.Rows(i).Item(13)
                             Catch ex As Exception
                                 Try
@@ -105,6 +108,8 @@ Partial Public Class База_данных
 
                                 End Try
                             End Try
+                            If oldImage2 IsNot Nothing AndAlso oldImage2 IsNot PictureBox2.Image Then oldImage2.Dispose()
+                            If oldImage3 IsNot Nothing AndAlso oldImage3 IsNot oldImage2 AndAlso oldImage3 IsNot PictureBox3.Image Then oldImage3.Dispose()
                             Try
                                 NomerOpora = Form1.Database1DataSet1.Опора.Rows(i).Item(0)
                                 DataGridView2.Item(0, 0).Value = "Типовой проект"
@@ -181,12 +186,12 @@ Partial Public Class База_данных
                                                 Next
                                             Else
 
-                                                comboboxx = DirectCast(DataGridView100.Item(0, 0), DataGridViewComboBoxCell)
                                                 DataGridView100.Rows.AddCopy(0)
+                                                comboboxx = DirectCast(DataGridView100.Rows(j).Cells(0), DataGridViewComboBoxCell)
                                             End If
 
 
-                                            ' comboboxx always points at row 0's cell. A stored
+                                            ' comboboxx points at the current row's cell. A stored
                                             ' wire name that is not in the catalog list is added
                                             ' to that list before it is assigned. A
                                             ' DataGridViewComboBoxCell whose value is missing from
@@ -221,8 +226,8 @@ Partial Public Class База_данных
                                                 Next
                                             Else
 
-                                                comboboxx2 = DirectCast(DataGridView200.Item(0, 0), DataGridViewComboBoxCell)
                                                 DataGridView200.Rows.AddCopy(0)
+                                                comboboxx2 = DirectCast(DataGridView200.Rows(j).Cells(0), DataGridViewComboBoxCell)
                                             End If
 
 
