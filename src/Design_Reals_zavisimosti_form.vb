@@ -64,7 +64,8 @@ Partial Public Class Кабель_основная
                 AcadApp.Update()
 
             Catch ex As Exception
-
+                MsgBox("Ошибка: " & ex.Message, MsgBoxStyle.Critical + TopMostMsg, titlee)
+                Exit Sub
             End Try
             Try
 
@@ -97,8 +98,8 @@ Partial Public Class Кабель_основная
                 Next
 
                 ' Pipes are ordered against the handles still held in korp from the first pass, so
-                ' korp must not be reassigned before this call. If the first pass failed, korp is
-                ' empty.
+                ' korp must not be reassigned before this call. If the first pass failed, this pass
+                ' does not run.
                 Activdoc.SendCommand("ПОРЯДОК" & vbCr & korp2 & vbCr & "П" & vbCr & korp & vbCr)
                 korp = korp2
                 AcadApp.Update()
@@ -112,7 +113,7 @@ Partial Public Class Кабель_основная
                 End Try
 
             Catch ex As Exception
-
+                MsgBox("Ошибка: " & ex.Message, MsgBoxStyle.Critical + TopMostMsg, titlee)
             End Try
         End If
     End Sub
