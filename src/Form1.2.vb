@@ -381,11 +381,10 @@ Partial Public Class Редактор
 
                         'ПЕРЕИМЕНОВЫВАЕМ СЛОЙ
                         Try
-                            ' On success the block goes to the layer named in TextBox1. Only when
-                            ' Layers.Add throws is the row's own layer name (commas turned to
-                            ' dots) assigned.
+                            ' The block goes to the row's own layer name (commas turned to
+                            ' dots), whether or not Layers.Add throws.
                             Dim testlayername = Activdoc.Layers.Add(DataGridView1(5, u).Value.ToString.Replace(",", "."))
-                            Bobj_Uskor.Layer = TextBox1.Text
+                            Bobj_Uskor.Layer = DataGridView1(5, u).Value.ToString.Replace(",", ".")
                         Catch ex As Exception
                             Try
                                 Bobj_Uskor.Layer = DataGridView1(5, u).Value.ToString.Replace(",", ".")
@@ -434,9 +433,9 @@ Partial Public Class Редактор
 
                         'ВНОСИМ МОДИФИКАЦИЮ ТР НТП
                         Try
-                            DataGridView1(28, s).Value = "0"
-                            DataGridView1(29, s).Value = DataGridView1(12, s).Value
-                            DataGridView1(17, s).ToolTipText = "Открыть"
+                            DataGridView1(28, u).Value = "0"
+                            DataGridView1(29, u).Value = DataGridView1(12, u).Value
+                            DataGridView1(17, u).ToolTipText = "Открыть"
 
                         Catch ex As Exception
                         End Try
