@@ -251,24 +251,25 @@ Partial Public Class Редактор
                     objAttribs_2 = obj.GetDynamicBlockProperties()
                     kod01 = objAttribs(1).TextString
                     Try
-                        ' Each pass strips one width code, from "\W" through the first ';' (or '}'
-                        ' when there is no ';'). Example: "\W0.8;Оп.12\Pabc" becomes "Оп.12\Pabc".
+                        ' Each pass strips one width code, from "\W" through the next ';' (or '}'
+                        ' when there is no ';' after it). Example: "\W0.8;Оп.12\Pabc" becomes "Оп.12\Pabc".
                         While (kod01.Contains("\W") = True)
                             Dim pervy As Integer = kod01.IndexOf("\W")
                             Dim vtoroy As Integer
-                            If kod01.Contains(";") Then
-                                vtoroy = kod01.IndexOf(";")
+                            If kod01.IndexOf(";", pervy) >= 0 Then
+                                vtoroy = kod01.IndexOf(";", pervy)
                             Else
-                                vtoroy = kod01.IndexOf("}")
+                                vtoroy = kod01.IndexOf("}", pervy)
                             End If
                             kod01 = kod01.Remove(pervy, vtoroy - pervy + 1)
                         End While
                     Catch
                     End Try
-                    ' The label must contain "\P". Without it, Remove throws here, outside the
-                    ' per-row Try, and no further rows are refreshed. Example: "Оп.12\Pabc"
+                    ' Everything from "\P" on is dropped; a label without "\P" is kept whole.
+                    ' Example: "Оп.12\Pabc"
                     ' becomes "Оп.12".
-                    kod01 = kod01.Remove(kod01.IndexOf("\P"), kod01.Length - kod01.IndexOf("\P")).Replace("{\L", "").Replace("}", "")
+                    If kod01.Contains("\P") Then kod01 = kod01.Remove(kod01.IndexOf("\P"), kod01.Length - kod01.IndexOf("\P"))
+                    kod01 = kod01.Replace("{\L", "").Replace("}", "")
                     ' %%U is the underline control code. It is stripped only for NanoCAD and
                     ' BricsCAD.
                     If progIDstr = "NanoCAD.Application" Or progIDstr = "BricscadApp.AcadApplication" Then
@@ -301,8 +302,8 @@ Partial Public Class Редактор
                             DataGridView1.Item(3, l).ToolTipText = "На трассе: " + Rez34(0)
                             DataGridView1.Item(3, l).Style.BackColor = Color.White
                         Else
-                            DataGridView1.Item(3, l).Value = (mtbt.Replace(mtbt.Substring(0, mtbt.IndexOf(Rez34(0))), ""))
-                            DataGridView1.Item(3, l).ToolTipText = "На трассе: " + (mtbt.Replace(mtbt.Substring(0, mtbt.IndexOf(Rez34(0))), ""))
+                            DataGridView1.Item(3, l).Value = (mtbt.Substring(mtbt.IndexOf(Rez34(0))))
+                            DataGridView1.Item(3, l).ToolTipText = "На трассе: " + (mtbt.Substring(mtbt.IndexOf(Rez34(0))))
                             DataGridView1.Item(3, l).Style.BackColor = Color.White
                         End If
                         DataGridView1.Item(4, l).Value = objAttribs(4).TextString
@@ -474,6 +475,8 @@ Partial Public Class Редактор
                             DataGridView1.Item(35, l).Value = False
                             DataGridView1.Item(36, l).Value = False
                             DataGridView1.Item(37, l).Value = False
+                            DataGridView1.Item(38, l).Value = False
+                            DataGridView1.Item(39, l).Value = False
 
                             If DataGridView1.Item(21, l).Value <> "" And DataGridView1.Item(21, l).Value <> "0" Then
                                 ' Column 21 holds entries separated by '^'. An entry containing
@@ -563,7 +566,7 @@ Partial Public Class Редактор
                         If DataGridView1.Item(0, fff).Style.BackColor = Color.Black Then
                             DataGridView1.Rows.Remove(DataGridView1.Rows(fff))
                             ' Rows below shift up after a removal, so the index is reset.
-                            fff = 0
+                            fff = -1
                         End If
 
                     End If
