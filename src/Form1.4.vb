@@ -47,15 +47,15 @@ Partial Public Class Редактор
                                     If bbv.StartsWith(" ") Then
                                         bbv = bbv.Remove(0, 1)
                                     End If
-                                    Редактор_спецификация.CheckedListBox1.Items.Add(bbv)
+                                    Dim idx As Integer = Редактор_спецификация.CheckedListBox1.Items.Add(bbv)
                                     ' Combo index 0 checks every added item; index n checks only
-                                    ' list position n - 1.
+                                    ' the item at position n - 1 of this row's list.
                                     If ToolStripComboBox1.Text <> "" Then
                                         If ToolStripComboBox1.SelectedIndex = 0 Then
-                                            Редактор_спецификация.CheckedListBox1.SetItemChecked(s, True)
+                                            Редактор_спецификация.CheckedListBox1.SetItemChecked(idx, True)
                                         Else
                                             If s = ToolStripComboBox1.SelectedIndex - 1 Then
-                                                Редактор_спецификация.CheckedListBox1.SetItemChecked(s, True)
+                                                Редактор_спецификация.CheckedListBox1.SetItemChecked(idx, True)
 
                                             End If
                                         End If
@@ -280,9 +280,9 @@ Partial Public Class Редактор
                         zik1 = i
                     End If
                 Next
-                ' The last eligible row is always marked. If none qualified, zik1 stays 0 and row
-                ' 0 is marked instead.
-                DataGridView1.Item(stroka1, zik1).Value = True
+                ' The last eligible row is always marked. If none qualified, no row is marked
+                ' here.
+                If zik = 1 Then DataGridView1.Item(stroka1, zik1).Value = True
                 DataGridView1.ClearSelection()
                 DataGridView1.CurrentCell = Nothing
 
