@@ -722,6 +722,12 @@ Partial Public Class Редактор
             ' 0 + 16 + 4096 gives an OK button, a critical icon and a system-modal box, the same
             ' flags the other messages spell out by name.
             MsgBox("Что-то пошло нетак!!!", 0 + 16 + 4096, "Ошибка")
+            Try
+                If Кабель_редактор.VNssilka = "1" Then
+                    Line_Link1.Close(SaveChanges:=False)
+                End If
+            Catch ex2 As Exception
+            End Try
 
         End Try
 
