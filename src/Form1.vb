@@ -367,11 +367,11 @@ Partial Public Class Редактор
 
                             Try
                                 ' Layer names use "." in place of ",". If Add fails, the block
-                                ' goes straight onto the column 5 name. If Add succeeds, the layer
-                                ' is taken from TextBox1.
+                                ' goes straight onto the column 5 name. If Add succeeds, the block
+                                ' is placed on the added layer.
                                 Dim Newajs = Activdoc.Layers.Add(DataGridView1(5, i).Value.ToString.Replace(",", "."))
 
-                                objectToEdit.Layer = TextBox1.Text
+                                objectToEdit.Layer = DataGridView1(5, i).Value.ToString.Replace(",", ".")
                             Catch ex As Exception
                                 Try
                                     objectToEdit.Layer = DataGridView1(5, i).Value.ToString.Replace(",", ".")
@@ -441,6 +441,7 @@ Partial Public Class Редактор
                             ' Update runs only if nothing above it in this block threw.
                             objectToEdit.Update()
                         Catch ex As Exception
+                            Continue For
                         End Try
                         Try
                             ' The tooltips and the copied columns and Tags record what is now in
