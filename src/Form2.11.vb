@@ -237,7 +237,7 @@ Partial Public Class Form2
                 End If
                 Try
                     ' koff is 1 only while old results are being reset. If the reset throws, the
-                    ' empty Catch skips the line that sets it back to 0.
+                    ' Catch sets it back to 0.
                     koff = 1
 
                     ' A yellow Button1 already means the results are stale and cleared, so the
@@ -305,6 +305,7 @@ Partial Public Class Form2
                     End If
                     koff = 0
                 Catch
+                    koff = 0
                 End Try
 
             End If
@@ -328,6 +329,7 @@ Partial Public Class Form2
                 ' Numeric filtering is attached only for columns 1, 2, 3, 5, 6, 9 and 10. Other
                 ' columns accept any text.
                 If DataGridView1.CurrentCell.ColumnIndex = 1 Or DataGridView1.CurrentCell.ColumnIndex = 2 Or DataGridView1.CurrentCell.ColumnIndex = 3 Or DataGridView1.CurrentCell.ColumnIndex = 5 Or DataGridView1.CurrentCell.ColumnIndex = 6 Or DataGridView1.CurrentCell.ColumnIndex = 9 Or DataGridView1.CurrentCell.ColumnIndex = 10 Then
+                    RemoveHandler DataGridView1.EditingControl.TextChanged, AddressOf CellEditing10
                     AddHandler DataGridView1.EditingControl.TextChanged, AddressOf CellEditing10
                 End If
 
