@@ -127,22 +127,27 @@ Partial Public Class Form2
                         Next
                         ' This finds the smallest wire count among this project's poles; 1000 is
                         ' only a start value. The scan stops at 1. With no matching poles the
-                        ' value stays 1000. A non-numeric count ends the scan with the minimum
-                        ' found so far.
+                        ' value becomes 1. A pole with a non-numeric count is skipped and the
+                        ' scan goes on.
                         Dim kolprovodov As Integer = 1000
-                        Try
-                            For k = 0 To Form1.Database1DataSet1.Опора.Count - 1
+                        Dim naideno As Boolean = False
+                        For k = 0 To Form1.Database1DataSet1.Опора.Count - 1
+                            Try
                                 If Form1.Database1DataSet1.Опора.Rows.Item(k).Item(11) = ComboBox100.Text Then
                                     If CInt(Form1.Database1DataSet1.Опора.Rows.Item(k).Item(3)) < kolprovodov Then
                                         kolprovodov = CInt(Form1.Database1DataSet1.Опора.Rows.Item(k).Item(3))
+                                        naideno = True
                                         If kolprovodov = 1 Then
                                             Exit For
                                         End If
+                                    ElseIf CInt(Form1.Database1DataSet1.Опора.Rows.Item(k).Item(3)) = kolprovodov Then
+                                        naideno = True
                                     End If
                                 End If
-                            Next
-                        Catch ex As Exception
-                        End Try
+                            Catch ex As Exception
+                            End Try
+                        Next
+                        If Not naideno Then kolprovodov = 1
                         ' Row 0 already exists, so kolprovodov - 1 copies give one row per wire.
                         ' Poles with counts 3, 5 and 3 give 3 rows.
                         For k = 1 To kolprovodov - 1
@@ -188,18 +193,18 @@ Partial Public Class Form2
                                 DataGridView2.Item(5, DataGridView2.Rows.Count - 1).Value = DataGridViewopora4array(0) + "*" + Form1.Database1DataSet1.Опора.Rows.Item(i).Item(5) + "*" + "шт.*" + DataGridViewopora12array(0)
                                 DataGridView2.Item(5, DataGridView2.Rows.Count - 1).ToolTipText = DataGridViewopora4array(0) + "*" + Form1.Database1DataSet1.Опора.Rows.Item(i).Item(5) + "*" + "шт.*" + DataGridViewopora12array(0)
                                 ' Parts 1 to 3 of column 12 become branch entries "0*name*value",
-                                ' joined by "^". If column 12 has fewer than 4 parts, the indexing
-                                ' throws and columns 6 to 9 of this row stay unset.
+                                ' joined by "^". Parts missing from a shorter column 12 are skipped,
+                                ' so columns 6 to 9 of this row are still set.
                                 Dim str6 As String = ""
-                                If DataGridViewopora12array(1) <> "" Then str6 = "0" & "*" & "Абонентское ответвление (1-фазное)" & "*" & DataGridViewopora12array(1)
-                                If DataGridViewopora12array(2) <> "" Then
+                                If DataGridViewopora12array.Length > 1 AndAlso DataGridViewopora12array(1) <> "" Then str6 = "0" & "*" & "Абонентское ответвление (1-фазное)" & "*" & DataGridViewopora12array(1)
+                                If DataGridViewopora12array.Length > 2 AndAlso DataGridViewopora12array(2) <> "" Then
                                     If str6 = "" Then
                                         str6 = "0" & "*" & "Абонентское ответвление (3-фазное)" & "*" & DataGridViewopora12array(2)
                                     Else
                                         str6 = str6 & "^" & "0" & "*" & "Абонентское ответвление (3-фазное)" & "*" & DataGridViewopora12array(2)
                                     End If
                                 End If
-                                If DataGridViewopora12array(3) <> "" Then
+                                If DataGridViewopora12array.Length > 3 AndAlso DataGridViewopora12array(3) <> "" Then
                                     If str6 = "" Then
                                         str6 = "0" & "*" & "Магистральное ответвление" & "*" & DataGridViewopora12array(3)
                                     Else
