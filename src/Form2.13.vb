@@ -68,10 +68,10 @@ Partial Public Class Form2
                                 Try
                                     Dim ss() As String = Form1.Database1DataSet1.Опора.Rows(i)(4).ToString.Split("^")
 
-                                    ' otv needs at least four parts for the branch checks below.
-                                    ' With fewer, the inner catch skips them and columns 6 to 9 of
-                                    ' this row stay unset.
+                                    ' otv is padded to at least four parts for the branch checks
+                                    ' below, and missing parts count as empty.
                                     Dim otv() As String = Form1.Database1DataSet1.Опора.Rows(i)(12).ToString.Split("^")
+                                    If otv.Length < 4 Then ReDim Preserve otv(3)
                                     Dim et() As String = Form1.Database1DataSet1.Опора.Rows(i)(16).ToString.Split("^")
 
 
@@ -175,10 +175,10 @@ Partial Public Class Form2
                 End Try
 
 
-                ' Reading DataGridView3(0, 0) needs at least one row. With none, the outer catch
-                ' ends the handler and the tables below are not cleared. Comparing with Nothing
+                ' Reading DataGridView3(0, 0) needs at least one row, so an empty grid skips this
+                ' block and the tables below are still cleared. Comparing with Nothing
                 ' matches the same values as comparing with "".
-                If (DataGridView3(0, 0).Value <> "" Or DataGridView3(0, 0).Value <> Nothing) Then
+                If DataGridView3.RowCount > 0 AndAlso (DataGridView3(0, 0).Value <> "" Or DataGridView3(0, 0).Value <> Nothing) Then
 
                     Try
 
