@@ -105,25 +105,23 @@ Partial Public Class Form2
                                         DataGridView2.Item(5, DataGridView2.Rows.Count - 1).ToolTipText = pr0(0) + "*" + Form1.Database1DataSet1.Опора.Rows(i3017).Item(5) + "*" + "шт.*" + pr0v(0)
 
                                         Dim predvol As String = ""
-                                        ' pr0v needs at least four "^" parts. With fewer, the
-                                        ' index throws and the empty Catch ends this row's setup,
-                                        ' leaving columns 6 to 9 unset while column 5 is already
-                                        ' filled.
-                                        If pr0v(1) <> "" Then
+                                        ' Parts 1 to 3 of pr0v are read only when present, so a
+                                        ' value with fewer "^" parts still fills columns 6 to 9.
+                                        If pr0v.Length > 1 AndAlso pr0v(1) <> "" Then
                                             ' Each entry is "0*type*value" and entries are joined
                                             ' by "^". With only parts 1 and 3 filled the result is
                                             ' "0*Абонентское ответвление
                                             ' (1-фазное)*x^0*Магистральное ответвление*y".
                                             predvol = "0" & "*" & "Абонентское ответвление (1-фазное)" & "*" & pr0v(1)
                                         End If
-                                        If pr0v(2) <> "" Then
+                                        If pr0v.Length > 2 AndAlso pr0v(2) <> "" Then
                                             If predvol = "" Then
                                                 predvol = "0" & "*" & "Абонентское ответвление (3-фазное)" & "*" & pr0v(2)
                                             Else
                                                 predvol = predvol & "^" & "0" & "*" & "Абонентское ответвление (3-фазное)" & "*" & pr0v(2)
                                             End If
                                         End If
-                                        If pr0v(3) <> "" Then
+                                        If pr0v.Length > 3 AndAlso pr0v(3) <> "" Then
                                             If predvol = "" Then
                                                 predvol = "0" & "*" & "Магистральное ответвление" & "*" & pr0v(3)
                                             Else
