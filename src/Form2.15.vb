@@ -16,6 +16,7 @@ Partial Public Class Form2
             If DataGridView2.RowCount = 0 Then MsgBox("Выберите типовой проект!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка") : GoTo 1
             If TextBox101.Text = "" Or TextBox101.Text = "0" Then MsgBox("Установите длину трассы!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка") : GoTo 1
             If TextBox102.Text = "" Or TextBox102.Text = "0" Then MsgBox("Установите среднюю длину пролета!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка") : GoTo 1
+            If Not IsNumeric(TextBox104.Text) Or Not IsNumeric(TextBox105.Text) Then MsgBox("Установите количество опор!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка") : GoTo 1
             For c As Integer = 0 To DataGridView3.RowCount - 1
                 ' Every row of DataGridView3 must have a wire grade in column 0 before the run.
                 If DataGridView3.Rows(c).Cells(0).Value = "" Or DataGridView3.Rows(c).Cells(0).Value = Nothing Then MsgBox("Заполните марку провода!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка") : GoTo 1
@@ -178,15 +179,14 @@ Partial Public Class Form2
                     If pp = 0 Then
                         f2 = f2 + f6
                         f6 = 0
-                        ' pp2 stays 0 when no ОП row matched, so the folded total then lands in
-                        ' the first grid row.
-                        DataGridView2.Item(2, pp2).Value = CStr(f2)
+                        ' When no ОП row matched there is no row to take the folded total.
+                        If pp3 = 1 Then DataGridView2.Item(2, pp2).Value = CStr(f2)
                     End If
                     'если не нужна опора с 3 отпайками
                     If pp21 = 0 Then
                         f2 = f2 + f3
                         f3 = 0
-                        DataGridView2.Item(2, pp2).Value = CStr(f2)
+                        If pp3 = 1 Then DataGridView2.Item(2, pp2).Value = CStr(f2)
                     End If
                 Catch ex As Exception
                 End Try
