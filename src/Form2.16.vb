@@ -45,7 +45,7 @@ Partial Public Class Form2
                         Try
                             Dim r, r1 As Integer
 
-                            For i As Integer = 0 To Form1.Database1DataSet1._Стойка_ж_б.Rows.Count - 1 - 1
+                            For i As Integer = 0 To Form1.Database1DataSet1._Стойка_ж_б.Rows.Count - 1
                                 If (Form1.Database1DataSet1._Стойка_ж_б.Rows(i)(1) + " " + Form1.Database1DataSet1._Стойка_ж_б.Rows(i)(11)) = DataGridView4.Item(0, 0).Value Then
                                     ' Only column 1 of the matched pole row is kept. Catalogue
                                     ' column 22 lists are compared against this bare mark.
@@ -54,8 +54,8 @@ Partial Public Class Form2
                                 End If
                             Next
                             r = 0
-                            Try
-                                For i = 1 To DataGridView4.RowCount - 1
+                            For i = 1 To DataGridView4.RowCount - 1
+                                Try
                                     ' This String shadows the row-index field stroka, so inside
                                     ' this loop stroka is the part name, not the DataGridView2
                                     ' row.
@@ -121,10 +121,10 @@ Partial Public Class Form2
                                         End If
 
                                     Next
+                                Catch ex As Exception
+                                End Try
 11:
-                                Next
-                            Catch ex As Exception
-                            End Try
+                            Next
                             r = 0
                             Try
                                 DataGridView40.Rows.Clear()
@@ -213,7 +213,7 @@ Partial Public Class Form2
                                         If r = 1 Then
                                             Dim lab3 As String = ""
                                             For iiiii As Integer = 0 To str3.Length - 1
-                                                If lab3 = "" Then
+                                                If iiiii = 0 Then
                                                     lab3 = str3(iiiii)
                                                 Else
                                                     lab3 = lab3 + "*" + str3(iiiii)
@@ -520,6 +520,7 @@ Partial Public Class Form2
     Sub editStart23(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView4.EditingControlShowing
         Try
             If DataGridView4.RowCount > 0 Then
+                RemoveHandler DataGridView4.EditingControl.TextChanged, AddressOf CellEditing23
                 If DataGridView4.CurrentCell.ColumnIndex = 1 Then
                     ' Only column 1 edits get the TextChanged handler, so it sees text as it is
                     ' typed, before the value is committed.
