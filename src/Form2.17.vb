@@ -270,6 +270,7 @@ Partial Public Class Form2
                 If DataGridView60.CurrentCell.ColumnIndex = 1 Then
                     ' Attached only for column 1, the pole quantity, which CellEditing60 limits to
                     ' digits.
+                    RemoveHandler DataGridView60.EditingControl.TextChanged, AddressOf CellEditing60
                     AddHandler DataGridView60.EditingControl.TextChanged, AddressOf CellEditing60
                 End If
             End If
@@ -313,7 +314,7 @@ Partial Public Class Form2
                     Dim MAS60 As String() = DataGridView2.Rows(stroka).Cells(6).Value.ToString.Split("#")
                     Dim MAS6060 As String() = MAS60(ToolStripComboBox2.SelectedIndex).Split("^")
 
-                    If MAS6060.Length - 1 >= ToolStripComboBox2.SelectedIndex Then
+                    If MAS6060.Length - 1 >= e.RowIndex Then
                         ' Strips the first two fields, pole quantity and name, along with their
                         ' separators: "2*P*A*4*шт." becomes "A*4*шт.". Without a "*", IndexOf
                         ' gives -1 and nothing is removed.
