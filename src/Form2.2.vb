@@ -391,6 +391,7 @@ Partial Public Class Form2
                                 End If
                             Next
                         Catch
+                            Exit Function
                         End Try
                         ' The worker cancels itself after one full scan, so the DoWork loop stops
                         ' on its next check. An early exit above skips this line, and the loop
