@@ -39,7 +39,7 @@ Partial Public Class Form2
             ' Any exception in this loop jumps to the outer Catch. That leaves the rest of this
             ' loop and all four wire-type groups below unfilled for this opening.
             For i As Integer = 0 To Form1.Database1DataSet1.Проект.Rows.Count - 1
-                If CBool(Form1.Database1DataSet1.Проект.Rows(i).Item(7) = "TALRIVIO") = True Then
+                If CBool(Form1.Database1DataSet1.Проект.Rows(i).Item(7).ToString = "TALRIVIO") = True Then
                     ' Only projects that ComboBox100 currently lists are offered. If two project
                     ' rows share a name and both match, the name is added twice.
                     If ComboBox100.Items.Contains(Form1.Database1DataSet1.Проект.Rows(i).Item(1)) = True Then
@@ -49,64 +49,64 @@ Partial Public Class Form2
                 ' Column 3 holds a single value, so a project lands in at most one of these
                 ' voltage-class submenus. Each test is an exact string match, so any other
                 ' spelling falls into no group.
-                If CBool(Form1.Database1DataSet1.Проект.Rows(i).Item(3) = "ВЛ 0,4кВ") = True Then
+                If CBool(Form1.Database1DataSet1.Проект.Rows(i).Item(3).ToString = "ВЛ 0,4кВ") = True Then
                     If ComboBox100.Items.Contains(Form1.Database1DataSet1.Проект.Rows(i).Item(1)) = True Then
                         ToolStripMenuItem310.DropDown.Items.Add(Form1.Database1DataSet1.Проект.Rows(i).Item(1))
                     End If
                 End If
-                If CBool(Form1.Database1DataSet1.Проект.Rows(i).Item(3) = "ВЛН 0,4кВ") = True Then
+                If CBool(Form1.Database1DataSet1.Проект.Rows(i).Item(3).ToString = "ВЛН 0,4кВ") = True Then
                     If ComboBox100.Items.Contains(Form1.Database1DataSet1.Проект.Rows(i).Item(1)) = True Then
                         ToolStripMenuItem320.DropDown.Items.Add(Form1.Database1DataSet1.Проект.Rows(i).Item(1))
                     End If
                 End If
-                If CBool(Form1.Database1DataSet1.Проект.Rows(i).Item(3) = "ВЛ 6-20кВ") = True Then
+                If CBool(Form1.Database1DataSet1.Проект.Rows(i).Item(3).ToString = "ВЛ 6-20кВ") = True Then
                     If ComboBox100.Items.Contains(Form1.Database1DataSet1.Проект.Rows(i).Item(1)) = True Then
                         ToolStripMenuItem330.DropDown.Items.Add(Form1.Database1DataSet1.Проект.Rows(i).Item(1))
                     End If
                 End If
-                If CBool(Form1.Database1DataSet1.Проект.Rows(i).Item(3) = "ВЛ 35кВ") = True Then
+                If CBool(Form1.Database1DataSet1.Проект.Rows(i).Item(3).ToString = "ВЛ 35кВ") = True Then
                     If ComboBox100.Items.Contains(Form1.Database1DataSet1.Проект.Rows(i).Item(1)) = True Then
                         ToolStripMenuItem340.DropDown.Items.Add(Form1.Database1DataSet1.Проект.Rows(i).Item(1))
                     End If
                 End If
-                If CBool(Form1.Database1DataSet1.Проект.Rows(i).Item(3) = "ВЛ 110кВ") = True Then
+                If CBool(Form1.Database1DataSet1.Проект.Rows(i).Item(3).ToString = "ВЛ 110кВ") = True Then
                     If ComboBox100.Items.Contains(Form1.Database1DataSet1.Проект.Rows(i).Item(1)) = True Then
                         ToolStripMenuItem350.DropDown.Items.Add(Form1.Database1DataSet1.Проект.Rows(i).Item(1))
                     End If
                 End If
-                If CBool(Form1.Database1DataSet1.Проект.Rows(i).Item(3) = "ВЛ 220кВ") = True Then
+                If CBool(Form1.Database1DataSet1.Проект.Rows(i).Item(3).ToString = "ВЛ 220кВ") = True Then
                     If ComboBox100.Items.Contains(Form1.Database1DataSet1.Проект.Rows(i).Item(1)) = True Then
                         ToolStripMenuItem360.DropDown.Items.Add(Form1.Database1DataSet1.Проект.Rows(i).Item(1))
                     End If
                 End If
-                If CBool(Form1.Database1DataSet1.Проект.Rows(i).Item(3) = "Совместная") = True Then
+                If CBool(Form1.Database1DataSet1.Проект.Rows(i).Item(3).ToString = "Совместная") = True Then
                     If ComboBox100.Items.Contains(Form1.Database1DataSet1.Проект.Rows(i).Item(1)) = True Then
                         ToolStripMenuItem370.DropDown.Items.Add(Form1.Database1DataSet1.Проект.Rows(i).Item(1))
                     End If
                 End If
-                If CBool(Form1.Database1DataSet1.Проект.Rows(i).Item(3) = "Освещение") = True Then
+                If CBool(Form1.Database1DataSet1.Проект.Rows(i).Item(3).ToString = "Освещение") = True Then
                     If ComboBox100.Items.Contains(Form1.Database1DataSet1.Проект.Rows(i).Item(1)) = True Then
                         ToolStripMenuItem380.DropDown.Items.Add(Form1.Database1DataSet1.Проект.Rows(i).Item(1))
                     End If
                 End If
                 ' Column 6 is matched against four countries only. A project from any other
                 ' country appears in none of these submenus.
-                If CBool(Form1.Database1DataSet1.Проект.Rows(i).Item(6) = "Казахстан") = True Then
+                If CBool(Form1.Database1DataSet1.Проект.Rows(i).Item(6).ToString = "Казахстан") = True Then
                     If ComboBox100.Items.Contains(Form1.Database1DataSet1.Проект.Rows(i).Item(1)) = True Then
                         ToolStripMenuItem490.DropDown.Items.Add(Form1.Database1DataSet1.Проект.Rows(i).Item(1))
                     End If
                 End If
-                If CBool(Form1.Database1DataSet1.Проект.Rows(i).Item(6) = "Монголия") = True Then
+                If CBool(Form1.Database1DataSet1.Проект.Rows(i).Item(6).ToString = "Монголия") = True Then
                     If ComboBox100.Items.Contains(Form1.Database1DataSet1.Проект.Rows(i).Item(1)) = True Then
                         ToolStripMenuItem500.DropDown.Items.Add(Form1.Database1DataSet1.Проект.Rows(i).Item(1))
                     End If
                 End If
-                If CBool(Form1.Database1DataSet1.Проект.Rows(i).Item(6) = "Беларусь") = True Then
+                If CBool(Form1.Database1DataSet1.Проект.Rows(i).Item(6).ToString = "Беларусь") = True Then
                     If ComboBox100.Items.Contains(Form1.Database1DataSet1.Проект.Rows(i).Item(1)) = True Then
                         ToolStripMenuItem520.DropDown.Items.Add(Form1.Database1DataSet1.Проект.Rows(i).Item(1))
                     End If
                 End If
-                If CBool(Form1.Database1DataSet1.Проект.Rows(i).Item(6) = "Украина") = True Then
+                If CBool(Form1.Database1DataSet1.Проект.Rows(i).Item(6).ToString = "Украина") = True Then
                     If ComboBox100.Items.Contains(Form1.Database1DataSet1.Проект.Rows(i).Item(1)) = True Then
                         ToolStripMenuItem530.DropDown.Items.Add(Form1.Database1DataSet1.Проект.Rows(i).Item(1))
                     End If
@@ -297,7 +297,7 @@ Partial Public Class Form2
 
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
 
     End Sub
