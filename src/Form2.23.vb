@@ -133,7 +133,7 @@ Partial Public Class Form2
     End Sub
     ''' <summary>
     ''' Fills the settings dialog Form2_Настройки from the saved fields and this form's grids, then
-    ''' shows it modally. Any exception ends the handler through the empty Catch, and then the
+    ''' shows it modally. Any exception ends the handler with a message box, and then the
     ''' dialog is not shown.
     ''' </summary>
     Private Sub ToolStripButton62_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripButton62.Click
@@ -288,11 +288,11 @@ Partial Public Class Form2
                                 strall = Me.DataGridView10K.Item(5, g).Value.ToString.Split("^")
                                 For fg = 0 To strall.Length - 1
                                     strurovslovnew = strall(fg).Split("*")
-                                    ' A record with fewer than 8 fields throws here, and the
-                                    ' handler then ends without the dialog. PRAZDEL keeps the
-                                    ' names added so far, so the next click takes the restore
+                                    ' A record with fewer than 8 fields is skipped, so the
+                                    ' handler goes on and PRAZDEL is built from all the other
+                                    ' records before the next click takes the restore
                                     ' branch.
-                                    If strurovslovnew(6) <> "" And strurovslovnew(1) = "1" And strurovslovnew(7) <> "Кабель" Then
+                                    If strurovslovnew.Length > 7 AndAlso (strurovslovnew(6) <> "" And strurovslovnew(1) = "1" And strurovslovnew(7) <> "Кабель") Then
                                         Dim su As Integer = 0
                                         For et = 0 To Form2_Настройки.DataGridView1.RowCount - 1
                                             If Form2_Настройки.DataGridView1.Item(1, et).Value = strurovslovnew(6) Then
@@ -317,8 +317,8 @@ Partial Public Class Form2
                                 For fg = 0 To strall.Length - 1
                                     strurovslovnew = strall(fg).Split("*")
                                     ' Records of other crossing types need at least 10 fields.
-                                    ' Fewer fields throw in the same way as above.
-                                    If strurovslovnew(9) <> "" And strurovslovnew(1) = "1" And strurovslovnew(8) <> "Кабель" Then
+                                    ' Records with fewer fields are skipped in the same way as above.
+                                    If strurovslovnew.Length > 9 AndAlso (strurovslovnew(9) <> "" And strurovslovnew(1) = "1" And strurovslovnew(8) <> "Кабель") Then
                                         Dim su As Integer = 0
                                         For et = 0 To Form2_Настройки.DataGridView1.RowCount - 1
                                             If Form2_Настройки.DataGridView1.Item(1, et).Value = strurovslovnew(9) Then
@@ -358,6 +358,7 @@ Partial Public Class Form2
             ' ShowDialog(Me) blocks this form until the dialog closes.
             Form2_Настройки.ShowDialog(Me)
         Catch ex As Exception
+            MsgBox(ex.Message)
 
         End Try
 
