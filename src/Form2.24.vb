@@ -12,7 +12,7 @@ Partial Public Class Form2
     Sub PZapolnenie1(ByRef Razdel As String, ByRef el As Object, ByRef el1 As Object, ByRef ZHB As Object, ByRef ZHBKol As Integer, ByRef ARM As Object, ByRef ARMKol As Integer, ByRef STAL As Object, ByRef STALKol As Integer,
                      ByRef ELECTROT As Object, ByRef ELECTROTKol As Integer, ByRef MATER As Object, ByRef MATERKol As Integer, ByRef STANDART As Object, ByRef STANDARTKol As Integer,
                      ByRef INSTRUMENT As Object, ByRef INSTRUMENTKol As Integer, ByRef DEREVO As Object, ByRef DEREVOKol As Integer, ByRef SBORUZEL As Object, ByRef SBORUZELKol As Integer, ByRef MATPROKAT As Object, ByRef MATPROKATKol As Integer)
-        ' Any exception ends the routine silently through the empty Catch, including an index past
+        ' Any exception ends the routine with a message from the Catch, including an index past
         ' a table's upper bound or a quantity CDbl cannot read. Rows and sums written before the
         ' failure stay. A counter is raised only after a row's last column is set, so a row that
         ' fails part way is not counted.
@@ -994,6 +994,7 @@ Partial Public Class Form2
                 End If
             Next
         Catch ex As Exception
+            MsgBox(ex.Message, vbCritical + vbSystemModal, "Ошибка")
         End Try
     End Sub
 End Class
