@@ -31,8 +31,9 @@ Partial Public Class Form2
                         End If
                     Next
                     If proverkaLPODgot = 0 Then
-                        ' In the section branch this method clears DataGridView23 only here, once
-                        ' per section. The category loop below does not clear it.
+                        ' In the section branch this method clears DataGridView23 here, once per
+                        ' section. With PSORT3 = "1", the category loop below also clears it after
+                        ' each category is copied.
                         DataGridView23.Rows.Clear()
                         PRAZDELans2 = LPODgot(LP)
                         ' An empty section name gets no pink header. With PSORT3 other than "1",
@@ -206,6 +207,7 @@ Partial Public Class Form2
                                     If DataGridView23.Rows.Count <> 0 Then
                                         nomer = nomer + 1
                                     End If
+                                    DataGridView23.Rows.Clear()
                                 End If
                             Else
                                 ' With PSORT3 other than "1", rows are not copied per category.
@@ -264,7 +266,8 @@ Partial Public Class Form2
                     DataGridView500.Rows.RemoveAt(DataGridView500.Rows.Count - 1)
                 End If
             Else
-                ' Cleared once for the whole run. The category loop below does not clear it.
+                ' Cleared once for the whole run. With PSORT3 = "1", the category loop below also
+                ' clears it after each category is copied.
                 DataGridView23.Rows.Clear()
                 Dim LKATEGORIA As String() = PKATEGORIA.Split("^")
                 For KAG = 1 To LKATEGORIA.Length - 1
@@ -385,6 +388,7 @@ Partial Public Class Form2
                             ' Unlike the section branch, nomer advances whenever the category was
                             ' output, even if DataGridView23 has no rows.
                             nomer = nomer + 1
+                            DataGridView23.Rows.Clear()
 
                         End If
                     Else
