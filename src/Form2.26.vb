@@ -151,7 +151,7 @@ Partial Public Class Form2
 
                                     ' Rows already copied, in this call or an earlier one on the
                                     ' same array, are left out.
-                                    If MASSIV(w, 7) <> "1" Then
+                                    If MASSIV(w, 7) <> "1" And MASSIV(w, 10) = razd And MASSIV(w, 4) <> "0" Then
 
                                         ' Names of five characters or fewer never take part in
                                         ' grouping. This test also keeps Substring(0, 5) below
@@ -192,7 +192,7 @@ Partial Public Class Form2
                                     ' After the whole array has been scanned, row r is added only
                                     ' if no prefix match has flagged it already. This puts it
                                     ' after the rows grouped with it.
-                                    If w = KOL - 1 And MASSIV(r, 7) <> "1" Then
+                                    If w = KOL - 1 And MASSIV(r, 7) <> "1" And MASSIV(r, 4) <> "0" Then
 
                                         DataGridView23.Rows.Add()
                                         If MASSIV(r, 0) <> "" Then
@@ -291,7 +291,7 @@ Partial Public Class Form2
 
                                 ' Same grouping rule as the section-filtered branch above: only
                                 ' unflagged rows are matched, by their first five characters.
-                                If MASSIV(w, 7) <> "1" Then
+                                If MASSIV(w, 7) <> "1" And MASSIV(w, 4) <> "0" Then
 
                                     If MASSIV(r - 1, 0).Length > 5 And MASSIV(w, 0).Length > 5 Then
 
@@ -325,7 +325,7 @@ Partial Public Class Form2
 
                                 ' Same fallback as above: row r is added at the end of the scan if
                                 ' grouping did not already copy it.
-                                If w = KOL - 1 And MASSIV(r, 7) <> "1" Then
+                                If w = KOL - 1 And MASSIV(r, 7) <> "1" And MASSIV(r, 4) <> "0" Then
 
                                     DataGridView23.Rows.Add()
                                     If MASSIV(r, 0) <> "" Then
