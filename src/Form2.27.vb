@@ -131,7 +131,7 @@ Partial Public Class Form2
                                 ' "12345..." item is placed right after it. Each such i scans all
                                 ' KOL items, so KOL = 1500 means 499 scans of 1500.
                                 For ii = 0 To KOL - 1
-                                    If MASSIV(ii, 7) <> "1" Then
+                                    If MASSIV(ii, 7) <> "1" And MASSIV(ii, 10) = razd And MASSIV(ii, 4) <> "0" Then
                                         ' Both codes must be longer than five characters before
                                         ' Substring(0, 5) is taken. Empty, short, or exactly
                                         ' five-character codes therefore never group.
@@ -171,7 +171,7 @@ Partial Public Class Form2
 
                                     ' After the last scan step, item i is added on its own if the
                                     ' scan did not already place it through a prefix match.
-                                    If ii = KOL - 1 And MASSIV(i, 7) <> "1" Then
+                                    If ii = KOL - 1 And MASSIV(i, 7) <> "1" And MASSIV(i, 4) <> "0" Then
 
                                         DataGridView23.Rows.Add()
 
@@ -279,7 +279,7 @@ Partial Public Class Form2
                             End If
                         Else
                             For ii = 0 To KOL - 1
-                                If MASSIV(ii, 7) <> "1" Then
+                                If MASSIV(ii, 7) <> "1" And MASSIV(ii, 4) <> "0" Then
                                     If MASSIV(i - 1, 0).Length > 5 And MASSIV(ii, 0).Length > 5 Then
                                         If MASSIV(i - 1, 0).Substring(0, 5) = MASSIV(ii, 0).Substring(0, 5) Then
 
@@ -314,7 +314,7 @@ Partial Public Class Form2
                                     End If
                                 End If
 
-                                If ii = KOL - 1 And MASSIV(i, 7) <> "1" Then
+                                If ii = KOL - 1 And MASSIV(i, 7) <> "1" And MASSIV(i, 4) <> "0" Then
 
                                     DataGridView23.Rows.Add()
 
