@@ -286,6 +286,7 @@ Partial Public Class Form2
                                     ELECTROT(ELECTROTKol, 6) = Form1.Database1DataSet1.Каталог_для_КЛ.Rows(i).Item(11)
                                     ELECTROT(ELECTROTKol, 8) = ""
                                     ELECTROT(ELECTROTKol, 9) = ""
+                                    ELECTROT(ELECTROTKol, 10) = Razdel
                                     ELECTROT(ELECTROTKol, 11) = "1"
                                     ELECTROTKol = ELECTROTKol + 1
                                 End If
