@@ -99,10 +99,10 @@ Partial Public Class Form2
                     For j1 = 0 To Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
                         ' Column 10 of the wire catalogue is a ^-separated list of flags in Проект
                         ' row order. For example "1^0^1" with h = 1 gives "0", and the wire is
-                        ' skipped for this project. A list shorter than h + 1 throws, which ends
-                        ' the catalogue search for this wire only.
+                        ' skipped for this project. On a row whose name matches, a list shorter
+                        ' than h + 1 throws, which ends the catalogue search for this wire only.
                         Dim words() As String = Form1.Database1DataSet1.Провода_Ункомтех.Rows.Item(j1).Item(10).ToString.Split(New Char() {"^"c})
-                        If Form1.Database1DataSet1.Провода_Ункомтех.Rows.Item(j1).Item(1).ToString + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows.Item(j1).Item(2).ToString = DataGridView3.Item(0, y).Value And words(h) = "1" Then
+                        If Form1.Database1DataSet1.Провода_Ункомтех.Rows.Item(j1).Item(1).ToString + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows.Item(j1).Item(2).ToString = DataGridView3.Item(0, y).Value AndAlso words(h) = "1" Then
                             ' Rows merge by the name in column 2. A match adds this wire's length
                             ' to the existing quantity, and no match by the last row appends a new
                             ' row. The loop bound is fixed when the loop starts, so the appended
@@ -362,7 +362,7 @@ Partial Public Class Form2
                         Dim n As Integer = ObLine.Length / 3
                         ' Column 7 holds one section label per triple. The labels are used only
                         ' when their count equals n.
-                        Dim linPriz() As String = DataGridView2.Item(7, y).Value.ToString.Split("*")
+                        Dim linPriz() As String = Convert.ToString(DataGridView2.Item(7, y).Value).Split("*")
                         For r = 0 To n - 1
                             If r = 0 Then
                                 Try
@@ -398,12 +398,13 @@ Partial Public Class Form2
                                                     ' as a string, so 2 × 3 gives "6" and a later 2 × 4
                                                     ' makes it "14".
                                                     PlusObor_ж_б(PPlusObor_ж_б, 4) = ObLine(r * 3 + 1) * DataGridView2.Item(2, y).Value
-                                                    ' An empty string here makes the multiplication
-                                                    ' throw, so the item is not counted, and the partly
-                                                    ' written slot is overwritten by the next insert
-                                                    ' because the counter was not advanced. The other
-                                                    ' three categories write "0" instead.
-                                                    PlusObor_ж_б(PPlusObor_ж_б, 5) = Format(Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5) * 1000, "0.000")
+                                                    ' An empty column 5 is written as "0" here, as in
+                                                    ' the other three categories.
+                                                    If Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5) = "" Or Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5) = Nothing Then
+                                                        PlusObor_ж_б(PPlusObor_ж_б, 5) = "0"
+                                                    Else
+                                                        PlusObor_ж_б(PPlusObor_ж_б, 5) = Format(Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5) * 1000, "0.000")
+                                                    End If
                                                     PlusObor_ж_б(PPlusObor_ж_б, 6) = Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(12)
                                                     PlusObor_ж_б(PPlusObor_ж_б, 10) = linRazdel
                                                     PPlusObor_ж_б = PPlusObor_ж_б + 1
@@ -434,7 +435,11 @@ Partial Public Class Form2
                                                             PlusObor_ж_б(PPlusObor_ж_б, 2) = Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(11)
                                                             PlusObor_ж_б(PPlusObor_ж_б, 3) = "шт."
                                                             PlusObor_ж_б(PPlusObor_ж_б, 4) = ObLine(r * 3 + 1) * DataGridView2.Item(2, y).Value
-                                                            PlusObor_ж_б(PPlusObor_ж_б, 5) = Format(Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5) * 1000, "0.000")
+                                                            If Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5) = "" Or Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5) = Nothing Then
+                                                                PlusObor_ж_б(PPlusObor_ж_б, 5) = "0"
+                                                            Else
+                                                                PlusObor_ж_б(PPlusObor_ж_б, 5) = Format(Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5) * 1000, "0.000")
+                                                            End If
                                                             PlusObor_ж_б(PPlusObor_ж_б, 6) = Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(12)
                                                             PlusObor_ж_б(PPlusObor_ж_б, 10) = linRazdel
                                                             PPlusObor_ж_б = PPlusObor_ж_б + 1
@@ -638,10 +643,9 @@ Partial Public Class Form2
                 If DataGridView2.Item(2, y).Value <> "0" And DataGridView2.Item(2, y).Value <> "" Then
                     ' Column 6 holds pole equipment. '#' separates lines, '^' separates groups on
                     ' a line, and '*' separates the fields of a group: multiplier, section label,
-                    ' then triples of code, count and a third field. A Nothing in column 6 throws
-                    ' here, and because the handler is outside the row loop, every later row is
-                    ' skipped as well.
-                    Dim ObStolb() As String = DataGridView2.Item(6, y).Value.Split("#")
+                    ' then triples of code, count and a third field. A Nothing in column 6 is
+                    ' read as an empty string, so that row adds nothing.
+                    Dim ObStolb() As String = Convert.ToString(DataGridView2.Item(6, y).Value).Split("#")
                     For y1 = 0 To ObStolb.Length - 1
                         Dim ObStolb2() As String = ObStolb(y1).Split("^")
                         For y2 = 0 To ObStolb2.Length - 1
@@ -728,8 +732,8 @@ Partial Public Class Form2
                                     ' Pieces are rounded up to whole units. For example 250 × 1 /
                                     ' 60 = 4.17 gives 5, while an exact 4 stays 4.
                                     If words1(4) = "шт." Then
-                                        Dim K_st1 = KLPS_En1 * words1(3) / En2
-                                        Dim K_st2 = Math.Truncate(KLPS_En1 * words1(3) / En2)
+                                        Dim K_st1 = KLPS_En1 * If(words1(3) <> "", words1(3), words1(2)) / En2
+                                        Dim K_st2 = Math.Truncate(KLPS_En1 * If(words1(3) <> "", words1(3), words1(2)) / En2)
                                         If K_st1 = K_st2 Then
                                             KLPS = K_st2
                                         Else
