@@ -5,5 +5,6 @@ Partial Public Class Form2
         Dim f As fStatus = New fStatus()
         ' Blocks until the status window closes, so startForm returns only then.
         f.ShowDialog()
+        f.Dispose()
     End Sub
 End Class
