@@ -28,9 +28,10 @@ Partial Public Class Form2
                     For d = qswe To DataGridView5.Rows.Count - 1
                         ' Renumbering stops at the next category or section header, so numbers in
                         ' other blocks keep their old values.
-                        If DataGridView5.Item(1, d).Style.BackColor = Color.Yellow Or DataGridView5.Item(1, d).Style.BackColor = Color.FromArgb(255, 192, 192) Then
+                        If ssss(0) = "" Or DataGridView5.Item(1, d).Style.BackColor = Color.Yellow Or DataGridView5.Item(1, d).Style.BackColor = Color.FromArgb(255, 192, 192) Then
                             Exit For
                         End If
+                        If DataGridView5.Item(0, d).Style.BackColor = Color.Green Then Continue For
                         If ssss.Length = 1 Then
                             DataGridView5.Item(0, d).Value = ssss(0)
                             ' Assigning the Integer back into the String array converts it to
@@ -264,10 +265,10 @@ Partial Public Class Form2
                                     Else
                                         Try
                                             If System.IO.File.Exists(put1 + Form1.Database1DataSet1.Кабель.Rows(e11111)(37)) Then
-                                                Кабель_информация.PictureBox1.Image = Image.FromFile(put1 + Form1.Database1DataSet1.Кабель.Rows(e11111)(37))
+                                                ReplacePicture(Кабель_информация.PictureBox1, LoadImageCopy(put1 + Form1.Database1DataSet1.Кабель.Rows(e11111)(37)))
                                                 Кабель_информация.PictureBox1.Visible = True
                                             Else
-                                                Кабель_информация.PictureBox1.Image = Nothing
+                                                ReplacePicture(Кабель_информация.PictureBox1, Nothing)
                                                 Кабель_информация.PictureBox1.Visible = False
                                             End If
                                         Catch ex As Exception
@@ -382,10 +383,10 @@ Partial Public Class Form2
                                     Else
                                         Try
                                             If System.IO.File.Exists(put1 + Form1.Database1DataSet1.Каталог_для_КЛ.Rows(e11111)(10)) Then
-                                                Кабель_информация.PictureBox1.Image = Image.FromFile(put1 + Form1.Database1DataSet1.Каталог_для_КЛ.Rows(e11111)(10))
+                                                ReplacePicture(Кабель_информация.PictureBox1, LoadImageCopy(put1 + Form1.Database1DataSet1.Каталог_для_КЛ.Rows(e11111)(10)))
                                                 Кабель_информация.PictureBox1.Visible = True
                                             Else
-                                                Кабель_информация.PictureBox1.Image = Nothing
+                                                ReplacePicture(Кабель_информация.PictureBox1, Nothing)
                                                 Кабель_информация.PictureBox1.Visible = False
                                             End If
                                         Catch ex As Exception
@@ -803,6 +804,21 @@ Partial Public Class Form2
                                                 Exit For
                                             End If
                                         Next
+                                        ' The search start is the last row, so the loop did not
+                                        ' run: the component is appended at the end.
+                                        If rowNomer = -1 Then
+                                            If CheckBox2.Checked Then
+                                                DataGridView5.Rows.Add()
+                                                DataGridView5.Item(1, DataGridView5.RowCount - 1).Style.BackColor = Color.Yellow
+                                                DataGridView5.Item(1, DataGridView5.RowCount - 1).Value = Form1.Database1DataSet1.Каталог.Rows(e11111)(6)
+                                                DataGridView5.Item(1, DataGridView5.RowCount - 1).Style.Alignment = DataGridViewContentAlignment.MiddleCenter
+                                                DataGridView5.Item(8, DataGridView5.RowCount - 1).Value = DBNull.Value
+                                                DataGridView5.Item(11, DataGridView5.RowCount - 1).Value = DBNull.Value
+                                            End If
+                                            DataGridView5.Rows.Add()
+                                            rowNomer = DataGridView5.RowCount - 1
+                                            DataGridView5.CurrentCell = DataGridView5.Item(1, rowNomer)
+                                        End If
                                     Catch ex As Exception
 
                                     End Try
@@ -973,6 +989,18 @@ lll:
         Catch
 
         End Try
+    End Sub
+
+    Private Function LoadImageCopy(path As String) As Image
+        Using img As Image = Image.FromFile(path)
+            Return New Bitmap(img)
+        End Using
+    End Function
+
+    Private Sub ReplacePicture(pb As PictureBox, newImage As Image)
+        Dim old As Image = pb.Image
+        pb.Image = newImage
+        If old IsNot Nothing AndAlso old IsNot newImage Then old.Dispose()
     End Sub
 
 End Class
