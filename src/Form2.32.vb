@@ -40,7 +40,8 @@ Partial Public Class Form2
                     ' Only numbers with one to three dot-separated parts are renumbered. A part
                     ' that CInt cannot parse throws into the outer handler and ends renumbering
                     ' after the first row.
-                    Otv = Me.DataGridView5.Item(0, i).Value.ToString.Split("."c)
+                    Otv = Convert.ToString(Me.DataGridView5.Item(0, i).Value).Split("."c)
+                    If Otv.Length = 1 AndAlso Otv(0) = "" Then Otv = New String() {}
                     DataGridView5.Rows.RemoveAt(DataGridView5.CurrentRow.Index)
                     ' Removal shifted the next row into index i, so renumbering starts there and
                     ' gives it the deleted row's number, raising the last part by one each step
