@@ -44,9 +44,10 @@ Partial Public Class Form2
                             Try
                                 ' Catalogue mass divided by 1000 gives tonnes, e.g. 1250 gives
                                 ' "1.250" in the current culture's separator. If the value won't
-                                ' convert, the old mass stays.
+                                ' convert, the mass is cleared.
                                 DataGridView5.Item(6, stroka20).Value = Format(CDbl(Form1.Database1DataSet1.Каталог_для_КЛ.Rows(u)(5)) / 1000, "0.000")
                             Catch ex As Exception
+                                DataGridView5.Item(6, stroka20).Value = ""
                             End Try
                             Try
                                 Dim h As String = DataGridView5.Item(6, stroka20).Value
@@ -92,6 +93,7 @@ Partial Public Class Form2
                             Try
                                 DataGridView5.Item(6, stroka20).Value = Format(CDbl(Form1.Database1DataSet1.Каталог.Rows(u)(4)) / 1000, "0.000")
                             Catch ex As Exception
+                                DataGridView5.Item(6, stroka20).Value = ""
                             End Try
                             DataGridView5.Item(7, stroka20).Value = Form1.Database1DataSet1.Каталог.Rows(u)(12)
                             ' The old note is cleared first so it can't survive when the new item
