@@ -95,9 +95,8 @@ Partial Public Class Form2
                         Try
                             sFile = aDoc.Tables(1)
 
-                            For kiki = 1 To sFile.Rows.Count Step 1
+                            For kiki = sFile.Rows.Count To 2 Step -1
                                 sFile.Rows.Item(kiki).Delete()
-                                kiki = 1
                             Next
                         Catch ex As Exception
                         End Try
@@ -122,6 +121,9 @@ Partial Public Class Form2
                                 If lo <> DataGridView5.Rows.Count - 1 Then sFile.Rows.Add()
                             Next
                         Catch ex As Exception
+                            MsgBox("Ошибка заполнения СПЕЦИФИКАЦИИ: " & ex.Message, vbOKOnly + vbCritical + vbSystemModal, "Ошибка")
+                            CloseWordDoc(aDoc, WordApp, neNado)
+                            GoTo Finish
                         End Try
 
 
@@ -156,6 +158,8 @@ Partial Public Class Form2
                         End If
                     End If
                 Catch ex As Exception
+                    MsgBox("Ошибка сохранения СПЕЦИФИКАЦИИ: " & ex.Message, vbOKOnly + vbCritical + vbSystemModal, "Ошибка")
+                    CloseWordDoc(aDoc, WordApp, neNado)
                 End Try
 
             Else
@@ -248,6 +252,9 @@ Partial Public Class Form2
                                 sFile.Cell(u + 3, 5).Range.Text = DataGridView330.Item(4, u).Value
                             Next
                         Catch ex As Exception
+                            MsgBox("Ошибка заполнения ведомости: " & ex.Message, vbOKOnly + vbCritical + vbSystemModal, "Ошибка")
+                            CloseWordDoc(aDoc, WordApp, neNado)
+                            GoTo Finish
                         End Try
 
                         Try
@@ -286,6 +293,8 @@ Partial Public Class Form2
                         End If
                     End If
                 Catch ex As Exception
+                    MsgBox("Ошибка сохранения ведомости: " & ex.Message, vbOKOnly + vbCritical + vbSystemModal, "Ошибка")
+                    CloseWordDoc(aDoc, WordApp, neNado)
                 End Try
             End If
 
@@ -297,6 +306,20 @@ Partial Public Class Form2
 Finish:
         Try
             thread1.Abort()
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    Private Sub CloseWordDoc(aDoc As Object, WordApp As Object, neNado As Integer)
+        Try
+            aDoc.Close(SaveChanges:=Word.WdSaveOptions.wdDoNotSaveChanges)
+        Catch ex As Exception
+        End Try
+        Try
+            WordApp.Visible = True
+            If neNado = 1 Then
+                WordApp.Quit()
+            End If
         Catch ex As Exception
         End Try
     End Sub
