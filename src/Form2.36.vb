@@ -48,7 +48,7 @@ Partial Public Class Form2
                             Try
                                 ' An already running Excel is reused. Only when none is running is
                                 ' one created, and stop1 records that so Excel is quit on cancel.
-                                wdApp = GetObject("Excel.Application")
+                                wdApp = GetObject(, "Excel.Application")
                             Catch ex As Exception
                                 wdApp = CreateObject("Excel.Application")
                                 stop1 = 1
@@ -59,7 +59,7 @@ Partial Public Class Form2
                         Else
                             If File.Exists(Application.StartupPath & "\Файлы\Спецификация.xlsx") Then
                                 Try
-                                    wdApp = GetObject("Excel.Application")
+                                    wdApp = GetObject(, "Excel.Application")
                                 Catch ex As Exception
                                     wdApp = CreateObject("Excel.Application")
                                     stop1 = 1
@@ -73,6 +73,7 @@ Partial Public Class Form2
                         End If
                     Catch ex As Exception
                         MsgBox("Программа не может ОТКРЫТЬ EXCEL!!!", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly + MsgBoxStyle.SystemModal, "Ошибка")
+                        If stop1 = 1 Then wdApp.Quit()
                         Exit Sub
                     End Try
 
@@ -151,6 +152,11 @@ Partial Public Class Form2
                             End If
                         End If
                     Catch ex As Exception
+                        MsgBox(ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly + MsgBoxStyle.SystemModal, "Ошибка")
+                        Try
+                            wdApp.Visible = True
+                        Catch ex2 As Exception
+                        End Try
                     End Try
 
                 Catch ex As Exception
@@ -181,7 +187,7 @@ Partial Public Class Form2
                     'проверяем наличие шаблона в папке документов
                     If File.Exists(put & "Спецификация.xlsx") Then
                         Try
-                            wdApp = GetObject("Excel.Application")
+                            wdApp = GetObject(, "Excel.Application")
                         Catch ex As Exception
                             wdApp = CreateObject("Excel.Application")
                             stop1 = 1
@@ -191,7 +197,7 @@ Partial Public Class Form2
                     Else
                         If File.Exists(Application.StartupPath & "\Файлы\Спецификация.xlsx") Then
                             Try
-                                wdApp = GetObject("Excel.Application")
+                                wdApp = GetObject(, "Excel.Application")
                             Catch ex As Exception
                                 wdApp = CreateObject("Excel.Application")
                                 stop1 = 1
@@ -204,6 +210,10 @@ Partial Public Class Form2
                     End If
                 Catch ex As Exception
                     MsgBox("Программа не может ОТКРЫТЬ EXCEL!!!", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly + MsgBoxStyle.SystemModal, "Ошибка")
+                    Try
+                        If stop1 = 1 Then wdApp.Quit()
+                    Catch ex2 As Exception
+                    End Try
                     Exit Sub
                 End Try
 
@@ -285,6 +295,11 @@ Partial Public Class Form2
                         End If
                     End If
                 Catch ex As Exception
+                    MsgBox(ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly + MsgBoxStyle.SystemModal, "Ошибка")
+                    Try
+                        wdApp.Visible = True
+                    Catch ex2 As Exception
+                    End Try
                 End Try
             End If
 
