@@ -38,17 +38,21 @@ Partial Public Class Form2
             If result = MsgBoxResult.No Or result = MsgBoxResult.Cancel Or result = MsgBoxResult.Abort Or result = MsgBoxResult.Ignore Then
 
             Else
-                ' The grid needs at least 12 columns; a missing index throws, the Catch stays
-                ' silent and nothing prints.
-                DataGridView5.Columns(8).Visible = False
-                DataGridView5.Columns(11).Visible = False
-                DataGridViewPrinter.StartPrint(DataGridView5, True, True, "Предварительная спецификация!", "Исключительно для расчета ПИРов!!!")
-                ' Columns 8 and 11 are hidden only while printing and shown again afterwards.
-                DataGridView5.Columns(8).Visible = True
-                DataGridView5.Columns(11).Visible = True
+                ' The grid needs at least 12 columns; a missing index throws, the Catch shows
+                ' the error and nothing prints.
+                Try
+                    DataGridView5.Columns(8).Visible = False
+                    DataGridView5.Columns(11).Visible = False
+                    DataGridViewPrinter.StartPrint(DataGridView5, True, True, "Предварительная спецификация!", "Исключительно для расчета ПИРов!!!")
+                Finally
+                    ' Columns 8 and 11 are hidden only while printing and shown again afterwards.
+                    If DataGridView5.Columns.Count > 8 Then DataGridView5.Columns(8).Visible = True
+                    If DataGridView5.Columns.Count > 11 Then DataGridView5.Columns(11).Visible = True
+                End Try
             End If
 
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly + MsgBoxStyle.SystemModal, "Ошибка")
         End Try
     End Sub
 
