@@ -88,7 +88,7 @@ Partial Public Class Form2
                                 ' 1 is empty, such a row shows "---" in cells 3 to 7, 9 and 10.
                                 ' koff stays 1 around these writes so they do not re-enter.
                                 koff = 1
-                                If Tablica(DataGridView1.CurrentCell.RowIndex, 0, 14) = "Ответвительная линия" Then
+                                If Tablica(If(chep = "Все", DataGridView1.CurrentCell.RowIndex Mod kol, DataGridView1.CurrentCell.RowIndex), 0, 14) = "Ответвительная линия" Then
                                     DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(3).Value = "---"
                                     DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(4).Value = "---"
                                     DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(5).Value = "---"
@@ -99,6 +99,7 @@ Partial Public Class Form2
                                 End If
                                 koff = 0
                             Catch ex As Exception
+                                koff = 0
                             End Try
 
                         End If
@@ -130,7 +131,7 @@ Partial Public Class Form2
                         DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(2).Value = ""
                         Try
                             koff = 1
-                            If Tablica(DataGridView1.CurrentCell.RowIndex, 0, 14) = "Ответвительная линия" Then
+                            If Tablica(If(chep = "Все", DataGridView1.CurrentCell.RowIndex Mod kol, DataGridView1.CurrentCell.RowIndex), 0, 14) = "Ответвительная линия" Then
                                 DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(3).Value = "---"
                                 DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(4).Value = "---"
                                 DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(5).Value = "---"
@@ -141,6 +142,7 @@ Partial Public Class Form2
                             End If
                             koff = 0
                         Catch ex As Exception
+                            koff = 0
                         End Try
 
                     End If
@@ -173,7 +175,7 @@ Partial Public Class Form2
                     ' grid row is split into a section and a row within it. Example: kol = 5 and
                     ' grid row 7 give kk = 2 (7 < 10), section index 1 and local row 7 - 5 = 2.
                     If chep = "Все" Then
-                        For kk = 1 To kol
+                        For kk = 1 To ComboBox8.Items.Count - 1
                             If DataGridView1.CurrentCell.RowIndex < kol * kk Then
                                 Tablica(DataGridView1.CurrentCell.RowIndex - (kol * (kk - 1)), kk - 1, DataGridView1.CurrentCell.ColumnIndex) = DataGridView1.CurrentCell.Value
                                 Try
@@ -314,15 +316,17 @@ Partial Public Class Form2
                             For zp As Integer = 0 To Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
                                 If Form1.Database1DataSet1.Провода_Ункомтех.Rows(zp).Item(1).ToString & " " & Form1.Database1DataSet1.Провода_Ункомтех.Rows(zp).Item(2).ToString = DataGridView1.CurrentCell.Value Then
                                     DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(5).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(zp).Item(12).ToString
-                                    Tablica(DataGridView1.CurrentCell.RowIndex, CInt(chep) - 1, 5) = Form1.Database1DataSet1.Провода_Ункомтех.Rows(zp).Item(12).ToString
+                                    Dim trow As Integer = If(chep = "Все", DataGridView1.CurrentCell.RowIndex Mod kol, DataGridView1.CurrentCell.RowIndex)
+                                    Dim tsec As Integer = If(chep = "Все", DataGridView1.CurrentCell.RowIndex \ kol, CInt(chep) - 1)
+                                    Tablica(trow, tsec, 5) = Form1.Database1DataSet1.Провода_Ункомтех.Rows(zp).Item(12).ToString
                                     DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(6).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(zp).Item(13).ToString
-                                    Tablica(DataGridView1.CurrentCell.RowIndex, CInt(chep) - 1, 6) = Form1.Database1DataSet1.Провода_Ункомтех.Rows(zp).Item(13).ToString
+                                    Tablica(trow, tsec, 6) = Form1.Database1DataSet1.Провода_Ункомтех.Rows(zp).Item(13).ToString
                                     DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(15).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(zp).Item(11).ToString
-                                    Tablica(DataGridView1.CurrentCell.RowIndex, CInt(chep) - 1, 13) = Form1.Database1DataSet1.Провода_Ункомтех.Rows(zp).Item(11).ToString
+                                    Tablica(trow, tsec, 13) = Form1.Database1DataSet1.Провода_Ункомтех.Rows(zp).Item(11).ToString
                                     DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(9).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(zp).Item(25).ToString
-                                    Tablica(DataGridView1.CurrentCell.RowIndex, CInt(chep) - 1, 16) = Form1.Database1DataSet1.Провода_Ункомтех.Rows(zp).Item(25).ToString
+                                    Tablica(trow, tsec, 16) = Form1.Database1DataSet1.Провода_Ункомтех.Rows(zp).Item(25).ToString
                                     DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(10).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(zp).Item(26).ToString
-                                    Tablica(DataGridView1.CurrentCell.RowIndex, CInt(chep) - 1, 17) = Form1.Database1DataSet1.Провода_Ункомтех.Rows(zp).Item(26).ToString
+                                    Tablica(trow, tsec, 17) = Form1.Database1DataSet1.Провода_Ункомтех.Rows(zp).Item(26).ToString
                                     ' The correction factor is looked up in poprkof by ComboBox5's
                                     ' text. With no match, or on an error, it stays 1 and the
                                     ' catalogue value is used unchanged.
@@ -342,7 +346,7 @@ Partial Public Class Form2
                                     ' formatted to one decimal as 11.2, written with the culture's
                                     ' separator.
                                     DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(7).Value = Format(CDbl(Form1.Database1DataSet1.Провода_Ункомтех.Rows(zp).Item(14).ToString.Replace(".", ",")) * kof, "0.0")
-                                    Tablica(DataGridView1.CurrentCell.RowIndex, CInt(chep) - 1, 7) = Format(CDbl(Form1.Database1DataSet1.Провода_Ункомтех.Rows(zp).Item(14).ToString.Replace(".", ",")) * kof, "0.0")
+                                    Tablica(trow, tsec, 7) = Format(CDbl(Form1.Database1DataSet1.Провода_Ункомтех.Rows(zp).Item(14).ToString.Replace(".", ",")) * kof, "0.0")
                                     ' Cell 4 turns green only when column 1 is filled, otherwise
                                     ' white. Either way a matched name clears an earlier red
                                     ' warning.
