@@ -35,6 +35,7 @@ Partial Public Class Form2
     End Sub
     Private Sub ToolStripButton65_Click(sender As Object, e As EventArgs) Handles ToolStripButton65.Click
         'Настройки
+        Dim scanning As Boolean = False
         Try
             ' The dialog's grid is emptied first because its rows would otherwise remain from an
             ' earlier opening.
@@ -59,6 +60,7 @@ Partial Public Class Form2
             ' from the route tables. Otherwise the dialog is rebuilt from the two stored strings,
             ' without scanning the tables again.
             If PRAZDELV = "" Then
+                scanning = True
                 '//Проверка разделов второго датагрида
                 PRAZDELV = "!Раздел отсутствует"
                 PRAZDELVgot = ""
@@ -165,6 +167,7 @@ Partial Public Class Form2
                     End If
                 Next
                 '//Проверка разделов третьего датагрида
+                scanning = False
             Else
                 Dim HH1 As String() = PRAZDELV.Split("^"c)
                 ' HH2 has as many entries as HH1 because every section is added to PRAZDELV and
@@ -182,6 +185,11 @@ Partial Public Class Form2
             ' The dialog is modal and owned by this form.
             Form2_Настройки.ShowDialog(Me)
         Catch ex As Exception
+            If scanning Then
+                PRAZDELV = ""
+                PRAZDELVgot = ""
+            End If
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
 
