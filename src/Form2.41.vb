@@ -24,14 +24,6 @@ Partial Public Class Form2
             Dim caption As String
             Dim style As MsgBoxStyle
             Dim response As MsgBoxResult
-            Try
-                ' The previous list is cleared and hidden while it is rebuilt. It is shown again
-                ' at the end, even when a block has failed.
-                DataGridView330.Rows.Clear()
-                DataGridView330.Visible = False
-            Catch ex As Exception
-
-            End Try
             ' At least one of the wire or cable grids must have rows. If only cable rows exist, at
             ' least one must have a quantity in column 4 that is neither blank nor zero.
             If DataGridView2.RowCount = 0 And DataGridView10K.RowCount = 0 Then
@@ -68,6 +60,14 @@ Partial Public Class Form2
             If response = vbNo Or response = vbCancel Or response = vbAbort Or response = vbIgnore Then
                 Exit Sub
             Else
+                Try
+                    ' The previous list is cleared and hidden while it is rebuilt. It is shown again
+                    ' at the end, even when a block has failed.
+                    DataGridView330.Rows.Clear()
+                    DataGridView330.Visible = False
+                Catch ex As Exception
+
+                End Try
                 Try
                     ' This is the sub-number within section 1, giving 1.1, 1.2 and so on, shared
                     ' by wires and cables.
@@ -112,7 +112,7 @@ Partial Public Class Form2
                                 ' lookup throws and the catch below drops this wire entirely.
                                 Dim pg As String() = Form1.Database1DataSet1.Провода_Ункомтех.Rows(c6).Item(10).ToString.Split("^")
                                 If Form1.Database1DataSet1.Провода_Ункомтех.Rows(c6).Item(1).ToString & " " & Form1.Database1DataSet1.Провода_Ункомтех.Rows(c6).Item(2).ToString = DataGridView3.Item(0, c4).Value _
-                                    And pg(nomoper3) = "1" Then
+                                    AndAlso pg(nomoper3) = "1" Then
                                     ' Existing list rows are searched by name, so a wire repeated
                                     ' in DataGridView3 adds to one total. The section header added
                                     ' above guarantees at least one row, so the check on the last
@@ -362,7 +362,7 @@ Partial Public Class Form2
                                 DataGridView330.Rows.Add()
                                 DataGridView330.Item(0, DataGridView330.Rows.Count - 1).Value = ""
                                 DataGridView330.Item(1, DataGridView330.Rows.Count - 1).Value = ""
-                                For ss As Integer = 0 To DataGridView33.ColumnCount - 1
+                                For ss As Integer = 0 To DataGridView330.ColumnCount - 1
                                     DataGridView330.Item(ss, DataGridView330.Rows.Count - 1).Style.BackColor = System.Drawing.Color.FromArgb(255, 192, 192)
                                 Next
                                 DataGridView330.Item(1, DataGridView330.Rows.Count - 1).Style.Alignment = DataGridViewContentAlignment.MiddleLeft
