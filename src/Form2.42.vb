@@ -55,6 +55,7 @@ Partial Public Class Form2
                         poz = poz2
                         poz4 = 1
                     End If
+                    poz4 = 1
                     DataGridView330.Item(0, i).Value = CStr(poz)
                     poz = poz + 1
 
@@ -150,7 +151,7 @@ Partial Public Class Form2
         Try
             Dim strrr = DataGridView330.CurrentRow.Index
             Dim masRaz() As String
-            masRaz = DataGridView330.Item(0, strrr).Value.ToString.Split(".")
+            masRaz = Convert.ToString(DataGridView330.Item(0, strrr).Value).Split(".")
             If DataGridView330.Item(1, strrr).Style.BackColor <> Color.FromArgb(255, 192, 192) And DataGridView330.Item(1, strrr).Style.BackColor <> Color.Yellow Then
                 Dim table_to_use As DataGridView = DataGridView330
                 Dim rowCount = table_to_use.Rows.Count
@@ -198,7 +199,7 @@ Partial Public Class Form2
         Try
             Dim strrr = DataGridView330.CurrentRow.Index
             Dim masRaz() As String
-            masRaz = DataGridView330.Item(0, strrr).Value.ToString.Split(".")
+            masRaz = Convert.ToString(DataGridView330.Item(0, strrr).Value).Split(".")
             If DataGridView330.Item(1, strrr).Style.BackColor <> Color.FromArgb(255, 192, 192) And DataGridView330.Item(1, strrr).Style.BackColor <> Color.Yellow Then
                 Dim table_to_use As DataGridView = DataGridView330
                 Dim rowCount = table_to_use.Rows.Count
@@ -278,7 +279,7 @@ Partial Public Class Form2
 
                 Dim strrr = DataGridView330.CurrentRow.Index
                 Dim masRaz() As String
-                masRaz = DataGridView330.Item(0, strrr).Value.ToString.Split(".")
+                masRaz = Convert.ToString(DataGridView330.Item(0, strrr).Value).Split(New Char() {"."c}, StringSplitOptions.RemoveEmptyEntries)
 
                 DataGridView330.Rows.RemoveAt(DataGridView330.CurrentRow.Index)
 
@@ -392,7 +393,7 @@ Partial Public Class Form2
 
                     Dim strrr = DataGridView330.CurrentRow.Index
                     Dim masRaz() As String
-                    masRaz = DataGridView330.Item(0, strrr).Value.ToString.Split(".")
+                    masRaz = Convert.ToString(DataGridView330.Item(0, strrr).Value).Split(New Char() {"."c}, StringSplitOptions.RemoveEmptyEntries)
 
                     DataGridView330.Rows.RemoveAt(DataGridView330.CurrentRow.Index)
 
@@ -512,6 +513,7 @@ Partial Public Class Form2
             For i As Integer = 0 To DataGridView330.RowCount - 1
                 If DataGridView330.Item(1, i).Style.BackColor = Color.FromArgb(255, 192, 192) Then
                     strrrr = i + 1
+                    strrrrr = DataGridView330.RowCount - strrrr
                     ' The span ends at the next section header. Categories are not boundaries, so
                     ' category headers and items are sorted together.
                     For ii As Integer = strrrr To DataGridView330.RowCount - 1
