@@ -66,7 +66,7 @@ Partial Public Class Form2
                     ' Yellow rows met before the first pink row were numbered at top level, and
                     ' the first pink row continues after them. strf makes this happen only once.
                     ' Yellow, item, yellow, pink are numbered "1", "1.1", "2", "3".
-                    If stritemzap <> 1 And strf = 0 Then
+                    If stritemzap <> 1 And strf = 0 And stritemn = 1 Then
                         stritemn = stritemzap
                         strf = 1
                     End If
@@ -365,6 +365,7 @@ Partial Public Class Form2
             ' cells right of column 11.
             If DataGridView500.RowCount > 1 Then
                 If DataGridView500.CurrentCell.ColumnIndex > 11 Then
+                    RemoveHandler DataGridView500.EditingControl.TextChanged, AddressOf CellEditing500
                     AddHandler DataGridView500.EditingControl.TextChanged, AddressOf CellEditing500
                 End If
             End If
@@ -405,20 +406,23 @@ Partial Public Class Form2
 
     Private Sub DataGridView500_CellValueChanged(sender As Object, e As EventArgs) Handles DataGridView500.CellValueChanged
         Try
+            Dim r As Integer = CType(e, DataGridViewCellEventArgs).RowIndex
             ' Yellow rows get no total.
-            If DataGridView500.Item(1, DataGridView500.CurrentCell.RowIndex).Style.BackColor <> Color.Yellow Then
-                If DataGridView500.CurrentCell.ColumnIndex > 11 Then
+            If DataGridView500.Item(1, r).Style.BackColor <> Color.Yellow Then
+                ' The changed row is totalled, but only while the current cell is right of column
+                ' 11, so the cells the list build writes keep the build's totals.
+                If CType(e, DataGridViewCellEventArgs).ColumnIndex > 11 And DataGridView500.CurrentCell.ColumnIndex > 11 Then
                     ' The total in column 5 is the sum, over columns 13 onward, of the cell times
                     ' the row-0 value in that column. Cells of 2 and 3 against 10 and 4 give 32.
                     ' Empty cells are skipped; a non-numeric cell makes CDbl throw and leaves the
                     ' total unchanged.
                     Dim Itog As Double = 0
                     For f As Integer = 13 To DataGridView500.ColumnCount - 1
-                        If DataGridView500.Item(f, DataGridView500.CurrentCell.RowIndex).Value <> "" Then
-                            Itog = Itog + (CDbl(DataGridView500.Item(f, DataGridView500.CurrentCell.RowIndex).Value) * CDbl(DataGridView500.Item(f, 0).Value))
+                        If DataGridView500.Item(f, r).Value <> "" Then
+                            Itog = Itog + (CDbl(DataGridView500.Item(f, r).Value) * CDbl(DataGridView500.Item(f, 0).Value))
                         End If
                     Next
-                    DataGridView500.Item(5, DataGridView500.CurrentCell.RowIndex).Value = CStr(Itog)
+                    DataGridView500.Item(5, r).Value = CStr(Itog)
                 End If
             End If
         Catch ex As Exception
