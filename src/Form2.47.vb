@@ -210,7 +210,7 @@ Partial Public Class Form2
                             ' whole units of 100000. With two runs, the second is added, so
                             ' "12+35" gives 12*100000+35 = 1200035. Text without digits leaves the
                             ' value 0.
-                            Dim matches30н As IEnumerable(Of Match) = Regex.Matches(value30н, "[0-9]+(\[0-9]+)?").Cast(Of Object).Select(Function(M) DirectCast(M, Match))
+                            Dim matches30н As IEnumerable(Of Match) = Regex.Matches(value30н, "[0-9]+([.,][0-9]+)?").Cast(Of Object).Select(Function(M) DirectCast(M, Match))
                             Dim result30н As String()
                             result30н = matches30н.[Select](Function(M) M.Groups(0).Value).ToArray()
                             If result30н.Length = 1 Then
@@ -231,7 +231,7 @@ Partial Public Class Form2
 
 
                             Dim value30к As String = TextBox200.Text
-                            Dim matches30к As IEnumerable(Of Match) = Regex.Matches(value30к, "[0-9]+(\[0-9]+)?").Cast(Of Object).Select(Function(M) DirectCast(M, Match))
+                            Dim matches30к As IEnumerable(Of Match) = Regex.Matches(value30к, "[0-9]+([.,][0-9]+)?").Cast(Of Object).Select(Function(M) DirectCast(M, Match))
                             Dim result30к As String()
                             result30к = matches30к.[Select](Function(M) M.Groups(0).Value).ToArray()
                             If result30к.Length = 1 Then
@@ -258,7 +258,7 @@ Partial Public Class Form2
 
 
                         Catch ex As System.Exception
-
+                            Throw
                         End Try
                     Catch ex As System.Exception
                         MsgBox("Не выбран УЧАСТОК трассы!!!", 16 + TopMostMsg, "Ошибка")
