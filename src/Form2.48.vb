@@ -288,6 +288,7 @@ Partial Public Class Form2
                 End Try
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.SystemModal + MsgBoxStyle.Critical, "Ошибка")
         End Try
 ' Every early exit jumps here as well, so the main grids are always made visible again and the
 ' result tables and their buttons are cleared and hidden.
