@@ -323,7 +323,7 @@ Partial Public Class Form2
                 ToolStripComboBox1.SelectedIndex = 0
             Catch ex As Exception : End Try
         Catch ex As Exception
-
+            MsgBox(ex.Message, vbCritical + vbSystemModal, "Ошибка")
 
         End Try
 
