@@ -424,9 +424,8 @@ Partial Public Class Form2
 
     Private Sub DataGridView1_CellContentClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles DataGridView1.CellMouseDown
         Try
-            ' Headers have index -1, so this also skips row 0 and column 0. A click in either of
-            ' them does not move the current cell.
-            If e.ColumnIndex > 0 And e.RowIndex > 0 Then
+            ' Headers have index -1, so a click on a header does not move the current cell.
+            If e.ColumnIndex >= 0 And e.RowIndex >= 0 Then
                 DataGridView1.CurrentCell = DataGridView1(e.ColumnIndex, e.RowIndex)
             End If
         Catch
