@@ -34,7 +34,7 @@ Partial Public Class Form2
             End If
             ' When the row has no specification, the table is emptied and both headings go back to
             ' their defaults.
-            If DataGridView100.CurrentCell.ColumnIndex = 3 And masdop1(ToolStripComboBox1.SelectedIndex + 1, DataGridView10.CurrentRow.Index, 1) = "" Then
+            If DataGridView10.CurrentCell.ColumnIndex = 2 And masdop1(ToolStripComboBox1.SelectedIndex + 1, DataGridView10.CurrentRow.Index, 1) = "" Then
                 DataGridView103.Rows.Clear()
                 TextBox25.Text = "Спецификация"
                 TextBox72.Text = "Ведомость объёмов работ"
