@@ -79,12 +79,12 @@ Partial Public Class Form2
                         Else
                             'NEWADD
                             For j As Integer = 0 To MATPROKATKol - 1
-                                ' Listed rows are matched on column 1 (catalogue Item(1)) alone,
-                                ' not on name plus mark. An item whose Item(1) is already listed
-                                ' adds its quantity to that row. The row keeps the mark, mass and
-                                ' attributes it was first written with. The first matching row
-                                ' wins because of the Exit For below.
-                                If MATPROKAT(j, 1) = Form1.Database1DataSet1.Каталог.Rows(i).Item(1) Then
+                                ' Listed rows are matched on name plus mark: column 1 (catalogue
+                                ' Item(1)) and column 2 (Item(10)). An item whose name and mark are
+                                ' already listed adds its quantity to that row. The row keeps the
+                                ' mass and attributes it was first written with. The first matching
+                                ' row wins because of the Exit For below.
+                                If MATPROKAT(j, 1) = Form1.Database1DataSet1.Каталог.Rows(i).Item(1) And MATPROKAT(j, 2) = Form1.Database1DataSet1.Каталог.Rows(i).Item(10) Then
                                     ' Quantities are added as doubles and stored back as text.
                                     ' Column 4 therefore holds el1 exactly as passed for a single
                                     ' occurrence, and a string after any merge. Example: "2" plus
@@ -94,14 +94,14 @@ Partial Public Class Form2
                                     MATPROKAT(j, 4) = CStr(CDbl(MATPROKAT(j, 4)) + CDbl(el1))
                                     Exit For
                                 Else
-                                    ' When the last listed row has been checked with no name
+                                    ' When the last listed row has been checked with no name and mark
                                     ' match, the item is appended at row MATPROKATKol and the
                                     ' counter grows. The upper bound of this For was fixed when
                                     ' the loop began, so the loop does not go on to visit the new
                                     ' row; it simply ends. Example: with 3 rows listed, j runs 0
                                     ' to 2, the new item goes into row 3 and the counter becomes
                                     ' 4.
-                                    If j = MATPROKATKol - 1 And MATPROKAT(j, 1) <> Form1.Database1DataSet1.Каталог.Rows(i).Item(1) Then
+                                    If j = MATPROKATKol - 1 And (MATPROKAT(j, 1) <> Form1.Database1DataSet1.Каталог.Rows(i).Item(1) Or MATPROKAT(j, 2) <> Form1.Database1DataSet1.Каталог.Rows(i).Item(10)) Then
                                         ' The appended row is written the same way as the row-0
                                         ' branch above. Keep the two copies in step, or rows will
                                         ' differ depending on whether the list was empty when they
@@ -137,8 +137,8 @@ Partial Public Class Form2
                             'NEWADDEND
                         End If
                     End If
-                    ' Rows of this category go to ZHB with ZHBKol. The row layout, mass format and
-                    ' merge rules are the same as in the Металлопрокат block.
+                    ' Rows of this category go to ZHB with ZHBKol. The row layout and mass format
+                    ' are the same as in the Металлопрокат block; merging is on column 1 only.
                     If Form1.Database1DataSet1.Каталог.Rows(i).Item(6) = "Железобетонные элементы" Then
                         If ZHBKol = 0 Then
                             ZHB(ZHBKol, 0) = Form1.Database1DataSet1.Каталог.Rows(i).Item(2)
@@ -209,8 +209,8 @@ Partial Public Class Form2
                             'NEWADDEND
                         End If
                     End If
-                    ' Rows of this category go to ARM with ARMKol, with the same row layout and
-                    ' merge rules as the Металлопрокат block.
+                    ' Rows of this category go to ARM with ARMKol, with the same row layout as the
+                    ' Металлопрокат block; merging is on column 1 only.
                     If Form1.Database1DataSet1.Каталог.Rows(i).Item(6) = "Линейная арматура" Then
                         If ARMKol = 0 Then
                             ARM(ARMKol, 0) = Form1.Database1DataSet1.Каталог.Rows(i).Item(2)
@@ -279,8 +279,8 @@ Partial Public Class Form2
                         End If
 
                     End If
-                    ' Rows of this category go to STAL with STALKol, with the same row layout and
-                    ' merge rules as the Металлопрокат block.
+                    ' Rows of this category go to STAL with STALKol, with the same row layout as the
+                    ' Металлопрокат block; merging is on column 1 only.
                     If Form1.Database1DataSet1.Каталог.Rows(i).Item(6) = "Металлические конструкции" Then
                         If STALKol = 0 Then
                             STAL(STALKol, 0) = Form1.Database1DataSet1.Каталог.Rows(i).Item(2)
@@ -383,7 +383,7 @@ Partial Public Class Form2
                         Else
                             'NEWADD
                             For j As Integer = 0 To ELECTROTKol - 1
-                                ' Same merge-on-column-1 rule as the Металлопрокат loop. Here it
+                                ' Merging is on column 1 only, unlike the Металлопрокат loop. Here it
                                 ' also joins items across the two categories that feed this list.
                                 If ELECTROT(j, 1) = Form1.Database1DataSet1.Каталог.Rows(i).Item(1) Then
                                     ELECTROT(j, 4) = CStr(CDbl(ELECTROT(j, 4)) + CDbl(el1))
@@ -422,7 +422,7 @@ Partial Public Class Form2
                         End If
                     End If
                     ' Rows of this category go to MATER with MATERKol, with the same row layout
-                    ' and merge rules as the Металлопрокат block.
+                    ' as the Металлопрокат block; merging is on column 1 only.
                     If Form1.Database1DataSet1.Каталог.Rows(i).Item(6) = "Материалы" Then
                         If MATERKol = 0 Then
                             MATER(MATERKol, 0) = Form1.Database1DataSet1.Каталог.Rows(i).Item(2)
@@ -491,7 +491,7 @@ Partial Public Class Form2
                         End If
                     End If
                     ' Rows of this category go to STANDART with STANDARTKol, with the same row
-                    ' layout and merge rules as the Металлопрокат block.
+                    ' layout as the Металлопрокат block; merging is on column 1 only.
                     If Form1.Database1DataSet1.Каталог.Rows(i).Item(6) = "Стандартные изделия" Then
                         If STANDARTKol = 0 Then
                             STANDART(STANDARTKol, 0) = Form1.Database1DataSet1.Каталог.Rows(i).Item(2)
@@ -561,7 +561,7 @@ Partial Public Class Form2
                         End If
                     End If
                     ' Rows of this category go to INSTRUMENT with INSTRUMENTKol, with the same row
-                    ' layout and merge rules as the Металлопрокат block.
+                    ' layout as the Металлопрокат block; merging is on column 1 only.
                     If Form1.Database1DataSet1.Каталог.Rows(i).Item(6) = "Инструмент" Then
                         If INSTRUMENTKol = 0 Then
                             INSTRUMENT(INSTRUMENTKol, 0) = Form1.Database1DataSet1.Каталог.Rows(i).Item(2)
@@ -632,7 +632,7 @@ Partial Public Class Form2
                         End If
                     End If
                     ' Rows of this category go to DEREVO with DEREVOKol, with the same row layout
-                    ' and merge rules as the Металлопрокат block.
+                    ' as the Металлопрокат block; merging is on column 1 only.
                     If Form1.Database1DataSet1.Каталог.Rows(i).Item(6) = "Деревянные изделия" Then
                         If DEREVOKol = 0 Then
                             DEREVO(DEREVOKol, 0) = Form1.Database1DataSet1.Каталог.Rows(i).Item(2)
@@ -702,7 +702,7 @@ Partial Public Class Form2
                         End If
                     End If
                     ' Rows of this category go to SBORUZEL with SBORUZELKol, with the same row
-                    ' layout and merge rules as the Металлопрокат block.
+                    ' layout as the Металлопрокат block; merging is on column 1 only.
                     If Form1.Database1DataSet1.Каталог.Rows(i).Item(6) = "Сборочный узел" Then
                         If SBORUZELKol = 0 Then
                             SBORUZEL(SBORUZELKol, 0) = Form1.Database1DataSet1.Каталог.Rows(i).Item(2)
