@@ -151,8 +151,7 @@ Partial Public Class Form2
                             For s = 0 To Array1s.Length - 1
 
                                 Dim Array2() As String = Array1s(s).Split("*")
-                                ' On a parse failure lll keeps the previous entry's text, which
-                                ' the duplicate check then finds and skips.
+                                ' An entry that fails to parse is skipped.
                                 Try
 
                                     Dim Array3() As String = Array2(0).Split(";")
@@ -165,6 +164,7 @@ Partial Public Class Form2
                                     lll = Array3(0) + " - линия №" + Array3(1)
 
                                 Catch ex As Exception
+                                    Continue For
 
                                 End Try
 
