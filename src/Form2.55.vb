@@ -736,9 +736,8 @@ Partial Public Class Form2
                         For j = 0 To MATERKol - 1
                             If MATER(j, 7) <> "1" Then
                                 ' Codes of 5 characters or fewer never match, even when identical.
-                                ' And does not short-circuit, so a Nothing code in row i - 1 or in
-                                ' any unmarked row throws.
-                                If MATER(i - 1, 0).Length > 5 And MATER(j, 0).Length > 5 Then
+                                ' A Nothing code in row i - 1 or in an unmarked row never matches.
+                                If MATER(i - 1, 0) IsNot Nothing AndAlso MATER(j, 0) IsNot Nothing AndAlso MATER(i - 1, 0).Length > 5 AndAlso MATER(j, 0).Length > 5 Then
                                     ' Only the first 5 characters are compared; the rest of the
                                     ' code is ignored.
                                     If MATER(i - 1, 0).Substring(0, 5) = MATER(j, 0).Substring(0, 5) Then
@@ -859,9 +858,9 @@ Partial Public Class Form2
                         ' characters with the code of row i - 1.
                         For j = 0 To STANDARTKol - 1
                             If STANDART(j, 7) <> "1" Then
-                                ' Both codes need more than 5 characters; neither may be Nothing,
-                                ' since both lengths are read.
-                                If STANDART(i - 1, 0).Length > 5 And STANDART(j, 0).Length > 5 Then
+                                ' Both codes need more than 5 characters; a Nothing code never
+                                ' matches.
+                                If STANDART(i - 1, 0) IsNot Nothing AndAlso STANDART(j, 0) IsNot Nothing AndAlso STANDART(i - 1, 0).Length > 5 AndAlso STANDART(j, 0).Length > 5 Then
                                     If STANDART(i - 1, 0).Substring(0, 5) = STANDART(j, 0).Substring(0, 5) Then
                                         DataGridView13.Rows.Add()
                                         DataGridView13.Item(0, DataGridView13.Rows.Count - 1).Value = CStr(nomer) + "." + CStr(VV)
@@ -977,9 +976,9 @@ Partial Public Class Form2
                         ' array order.
                         For j = 0 To INSTRUMENTKol - 1
                             If INSTRUMENT(j, 7) <> "1" Then
-                                ' Codes of 5 characters or fewer are never grouped, and a Nothing
-                                ' code throws.
-                                If INSTRUMENT(i - 1, 0).Length > 5 And INSTRUMENT(j, 0).Length > 5 Then
+                                ' Codes of 5 characters or fewer are never grouped, and neither is
+                                ' a Nothing code.
+                                If INSTRUMENT(i - 1, 0) IsNot Nothing AndAlso INSTRUMENT(j, 0) IsNot Nothing AndAlso INSTRUMENT(i - 1, 0).Length > 5 AndAlso INSTRUMENT(j, 0).Length > 5 Then
                                     If INSTRUMENT(i - 1, 0).Substring(0, 5) = INSTRUMENT(j, 0).Substring(0, 5) Then
                                         DataGridView13.Rows.Add()
                                         DataGridView13.Item(0, DataGridView13.Rows.Count - 1).Value = CStr(nomer) + "." + CStr(VV)
@@ -1098,9 +1097,9 @@ Partial Public Class Form2
                         ' of row i - 1.
                         For j = 0 To SBORUZELKol - 1
                             If SBORUZEL(j, 7) <> "1" Then
-                                ' Both codes must exceed 5 characters, and both lengths are
-                                ' evaluated even when the first check fails.
-                                If SBORUZEL(i - 1, 0).Length > 5 And SBORUZEL(j, 0).Length > 5 Then
+                                ' Both codes must exceed 5 characters; a Nothing code never
+                                ' matches.
+                                If SBORUZEL(i - 1, 0) IsNot Nothing AndAlso SBORUZEL(j, 0) IsNot Nothing AndAlso SBORUZEL(i - 1, 0).Length > 5 AndAlso SBORUZEL(j, 0).Length > 5 Then
                                     If SBORUZEL(i - 1, 0).Substring(0, 5) = SBORUZEL(j, 0).Substring(0, 5) Then
                                         DataGridView13.Rows.Add()
                                         DataGridView13.Item(0, DataGridView13.Rows.Count - 1).Value = CStr(nomer) + "." + CStr(VV)
@@ -1217,8 +1216,8 @@ Partial Public Class Form2
                         For j = 0 To MATPROKATKol - 1
                             If MATPROKAT(j, 7) <> "1" Then
                                 ' Codes of 5 characters or fewer never match; a Nothing code in
-                                ' either row throws.
-                                If MATPROKAT(i - 1, 0).Length > 5 And MATPROKAT(j, 0).Length > 5 Then
+                                ' either row never matches.
+                                If MATPROKAT(i - 1, 0) IsNot Nothing AndAlso MATPROKAT(j, 0) IsNot Nothing AndAlso MATPROKAT(i - 1, 0).Length > 5 AndAlso MATPROKAT(j, 0).Length > 5 Then
                                     If MATPROKAT(i - 1, 0).Substring(0, 5) = MATPROKAT(j, 0).Substring(0, 5) Then
                                         DataGridView13.Rows.Add()
                                         DataGridView13.Item(0, DataGridView13.Rows.Count - 1).Value = CStr(nomer) + "." + CStr(VV)
