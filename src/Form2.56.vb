@@ -9,7 +9,7 @@ Partial Public Class Form2
     ''' Lists the rows of MASSIV in DataGridView23 and optionally adds a yellow section header row
     ''' to DataGridView13. MASSIV is read as a two-dimensional array with columns 0 to 10, and KOL
     ''' is the number of rows used. Column 7 is set to "1" for every row shown. Any exception ends
-    ''' the listing silently, and the rows added before it stay in the grid.
+    ''' the listing and is shown in a message box, and the rows added before it stay in the grid.
     ''' </summary>
     Sub VIVKATEGORIA(ByRef nomer As Integer, ByRef MASSIV As Object, ByRef KOL As Object, ByVal text As String, ByVal razd As String)
         Try
@@ -250,6 +250,7 @@ Partial Public Class Form2
                 End If
             End If
         Catch eer As Exception
+            MessageBox.Show(eer.Message)
         End Try
     End Sub
 End Class
