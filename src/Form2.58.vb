@@ -91,14 +91,14 @@ Partial Public Class Form2
                                     End If
                                 End If
                             Else
-                                ' Items from index 1001 on are grouped. Every item not yet marked
-                                ' used whose code shares its first five characters with the code
+                                ' Items from index 1001 on are grouped. Every item of this section
+                                ' not yet marked used whose code shares its first five characters with the code
                                 ' of item k-1 is added here. For example, "01-01-005" follows
                                 ' "01-01-001" because both start with "01-01". Codes of five
                                 ' characters or fewer never match. A Nothing code raises an error,
                                 ' which ends the listing.
                                 For i = 0 To KOL - 1
-                                    If MASSIV(i, 7) <> "1" Then
+                                    If MASSIV(i, 7) <> "1" And MASSIV(i, 10) = razd Then
                                         If MASSIV(k - 1, 0).Length > 5 And MASSIV(i, 0).Length > 5 Then
                                             If MASSIV(k - 1, 0).Substring(0, 5) = MASSIV(i, 0).Substring(0, 5) Then
                                                 DataGridView23.Rows.Add()
