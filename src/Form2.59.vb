@@ -13,10 +13,29 @@ Partial Public Class Form2
     ''' </summary>
     Private Sub ToolStripButton21_Click(sender As Object, e As EventArgs) Handles ToolStripButton21.Click
         Dim iss As Integer = 1
+        ' An empty DataGridView100 means no calculation has been run, so there is nothing to build
+        ' from.
+        If DataGridView100.RowCount = 0 Then
+            MsgBox("Выполните расчет!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+            Exit Sub
+        End If
+        If Not IsNumeric(TextBox19.Text) Then
+            MsgBox("Неверное значение запаса!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+            Exit Sub
+        End If
+        Dim Question As String = "Вы уверены, что хотите сформировать спецификацию?"
+        Dim Button As MsgBoxStyle = MsgBoxStyle.YesNoCancel
+        Dim Title As String = "Сообщение"        ' Заголовок окна.
+        Dim Response As MsgBoxResult             ' Объявляем переменную ответа пользователя.
+        Response = MsgBox(Question, Button + vbQuestion + TopMostMsg, Title)  ' Получаем ответ пользователя.
+        ' Only Yes continues; any other answer returns before any row is added.
+        If Response = MsgBoxResult.No Or Response = MsgBoxResult.Cancel _
+        Or Response = MsgBoxResult.Abort Or Response = MsgBoxResult.Ignore Then
+            Exit Sub
+        End If
         Try
-            ' The grid is cleared and the export buttons hidden before the confirmation. Declining
-            ' at the prompt therefore still leaves the previous specification gone and the buttons
-            ' hidden. They are shown again only at the end of a completed build.
+            ' The grid is cleared and the export buttons hidden only after the confirmation.
+            ' They are shown again only at the end of a completed build.
             DataGridView23.Rows.Clear()
             DataGridView13.Rows.Clear()
             DataGridView130.Visible = False
@@ -34,22 +53,6 @@ Partial Public Class Form2
         Catch ex As Exception
 
         End Try
-        ' An empty DataGridView100 means no calculation has been run, so there is nothing to build
-        ' from.
-        If DataGridView100.RowCount = 0 Then
-            MsgBox("Выполните расчет!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
-            Exit Sub
-        End If
-        Dim Question As String = "Вы уверены, что хотите сформировать спецификацию?"
-        Dim Button As MsgBoxStyle = MsgBoxStyle.YesNoCancel
-        Dim Title As String = "Сообщение"        ' Заголовок окна.
-        Dim Response As MsgBoxResult             ' Объявляем переменную ответа пользователя.
-        Response = MsgBox(Question, Button + vbQuestion + TopMostMsg, Title)  ' Получаем ответ пользователя.
-        ' Only Yes continues; any other answer returns before any row is added.
-        If Response = MsgBoxResult.No Or Response = MsgBoxResult.Cancel _
-        Or Response = MsgBoxResult.Abort Or Response = MsgBoxResult.Ignore Then
-            Exit Sub
-        End If
 
         Try
             Dim stt As Integer = 1
@@ -92,8 +95,7 @@ Partial Public Class Form2
                                             ' TextBox19 is the stock margin in percent. Each
                                             ' addition is rounded to whole units before it is
                                             ' summed, e.g. 126 already stored plus 80 m at 5 %
-                                            ' (84) gives 210. A non-numeric margin throws here,
-                                            ' and the stored quantity stays unchanged.
+                                            ' (84) gives 210.
                                             DataGridView13(5, s).Value = Format(CDbl(DataGridView13(5, s).Value) + CDbl(DataGridView101(2, k).Value) * (1 + TextBox19.Text / 100), "0")
                                         Catch ex As Exception
 
@@ -570,11 +572,11 @@ Partial Public Class Form2
                                     Dim s5 As String = proch111(g * 3 + 1)
                                     Dim nmn As String = ""
                                     Try 'проходы абонентские и магистральные
-                                        ' The label comes from the first fields of the whole cell,
-                                        ' not of entry f, so every entry in the cell gets the kind
-                                        ' and line number of the first entry. "1ф", "3ф" and "3м"
-                                        ' select the kind text; any other code gives no kind text.
-                                        Dim sh22() As String = DataGridView100(5, k).Value.ToString.Split("*")
+                                        ' The label comes from the first fields of entry f, so
+                                        ' each entry gets its own kind and line number. "1ф", "3ф"
+                                        ' and "3м" select the kind text; any other code gives no
+                                        ' kind text.
+                                        Dim sh22() As String = proch11(f).Split("*")
                                         If sh22(0) = "1ф" Then
                                             nmn = "Абонентское ответвление (1-фазное)"
                                         End If
