@@ -69,6 +69,10 @@ Partial Public Class Form2
             Exit Sub
 
         End If
+        If Not IsNumeric(TextBox19.Text) Then
+            MsgBox("Неверно задан процент!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+            Exit Sub
+        End If
 
         Try
             Dim k As Integer = 1
@@ -242,6 +246,17 @@ And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToSt
                                                         Exit For
                                                     End If
                                                 Next
+                                            Else
+                                                If DataGridView100(12, ii).Value = "" Then
+                                                    Dim words221 As String() = RAZDEL.Split(New Char() {"^"c})
+                                                    Dim words222 As String() = RAZDELgot.Split(New Char() {"^"c})
+                                                    For ras = 0 To words221.Length - 1
+                                                        If words221(ras) = "!Раздел отсутствует" Then
+                                                            razdel = words222(ras)
+                                                            Exit For
+                                                        End If
+                                                    Next
+                                                End If
                                             End If
                                             '-------------------------------------------------
                                             If Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(10) = "Железобетонные элементы" Then
@@ -278,7 +293,7 @@ And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToSt
                                                                 Exit For
                                                             End If
                                                         End If
-                                                        If j1 = m_count - 1 And (masspec(j1, 1) <> Form1.Database1DataSet1.Каталог.Rows(jj).Item(1) Or masspec(j1, 10) <> razdel) Then
+                                                        If j1 = m_count - 1 And (masspec(j1, 1) <> Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(1) Or masspec(j1, 10) <> razdel) Then
                                                             masspec(m_count, 0) = Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(2)
                                                             masspec(m_count, 1) = Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(1)
                                                             masspec(m_count, 2) = Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(11)
@@ -303,7 +318,7 @@ And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToSt
                                                     masspec7(m_count7, 4) = words(j * 3 + 1)
                                                     ' For this category an empty Item(5) is written as
                                                     ' "0" instead of being converted.
-                                                    If Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(5) = "" Or Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(5) = Nothing Then
+                                                    If IsDBNull(Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(5)) OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(5) = "" OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(5) = Nothing Then
                                                         masspec7(m_count7, 5) = "0"
                                                     Else
                                                         masspec7(m_count7, 5) = Format(CDbl(Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(5)) * 1000, "0.000")
@@ -327,7 +342,7 @@ And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToSt
                                                             End If
                                                         End If
 
-                                                        If j1 = m_count7 - 1 And (masspec7(j1, 1) <> Form1.Database1DataSet1.Каталог.Rows(jj).Item(1) Or masspec7(j1, 10) <> razdel) Then
+                                                        If j1 = m_count7 - 1 And (masspec7(j1, 1) <> Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(1) Or masspec7(j1, 10) <> razdel) Then
                                                             masspec7(m_count7, 0) = Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(2)
                                                             masspec7(m_count7, 1) = Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(1)
                                                             masspec7(m_count7, 2) = Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(11)
@@ -377,7 +392,7 @@ And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToSt
                                                                 Exit For
                                                             End If
                                                         End If
-                                                        If j1 = m_count2 - 1 And (masspec2(j1, 1) <> Form1.Database1DataSet1.Каталог.Rows(jj).Item(1) Or masspec2(j1, 10) <> razdel) Then
+                                                        If j1 = m_count2 - 1 And (masspec2(j1, 1) <> Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(1) Or masspec2(j1, 10) <> razdel) Then
                                                             masspec2(m_count2, 0) = Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(2)
                                                             masspec2(m_count2, 1) = Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(1)
                                                             masspec2(m_count2, 2) = Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(11)
@@ -427,7 +442,7 @@ And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToSt
                                                                 Exit For
                                                             End If
                                                         End If
-                                                        If j1 = m_count4 - 1 And (masspec4(j1, 1) <> Form1.Database1DataSet1.Каталог.Rows(jj).Item(1) Or masspec4(j1, 10) <> razdel) Then
+                                                        If j1 = m_count4 - 1 And (masspec4(j1, 1) <> Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(1) Or masspec4(j1, 10) <> razdel) Then
                                                             masspec4(m_count4, 0) = Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(2)
                                                             masspec4(m_count4, 1) = Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(1)
                                                             masspec4(m_count4, 2) = Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(11)
@@ -502,8 +517,8 @@ And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToSt
                     Try
                         ' Column 5 holds "^"-separated groups. In each group the first triple is a
                         ' header and is skipped (j1 starts at 1). The kind code ("1ф", "3ф", "3м")
-                        ' and the line number after ";" are read from the start of the whole cell
-                        ' value. Example section: "Магистральное ответвление - линия №2".
+                        ' and the line number after ";" are read from the start of each group.
+                        ' Example section: "Магистральное ответвление - линия №2".
                         Dim act_zap As String = DataGridView100(5, ii).Value
                         If act_zap <> "0" And act_zap <> "" Then
 
@@ -520,7 +535,7 @@ And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToSt
                                     Dim A2 As String = words4(j1 * 3 + 1)
                                     Dim razdel As String = ""
                                     Try
-                                        Dim ArrayElem() As String = DataGridView100(5, ii).Value.ToString().Split(New Char() {"*"c})
+                                        Dim ArrayElem() As String = act_zap_ar(j).Split(New Char() {"*"c})
                                         If ArrayElem(0) = "1ф" Then
                                             razdel = "Абонентское ответвление (1-фазное)"
                                         End If
@@ -1056,7 +1071,7 @@ And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToSt
                                             Dim razdel As String = ""
 
                                             Try
-                                                Dim ArrayElem() As String = DataGridView100(5, k).Value.ToString().Split(New Char() {"*"c})
+                                                Dim ArrayElem() As String = act_zap_ar(j).Split(New Char() {"*"c})
                                                 If ArrayElem(0) = "1ф" Then
                                                     razdel = "Абонентское ответвление (1-фазное)"
                                                 End If
