@@ -9,24 +9,9 @@ Partial Public Class Form2
     ''' </summary>
     Private Sub ToolStripButton38_Click(sender As Object, e As EventArgs) Handles ToolStripButton38.Click
         Dim nomstr As Integer = 1
-        Try
-            DataGridView13.Rows.Clear()
-            DataGridView130.Visible = False
-            DataGridView13.Visible = False
-            ToolStripButton26.Visible = False
-            ToolStripSeparator12.Visible = False
-            ToolStripButton20.Visible = False
-            ToolStripSeparator9.Visible = False
-            ToolStripButton19.Visible = False
-            ToolStripSeparator8.Visible = False
-            ToolStripButton18.Visible = False
-            ToolStripSeparator27.Visible = False
-            ToolStripButton45.Visible = False
-        Catch ex As Exception
-        End Try
 
-        ' This check comes after the grid is cleared and the buttons are hidden. With no
-        ' calculation, the old specification is already gone and the buttons stay hidden.
+        ' This check comes before the grid is cleared and the buttons are hidden. With no
+        ' calculation, the old specification and its buttons stay as they are.
         If DataGridView100.RowCount = 0 Then MsgBox("Выполни расчет!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка") : Exit Sub
         Dim txt As String, res As MsgBoxResult, style As MsgBoxStyle, title As String
         ' Задаем стиль сообщения.
@@ -42,6 +27,22 @@ Partial Public Class Form2
             ' Действия, выполняемые при нажатии кнопки Нет (No).
         Else
             ' Only a Yes answer reaches this point. No and Cancel do nothing.
+            If Not IsNumeric(TextBox19.Text) Then MsgBox("Укажите процент запаса!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка") : Exit Sub
+            Try
+                DataGridView13.Rows.Clear()
+                DataGridView130.Visible = False
+                DataGridView13.Visible = False
+                ToolStripButton26.Visible = False
+                ToolStripSeparator12.Visible = False
+                ToolStripButton20.Visible = False
+                ToolStripSeparator9.Visible = False
+                ToolStripButton19.Visible = False
+                ToolStripSeparator8.Visible = False
+                ToolStripButton18.Visible = False
+                ToolStripSeparator27.Visible = False
+                ToolStripButton45.Visible = False
+            Catch ex As Exception
+            End Try
             Try
                 Dim v As Integer = 1
                 Try
@@ -72,17 +73,15 @@ Partial Public Class Form2
                                 If (Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(1).ToString & " " & Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(2).ToString = DataGridView101(1, i).Value) And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToString = DataGridView101(4, i).Value Then
                                     For n As Integer = 0 To DataGridView13.Rows.Count - 1
                                         ' Existing rows are matched on column 2, the wire name,
-                                        ' alone. A second checked row with the same name but a
-                                        ' different column 4 value is added to the first row's
-                                        ' quantity.
-                                        If DataGridView13(2, n).Value = DataGridView101(1, i).Value Then
+                                        ' and column 3, which holds the column 4 value. A second
+                                        ' checked row with the same name but a different column 4
+                                        ' value gets its own row.
+                                        If DataGridView13(2, n).Value = DataGridView101(1, i).Value And DataGridView13(3, n).Value = DataGridView101(4, i).Value Then
                                             Try
                                                 ' The quantity adds the reserve percentage from
                                                 ' TextBox19 and is rounded to whole units. Example:
                                                 ' an existing 126 plus 80 m at 5 % gives 126 + 84 =
-                                                ' 210. If TextBox19 is not numeric, CDbl throws and
-                                                ' the quantity stays unchanged, or empty on a new
-                                                ' row.
+                                                ' 210.
                                                 DataGridView13(5, n).Value = Format(CDbl(DataGridView13(5, n).Value) + CDbl(DataGridView101(2, i).Value) * (1 + CDbl(TextBox19.Text) / 100), "0")
                                             Catch ex As Exception
                                             End Try
