@@ -270,7 +270,7 @@ Partial Public Class Form2
                 End Try
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
         End Try
     End Sub
 
@@ -282,13 +282,13 @@ Partial Public Class Form2
     Private Sub ToolStripButton22_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripButton22.Click
         Try
             If VidSPEC = 3 Then
-                ' o comes from CurrentRow, while r comes from the first selected cell. The number
-                ' swap uses o and the move uses r.
+                ' o comes from CurrentRow, and r is the same row. The number swap uses o and the
+                ' move uses r.
                 Dim o As Integer = DataGridView130.CurrentRow.Index
                 If DataGridView130.Item(1, o).Style.BackColor <> Color.FromArgb(255, 192, 192) And DataGridView130.Item(1, o).Style.BackColor <> Color.Yellow Then
                     With Me.DataGridView130
                         Dim c As Integer = .Rows.Count
-                        Dim r As Integer = .SelectedCells(0).OwningRow.Index
+                        Dim r As Integer = o
                         ' The last row, and a row followed by a header, cannot move down. Both
                         ' cases exit without a message.
                         If r = c - 1 Then Exit Sub
@@ -324,7 +324,7 @@ Partial Public Class Form2
                 If DataGridView13.Item(1, o).Style.BackColor <> Color.FromArgb(255, 192, 192) And DataGridView13.Item(1, o).Style.BackColor <> Color.Yellow Then
                     With Me.DataGridView13
                         Dim c As Integer = .Rows.Count
-                        Dim r As Integer = .SelectedCells(0).OwningRow.Index
+                        Dim r As Integer = o
                         If r = c - 1 Then Exit Sub
                         If DataGridView13.Item(1, r + 1).Style.BackColor = Color.FromArgb(255, 192, 192) Or DataGridView13.Item(1, r + 1).Style.BackColor = Color.Yellow Then
                             Exit Sub
@@ -363,12 +363,12 @@ Partial Public Class Form2
         Try
             If VidSPEC = 3 Then
                 Dim o As Integer = DataGridView130.CurrentRow.Index
-                Dim eer As String() = DataGridView130.Item(0, o).Value.ToString.Split(".")
+                Dim eer As String() = Convert.ToString(DataGridView130.Item(0, o).Value).Split(".")
 
                 If DataGridView130.Item(1, o).Style.BackColor <> Color.FromArgb(255, 192, 192) And DataGridView130.Item(1, o).Style.BackColor <> Color.Yellow Then
                     With Me.DataGridView130
                         Dim c As Integer = .Rows.Count
-                        Dim r As Integer = .SelectedCells(0).OwningRow.Index
+                        Dim r As Integer = o
                         ' The first row, and a row just below a header, cannot move up. Both cases
                         ' exit without a message.
                         If r = 0 Then Exit Sub
@@ -397,11 +397,11 @@ Partial Public Class Form2
                 End If
             Else
                 Dim o As Integer = DataGridView13.CurrentRow.Index
-                Dim eer As String() = DataGridView13.Item(0, o).Value.ToString.Split(".")
+                Dim eer As String() = Convert.ToString(DataGridView13.Item(0, o).Value).Split(".")
                 If DataGridView13.Item(1, o).Style.BackColor <> Color.FromArgb(255, 192, 192) And DataGridView13.Item(1, o).Style.BackColor <> Color.Yellow Then
                     With Me.DataGridView13
                         Dim c As Integer = .Rows.Count
-                        Dim r As Integer = .SelectedCells(0).OwningRow.Index
+                        Dim r As Integer = o
                         If r = 0 Then Exit Sub
                         If DataGridView13.Item(1, r - 1).Style.BackColor = Color.FromArgb(255, 192, 192) Or DataGridView13.Item(1, r - 1).Style.BackColor = Color.Yellow Then
                             Exit Sub
@@ -450,21 +450,24 @@ Partial Public Class Form2
 
                 Else
                     ' Columns 8, 11 and 12 are left out of the printout. If StartPrint throws, the
-                    ' lines below are skipped and the columns stay hidden.
+                    ' Finally block still restores the columns and the error is reported below.
+                    Dim vis11 As Boolean = DataGridView13.Columns(11).Visible
                     DataGridView13.Columns(8).Visible = False
                     DataGridView13.Columns(11).Visible = False
                     DataGridView13.Columns(12).Visible = False
-                    DataGridViewPrinter.StartPrint(DataGridView13, True, True, "Итоговая спецификация!", "Для расчета СМР!!!")
-                    ' All three columns are shown again unconditionally, so column 11 becomes
-                    ' visible even if the delete handler had hidden it for lack of values in
-                    ' column 10.
-                    DataGridView13.Columns(8).Visible = True
-                    DataGridView13.Columns(11).Visible = True
-                    DataGridView13.Columns(12).Visible = True
+                    Try
+                        DataGridViewPrinter.StartPrint(DataGridView13, True, True, "Итоговая спецификация!", "Для расчета СМР!!!")
+                    Finally
+                        ' Columns 8 and 12 are shown again, and column 11 gets back the
+                        ' visibility it had before printing.
+                        DataGridView13.Columns(8).Visible = True
+                        DataGridView13.Columns(11).Visible = vis11
+                        DataGridView13.Columns(12).Visible = True
+                    End Try
                 End If
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
         End Try
     End Sub
 
