@@ -283,14 +283,18 @@ Partial Public Class Form2
                             Catch
 
                             End Try
-                        Catch
+                        Catch ex As Exception
+                            MsgBox("Не удалось заполнить таблицу: " & ex.Message, vbOKOnly + vbSystemModal + MsgBoxStyle.Critical, "Ошибка") : GoTo 1
                         End Try
 
 
-                        ' Any SaveAs failure is caught by the outer Try without a message, and
-                        ' control still reaches label 1. On success the document stays open in the
-                        ' CAD program.
-                        k.SaveAs(SaveFileDialog1.FileName)
+                        ' A SaveAs failure shows a message and control goes to label 1. On success
+                        ' the document stays open in the CAD program.
+                        Try
+                            k.SaveAs(SaveFileDialog1.FileName)
+                        Catch ex As Exception
+                            MsgBox("Не удалось сохранить файл: " & ex.Message, vbOKOnly + vbSystemModal + MsgBoxStyle.Critical, "Ошибка") : GoTo 1
+                        End Try
 
                         Try
                             ' Stopping the thread before the final message keeps that message from
@@ -490,11 +494,16 @@ Partial Public Class Form2
                             Catch
 
                             End Try
-                        Catch
+                        Catch ex As Exception
+                            MsgBox("Не удалось заполнить таблицу: " & ex.Message, vbOKOnly + vbSystemModal + MsgBoxStyle.Critical, "Ошибка") : GoTo 1
                         End Try
 
 
-                        drawCI.SaveAs(SaveFileDialog1.FileName)
+                        Try
+                            drawCI.SaveAs(SaveFileDialog1.FileName)
+                        Catch ex As Exception
+                            MsgBox("Не удалось сохранить файл: " & ex.Message, vbOKOnly + vbSystemModal + MsgBoxStyle.Critical, "Ошибка") : GoTo 1
+                        End Try
 
                         Try
                             thread1.Abort()
