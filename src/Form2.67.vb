@@ -141,7 +141,7 @@ Partial Public Class Form2
                         ' If subsections were numbered before the first section, sections continue
                         ' after them. For example, yellow 1, item 1.1, yellow 2, then the pink row
                         ' gets 3. sk makes this happen only once.
-                        If stroka0 <> 1 And sk = 0 Then
+                        If stroka0 <> 1 And sk = 0 And stroka = 1 Then
                             stroka = stroka0
                             sk = 1
                         End If
@@ -194,7 +194,7 @@ Partial Public Class Form2
                 For i = 1 To DataGridView130.RowCount - 1
 
                     If DataGridView130(0, i).Style.BackColor = Color.FromArgb(255, 192, 192) Then
-                        If stroka0 <> 1 And sk = 0 Then
+                        If stroka0 <> 1 And sk = 0 And stroka = 1 Then
                             stroka = stroka0
                             sk = 1
                         End If
@@ -328,9 +328,10 @@ Partial Public Class Form2
             ' A dot is stored as a comma, so the text only ever holds commas as separators.
             ' Assigning Text re-enters this handler at most once, because the second pass finds no
             ' dot left.
+            Dim pos As Integer = TextBox19.SelectionStart
             TextBox19.Text = TextBox19.Text.Replace(".", ",")
-            ' Assigning Text moves the caret to the start; this puts it back at the end.
-            TextBox19.SelectionStart = TextBox19.TextLength 'Устанавливаем курсор в конец текста 
+            ' Assigning Text moves the caret to the start; this puts it back where it was.
+            TextBox19.SelectionStart = pos 'Возвращаем курсор на прежнее место 
             TextBox19.Focus() 'Устанавливаем курсор в TextBox
         Catch ex As Exception
         End Try
