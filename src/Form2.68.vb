@@ -39,7 +39,7 @@ Partial Public Class Form2
                             ' When column 2 is filled, it goes into grid column 1 and column 1
                             ' moves to grid column 2. Otherwise column 1 goes into grid column 1
                             ' and grid column 2 is cleared.
-                            If Form1.Database1DataSet1.Каталог.Rows(j)(2) <> "" Then
+                            If Not Form1.Database1DataSet1.Каталог.Rows(j)(2) Is DBNull.Value AndAlso Form1.Database1DataSet1.Каталог.Rows(j)(2) <> "" Then
                                 DataGridView130(1, stroka10).Value = Form1.Database1DataSet1.Каталог.Rows(j)(2)
                                 DataGridView130(2, stroka10).Value = Form1.Database1DataSet1.Каталог.Rows(j)(1)
                             Else
@@ -141,7 +141,7 @@ Partial Public Class Form2
                     For j As Integer = 0 To Form1.Database1DataSet1.Каталог.Rows.Count - 1
                         If (Form1.Database1DataSet1.Каталог.Rows(j)(1) + " " + Form1.Database1DataSet1.Каталог.Rows(j)(10) = BERN And BERN <> "АНАЛОГИ") Then
 
-                            If Form1.Database1DataSet1.Каталог.Rows(j)(2) <> "" Then
+                            If Not Form1.Database1DataSet1.Каталог.Rows(j)(2) Is DBNull.Value AndAlso Form1.Database1DataSet1.Каталог.Rows(j)(2) <> "" Then
                                 DataGridView13(1, stroka10).Value = Form1.Database1DataSet1.Каталог.Rows(j)(2)
                                 DataGridView13(2, stroka10).Value = Form1.Database1DataSet1.Каталог.Rows(j)(1)
                             Else
@@ -222,6 +222,7 @@ Partial Public Class Form2
             End If
 
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Сообщение")
 
         End Try
     End Sub
