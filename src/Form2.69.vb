@@ -90,6 +90,7 @@ Partial Public Class Form2
                         Стоимость.DataGridView1.Item(j, Стоимость.DataGridView1.RowCount - 1).Style.ForeColor = Color.White
                     Next
                 Catch ex As Exception
+                    MsgBox("Проверьте стоимость позиций в каталоге!!!", vbCritical + vbSystemModal, "Ошибка")
                 End Try
                 Стоимость.DataGridView1.Visible = True
                 Стоимость.DataGridView1.CurrentCell = Nothing
@@ -170,6 +171,7 @@ Partial Public Class Form2
                         Стоимость.DataGridView1.Item(j, Стоимость.DataGridView1.RowCount - 1).Style.ForeColor = Color.White
                     Next
                 Catch ex As Exception
+                    MsgBox("Проверьте стоимость позиций в каталоге!!!", vbCritical + vbSystemModal, "Ошибка")
                 End Try
                 Стоимость.DataGridView1.Visible = True
                 Стоимость.DataGridView1.CurrentCell = Nothing
@@ -194,6 +196,7 @@ Partial Public Class Form2
         Try
             If DataGridView130.RowCount > 1 Then
                 If DataGridView130.CurrentCell.ColumnIndex > 11 Then
+                    RemoveHandler DataGridView130.EditingControl.TextChanged, AddressOf CellEditing130
                     AddHandler DataGridView130.EditingControl.TextChanged, AddressOf CellEditing130
                 End If
             End If
@@ -203,8 +206,8 @@ Partial Public Class Form2
 
     Public Sub CellEditing130(ByVal sender As Object, ByVal e As EventArgs)
         Try
-            ' The column is checked again here, since the handler is never detached and can run
-            ' while another column is being edited.
+            ' The column is checked again here, since the handler stays attached after the edit and
+            ' can run while another column is being edited.
             If DataGridView130.CurrentCell.ColumnIndex > 11 Then
                 Dim edit As DataGridViewTextBoxEditingControl = CType(sender, DataGridViewTextBoxEditingControl)
                 ' Only digits and the comma pass. Points, minus signs and spaces are removed.
@@ -253,6 +256,9 @@ Partial Public Class Form2
                     DataGridView130.Item(5, DataGridView130.CurrentCell.RowIndex).Value = CStr(ss)
                 End If
             End If
+        Catch ex As InvalidCastException
+            DataGridView130.Item(5, DataGridView130.CurrentCell.RowIndex).Value = ""
+            Tt.Show("Введите число через запятую!!!", Me, Me.Width \ 2, Me.Height \ 2, 3000)
         Catch ex As Exception
         End Try
     End Sub
