@@ -91,7 +91,12 @@ Partial Public Class Form2
             ' with loads in kW it is taken in volts. The period is replaced by a comma before each
             ' conversion, here and throughout, so numbers convert under a culture whose decimal
             ' separator is a comma.
-            ghdsf = TextBox12.Text.Replace(".", ",")
+            Try
+                ghdsf = TextBox12.Text.Replace(".", ",")
+            Catch ex As Exception
+                MsgBox("Укажи номинальное напряжение!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                GoTo 100
+            End Try
             Dim ks3 As Double = 0
             Dim ks32 As Double = 0
             Dim ks33 As Double = 0
@@ -213,8 +218,8 @@ Partial Public Class Form2
                                             ' cell 11, not the running total, and it is compared
                                             ' with the limit in cell 7.
                                             If DataGridView1.Rows(i).Cells(0).Value.ToString.Contains("-") And DataGridView1.Item(18, i).Value = "Ответвительная линия" Then
-                                                DataGridView1.Rows(i).Cells(11).Value = Format(IIIk_help * 1000 * Math.Sqrt(3) / (ghdsf * sum1lp), "0.00").Replace(".", ",")
-                                                If IIIk_help * 1000 * Math.Sqrt(3) / (ghdsf * sum1lp) > DataGridView1.Rows(i).Cells(7).Value.Replace(".", ",") Then
+                                                DataGridView1.Rows(i).Cells(11).Value = Format(IIIk_help * 1000 / (ghdsf * sum1lp), "0.00").Replace(".", ",")
+                                                If IIIk_help * 1000 / (ghdsf * sum1lp) > DataGridView1.Rows(i).Cells(7).Value.Replace(".", ",") Then
                                                     DataGridView1.Rows(i).Cells(11).Style.BackColor = Color.Red
                                                 End If
                                                 sum2lk = IIIk_help * 1000 * Math.Sqrt(3) / (ghdsf * sum1lp) / sum2lp
@@ -533,10 +538,10 @@ Partial Public Class Form2
                                                 End Try
 
                                                 ' A row filled from a branch gets these four cells
-                                                ' painted light green.
-                                                DataGridView1.Rows(j).Cells(11).Style.BackColor = Color.FromArgb(192, 255, 192)
+                                                ' painted light green, except cells already marked red.
+                                                If DataGridView1.Rows(j).Cells(11).Style.BackColor <> Color.Red Then DataGridView1.Rows(j).Cells(11).Style.BackColor = Color.FromArgb(192, 255, 192)
                                                 DataGridView1.Rows(j).Cells(12).Style.BackColor = Color.FromArgb(192, 255, 192)
-                                                DataGridView1.Rows(j).Cells(13).Style.BackColor = Color.FromArgb(192, 255, 192)
+                                                If DataGridView1.Rows(j).Cells(13).Style.BackColor <> Color.Red Then DataGridView1.Rows(j).Cells(13).Style.BackColor = Color.FromArgb(192, 255, 192)
                                                 DataGridView1.Rows(j).Cells(14).Style.BackColor = Color.FromArgb(192, 255, 192)
                                                 Try
                                                     ' The tooltip lists each phase's current after
@@ -951,6 +956,7 @@ Partial Public Class Form2
                         summ1 = 0
                         summ2 = 0
                         summ3 = 0
+                        tip = 0
 
                         ' The row index is o + kol·(d − 1). For example, kol 20 and d 2 give poles
                         ' on rows 21 to 39 under head row 20.
@@ -989,8 +995,8 @@ Partial Public Class Form2
                                             summ1 = summ1 + IIIk_help
                                             Try
                                                 If DataGridView1.Rows(o + (kol * (d - 1))).Cells(0).Value.ToString.Contains("-") And DataGridView1.Item(18, o + (kol * (d - 1))).Value = "Ответвительная линия" Then
-                                                    DataGridView1.Rows(o + (kol * (d - 1))).Cells(11).Value = Format(IIIk_help * 1000 * Math.Sqrt(3) / (ghdsf * sum1lp), "0.00").Replace(".", ",")
-                                                    If IIIk_help * 1000 * Math.Sqrt(3) / (ghdsf * sum1lp) > DataGridView1.Rows(o + (kol * (d - 1))).Cells(7).Value.Replace(".", ",") Then
+                                                    DataGridView1.Rows(o + (kol * (d - 1))).Cells(11).Value = Format(IIIk_help * 1000 / (ghdsf * sum1lp), "0.00").Replace(".", ",")
+                                                    If IIIk_help * 1000 / (ghdsf * sum1lp) > DataGridView1.Rows(o + (kol * (d - 1))).Cells(7).Value.Replace(".", ",") Then
                                                         DataGridView1.Rows(o + (kol * (d - 1))).Cells(11).Style.BackColor = Color.Red
                                                     End If
                                                     sum2lk = IIIk_help * 1000 * Math.Sqrt(3) / (ghdsf * sum1lp) / sum2lp
@@ -1195,9 +1201,9 @@ Partial Public Class Form2
                                                         End If
                                                     Catch ex As Exception
                                                     End Try
-                                                    DataGridView1.Rows(ov).Cells(11).Style.BackColor = Color.FromArgb(192, 255, 192)
+                                                    If DataGridView1.Rows(ov).Cells(11).Style.BackColor <> Color.Red Then DataGridView1.Rows(ov).Cells(11).Style.BackColor = Color.FromArgb(192, 255, 192)
                                                     DataGridView1.Rows(ov).Cells(12).Style.BackColor = Color.FromArgb(192, 255, 192)
-                                                    DataGridView1.Rows(ov).Cells(13).Style.BackColor = Color.FromArgb(192, 255, 192)
+                                                    If DataGridView1.Rows(ov).Cells(13).Style.BackColor <> Color.Red Then DataGridView1.Rows(ov).Cells(13).Style.BackColor = Color.FromArgb(192, 255, 192)
                                                     DataGridView1.Rows(ov).Cells(14).Style.BackColor = Color.FromArgb(192, 255, 192)
                                                     Try
                                                         DataGridView1.Rows(ov).Cells(11).ToolTipText = "Iдоп должно быть > Iрасч" & Chr(13) & "I1=" & Format(amp1, "0.00").Replace(".", ",") & " А" & Chr(13) & "I2=" & Format(amp2, "0.00").Replace(".", ",") & " А" & Chr(13) & "I3=" & Format(amp3, "0.00").Replace(".", ",") & " А"
@@ -1256,7 +1262,7 @@ Partial Public Class Form2
                     Dim lsp As Double = 0.0
                     Dim lsk As Double = 0.0
                     ' This is the same voltage-drop walk as for one circuit, repeated per block
-                    ' with summp1 to summp3 reset.
+                    ' with summp1 to summp3 and umign1 to umign3 reset and tip read again.
                     For d = 1 To ComboBox8.Items.Count - 1
                         fff = 0
                         ' Each circuit's window starts at the first pole row of its block.
@@ -1264,6 +1270,20 @@ Partial Public Class Form2
                         summp1 = 0
                         summp2 = 0
                         summp3 = 0
+                        umign1 = 0
+                        umign2 = 0
+                        umign3 = 0
+                        tip = 0
+                        Try
+                            For ig = 0 To Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1 Step 1
+                                If DataGridView1.Rows(1 + (kol * (d - 1))).Cells(4).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(ig).Item(1).ToString & " " & Form1.Database1DataSet1.Провода_Ункомтех.Rows(ig).Item(2).ToString Then
+                                    If Form1.Database1DataSet1.Провода_Ункомтех.Rows(ig).Item(21).ToString = "2" Then tip = 2
+                                    If Form1.Database1DataSet1.Провода_Ункомтех.Rows(ig).Item(25).ToString <> "" Or Form1.Database1DataSet1.Провода_Ункомтех.Rows(ig).Item(26).ToString <> "" Then tip = 4
+                                    Exit For
+                                End If
+                            Next ig
+                        Catch ex As Exception
+                        End Try
 
                         For o = 1 To kol - 1
                             If DataGridView1.Item(18, o + (kol * (d - 1))).Value <> "Ответвительная линия" Then
