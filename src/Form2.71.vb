@@ -446,7 +446,7 @@ Partial Public Class Form2
                                                                             DataGridView9.Item(1, 1).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i8).Item(3)
 
                                                                             DataGridView9.Item(0, 2).Value = "Сечение токопроводящей жилы, мм²"
-                                                                            If DataGridView8.Item(0, rr).Value.ToString.Contains("СИП-4") Then
+                                                                            If DataGridView8.Item(0, i11).Value.ToString.Contains("СИП-4") Then
                                                                                 DataGridView9.Item(1, 2).Value = CStr(CDbl(Form1.Database1DataSet1.Провода_Ункомтех.Rows(i8).Item(11)) * 4)
                                                                             Else
                                                                                 DataGridView9.Item(1, 2).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i8).Item(11)
@@ -895,8 +895,22 @@ Partial Public Class Form2
                                 dynPropColl = SS1.GetDynamicBlockProperties()
                                 Autideintif = attributes(1).TextString 'Номер опоры
 
-                                ' Unlike the start-pole pass, \W width codes are not stripped here
+                                ' As in the start-pole pass, \W width codes are stripped here
                                 ' before the number is extracted.
+                                Try
+                                    Do While Autideintif.Contains("\W")
+                                        Dim start As Integer = Autideintif.IndexOf("\W")
+                                        Dim [end] As Integer
+                                        If Autideintif.Contains(";") Then
+                                            [end] = Autideintif.IndexOf(";")
+                                        Else
+                                            [end] = Autideintif.IndexOf("}")
+                                        End If
+                                        Autideintif = Autideintif.Remove(start, [end] - start + 1)
+                                    Loop
+                                Catch xx As Exception
+
+                                End Try
                                 Autideintif = Autideintif.Remove(Autideintif.IndexOf("\P"), Autideintif.Length - Autideintif.IndexOf("\P")).Replace("{\L", "").Replace("}", "")
 
                                 If Form1.progIDstr = "NanoCAD.Application" Or Form1.progIDstr = "BricscadApp.AcadApplication" Then Autideintif = Autideintif.Replace("%%U", "")
@@ -1001,14 +1015,14 @@ Partial Public Class Form2
 
                 End If
 
-                ' Success is reported whenever the start pole was found, whether or not an end
-                ' pole matched.
-                If i10 = 1 Then
+                ' Success is reported only when both the start pole and the end pole were found.
+                If i10 = 1 And nnnn2 = 1 Then
                     MsgBox("Команда выполнена УСПЕШНО!!!", MsgBoxStyle.Information + MsgBoxStyle.SystemModal, "Сообщение")
 
                 Else
                     MsgBox("На трассе нет опор, удовлетворяющих условиям!!!", MsgBoxStyle.Information + MsgBoxStyle.SystemModal, "Сообщение")
-                    ' Clearing PamHandle drops the start-pole handle when no pole matched.
+                    ' Clearing PamHandle drops the start-pole handle when the start or end pole did not
+                    ' match.
                     PamHandle = ""
                     GoTo сюда
                 End If
