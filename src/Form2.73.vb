@@ -23,8 +23,8 @@ Partial Public Class Form2
 
         ' H17 and H18 keep the heights as typed. The text boxes are shifted by the geometry offset
         ' during the run and are restored from these after label 1.
-        Dim H17 As String
-        Dim H18 As String
+        Dim H17 As String = TextBox20.Text
+        Dim H18 As String = TextBox28.Text
 
         ' With Первоначальная.MOZHNO99 equal to 1 the calculation is skipped, and only the steps
         ' after label 1 run.
@@ -1238,7 +1238,9 @@ Partial Public Class Form2
 
                     End If
                 Catch ex As Exception
-
+                    MsgBox("Заполните напряжения в проводе!!!", MsgBoxStyle.Critical + vbSystemModal, "Ошибка")
+                    DataGridView11.Rows.Clear()
+                    GoTo 1
                 End Try
 
                 ''''Пересчитываем результирующие нагрузки на 1 мм2       
@@ -1972,7 +1974,7 @@ Partial Public Class Form2
                                 DataGridView12.Item(5, 4).Value = Format(Hop - dhmin - Gcg / (2 * sigGol) * xmin * (Lpriv - xmin), "0.00")
 
                                 DataGridView12.Item(0, 5).Value = "Ветер (без гололёда)"
-                                DataGridView12.Item(1, 5).Value = CStr(tgol)
+                                DataGridView12.Item(1, 5).Value = CStr(tvet)
                                 DataGridView12.Item(2, 5).Value = Format(sigVet, "0.00")
                                 DataGridView12.Item(3, 5).Value = Format(Gvet * B2, "0.00")
 
@@ -2339,7 +2341,7 @@ Partial Public Class Form2
                                     DataGridView12.Item(5, 4).Value = Format(Hop - dhmin - Gcg / (2 * sigGol) * xmin * (Lpriv - xmin), "0.00")
 
                                     DataGridView12.Item(0, 5).Value = "Ветер (без гололёда)"
-                                    DataGridView12.Item(1, 5).Value = CStr(tgol)
+                                    DataGridView12.Item(1, 5).Value = CStr(tvet)
                                     DataGridView12.Item(2, 5).Value = Format(sigVet, "0.00")
                                     DataGridView12.Item(3, 5).Value = Format(Gvet * B2, "0.00")
 
@@ -2663,7 +2665,7 @@ Partial Public Class Form2
                                     DataGridView12.Item(5, 4).Value = Format(Hop - dhmin - Gcg / (2 * sigGol) * (Lpr - xmin) * (Lpriv - (Lpr - xmin)), "0.00")
 
                                     DataGridView12.Item(0, 5).Value = "Ветер (без гололёда)"
-                                    DataGridView12.Item(1, 5).Value = CStr(tgol)
+                                    DataGridView12.Item(1, 5).Value = CStr(tvet)
                                     DataGridView12.Item(2, 5).Value = Format(sigVet, "0.00")
                                     DataGridView12.Item(3, 5).Value = Format(Gvet * B2, "0.00")
 
@@ -2715,9 +2717,9 @@ Partial Public Class Form2
 
 
                                     Dim bufvet4 As Double = 0
-                                    ' This branch starts the stringing table at tmin instead of t,
-                                    ' and the loop below uses tmin as its lower bound too.
-                                    tNagr = tmin
+                                    ' This branch starts the stringing table at t as well,
+                                    ' and the loop below uses t as its lower bound too.
+                                    tNagr = t
                                     EPS = 0.01
 
 
@@ -2777,7 +2779,7 @@ Partial Public Class Form2
 
 
                                     For tscs As Integer = -100 To 100 Step 10
-                                        If tscs > tmin And tscs < tmax Then
+                                        If tscs > t And tscs < tmax Then
 
                                             tNagr = tscs
 
@@ -2874,12 +2876,14 @@ Partial Public Class Form2
                     End If
 
                 Catch ex As Exception
-
+                    MsgBox("Ошибка в расчете габарита!!!", MsgBoxStyle.Critical + vbSystemModal, "Ошибка")
+                    GoTo 1
 
                 End Try
 
             Catch ex As Exception
-
+                MsgBox("Ошибка в расчете габарита!!!", MsgBoxStyle.Critical + vbSystemModal, "Ошибка")
+                GoTo 1
             End Try
 
             Try
