@@ -341,8 +341,7 @@ Partial Public Class Form2
             ' whose decimal separator is the comma.
             TextBox35.Text = TextBox35.Text.Replace(".", ",")
             ' A leading comma gets a zero in front, so ",5" becomes "0,5". When the box is
-            ' emptied, Substring(0, 1) throws and the Catch skips the rest, leaving TextBox36 as
-            ' it was.
+            ' emptied, Substring(0, 1) throws and the Catch skips the rest and clears TextBox36.
             If TextBox35.Text.Substring(0, 1) = "," Then TextBox35.Text = "0" + TextBox35.Text
 
             ' A part larger than the total is cut back to the total, and the remainder becomes 0.
@@ -361,7 +360,7 @@ Partial Public Class Form2
 
 
         Catch ex As Exception
-
+            TextBox36.Text = ""
         End Try
     End Sub
 
