@@ -123,8 +123,8 @@ Partial Public Class Form2
                 ' TextBox34 unchanged.
                 If TextBox3.Text <= -5 Then
                     ' Setting TextBox34.Text raises TextBox34_TextChanged when the value actually
-                    ' changes. That handler calls Focus, so focus can move from TextBox3 to
-                    ' TextBox34.
+                    ' changes. That handler calls Focus only while TextBox34 has focus, so focus
+                    ' stays in TextBox3.
                     TextBox34.Text = "-10"
                 Else
                     TextBox34.Text = "-5"
@@ -469,8 +469,8 @@ Partial Public Class Form2
             ' Assigning Text resets the caret, so it is put at the end. An edit in the middle of
             ' the text therefore moves the caret to the end.
             TextBox34.SelectionStart = TextBox34.TextLength
-            ' Focus also fires when the text was set from code, as from TextBox3.
-            TextBox34.Focus()
+            ' Focus is kept only while the user edits this box, not when the text is set from code.
+            If TextBox34.Focused Then TextBox34.Focus()
         Catch ex As Exception
         End Try
     End Sub
@@ -484,10 +484,23 @@ Partial Public Class Form2
     End Sub
 
     ''' <summary>
-    ''' Unlike TextBox24 and TextBox33, this handler does not hide the check indicators before
+    ''' Like TextBox24 and TextBox33, this handler hides the check indicators before
     ''' recalculating.
     ''' </summary>
     Private Sub TextBox18_TextChanged(sender As Object, e As EventArgs) Handles TextBox18.TextChanged
+        Try
+            PictureBox8.Visible = False
+            PictureBox10.Visible = False
+            PictureBox13.Visible = False
+            PictureBox12.Visible = False
+            PictureBox15.Visible = False
+            PictureBox14.Visible = False
+            PictureBox11.Visible = False
+            PictureBox9.Visible = False
+            Label63.Text = "Выполни проверку!"
+            Label63.ForeColor = Color.Black
+        Catch ex As Exception
+        End Try
         Try
             ' Unlike TextBox3 through TextBox6, the replacement here is unconditional. It still
             ' triggers one extra TextChanged, which runs ARMATURA a second time.
@@ -513,6 +526,19 @@ Partial Public Class Form2
     End Sub
 
     Private Sub TextBox59_TextChanged(sender As Object, e As EventArgs) Handles TextBox59.TextChanged
+        Try
+            PictureBox8.Visible = False
+            PictureBox10.Visible = False
+            PictureBox13.Visible = False
+            PictureBox12.Visible = False
+            PictureBox15.Visible = False
+            PictureBox14.Visible = False
+            PictureBox11.Visible = False
+            PictureBox9.Visible = False
+            Label63.Text = "Выполни проверку!"
+            Label63.ForeColor = Color.Black
+        Catch ex As Exception
+        End Try
         Try
             TextBox59.Text = TextBox59.Text.Replace(".", ",")
             TextBox59.SelectionStart = TextBox59.TextLength
