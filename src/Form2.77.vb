@@ -132,7 +132,7 @@ Partial Public Class Form2
 
                         If MASPROVOD(j) <> "" And MASPROVOD(j) <> Nothing Then
                             Dim max() As String = MASPROVOD(j).Split("^")
-                            If max(0) >= maks And (massiv.Contains(j) = False Or massiv = "") And max(14) <> "1" Then
+                            If max(0) >= maks And (massiv.Contains("|" & j & "|") = False Or massiv = "") And max(14) <> "1" Then
                                 maks = max(0)
                                 maksi = j
                                 maxpr = max
@@ -140,7 +140,7 @@ Partial Public Class Form2
                         End If
                     Next
 
-                    massiv = massiv & maksi
+                    massiv = massiv & "|" & maksi & "|"
 
                 Else
                     ' A wire with field 14 = "1" keeps its own position instead of joining the
@@ -149,7 +149,7 @@ Partial Public Class Form2
                 End If
 
                 Dim min As Double = 1000000
-                Dim mini As Integer = 0
+                Dim mini As Integer = -1
                 Dim minh As Integer = 10000
 
                 If maxpr(14) = "1" Then
@@ -201,7 +201,7 @@ Partial Public Class Form2
                     ' DataGridView50 candidate gets the wire.
                     If minh <> 10000 Then
                         DataGridView51(0, minh).Value = CStr(maksi + 1)
-                    Else
+                    ElseIf mini <> -1 Then
 
                         DataGridView50(3, mini).Value = CStr(maksi + 1)
                     End If
