@@ -206,7 +206,7 @@ Partial Public Class Form2
             Try
 
                 ' If rr is -1 or beyond DataGridView17's rows, this throws. The catch then skips
-                ' the OPRGabar call below in the same block.
+                ' only the remaining clears in this block.
                 DataGridView17.Item(1, rr).Value = ""
                 DataGridView17.Item(2, rr).Value = ""
                 DataGridView17.Item(3, rr).Value = ""
@@ -216,6 +216,9 @@ Partial Public Class Form2
                 DataGridView17.Item(7, rr).Value = ""
                 DataGridView17.Item(8, rr).Value = ""
                 DataGridView17.Item(9, rr).Value = ""
+            Catch ex As Exception
+            End Try
+            Try
 
                 Try
                     ' OPRGabar runs only when TextBox48 and TextBox52 are both non-empty and not
