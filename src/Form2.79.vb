@@ -17,6 +17,7 @@ Partial Public Class Form2
             ' The last remaining row is never removed, only blanked, so the grid always keeps one
             ' row.
             If DataGridView8.Rows.Count = 1 Then
+                MASPROVOD(0) = ""
                 DataGridView8.Rows(0).Cells(0).Value = ""
                 DataGridView8.Columns(0).HeaderText = "Провод СИП (" & DataGridView8.Rows.Count & " шт.)"
                 DataGridView8.CurrentCell = Nothing
@@ -162,7 +163,7 @@ Partial Public Class Form2
                                                 ' with the tension for the new wire count. A record
                                                 ' with fewer than 16 fields, including an emptied
                                                 ' one, throws on indexing and is skipped.
-                                                For p = 0 To DataGridView8.RowCount - 2
+                                                For p = 0 To DataGridView8.RowCount - 1
 
                                                     Try
                                                         Dim asd As String() = MASPROVOD(p).Split("^")
@@ -268,8 +269,10 @@ Partial Public Class Form2
 
                 ' Removal comes after the refill because rr and the neighbour tick were computed
                 ' against the old row indices.
-                DataGridView8.Rows.RemoveAt(DataGridView8.CurrentRow.Index)
-                DataGridView17.Rows.RemoveAt(DataGridView8.CurrentRow.Index)      'Счетчик
+                Dim ri As Integer = DataGridView8.CurrentRow.Index
+                DataGridView8.Rows.RemoveAt(ri)
+                DataGridView17.Rows.RemoveAt(ri)      'Счетчик
+                If ri = 0 Then rr = 0
                 DataGridView8.Columns(0).HeaderText = "Провод СИП (" & DataGridView8.Rows.Count & " шт.)"  'Мой счетчик провода
                 Try
                     ' Column 3 is renumbered 1-based so that there are no gaps after the removal.
@@ -389,17 +392,17 @@ Partial Public Class Form2
                     For f = 0 To DataGridView8.RowCount - 1
                         If MASPROVOD(f) <> "" And MASPROVOD(f) <> Nothing Then
                             Dim hhhh As String() = MASPROVOD(f).Split("^")
-                            ' NN collects the indices already picked as concatenated text, so
-                            ' picking 2 and then 0 gives "20". Because the test is ">=", a later
-                            ' index wins a tie in field 0.
-                            If hhhh(0) >= Y And (NN.Contains(f) = False Or NN = "") And hhhh(14) <> "1" Then
+                            ' NN collects the indices already picked as text, each wrapped in "^",
+                            ' so picking 2 and then 0 gives "^2^^0^". Because the test is ">=", a
+                            ' later index wins a tie in field 0.
+                            If hhhh(0) >= Y And (NN.Contains("^" & f & "^") = False Or NN = "") And hhhh(14) <> "1" Then
                                 Y = hhhh(0)
                                 NNN = f
                                 H = hhhh
                             End If
                         End If
                     Next
-                    NN = NN & NNN
+                    NN = NN & "^" & NNN & "^"
                 Else
                     NNN = t
                 End If
