@@ -92,7 +92,7 @@ Partial Public Class Form2
                                     For z As Object = 0 To poprkof.GetUpperBound(0) Step 1
                                         If ComboBox5.Text = poprkof(z, 0) Then
                                             ks = poprkof(z, 1)
-                                            DataGridView1.CurrentCell = DataGridView1.Rows(i).Cells(7)
+                                            If DataGridView1.Rows(i).Visible Then DataGridView1.CurrentCell = DataGridView1.Rows(i).Cells(7)
                                             ' Item 14 of the wire row is the base permissible
                                             ' load. Dots are replaced by commas so that CDbl reads
                                             ' a stored "30.0" under a comma-decimal culture. With
