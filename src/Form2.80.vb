@@ -362,7 +362,7 @@ Partial Public Class Form2
                                                         ' The >= lets the last of equal masses win. Indices
                                                         ' already placed are kept as text in ghj4 and tested
                                                         ' by substring.
-                                                        If vyvod(0) >= most109 And (Not ghj4.Contains(g) Or ghj4 = "") And vyvod(14) <> "1" Then
+                                                        If vyvod(0) >= most109 And (Not ghj4.Contains("|" & g & "|") Or ghj4 = "") And vyvod(14) <> "1" Then
                                                             most109 = vyvod(0)
                                                             chislo = g
                                                             optim = vyvod
@@ -370,7 +370,7 @@ Partial Public Class Form2
                                                     End If
                                                 Next
 
-                                                ghj4 = ghj4 & chislo
+                                                ghj4 = ghj4 & "|" & chislo & "|"
 
                                             Else
                                                 chislo = z
@@ -378,11 +378,11 @@ Partial Public Class Form2
 
 
                                             Dim minet As Double = 1000000
-                                            ' nom200 starts at 0, so when no row of either grid
-                                            ' qualifies, the number lands in row 0 of
+                                            ' nom200 starts at -1, so when no row of either grid
+                                            ' qualifies, the number is not written to
                                             ' DataGridView50. The value 10000 in nom210 means no
                                             ' row of DataGridView51 was found.
-                                            Dim nom200 As Integer = Nothing
+                                            Dim nom200 As Integer = -1
                                             Dim nom210 As Integer = 10000
 
                                             If optim(14) = "1" Then
@@ -445,7 +445,7 @@ Partial Public Class Form2
 
                                                 If Not nom210 = 10000 Then
                                                     DataGridView51(0, nom210).Value = CStr(CType(chislo, Double) + 1)
-                                                Else
+                                                ElseIf nom200 >= 0 Then
                                                     DataGridView50(3, nom200).Value = CStr(CType(chislo, Double) + 1)
                                                 End If
 
