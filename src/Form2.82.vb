@@ -158,6 +158,9 @@ Private Sub ToolStripButton8_Click(sender As Object, e As EventArgs) Handles Too
                     rt2 = CDbl(TextBox5.Text)
                 End If
             Catch ex As Exception
+                MsgBox("Неверное ветровое давление или скорость ветра!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                TextBox5.Focus()
+                Exit Sub
 
             End Try
 
@@ -199,10 +202,12 @@ Private Sub ToolStripButton8_Click(sender As Object, e As EventArgs) Handles Too
                     Exit Sub
                 Else
                     ' A value that is not a number throws on the implicit conversion. The Catch
-                    ' leaves rt5 at 0 and the run continues.
+                    ' shows a message and stops the run.
                     rt5 = DataGridView14.Item(1, 13).Value.ToString.Replace(".", ",")
                 End If
             Catch ex As Exception
+                MsgBox("Неверная площадь проекции!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                Exit Sub
 
             End Try
 
@@ -574,6 +579,8 @@ Private Sub ToolStripButton8_Click(sender As Object, e As EventArgs) Handles Too
                                     pointproverka60(k, 0) = pointproverka60(k, 0) + " (ф." & k + 1 & ")"
                                 Next
                             End If
+                        Catch ex As InvalidCastException
+                            Throw
                         Catch ex As Exception
                         End Try
 
@@ -614,7 +621,7 @@ Private Sub ToolStripButton8_Click(sender As Object, e As EventArgs) Handles Too
                             End If
 
                             If PROEKT = 3 Then
-                                If DataGridView8.Item(0, rr).Value.ToString.Contains("СИП-1") Or DataGridView8.Item(0, rr).Value.ToString.Contains("СИП-2") Or DataGridView8.Item(0, rr).Value.ToString.Contains("СИП-4") Then
+                                If DataGridView8.Item(0, i3).Value.ToString.Contains("СИП-1") Or DataGridView8.Item(0, i3).Value.ToString.Contains("СИП-2") Or DataGridView8.Item(0, i3).Value.ToString.Contains("СИП-4") Then
                                     rt11 = 1.1
                                 Else
                                     If qr >= 20 Then rt11 = 1.1 Else rt11 = 1.2
@@ -631,19 +638,19 @@ Private Sub ToolStripButton8_Click(sender As Object, e As EventArgs) Handles Too
                             If PROEKT = 1 Then rt11 = 1.1
                             If PROEKT = 2 Then rt11 = 1.2
                             If PROEKT = 3 Then
-                                If DataGridView8.Item(0, rr).Value.ToString.Contains("СИП-1") Or DataGridView8.Item(0, rr).Value.ToString.Contains("СИП-2") Or DataGridView8.Item(0, rr).Value.ToString.Contains("СИП-4") Then rt11 = 1.1 Else rt11 = 1.2
+                                If DataGridView8.Item(0, i3).Value.ToString.Contains("СИП-1") Or DataGridView8.Item(0, i3).Value.ToString.Contains("СИП-2") Or DataGridView8.Item(0, i3).Value.ToString.Contains("СИП-4") Then rt11 = 1.1 Else rt11 = 1.2
                             End If
                             ' This uses the reduced pressure rt4 and the diameter grown by ice on
                             ' both sides. Example: qr = 20 and rts17 = 10 give 40.
                             rt18 = rtp * rt24 * rt1 * rt11 * rt4 * (qr + 2 * kkl * kkl1 * rts17) * rt16 * rt29 * rt23 * 0.001 'сопротивление от комбинированного воздействия давления и стенки льда
 
                             Dim qvk = CDbl(TextBox32.Text.Replace(".", ",")) 'длина пролета метры ветрового
-                            masgor(kp, 0) = " = " & rtp & " · " & rt24 & " · " & rt1 & " · " & rt11 & " · " & rt4 & " · (" & qr & " + 2 · " & kkl & " · " & kkl1 & " · " & rts17 & ") · " & rt16 & " · " & rt29 & " · " & rt23 & " · " & qvk & " · " & 0.001 & " = " & Format(rt18 * qvk, "0,00") & " Н"
+                            masgor(kp, 0) = " = " & rtp & " · " & rt24 & " · " & rt1 & " · " & rt11 & " · " & rt4 & " · (" & qr & " + 2 · " & kkl & " · " & kkl1 & " · " & rts17 & ") · " & rt16 & " · " & rt29 & " · " & rt23 & " · " & qvk & " · " & 0.001 & " = " & Format(rt18 * qvk, "0.00") & " Н"
                             ' The displayed formula shows π as 3,14 and 0.9 · 0.001 as 0,0009, so
                             ' a value recomputed from the text differs slightly from the Math.PI
                             ' result. Column 1 keeps the numeric vertical force used in the
                             ' deflection sum.
-                            masver(kp, 0) = " = (0,0009 · 9,81 · 3,14 · " & rts17 & " · " & kkl & " · " & kkl1 & " · (" & qr & " + " & kkl & " · " & kkl1 & " · " & rts17 & ") · " & rt20 & " · " & rt19 & " · " & hh & " · " & l0k & " + 9,81 · " & Format(gg / 1000, "0.000") & ") · " & qvk & " = " & Format(rt14 * qvk, "0,00") & " Н"
+                            masver(kp, 0) = " = (0,0009 · 9,81 · 3,14 · " & rts17 & " · " & kkl & " · " & kkl1 & " · (" & qr & " + " & kkl & " · " & kkl1 & " · " & rts17 & ") · " & rt20 & " · " & rt19 & " · " & hh & " · " & l0k & " + 9,81 · " & Format(gg / 1000, "0.000") & ") · " & qvk & " = " & Format(rt14 * qvk, "0.00") & " Н"
                             masver(kp, 1) = rt14 * qvk
 
                             ' Horizontal forces act with lever rt26 and vertical forces with lever
@@ -739,6 +746,9 @@ Private Sub ToolStripButton8_Click(sender As Object, e As EventArgs) Handles Too
                     ComboBox15.SelectedIndex = 0
                     ComboBox16.SelectedIndex = 0
                     ComboBox17.SelectedIndex = 0
+                Catch ex As InvalidCastException
+                    MsgBox("Неверные данные провода или точек подвеса!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                    Exit Sub
                 Catch ex As Exception
 
                 End Try
@@ -854,7 +864,7 @@ Private Sub ToolStripButton8_Click(sender As Object, e As EventArgs) Handles Too
                             End If
 
                             If PROEKT = 3 Then
-                                If DataGridView8.Item(0, rr).Value.ToString.Contains("СИП-1") Or DataGridView8.Item(0, rr).Value.ToString.Contains("СИП-2") Or DataGridView8.Item(0, rr).Value.ToString.Contains("СИП-4") Then
+                                If DataGridView8.Item(0, i3).Value.ToString.Contains("СИП-1") Or DataGridView8.Item(0, i3).Value.ToString.Contains("СИП-2") Or DataGridView8.Item(0, i3).Value.ToString.Contains("СИП-4") Then
                                     rt11 = 1.1
                                 Else
                                     If qr >= 20 Then rt11 = 1.1 Else rt11 = 1.2
@@ -869,8 +879,8 @@ Private Sub ToolStripButton8_Click(sender As Object, e As EventArgs) Handles Too
                             rt3 = rtp * rt24 * rt1 * rt11 * rt2 * qr * rt16 * rt29 * rt23 * 0.001 'сопротивление от влияния давления на провод
 
                             Dim qvk = CDbl(TextBox32.Text.Replace(".", ",")) 'длина пролета метры ветрового
-                            masgor1(kp, 0) = " = " & rtp & " · " & rt24 & " · " & rt1 & " · " & rt11 & " · " & rt2 & " · " & qr & " · " & rt16 & " · " & rt29 & " · " & rt23 & " · " & qvk & " · " & 0.001 & " = " & Format(rt3 * qvk, "0,00") & " Н"
-                            masver1(kp, 0) = " = 9,81 · " & Format(gg / 1000, "0.000") & " · " & qvk & " = " & Format(rt12 * qvk, "0,00") & " Н"
+                            masgor1(kp, 0) = " = " & rtp & " · " & rt24 & " · " & rt1 & " · " & rt11 & " · " & rt2 & " · " & qr & " · " & rt16 & " · " & rt29 & " · " & rt23 & " · " & qvk & " · " & 0.001 & " = " & Format(rt3 * qvk, "0.00") & " Н"
+                            masver1(kp, 0) = " = 9,81 · " & Format(gg / 1000, "0.000") & " · " & qvk & " = " & Format(rt12 * qvk, "0.00") & " Н"
                             masver1(kp, 1) = rt12 * qvk
 
                             Mgor = Mgor + rt3 * qvk * rt26
