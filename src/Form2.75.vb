@@ -488,19 +488,7 @@ Partial Public Class Form2
     ''' recalculating.
     ''' </summary>
     Private Sub TextBox18_TextChanged(sender As Object, e As EventArgs) Handles TextBox18.TextChanged
-        Try
-            PictureBox8.Visible = False
-            PictureBox10.Visible = False
-            PictureBox13.Visible = False
-            PictureBox12.Visible = False
-            PictureBox15.Visible = False
-            PictureBox14.Visible = False
-            PictureBox11.Visible = False
-            PictureBox9.Visible = False
-            Label63.Text = "Выполни проверку!"
-            Label63.ForeColor = Color.Black
-        Catch ex As Exception
-        End Try
+        SbrosProverki()
         Try
             ' Unlike TextBox3 through TextBox6, the replacement here is unconditional. It still
             ' triggers one extra TextChanged, which runs ARMATURA a second time.
@@ -511,8 +499,8 @@ Partial Public Class Form2
         End Try
         'управляющий расчёт... 
         Try
-            ' The fittings are recalculated on every keystroke. Errors from partial input such as
-            ' "" or "," are swallowed, so the results from the last successful run stay on screen.
+            ' The fittings are recalculated on every keystroke. Partial input such as "" or ","
+            ' fails in ARMATURA, which then clears the results and asks for a new check.
             ARMATURA()
         Catch ex As Exception
 
@@ -526,19 +514,7 @@ Partial Public Class Form2
     End Sub
 
     Private Sub TextBox59_TextChanged(sender As Object, e As EventArgs) Handles TextBox59.TextChanged
-        Try
-            PictureBox8.Visible = False
-            PictureBox10.Visible = False
-            PictureBox13.Visible = False
-            PictureBox12.Visible = False
-            PictureBox15.Visible = False
-            PictureBox14.Visible = False
-            PictureBox11.Visible = False
-            PictureBox9.Visible = False
-            Label63.Text = "Выполни проверку!"
-            Label63.ForeColor = Color.Black
-        Catch ex As Exception
-        End Try
+        SbrosProverki()
         Try
             TextBox59.Text = TextBox59.Text.Replace(".", ",")
             TextBox59.SelectionStart = TextBox59.TextLength

@@ -199,12 +199,33 @@ Partial Public Class Form2
                         Label63.ForeColor = Color.Red
                     End If
                 Catch ex As Exception
-
+                    SbrosProverki()
                 End Try
             End If
         Catch ex As Exception
+            Label52.Text = " = "
+            Label54.Text = " = "
+            Label64.Text = " = "
+            Label65.Text = " = "
+            Label61.Text = " = "
+            Label62.Text = " = "
+            Label67.Text = " = "
+            Label66.Text = " = "
+            SbrosProverki()
         End Try
 
+    End Sub
+    Private Sub SbrosProverki()
+        PictureBox8.Visible = False
+        PictureBox10.Visible = False
+        PictureBox13.Visible = False
+        PictureBox12.Visible = False
+        PictureBox15.Visible = False
+        PictureBox14.Visible = False
+        PictureBox11.Visible = False
+        PictureBox9.Visible = False
+        Label63.Text = "Выполни проверку!"
+        Label63.ForeColor = Color.Black
     End Sub
     Private Sub PODBOR()
         Try
