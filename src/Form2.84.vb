@@ -135,9 +135,18 @@ Partial Public Class Form2
                     ' have no selection.
                     o0 = 1
                     d0 = 1
-                    PE = CDbl(TextBox44.Text)
-                    h = CDbl(TextBox20.Text)
-                    Nn = CDbl(TextBox28.Text)
+                    Try
+                        PE = CDbl(TextBox44.Text)
+                        h = CDbl(TextBox20.Text)
+                        Nn = CDbl(TextBox28.Text)
+                    Catch ex As Exception
+                        MsgBox("Неверно заданы исходные данные!!!", vbSystemModal + vbCritical, "Ошибка")
+                        Try
+                            acadblk.Close(False)
+                        Catch
+                        End Try
+                        GoTo m2
+                    End Try
 
 
                     Try
@@ -576,7 +585,7 @@ Partial Public Class Form2
                                     Catch
                                     End Try
                                     Try
-                                        If (CDbl(TextBox55.Text) - (PTX(1) + CDbl(lst))) / o0 <= 0 Then
+                                        If (CDbl(TextBox55.Text) - (PTX(1) * o0 + CDbl(lst))) / o0 <= 0 Then
                                             flag_off = 1
                                             GoTo m1
                                         End If
@@ -594,7 +603,7 @@ Partial Public Class Form2
                                 If RadioButton7.Checked Then
                                     dynblock(0).value = (CDbl(TextBox55.Text) - CDbl(TextBox51.Text)) / o0
                                 Else
-                                    dynblock(0).value = (CDbl(TextBox55.Text) - (PTX(1) + CDbl(lst))) / o0
+                                    dynblock(0).value = (CDbl(TextBox55.Text) - (PTX(1) * o0 + CDbl(lst))) / o0
                                 End If
 
                                 dynblock(11).value = "2) Действующая"
@@ -627,6 +636,7 @@ m1:
                     Dim xpprov, ypprov, alpha, b, z, v As Double
                     Dim PV1() As Double
                     Dim j2 As Integer
+                    Dim first_w As Boolean = True
                     b = 0
                     h = 0
                     alpha = 0
@@ -689,12 +699,13 @@ m1:
 
                                     End Try
                                     Try
-                                        ' For the first wire row the support's property 3 is
-                                        ' overwritten. For later rows it is only lowered, so it
+                                        ' For the first attachment found the support's property 3 is
+                                        ' overwritten. For later ones it is only lowered, so it
                                         ' ends at the lowest attachment height divided by o0.
-                                        If i = 0 Then
+                                        If first_w Then
                                             ent(3).value = xpprov / o0
                                             ent1(3).value = ypprov / o0
+                                            first_w = False
                                         Else
                                             If ent(3).value > xpprov / o0 Then
                                                 ent(3).value = xpprov / o0
@@ -802,9 +813,10 @@ m1:
 
                                     End Try
                                     Try
-                                        If i = 0 Then
+                                        If first_w Then
                                             ent(3).value = xpprov / o0
                                             ent1(3).value = ypprov / o0
+                                            first_w = False
                                         Else
                                             If ent(3).value > xpprov / o0 Then
                                                 ent(3).value = xpprov / o0
@@ -1019,7 +1031,7 @@ m1:
                                                 End If
                                             Next
                                             For row1 = 0 To DataGridView17.Rows.Count - 1
-                                                entity.SetText(row1 + 2, 1, CStr(row1 + 1))
+                                                entity.SetText(row1 + 2, 0, CStr(row1 + 1))
                                                 entity.SetText(row1 + 2, 1, CStr(DataGridView17.Item(0, row1).Value))
                                                 entity.SetText(row1 + 2, 2, CStr(DataGridView17.Item(3, row1).Value))
                                                 entity.SetText(row1 + 2, 3, Format((CDbl(DataGridView17.Item(6, row1).Value)), "0.00"))
@@ -1128,7 +1140,8 @@ m1:
                         acadblk.Activate()
                         acadblk.SaveAs(SaveFileDialog1.FileName)
                     Catch ex As Exception
-
+                        MsgBox("Не удалось сохранить файл!!!", vbSystemModal + vbCritical, "Ошибка")
+                        GoTo m2
                     End Try
 
                     Try
