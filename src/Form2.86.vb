@@ -419,9 +419,13 @@ Partial Public Class Form2
                 MsgBox("Проблемы с масштабом!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
             End Try
 
-            ' Only rows 0 and 1 are tested. With no ground and no first crossing the run ends
+            ' Every filled row is tested. With no ground and no crossing result the run ends
             ' here.
-            If proverka(0, 0) = Nothing And proverka(1, 0) = Nothing Then
+            Dim estGabarit As Boolean = proverka(0, 0) <> Nothing
+            For i = 1 To nomer - 1
+                If proverka(i, 0) <> Nothing Then estGabarit = True
+            Next i
+            If Not estGabarit Then
                 MsgBox("На профиле нет ни земной поверхности, ни пересечений!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                 GoTo 1
             End If
@@ -431,7 +435,7 @@ Partial Public Class Form2
                 If proverka(i, 0) <> Nothing Then
                     ' Without a ground result the first crossing starts the text, so it gets no
                     ' leading line break.
-                    If proverka(0, 0) = Nothing And i = 1 Then
+                    If tx1 = "" Then
                         ' "\W0.8000;" is an MText width-factor code inside the attribute text. It
                         ' is removed so the label reads as plain text.
                         tx1 = "Минимальный габарит до " & proverka(i, 4).ToString.Replace("\W0.8000;", "") & " - " & Format(proverka(i, 0) * CDbl(proverka_massshtab), "0.00") & "м"
