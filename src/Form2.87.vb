@@ -137,9 +137,9 @@ Partial Public Class Form2
                     docObj.SummaryInfo.GetCustomByKey("Масштаб", scalegor)
                     docObj.SummaryInfo.GetCustomByKey("Масштаб(гор)", scalevert)
                     docObj.SummaryInfo.GetCustomByKey("Точка отсчета", strtochka)
-                    ' The dot becomes a comma so CDbl can read the reference elevation under a
-                    ' culture whose decimal separator is a comma.
-                    strtochka = strtochka.Replace(".", ",")
+                    ' The dot or comma becomes the current decimal separator so CDbl can read the
+                    ' reference elevation under any culture.
+                    strtochka = strtochka.Replace(",", ".").Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)
 
                 Catch ex As Exception
                     MsgBox("Ошибка с масштабами!!!", MsgBoxStyle.Critical + vbSystemModal, "Ошибка")
@@ -186,6 +186,8 @@ Partial Public Class Form2
                         Exit Sub
                     End If
                 Catch ex As Exception
+                    MsgBox(ex.Message, MsgBoxStyle.Critical + vbSystemModal, "Ошибка")
+                    Exit Sub
                 End Try
 
                 ' Example: end support at X=100, distance 50 and a distance scale of 2 give X=125.
@@ -200,7 +202,7 @@ Partial Public Class Form2
                     docObj.SummaryInfo.GetCustomByKey("Масштаб", scalegor)
                     docObj.SummaryInfo.GetCustomByKey("Масштаб(гор)", scalevert)
                     docObj.SummaryInfo.GetCustomByKey("Точка отсчета", strtochka)
-                    strtochka = strtochka.Replace(".", ",")
+                    strtochka = strtochka.Replace(",", ".").Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)
 
                 Catch ex As Exception
                     MsgBox("Ошибка с масштабами!!!", MsgBoxStyle.Critical + vbSystemModal, "Ошибка")
@@ -239,6 +241,8 @@ Partial Public Class Form2
                         Exit Sub
                     End If
                 Catch ex As Exception
+                    MsgBox(ex.Message, MsgBoxStyle.Critical + vbSystemModal, "Ошибка")
+                    Exit Sub
                 End Try
 
                 base(0) = oldnumberGP + CDbl(TextBox56.Text) / scalevert
@@ -292,7 +296,7 @@ Partial Public Class Form2
                 Try
                     ' The resulting symbol height must be positive. Otherwise the symbol would
                     ' point downward or have zero height.
-                    If (CDbl(TextBox55.Text) - (base(1) + CDbl(strtochka))) / scalegor <= 0 Then
+                    If (CDbl(TextBox55.Text) - CDbl(strtochka)) / scalegor - base(1) <= 0 Then
                         MsgBox("Отметка провода ниже отметки низа опоры!!!", MsgBoxStyle.Critical + vbSystemModal, "Ошибка")
                         Exit Sub
                     End If
@@ -314,7 +318,7 @@ Partial Public Class Form2
                 ' check above.
                 Props(0).Value = (CDbl(TextBox55.Text) - CDbl(TextBox51.Text)) / scalegor
             Else
-                Props(0).Value = (CDbl(TextBox55.Text) - (base(1) + CDbl(strtochka))) / scalegor
+                Props(0).Value = (CDbl(TextBox55.Text) - CDbl(strtochka)) / scalegor - base(1)
             End If
 
             Props(11).Value = "2) Действующая"
@@ -329,7 +333,7 @@ Partial Public Class Form2
                 If RadioButton7.Checked Then
                     zmbase2(1) = base(1) + (CDbl(TextBox55.Text) - CDbl(TextBox51.Text)) / scalegor + 1
                 Else
-                    zmbase2(1) = base(1) + (CDbl(TextBox55.Text) - (base(1) + CDbl(strtochka))) / scalegor + 1
+                    zmbase2(1) = base(1) + ((CDbl(TextBox55.Text) - CDbl(strtochka)) / scalegor - base(1)) + 1
                 End If
                 docObj.Application.ZoomWindow(zmbase1, zmbase2)
             Catch ex As Exception
@@ -337,9 +341,10 @@ Partial Public Class Form2
             End Try
             MsgBox("Команда выполнена УСПЕШНО!!!", MsgBoxStyle.Information + vbSystemModal, "Сообщение")
             ' Exit Sub leaves before the outer Catch. Any error in insertion or property setting
-            ' ends silently without the success message.
+            ' ends with an error message instead of the success message.
             Exit Sub
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical + vbSystemModal, "Ошибка")
         End Try
     End Sub
 End Class
