@@ -409,11 +409,11 @@ Partial Public Class Form2
         Catch ex As Exception
         End Try
         Try
-            ' Or does not short-circuit, so every test here runs. If TextBox56 or TextBox32 is
-            ' empty or not a number, CDbl throws, the catch skips the rest, and both icons keep
-            ' their previous state. With TextBox56 at or above TextBox32, no check applies and
-            ' both icons are hidden.
-            If TextBox50.Text = "" Or TextBox50.Text = "0" Or CDbl(TextBox56.Text) >= CDbl(TextBox32.Text) Or TextBox56.Text = "" Or TextBox56.Text = "0" Then
+            ' An empty or "0" TextBox56 hides both icons before any conversion. If TextBox56 or
+            ' TextBox32 is otherwise not a number, CDbl throws, the catch skips the rest, and both
+            ' icons keep their previous state. With TextBox56 at or above TextBox32, no check
+            ' applies and both icons are hidden.
+            If TextBox50.Text = "" OrElse TextBox50.Text = "0" OrElse TextBox56.Text = "" OrElse TextBox56.Text = "0" OrElse CDbl(TextBox56.Text) >= CDbl(TextBox32.Text) Then
                 PictureBox200.Visible = False
                 PictureBox201.Visible = False
             Else
@@ -452,9 +452,10 @@ Partial Public Class Form2
         Catch ex As Exception
         End Try
         Try
-            ' Same condition as in TextBox50_TextChanged; keep the two in step so that editing
-            ' either field gives the same icon.
-            If TextBox50.Text = "" Or TextBox50.Text = "0" Or CDbl(TextBox56.Text) >= CDbl(TextBox32.Text) Or TextBox56.Text = "" Or TextBox56.Text = "0" Then
+            ' Same tests as in TextBox50_TextChanged, but an empty or "0" TextBox56 is caught
+            ' before any conversion; keep the two in step so that editing either field gives the
+            ' same icon.
+            If TextBox50.Text = "" OrElse TextBox50.Text = "0" OrElse TextBox56.Text = "" OrElse TextBox56.Text = "0" OrElse CDbl(TextBox56.Text) >= CDbl(TextBox32.Text) Then
                 PictureBox200.Visible = False
                 PictureBox201.Visible = False
             Else
