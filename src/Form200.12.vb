@@ -10,8 +10,8 @@ Partial Public Class Form200
     ''' Column 7 is not touched here, and Razdel and el1 are read but never changed.
     ''' </summary>
     Sub PZapolnenie1(ByRef Razdel As String, ByRef el As Object, ByRef el1 As Object, ByRef ZHB As Object, ByRef ZHBKol As Integer, ByRef ARM As Object, ByRef ARMKol As Integer, ByRef STAL As Object, ByRef STALKol As Integer, ByRef ELECTROT As Object, ByRef ELECTROTKol As Integer, ByRef MATER As Object, ByRef MATERKol As Integer, ByRef STANDART As Object, ByRef STANDARTKol As Integer, ByRef INSTRUMENT As Object, ByRef INSTRUMENTKol As Integer, ByRef DEREVO As Object, ByRef DEREVOKol As Integer, ByRef SBORUZEL As Object, ByRef SBORUZELKol As Integer, ByRef MATPROKAT As Object, ByRef MATPROKATKol As Integer)
-        ' Any exception, such as a failed CDbl or a row index past the array bounds, is swallowed
-        ' and the call simply ends. A row may then be partly written while its counter is not yet
+        ' Any exception, such as a failed CDbl or a row index past the array bounds, ends the call
+        ' with a message. A row may then be partly written while its counter is not yet
         ' raised, so the next new row in that list is written over the same index.
         Try
 
@@ -892,7 +892,7 @@ Partial Public Class Form200
                 End If
             Next
         Catch ex As Exception
-
+            MsgBox(ex.Message, vbCritical + vbSystemModal, "Ошибка")
         End Try
     End Sub
 End Class
