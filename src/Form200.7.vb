@@ -32,7 +32,7 @@ Partial Public Class Form200
                     ' DataGridView2.
                     If e.RowIndex = 0 And e.ColumnIndex = 0 Then
                         Try
-                            For i = 0 To Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows.Count - 1 - 1 Step +1
+                            For i = 0 To Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows.Count - 1 Step +1
                                 ' A stand row matches when Item(1) & " " & Item(11) equals the
                                 ' shown pole text. If none matches, Form1.marcaOPOR keeps its
                                 ' earlier value and the checks below use that.
@@ -43,9 +43,9 @@ Partial Public Class Form200
                             Next
                             Dim g As Integer
                             g = 0
-                            Try
-                                ' Row 0 is the pole itself, so the parts start at row 1.
-                                For i = 1 To DataGridView4.RowCount - 1 Step +1
+                            ' Row 0 is the pole itself, so the parts start at row 1.
+                            For i = 1 To DataGridView4.RowCount - 1 Step +1
+                                Try
 
                                     Dim hh As String = DataGridView4.Item(0, i).Value
                                     For g1 = 0 To Совместная_работа_ZENTATIX.Database1DataSet1.Каталог.Rows.Count - 1 Step +1
@@ -106,11 +106,11 @@ Partial Public Class Form200
                                             End If
                                         End If
                                     Next
-iik:
-                                Next
-                            Catch
+                                Catch
 
-                            End Try
+                                End Try
+iik:
+                            Next
                             Dim k As Integer
                             k = 0
                             Try
@@ -189,7 +189,7 @@ iil:
                                         If k = 1 Then
                                             Dim oz As String = ""
                                             For a = 0 To pk.Length - 1
-                                                If oz = "" Then
+                                                If a = 0 Then
                                                     oz = pk(a)
                                                 Else
                                                     oz = oz & "*" & pk(a)
@@ -499,6 +499,7 @@ iil:
             ' The handler is attached only while a column 1 cell is being edited. Other columns'
             ' editors get no text hook.
             If DataGridView4.RowCount > 0 Then
+                RemoveHandler DataGridView4.EditingControl.TextChanged, AddressOf CellEditing23
                 If DataGridView4.CurrentCell.ColumnIndex = 1 Then
                     AddHandler DataGridView4.EditingControl.TextChanged, AddressOf CellEditing23
                 End If
