@@ -267,6 +267,7 @@ Partial Public Class Form200
             If Me.DataGridView60.RowCount > 0 Then
                 If Me.DataGridView60.CurrentCell.ColumnIndex = 1 Then
                     ' Digit filter is attached only while column 1 is being edited.
+                    RemoveHandler DataGridView60.EditingControl.TextChanged, AddressOf CellEditing60
                     AddHandler DataGridView60.EditingControl.TextChanged, AddressOf CellEditing60
                 End If
             End If
@@ -312,7 +313,7 @@ Partial Public Class Form200
                     Me.DataGridView40.Visible = True
                     Dim KOLD() As String = Me.DataGridView2.Rows(stroka).Cells(6).Value.ToString.Split("#")
                     Dim STR() As String = KOLD(Me.ToolStripComboBox2.SelectedIndex).Split("^") ' деление строки 
-                    If Not (STR.Length - 1) < Me.ToolStripComboBox2.SelectedIndex Then
+                    If Not (STR.Length - 1) < e.RowIndex Then
                         Dim STROK As String = STR(e.RowIndex)
                         ' Drops the first two fields, e.g. "7*B*M1*2*шт.*M2*5*м" becomes
                         ' "M1*2*шт.*M2*5*м". When no "*" is left, IndexOf is -1 and nothing is
