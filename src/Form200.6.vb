@@ -34,6 +34,10 @@ Partial Public Class Form200
                 MsgBox("Установите среднюю длину пролета!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                 Exit Try
             End If
+            If Not IsNumeric(Me.TextBox104.Text) Or Not IsNumeric(Me.TextBox105.Text) Then
+                MsgBox("Установите количество опор!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                Exit Try
+            End If
             For ch = 0 To Me.DataGridView3.RowCount - 1
                 If Me.DataGridView3.Rows(ch).Cells(0).Value = "" Or Me.DataGridView3.Rows(ch).Cells(0).Value = Nothing Then
                     MsgBox("Заполните марку провода!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
@@ -167,8 +171,8 @@ Partial Public Class Form200
                                 If DataGridView2.Item(0, i).Value = Совместная_работа_ZENTATIX.Database1DataSet1.Опора.Rows(ih).Item(1) And DataGridView2.Item(0, i).ToolTipText = Совместная_работа_ZENTATIX.Database1DataSet1.Опора.Rows(ih).Item(11) Then
 
                                     ' Each type is written to only the first project row of that
-                                    ' type. flaganul keeps the anchor row and stays 0 if there is
-                                    ' none.
+                                    ' type. flaganul keeps the anchor row; with none, flag stays 0
+                                    ' and no row takes the folded shares below.
                                     If Совместная_работа_ZENTATIX.Database1DataSet1.Опора.Rows(ih).Item(14) = "ОП" And flag = 0 Then
                                         DataGridView2.Item(2, i).Value = CStr(ANKER)
                                         flag = 1
@@ -205,12 +209,12 @@ Partial Public Class Form200
                     If flagouz = 0 Then
                         ANKER = ANKER + OPE
                         OPE = 0
-                        DataGridView2.Item(2, flaganul).Value = CStr(ANKER)
+                        If flag = 1 Then DataGridView2.Item(2, flaganul).Value = CStr(ANKER)
                     End If
                     If flaganker = 0 Then
                         ANKER = ANKER + UGL
                         UGL = 0
-                        DataGridView2.Item(2, flaganul).Value = CStr(ANKER)
+                        If flag = 1 Then DataGridView2.Item(2, flaganul).Value = CStr(ANKER)
                     End If
 
                 Catch ex As Exception
