@@ -45,12 +45,11 @@ Partial Public Class Form200
 
                                 DataGridView2(2, DataGridView2.Rows.Count - 1).Value = "0"
                                 Try
-                                    ' Sort_ov must have at least four "^" parts, because parts 1
-                                    ' to 3 are read below. A shorter value throws, leaves columns
-                                    ' 6 to 9 of this row unset, and the scan moves on to the next
-                                    ' pole.
+                                    ' Sort_ov is padded to at least four "^" parts, because parts
+                                    ' 1 to 3 are read below; missing parts count as empty.
                                     Dim Sort_c() As String = Совместная_работа_ZENTATIX.Database1DataSet1.Опора.Rows(k).Item(4).ToString.Split("^")
                                     Dim Sort_ov() As String = Совместная_работа_ZENTATIX.Database1DataSet1.Опора.Rows(k).Item(12).ToString.Split("^")
+                                    If Sort_ov.Length < 4 Then ReDim Preserve Sort_ov(3)
                                     Dim OPORM As String() = Совместная_работа_ZENTATIX.Database1DataSet1.Опора.Rows(k).Item(16).ToString.Split("^")
                                     Try
                                         ' Example: Sort_c(0) "A", Item(5) "3" and Sort_ov(0) "B"
@@ -145,9 +144,8 @@ Partial Public Class Form200
                 Catch
                 End Try
 
-                ' If DataGridView3 has no rows this indexer throws, and the outer handler then
-                ' skips the reset block as well.
-                If DataGridView3(0, 0).Value <> "" Or DataGridView3(0, 0).Value <> Nothing Then
+                ' An empty DataGridView3 skips this block, and the reset block below still runs.
+                If DataGridView3.RowCount > 0 AndAlso (DataGridView3(0, 0).Value <> "" Or DataGridView3(0, 0).Value <> Nothing) Then
                     'Оформление специфика опоры
                     Try
                         Dim sv As String = ""
