@@ -8,9 +8,9 @@ Partial Public Class Form200
     Inherits System.Windows.Forms.Form
 
     Private Sub ContextMenuStrip50_Opening(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles ContextMenuStrip50.Opening
-        ' An exception in the clears or the first loop goes to the outer Catch, which skips all
-        ' remaining grouping, including the wire submenus. The menu still opens because e.Cancel
-        ' is never set.
+        ' An exception in the clears or the first loop goes to the outer Catch, which shows its
+        ' message and skips all remaining grouping, including the wire submenus. The menu still
+        ' opens because e.Cancel is never set.
         Try
             ' The submenus are rebuilt every time the menu opens. Without clearing, each opening
             ' would add the same stages again. Because clearing comes first, a failure later
@@ -38,7 +38,7 @@ Partial Public Class Form200
                 ' The checks are separate Ifs, not an Else chain, so one stage can appear under
                 ' the supplier, a line type and a country at the same time. Only stages already
                 ' listed in ComboBox100 are shown; others are skipped in every group.
-                If Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(7) = "TALRIVIO" Then
+                If Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(7).ToString = "TALRIVIO" Then
                     If ComboBox100.Items.Contains(Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(1)) Then
                         ToolStripMenuItem300.DropDown.Items.Add(Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(1))
                     End If
@@ -46,49 +46,49 @@ Partial Public Class Form200
 
                 ' Column 3 must equal one of these strings exactly, including the comma and "кВ".
                 ' Any other value leaves the stage out of every line-type submenu.
-                If Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(3) = "ВЛ 0,4кВ" Then
+                If Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(3).ToString = "ВЛ 0,4кВ" Then
                     If ComboBox100.Items.Contains(Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(1)) Then
                         ToolStripMenuItem310.DropDown.Items.Add(Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(1))
                     End If
                 End If
 
-                If Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(3) = "ВЛН 0,4кВ" Then
+                If Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(3).ToString = "ВЛН 0,4кВ" Then
                     If ComboBox100.Items.Contains(Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(1)) Then
                         ToolStripMenuItem320.DropDown.Items.Add(Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(1))
                     End If
                 End If
 
-                If Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(3) = "ВЛ 6-20кВ" Then
+                If Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(3).ToString = "ВЛ 6-20кВ" Then
                     If ComboBox100.Items.Contains(Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(1)) Then
                         ToolStripMenuItem330.DropDown.Items.Add(Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(1))
                     End If
                 End If
 
-                If Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(3) = "ВЛ 35кВ" Then
+                If Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(3).ToString = "ВЛ 35кВ" Then
                     If ComboBox100.Items.Contains(Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(1)) Then
                         ToolStripMenuItem340.DropDown.Items.Add(Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(1))
                     End If
                 End If
 
-                If Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(3) = "ВЛ 110кВ" Then
+                If Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(3).ToString = "ВЛ 110кВ" Then
                     If ComboBox100.Items.Contains(Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(1)) Then
                         ToolStripMenuItem350.DropDown.Items.Add(Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(1))
                     End If
                 End If
 
-                If Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(3) = "ВЛ 220кВ" Then
+                If Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(3).ToString = "ВЛ 220кВ" Then
                     If ComboBox100.Items.Contains(Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(1)) Then
                         ToolStripMenuItem360.DropDown.Items.Add(Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(1))
                     End If
                 End If
 
-                If Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(3) = "Совместная" Then
+                If Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(3).ToString = "Совместная" Then
                     If ComboBox100.Items.Contains(Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(1)) Then
                         ToolStripMenuItem370.DropDown.Items.Add(Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(1))
                     End If
                 End If
 
-                If Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(3) = "Освещение" Then
+                If Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(3).ToString = "Освещение" Then
                     If ComboBox100.Items.Contains(Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(1)) Then
                         ToolStripMenuItem380.DropDown.Items.Add(Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(1))
                     End If
@@ -96,25 +96,25 @@ Partial Public Class Form200
 
                 ' Only these four countries in column 6 get a submenu. A stage from any other
                 ' country appears under no country.
-                If Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(6) = "Казахстан" Then
+                If Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(6).ToString = "Казахстан" Then
                     If ComboBox100.Items.Contains(Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(1)) Then
                         ToolStripMenuItem490.DropDown.Items.Add(Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(1))
                     End If
                 End If
 
-                If Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(6) = "Монголия" Then
+                If Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(6).ToString = "Монголия" Then
                     If ComboBox100.Items.Contains(Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(1)) Then
                         ToolStripMenuItem500.DropDown.Items.Add(Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(1))
                     End If
                 End If
 
-                If Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(6) = "Беларусь" Then
+                If Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(6).ToString = "Беларусь" Then
                     If ComboBox100.Items.Contains(Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(1)) Then
                         ToolStripMenuItem520.DropDown.Items.Add(Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(1))
                     End If
                 End If
 
-                If Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(6) = "Украина" Then
+                If Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(6).ToString = "Украина" Then
                     If ComboBox100.Items.Contains(Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(1)) Then
                         ToolStripMenuItem530.DropDown.Items.Add(Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(i)(1))
                     End If
@@ -256,6 +256,7 @@ Partial Public Class Form200
             Catch ex As Exception
             End Try
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 
