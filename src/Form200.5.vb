@@ -105,9 +105,8 @@ Partial Public Class Form200
 
                                 Try
                                     Dim str1() As String = My.Forms.Совместная_работа_ZENTATIX.Database1DataSet1.Опора.Rows(i).Item(4).ToString.Split("^")
-                                    ' str2 must have at least four "^" parts and str1 at least
-                                    ' one. Fewer makes the inner Try give up, leaving columns
-                                    ' 6 to 9 of this row unset.
+                                    ' Parts 1 to 3 of str2 are read only when present, so a
+                                    ' value with fewer "^" parts still fills columns 6 to 9.
                                     Dim str2() As String = My.Forms.Совместная_работа_ZENTATIX.Database1DataSet1.Опора.Rows(i).Item(12).ToString.Split("^")
                                     Dim str3() As String = My.Forms.Совместная_работа_ZENTATIX.Database1DataSet1.Опора.Rows(i).Item(16).ToString.Split("^")
 
@@ -122,15 +121,15 @@ Partial Public Class Form200
                                         ' Each entry has the form "0*label*value" and entries
                                         ' are joined by "^". The leading "0" is the count
                                         ' field that the branch pass strips and puts back.
-                                        If str2(1) <> "" Then SPECobi = "0" + "*" + "Абонентское ответвление (1-фазное)" + "*" + str2(1)
-                                        If str2(2) <> "" Then
+                                        If str2.Length > 1 AndAlso str2(1) <> "" Then SPECobi = "0" + "*" + "Абонентское ответвление (1-фазное)" + "*" + str2(1)
+                                        If str2.Length > 2 AndAlso str2(2) <> "" Then
                                             If SPECobi = "" Then
                                                 SPECobi = "0" + "*" + "Абонентское ответвление (3-фазное)" + "*" + str2(2)
                                             Else
                                                 SPECobi = SPECobi + "^" + "0" + "*" + "Абонентское ответвление (3-фазное)" + "*" + str2(2)
                                             End If
                                         End If
-                                        If str2(3) <> "" Then
+                                        If str2.Length > 3 AndAlso str2(3) <> "" Then
                                             If SPECobi = "" Then
                                                 SPECobi = "0" + "*" + "Магистральное ответвление" + "*" + str2(3)
                                             Else
