@@ -14,6 +14,7 @@ Partial Public Class Form200
             For Each r As DataRow In ds.Опора.Rows
                 If r(11).ToString = ComboBox100.Text AndAlso Not ComboBox37.Items.Contains(r(3).ToString) Then ComboBox37.Items.Add(r(3).ToString) : n = Math.Min(n, Val(r(3)))
             Next
+            If ComboBox37.Items.Count = 0 Then n = 1
             Dim c As DataGridViewComboBoxCell = DataGridView3(0, 0)
             For Each r As DataRow In ds.Провода_Ункомтех.Rows
                 If r(10).ToString.Split("^"c)(0) = "1" Then c.Items.Add(r(1).ToString & " " & r(2).ToString)
