@@ -94,10 +94,10 @@ Partial Public Class Form200
                                 ' Items past index 1000 are placed by a sweep over the whole
                                 ' array. Every unmarked item whose first five characters of column
                                 ' 0 match those of item I-1 is added. For example, "ABCDE-1" joins
-                                ' the group of "ABCDE-7". Neither razd nor the "0" quantity is
-                                ' tested on swept items.
+                                ' the group of "ABCDE-7". Swept items must match razd and
+                                ' must not have the "0" quantity.
                                 For I3 = 0 To KOL - 1
-                                    If MASSIV(I3, 7) <> "1" Then
+                                    If MASSIV(I3, 7) <> "1" And MASSIV(I3, 10) = razd And MASSIV(I3, 4) <> "0" Then
                                         ' Both codes need at least six characters before their
                                         ' prefixes are compared. Shorter codes never match, so
                                         ' such an item can only come in through the check after
@@ -129,7 +129,7 @@ Partial Public Class Form200
                                             End If
                                         End If
                                     End If
-                                    If I3 = KOL - 1 And MASSIV(I, 7) <> "1" Then
+                                    If I3 = KOL - 1 And MASSIV(I, 7) <> "1" And MASSIV(I, 4) <> "0" Then
                                         DataGridView23.Rows.Add()
                                         If MASSIV(I, 0) <> "" Then
                                             DataGridView23.Item(1, DataGridView23.Rows.Count - 1).Value = MASSIV(I, 0)
@@ -210,7 +210,7 @@ Partial Public Class Form200
                             End If
                         Else
                             For I3 = 0 To KOL - 1
-                                If MASSIV(I3, 7) <> "1" Then
+                                If MASSIV(I3, 7) <> "1" And MASSIV(I3, 4) <> "0" Then
                                     If MASSIV(I - 1, 0).Length > 5 And MASSIV(I3, 0).Length > 5 Then
                                         If MASSIV(I - 1, 0).Substring(0, 5) = MASSIV(I3, 0).Substring(0, 5) Then
                                             DataGridView23.Rows.Add()
@@ -237,7 +237,7 @@ Partial Public Class Form200
                                         End If
                                     End If
                                 End If
-                                If I3 = KOL - 1 And MASSIV(I, 7) <> "1" Then
+                                If I3 = KOL - 1 And MASSIV(I, 7) <> "1" And MASSIV(I, 4) <> "0" Then
                                     DataGridView23.Rows.Add()
                                     If MASSIV(I, 0) <> "" Then
                                         DataGridView23.Item(1, DataGridView23.Rows.Count - 1).Value = MASSIV(I, 0)
