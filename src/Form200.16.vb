@@ -56,13 +56,12 @@ Partial Public Class Form200
 
                         End If
                     End If
-                    ' Only rows whose column 10 equals razd are listed. Among the first 1001 rows,
-                    ' those whose column 4 is "0" are skipped.
+                    ' Only rows whose column 10 equals razd are listed, and rows whose column 4 is
+                    ' "0" are skipped.
                     For i1 = 0 To KOL - 1
                         If MASSIV(i1, 10) = razd Then
                             ' Rows at indexes 0 to 1000 are copied one by one. Only rows from 1001
-                            ' onward go through the prefix grouping, and there column 4 is not
-                            ' checked.
+                            ' onward go through the prefix grouping.
                             If i1 <= 1000 Then
                                 If Not MASSIV(i1, 4) = "0" Then
                                     DataGridView23.Rows.Add()
@@ -105,7 +104,7 @@ Partial Public Class Form200
                                 ' The column 7 marks keep a row from being added twice across
                                 ' these scans.
                                 For j1 = 0 To KOL - 1
-                                    If Not MASSIV(j1, 7) = "1" Then
+                                    If Not MASSIV(j1, 7) = "1" And MASSIV(j1, 10) = razd And MASSIV(j1, 4) <> "0" Then
                                         ' Only codes longer than five characters take part in
                                         ' grouping, so a short or empty code on either row means
                                         ' no match. The prefix is taken from row i1 - 1, not from
@@ -113,8 +112,8 @@ Partial Public Class Form200
                                         If MASSIV(i1 - 1, 0).Length > 5 And MASSIV(j1, 0).Length > 5 Then
                                             ' Rows group by their first five characters, so
                                             ' "01-02-003" and "01-02-117" both match the prefix
-                                            ' "01-02". Any unmarked row in the whole table
-                                            ' qualifies, whatever its column 10 or column 4 holds.
+                                            ' "01-02". Any unmarked row of this section whose
+                                            ' column 4 is not "0" qualifies.
                                             If MASSIV(i1 - 1, 0).Substring(0, 5) = MASSIV(j1, 0).Substring(0, 5) Then
                                                 DataGridView23.Rows.Add()
 
@@ -146,7 +145,7 @@ Partial Public Class Form200
                                     End If
                                     ' After the scan, row i1 itself is added only if no earlier
                                     ' pass placed it, so it lands after its prefix group.
-                                    If j1 = KOL - 1 And MASSIV(i1, 7) <> "1" Then
+                                    If j1 = KOL - 1 And MASSIV(i1, 7) <> "1" And MASSIV(i1, 4) <> "0" Then
                                         DataGridView23.Rows.Add()
 
                                         If Not MASSIV(i1, 0) = "" Then
@@ -230,7 +229,7 @@ Partial Public Class Form200
                             End If
                         Else
                             For j1 = 0 To KOL - 1
-                                If Not MASSIV(j1, 7) = "1" Then
+                                If Not MASSIV(j1, 7) = "1" And MASSIV(j1, 4) <> "0" Then
                                     If MASSIV(i1 - 1, 0).Length > 5 And MASSIV(j1, 0).Length > 5 Then
                                         If MASSIV(i1 - 1, 0).Substring(0, 5) = MASSIV(j1, 0).Substring(0, 5) Then
                                             DataGridView23.Rows.Add()
@@ -260,7 +259,7 @@ Partial Public Class Form200
                                     End If
 
                                 End If
-                                If j1 = KOL - 1 And MASSIV(i1, 7) <> "1" Then
+                                If j1 = KOL - 1 And MASSIV(i1, 7) <> "1" And MASSIV(i1, 4) <> "0" Then
                                     DataGridView23.Rows.Add()
 
                                     If Not MASSIV(i1, 0) = "" Then
