@@ -254,8 +254,8 @@ Partial Public Class Form200
                 ' is removed.
                 If DataGridView500.Item(0, DataGridView500.Rows.Count - 1).Style.BackColor = Color.FromArgb(255, 192, 192) Then DataGridView500.Rows.RemoveAt(DataGridView500.Rows.Count - 1)
             Else
-                ' Without sections, DataGridView23 is cleared once and every category is passed an
-                ' empty section name.
+                ' Without sections, DataGridView23 is cleared here, and with PSORT3 = "1" also after
+                ' each category is copied. Every category is passed an empty section name.
                 DataGridView23.Rows.Clear()
                 Dim mass_kateg() As String = PKATEGORIA.Split("^")
                 For i = 1 To mass_kateg.Length - 1
@@ -355,6 +355,7 @@ Partial Public Class Form200
                             ' Unlike the section branch, nomer advances whenever a category
                             ' contributed, even if DataGridView23 has no rows.
                             nomer = nomer + 1
+                            DataGridView23.Rows.Clear()
                         End If
 
                     Else
