@@ -1904,7 +1904,8 @@ Module Двойники
             Else
 
                 ' In the ungrouped path there is one pass over the categories, with an empty
-                ' section name passed on.
+                ' section name passed on. With PSORT3 = "1" the grid is also cleared after each
+                ' category is copied.
                 DataGridView23.Rows.Clear()
 
 
@@ -2016,6 +2017,7 @@ Module Двойники
                             ' Unlike the sectioned path, nomer advances whenever a category was
                             ' emitted, even if DataGridView23 ended up empty.
                             nomer += 1
+                            DataGridView23.Rows.Clear()
                         End If
 
                     Else
