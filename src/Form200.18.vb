@@ -98,12 +98,12 @@ Partial Public Class Form200
                 Try
                     For i = 0 To Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
                         ' Column 10 of a wire row holds "^"-separated flags, one per project row,
-                        ' read at position mass2. A list shorter than mass2 + 1 throws and drops
-                        ' the wire.
+                        ' read at position mass2. On a row whose name matches, a list shorter than
+                        ' mass2 + 1 throws and drops the wire.
                         Dim Kol_nit As String() = Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(10).ToString.Split("^")
                         ' A catalogue row matches when "column 1 column 2" equals the grid name
                         ' and its flag for the current project is "1". The first match wins.
-                        If (Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(1).ToString & " " & Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(2).ToString) = DataGridView3(0, j).Value And Kol_nit(mass2) = "1" Then
+                        If (Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(1).ToString & " " & Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(2).ToString) = DataGridView3(0, j).Value AndAlso Kol_nit(mass2) = "1" Then
                             ' DataGridView5 always holds the header row here, so this loop runs at
                             ' least once.
                             For j1 = 0 To DataGridView5.Rows.Count - 1
@@ -396,7 +396,7 @@ Partial Public Class Form200
                         Dim mK As Integer = (Massiv.Length) / 3
                         ' Column 7 holds one "*"-separated section per triple. It is used only
                         ' when its count equals the number of triples.
-                        Dim DG2_7() As String = DataGridView2(7, i).Value.ToString.Split("*")
+                        Dim DG2_7() As String = Convert.ToString(DataGridView2(7, i).Value).Split("*")
                         For j2 = 0 To mK - 1
                             ' The first triple is the post itself, looked up in _Стойка_ж_б. The
                             ' others go to PZapolnenie1.
@@ -433,8 +433,12 @@ Partial Public Class Form200
                                                     ' 10, kept as a string.
                                                     Massiv1(f_Massiv1, 4) = Massiv(j2 * 3 + 1) * DataGridView2(2, i).Value
                                                     ' Column 5 is Item(5) × 1000 with three decimals,
-                                                    ' e.g. 0.35 gives "350.000".
-                                                    Massiv1(f_Massiv1, 5) = Format(Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) * 1000, "0.000")
+                                                    ' e.g. 0.35 gives "350.000"; an empty Item(5) gives "0".
+                                                    If Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) = "" Or Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) = Nothing Then
+                                                        Massiv1(f_Massiv1, 5) = "0"
+                                                    Else
+                                                        Massiv1(f_Massiv1, 5) = Format(Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) * 1000, "0.000")
+                                                    End If
                                                     Massiv1(f_Massiv1, 6) = Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(12)
                                                     Massiv1(f_Massiv1, 10) = gvgv
                                                     f_Massiv1 = f_Massiv1 + 1
@@ -464,7 +468,11 @@ Partial Public Class Form200
                                                             Massiv1(f_Massiv1, 2) = Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(11)
                                                             Massiv1(f_Massiv1, 3) = "шт."
                                                             Massiv1(f_Massiv1, 4) = Massiv(j2 * 3 + 1) * DataGridView2(2, i).Value
-                                                            Massiv1(f_Massiv1, 5) = Format(Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) * 1000, "0.000")
+                                                            If Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) = "" Or Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) = Nothing Then
+                                                                Massiv1(f_Massiv1, 5) = "0"
+                                                            Else
+                                                                Massiv1(f_Massiv1, 5) = Format(Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) * 1000, "0.000")
+                                                            End If
                                                             Massiv1(f_Massiv1, 6) = Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(12)
                                                             Massiv1(f_Massiv1, 10) = gvgv
                                                             f_Massiv1 = f_Massiv1 + 1
@@ -480,7 +488,7 @@ Partial Public Class Form200
                                                     Massiv8(f_Massiv8, 2) = Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(11)
                                                     Massiv8(f_Massiv8, 3) = "шт."
                                                     Massiv8(f_Massiv8, 4) = Massiv(j2 * 3 + 1) * DataGridView2(2, i).Value
-                                                    ' Unlike Massiv1, an empty Item(5) is stored as "0"
+                                                    ' As in Massiv1, an empty Item(5) is stored as "0"
                                                     ' rather than converted.
                                                     If Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) = "" Or Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) = Nothing Then
                                                         Massiv8(f_Massiv8, 5) = "0"
@@ -675,7 +683,7 @@ Partial Public Class Form200
                 If DataGridView2(2, x).Value <> "0" And DataGridView2(2, x).Value <> "" Then
                     ' Column 6 holds "#"-separated lines, each with "^"-separated groups of
                     ' "*"-fields. Field 0 is a multiplier and field 1 a section label.
-                    Dim Massstr As String() = DataGridView2(6, x).Value.Split("#")
+                    Dim Massstr As String() = Convert.ToString(DataGridView2(6, x).Value).Split("#")
                     For i = 0 To Massstr.Length - 1
                         Dim mas2 As String() = Massstr(i).Split("^")
                         For j = 0 To mas2.Length - 1
@@ -803,8 +811,8 @@ Partial Public Class Form200
                                     ' divisor in field 5.
                                     If Mpux1(5) <> "" Then w = Mpux1(5)
                                     If Mpux1(4) = "шт." Then
-                                        Dim ch1 As Double = q * Mpux1(3) / w
-                                        Dim ch2 As Double = Math.Truncate(q * Mpux1(3) / w)
+                                        Dim ch1 As Double = q * If(Mpux1(3) <> "", Mpux1(3), Mpux1(2)) / w
+                                        Dim ch2 As Double = Math.Truncate(q * If(Mpux1(3) <> "", Mpux1(3), Mpux1(2)) / w)
                                         If ch1 = ch2 Then
                                             CountSPspux = ch2
                                         Else
