@@ -5,6 +5,7 @@ Partial Public Class Form200
         Dim f As New fStatus
         ' ShowDialog blocks here until the status window is closed.
         f.ShowDialog()
+        f.Dispose()
     End Sub
 
 End Class
