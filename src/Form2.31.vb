@@ -991,16 +991,4 @@ lll:
         End Try
     End Sub
 
-    Private Function LoadImageCopy(path As String) As Image
-        Using img As Image = Image.FromFile(path)
-            Return New Bitmap(img)
-        End Using
-    End Function
-
-    Private Sub ReplacePicture(pb As PictureBox, newImage As Image)
-        Dim old As Image = pb.Image
-        pb.Image = newImage
-        If old IsNot Nothing AndAlso old IsNot newImage Then old.Dispose()
-    End Sub
-
 End Class

@@ -26,7 +26,8 @@ Partial Public Class Form200
                     ' turns 2.4 and 2.5 into 2.3 and 2.4. Numbers with more than three parts are
                     ' left as they are.
                     For m = m To DataGridView5.Rows.Count - 1
-                        If DataGridView5.Item(1, m).Style.BackColor = Color.Yellow Or DataGridView5.Item(1, m).Style.BackColor = Color.FromArgb(255, 192, 192) Then Exit For
+                        If n(0) = "" Or DataGridView5.Item(1, m).Style.BackColor = Color.Yellow Or DataGridView5.Item(1, m).Style.BackColor = Color.FromArgb(255, 192, 192) Then Exit For
+                        If DataGridView5.Item(0, m).Style.BackColor = Color.Green Then Continue For
                         If n.Length = 1 Then
                             DataGridView5.Item(0, m).Value = n(0)
                             n(0) = CInt(n(0)) + 1
@@ -258,10 +259,10 @@ Partial Public Class Form200
                                     Else
                                         Try
                                             If System.IO.File.Exists(put1 + Совместная_работа_ZENTATIX.Database1DataSet1.Кабель.Rows(i).Item(37)) = True Then
-                                                Кабель_информация.PictureBox1.Image = System.Drawing.Image.FromFile(put1 + Совместная_работа_ZENTATIX.Database1DataSet1.Кабель.Rows(i).Item(37))
+                                                ReplacePicture(Кабель_информация.PictureBox1, LoadImageCopy(put1 + Совместная_работа_ZENTATIX.Database1DataSet1.Кабель.Rows(i).Item(37)))
                                                 Кабель_информация.PictureBox1.Visible = True
                                             Else
-                                                Кабель_информация.PictureBox1.Image = Nothing
+                                                ReplacePicture(Кабель_информация.PictureBox1, Nothing)
                                                 Кабель_информация.PictureBox1.Visible = False
                                             End If
                                         Catch ex As Exception
@@ -379,10 +380,10 @@ Partial Public Class Form200
                                     Else
                                         Try
                                             If System.IO.File.Exists(put1 + Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows(i).Item(10)) = True Then
-                                                Кабель_информация.PictureBox1.Image = System.Drawing.Image.FromFile(put1 + Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows(i).Item(10))
+                                                ReplacePicture(Кабель_информация.PictureBox1, LoadImageCopy(put1 + Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows(i).Item(10)))
                                                 Кабель_информация.PictureBox1.Visible = True
                                             Else
-                                                Кабель_информация.PictureBox1.Image = Nothing
+                                                ReplacePicture(Кабель_информация.PictureBox1, Nothing)
                                                 Кабель_информация.PictureBox1.Visible = False
                                             End If
                                         Catch ex As Exception
@@ -702,6 +703,13 @@ Partial Public Class Form200
                                             End If
 
                                         Next
+                                        ' The search start is the last row, so the loop did not
+                                        ' run: the part is appended at the end.
+                                        If strokazamena = -1 Then
+                                            DataGridView5.Rows.Add()
+                                            strokazamena = DataGridView5.RowCount - 1
+                                            DataGridView5.CurrentCell = DataGridView5.Item(1, strokazamena)
+                                        End If
                                     Catch ex As Exception
                                     End Try
 

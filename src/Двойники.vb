@@ -2319,4 +2319,18 @@ Module Двойники
         Catch
         End Try
     End Sub
+
+    ' A picture read from a copy, so that the file is not kept locked.
+    Function LoadImageCopy(path As String) As Image
+        Using img As Image = Image.FromFile(path)
+            Return New Bitmap(img)
+        End Using
+    End Function
+
+    ' Shows a new picture in pb and frees the one it replaces.
+    Sub ReplacePicture(pb As PictureBox, newImage As Image)
+        Dim old As Image = pb.Image
+        pb.Image = newImage
+        If old IsNot Nothing AndAlso old IsNot newImage Then old.Dispose()
+    End Sub
 End Module
