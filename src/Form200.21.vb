@@ -19,7 +19,8 @@ Partial Public Class Form200
                     ' The deleted row's number is read before removal and handed on to the rows
                     ' below it. For example, deleting 2.3 makes the old 2.4 into 2.3 and the old
                     ' 2.5 into 2.4, stopping at the next header row.
-                    ind = DataGridView5.Item(0, kuda).Value.ToString.Split(".")
+                    ind = Convert.ToString(DataGridView5.Item(0, kuda).Value).Split(".")
+                    If ind.Length = 1 AndAlso ind(0) = "" Then ind = New String() {}
                     ' RemoveAt shifts every later row up by one, so index kuda now holds the row
                     ' that followed the deleted one, and renumbering starts there. If the last row
                     ' was deleted, the loop below does not run.
