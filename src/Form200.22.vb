@@ -54,9 +54,10 @@ Partial Public Class Form200
                                 ' Catalogue weight is divided by 1000 for tonnes: 2500 gives
                                 ' "2.500", or "2,500" under a comma culture, which is why both
                                 ' separators are checked below. If the value cannot be divided,
-                                ' column 6 keeps its old value.
+                                ' column 6 is cleared.
                                 DataGridView5.Item(6, stroka20).Value = Format(Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows(i).Item(5) / 1000, "0.000")
                             Catch ex As Exception
+                                DataGridView5.Item(6, stroka20).Value = ""
                             End Try
                             Try
                                 Dim curr33 As String
@@ -107,6 +108,7 @@ Partial Public Class Form200
                             Try
                                 DataGridView5.Item(6, stroka20).Value = Format(Совместная_работа_ZENTATIX.Database1DataSet1.Каталог.Rows(i).Item(4) / 1000, "0.000")
                             Catch ex As Exception
+                                DataGridView5.Item(6, stroka20).Value = ""
                             End Try
                             DataGridView5.Item(7, stroka20).Value = Совместная_работа_ZENTATIX.Database1DataSet1.Каталог.Rows(i).Item(12)
                             ' Cleared first so an analogue without notes does not inherit the
