@@ -310,18 +310,4 @@ Finish:
         End Try
     End Sub
 
-    Private Sub CloseWordDoc(aDoc As Object, WordApp As Object, neNado As Integer)
-        Try
-            aDoc.Close(SaveChanges:=Word.WdSaveOptions.wdDoNotSaveChanges)
-        Catch ex As Exception
-        End Try
-        Try
-            WordApp.Visible = True
-            If neNado = 1 Then
-                WordApp.Quit()
-            End If
-        Catch ex As Exception
-        End Try
-    End Sub
-
 End Class

@@ -97,13 +97,10 @@ Partial Public Class Form200
                         End Try
                         Try
                             wordsheetC5 = wordbookC5.Tables(1) ' Получить ссылку на первую таблицу
-                            ' Because inC5 is reset to 1 on every pass, the counter never gets
-                            ' past 2, so the loop keeps deleting row 2 until that row no longer
-                            ' exists and Delete throws. The empty Catch ends the loop, leaving
-                            ' only the first row, which the fill loop below writes into first.
-                            For inC5 = 1 To wordsheetC5.Rows.Count
+                            ' Rows are deleted from the bottom up to row 2, leaving only the
+                            ' first row, which the fill loop below writes into first.
+                            For inC5 = wordsheetC5.Rows.Count To 2 Step -1
                                 wordsheetC5.Rows.Item(inC5).Delete()
-                                inC5 = 1
                             Next
                         Catch ex As Exception            ' защита от дурака
                         End Try
@@ -128,6 +125,9 @@ Partial Public Class Form200
                                 If iiC5adv <> DataGridView5.Rows.Count - 1 Then wordsheetC5.Rows.Add
                             Next
                         Catch ex As Exception
+                            MsgBox("Ошибка заполнения СПЕЦИФИКАЦИИ: " & ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                            CloseWordDoc(wordbookC5, wordappC5, starexcelC5)
+                            GoTo Saidsohr
                         End Try
                         ' The last argument opens the PDF after export, which is why the message
                         ' says it is open. The document is then closed unsaved, so the template
@@ -148,7 +148,9 @@ Partial Public Class Form200
                         wordappC5.Visible = True        ' Показать WORD
                         If starexcelC5 = 1 Then wordappC5.Quit ' Закрыть WORD
                     End If
-                Catch
+                Catch ex As Exception
+                    MsgBox("Ошибка сохранения СПЕЦИФИКАЦИИ: " & ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                    CloseWordDoc(wordbookC5, wordappC5, starexcelC5)
                 End Try
 ' Every early exit from the specification branch jumps here, skipping the export.
 Saidsohr:       ' метка, на которую выходим, если не надо сохраняться
@@ -229,6 +231,9 @@ Saidsohr:       ' метка, на которую выходим, если не 
                                 wordsheetWVR.Cell(iiWVRadv + 3, 5).Range.Text = DataGridView330.Item(4, iiWVRadv).Value
                             Next
                         Catch ex As Exception
+                            MsgBox("Ошибка заполнения ведомости: " & ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                            CloseWordDoc(wordbookWVR, wordappWVR, starexcelWVR)
+                            GoTo SaidVOR
                         End Try
                         '' ''удаляем лишние строки
                         Try
@@ -251,12 +256,13 @@ Saidsohr:       ' метка, на которую выходим, если не 
                         End Try
                         MsgBox("Ведомость СФОРМИРОВАНА и открыта!!!", MsgBoxStyle.Information + MsgBoxStyle.SystemModal, "Сообщение")
                     Else
-                        wordbookWVR.Close()
                         wordbookWVR.Close(SaveChanges:=Word.WdSaveOptions.wdDoNotSaveChanges)
                         wordappWVR.Visible = True        ' Показать WORD
                         If starexcelWVR = 1 Then wordappWVR.Quit ' Закрыть WORD
                     End If
-                Catch
+                Catch ex As Exception
+                    MsgBox("Ошибка сохранения ведомости: " & ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                    CloseWordDoc(wordbookWVR, wordappWVR, starexcelWVR)
                 End Try
 SaidVOR:       ' метка, на которую выходим, если не надо сохраняться
             End If     ' конец условия в зависимости от ведомости

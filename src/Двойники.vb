@@ -2333,4 +2333,19 @@ Module Двойники
         pb.Image = newImage
         If old IsNot Nothing AndAlso old IsNot newImage Then old.Dispose()
     End Sub
+
+    ' Closes a Word document without saving and shows Word again; Word is quit when this routine started it (neNado = 1).
+    Sub CloseWordDoc(aDoc As Object, WordApp As Object, neNado As Integer)
+        Try
+            aDoc.Close(SaveChanges:=Microsoft.Office.Interop.Word.WdSaveOptions.wdDoNotSaveChanges)
+        Catch ex As Exception
+        End Try
+        Try
+            WordApp.Visible = True
+            If neNado = 1 Then
+                WordApp.Quit()
+            End If
+        Catch ex As Exception
+        End Try
+    End Sub
 End Module
