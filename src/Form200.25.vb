@@ -35,7 +35,7 @@ Partial Public Class Form200
                             ' Reuses an Excel instance that is already running. Only when none
                             ' exists is a new one created and flag set, so a cancel quits Excel
                             ' only if this code started it.
-                            ExcelApp = GetObject("Excel.Application")
+                            ExcelApp = GetObject(, "Excel.Application")
                         Catch ex As Exception
                             ExcelApp = CreateObject("Excel.Application")
                             flag = 1
@@ -47,7 +47,7 @@ Partial Public Class Form200
                     Else
                         If IO.File.Exists(Application.StartupPath & "\Файлы\Спецификация.xlsx") Then
                             Try
-                                ExcelApp = GetObject("Excel.Application")
+                                ExcelApp = GetObject(, "Excel.Application")
                             Catch ex As Exception
                                 ExcelApp = CreateObject("Excel.Application")
                                 flag = 1
@@ -60,6 +60,10 @@ Partial Public Class Form200
                     End If
                 Catch ex As Exception
                     MsgBox("Программа не может ОТКРЫТЬ EXCEL!!!", vbSystemModal + vbCritical, "Ошибка")
+                    Try
+                        If flag = 1 Then ExcelApp.Quit()
+                    Catch ex2 As Exception
+                    End Try
                     GoTo Finish
                 End Try
                 ' Excel stays hidden while the file dialog is shown and the cells are filled. It
@@ -124,6 +128,11 @@ Partial Public Class Form200
                         If flag = 1 Then ExcelApp.Quit()
                     End If
                 Catch ex As Exception
+                    MsgBox(ex.Message, vbSystemModal + vbCritical, "Ошибка")
+                    Try
+                        ExcelApp.Visible = True
+                    Catch ex2 As Exception
+                    End Try
                 End Try
             Catch ex As Exception
             End Try
@@ -142,7 +151,7 @@ Partial Public Class Form200
             Try
                 If IO.File.Exists(put & "Спецификация.xlsx") Then
                     Try
-                        ExcelApp = GetObject("Excel.Application")
+                        ExcelApp = GetObject(, "Excel.Application")
                     Catch ex As Exception
                         ExcelApp = CreateObject("Excel.Application")
                         flag = 1
@@ -151,7 +160,7 @@ Partial Public Class Form200
                 Else
                     If IO.File.Exists(Application.StartupPath & "\Файлы\Спецификация.xlsx") Then
                         Try
-                            ExcelApp = GetObject("Excel.Application")
+                            ExcelApp = GetObject(, "Excel.Application")
                         Catch ex As Exception
                             ExcelApp = CreateObject("Excel.Application")
                             flag = 1
@@ -164,6 +173,10 @@ Partial Public Class Form200
                 End If
             Catch ex As Exception
                 MsgBox("Программа не может ОТКРЫТЬ EXCEL!!!", vbSystemModal + vbCritical, "Ошибка")
+                Try
+                    If flag = 1 Then ExcelApp.Quit()
+                Catch ex2 As Exception
+                End Try
                 GoTo Finish
             End Try
             ExcelApp.Visible = False
@@ -228,6 +241,11 @@ Partial Public Class Form200
                     If flag = 1 Then ExcelApp.Quit()
                 End If
             Catch ex As Exception
+                MsgBox(ex.Message, vbSystemModal + vbCritical, "Ошибка")
+                Try
+                    ExcelApp.Visible = True
+                Catch ex2 As Exception
+                End Try
             End Try
         End If
 ' All early exits jump here. The Try swallows the exception when thread1 was never started or has
