@@ -32,21 +32,24 @@ Partial Public Class Form200
                 ' shown again.
                 Dim DataGridView5Variant As Integer = 0
                 If DataGridView5.Columns(11).Visible = True Then DataGridView5Variant = 1
-                DataGridView5.Columns(8).Visible = False
-                DataGridView5.Columns(11).Visible = False
-                DataGridView5.Columns(13).Visible = False
+                Try
+                    DataGridView5.Columns(8).Visible = False
+                    DataGridView5.Columns(11).Visible = False
+                    DataGridView5.Columns(13).Visible = False
 
 
-                DataGridViewPrinter.StartPrint(Me.DataGridView5, True, True, "Предварительная спецификация!", "Исключительно для расчета ПИРов!!!")
+                    DataGridViewPrinter.StartPrint(Me.DataGridView5, True, True, "Предварительная спецификация!", "Исключительно для расчета ПИРов!!!")
 
 
-                DataGridView5.Columns(8).Visible = True
-                If DataGridView5Variant = 1 Then DataGridView5.Columns(11).Visible = True
-                DataGridView5.Columns(13).Visible = True
+                Finally
+                    DataGridView5.Columns(8).Visible = True
+                    If DataGridView5Variant = 1 Then DataGridView5.Columns(11).Visible = True
+                    DataGridView5.Columns(13).Visible = True
+                End Try
 
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message, vbCritical + vbSystemModal, "Ошибка")
         End Try
 
     End Sub
