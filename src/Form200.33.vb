@@ -57,7 +57,7 @@ Partial Public Class Form200
                     ' before it. Top-level numbering then continues after them: yellow, yellow,
                     ' pink gives "1", "2", "3". A yellow row after that gives "3.1", and a plain
                     ' row under it gives "3.1.1".
-                    If vjj <> 1 And ll = 0 Then
+                    If vjj <> 1 And ll = 0 And v5 = 1 Then
                         v5 = vjj
                         ll = 1
                     End If
@@ -329,6 +329,7 @@ Partial Public Class Form200
                 ' Only columns from 12 up are restricted to numeric input, and only when the grid
                 ' has more than one row.
                 If DataGridView500.CurrentCell.ColumnIndex > 11 Then
+                    RemoveHandler DataGridView500.EditingControl.TextChanged, AddressOf CellEditing500
                     AddHandler DataGridView500.EditingControl.TextChanged, AddressOf CellEditing500
                 End If
             End If
@@ -368,22 +369,25 @@ Partial Public Class Form200
 
     Private Sub DataGridView500_CellValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles DataGridView500.CellValueChanged
         Try
+            Dim r As Integer = CType(e, DataGridViewCellEventArgs).RowIndex
             ' Yellow section rows are never totalled.
-            If DataGridView500.Item(1, DataGridView500.CurrentCell.RowIndex).Style.BackColor = Color.Yellow = False Then
-                If DataGridView500.CurrentCell.ColumnIndex > 11 Then
+            If DataGridView500.Item(1, r).Style.BackColor = Color.Yellow = False Then
+                ' The changed row is totalled, but only while the current cell is right of column
+                ' 11, so the cells the list build writes keep the build's totals.
+                If CType(e, DataGridViewCellEventArgs).ColumnIndex > 11 And DataGridView500.CurrentCell.ColumnIndex > 11 Then
                     Dim slojenie As Double = 0
                     ' The sum starts at column 13, so column 12 can be edited but is not counted.
                     ' Each value is multiplied by row 0's value in the same column, e.g. 2 × 1.5 +
                     ' 3 × 0.2 = 3.6. Empty cells are skipped. Text that fails to convert leaves
                     ' column 5 unchanged.
                     For i = 13 To DataGridView500.ColumnCount - 1
-                        If DataGridView500(i, DataGridView500.CurrentCell.RowIndex).Value <> "" Then
+                        If DataGridView500(i, r).Value <> "" Then
                             ' CDbl parses with the current culture, so a comma is read as the
                             ' decimal separator only where the culture uses one.
-                            slojenie = slojenie + (CDbl(DataGridView500(i, DataGridView500.CurrentCell.RowIndex).Value) * CDbl(DataGridView500(i, 0).Value))
+                            slojenie = slojenie + (CDbl(DataGridView500(i, r).Value) * CDbl(DataGridView500(i, 0).Value))
                         End If
                     Next
-                    DataGridView500(5, DataGridView500.CurrentCell.RowIndex).Value = CStr(slojenie)
+                    DataGridView500(5, r).Value = CStr(slojenie)
                 End If
             End If
         Catch ex As Exception
