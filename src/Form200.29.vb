@@ -25,15 +25,6 @@ Partial Public Class Form200
             Dim i3 As MsgBoxStyle
             Dim i4 As MsgBoxResult
 
-            Try
-                ' The grid is cleared and hidden before the checks and the confirmation, so an
-                ' early exit or a No answer leaves it empty and hidden.
-                DataGridView330.Rows.Clear()
-                DataGridView330.Visible = False
-            Catch ex As Exception
-
-            End Try
-
             ' At least one of the two input grids must have rows.
             If DataGridView2.RowCount = 0 And DataGridView10K.RowCount = 0 Then
                 MsgBox("Не заполнены исходные данные для ZENTATIX!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
@@ -74,6 +65,14 @@ Partial Public Class Form200
             If i4 = vbNo Or i4 = vbCancel Or i4 = vbAbort Or i4 = vbIgnore Then
                 Exit Sub
             End If
+            Try
+                ' The grid is cleared and hidden only once the build is confirmed, so an early
+                ' exit or a No answer leaves the previous list in place.
+                DataGridView330.Rows.Clear()
+                DataGridView330.Visible = False
+            Catch ex As Exception
+
+            End Try
             Try
 
                 ' ii0 numbers the items of group 1. Wire rows and cable rows share it, so their
@@ -125,11 +124,11 @@ Partial Public Class Form200
 
                             ' Column 10 of the wire catalog holds one "^"-separated flag per
                             ' project, in project row order; masSTR(ii2) = "1" marks the wire for
-                            ' the chosen project. A list shorter than ii2 + 1 throws, and the
-                            ' Catch below drops the rest of this DataGridView3 row.
+                            ' the chosen project. For the matching wire, a list shorter than ii2 + 1
+                            ' throws, and the Catch below drops the rest of this DataGridView3 row.
                             Dim masSTR() As String = Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(ii3).Item(10).ToString.Split("^")
 
-                            If Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(ii3).Item(1).ToString & " " & Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(ii3).Item(2).ToString = DataGridView3(0, k).Value And masSTR(ii2) = "1" Then
+                            If Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(ii3).Item(1).ToString & " " & Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(ii3).Item(2).ToString = DataGridView3(0, k).Value AndAlso masSTR(ii2) = "1" Then
 
                                 ' The header row added above gives this search at least one row to
                                 ' visit, which is what lets the last-row test below add the first
@@ -559,7 +558,7 @@ Partial Public Class Form200
                             DataGridView330(0, DataGridView330.Rows.Count - 1).Value = ""
                             DataGridView330(1, DataGridView330.Rows.Count - 1).Value = ""
 
-                            For ii78 = 0 To DataGridView33.ColumnCount - 1
+                            For ii78 = 0 To DataGridView330.ColumnCount - 1
                                 DataGridView330(ii78, DataGridView330.Rows.Count - 1).Style.BackColor = Color.FromArgb(255, 192, 192)
                             Next
                             DataGridView330(1, DataGridView330.Rows.Count - 1).Style.Alignment = DataGridViewContentAlignment.MiddleLeft
