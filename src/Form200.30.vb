@@ -60,6 +60,7 @@ Partial Public Class Form200
                         i = k
                         st = 1
                     End If
+                    st = 1
 
                     DataGridView330.Item(0, x).Value = CStr(i)
                     i = i + 1
@@ -169,9 +170,7 @@ Partial Public Class Form200
     Private Sub ToolStripButton67_Click(sender As Object, e As EventArgs) Handles ToolStripButton67.Click
         Try
             Dim r As Integer = DataGridView330.CurrentRow.Index
-            ' If column 0 holds Nothing, ToString throws here and the outer Catch leaves the row
-            ' in place.
-            Dim d() As String = DataGridView330.Item(0, (r)).Value.ToString().Split(".")
+            Dim d() As String = Convert.ToString(DataGridView330.Item(0, (r)).Value).Split(".")
             If DataGridView330.Item(1, r).Style.BackColor <> Color.FromArgb((255), (192), (192)) And DataGridView330.Item(1, r).Style.BackColor <> Color.Yellow Then
                 With DataGridView330
                     Dim count As Integer = .Rows.Count
@@ -213,7 +212,7 @@ Partial Public Class Form200
     Private Sub ToolStripButton68_Click(sender As Object, e As EventArgs) Handles ToolStripButton68.Click
         Try
             Dim r As Integer = DataGridView330.CurrentRow.Index
-            Dim d() As String = DataGridView330.Item(0, (r)).Value.ToString().Split(".")
+            Dim d() As String = Convert.ToString(DataGridView330.Item(0, (r)).Value).Split(".")
             If DataGridView330.Item(1, r).Style.BackColor <> Color.FromArgb((255), (192), (192)) And DataGridView330.Item(1, r).Style.BackColor <> Color.Yellow Then
                 With DataGridView330
                     Dim count As Integer = .Rows.Count
@@ -290,7 +289,7 @@ Partial Public Class Form200
             If DataGridView330.Item(1, DataGridView330.CurrentRow.Index).Style.BackColor <> Color.Yellow And DataGridView330.Item(1, DataGridView330.CurrentRow.Index).Style.BackColor <> Color.FromArgb((255), (192), (192)) Then
                 Dim row As Integer = DataGridView330.CurrentRow.Index
                 ' The number is read before removal, because renumbering starts from it.
-                Dim m() As String = DataGridView330.Item(0, (row)).Value.ToString().Split(".")
+                Dim m() As String = Convert.ToString(DataGridView330.Item(0, (row)).Value).Split(New Char() {"."c}, StringSplitOptions.RemoveEmptyEntries)
                 DataGridView330.Rows.RemoveAt(DataGridView330.CurrentRow.Index)
                 ' Removing "2.1.3" turns the following "2.1.4" and "2.1.5" into "2.1.3" and
                 ' "2.1.4". Only the last part counts up. A number with more than three parts
@@ -376,7 +375,7 @@ Partial Public Class Form200
             If e.ColumnIndex = 5 Then
                 If DataGridView330.Item(1, DataGridView330.CurrentRow.Index).Style.BackColor <> Color.Yellow And DataGridView330.Item(1, DataGridView330.CurrentRow.Index).Style.BackColor <> Color.FromArgb((255), (192), (192)) Then
                     Dim row As Integer = DataGridView330.CurrentRow.Index
-                    Dim m() As String = DataGridView330.Item(0, (row)).Value.ToString().Split(".")
+                    Dim m() As String = Convert.ToString(DataGridView330.Item(0, (row)).Value).Split(New Char() {"."c}, StringSplitOptions.RemoveEmptyEntries)
                     DataGridView330.Rows.RemoveAt(DataGridView330.CurrentRow.Index)
                     For k = row To DataGridView330.Rows.Count - 1
                         If DataGridView330.Item(1, k).Style.BackColor = Color.Yellow Or DataGridView330.Item(1, k).Style.BackColor = Color.FromArgb((255), (192), (192)) Then Exit For
@@ -461,8 +460,9 @@ Partial Public Class Form200
             For i = 0 To DataGridView330.RowCount - 1
                 If DataGridView330.Item(1, i).Style.BackColor = Color.FromArgb((255), (192), (192)) Then
                     ' m is the first row after the section, and n is the number of rows up to the
-                    ' next section row.
+                    ' next section row or the end of the grid.
                     m = i + 1
+                    n = DataGridView330.RowCount - m
                     For j = m To DataGridView330.RowCount - 1
                         If DataGridView330.Item(1, j).Style.BackColor = Color.FromArgb((255), (192), (192)) Then
                             n = j - m
