@@ -144,11 +144,12 @@ Partial Public Class Form2
                         Dim NACHALOSTOLP As Integer = 0
                         Dim KONECSTOLP As Integer = 0
                         Dim Data As String = TextBox100.Text
-                        ' Every run of digits counts as one number. One number N gives N*100000,
+                        ' Every run of digits, with any fraction after "." or ",", counts as one
+                        ' number. One number N gives N*100000,
                         ' and two numbers A and B give A*100000+B. So "12" gives 1200000 and "12
                         ' 3" gives 1200003. Text with no digits leaves the value at 0, and more
                         ' than two numbers is rejected.
-                        Dim Matches = From M As Match In Regex.Matches(Data, "[0-9]+(\[0-9]+)?")
+                        Dim Matches = From M As Match In Regex.Matches(Data, "[0-9]+([.,][0-9]+)?")
                         Dim Result = (From M As Match In Matches Select M.Groups(0).Value).ToArray
                         ' Result(0) is a string, so it is converted to a number before it is
                         ' multiplied.
@@ -159,7 +160,7 @@ Partial Public Class Form2
                             GoTo Konec
                         End If
                         Data = TextBox200.Text
-                        Matches = From M As Match In Regex.Matches(Data, "[0-9]+(\[0-9]+)?")
+                        Matches = From M As Match In Regex.Matches(Data, "[0-9]+([.,][0-9]+)?")
                         Result = (From M As Match In Matches Select M.Groups(0).Value).ToArray
                         If Result.Length = 1 Then KONECSTOLP = Result(0) * 100000
                         If Result.Length = 2 Then KONECSTOLP = Result(0) * 100000 + Result(1)
@@ -174,6 +175,7 @@ Partial Public Class Form2
                             GoTo Konec
                         End If
                     Catch ex As Exception
+                        Throw
                     End Try
                 Catch ex As Exception
                     MsgBox("Не выбран УЧАСТОК трассы!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Critical, "Ошибка")
