@@ -5,8 +5,9 @@ Partial Public Class Form200
     ''' Every array is written in place and must be two-dimensional with at least 11 columns and a
     ''' free row at index Kol. The matching Kol counts the rows in use and rises by one per new row.
     ''' Nothing here grows an array, so a write past the last row throws and the outer Catch ends
-    ''' the call. Columns are: 0 Item(2), 1 Item(1) (the merge key), 2 Item(10), 3 Item(13), 4
-    ''' quantity, 5 Item(4) / 1000, 6 Item(12), 8 first part of Item(21), 9 Item(20), 10 Razdel.
+    ''' the call. Columns are: 0 Item(2), 1 Item(1) (the merge key; for Металлопрокат with column
+    ''' 2), 2 Item(10), 3 Item(13), 4 quantity, 5 Item(4) / 1000, 6 Item(12), 8 first part of
+    ''' Item(21), 9 Item(20), 10 Razdel.
     ''' Column 7 is not touched here, and Razdel and el1 are read but never changed.
     ''' </summary>
     Sub PZapolnenie1(ByRef Razdel As String, ByRef el As Object, ByRef el1 As Object, ByRef ZHB As Object, ByRef ZHBKol As Integer, ByRef ARM As Object, ByRef ARMKol As Integer, ByRef STAL As Object, ByRef STALKol As Integer, ByRef ELECTROT As Object, ByRef ELECTROTKol As Integer, ByRef MATER As Object, ByRef MATERKol As Integer, ByRef STANDART As Object, ByRef STANDARTKol As Integer, ByRef INSTRUMENT As Object, ByRef INSTRUMENTKol As Integer, ByRef DEREVO As Object, ByRef DEREVOKol As Integer, ByRef SBORUZEL As Object, ByRef SBORUZELKol As Integer, ByRef MATPROKAT As Object, ByRef MATPROKATKol As Integer)
@@ -837,22 +838,22 @@ Partial Public Class Form200
                             ' The bound is fixed at loop start, so the appended row is not
                             ' revisited.
                             For k = 0 To MATPROKATKol - 1
-                                ' PSORT2 "0" merges by code alone, while other values also require
-                                ' the same section.
+                                ' PSORT2 "0" merges by name and mark alone, while other values also
+                                ' require the same section.
                                 If PSORT2 = "0" Then
-                                    If MATPROKAT(k, 1) = Совместная_работа_ZENTATIX.Database1DataSet1.Каталог.Rows(i).Item(1) Then
+                                    If MATPROKAT(k, 1) = Совместная_работа_ZENTATIX.Database1DataSet1.Каталог.Rows(i).Item(1) And MATPROKAT(k, 2) = Совместная_работа_ZENTATIX.Database1DataSet1.Каталог.Rows(i).Item(10) Then
                                         MATPROKAT(k, 4) = CStr(CDbl(MATPROKAT(k, 4)) + CDbl(el1))
                                         Exit For
                                     End If
                                 Else
-                                    If MATPROKAT(k, 1) = Совместная_работа_ZENTATIX.Database1DataSet1.Каталог.Rows(i).Item(1) And MATPROKAT(k, 10) = Razdel Then
+                                    If MATPROKAT(k, 1) = Совместная_работа_ZENTATIX.Database1DataSet1.Каталог.Rows(i).Item(1) And MATPROKAT(k, 2) = Совместная_работа_ZENTATIX.Database1DataSet1.Каталог.Rows(i).Item(10) And MATPROKAT(k, 10) = Razdel Then
                                         MATPROKAT(k, 4) = CStr(CDbl(MATPROKAT(k, 4)) + CDbl(el1))
                                         Exit For
                                     End If
                                 End If
                                 ' This is reached only when no earlier row matched, and it appends
                                 ' a new row.
-                                If k = MATPROKATKol - 1 And (MATPROKAT(k, 1) <> Совместная_работа_ZENTATIX.Database1DataSet1.Каталог.Rows(i).Item(1) Or MATPROKAT(k, 10) <> Razdel) Then
+                                If k = MATPROKATKol - 1 And (MATPROKAT(k, 1) <> Совместная_работа_ZENTATIX.Database1DataSet1.Каталог.Rows(i).Item(1) Or MATPROKAT(k, 2) <> Совместная_работа_ZENTATIX.Database1DataSet1.Каталог.Rows(i).Item(10) Or MATPROKAT(k, 10) <> Razdel) Then
                                     '            'ЗАПОЛНЯЕМ______________________________________________________________________________________
                                     MATPROKAT(MATPROKATKol, 0) = Совместная_работа_ZENTATIX.Database1DataSet1.Каталог.Rows(i).Item(2)
                                     MATPROKAT(MATPROKATKol, 1) = Совместная_работа_ZENTATIX.Database1DataSet1.Каталог.Rows(i).Item(1)
