@@ -84,13 +84,13 @@ Partial Public Class Form2
                         ' item 7. Only the first matching catalogue row is used.
                         For i As Integer = 0 To Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
                             If Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(1).ToString + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(2).ToString = DataGridView101(1, k).Value And Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(7).ToString = DataGridView101(4, k).Value Then
-                                ' Rows merge by the name in column 2 only, so a second input row
-                                ' with the same name adds its length to the existing row even if
-                                ' its column 4 value differs. The header row is always present, so
-                                ' this loop runs at least once and the append happens on its last
-                                ' pass.
+                                ' Rows merge by the name in column 2 and column 3, which holds the
+                                ' column 4 value, so a second input row with the same name but a
+                                ' different column 4 value gets its own row. The header row is always
+                                ' present, so this loop runs at least once and the append happens on
+                                ' its last pass.
                                 For s As Integer = 0 To DataGridView13.Rows.Count - 1
-                                    If DataGridView13(2, s).Value = DataGridView101(1, k).Value Then
+                                    If DataGridView13(2, s).Value = DataGridView101(1, k).Value And DataGridView13(3, s).Value = DataGridView101(4, k).Value Then
                                         Try
                                             ' TextBox19 is the stock margin in percent. Each
                                             ' addition is rounded to whole units before it is
