@@ -104,9 +104,10 @@ Partial Public Class Form2
                             If Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(1).ToString + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(2).ToString() = DataGridView101(1, i).Value _
 And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToString() = DataGridView101(4, i).Value Then
                                 For m = 0 To DataGridView130.Rows.Count - 1
-                                    ' A cable already listed under the same name in column 2 has
-                                    ' its quantity added to that row instead of getting a new row.
-                                    If DataGridView130(2, m).Value = DataGridView101(1, i).Value Then
+                                    ' A cable already listed under the same name in column 2 and the
+                                    ' same column 4 value in column 3 has its quantity added to that
+                                    ' row instead of getting a new row.
+                                    If DataGridView130(2, m).Value = DataGridView101(1, i).Value And DataGridView130(3, m).Value = DataGridView101(4, i).Value Then
                                         Try
                                             ' The quantity is increased by the percentage in
                                             ' TextBox19 and rounded to a whole number: 1000 m with
