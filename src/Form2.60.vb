@@ -8,8 +8,27 @@ Partial Public Class Form2
         ' built.
         Dim SCHET_RAZD As Integer = 1
 
-        ' Resetting the grid and hiding the toolbar buttons happens before the checks below, so
-        ' cancelling leaves the specification grid cleared and hidden.
+        ' DataGridView100 holds the calculated supports, and an empty grid stops here with the
+        ' previous specification left as it was.
+        If DataGridView100.RowCount = 0 Then
+            MsgBox("Выполните расчет!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+            Exit Sub
+        End If
+        Dim Message As String = "Вы уверены, что хотите сформировать спецификацию?"
+        Dim Buttons As MsgBoxStyle = MsgBoxStyle.YesNoCancel
+        Dim CAPTION As String = "Сообщение"
+        Dim Response As MsgBoxResult = MsgBox(Message, Buttons + MsgBoxStyle.Question + TopMostMsg, CAPTION)
+        ' Only Yes continues.
+        If Response = vbNo Or Response = vbCancel Or Response = vbAbort Or Response = vbIgnore Then
+            Exit Sub
+
+        End If
+        If Not IsNumeric(TextBox19.Text) Then
+            MsgBox("Неверно задан процент!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+            Exit Sub
+        End If
+        ' Resetting the grid and hiding the toolbar buttons happens after the checks above, so
+        ' cancelling leaves the previous specification and its buttons as they were.
         Try
             DataGridView130.Rows.Clear()
             DataGridView130.Visible = False
@@ -52,27 +71,6 @@ Partial Public Class Form2
         Catch ex As Exception
 
         End Try
-
-
-        ' DataGridView100 holds the calculated supports, and an empty grid stops here with the
-        ' grid still hidden.
-        If DataGridView100.RowCount = 0 Then
-            MsgBox("Выполните расчет!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
-            Exit Sub
-        End If
-        Dim Message As String = "Вы уверены, что хотите сформировать спецификацию?"
-        Dim Buttons As MsgBoxStyle = MsgBoxStyle.YesNoCancel
-        Dim CAPTION As String = "Сообщение"
-        Dim Response As MsgBoxResult = MsgBox(Message, Buttons + MsgBoxStyle.Question + TopMostMsg, CAPTION)
-        ' Only Yes continues.
-        If Response = vbNo Or Response = vbCancel Or Response = vbAbort Or Response = vbIgnore Then
-            Exit Sub
-
-        End If
-        If Not IsNumeric(TextBox19.Text) Then
-            MsgBox("Неверно задан процент!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
-            Exit Sub
-        End If
 
         Try
             Dim k As Integer = 1
