@@ -224,6 +224,9 @@ Partial Public Class Form2
 
 
                 Catch ex As Exception
+                    If ttt = 1 Then
+                        oExcel.Quit()
+                    End If
                     MsgBox("Программа не может ОТКРЫТЬ EXCEL!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                     GoTo 1
                 End Try
@@ -297,7 +300,17 @@ Partial Public Class Form2
                         End If
                     End If
                 Catch ex As Exception
+                    Try
+                        thread1.Abort()
+                    Catch ex2 As Exception
 
+                    End Try
+                    oBook.Close(False)
+                    oExcel.Visible = True
+                    If ttt = 1 Then
+                        oExcel.Quit()
+                    End If
+                    MsgBox("Программа не может СОХРАНИТЬ СПЕЦИФИКАЦИЮ!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                 End Try
             End If
 
@@ -331,6 +344,9 @@ Partial Public Class Form2
 
 
                 Catch ex As Exception
+                    If ttt = 1 Then
+                        oExcel.Quit()
+                    End If
                     MsgBox("Программа не может ОТКРЫТЬ EXCEL!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                     GoTo 1
                 End Try
@@ -417,7 +433,17 @@ Partial Public Class Form2
                         End If
                     End If
                 Catch ex As Exception
+                    Try
+                        thread1.Abort()
+                    Catch ex2 As Exception
 
+                    End Try
+                    oBook.Close(False)
+                    oExcel.Visible = True
+                    If ttt = 1 Then
+                        oExcel.Quit()
+                    End If
+                    MsgBox("Программа не может СОХРАНИТЬ СПЕЦИФИКАЦИЮ!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                 End Try
 
 
