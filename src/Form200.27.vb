@@ -208,12 +208,16 @@ Partial Public Class Form200
 
                             End Try
                         Catch ex As Exception
-
+                            MsgBox("Не удалось заполнить таблицу: " & ex.Message, vbCritical + 4096, "Ошибка") : GoTo 1
                         End Try
 
-                        ' A failure here skips the success message; the outer Catch swallows it,
-                        ' and control still reaches label 1.
-                        acDoc.SaveAs(SaveFileDialog1.FileName)
+                        ' A failure here shows a message and skips the success message; control
+                        ' goes to label 1.
+                        Try
+                            acDoc.SaveAs(SaveFileDialog1.FileName)
+                        Catch ex As Exception
+                            MsgBox("Не удалось сохранить файл: " & ex.Message, vbCritical + 4096, "Ошибка") : GoTo 1
+                        End Try
 
                         Try
                             ' The progress thread is stopped before the final message so it does
@@ -415,10 +419,14 @@ Partial Public Class Form200
 
                             End Try
                         Catch ex As Exception
-
+                            MsgBox("Не удалось заполнить таблицу: " & ex.Message, vbCritical + 4096, "Ошибка") : GoTo 1
                         End Try
 
-                        acDoc.SaveAs(SaveFileDialog1.FileName)
+                        Try
+                            acDoc.SaveAs(SaveFileDialog1.FileName)
+                        Catch ex As Exception
+                            MsgBox("Не удалось сохранить файл: " & ex.Message, vbCritical + 4096, "Ошибка") : GoTo 1
+                        End Try
 
                         Try
                             thread1.Abort()
