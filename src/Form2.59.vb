@@ -255,6 +255,17 @@ Partial Public Class Form2
                                                         Exit For
                                                     End If
                                                 Next
+                                            Else
+                                                If DataGridView100(12, k).Value = "" Then
+                                                    Dim razd_0() As String = RAZDEL.Split("^")
+                                                    Dim razdgot() As String = RAZDELgot.Split("^")
+                                                    For w As Integer = 0 To razd_0.Length - 1
+                                                        If razd_0(w) = "!Раздел отсутствует" Then
+                                                            tip_ = razdgot(w)
+                                                            Exit For
+                                                        End If
+                                                    Next
+                                                End If
                                             End If
 
 
@@ -528,8 +539,7 @@ Partial Public Class Form2
                                 Else
                                     ' When the section counts do not line up and column 12 is
                                     ' empty, the type falls back to the RAZDELgot entry paired
-                                    ' with "!Раздел отсутствует". The main pole above has no such
-                                    ' fallback and keeps an empty type.
+                                    ' with "!Раздел отсутствует", as for the main pole above.
                                     If DataGridView100(12, k).Value = "" Then
                                         Dim razd_0() As String = RAZDEL.Split("^")
                                         Dim razdgot() As String = RAZDELgot.Split("^")
