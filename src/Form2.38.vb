@@ -224,13 +224,20 @@ Partial Public Class Form2
                                 acadRow.RecomputeTableBlock(True)
                             Catch
                             End Try
-                        Catch
+                        Catch ex As Exception
+                            MsgBox("Не удалось заполнить таблицу: " & ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                            GoTo Finish
                         End Try
-                        ' This is reached even when no table was found or the fill failed, because
-                        ' those errors are swallowed, and the drawing is then saved with the
-                        ' template content. The template was opened read-only, so it stays
+                        ' This is reached even when no table was found, and the drawing is then
+                        ' saved with the template content; a failed fill or save shows a message
+                        ' and jumps to Finish. The template was opened read-only, so it stays
                         ' unchanged and only this new file is written.
-                        acadDoc.SaveAs(SaveFileDialog1.FileName)
+                        Try
+                            acadDoc.SaveAs(SaveFileDialog1.FileName)
+                        Catch ex As Exception
+                            MsgBox("Не удалось сохранить файл: " & ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                            GoTo Finish
+                        End Try
                         Try
                             ' Stops the startForm thread before the modal message appears.
                             thread1.Abort()
@@ -437,9 +444,16 @@ Partial Public Class Form2
                                 acadRow.RecomputeTableBlock(True)
                             Catch
                             End Try
-                        Catch
+                        Catch ex As Exception
+                            MsgBox("Не удалось заполнить таблицу: " & ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                            GoTo Finish
                         End Try
-                        acadDoc.SaveAs(SaveFileDialog1.FileName)
+                        Try
+                            acadDoc.SaveAs(SaveFileDialog1.FileName)
+                        Catch ex As Exception
+                            MsgBox("Не удалось сохранить файл: " & ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                            GoTo Finish
+                        End Try
                         Try
                             thread1.Abort()
                         Catch ex As Exception
