@@ -181,10 +181,11 @@ Partial Public Class Form2
     Private Sub TextBox106_TextChanged(sender As Object, e As EventArgs) Handles TextBox106.TextChanged
         Try
             ' Decimal input is kept with a comma, so a typed point is turned into one.
+            Dim pos As Integer = TextBox106.SelectionStart
             TextBox106.Text = TextBox106.Text.Replace(".", ",")
-            ' Assigning Text moves the caret to the start. This puts it back at the end so typing
+            ' Assigning Text moves the caret to the start. This puts it back where it was so typing
             ' continues in place.
-            TextBox106.SelectionStart = TextBox106.TextLength
+            TextBox106.SelectionStart = pos
             TextBox106.Focus()
             Try
                 PRAZDELV = ""
