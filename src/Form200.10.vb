@@ -155,10 +155,11 @@ Partial Public Class Form200
         Try
             ' Assigning Text here raises TextChanged again. The second pass finds no dot, so the
             ' text stays the same. This keeps decimals in comma form.
+            Dim pos As Integer = TextBox106.SelectionStart
             TextBox106.Text = TextBox106.Text.Replace(".", ",")
-            ' Assigning Text moves the caret to the start, so it is put back at the end to let
+            ' Assigning Text moves the caret to the start, so it is put back where it was to let
             ' typing continue.
-            TextBox106.SelectionStart = TextBox106.TextLength
+            TextBox106.SelectionStart = pos
             TextBox106.Focus()
             Try
                 ' A change here resets only the state strings and tables 5, 500 and 330. Tables 4,
