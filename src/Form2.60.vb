@@ -347,7 +347,7 @@ And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToSt
                                                             masspec7(m_count7, 2) = Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(11)
                                                             masspec7(m_count7, 3) = "шт."
                                                             masspec7(m_count7, 4) = words(j * 3 + 1)
-                                                            If Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(5) = "" Or Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(5) = Nothing Then
+                                                            If IsDBNull(Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(5)) OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(5) = "" OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(5) = Nothing Then
                                                                 masspec7(m_count7, 5) = "0"
                                                             Else
                                                                 masspec7(m_count7, 5) = Format(CDbl(Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(5)) * 1000, "0.000")
@@ -368,7 +368,7 @@ And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToSt
                                                     masspec2(m_count2, 2) = Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(11)
                                                     masspec2(m_count2, 3) = "шт."
                                                     masspec2(m_count2, 4) = words(j * 3 + 1)
-                                                    If Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(5) = "" Or Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(5) = Nothing Then
+                                                    If IsDBNull(Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(5)) OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(5) = "" OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(5) = Nothing Then
                                                         masspec2(m_count2, 5) = "0"
                                                     Else
                                                         masspec2(m_count2, 5) = Format(CDbl(Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(5)) * 1000, "0.000")
@@ -397,7 +397,7 @@ And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToSt
                                                             masspec2(m_count2, 2) = Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(11)
                                                             masspec2(m_count2, 3) = "шт."
                                                             masspec2(m_count2, 4) = words(j * 3 + 1)
-                                                            If Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(5) = "" Or Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(5) = Nothing Then
+                                                            If IsDBNull(Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(5)) OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(5) = "" OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(5) = Nothing Then
                                                                 masspec2(m_count2, 5) = "0"
                                                             Else
                                                                 masspec2(m_count2, 5) = Format(CDbl(Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(5)) * 1000, "0.000")
@@ -419,7 +419,7 @@ And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToSt
                                                     masspec4(m_count4, 2) = Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(11)
                                                     masspec4(m_count4, 3) = "шт."
                                                     masspec4(m_count4, 4) = words(j * 3 + 1)
-                                                    If Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(5) = "" Or Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(5) = Nothing Then
+                                                    If IsDBNull(Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(5)) OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(5) = "" OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(5) = Nothing Then
                                                         masspec4(m_count4, 5) = "0"
                                                     Else
                                                         masspec4(m_count4, 5) = Format(CDbl(Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(5)) * 1000, "0.000")
@@ -447,7 +447,7 @@ And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToSt
                                                             masspec4(m_count4, 2) = Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(11)
                                                             masspec4(m_count4, 3) = "шт."
                                                             masspec4(m_count4, 4) = words(j * 3 + 1)
-                                                            If Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(5) = "" Or Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(5) = Nothing Then
+                                                            If IsDBNull(Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(5)) OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(5) = "" OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(5) = Nothing Then
                                                                 masspec4(m_count4, 5) = "0"
                                                             Else
                                                                 masspec4(m_count4, 5) = Format(CDbl(Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(5)) * 1000, "0.000")
