@@ -378,8 +378,8 @@ Partial Public Class Form200
                     Dim slojenie As Double = 0
                     ' The sum starts at column 13, so column 12 can be edited but is not counted.
                     ' Each value is multiplied by row 0's value in the same column, e.g. 2 × 1.5 +
-                    ' 3 × 0.2 = 3.6. Empty cells are skipped. Text that fails to convert leaves
-                    ' column 5 unchanged.
+                    ' 3 × 0.2 = 3.6. Empty cells are skipped. Text that fails to convert empties
+                    ' column 5.
                     For i = 13 To DataGridView500.ColumnCount - 1
                         If DataGridView500(i, r).Value <> "" Then
                             ' CDbl parses with the current culture, so a comma is read as the
@@ -390,6 +390,9 @@ Partial Public Class Form200
                     DataGridView500(5, r).Value = CStr(slojenie)
                 End If
             End If
+        Catch ex As InvalidCastException
+            DataGridView500(5, CType(e, DataGridViewCellEventArgs).RowIndex).Value = ""
+            Tt.Show("Введите число через запятую!!!", Me, Me.Width \ 2, Me.Height \ 2, 3000)
         Catch ex As Exception
         End Try
     End Sub
