@@ -2196,6 +2196,7 @@ Module Двойники
                             Стоимость.DataGridView1.Item(j, Стоимость.DataGridView1.RowCount - 1).Style.ForeColor = Color.White
                         Next
                     Catch
+                        MsgBox("Проверьте стоимость позиций в каталоге!!!", vbCritical + vbSystemModal, "Ошибка")
                     End Try
 
                     Стоимость.DataGridView1.Visible = True
@@ -2273,6 +2274,7 @@ Module Двойники
                             Стоимость.DataGridView1.Item(j, Стоимость.DataGridView1.RowCount - 1).Style.ForeColor = Color.White
                         Next
                     Catch
+                        MsgBox("Проверьте стоимость позиций в каталоге!!!", vbCritical + vbSystemModal, "Ошибка")
                     End Try
 
                     Стоимость.DataGridView1.Visible = True
