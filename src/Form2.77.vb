@@ -495,7 +495,7 @@ Partial Public Class Form2
             End Try
 
             ' Columns 1 to 9 of row rr in DataGridView17 are emptied. If rr is outside the table,
-            ' the exception also skips the OPRGabar step below.
+            ' the exception skips only the remaining clears.
             Try
                 'ОБНУЛЯЕМ ДАННЫЕ СОХРАНЕНИЯ ПОДВЕСА
                 DataGridView17(1, rr).Value = ""
@@ -507,6 +507,9 @@ Partial Public Class Form2
                 DataGridView17(7, rr).Value = ""
                 DataGridView17(8, rr).Value = ""
                 DataGridView17(9, rr).Value = ""
+            Catch ex As Exception
+            End Try
+            Try
 
                 Try
                     ' OPRGabar runs only when TextBox48 and TextBox52 both hold text other than
