@@ -409,7 +409,7 @@ Partial Public Class Form2
                 ' tok starts above any expected value, so the first matching free row always wins.
                 ' F2 = 10000 means no DataGridView51 row was chosen.
                 Dim tok As Double = 1000000
-                Dim D As Integer = 0
+                Dim D As Integer = -1
                 Dim F2 As Integer = 10000
                 If H(14) = "1" Then                                               'Заполнение номеров фаз
                     ' When both grids have exactly three rows, the numbering is fixed: all of
@@ -454,11 +454,11 @@ Partial Public Class Form2
                             End If
                         End If
                     Next
+                    ' If neither grid had a free row matching field 15, D is still -1, and no
+                    ' row receives the number.
                     If F2 <> 10000 Then
                         DataGridView51.Item(0, F2).Value = CStr(CDbl(NNN) + 1)
-                    Else
-                        ' If neither grid had a free row matching field 15, D is still 0, and row
-                        ' 0 of DataGridView50 receives the number.
+                    ElseIf D <> -1 Then
                         DataGridView50.Item(3, D).Value = CStr(CDbl(NNN) + 1)
                     End If
                 End If
