@@ -526,7 +526,7 @@ Partial Public Class Экспресс_панель
 
                             ' Pole duplicates are rows with equal column 3. Unlike lines, this
                             ' check runs whatever the ПроверкаТочек setting is.
-                            If dublityV.Contains(" " + DataGridView10.Item(2, iV).Value + " ") = False Then
+                            If dublityV.Contains(" " + DataGridView10.Item(3, iV).Value + " ") = False Then
 
                                 For jV As Integer = iV + 1 To (DataGridView10.RowCount - 1)
                                     If DataGridView10.Item(3, iV).Value = DataGridView10.Item(3, jV).Value Then
