@@ -50,12 +50,15 @@ Partial Public Class База_данных
                     End Try
 
 
+                    Dim oldImage2 As Image = PictureBox2.Image
+                    Dim oldImage3 As Image = PictureBox3.Image
                     Try
                         ' Both boxes show the same file from put plus column 13. If loading fails,
                         ' both boxes and kartinka are cleared together. Image.FromFile keeps the
                         ' file locked while the image is in use.
-                        PictureBox2.Image = Image.FromFile(put & Form1.Database1DataSet1.Опора.Rows(i).Item(13))
-                        PictureBox3.Image = Image.FromFile(put & Form1.Database1DataSet1.Опора.Rows(i).Item(13))
+                        Dim img As Image = Image.FromFile(put & Form1.Database1DataSet1.Опора.Rows(i).Item(13))
+                        PictureBox2.Image = img
+                        PictureBox3.Image = img
 
                         ' kartinka is set only after both images have loaded.
                         kartinka = put & Form1.Database1DataSet1.Опора.Rows(i).Item(13)
@@ -68,6 +71,8 @@ Partial Public Class База_данных
                         Catch
                         End Try
                     End Try
+                    If oldImage2 IsNot Nothing AndAlso oldImage2 IsNot PictureBox2.Image Then oldImage2.Dispose()
+                    If oldImage3 IsNot Nothing AndAlso oldImage3 IsNot oldImage2 AndAlso oldImage3 IsNot PictureBox3.Image Then oldImage3.Dispose()
 
                     Try
                         'ГЛАВНАЯ ЧАСТЬ
@@ -149,12 +154,12 @@ Partial Public Class База_данных
                                             End Try
                                         Next
                                     Else
-                                        comb1 = DataGridView100.Item(0, 0)
                                         DataGridView100.Rows.AddCopy(0)
+                                        comb1 = DataGridView100.Rows(n).Cells(0)
                                     End If
                                     ' A combo cell value that is not among its items raises the
-                                    ' grid's DataError event, so the stored name is added to row
-                                    ' 0's list when missing.
+                                    ' grid's DataError event, so the stored name is added to the
+                                    ' row's own list when missing.
                                     If comb1.Items.Contains(Str1(n * 3)) = False Then
                                         comb1.Items.Add(Str1(n * 3))
                                     End If
@@ -185,8 +190,8 @@ Partial Public Class База_данных
                                             End Try
                                         Next
                                     Else
-                                        comb1 = DataGridView200.Item(0, 0)
                                         DataGridView200.Rows.AddCopy(0)
+                                        comb1 = DataGridView200.Rows(n).Cells(0)
                                     End If
                                     If comb1.Items.Contains(Str1(n * 3)) = False Then
                                         comb1.Items.Add(Str1(n * 3))
