@@ -361,10 +361,10 @@ Partial Public Class Редактор
 
                     Try
                         ' If creating the layer from column 5 (with "," changed to ".") succeeds,
-                        ' the block gets TextBox1's text as its layer. If either step throws, the
+                        ' the block is put on that layer. If either step throws, the
                         ' block is put on the column 5 name directly.
                         Dim lp = Activdoc.Layers.Add(DataGridView1(5, i).Value.ToString.Replace(",", "."))
-                        newSel.Layer = TextBox1.Text
+                        newSel.Layer = DataGridView1(5, i).Value.ToString.Replace(",", ".")
 
                     Catch ex As Exception
                         Try
@@ -443,7 +443,7 @@ Partial Public Class Редактор
                     newSel.Update()
 
                 Catch ex As Exception
-
+                    GoTo proverka
                 End Try
 
 
