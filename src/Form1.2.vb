@@ -466,6 +466,7 @@ Partial Public Class Редактор
                         Bobj_Uskor.Update()
 
                     Catch ex As Exception
+                        Continue For
                     End Try
 
                     Try
