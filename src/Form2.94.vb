@@ -248,18 +248,18 @@ Partial Public Class Редактор
 
                     Try
 
-                        ' Removes each "\W" formatting code, from "\W" through the first ";" in
-                        ' the text, or the first "}" if there is no ";". Any exception ends the
+                        ' Removes each "\W" formatting code, from "\W" through the next ";" after
+                        ' it, or the next "}" if there is no ";" after it. Any exception ends the
                         ' loop silently and leaves k as it stands.
                         Do Until k.Contains("\W") = False
 
 
                             x = k.IndexOf("\W")
 
-                            If k.Contains(";") = True Then
-                                a = k.IndexOf(";")
+                            If k.IndexOf(";", x) >= 0 Then
+                                a = k.IndexOf(";", x)
                             Else
-                                a = k.IndexOf("}")
+                                a = k.IndexOf("}", x)
                             End If
 
                             k = k.Remove(x, a - x + 1)
@@ -269,11 +269,10 @@ Partial Public Class Редактор
 
                     End Try
 
-                    ' Keeps only the text before the first "\P" paragraph break, then strips "{\L"
-                    ' and every "}". If the text has no "\P", IndexOf returns -1 and Remove
-                    ' throws. The refresh then ends in the outer catch with no row removal and no
-                    ' toast.
-                    k = k.Remove(k.IndexOf("\P"), k.Length - k.IndexOf("\P")).Replace("{\L", "").Replace("}", "")
+                    ' Keeps only the text before the first "\P" paragraph break (all of it when there
+                    ' is none), then strips "{\L" and every "}".
+                    If k.Contains("\P") Then k = k.Remove(k.IndexOf("\P"), k.Length - k.IndexOf("\P"))
+                    k = k.Replace("{\L", "").Replace("}", "")
                     If progIDstr = "NanoCAD.Application" Or progIDstr = "BricscadApp.AcadApplication" Then
                         ' For NanoCAD and BricsCAD the "%%U" underline code is also removed from
                         ' the name.
@@ -313,8 +312,8 @@ Partial Public Class Редактор
                             DataGridView1.Item(3, l).ToolTipText = "На трассе: " & a1(0)
                             DataGridView1.Item(3, l).Style.BackColor = Color.White
                         Else
-                            DataGridView1.Item(3, l).Value = k.Replace(k.Substring(0, k.IndexOf(a1(0))), "")
-                            DataGridView1.Item(3, l).ToolTipText = "На трассе: " & k.Replace(k.Substring(0, k.IndexOf(a1(0))), "")
+                            DataGridView1.Item(3, l).Value = k.Substring(k.IndexOf(a1(0)))
+                            DataGridView1.Item(3, l).ToolTipText = "На трассе: " & k.Substring(k.IndexOf(a1(0)))
                             DataGridView1.Item(3, l).Style.BackColor = Color.White
                         End If
 
@@ -504,7 +503,7 @@ Partial Public Class Редактор
                         'ОТВЕТВЛЕНИЯ
                         Try
 
-                            ' Columns 30 to 37 are cleared before the entries are read.
+                            ' Columns 30 to 39 are cleared before the entries are read.
                             DataGridView1.Item(30, l).Value = False
                             DataGridView1.Item(31, l).Value = False
                             DataGridView1.Item(32, l).Value = False
@@ -513,6 +512,8 @@ Partial Public Class Редактор
                             DataGridView1.Item(35, l).Value = False
                             DataGridView1.Item(36, l).Value = False
                             DataGridView1.Item(37, l).Value = False
+                            DataGridView1.Item(38, l).Value = False
+                            DataGridView1.Item(39, l).Value = False
 
                             ' Column 21 is "0" when attribute 9 was empty. Each counted entry
                             ' containing "N]" sets flag column 29+N, for N from 1 to 10.
