@@ -86,15 +86,15 @@ Partial Public Class Редактор
                                 sorc = atr(1).TextString
                                 Try
                                     ' Strips width codes. Each pass removes text from \W through
-                                    ' the first ";" in the string, or through the first "}" when
-                                    ' no ";" is left.
+                                    ' the next ";" after it, or through the next "}" when no ";"
+                                    ' follows.
                                     While sorc.Contains("\W")
                                         Dim i As Integer = sorc.IndexOf("\W")
                                         Dim p As Integer
-                                        If sorc.Contains(";") Then
-                                            p = sorc.IndexOf(";")
+                                        If sorc.IndexOf(";", i) >= 0 Then
+                                            p = sorc.IndexOf(";", i)
                                         Else
-                                            p = sorc.IndexOf("}")
+                                            p = sorc.IndexOf("}", i)
                                         End If
                                         sorc = sorc.Remove(i, p - i + 1)
                                     End While
