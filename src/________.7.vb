@@ -106,17 +106,17 @@ Partial Public Class Редактор
                         Try
 
 
-                            ' Each \W formatting code is cut through the first ";", or the first
-                            ' "}" when there is no ";". If the cut throws, the rest of the text is
+                            ' Each \W formatting code is cut through the next ";", or the next
+                            ' "}" when no ";" follows. If the cut throws, the rest of the text is
                             ' kept as is.
                             While txt.Contains("\W")
                                 Dim IX1 As Integer
                                 Dim IX2 As Integer
                                 IX1 = txt.IndexOf("\W")
-                                If txt.Contains(";") Then
-                                    IX2 = txt.IndexOf(";")
+                                If txt.IndexOf(";", IX1) >= 0 Then
+                                    IX2 = txt.IndexOf(";", IX1)
                                 Else
-                                    IX2 = txt.IndexOf("}")
+                                    IX2 = txt.IndexOf("}", IX1)
                                 End If
 
 
