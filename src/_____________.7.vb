@@ -429,8 +429,8 @@ Partial Public Class Кабель_Расчет
                                     DataGridView2.Item(24, DataGridView2.RowCount - 1).Tag = MASDP
 
                                     ' For curved crossings, attribute 5 carries MText
-                                    ' formatting. Each "\W" code is removed up to the first
-                                    ' ';' or, if there is none, the first '}'. Only the text
+                                    ' formatting. Each "\W" code is removed up to the next
+                                    ' ';' after it or, if there is none, the next '}'. Only the text
                                     ' before the first "\P" is kept. Example:
                                     ' "\W0.8;ГНБ-1\Pxx" becomes "ГНБ-1". If any step throws,
                                     ' Suda keeps what was stripped so far. The loop cannot
@@ -442,7 +442,7 @@ Partial Public Class Кабель_Расчет
                                             While Suda.Contains("\W")
                                                 Dim indexo As Integer = Suda.IndexOf("\W")
                                                 Dim indexo2 As Integer
-                                                If Suda.Contains(";") Then indexo2 = Suda.IndexOf(";") Else indexo2 = Suda.IndexOf("}")
+                                                If Suda.IndexOf(";", indexo) >= 0 Then indexo2 = Suda.IndexOf(";", indexo) Else indexo2 = Suda.IndexOf("}", indexo)
                                                 Suda = Suda.Remove(indexo, indexo2 - indexo + 1)
                                             End While
                                             Suda = Suda.Substring(0, Suda.IndexOf("\P")).Replace("{\L", "").Replace("}", "").Replace("%%U", "")
