@@ -280,14 +280,14 @@ Partial Public Class Экспресс_панель
                                                 data11 = attributesDC111(0).TextString
 
 
-                                                ' Removes each '\W' code up to the first ';' in the
-                                                ' text, or up to the first '}' when there is no ';'.
+                                                ' Removes each '\W' code up to the next ';' after it,
+                                                ' or up to the next '}' when no ';' follows.
                                                 ' If the positions do not allow the removal, Remove
                                                 ' throws and the text stays as stripped so far.
                                                 Try
                                                     While data11.Contains("\W") = True
                                                         d1 = data11.IndexOf("\W")
-                                                        If data11.Contains(";") = True Then dx3 = data11.IndexOf(";") Else dx3 = data11.IndexOf("}")
+                                                        If data11.IndexOf(";", d1) >= 0 Then dx3 = data11.IndexOf(";", d1) Else dx3 = data11.IndexOf("}", d1)
                                                         data11 = data11.Remove(d1, dx3 - d1 + 1)
                                                     End While
                                                 Catch ex As Exception
@@ -298,7 +298,7 @@ Partial Public Class Экспресс_панель
                                                 Try
                                                     While data11.Contains("\W") = True
                                                         d1 = data11.IndexOf("\W")
-                                                        If data11.Contains(";") = True Then dx3 = data11.IndexOf(";") Else dx3 = data11.IndexOf("}")
+                                                        If data11.IndexOf(";", d1) >= 0 Then dx3 = data11.IndexOf(";", d1) Else dx3 = data11.IndexOf("}", d1)
                                                         data11 = data11.Remove(d1, dx3 - d1 + 1)
                                                     End While
                                                 Catch ex As Exception
@@ -777,7 +777,7 @@ Partial Public Class Экспресс_панель
                                                 Try
                                                     While data11.Contains("\W") = True
                                                         d1 = data11.IndexOf("\W")
-                                                        If data11.Contains(";") = True Then dx3 = data11.IndexOf(";") Else dx3 = data11.IndexOf("}")
+                                                        If data11.IndexOf(";", d1) >= 0 Then dx3 = data11.IndexOf(";", d1) Else dx3 = data11.IndexOf("}", d1)
 
                                                         data11 = data11.Remove(d1, dx3 - d1 + 1)
                                                     End While
@@ -796,7 +796,7 @@ Partial Public Class Экспресс_панель
                                                         While data11.Contains("\W") = True
                                                             d1 = data11.IndexOf("\W")
 
-                                                            If data11.Contains(";") = True Then dx3 = data11.IndexOf(";") Else dx3 = data11.IndexOf("}")
+                                                            If data11.IndexOf(";", d1) >= 0 Then dx3 = data11.IndexOf(";", d1) Else dx3 = data11.IndexOf("}", d1)
                                                             data11 = data11.Remove(d1, dx3 - d1 + 1)
                                                         End While
                                                     Catch ex As Exception
