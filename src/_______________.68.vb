@@ -218,17 +218,17 @@ Partial Public Class Кабель_редактор
                                         If dinamicheskie(13).value = "7) Кривое ГНБ" Then
                                             ' The curved crossing text is MText. The "\W0.8000;"
                                             ' width code is removed first, then every other "\W"
-                                            ' code up to the first ";" in the text or, without
-                                            ' one, the first "}". If the loop throws, razm1 keeps
+                                            ' code up to the next ";" after it or, without
+                                            ' one, the next "}". If the loop throws, razm1 keeps
                                             ' what was stripped so far.
                                             Dim razm1 As String = Raboba(5).TextString.ToString.Replace("\W0.8000;", "")
                                             Try
                                                 While razm1.Contains("\W") = True
                                                     Dim iof_pr As Integer = razm1.IndexOf("\W")
                                                     Dim iof_end As Integer
-                                                    If razm1.Contains(";") Then
-                                                        iof_end = razm1.IndexOf(";")
-                                                    Else : iof_end = razm1.IndexOf("}")
+                                                    If razm1.IndexOf(";", iof_pr) >= 0 Then
+                                                        iof_end = razm1.IndexOf(";", iof_pr)
+                                                    Else : iof_end = razm1.IndexOf("}", iof_pr)
                                                     End If
                                                     razm1 = razm1.Remove(iof_pr, iof_end - iof_pr + 1)
                                                 End While
@@ -442,9 +442,9 @@ Partial Public Class Кабель_редактор
                                             While razm1.Contains("\W") = True
                                                 Dim iof_pr As Integer = razm1.IndexOf("\W")
                                                 Dim iof_end As Integer
-                                                If razm1.Contains(";") Then
-                                                    iof_end = razm1.IndexOf(";")
-                                                Else : iof_end = razm1.IndexOf("}")
+                                                If razm1.IndexOf(";", iof_pr) >= 0 Then
+                                                    iof_end = razm1.IndexOf(";", iof_pr)
+                                                Else : iof_end = razm1.IndexOf("}", iof_pr)
                                                 End If
                                                 razm1 = razm1.Remove(iof_pr, iof_end - iof_pr + 1)
                                             End While
