@@ -581,14 +581,14 @@ Partial Public Class Экспресс_панель
                                             Dim n2 As Integer
                                             ' VB strings have no escape sequences, so "\W" is a
                                             ' backslash followed by W, the MText width code.
-                                            ' Each such code is cut out up to the first ';', or
-                                            ' up to the first '}' when the text has no ';'.
+                                            ' Each such code is cut out up to the next ';', or
+                                            ' up to the next '}' when no ';' follows.
                                             While velichina.Contains("\W")
                                                 n1 = velichina.IndexOf("\W")
-                                                If velichina.Contains(";") Then
-                                                    n2 = velichina.IndexOf(";")
+                                                If velichina.IndexOf(";", n1) >= 0 Then
+                                                    n2 = velichina.IndexOf(";", n1)
                                                 Else
-                                                    n2 = velichina.IndexOf("}")
+                                                    n2 = velichina.IndexOf("}", n1)
                                                 End If
                                                 velichina = velichina.Remove(n1, n2 - n1 + 1)
                                             End While
