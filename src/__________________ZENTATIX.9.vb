@@ -89,10 +89,10 @@ Partial Public Class Совместная_работа_ZENTATIX
                                 While imaBlock.Contains("\W")
                                     Dim nach As Integer = imaBlock.IndexOf("\W")
                                     Dim kon As Integer
-                                    If imaBlock.Contains(";") Then
-                                        kon = imaBlock.IndexOf(";")
+                                    If imaBlock.IndexOf(";", nach) >= 0 Then
+                                        kon = imaBlock.IndexOf(";", nach)
                                     Else
-                                        kon = imaBlock.IndexOf("}")
+                                        kon = imaBlock.IndexOf("}", nach)
                                     End If
                                     imaBlock = imaBlock.Remove(nach, kon - nach + 1)
                                 End While
