@@ -187,19 +187,19 @@ Partial Public Class Профиль_Редактирование
 
                                                 Dim t3 As String = kvlPT5(0).TextString
                                                 Try
-                                                    ' Strips MText width codes from \W up to the first
-                                                    ' ";" in the string, or the first "}" when there is
-                                                    ' none. If that ";" comes before the code, or
-                                                    ' neither character exists, the count is negative.
+                                                    ' Strips MText width codes from \W up to the next
+                                                    ' ";" after it, or the next "}" when there is
+                                                    ' none. If neither character follows, the count
+                                                    ' is negative.
                                                     ' Remove then throws, and the text keeps the
                                                     ' remaining codes.
                                                     While t3.Contains("\W")
                                                         Dim t31 As Integer = t3.IndexOf("\W")
                                                         Dim t32 As Integer
-                                                        If t3.Contains(";") Then
-                                                            t32 = t3.IndexOf(";")
+                                                        If t3.IndexOf(";", t31) >= 0 Then
+                                                            t32 = t3.IndexOf(";", t31)
                                                         Else
-                                                            t32 = t3.IndexOf("}")
+                                                            t32 = t3.IndexOf("}", t31)
                                                         End If
                                                         t3 = t3.Remove(t31, t32 - t31 + 1)
                                                     End While
@@ -211,10 +211,10 @@ Partial Public Class Профиль_Редактирование
                                                     While t3.Contains("\W")
                                                         Dim t31 As Integer = t3.IndexOf("\W")
                                                         Dim t32 As Integer
-                                                        If t3.Contains(";") Then
-                                                            t32 = t3.IndexOf(";")
+                                                        If t3.IndexOf(";", t31) >= 0 Then
+                                                            t32 = t3.IndexOf(";", t31)
                                                         Else
-                                                            t32 = t3.IndexOf("}")
+                                                            t32 = t3.IndexOf("}", t31)
                                                         End If
                                                         t3 = t3.Remove(t31, t32 - t31 + 1)
                                                     End While
