@@ -332,16 +332,16 @@ Partial Public Class Профиль_Редактирование
                                             Try
                                                 ' Removes MText width codes of the form "\W...;" so
                                                 ' the text can go through CDbl later. The code ends
-                                                ' at the first ";" in the string, or at the first
-                                                ' "}" when there is none. If neither exists, Remove
+                                                ' at the next ";" after it, or at the next "}" when
+                                                ' there is none. If neither exists, Remove
                                                 ' throws and the name is kept as stripped so far.
                                                 While Stribs_kol_name.Contains("\W")
                                                     Dim first As Integer = Stribs_kol_name.IndexOf("\W")
                                                     Dim last As Integer
-                                                    If Stribs_kol_name.Contains(";") Then
-                                                        last = Stribs_kol_name.IndexOf(";")
+                                                    If Stribs_kol_name.IndexOf(";", first) >= 0 Then
+                                                        last = Stribs_kol_name.IndexOf(";", first)
                                                     Else
-                                                        last = Stribs_kol_name.IndexOf("}")
+                                                        last = Stribs_kol_name.IndexOf("}", first)
                                                     End If
 
                                                     Stribs_kol_name = Stribs_kol_name.Remove(first, (last) - first + 1)
