@@ -277,19 +277,19 @@ Partial Public Class Экспресс_панель
                                     Dim bufstr As String = buffer
 
                                     Try
-                                        ' Strips MText width codes from "\W" through the first
-                                        ' ";", or "}" when there is no ";". For example,
-                                        ' "\W0.8;12" becomes "12". If the terminator is missing or
-                                        ' comes before "\W", Remove throws and the Catch keeps the
+                                        ' Strips MText width codes from "\W" through the next
+                                        ' ";", or "}" when no ";" follows. For example,
+                                        ' "\W0.8;12" becomes "12". If the terminator is missing,
+                                        ' Remove throws and the Catch keeps the
                                         ' text stripped so far.
                                         While buffer.Contains("\W")
                                             Dim buf1 As Integer
                                             Dim buf2 As Integer
                                             buf1 = buffer.IndexOf("\W")
-                                            If buffer.Contains(";") Then
-                                                buf2 = buffer.IndexOf(";")
+                                            If buffer.IndexOf(";", buf1) >= 0 Then
+                                                buf2 = buffer.IndexOf(";", buf1)
                                             Else
-                                                buf2 = buffer.IndexOf("}")
+                                                buf2 = buffer.IndexOf("}", buf1)
                                             End If
 
                                             buffer = buffer.Remove(buf1, buf2 - buf1 + 1)
