@@ -51,7 +51,7 @@ Partial Public Class Form2
                             If i <= 1000 Then
                                 ' Items whose column 4 is "0" are neither listed nor marked. The
                                 ' prefix pass can still pull them in later, because that pass does
-                                ' not check column 4 or column 10.
+                                ' not check column 4.
                                 If MASSIV(i, 4) <> "0" Then
                                     DataGridView23.Rows.Add()
                                     ' When the code in column 0 is empty, the text in column 1
@@ -84,14 +84,14 @@ Partial Public Class Form2
                                 End If
                             Else
                                 ' Past index 1000, rows are grouped by code prefix. Every unmarked
-                                ' item whose code shares its first five characters with the code
+                                ' item of this section whose code shares its first five characters with the code
                                 ' of item i-1 is listed here. So for i = 1001 the group key is
                                 ' taken from item 1000's code, not from item i's own code.
                                 For sd = 0 To KOL - 1
                                     ' The "1" flag in column 7 keeps an item from being listed
                                     ' twice. That covers items already placed in the first 1001
                                     ' and items pulled into an earlier prefix group.
-                                    If MASSIV(sd, 7) <> "1" Then
+                                    If MASSIV(sd, 7) <> "1" And MASSIV(sd, 10) = razd Then
                                         ' Both codes must be longer than five characters, or
                                         ' Substring(0, 5) would throw. Codes of five characters or
                                         ' fewer never join a group. And is not short-circuited, so
