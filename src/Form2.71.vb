@@ -247,16 +247,16 @@ Partial Public Class Form2
                             ' pair and 14 the crossings.
                             Autideintif = attributes(1).TextString 'Номер опоры
                             Try
-                                ' Each \W width code is cut from its start up to the first ';'
-                                ' anywhere in the string, or up to the first '}' when there is no
-                                ' ';'. If a cut fails, the text is left as far as the loop got.
+                                ' Each \W width code is cut from its start up to the next ';'
+                                ' after it, or up to the next '}' when no ';' follows. If a cut
+                                ' fails, the text is left as far as the loop got.
                                 Do While Autideintif.Contains("\W")
                                     Dim start As Integer = Autideintif.IndexOf("\W")
                                     Dim [end] As Integer
-                                    If Autideintif.Contains(";") Then
-                                        [end] = Autideintif.IndexOf(";")
+                                    If Autideintif.IndexOf(";", start) >= 0 Then
+                                        [end] = Autideintif.IndexOf(";", start)
                                     Else
-                                        [end] = Autideintif.IndexOf("}")
+                                        [end] = Autideintif.IndexOf("}", start)
                                     End If
                                     Autideintif = Autideintif.Remove(start, [end] - start + 1)
                                 Loop
@@ -901,10 +901,10 @@ Partial Public Class Form2
                                     Do While Autideintif.Contains("\W")
                                         Dim start As Integer = Autideintif.IndexOf("\W")
                                         Dim [end] As Integer
-                                        If Autideintif.Contains(";") Then
-                                            [end] = Autideintif.IndexOf(";")
+                                        If Autideintif.IndexOf(";", start) >= 0 Then
+                                            [end] = Autideintif.IndexOf(";", start)
                                         Else
-                                            [end] = Autideintif.IndexOf("}")
+                                            [end] = Autideintif.IndexOf("}", start)
                                         End If
                                         Autideintif = Autideintif.Remove(start, [end] - start + 1)
                                     Loop
