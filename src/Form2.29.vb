@@ -400,7 +400,7 @@ Partial Public Class Form2
                                                     PlusObor_ж_б(PPlusObor_ж_б, 4) = ObLine(r * 3 + 1) * DataGridView2.Item(2, y).Value
                                                     ' An empty column 5 is written as "0" here, as in
                                                     ' the other three categories.
-                                                    If Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5) = "" Or Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5) = Nothing Then
+                                                    If IsDBNull(Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5)) OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5) = "" OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5) = Nothing Then
                                                         PlusObor_ж_б(PPlusObor_ж_б, 5) = "0"
                                                     Else
                                                         PlusObor_ж_б(PPlusObor_ж_б, 5) = Format(Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5) * 1000, "0.000")
@@ -435,7 +435,7 @@ Partial Public Class Form2
                                                             PlusObor_ж_б(PPlusObor_ж_б, 2) = Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(11)
                                                             PlusObor_ж_б(PPlusObor_ж_б, 3) = "шт."
                                                             PlusObor_ж_б(PPlusObor_ж_б, 4) = ObLine(r * 3 + 1) * DataGridView2.Item(2, y).Value
-                                                            If Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5) = "" Or Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5) = Nothing Then
+                                                            If IsDBNull(Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5)) OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5) = "" OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5) = Nothing Then
                                                                 PlusObor_ж_б(PPlusObor_ж_б, 5) = "0"
                                                             Else
                                                                 PlusObor_ж_б(PPlusObor_ж_б, 5) = Format(Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5) * 1000, "0.000")
@@ -457,7 +457,7 @@ Partial Public Class Form2
                                                     PlusObor_деревянные(PPlusObor_деревянные, 4) = ObLine(r * 3 + 1) * DataGridView2.Item(2, y).Value
                                                     ' An empty column 5 is written as "0" here rather
                                                     ' than failing.
-                                                    If Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5) = "" Or Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5) = Nothing Then
+                                                    If IsDBNull(Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5)) OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5) = "" OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5) = Nothing Then
                                                         PlusObor_деревянные(PPlusObor_деревянные, 5) = "0"
                                                     Else
                                                         PlusObor_деревянные(PPlusObor_деревянные, 5) = Format(Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5) * 1000, "0.000")
@@ -484,7 +484,7 @@ Partial Public Class Form2
                                                             PlusObor_деревянные(PPlusObor_деревянные, 2) = Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(11)
                                                             PlusObor_деревянные(PPlusObor_деревянные, 3) = "шт."
                                                             PlusObor_деревянные(PPlusObor_деревянные, 4) = ObLine(r * 3 + 1) * DataGridView2.Item(2, y).Value
-                                                            If Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5) = "" Or Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5) = Nothing Then
+                                                            If IsDBNull(Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5)) OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5) = "" OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5) = Nothing Then
                                                                 PlusObor_деревянные(PPlusObor_деревянные, 5) = "0"
                                                             Else
                                                                 PlusObor_деревянные(PPlusObor_деревянные, 5) = Format(Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5) * 1000, "0.000")
@@ -504,7 +504,7 @@ Partial Public Class Form2
                                                     PlusObor_металлические(PPlusObor_металлические, 2) = Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(11)
                                                     PlusObor_металлические(PPlusObor_металлические, 3) = "шт."
                                                     PlusObor_металлические(PPlusObor_металлические, 4) = ObLine(r * 3 + 1) * DataGridView2.Item(2, y).Value
-                                                    If Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5) = "" Or Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5) = Nothing Then
+                                                    If IsDBNull(Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5)) OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5) = "" OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5) = Nothing Then
                                                         PlusObor_металлические(PPlusObor_металлические, 5) = "0"
                                                     Else
                                                         PlusObor_металлические(PPlusObor_металлические, 5) = Format(Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5) * 1000, "0.000")
@@ -531,7 +531,7 @@ Partial Public Class Form2
                                                             PlusObor_металлические(PPlusObor_металлические, 2) = Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(11)
                                                             PlusObor_металлические(PPlusObor_металлические, 3) = "шт."
                                                             PlusObor_металлические(PPlusObor_металлические, 4) = ObLine(r * 3 + 1) * DataGridView2.Item(2, y).Value
-                                                            If Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5) = "" Or Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5) = Nothing Then
+                                                            If IsDBNull(Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5)) OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5) = "" OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5) = Nothing Then
                                                                 PlusObor_металлические(PPlusObor_металлические, 5) = "0"
                                                             Else
                                                                 PlusObor_металлические(PPlusObor_металлические, 5) = Format(Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5) * 1000, "0.000")
@@ -551,7 +551,7 @@ Partial Public Class Form2
                                                     PlusObor_материалы(PPlusObor_материалы, 2) = Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(11)
                                                     PlusObor_материалы(PPlusObor_материалы, 3) = "шт."
                                                     PlusObor_материалы(PPlusObor_материалы, 4) = ObLine(r * 3 + 1) * DataGridView2.Item(2, y).Value
-                                                    If Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5) = "" Or Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5) = Nothing Then
+                                                    If IsDBNull(Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5)) OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5) = "" OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5) = Nothing Then
                                                         PlusObor_материалы(PPlusObor_материалы, 5) = "0"
                                                     Else
                                                         PlusObor_материалы(PPlusObor_материалы, 5) = Format(Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5) * 1000, "0.000")
@@ -578,7 +578,7 @@ Partial Public Class Form2
                                                             PlusObor_материалы(PPlusObor_материалы, 2) = Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(11)
                                                             PlusObor_материалы(PPlusObor_материалы, 3) = "шт."
                                                             PlusObor_материалы(PPlusObor_материалы, 4) = ObLine(r * 3 + 1) * DataGridView2.Item(2, y).Value
-                                                            If Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5) = "" Or Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5) = Nothing Then
+                                                            If IsDBNull(Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5)) OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5) = "" OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5) = Nothing Then
                                                                 PlusObor_материалы(PPlusObor_материалы, 5) = "0"
                                                             Else
                                                                 PlusObor_материалы(PPlusObor_материалы, 5) = Format(Form1.Database1DataSet1._Стойка_ж_б.Rows.Item(j1).Item(5) * 1000, "0.000")
