@@ -361,7 +361,7 @@ Partial Public Class Form2
                                                     MasDW(iv5, 4) = CDbl(masZam(y * 3 + 1)) * CDbl(DataGridView2.Item(2, f).Value)
                                                     ' An empty weight is stored as "0", so CDbl is never
                                                     ' reached for it.
-                                                    If Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(5) = "" Or Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(5) = Nothing Then
+                                                    If IsDBNull(Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(5)) OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(5) = "" OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(5) = Nothing Then
                                                         MasDW(iv5, 5) = "0"
                                                     Else
 
@@ -395,7 +395,7 @@ Partial Public Class Form2
                                                             MasDW(iv5, 2) = Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(11)
                                                             MasDW(iv5, 3) = "шт."
                                                             MasDW(iv5, 4) = CDbl(masZam(y * 3 + 1)) * CDbl(DataGridView2.Item(2, f).Value)
-                                                            If Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(5) = "" Or Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(5) = Nothing Then
+                                                            If IsDBNull(Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(5)) OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(5) = "" OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(5) = Nothing Then
                                                                 MasDW(iv5, 5) = "0"
                                                             Else
 
@@ -421,7 +421,7 @@ Partial Public Class Form2
                                                     PAR_MASMK(iii, 2) = Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(11)
                                                     PAR_MASMK(iii, 3) = "шт."
                                                     PAR_MASMK(iii, 4) = CDbl(masZam(y * 3 + 1)) * CDbl(DataGridView2.Item(2, f).Value)
-                                                    If Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(5) = "" Or Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(5) = Nothing Then
+                                                    If IsDBNull(Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(5)) OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(5) = "" OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(5) = Nothing Then
                                                         PAR_MASMK(iii, 5) = "0"
                                                     Else
 
@@ -456,7 +456,7 @@ Partial Public Class Form2
                                                             PAR_MASMK(iii, 2) = Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(11)
                                                             PAR_MASMK(iii, 3) = "шт."
                                                             PAR_MASMK(iii, 4) = CDbl(masZam(y * 3 + 1)) * CDbl(DataGridView2.Item(2, f).Value)
-                                                            If Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(5) = "" Or Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(5) = Nothing Then
+                                                            If IsDBNull(Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(5)) OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(5) = "" OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(5) = Nothing Then
                                                                 PAR_MASMK(iii, 5) = "0"
                                                             Else
 
@@ -479,7 +479,7 @@ Partial Public Class Form2
                                                     PAR_MASMatrPost(iv, 2) = Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(11)
                                                     PAR_MASMatrPost(iv, 3) = "шт."
                                                     PAR_MASMatrPost(iv, 4) = CDbl(masZam(y * 3 + 1)) * CDbl(DataGridView2.Item(2, f).Value)
-                                                    If Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(5) = "" Or Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(5) = Nothing Then
+                                                    If IsDBNull(Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(5)) OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(5) = "" OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(5) = Nothing Then
                                                         PAR_MASMatrPost(iv, 5) = "0"
                                                     Else
 
@@ -514,7 +514,7 @@ Partial Public Class Form2
                                                             PAR_MASMatrPost(iv, 2) = Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(11)
                                                             PAR_MASMatrPost(iv, 3) = "шт."
                                                             PAR_MASMatrPost(iv, 4) = CDbl(masZam(y * 3 + 1)) * CDbl(DataGridView2.Item(2, f).Value)
-                                                            If Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(5) = "" Or Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(5) = Nothing Then
+                                                            If IsDBNull(Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(5)) OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(5) = "" OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(5) = Nothing Then
                                                                 PAR_MASMatrPost(iv, 5) = "0"
                                                             Else
 
