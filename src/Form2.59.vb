@@ -350,7 +350,7 @@ Partial Public Class Form2
                                                     masteOsmotrDer(ostChisDer, 4) = razmer_sh(g * 3 + 1)
                                                     ' An empty item 5 becomes "0" instead of failing the
                                                     ' conversion.
-                                                    If Form1.Database1DataSet1._Стойка_ж_б.Rows(i).Item(5) = "" Or Form1.Database1DataSet1._Стойка_ж_б.Rows(i).Item(5) = Nothing Then
+                                                    If IsDBNull(Form1.Database1DataSet1._Стойка_ж_б.Rows(i).Item(5)) OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(i).Item(5) = "" OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(i).Item(5) = Nothing Then
                                                         masteOsmotrDer(ostChisDer, 5) = "0"
                                                     Else
                                                         masteOsmotrDer(ostChisDer, 5) = Format(CDbl(Form1.Database1DataSet1._Стойка_ж_б.Rows(i).Item(5)) * 1000, "0.000")
@@ -384,7 +384,7 @@ Partial Public Class Form2
                                                             masteOsmotrDer(ostChisDer, 2) = Form1.Database1DataSet1._Стойка_ж_б.Rows(i).Item(11)
                                                             masteOsmotrDer(ostChisDer, 3) = "шт."
                                                             masteOsmotrDer(ostChisDer, 4) = razmer_sh(g * 3 + 1)
-                                                            If Form1.Database1DataSet1._Стойка_ж_б.Rows(i).Item(5) = "" Or Form1.Database1DataSet1._Стойка_ж_б.Rows(i).Item(5) = Nothing Then
+                                                            If IsDBNull(Form1.Database1DataSet1._Стойка_ж_б.Rows(i).Item(5)) OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(i).Item(5) = "" OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(i).Item(5) = Nothing Then
                                                                 masteOsmotrDer(ostChisDer, 5) = "0"
                                                             Else
                                                                 masteOsmotrDer(ostChisDer, 5) = Format(CDbl(Form1.Database1DataSet1._Стойка_ж_б.Rows(i).Item(5)) * 1000, "0.000")
@@ -408,7 +408,7 @@ Partial Public Class Form2
                                                     masteOsmotrMetConstr(ostChisMetConstr, 2) = Form1.Database1DataSet1._Стойка_ж_б.Rows(i).Item(11)
                                                     masteOsmotrMetConstr(ostChisMetConstr, 3) = "шт."
                                                     masteOsmotrMetConstr(ostChisMetConstr, 4) = razmer_sh(g * 3 + 1)
-                                                    If Form1.Database1DataSet1._Стойка_ж_б.Rows(i).Item(5) = "" Or Form1.Database1DataSet1._Стойка_ж_б.Rows(i).Item(5) = Nothing Then
+                                                    If IsDBNull(Form1.Database1DataSet1._Стойка_ж_б.Rows(i).Item(5)) OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(i).Item(5) = "" OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(i).Item(5) = Nothing Then
                                                         masteOsmotrMetConstr(ostChisMetConstr, 5) = "0"
                                                     Else
                                                         masteOsmotrMetConstr(ostChisMetConstr, 5) = Format(CDbl(Form1.Database1DataSet1._Стойка_ж_б.Rows(i).Item(5)) * 1000, "0.000")
@@ -441,7 +441,7 @@ Partial Public Class Form2
                                                             masteOsmotrMetConstr(ostChisMetConstr, 2) = Form1.Database1DataSet1._Стойка_ж_б.Rows(i).Item(11)
                                                             masteOsmotrMetConstr(ostChisMetConstr, 3) = "шт."
                                                             masteOsmotrMetConstr(ostChisMetConstr, 4) = razmer_sh(g * 3 + 1)
-                                                            If Form1.Database1DataSet1._Стойка_ж_б.Rows(i).Item(5) = "" Or Form1.Database1DataSet1._Стойка_ж_б.Rows(i).Item(5) = Nothing Then
+                                                            If IsDBNull(Form1.Database1DataSet1._Стойка_ж_б.Rows(i).Item(5)) OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(i).Item(5) = "" OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(i).Item(5) = Nothing Then
                                                                 masteOsmotrMetConstr(ostChisMetConstr, 5) = "0"
                                                             Else
                                                                 masteOsmotrMetConstr(ostChisMetConstr, 5) = Format(CDbl(Form1.Database1DataSet1._Стойка_ж_б.Rows(i).Item(5)) * 1000, "0.000")
@@ -464,7 +464,7 @@ Partial Public Class Form2
                                                     masteOsmotrmaterial(ostChisMaterial, 2) = Form1.Database1DataSet1._Стойка_ж_б.Rows(i).Item(11)
                                                     masteOsmotrmaterial(ostChisMaterial, 3) = "шт."
                                                     masteOsmotrmaterial(ostChisMaterial, 4) = razmer_sh(g * 3 + 1)
-                                                    If Form1.Database1DataSet1._Стойка_ж_б.Rows(i).Item(5) = "" Or Form1.Database1DataSet1._Стойка_ж_б.Rows(i).Item(5) = Nothing Then
+                                                    If IsDBNull(Form1.Database1DataSet1._Стойка_ж_б.Rows(i).Item(5)) OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(i).Item(5) = "" OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(i).Item(5) = Nothing Then
                                                         masteOsmotrmaterial(ostChisMaterial, 5) = "0"
                                                     Else
                                                         masteOsmotrmaterial(ostChisMaterial, 5) = Format(CDbl(Form1.Database1DataSet1._Стойка_ж_б.Rows(i).Item(5)) * 1000, "0.000")
@@ -496,7 +496,7 @@ Partial Public Class Form2
                                                             masteOsmotrmaterial(ostChisMaterial, 2) = Form1.Database1DataSet1._Стойка_ж_б.Rows(i).Item(11)
                                                             masteOsmotrmaterial(ostChisMaterial, 3) = "шт."
                                                             masteOsmotrmaterial(ostChisMaterial, 4) = razmer_sh(g * 3 + 1)
-                                                            If Form1.Database1DataSet1._Стойка_ж_б.Rows(i).Item(5) = "" Or Form1.Database1DataSet1._Стойка_ж_б.Rows(i).Item(5) = Nothing Then
+                                                            If IsDBNull(Form1.Database1DataSet1._Стойка_ж_б.Rows(i).Item(5)) OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(i).Item(5) = "" OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(i).Item(5) = Nothing Then
                                                                 masteOsmotrmaterial(ostChisMaterial, 5) = "0"
                                                             Else
                                                                 masteOsmotrmaterial(ostChisMaterial, 5) = Format(CDbl(Form1.Database1DataSet1._Стойка_ж_б.Rows(i).Item(5)) * 1000, "0.000")
