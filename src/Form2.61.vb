@@ -370,7 +370,7 @@ Partial Public Class Form2
                                                     RAMA2(chet2RAMA, 2) = Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(11)
                                                     RAMA2(chet2RAMA, 3) = "шт."
                                                     RAMA2(chet2RAMA, 4) = ARRAY(k1 * 3 + 1)
-                                                    If Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5) = "" Or Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5) = Nothing Then
+                                                    If IsDBNull(Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5)) OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5) = "" OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5) = Nothing Then
                                                         RAMA2(chet2RAMA, 5) = "0"
                                                     Else
                                                         RAMA2(chet2RAMA, 5) = Format(CDbl(Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5)) * 1000, "0.000")
@@ -388,7 +388,7 @@ Partial Public Class Form2
                                                             RAMA2(chet2RAMA, 2) = Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(11)
                                                             RAMA2(chet2RAMA, 3) = "шт."
                                                             RAMA2(chet2RAMA, 4) = ARRAY(k1 * 3 + 1)
-                                                            If Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5) = "" Or Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5) = Nothing Then
+                                                            If IsDBNull(Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5)) OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5) = "" OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5) = Nothing Then
                                                                 RAMA2(chet2RAMA, 5) = "0"
                                                             Else
                                                                 RAMA2(chet2RAMA, 5) = Format(CDbl(Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5)) * 1000, "0.000")
@@ -407,7 +407,7 @@ Partial Public Class Form2
                                                     RAMKA22(chet2RAMKA2, 2) = Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(11)
                                                     RAMKA22(chet2RAMKA2, 3) = "шт."
                                                     RAMKA22(chet2RAMKA2, 4) = ARRAY(k1 * 3 + 1)
-                                                    If Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5) = "" Or Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5) = Nothing Then
+                                                    If IsDBNull(Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5)) OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5) = "" OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5) = Nothing Then
                                                         RAMKA22(chet2RAMKA2, 5) = "0"
                                                     Else
                                                         RAMKA22(chet2RAMKA2, 5) = Format(CDbl(Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5)) * 1000, "0.000")
@@ -425,7 +425,7 @@ Partial Public Class Form2
                                                             RAMKA22(chet2RAMKA2, 2) = Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(11)
                                                             RAMKA22(chet2RAMKA2, 3) = "шт."
                                                             RAMKA22(chet2RAMKA2, 4) = ARRAY(k1 * 3 + 1)
-                                                            If Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5) = "" Or Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5) = Nothing Then
+                                                            If IsDBNull(Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5)) OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5) = "" OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5) = Nothing Then
                                                                 RAMKA22(chet2RAMKA2, 5) = "0"
                                                             Else
                                                                 RAMKA22(chet2RAMKA2, 5) = Format(CDbl(Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5)) * 1000, "0.000")
@@ -444,7 +444,7 @@ Partial Public Class Form2
                                                     UGOL2(chet2UGOL, 2) = Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(11)
                                                     UGOL2(chet2UGOL, 3) = "шт."
                                                     UGOL2(chet2UGOL, 4) = ARRAY(k1 * 3 + 1)
-                                                    If Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5) = "" Or Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5) = Nothing Then
+                                                    If IsDBNull(Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5)) OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5) = "" OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5) = Nothing Then
                                                         UGOL2(chet2UGOL, 5) = "0"
                                                     Else
                                                         UGOL2(chet2UGOL, 5) = Format(CDbl(Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5)) * 1000, "0.000")
@@ -462,7 +462,7 @@ Partial Public Class Form2
                                                             UGOL2(chet2UGOL, 2) = Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(11)
                                                             UGOL2(chet2UGOL, 3) = "шт."
                                                             UGOL2(chet2UGOL, 4) = ARRAY(k1 * 3 + 1)
-                                                            If Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5) = "" Or Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5) = Nothing Then
+                                                            If IsDBNull(Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5)) OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5) = "" OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5) = Nothing Then
                                                                 UGOL2(chet2UGOL, 5) = "0"
                                                             Else
                                                                 UGOL2(chet2UGOL, 5) = Format(CDbl(Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5)) * 1000, "0.000")
