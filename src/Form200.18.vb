@@ -434,7 +434,7 @@ Partial Public Class Form200
                                                     Massiv1(f_Massiv1, 4) = Massiv(j2 * 3 + 1) * DataGridView2(2, i).Value
                                                     ' Column 5 is Item(5) × 1000 with three decimals,
                                                     ' e.g. 0.35 gives "350.000"; an empty Item(5) gives "0".
-                                                    If Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) = "" Or Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) = Nothing Then
+                                                    If IsDBNull(Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5)) OrElse Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) = "" OrElse Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) = Nothing Then
                                                         Massiv1(f_Massiv1, 5) = "0"
                                                     Else
                                                         Massiv1(f_Massiv1, 5) = Format(Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) * 1000, "0.000")
@@ -468,7 +468,7 @@ Partial Public Class Form200
                                                             Massiv1(f_Massiv1, 2) = Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(11)
                                                             Massiv1(f_Massiv1, 3) = "шт."
                                                             Massiv1(f_Massiv1, 4) = Massiv(j2 * 3 + 1) * DataGridView2(2, i).Value
-                                                            If Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) = "" Or Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) = Nothing Then
+                                                            If IsDBNull(Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5)) OrElse Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) = "" OrElse Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) = Nothing Then
                                                                 Massiv1(f_Massiv1, 5) = "0"
                                                             Else
                                                                 Massiv1(f_Massiv1, 5) = Format(Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) * 1000, "0.000")
@@ -490,7 +490,7 @@ Partial Public Class Form200
                                                     Massiv8(f_Massiv8, 4) = Massiv(j2 * 3 + 1) * DataGridView2(2, i).Value
                                                     ' As in Massiv1, an empty Item(5) is stored as "0"
                                                     ' rather than converted.
-                                                    If Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) = "" Or Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) = Nothing Then
+                                                    If IsDBNull(Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5)) OrElse Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) = "" OrElse Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) = Nothing Then
                                                         Massiv8(f_Massiv8, 5) = "0"
                                                     Else
                                                         Massiv8(f_Massiv8, 5) = Format(Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) * 1000, "0.000")
@@ -518,7 +518,7 @@ Partial Public Class Form200
                                                             Massiv8(f_Massiv8, 2) = Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(11)
                                                             Massiv8(f_Massiv8, 3) = "шт."
                                                             Massiv8(f_Massiv8, 4) = Massiv(j2 * 3 + 1) * DataGridView2(2, i).Value
-                                                            If Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) = "" Or Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) = Nothing Then
+                                                            If IsDBNull(Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5)) OrElse Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) = "" OrElse Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) = Nothing Then
                                                                 Massiv8(f_Massiv8, 5) = "0"
                                                             Else
                                                                 Massiv8(f_Massiv8, 5) = Format(Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) * 1000, "0.000")
@@ -538,7 +538,7 @@ Partial Public Class Form200
                                                     Massiv3(f_Massiv3, 2) = Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(11)
                                                     Massiv3(f_Massiv3, 3) = "шт."
                                                     Massiv3(f_Massiv3, 4) = Massiv(j2 * 3 + 1) * DataGridView2(2, i).Value
-                                                    If Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) = "" Or Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) = Nothing Then
+                                                    If IsDBNull(Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5)) OrElse Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) = "" OrElse Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) = Nothing Then
                                                         Massiv3(f_Massiv3, 5) = "0"
                                                     Else
                                                         Massiv3(f_Massiv3, 5) = Format(Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) * 1000, "0.000")
@@ -565,7 +565,7 @@ Partial Public Class Form200
                                                             Massiv3(f_Massiv3, 2) = Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(11)
                                                             Massiv3(f_Massiv3, 3) = "шт."
                                                             Massiv3(f_Massiv3, 4) = Massiv(j2 * 3 + 1) * DataGridView2(2, i).Value
-                                                            If Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) = "" Or Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) = Nothing Then
+                                                            If IsDBNull(Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5)) OrElse Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) = "" OrElse Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) = Nothing Then
                                                                 Massiv3(f_Massiv3, 5) = "0"
                                                             Else
                                                                 Massiv3(f_Massiv3, 5) = Format(Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) * 1000, "0.000")
@@ -585,7 +585,7 @@ Partial Public Class Form200
                                                     Massiv5(f_Massiv5, 2) = Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(11)
                                                     Massiv5(f_Massiv5, 3) = "шт."
                                                     Massiv5(f_Massiv5, 4) = Massiv(j2 * 3 + 1) * DataGridView2(2, i).Value
-                                                    If Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) = "" Or Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) = Nothing Then
+                                                    If IsDBNull(Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5)) OrElse Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) = "" OrElse Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) = Nothing Then
                                                         Massiv5(f_Massiv5, 5) = "0"
                                                     Else
                                                         Massiv5(f_Massiv5, 5) = Format(Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) * 1000, "0.000")
@@ -612,7 +612,7 @@ Partial Public Class Form200
                                                             Massiv5(f_Massiv5, 2) = Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(11)
                                                             Massiv5(f_Massiv5, 3) = "шт."
                                                             Massiv5(f_Massiv5, 4) = Massiv(j2 * 3 + 1) * DataGridView2(2, i).Value
-                                                            If Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) = "" Or Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) = Nothing Then
+                                                            If IsDBNull(Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5)) OrElse Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) = "" OrElse Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) = Nothing Then
                                                                 Massiv5(f_Massiv5, 5) = "0"
                                                             Else
                                                                 Massiv5(f_Massiv5, 5) = Format(Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) * 1000, "0.000")
