@@ -331,7 +331,7 @@ Partial Public Class Form200
                                                     mysl3(i13, 4) = CDbl(test2(j1 * 3 + 1)) * CDbl(DataGridView2.Item(2, j).Value)
                                                     ' An empty or missing Item(5) is stored as "0"
                                                     ' instead of being converted.
-                                                    If Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j7).Item(5) = "" Or Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j7).Item(5) = Nothing Then
+                                                    If IsDBNull(Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j7).Item(5)) OrElse Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j7).Item(5) = "" OrElse Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j7).Item(5) = Nothing Then
                                                         mysl3(i13, 5) = "0"
                                                     Else
                                                         mysl3(i13, 5) = Format(CDbl(Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j7).Item(5)) * 1000, "0.000")
@@ -360,7 +360,7 @@ Partial Public Class Form200
                                                             mysl3(i13, 2) = Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j7).Item(11)
                                                             mysl3(i13, 3) = "шт."
                                                             mysl3(i13, 4) = CDbl(test2(j1 * 3 + 1)) * CDbl(DataGridView2.Item(2, j).Value)
-                                                            If Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j7).Item(5) = "" Or Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j7).Item(5) = Nothing Then
+                                                            If IsDBNull(Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j7).Item(5)) OrElse Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j7).Item(5) = "" OrElse Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j7).Item(5) = Nothing Then
                                                                 mysl3(i13, 5) = "0"
                                                             Else
                                                                 mysl3(i13, 5) = Format(CDbl(Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j7).Item(5)) * 1000, "0.000")
@@ -381,7 +381,7 @@ Partial Public Class Form200
                                                     mysl2(i12, 2) = Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j7).Item(11)
                                                     mysl2(i12, 3) = "шт."
                                                     mysl2(i12, 4) = CDbl(test2(j1 * 3 + 1)) * CDbl(DataGridView2.Item(2, j).Value)
-                                                    If Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j7).Item(5) = "" Or Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j7).Item(5) = Nothing Then
+                                                    If IsDBNull(Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j7).Item(5)) OrElse Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j7).Item(5) = "" OrElse Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j7).Item(5) = Nothing Then
                                                         mysl2(i12, 5) = "0"
                                                     Else
                                                         mysl2(i12, 5) = Format(CDbl(Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j7).Item(5)) * 1000, "0.000")
@@ -410,7 +410,7 @@ Partial Public Class Form200
                                                             mysl2(i12, 2) = Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j7).Item(11)
                                                             mysl2(i12, 3) = "шт."
                                                             mysl2(i12, 4) = CDbl(test2(j1 * 3 + 1)) * CDbl(DataGridView2.Item(2, j).Value)
-                                                            If Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j7).Item(5) = "" Or Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j7).Item(5) = Nothing Then
+                                                            If IsDBNull(Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j7).Item(5)) OrElse Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j7).Item(5) = "" OrElse Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j7).Item(5) = Nothing Then
                                                                 mysl2(i12, 5) = "0"
                                                             Else
                                                                 mysl2(i12, 5) = Format(CDbl(Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j7).Item(5)) * 1000, "0.000")
@@ -430,7 +430,7 @@ Partial Public Class Form200
                                                     mysl5(i15, 2) = Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j7).Item(11)
                                                     mysl5(i15, 3) = "шт."
                                                     mysl5(i15, 4) = CDbl(test2(j1 * 3 + 1)) * CDbl(DataGridView2.Item(2, j).Value)
-                                                    If Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j7).Item(5) = "" Or Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j7).Item(5) = Nothing Then
+                                                    If IsDBNull(Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j7).Item(5)) OrElse Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j7).Item(5) = "" OrElse Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j7).Item(5) = Nothing Then
                                                         mysl5(i15, 5) = "0"
                                                     Else : mysl5(i15, 5) = Format(CDbl(Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j7).Item(5)) * 1000, "0.000")
                                                     End If
@@ -460,7 +460,7 @@ Partial Public Class Form200
                                                             mysl5(i15, 2) = Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j7).Item(11)
                                                             mysl5(i15, 3) = "шт."
                                                             mysl5(i15, 4) = CDbl(test2(j1 * 3 + 1)) * CDbl(DataGridView2.Item(2, j).Value)
-                                                            If Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j7).Item(5) = "" Or Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j7).Item(5) = Nothing Then
+                                                            If IsDBNull(Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j7).Item(5)) OrElse Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j7).Item(5) = "" OrElse Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j7).Item(5) = Nothing Then
                                                                 mysl5(i15, 5) = "0"
                                                             Else : mysl5(i15, 5) = Format(CDbl(Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j7).Item(5)) * 1000, "0.000")
                                                             End If
