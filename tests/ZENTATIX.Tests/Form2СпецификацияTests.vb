@@ -71,6 +71,15 @@ Public Class Form2СпецификацияTests
         Assert.Equal({"ТП-5", "П3"}, f.DataGridView2.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)))
     End Sub
 
+    ' A project with no poles yet keeps one wire row.
+    <Fact>
+    Public Sub ProjectWithoutPolesHasOneWire()
+        Dim f = Project("5")
+        ZENTATIX.My.MyProject.Forms.Form1.Database1DataSet1.Опора.Clear()
+        f.ComboBox100.SelectedIndex = -1 : f.ComboBox100.Text = "ТП-5"
+        Assert.Equal("Провод (1 шт.)", f.DataGridView3.Columns(0).HeaderText)
+    End Sub
+
     ' A click on a pole shows its parts: the stand, then each position with count and unit; its extra equipment
     ' of line 1 (a surge arrester, none yet) set to 1 a pole goes into the list for the 3 poles П1.
     <Fact>
