@@ -108,6 +108,28 @@ Public Class Form2ЭлектрикаTests
         f.Hide()
     End Sub
 
+    ' A span without a load gets no row in table 1, so the next span takes its place.
+    <Fact>
+    Public Sub SpanWithoutLoadLeavesNoGapInWord()
+        Dim f = Line("5"), dir = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Directory.CreateDirectory(dir)
+        f.DataGridView1(1, 1).Value = ""
+        Calculate(f)
+        f.SaveFileDialog1.InitialDirectory = dir
+        Answer("Yes") : Answer("Save", "key Return") : Answer("OK")
+        f.ToolStripButton32.PerformClick()
+        For Each fr In Application.OpenForms.Cast(Of Form).ToList()
+            If TypeOf fr Is ZENTATIX.fStatus Then fr.Dispose()
+        Next
+        Dim x = Path.Combine(dir, "calc.docx")
+        File.Copy(Path.Combine(dir, "Электрический расчет.docx"), x)
+        Using d = DocumentFormat.OpenXml.Packaging.WordprocessingDocument.Open(x, False)
+            Dim r = d.MainDocumentPart.Document.Body.Elements(Of DocumentFormat.OpenXml.Wordprocessing.Table)().First().Elements(Of DocumentFormat.OpenXml.Wordprocessing.TableRow)().ElementAt(1)
+            Assert.Equal({"2", "30"}, r.Elements(Of DocumentFormat.OpenXml.Wordprocessing.TableCell)().Take(2).Select(Function(c) c.InnerText))
+        End Using
+        f.Hide()
+    End Sub
+
     ' A ΔU at or over the limit (TextBox57) turns its cell red; below it stays as it was.
     <Fact>
     Public Sub VoltageDropOverTheLimitIsRed()
