@@ -60,6 +60,23 @@ Public Class Form2Tests
         Assert.Equal({"A^B", "Раздел A^", "0", "1", "1", "К1"}, {f.PRAZDEL, f.PRAZDELgot, f.PSORT1, f.PSORT2, f.PSORT3, f.PKATEGORIA})
     End Sub
 
+    ' A closed-crossing record too short for its fields is skipped: the settings open with the
+    ' sections of the other records.
+    <Fact>
+    Public Sub SettingsSkipAShortCrossingRecord()
+        Dim s = ZENTATIX.My.MyProject.Forms.Form2_Настройки, f = ZENTATIX.My.MyProject.Forms.Form2
+        s.Hide() : f.Show() : f.PRAZDEL = ""
+        f.DataGridView2.Rows.Clear() : f.DataGridView10K.Rows.Clear() : f.DataGridView10K.Rows.Add()
+        f.DataGridView10K(1, 0).Value = "Закрытый переход" : f.DataGridView10K(4, 0).Value = "1"
+        f.DataGridView10K(5, 0).Value = "Труба*1*1^Труба*1*1*100*м*1*Прокол*Материал"
+        Dim h As EventHandler = Sub() If s.Visible Then s.BeginInvoke(New Action(AddressOf s.Close))
+        AddHandler s.VisibleChanged, h
+        f.ToolStripButton62.PerformClick()
+        RemoveHandler s.VisibleChanged, h
+        Assert.Equal("!Раздел отсутствует^Прокол", f.PRAZDEL)
+        f.Hide()
+    End Sub
+
     ' Opened from Form1's «.СО» (Спецификация), titled with a drawing.
     <Fact>
     Public Sub OpenedFromForm1()
