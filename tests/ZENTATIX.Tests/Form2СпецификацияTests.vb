@@ -62,6 +62,14 @@ Public Class Form2СпецификацияTests
         Assert.Equal({"1.1|СИП-2 3х50|220", "2.1|СВ95-3|5"}, {l(1), l(3)})
     End Sub
 
+    ' A stand whose catalogue mass is empty is still listed.
+    <Fact>
+    Public Sub StandWithoutMassIsListed()
+        Dim f = Project("5")
+        ZENTATIX.My.MyProject.Forms.Form1.Database1DataSet1._Стойка_ж_б.Rows(0)(5) = ""
+        Assert.Contains("2.1|СВ95-3|5", List(f))
+    End Sub
+
     ' «Добавить цепь»: a second wire row, and the project's poles for two wires (П3) in place of those for one.
     <Fact>
     Public Sub AddCircuitListsPolesForTwoWires()
