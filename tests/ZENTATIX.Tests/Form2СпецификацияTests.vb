@@ -70,6 +70,18 @@ Public Class Form2СпецификацияTests
         Assert.Contains("2.1|СВ95-3|5", List(f))
     End Sub
 
+    ' Without category headers (SORT3 "0") each category lists only its own positions.
+    <Fact>
+    Public Sub CategoriesWithoutHeadersListOnlyTheirOwn()
+        Dim f = Project("5")
+        f.SORT3 = "0"
+        Try
+            Assert.Equal({"1||", "1.1|СИП-2 3х50|210", "2.1|СВ95-3|5", "3.1|Зажим НА|2", "3.2|Зажим ПС|6"}, List(f))
+        Finally
+            f.SORT3 = "1"
+        End Try
+    End Sub
+
     ' «Добавить цепь»: a second wire row, and the project's poles for two wires (П3) in place of those for one.
     <Fact>
     Public Sub AddCircuitListsPolesForTwoWires()
