@@ -82,6 +82,18 @@ Public Class Form2СпецификацияTests
         End Try
     End Sub
 
+    ' A position whose number was cleared is deleted; the position below keeps its number.
+    <Fact>
+    Public Sub PositionWithoutNumberIsDeleted()
+        Dim f = Project("5")
+        List(f)
+        f.PVidSPEC = 1
+        f.DataGridView5(0, 5).Value = Nothing
+        f.DataGridView5.CurrentCell = f.DataGridView5(1, 5)
+        f.ToolStripButton15.PerformClick()
+        Assert.Equal({"3||", "3.2|Зажим ПС|6"}, f.DataGridView5.Rows.Cast(Of DataGridViewRow).Skip(4).Select(Function(r) CStr(r.Cells(0).Value & "|" & r.Cells(2).Value & "|" & r.Cells(5).Value)))
+    End Sub
+
     ' «Добавить цепь»: a second wire row, and the project's poles for two wires (П3) in place of those for one.
     <Fact>
     Public Sub AddCircuitListsPolesForTwoWires()
