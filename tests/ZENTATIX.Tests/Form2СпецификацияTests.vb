@@ -94,6 +94,22 @@ Public Class Form2СпецификацияTests
         Assert.Equal({"3||", "3.2|Зажим ПС|6"}, f.DataGridView5.Rows.Cast(Of DataGridViewRow).Skip(4).Select(Function(r) CStr(r.Cells(0).Value & "|" & r.Cells(2).Value & "|" & r.Cells(5).Value)))
     End Sub
 
+    ' Splitting an assembly (2 pieces) that is the only row under its section puts its part (3 a piece) there.
+    <Fact>
+    Public Sub SplitAssemblyUnderItsSection()
+        Dim ds = ZENTATIX.My.MyProject.Forms.Form1.Database1DataSet1, f = ZENTATIX.My.MyProject.Forms.Form2
+        ds.Каталог.Clear()
+        Row(ds.Каталог, "1", "Болт М12", "2", "Болт", "6", "Метизы", "10", "Завод", "13", "шт.")
+        f.Show() : f.DataGridView5.Rows.Clear()
+        f.DataGridView5.Rows.Add("1", "Раздел")
+        For Each c As DataGridViewCell In f.DataGridView5.Rows(0).Cells : c.Style.BackColor = System.Drawing.Color.FromArgb(255, 192, 192) : Next
+        f.DataGridView5.Rows.Add("1.1", "Узел", "У-1", "Завод", "шт.", "2", "", "", Nothing, "", "Болт М12 Завод*3*шт.")
+        f.DataGridView5.Columns(11).Visible = True : f.DataGridView5.CurrentCell = f.DataGridView5(11, 1)
+        Answer("Yes", 1)
+        GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.DataGridView5, {New DataGridViewCellEventArgs(11, 1)})
+        Assert.Contains("Болт М12|6", f.DataGridView5.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(2).Value & "|" & r.Cells(5).Value)))
+    End Sub
+
     ' «Добавить цепь»: a second wire row, and the project's poles for two wires (П3) in place of those for one.
     <Fact>
     Public Sub AddCircuitListsPolesForTwoWires()
