@@ -112,6 +112,22 @@ Public Class Form2ЧертежTests
         Assert.Equal({"", "1", "1.1", "1.2", "", "1.3"}, Строки(g).Select(Function(r) CStr(r.Cells(0).Value)))
     End Sub
 
+    ' J8: in the works list a second section after one of two categories is 2, not 3; the last section, with no
+    ' section after it, is sorted whole.
+    <Fact>
+    Public Sub НумерацияИСортировкаВедомостиРабот()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form2, g = f.DataGridView330, p = System.Drawing.Color.FromArgb(255, 192, 192)
+        g.Rows.Clear()
+        For Each n In {"Р1", "К1", "а", "К2", "б", "Р2", "д", "г", "в"} : g.Rows.Add("", n) : Next
+        For Each i In {0, 5} : g(0, i).Style.BackColor = p : g(1, i).Style.BackColor = p : Next
+        For Each i In {1, 3} : g(1, i).Style.BackColor = System.Drawing.Color.Yellow : Next
+        f.ToolStripMenuItem52.PerformClick()
+        Assert.Equal({"1", "1.1", "1.1.1", "1.2", "1.2.1", "2", "2.1", "2.2", "2.3"}, Строки(g).Select(Function(r) CStr(r.Cells(0).Value)))
+        Answer("Yes|OK", 2)
+        f.ToolStripButton71.PerformClick()
+        Assert.Equal({"в", "г", "д"}, Enumerable.Range(6, 3).Select(Function(i) CStr(g(1, i).Value)))
+    End Sub
+
     ' J8: sorting keeps each category's rows under it, numbers stay in place; a row moves down and up.
     <Fact>
     Public Sub СортировкаИПеремещение()
