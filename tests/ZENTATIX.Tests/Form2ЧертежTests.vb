@@ -81,6 +81,20 @@ Public Class Form2ЧертежTests
         End Using
     End Sub
 
+    ' J12: two rolled-metal items of one name and different marks stay two rows of the list, each with its mark.
+    <Fact>
+    Public Sub МеталлопрокатРазныхМарок()
+        Dim ds = ZENTATIX.My.MyProject.Forms.Form1.Database1DataSet1
+        If ds.Каталог.Select("Позиция = 'Уголок'").Length = 0 Then
+            For Each m In {"50х5", "63х6"} : Строка(ds.Каталог, 1, "Уголок", 2, "У-" & m, 4, "3000", 6, "Металлопрокат", 10, m, 13, "м") : Next
+        End If
+        Dim x As Object = New Object(9, 10) {}, m2 As Object = New Object(9, 10) {}, k = 0, mk = 0
+        For Each el In {"Уголок 50х5", "Уголок 63х6"}
+            ZENTATIX.My.MyProject.Forms.Form2.Zapolnenie(el, "2", x, k, x, k, x, k, x, k, x, k, x, k, x, k, x, k, x, k, m2, mk)
+        Next
+        Assert.Equal({"50х5|2", "63х6|2"}, Enumerable.Range(0, mk).Select(Function(i) m2(i, 2) & "|" & m2(i, 4)))
+    End Sub
+
     ' J12: the per-pole list has a column for each pole with its 3 insulators.
     <Fact>
     Public Sub ПоопорнаяСпецификацияПоЧертежу()
