@@ -55,6 +55,19 @@ Public Class Form2СпецификацияTests
         Assert.Equal({"СВ95-3", "5", "Зажим ПС", "6"}, {ws.Range("C6").Value, ws.Range("G6").Value.ToString, ws.Range("C9").Value, ws.Range("G9").Value.ToString})
     End Sub
 
+    ' The per-pole list: Delete over a pole column of two rows recounts the total of each row (count × poles).
+    <Fact>
+    Public Sub DeleteOverAPoleColumnRecountsEachRow()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form2, g = f.DataGridView500
+        f.Show() : g.Rows.Clear()
+        Do While g.ColumnCount > 13 : g.Columns.RemoveAt(13) : Loop
+        g.Columns.Add("П1", "П1")
+        For Each v In {"10", "2", "3"} : g(13, g.Rows.Add()).Value = v : Next
+        g.CurrentCell = g(13, 1) : g(13, 2).Selected = True
+        GetType(DataGridView).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New KeyEventArgs(Keys.Delete)})
+        Assert.Equal({"0", "0"}, {g(5, 1).Value, g(5, 2).Value})
+    End Sub
+
     ' The reserve % raises the wire only: 200 m + 10 %.
     <Fact>
     Public Sub ReserveRaisesTheWire()
