@@ -91,6 +91,17 @@ Public Class Form2СтоимостьTests
         Assert.Equal({"Установка опор", "шт.", "5"}, Enumerable.Range(2, 3).Select(Function(j) CStr(t.Cell(4, j).Range.Text).TrimEnd(Chr(7), Chr(13))))
     End Sub
 
+    ' J10: «form the works list» answered No (or stopped for want of input) keeps the list there is, on view.
+    <Fact>
+    Public Sub ОтказОставляетВедомостьРабот()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form2
+        f.Show() : f.TabControl1.SelectedIndex = 3 : f.DataGridView330.Rows.Clear() : f.DataGridView330.Visible = True
+        f.DataGridView330.Rows.Add("1", "Прокладка провода", "210", "м", "")
+        Answer("No|OK", 1)
+        Клик(f.ToolStripButton66)
+        Assert.Equal({"1", "True"}, {CStr(f.DataGridView330.RowCount), CStr(f.DataGridView330.Visible)})
+    End Sub
+
     ' J10: the preliminary list in the table of Спецификация.dwg, from its row 1.
     <Fact>
     Public Sub ПредварительнаяВDwg()
