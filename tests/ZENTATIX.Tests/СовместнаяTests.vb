@@ -262,6 +262,22 @@ Public Class СовместнаяTests
         Assert.Equal("Прокладка провода/кабеля:", f.DataGridView330(1, 0).Value)
     End Sub
 
+    ' The bill of works: a second section after one of two categories is 2, not 3; the last section, with no
+    ' section after it, is sorted whole.
+    <Fact>
+    Public Sub BillOfWorksNumbersAndSortsSections()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form200, g = f.DataGridView330, p = System.Drawing.Color.FromArgb(255, 192, 192)
+        g.Rows.Clear()
+        For Each n In {"Р1", "К1", "а", "К2", "б", "Р2", "д", "г", "в"} : g.Rows.Add("", n) : Next
+        For Each i In {0, 5} : g(0, i).Style.BackColor = p : g(1, i).Style.BackColor = p : Next
+        For Each i In {1, 3} : g(1, i).Style.BackColor = System.Drawing.Color.Yellow : Next
+        f.ToolStripMenuItem52.PerformClick()
+        Assert.Equal({"1", "1.1", "1.1.1", "1.2", "1.2.1", "2", "2.1", "2.2", "2.3"}, g.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)))
+        Answer("Yes|OK", 2)
+        f.ToolStripButton71.PerformClick()
+        Assert.Equal({"в", "г", "д"}, Enumerable.Range(6, 3).Select(Function(i) CStr(g(1, i).Value)))
+    End Sub
+
     ' Clicking a pole lists its main specification: the stand, then the positions with count and unit.
     <Fact>
     Public Sub PoleClickListsItsSpecification()
