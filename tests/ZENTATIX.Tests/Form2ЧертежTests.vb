@@ -95,6 +95,22 @@ Public Class Form2ЧертежTests
         Assert.Equal({"50х5|2", "63х6|2"}, Enumerable.Range(0, mk).Select(Function(i) m2(i, 2) & "|" & m2(i, 4)))
     End Sub
 
+    ' J11: answering No to the question of a new build keeps the list built before.
+    <Fact>
+    Public Sub ОтказОтПостроенияСохраняетСпецификацию()
+        Dim f As ZENTATIX.Form2
+        Using New Отвечать()
+            f = Линия()
+            f.ToolStripButton21.PerformClick()
+        End Using
+        Threading.Thread.Sleep(1000)
+        Using New Отвечать("^(No)$ mousemove --window %1 5 5 click 1")
+            f.ToolStripButton21.PerformClick()
+        End Using
+        Assert.Equal("84", Кол(f.DataGridView13, "СИП-2 3х50"))
+        f.Hide()
+    End Sub
+
     ' J12: the per-pole list has a column for each pole with its 3 insulators.
     <Fact>
     Public Sub ПоопорнаяСпецификацияПоЧертежу()
