@@ -111,6 +111,24 @@ Public Class Form2ЧертежTests
         f.Hide()
     End Sub
 
+    ' J11: the same wire of two makers (column 4) gives two rows: 80 m + 5 % = 84 m of Завод, 20 m + 5 % = 21 m of Завод2.
+    <Fact>
+    Public Sub ПроводДвухЗаводовРаздельно()
+        Dim ds = ZENTATIX.My.MyProject.Forms.Form1.Database1DataSet1
+        Using New Отвечать()
+            Dim f = Линия()
+            Строка(ds.Провода_Ункомтех, 1, "СИП-2", 2, "3х50", 4, "200", 5, "Провод самонесущий", 7, "Завод2", 16, "ГОСТ 3")
+            Try
+                f.DataGridView101.Rows.Add(True, "СИП-2 3х50", "20", "", "Завод2")
+                f.ToolStripButton38.PerformClick()
+                Assert.Equal({"84|Завод", "21|Завод2"}, Строки(f.DataGridView13).Where(Function(r) CStr(r.Cells(2).Value) = "СИП-2 3х50").Select(Function(r) r.Cells(5).Value & "|" & r.Cells(3).Value))
+            Finally
+                ds.Провода_Ункомтех.Rows.RemoveAt(ds.Провода_Ункомтех.Rows.Count - 1)
+            End Try
+            f.Hide()
+        End Using
+    End Sub
+
     ' J12: the per-pole list has a column for each pole with its 3 insulators.
     <Fact>
     Public Sub ПоопорнаяСпецификацияПоЧертежу()
