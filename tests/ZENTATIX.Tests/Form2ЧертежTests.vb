@@ -146,6 +146,24 @@ Public Class Form2ЧертежTests
         End Using
     End Sub
 
+    ' J12: a second stand type (СВ110-5 on pole 2) gets its own row in the per-pole list.
+    <Fact>
+    Public Sub ПоопорнаяВтораяСтойка()
+        Dim ds = ZENTATIX.My.MyProject.Forms.Form1.Database1DataSet1
+        Using New Отвечать()
+            Dim f = Линия()
+            Строка(ds._Стойка_ж_б, 1, "СВ110-5", 2, "Стойка железобетонная", 5, "1", 10, "Железобетонные элементы", 11, "Завод", 12, "ГОСТ 1")
+            Try
+                f.DataGridView100(4, 1).Value = "СВ110-5*Завод*1*шт."
+                f.ToolStripButton33.PerformClick()
+                Assert.Contains("СВ110-5", Строки(f.DataGridView130).Select(Function(r) CStr(r.Cells(2).Value)))
+            Finally
+                ds._Стойка_ж_б.Rows.RemoveAt(ds._Стойка_ж_б.Rows.Count - 1)
+            End Try
+            f.Hide()
+        End Using
+    End Sub
+
     ' J8: numbering by sections (pink) and categories (yellow): 1, 1.1, 1.1.1, 1.1.2, 2, 2.1.
     <Fact>
     Public Sub НумерацияРазделов()
