@@ -164,6 +164,28 @@ Public Class Form2ЧертежTests
         End Using
     End Sub
 
+    ' J12: wooden items with no mass in the catalogue (Траверса-1 on pole 2, Траверса-2 on pole 3) get their rows.
+    <Fact>
+    Public Sub ПоопорнаяДеревянныеБезМассы()
+        Dim ds = ZENTATIX.My.MyProject.Forms.Form1.Database1DataSet1
+        Using New Отвечать()
+            Dim f = Линия()
+            For Each n In {"Траверса-1", "Траверса-2"}
+                Строка(ds._Стойка_ж_б, 1, n, 2, "Траверса деревянная", 10, "Деревянные изделия", 11, "Завод", 12, "ГОСТ 4")
+            Next
+            Try
+                f.DataGridView100(4, 1).Value = "Траверса-1*Завод*1*шт."
+                f.DataGridView100(4, 2).Value = "Траверса-2*Завод*1*шт."
+                f.ToolStripButton33.PerformClick()
+                Dim имена = Строки(f.DataGridView130).Select(Function(r) CStr(r.Cells(2).Value))
+                Assert.Contains("Траверса-1", имена) : Assert.Contains("Траверса-2", имена)
+            Finally
+                ds._Стойка_ж_б.Rows.RemoveAt(ds._Стойка_ж_б.Rows.Count - 1) : ds._Стойка_ж_б.Rows.RemoveAt(ds._Стойка_ж_б.Rows.Count - 1)
+            End Try
+            f.Hide()
+        End Using
+    End Sub
+
     ' J8: numbering by sections (pink) and categories (yellow): 1, 1.1, 1.1.1, 1.1.2, 2, 2.1.
     <Fact>
     Public Sub НумерацияРазделов()
