@@ -65,6 +65,22 @@ Public Class Form2СтоимостьTests
         Assert.Equal(v, Лист())
     End Sub
 
+    ' A per-pole quantity with two commas empties the row's total (column 5), which the price sheet reads, instead of keeping the old one.
+    <Fact>
+    Public Sub ПоопорнаяСДвумяЗапятымиБезКоличества()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form2, g = f.DataGridView130
+        f.Show() : g.Rows.Clear()
+        For Each n In {"№1", "№2"} : g.Columns.Add("", n) : Next
+        Try
+            g.Rows.Add("1", "Провод", "СИП-2 3х50", "НИЛЕД", "м", "80", "", "", Nothing, "ГОСТ", "", Nothing, Nothing, "50", "30")
+            g.CurrentCell = g(13, 0)
+            g(13, 0).Value = "5,0,1"
+            Assert.Equal("", g(5, 0).Value)
+        Finally
+            g.Columns.RemoveAt(14) : g.Columns.RemoveAt(13)
+        End Try
+    End Sub
+
     ' J10: the preliminary list in Word's table (Спецификация.docx), one row a position; the same through Word to PDF.
     <Fact>
     Public Sub ПредварительнаяВWordИPdf()
