@@ -16,12 +16,12 @@ Public Class Form2МеханикаTests
 
     ' Line ВЛ-1 of two poles with wire СИП-2 3х50 (not in the catalogue) П10-1 (numbers 1, 2), span 400 drawing units at 1:100; pole 1 has a road crossing.
     ' Route section 1..2 is read in by ToolStripButton30.
-    Private Shared Function Участок(seen As List(Of String)) As ZENTATIX.Form2
+    Private Shared Function Участок(seen As List(Of String), Optional метка2 As String = "2\\PП10-1") As ZENTATIX.Form2
         Dim d = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName()) & ".dwg"
         Dim l As New List(Of String) From {"ZENTATIX-CAD 1", "CUSTOM" & vbTab & "Масштаб_ЛЭП_ПРО" & vbTab & "1:100"}
         For i = 1 To 2
             l.Add(String.Join(vbTab, "ENT", "M", "AcDbBlockReference", "Handle=A" & i, "Name=Блок_Опора_Нилед", "EffectiveName=Блок_Опора_Нилед", "Layer=ВЛ-1"))
-            For Each a In {"СИП-2 3х50", i & "\\PП10-1", "ВЛ 0,4 кВ", CStr(i + 4), "", "", "Магистральная линия", "Крюк*КН-16", "", "", "", "", "", "", If(i = 1, "3*Автодорога*1*2*3*4*5*6", "0")}
+            For Each a In {"СИП-2 3х50", If(i = 2, метка2, i & "\\PП10-1"), "ВЛ 0,4 кВ", CStr(i + 4), "", "", "Магистральная линия", "Крюк*КН-16", "", "", "", "", "", "", If(i = 1, "3*Автодорога*1*2*3*4*5*6", "0")}
                 l.Add("ATT" & vbTab & "TextString=" & a)
             Next
             l.Add("DYN" & vbTab & "L" & vbTab & "#400")
@@ -50,6 +50,16 @@ Public Class Form2МеханикаTests
         Assert.Equal({"5", "6", "40", "ВЛ 0,4 кВ", "П10-1", "8", "8", "Автодорога", "1"},
                      {f.TextBox26.Text, f.TextBox27.Text, f.TextBox32.Text, f.ComboBox11.Text, f.ComboBox30.Text, f.TextBox20.Text, f.TextBox28.Text, f.ComboBox28.Text, f.TextBox47.Text})
         Assert.Equal({"СИП-2 3х50", "1", "Провод СИП (1 шт.)"}, {f.DataGridView8(0, 0).Value, f.DataGridView8(3, 0).Value, f.DataGridView8.Columns(0).HeaderText})
+    End Sub
+
+    ' An end pole whose number carries a width code ({\W…;…}) is found as the start pole is: its mark and height are read.
+    <Fact>
+    Public Sub EndPoleNumberWithWidthCode()
+        Dim seen As New List(Of String)
+        ZENTATIX.My.MyProject.Forms.Form2.TextBox27.Text = "" : ZENTATIX.My.MyProject.Forms.Form2.TextBox28.Text = ""
+        Dim f = Участок(seen, "{\\W0.8;2}\\PП10-1")
+        Assert.Equal("Команда выполнена УСПЕШНО!!!", seen.Last())
+        Assert.Equal({"6", "8"}, {f.TextBox27.Text, f.TextBox28.Text})
     End Sub
 
     ' J16: after РАСЧЕТ of the span read in, the road of pole 1 (ComboBox28) and a 0,4 kV line chosen in ComboBox32,
