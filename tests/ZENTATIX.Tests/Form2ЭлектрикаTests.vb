@@ -78,6 +78,25 @@ Public Class Form2ЭлектрикаTests
         f.Hide()
     End Sub
 
+    ' The same two circuits with circuit 1 on a two-wire type (СИП-1 2х16, type 2): circuit 2 keeps its three-phase
+    ' current at span 2, 40000/(√3·400·0,9) = 64,15 A.
+    <Fact>
+    Public Sub CircuitAfterTwoWireCircuitKeepsItsCurrent()
+        Dim t = ZENTATIX.My.MyProject.Forms.Form1.Database1DataSet1.Провода_Ункомтех
+        If t.Select("СИП = 'СИП-1'").Length = 0 Then
+            Dim r = t.NewRow() : r(1) = "СИП-1" : r(2) = "2х16" : r(21) = "2" : t.Rows.Add(r)
+        End If
+        Dim f = Line("5")
+        f.ComboBox8.Text = "2" : f.Button3.PerformClick()
+        AddLoad(f, 2, "40")
+        f.DataGridView1(12, 0).Value = "Iн=5"
+        f.ComboBox8.Text = "Все" : f.Button3.PerformClick()
+        f.koff = 1 : f.DataGridView1(4, 1).Value = "СИП-1 2х16" : f.koff = 0
+        Calculate(f)
+        Assert.Equal("64,15", f.DataGridView1(11, 5).Value)
+        f.Hide()
+    End Sub
+
     ' The calculation of one circuit saved into Электрический расчет.docx (ToolStripButton32) holds
     ' its values in tables 1 and 3 and the bookmarks, and loads back into the table (ToolStripButton37).
     <Fact>
