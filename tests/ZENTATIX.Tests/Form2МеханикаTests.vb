@@ -89,6 +89,22 @@ Public Class Form2МеханикаTests
         For Each x In Application.OpenForms.OfType(Of ZENTATIX.ToastForm).ToList() : x.Dispose() : Next
     End Sub
 
+    ' The row «Ветер (без гололёда)» of the РАСЧЕТ's results gives the wind temperature (TextBox15), not the ice one (TextBox34).
+    <Fact>
+    Public Sub WindRowGivesWindTemperature()
+        Dim seen As New List(Of String), f = Участок(seen)
+        f.DataGridView8.Rows.Clear() : f.DOBPROVOD("АС 50/8", True, "1")
+        GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.DataGridView8, {New DataGridViewCellEventArgs(2, 0)})
+        f.DataGridView50.Rows.Clear() : f.DataGridView50.Rows.Add("1", "0", "300", "1")
+        МеханикаTests.АС50(f.DataGridView9, f.DataGridView14)
+        f.TextBox1.Text = "40" : f.TextBox2.Text = "-50" : f.TextBox3.Text = "10" : f.TextBox34.Text = "-5" : f.TextBox15.Text = "-10"
+        f.TextBox4.Text = "25" : f.TextBox5.Text = "500" : f.TextBox6.Text = "10" : f.ComboBox1.SelectedIndex = 1
+        Dim t = Да(seen)
+        f.ToolStripButton28.PerformClick()
+        t.Stop()
+        Assert.Equal({"Ветер (без гололёда)", "-10"}, {f.DataGridView12(0, 5).Value, f.DataGridView12(1, 5).Value})
+    End Sub
+
     ' One wire on a pole 10 m above ground (hooks at 8 m), span 50 m, wind 500 Па, ice 10 mm, terrain A.
     Private Shared Function Опора() As ZENTATIX.Form2
         Dim f = ZENTATIX.My.MyProject.Forms.Form2
