@@ -162,6 +162,25 @@ Public Class БазаДанныхTests
             AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
         End Try
     End Sub
+    ' A pole opened from the list's column 7 has each stored wire name, none in the catalogue, in its own row's list.
+    <Fact>
+    Public Sub ОпораИзСпискаДержитСвоиПровода()
+        Dim own = База(П1, О1.Replace("'П1', 'ОП')", "'', 'ОП')"), "UPDATE Опора SET Провод = 'A*1*2*B*3*4^C*5*6*D*7*8'", "INSERT INTO [Провода Ункомтех] (Номер, СИП) VALUES (1, 'СИП-2')")
+        Try
+            Form1Из(own)
+            Dim f = ZENTATIX.My.MyProject.Forms.База_данных
+            f.Show()
+            f.CheckBox1.Checked = True
+            GetType(DataGridView).GetMethod("OnCellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.DataGridView10, {New DataGridViewCellEventArgs(7, 0)})
+            For Each g In {f.DataGridView100, f.DataGridView200}
+                Assert.Equal(2, g.RowCount)
+                Assert.True(CType(g(0, 1), DataGridViewComboBoxCell).Items.Contains(g(0, 1).Value))
+            Next
+            f.Close()
+        Finally
+            AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
+        End Try
+    End Sub
     ' "Общие настройки" merges another DatabaseLEPPRO.db: its new project (status 1) is added to the local base with status 2.
     <Fact>
     Public Sub НастройкиДобавляютПроектИзДругойБазы()
