@@ -181,6 +181,20 @@ Public Class БазаДанныхTests
             AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
         End Try
     End Sub
+    ' The same for a pole chosen from its project's list.
+    <Fact>
+    Public Sub ОпораПроектаДержитСвоиПровода()
+        Dim f = Опора(База(П1, О1, "UPDATE Опора SET Провод = 'A*1*2*B*3*4^C*5*6*D*7*8'", "INSERT INTO [Провода Ункомтех] (Номер, СИП) VALUES (1, 'СИП-2')"))
+        Try
+            For Each g In {f.DataGridView100, f.DataGridView200}
+                Assert.Equal(2, g.RowCount)
+                Assert.True(CType(g(0, 1), DataGridViewComboBoxCell).Items.Contains(g(0, 1).Value))
+            Next
+            f.Close()
+        Finally
+            AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
+        End Try
+    End Sub
     ' "Общие настройки" merges another DatabaseLEPPRO.db: its new project (status 1) is added to the local base with status 2.
     <Fact>
     Public Sub НастройкиДобавляютПроектИзДругойБазы()
