@@ -41,6 +41,20 @@ Public Class РедакторTests
         End Using
     End Sub
 
+    ' Refreshing after the first two poles were erased from the drawing drops both their rows.
+    <Fact>
+    Public Sub СтёртыеОпорыУходятИзСписка()
+        Using New Отвечать()
+            Dim r = Загрузить()
+            Dim m = CreateObject("AutoCAD.Application").ActiveDocument
+            For i = 0 To 1 : m.HandleToObject(r.DataGridView1(0, i).Value).Delete() : Next
+            r.ToolStripButton13.PerformClick()
+            ZENTATIX.trd.Join(10000)
+            Assert.Equal({"3"}, r.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(x) CStr(x.Cells(3).Value)))
+            r.Hide()
+        End Using
+    End Sub
+
     ' A pole's type changed in the grid and written back ("1. ВСЕ") changes that block's attribute; each block stays on
     ' its line's layer.
     <Fact>
