@@ -73,6 +73,20 @@ Public Class РедакторTests
         End Using
     End Sub
 
+    ' With 0 in the pole-range box (filter off), written blocks still go to their row's layer.
+    <Fact>
+    Public Sub БлокиОстаютсяНаСлоеСтроки()
+        Using New Отвечать()
+            Dim r = Загрузить()
+            r.TextBox1.Text = "0"
+            r.ToolStripMenuItem41.PerformClick()
+            ZENTATIX.trd.Join(10000)
+            Dim m = CreateObject("AutoCAD.Application").ActiveDocument
+            Assert.All(CType(m.ModelSpace, IEnumerable).Cast(Of Object).Where(Function(o) o.ObjectName = "AcDbBlockReference"), Sub(o) Assert.Equal("ВЛ-1", o.Layer))
+            r.Hide()
+        End Using
+    End Sub
+
     ' Sorting by number puts the rows in pole order; renumbering numbers the ticked rows on from the box.
     <Fact>
     Public Sub СортировкаИНумерация()
