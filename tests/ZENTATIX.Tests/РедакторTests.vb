@@ -87,6 +87,23 @@ Public Class РедакторTests
         End Using
     End Sub
 
+    ' Saving only the edited third row puts its block on the row's layer and resets that row's modification columns.
+    <Fact>
+    Public Sub ИзменённаяСтрокаСохраняется()
+        Using New Отвечать()
+            Dim r = Загрузить()
+            r.TextBox1.Text = "0"
+            r.DataGridView1(28, 2).Value = "1"
+            r.DataGridView1(10, 2).Value = "П10-2"
+            Dim h = r.DataGridView1(0, 2).Value
+            r.ToolStripMenuItem42.PerformClick()
+            ZENTATIX.trd.Join(10000)
+            Assert.Equal("ВЛ-1", CStr(CreateObject("AutoCAD.Application").ActiveDocument.HandleToObject(h).Layer))
+            Assert.Equal({"0", CStr(r.DataGridView1(12, 2).Value)}, {CStr(r.DataGridView1(28, 2).Value), CStr(r.DataGridView1(29, 2).Value)})
+            r.Hide()
+        End Using
+    End Sub
+
     ' Sorting by number puts the rows in pole order; renumbering numbers the ticked rows on from the box.
     <Fact>
     Public Sub СортировкаИНумерация()
