@@ -195,6 +195,20 @@ Public Class БазаДанныхTests
             AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
         End Try
     End Sub
+    ' Clearing the post length of a single-length layout stores 0 for that post, not the length typed before.
+    <Fact>
+    Public Sub ПустаяДлинаСтойкиЗаписываетсяНулём()
+        Dim f = Опора(База(П1, О1))
+        Try
+            f.ComboBox2.SelectedIndex = 3
+            f.TextBox32.Text = "5"
+            f.TextBox32.Text = ""
+            Assert.Equal("0", f.stoica.Split("*"c)(4))
+            f.Close()
+        Finally
+            AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
+        End Try
+    End Sub
     ' "Общие настройки" merges another DatabaseLEPPRO.db: its new project (status 1) is added to the local base with status 2.
     <Fact>
     Public Sub НастройкиДобавляютПроектИзДругойБазы()
