@@ -75,6 +75,28 @@ Public Class Form2ПрофильTests
         Assert.Contains("CUSTOM" & vbTab & "Точка отсчета" & vbTab & " 95.00", s)
     End Sub
 
+    ' J17 rule: at vertical scale 1:200 the communication stands on the ground at 40 m (100 → 102 over 50 m: 101,6 m),
+    ' so its symbol is (110 − 101,6) / 2 = 4,2 drawing units high.
+    <Fact>
+    Public Sub ПрофильПролетаМасштаб200()
+        Dim dir = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Directory.CreateDirectory(dir)
+        Using New Отвечать(Ответы)
+            НовыйЧертеж()
+            Dim f = ZENTATIX.My.MyProject.Forms.Form2
+            f.Show() : Wait(Function() Not f.BackgroundWorker1.IsBusy)
+            f.TextBox44.Text = "5" : f.TextBox20.Text = "0" : f.TextBox28.Text = "0" : f.TextBox26.Text = "100" : f.TextBox27.Text = "102"
+            f.TextBox32.Text = "50" : f.TextBox45.Text = "ВЛ-1" : f.TextBox30.Text = "1" : f.TextBox31.Text = "2" : f.ComboBox27.SelectedIndex = 1
+            f.ComboBox32.Items.Add("Кабель связи") : f.ComboBox32.SelectedIndex = 0 : f.TextBox56.Text = "40" : f.TextBox55.Text = "110"
+            f.SaveFileDialog1.InitialDirectory = dir
+            Click(f.Button19)
+            Wait(Function() Directory.GetFiles(dir).Length > 0)
+        End Using
+        Dim s = File.ReadAllLines(Directory.GetFiles(dir).Single()).SkipWhile(Function(l) Not l.Contains("EffectiveName=Коммуникация" & vbTab))
+        Dim v = s.First(Function(l) l.StartsWith("DYN" & vbTab & "Свойство0" & vbTab)).Split(vbTab)(2).Substring(1)
+        Assert.Equal(4.2, Double.Parse(v, Globalization.CultureInfo.InvariantCulture), 6)
+    End Sub
+
     ' J17 rule: on the ground drawn by Button20 (Построение) and a communication inserted by Button22 under a wire,
     ' Button23 dimensions the least clearance to each: ground 14 − 5 = 9 m, communication 14 − (5 + 7) = 2 m.
     <Fact>
