@@ -125,6 +125,28 @@ Public Class Form2ПрофильTests
         End Using
     End Sub
 
+    ' J17 rule: with no ground drawn, a communication past the wire's end (x 60) and one under it (x 30, top 5 + 7):
+    ' the second is still found and dimensioned, 14 − 12 = 2 m.
+    <Fact>
+    Public Sub ГабаритБезЗемли()
+        Using New Отвечать(Ответы)
+            НовыйЧертеж(File.ReadAllLines(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Файлы", "Профиль ВЛ.dwg")).Skip(1).ToArray())
+            Dim f = ZENTATIX.My.MyProject.Forms.Form2
+            f.Show() : Wait(Function() Not f.BackgroundWorker1.IsBusy)
+            Dim d = CreateObject("AutoCAD.Application").ActiveDocument
+            Dim w = d.ModelSpace.AddPolyline(New Double() {5, 15, 0, 30, 14, 0, 55, 20, 0})
+            d.Layers.Add("Профиль ВЛ_Провод") : w.Layer = "Профиль ВЛ_Провод"
+            For Each x In {60.0, 30.0}
+                d.ModelSpace.InsertBlock(New Double() {x, 5, 0}, "Коммуникация").GetDynamicBlockProperties()(0).Value = 7.0
+            Next
+            Picks(CStr(w.Handle))
+            Click(f.Button23)
+            Dim t = Path.GetTempFileName() : d.SaveAs(t)
+            Dim h = File.ReadAllLines(t).Where(Function(l) l.Contains("AcDbRotatedDimension")).Select(Function(l) Text.RegularExpressions.Regex.Match(l, "ExtLine1Point=\[[^\]]*\]").Value)
+            Assert.Equal({"ExtLine1Point=[30,12,0]"}, h)
+        End Using
+    End Sub
+
     ' J17 rule: a communication on a pole (RadioButton7) goes into the profile open now, 25 m from its first pole,
     ' (bottom 3 − datum 0) high, though Form2 was loaded on another drawing.
     <Fact>
