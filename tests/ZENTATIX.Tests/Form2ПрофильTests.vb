@@ -167,6 +167,27 @@ Public Class Form2ПрофильTests
         End Using
     End Sub
 
+    ' J17 rule: a communication on the ground of a profile at vertical scale 2 (Масштаб 2, datum 0), 25 m from its
+    ' first pole: the ground there is y 5 (10 m), so a top at 12 m gives a symbol (12 − 0) / 2 − 5 = 1 high.
+    <Fact>
+    Public Sub КоммуникацияНаЗемлеВМасштабе()
+        Using New Отвечать(Ответы)
+            НовыйЧертеж(File.ReadAllLines(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Файлы", "Профиль ВЛ.dwg")).Skip(1).ToArray())
+            Dim f = ZENTATIX.My.MyProject.Forms.Form2
+            f.Show() : Wait(Function() Not f.BackgroundWorker1.IsBusy)
+            Dim d = CreateObject("AutoCAD.Application").ActiveDocument
+            d.SummaryInfo.SetCustomByKey("Масштаб", "2")
+            d.ModelSpace.InsertBlock(New Double() {5, 0, 0}, "Опора ВЛ")
+            Dim g = d.ModelSpace.AddLine(New Double() {5, 0, 0}, New Double() {55, 10, 0})
+            d.Layers.Add("Профиль ВЛ_Черные отметки") : g.Layer = "Профиль ВЛ_Черные отметки"
+            f.ComboBox32.Items.Add("Кабель связи") : f.ComboBox32.SelectedIndex = 0
+            f.TextBox56.Text = "25" : f.TextBox55.Text = "12"
+            Click(f.Button22)
+            Dim c = CType(d.ModelSpace, IEnumerable).Cast(Of Object).Single(Function(x) x.ObjectName = "AcDbBlockReference" AndAlso x.EffectiveName = "Коммуникация")
+            Assert.Equal({30.0, 5.0, 1.0}, {CDbl(c.InsertionPoint(0)), CDbl(c.InsertionPoint(1)), CDbl(c.GetDynamicBlockProperties()(0).Value)})
+        End Using
+    End Sub
+
     ' J18: earthing of separate electrodes: rods 3 m Ø14 mm at 0,7 m in soil of 100 Ом·м, strip 10 m × 50 mm, Rн 10 Ом.
     ' By hand: tc = 2,2; Rв = 0,366·100·(lg(6/0,014) + ½·lg(11,8/5,8))/3 = 33,99 Ом;
     ' 5 rods (5·0,7·10 > 33,99), ηг 0,77: Rг = 0,366·100·lg(2·10²/(0,7·0,05))/(10·0,77) = 17,86 Ом.
