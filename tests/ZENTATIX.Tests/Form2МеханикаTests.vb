@@ -141,6 +141,23 @@ Public Class Form2МеханикаTests
         Assert.Empty(f.ComboBox17.Items)
     End Sub
 
+    ' A non-typical project (PROEKT 3) with the СИП wire ticked and a bare АС as wire 2: each point takes the
+    ' reliability factor of its own wire, under ice 1,2 for the АС, not the ticked СИП's 1,1.
+    <Fact>
+    Public Sub EachWireItsReliabilityFactor()
+        Dim f = Опора(), seen As New List(Of String), p = GetType(ZENTATIX.Form2).GetField("PROEKT", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        f.DOBPROVOD("АС 50/8", False, "2") : f.MASPROVOD(1) = f.MASPROVOD(0) : f.DataGridView50.Rows.Add("2", "0", "600", "2")
+        Dim was = p.GetValue(f), t = Да(seen)
+        Try
+            p.SetValue(f, 3) : f.rr = 0
+            f.ToolStripButton8.PerformClick()
+            f.ComboBox15.SelectedIndex = 1
+            Assert.Equal("1,2", f.Label102.Text.Split({" · "}, StringSplitOptions.None)(3))
+        Finally
+            t.Stop() : p.SetValue(f, was)
+        End Try
+    End Sub
+
     ' A fitting chosen from the catalogue gives its load as the rating compared with.
     <Fact>
     Public Sub FittingGivesItsRating()
