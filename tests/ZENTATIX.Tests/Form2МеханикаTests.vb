@@ -158,6 +158,17 @@ Public Class Form2МеханикаTests
         End Try
     End Sub
 
+    ' An empty hook height (TextBox20) gives no attachment point to load: the check stops with a message, not a pass.
+    <Fact>
+    Public Sub EmptyHookHeightStopsTheCheck()
+        Dim f = Опора(), seen As New List(Of String)
+        f.TextBox20.Text = ""
+        Dim t = Да(seen)
+        f.ToolStripButton8.PerformClick()
+        t.Stop()
+        Assert.Equal({"Неверные данные провода или точек подвеса!!!"}, seen)
+    End Sub
+
     ' A fitting chosen from the catalogue gives its load as the rating compared with.
     <Fact>
     Public Sub FittingGivesItsRating()
