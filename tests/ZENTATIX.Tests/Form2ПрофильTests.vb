@@ -97,6 +97,25 @@ Public Class Form2ПрофильTests
         Assert.Equal(4.2, Double.Parse(v, Globalization.CultureInfo.InvariantCulture), 6)
     End Sub
 
+    ' J17 rule: an empty margin (TextBox44) stops Button19 with a message; the template it opened is closed, nothing saved.
+    <Fact>
+    Public Sub ПрофильБезЗапаса()
+        Dim dir = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Directory.CreateDirectory(dir)
+        Using New Отвечать(Ответы)
+            НовыйЧертеж()
+            Dim f = ZENTATIX.My.MyProject.Forms.Form2
+            f.Show() : Wait(Function() Not f.BackgroundWorker1.IsBusy)
+            f.TextBox44.Text = "" : f.TextBox20.Text = "0" : f.TextBox28.Text = "0" : f.TextBox26.Text = "100" : f.TextBox27.Text = "102"
+            f.TextBox32.Text = "50" : f.TextBox45.Text = "ВЛ-1" : f.TextBox30.Text = "1" : f.TextBox31.Text = "2"
+            f.SaveFileDialog1.InitialDirectory = dir
+            Dim docs = CreateObject("AutoCAD.Application").Documents, n = docs.Count
+            Click(f.Button19)
+            Assert.Equal(n, docs.Count)
+        End Using
+        Assert.Empty(Directory.GetFiles(dir))
+    End Sub
+
     ' J17 rule: on the ground drawn by Button20 (Построение) and a communication inserted by Button22 under a wire,
     ' Button23 dimensions the least clearance to each: ground 14 − 5 = 9 m, communication 14 − (5 + 7) = 2 m.
     <Fact>
