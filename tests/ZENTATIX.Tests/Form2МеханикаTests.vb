@@ -191,6 +191,27 @@ Public Class Form2МеханикаTests
         Assert.Equal(1, f.rr)
     End Sub
 
+    ' Twelve rows of one wire and twelve free points of its kind: naming the wire of row 0 renumbers the phases,
+    ' each of 1 to 12 once (the placed 10 and 11 do not hide wires 0 and 1).
+    <Fact>
+    Public Sub TwelveWiresEachPhaseOnce()
+        Dim f = Опора(), c = ZENTATIX.My.MyProject.Forms.Form1.Database1DataSet1.Провода_Ункомтех, r = c.NewRow()
+        For Each k In {3, 8, 11, 15, 18, 19, 20, 23, 24} : r(k) = "1" : Next
+        r(1) = "АС" : r(2) = "50/8" : r(4) = "600" : r(21) = "0" : c.Rows.Add(r)
+        Try
+            f.DataGridView8.Rows.Clear() : f.DataGridView50.Rows.Clear()
+            For k = 0 To 11
+                f.DOBPROVOD("АС 50/8", k = 0) : f.MASPROVOD(k) = "600^1^1^1^1^1^1^1^1^1^1^1^^^0^АС"
+                f.DataGridView50.Rows.Add("АС", CStr(100 * k + 100), "300", "")
+            Next
+            f.rr = 0 : f.colum = 0
+            GetType(ZENTATIX.Form2).GetMethod("DataGridView8_CurrentCellDirtyStateChanged", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f.DataGridView8, EventArgs.Empty})
+            Assert.Equal(Enumerable.Range(1, 12).Select(Function(x) CStr(x)), f.DataGridView50.Rows.Cast(Of DataGridViewRow).Select(Function(x) CStr(x.Cells(3).Value)).OrderBy(Function(x) Val(x)))
+        Finally
+            c.Rows.Remove(r)
+        End Try
+    End Sub
+
     ' Button8–18 swap TabControl4's pages; the electrical Button1 and the drawing-list Button4 stay on the window.
     <Fact>
     Public Sub PagePickKeepsOtherAreas()
