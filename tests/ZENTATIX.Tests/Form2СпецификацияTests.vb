@@ -83,6 +83,14 @@ Public Class Form2СпецификацияTests
         Assert.Contains("2.1|СВ95-3|5", List(f))
     End Sub
 
+    ' A stand whose catalogue mass is a database null is still listed.
+    <Fact>
+    Public Sub StandWithNullMassIsListed()
+        Dim f = Project("5")
+        ZENTATIX.My.MyProject.Forms.Form1.Database1DataSet1._Стойка_ж_б.Rows(0)(5) = DBNull.Value
+        Assert.Contains("2.1|СВ95-3|5", List(f))
+    End Sub
+
     ' Without category headers (SORT3 "0") each category lists only its own positions.
     <Fact>
     Public Sub CategoriesWithoutHeadersListOnlyTheirOwn()
