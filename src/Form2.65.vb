@@ -64,7 +64,7 @@ Partial Public Class Form2
                             ' GetObject attaches to an Excel that is already running. Only when
                             ' none is running is a new one created, and ttt = 1 records that this
                             ' method started it.
-                            oExcel = GetObject("Excel.Application")
+                            oExcel = GetObject(, "Excel.Application")
                         Catch ex As Exception
                             oExcel = CreateObject("Excel.Application")
                             ttt = 1
@@ -77,7 +77,7 @@ Partial Public Class Form2
 
                         If System.IO.File.Exists(Application.StartupPath & "\Файлы\Спецификация.xlsx") Then
                             Try
-                                oExcel = GetObject("Excel.Application")
+                                oExcel = GetObject(, "Excel.Application")
                             Catch ex As Exception
                                 oExcel = CreateObject("Excel.Application")
                                 ttt = 1
@@ -199,7 +199,7 @@ Partial Public Class Form2
                 Try
                     If System.IO.File.Exists(put & "Спецификация.xlsx") Then
                         Try
-                            oExcel = GetObject("Excel.Application")
+                            oExcel = GetObject(, "Excel.Application")
                         Catch ex As Exception
                             oExcel = CreateObject("Excel.Application")
                             ttt = 1
@@ -209,7 +209,7 @@ Partial Public Class Form2
 
                         If System.IO.File.Exists(Application.StartupPath & "\Файлы\Спецификация.xlsx") Then
                             Try
-                                oExcel = GetObject("Excel.Application")
+                                oExcel = GetObject(, "Excel.Application")
                             Catch ex As Exception
                                 oExcel = CreateObject("Excel.Application")
                                 ttt = 1
@@ -319,7 +319,7 @@ Partial Public Class Form2
                 Try
                     If System.IO.File.Exists(put & "Спецификация.xlsx") Then
                         Try
-                            oExcel = GetObject("Excel.Application")
+                            oExcel = GetObject(, "Excel.Application")
                         Catch ex As Exception
                             oExcel = CreateObject("Excel.Application")
                             ttt = 1
@@ -329,7 +329,7 @@ Partial Public Class Form2
 
                         If System.IO.File.Exists(Application.StartupPath & "\Файлы\Спецификация.xlsx") Then
                             Try
-                                oExcel = GetObject("Excel.Application")
+                                oExcel = GetObject(, "Excel.Application")
                             Catch ex As Exception
                                 oExcel = CreateObject("Excel.Application")
                                 ttt = 1
