@@ -262,6 +262,23 @@ Public Class СовместнаяTests
         Assert.Equal("Прокладка провода/кабеля:", f.DataGridView330(1, 0).Value)
     End Sub
 
+    ' A count that is no number, written into a row other than the current one (as a paste over several rows
+    ' does), empties column 5 of its own row, not of the current row.
+    <Fact>
+    Public Sub BadCountEmptiesItsOwnRowTotal()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form200
+        f.Show() : f.Hide()
+        Project(f)
+        f.DataGridView2(2, 1).Value = "10"
+        Answer()
+        f.ToolStripButton72.PerformClick()
+        Dim g = f.DataGridView500, c = g.ColumnCount - 1
+        Dim b = g.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Index > 0 AndAlso Convert.ToString(r.Cells(5).Value) <> "" AndAlso Convert.ToString(r.Cells(c).Value) <> "").Index
+        g.CurrentCell = g(c, 0)
+        g(c, b).Value = "x"
+        Assert.Equal({"10", ""}, {CStr(g(c, 0).Value), CStr(g(5, b).Value)})
+    End Sub
+
     ' The bill of works: a second section after one of two categories is 2, not 3; the last section, with no
     ' section after it, is sorted whole.
     <Fact>
