@@ -62,20 +62,27 @@ Public Class Form2МеханикаTests
         Assert.Equal({"6", "8"}, {f.TextBox27.Text, f.TextBox28.Text})
     End Sub
 
+    ' РАСЧЕТ (ToolStripButton28) of the span read in, with one АС 50/8 wire, wind temperature ветер (TextBox15);
+    ' the timer that answers its messages is returned running.
+    Private Shared Function Рассчитать(f As ZENTATIX.Form2, seen As List(Of String), ветер As String) As Timer
+        f.DataGridView8.Rows.Clear() : f.DOBPROVOD("АС 50/8", True, "1")
+        GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.DataGridView8, {New DataGridViewCellEventArgs(2, 0)})
+        f.DataGridView50.Rows.Clear() : f.DataGridView50.Rows.Add("1", "0", "300", "1")
+        МеханикаTests.АС50(f.DataGridView9, f.DataGridView14)
+        f.TextBox1.Text = "40" : f.TextBox2.Text = "-50" : f.TextBox3.Text = "10" : f.TextBox34.Text = "-5" : f.TextBox15.Text = ветер
+        f.TextBox4.Text = "25" : f.TextBox5.Text = "500" : f.TextBox6.Text = "10" : f.ComboBox1.SelectedIndex = 1
+        Dim t = Да(seen)
+        f.ToolStripButton28.PerformClick()
+        Return t
+    End Function
+
     ' J16: after РАСЧЕТ of the span read in, the road of pole 1 (ComboBox28) and a 0,4 kV line chosen in ComboBox32,
     ' 1 m high at 2 m from pole 1, have their clearances; Button24 saves both into attribute 14 of pole 1.
     <Fact>
     Public Sub CrossingSavedToThePole()
         Dim seen As New List(Of String), f = Участок(seen)
         f.ComboBox29.SelectedIndex = 0 : f.ComboBox32.SelectedIndex = 0 : f.TextBox55.Text = "1" : f.TextBox56.Text = "2"
-        f.DataGridView8.Rows.Clear() : f.DOBPROVOD("АС 50/8", True, "1")
-        GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.DataGridView8, {New DataGridViewCellEventArgs(2, 0)})
-        f.DataGridView50.Rows.Clear() : f.DataGridView50.Rows.Add("1", "0", "300", "1")
-        МеханикаTests.АС50(f.DataGridView9, f.DataGridView14)
-        f.TextBox1.Text = "40" : f.TextBox2.Text = "-50" : f.TextBox3.Text = "10" : f.TextBox34.Text = "-5" : f.TextBox15.Text = "-5"
-        f.TextBox4.Text = "25" : f.TextBox5.Text = "500" : f.TextBox6.Text = "10" : f.ComboBox1.SelectedIndex = 1
-        Dim t = Да(seen)
-        f.ToolStripButton28.PerformClick()
+        Dim t = Рассчитать(f, seen, "-5")
         ' The window is not shown, so the button is clicked as a click would (PerformClick needs it visible).
         GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.Button24, {EventArgs.Empty})
         t.Stop()
@@ -93,15 +100,7 @@ Public Class Form2МеханикаTests
     <Fact>
     Public Sub WindRowGivesWindTemperature()
         Dim seen As New List(Of String), f = Участок(seen)
-        f.DataGridView8.Rows.Clear() : f.DOBPROVOD("АС 50/8", True, "1")
-        GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.DataGridView8, {New DataGridViewCellEventArgs(2, 0)})
-        f.DataGridView50.Rows.Clear() : f.DataGridView50.Rows.Add("1", "0", "300", "1")
-        МеханикаTests.АС50(f.DataGridView9, f.DataGridView14)
-        f.TextBox1.Text = "40" : f.TextBox2.Text = "-50" : f.TextBox3.Text = "10" : f.TextBox34.Text = "-5" : f.TextBox15.Text = "-10"
-        f.TextBox4.Text = "25" : f.TextBox5.Text = "500" : f.TextBox6.Text = "10" : f.ComboBox1.SelectedIndex = 1
-        Dim t = Да(seen)
-        f.ToolStripButton28.PerformClick()
-        t.Stop()
+        Рассчитать(f, seen, "-10").Stop()
         Assert.Equal({"Ветер (без гололёда)", "-10"}, {f.DataGridView12(0, 5).Value, f.DataGridView12(1, 5).Value})
     End Sub
 

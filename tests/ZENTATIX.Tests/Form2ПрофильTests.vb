@@ -33,6 +33,20 @@ Public Class Form2ПрофильTests
         GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(b, {EventArgs.Empty})
     End Sub
 
+    ' Form2 on a new drawing with the span of Button19: poles 1 and 2 of ВЛ-1, 50 m from mark 100 to 102, margin запас;
+    ' the profile is saved into a new folder, which is returned.
+    Private Shared Function Пролет(запас As String) As String
+        Dim dir = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Directory.CreateDirectory(dir)
+        НовыйЧертеж()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form2
+        f.Show() : Wait(Function() Not f.BackgroundWorker1.IsBusy)
+        f.TextBox44.Text = запас : f.TextBox20.Text = "0" : f.TextBox28.Text = "0" : f.TextBox26.Text = "100" : f.TextBox27.Text = "102"
+        f.TextBox32.Text = "50" : f.TextBox45.Text = "ВЛ-1" : f.TextBox30.Text = "1" : f.TextBox31.Text = "2"
+        f.SaveFileDialog1.InitialDirectory = dir
+        Return dir
+    End Function
+
     ' J1: the lines of the drawing fill the line lists at load, and «Обновить файл» reads a line drawn later.
     <Fact>
     Public Sub ЛинииЧертежа()
@@ -53,17 +67,12 @@ Public Class Form2ПрофильTests
     ' J17: Button19 draws the span from Профиль ВЛ.dwg with a road crossing and a communication, and saves it.
     <Fact>
     Public Sub ПрофильПролета()
-        Dim dir = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
-        Directory.CreateDirectory(dir)
+        Dim dir As String = Nothing
         Using New Отвечать(Ответы)
-            НовыйЧертеж()
+            dir = Пролет("5")
             Dim f = ZENTATIX.My.MyProject.Forms.Form2
-            f.Show() : Wait(Function() Not f.BackgroundWorker1.IsBusy)
-            f.TextBox44.Text = "5" : f.TextBox20.Text = "0" : f.TextBox28.Text = "0" : f.TextBox26.Text = "100" : f.TextBox27.Text = "102"
-            f.TextBox32.Text = "50" : f.TextBox45.Text = "ВЛ-1" : f.TextBox30.Text = "1" : f.TextBox31.Text = "2"
             f.ComboBox28.Text = "Автодорога" : f.TextBox47.Text = "101" : f.TextBox48.Text = "20" : f.TextBox52.Text = "10"
             f.ComboBox32.Items.Add("Кабель связи") : f.ComboBox32.SelectedIndex = 0 : f.TextBox56.Text = "40" : f.TextBox55.Text = "110"
-            f.SaveFileDialog1.InitialDirectory = dir
             Click(f.Button19)
             Wait(Function() Directory.GetFiles(dir).Length > 0)
         End Using
@@ -79,16 +88,12 @@ Public Class Form2ПрофильTests
     ' so its symbol is (110 − 101,6) / 2 = 4,2 drawing units high.
     <Fact>
     Public Sub ПрофильПролетаМасштаб200()
-        Dim dir = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
-        Directory.CreateDirectory(dir)
+        Dim dir As String = Nothing
         Using New Отвечать(Ответы)
-            НовыйЧертеж()
+            dir = Пролет("5")
             Dim f = ZENTATIX.My.MyProject.Forms.Form2
-            f.Show() : Wait(Function() Not f.BackgroundWorker1.IsBusy)
-            f.TextBox44.Text = "5" : f.TextBox20.Text = "0" : f.TextBox28.Text = "0" : f.TextBox26.Text = "100" : f.TextBox27.Text = "102"
-            f.TextBox32.Text = "50" : f.TextBox45.Text = "ВЛ-1" : f.TextBox30.Text = "1" : f.TextBox31.Text = "2" : f.ComboBox27.SelectedIndex = 1
+            f.ComboBox27.SelectedIndex = 1
             f.ComboBox32.Items.Add("Кабель связи") : f.ComboBox32.SelectedIndex = 0 : f.TextBox56.Text = "40" : f.TextBox55.Text = "110"
-            f.SaveFileDialog1.InitialDirectory = dir
             Click(f.Button19)
             Wait(Function() Directory.GetFiles(dir).Length > 0)
         End Using
@@ -100,15 +105,10 @@ Public Class Form2ПрофильTests
     ' J17 rule: an empty margin (TextBox44) stops Button19 with a message; the template it opened is closed, nothing saved.
     <Fact>
     Public Sub ПрофильБезЗапаса()
-        Dim dir = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
-        Directory.CreateDirectory(dir)
+        Dim dir As String = Nothing
         Using New Отвечать(Ответы)
-            НовыйЧертеж()
+            dir = Пролет("")
             Dim f = ZENTATIX.My.MyProject.Forms.Form2
-            f.Show() : Wait(Function() Not f.BackgroundWorker1.IsBusy)
-            f.TextBox44.Text = "" : f.TextBox20.Text = "0" : f.TextBox28.Text = "0" : f.TextBox26.Text = "100" : f.TextBox27.Text = "102"
-            f.TextBox32.Text = "50" : f.TextBox45.Text = "ВЛ-1" : f.TextBox30.Text = "1" : f.TextBox31.Text = "2"
-            f.SaveFileDialog1.InitialDirectory = dir
             Dim docs = CreateObject("AutoCAD.Application").Documents, n = docs.Count
             Click(f.Button19)
             Assert.Equal(n, docs.Count)

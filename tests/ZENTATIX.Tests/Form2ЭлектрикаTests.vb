@@ -55,6 +55,21 @@ Public Class Form2ЭлектрикаTests
         f.Button1.PerformClick()
     End Sub
 
+    ' ToolStripButton32 saves the calculation as Электрический расчет.docx into a new folder; a copy to read is returned.
+    Private Shared Function SaveToWord(f As ZENTATIX.Form2) As String
+        Dim dir = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Directory.CreateDirectory(dir)
+        f.SaveFileDialog1.InitialDirectory = dir
+        Answer("Yes") : Answer("Save", "key Return") : Answer("OK")
+        f.ToolStripButton32.PerformClick()
+        For Each fr In Application.OpenForms.Cast(Of Form).ToList()
+            If TypeOf fr Is ZENTATIX.fStatus Then fr.Dispose()
+        Next
+        Dim x = Path.Combine(dir, "calc.docx")
+        File.Copy(Path.Combine(dir, "Электрический расчет.docx"), x)
+        Return x
+    End Function
+
     ' Two circuits on the same spans, shown together («Все», Button3): circuit 2 has 40 kW at span 2 only
     ' (its span 1, without a load, gets no ΔU).
     ' ΔU at span 2 of circuit 1: I = 30000/(√3·400·0,9) = 48,11 A; √3·48,11·(0,641·0,1·0,9 +
@@ -101,17 +116,9 @@ Public Class Form2ЭлектрикаTests
     ' its values in tables 1 and 3 and the bookmarks, and loads back into the table (ToolStripButton37).
     <Fact>
     Public Sub CalculationSavedToWordLoadsBack()
-        Dim f = Line("5"), dir = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
-        Directory.CreateDirectory(dir)
+        Dim f = Line("5")
         Calculate(f)
-        f.SaveFileDialog1.InitialDirectory = dir
-        Answer("Yes") : Answer("Save", "key Return") : Answer("OK")
-        f.ToolStripButton32.PerformClick()
-        For Each fr In Application.OpenForms.Cast(Of Form).ToList()
-            If TypeOf fr Is ZENTATIX.fStatus Then fr.Dispose()
-        Next
-        Dim x = Path.Combine(dir, "calc.docx")
-        File.Copy(Path.Combine(dir, "Электрический расчет.docx"), x)
+        Dim x = SaveToWord(f)
         Using d = DocumentFormat.OpenXml.Packaging.WordprocessingDocument.Open(x, False)
             Dim t = d.MainDocumentPart.Document.Body.Elements(Of DocumentFormat.OpenXml.Wordprocessing.Table)().ToList()
             Dim cell = Function(k As Integer, r As Integer, c As Integer) t(k).Elements(Of DocumentFormat.OpenXml.Wordprocessing.TableRow)().ElementAt(r).Elements(Of DocumentFormat.OpenXml.Wordprocessing.TableCell)().ElementAt(c).InnerText
@@ -130,18 +137,10 @@ Public Class Form2ЭлектрикаTests
     ' A span without a load gets no row in table 1, so the next span takes its place.
     <Fact>
     Public Sub SpanWithoutLoadLeavesNoGapInWord()
-        Dim f = Line("5"), dir = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
-        Directory.CreateDirectory(dir)
+        Dim f = Line("5")
         f.DataGridView1(1, 1).Value = ""
         Calculate(f)
-        f.SaveFileDialog1.InitialDirectory = dir
-        Answer("Yes") : Answer("Save", "key Return") : Answer("OK")
-        f.ToolStripButton32.PerformClick()
-        For Each fr In Application.OpenForms.Cast(Of Form).ToList()
-            If TypeOf fr Is ZENTATIX.fStatus Then fr.Dispose()
-        Next
-        Dim x = Path.Combine(dir, "calc.docx")
-        File.Copy(Path.Combine(dir, "Электрический расчет.docx"), x)
+        Dim x = SaveToWord(f)
         Using d = DocumentFormat.OpenXml.Packaging.WordprocessingDocument.Open(x, False)
             Dim r = d.MainDocumentPart.Document.Body.Elements(Of DocumentFormat.OpenXml.Wordprocessing.Table)().First().Elements(Of DocumentFormat.OpenXml.Wordprocessing.TableRow)().ElementAt(1)
             Assert.Equal({"2", "30"}, r.Elements(Of DocumentFormat.OpenXml.Wordprocessing.TableCell)().Take(2).Select(Function(c) c.InnerText))

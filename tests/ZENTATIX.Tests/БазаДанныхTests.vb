@@ -172,10 +172,7 @@ Public Class БазаДанныхTests
             f.Show()
             f.CheckBox1.Checked = True
             GetType(DataGridView).GetMethod("OnCellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.DataGridView10, {New DataGridViewCellEventArgs(7, 0)})
-            For Each g In {f.DataGridView100, f.DataGridView200}
-                Assert.Equal(2, g.RowCount)
-                Assert.True(CType(g(0, 1), DataGridViewComboBoxCell).Items.Contains(g(0, 1).Value))
-            Next
+            СвоиПровода(f)
             f.Close()
         Finally
             AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
@@ -186,14 +183,18 @@ Public Class БазаДанныхTests
     Public Sub ОпораПроектаДержитСвоиПровода()
         Dim f = Опора(База(П1, О1, "UPDATE Опора SET Провод = 'A*1*2*B*3*4^C*5*6*D*7*8'", "INSERT INTO [Провода Ункомтех] (Номер, СИП) VALUES (1, 'СИП-2')"))
         Try
-            For Each g In {f.DataGridView100, f.DataGridView200}
-                Assert.Equal(2, g.RowCount)
-                Assert.True(CType(g(0, 1), DataGridViewComboBoxCell).Items.Contains(g(0, 1).Value))
-            Next
+            СвоиПровода(f)
             f.Close()
         Finally
             AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
         End Try
+    End Sub
+    ' Both wire grids hold the pole's two stored wires, row 1's name in row 1's own list.
+    Private Shared Sub СвоиПровода(f As ZENTATIX.База_данных)
+        For Each g In {f.DataGridView100, f.DataGridView200}
+            Assert.Equal(2, g.RowCount)
+            Assert.True(CType(g(0, 1), DataGridViewComboBoxCell).Items.Contains(g(0, 1).Value))
+        Next
     End Sub
     ' Clearing the post length of a single-length layout stores 0 for that post, not the length typed before.
     <Fact>

@@ -184,14 +184,20 @@ Public Class СовместнаяTests
         Return pr
     End Function
 
-    ' The general specification of 10 poles of a typical project is exported to .xlsx and .docx with its rows.
-    <Fact>
-    Public Sub SpecificationExportsToXlsx()
+    ' Form200 with its typical project (Project) set to 10 poles; the next message box is answered.
+    Private Shared Function ДесятьОпор() As ZENTATIX.Form200
         Dim f = ZENTATIX.My.MyProject.Forms.Form200
         f.Show() : f.Hide()
         Project(f)
         f.DataGridView2(2, 1).Value = "10"
         Answer()
+        Return f
+    End Function
+
+    ' The general specification of 10 poles of a typical project is exported to .xlsx and .docx with its rows.
+    <Fact>
+    Public Sub SpecificationExportsToXlsx()
+        Dim f = ДесятьОпор()
         f.ToolStripButton13.PerformClick()
         Dim rows = f.DataGridView5.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(2).Value & "|" & r.Cells(5).Value).ToList
         Dim i = rows.IndexOf("Зажим ПС|20")
@@ -248,11 +254,7 @@ Public Class СовместнаяTests
     ' the bill of works opens with its cable-laying section.
     <Fact>
     Public Sub PerPoleSpecificationAndBillOfWorks()
-        Dim f = ZENTATIX.My.MyProject.Forms.Form200
-        f.Show() : f.Hide()
-        Project(f)
-        f.DataGridView2(2, 1).Value = "10"
-        Answer()
+        Dim f = ДесятьОпор()
         f.ToolStripButton72.PerformClick()
         Dim r5 = f.DataGridView500.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(1).Value & "|" & r.Cells(5).Value & "|" & r.Cells(r.Cells.Count - 1).Value).ToList
         Assert.Equal("Количество опор:||10", r5(0))
@@ -266,11 +268,7 @@ Public Class СовместнаяTests
     ' does), empties column 5 of its own row, not of the current row.
     <Fact>
     Public Sub BadCountEmptiesItsOwnRowTotal()
-        Dim f = ZENTATIX.My.MyProject.Forms.Form200
-        f.Show() : f.Hide()
-        Project(f)
-        f.DataGridView2(2, 1).Value = "10"
-        Answer()
+        Dim f = ДесятьОпор()
         f.ToolStripButton72.PerformClick()
         Dim g = f.DataGridView500, c = g.ColumnCount - 1
         Dim b = g.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Index > 0 AndAlso Convert.ToString(r.Cells(5).Value) <> "" AndAlso Convert.ToString(r.Cells(c).Value) <> "").Index
