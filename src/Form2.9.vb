@@ -75,12 +75,10 @@ Partial Public Class Form2
                         End Try
                         Dim KolChast As Integer = 0
                         Try
-                            ' VB "/" divides as Double and the assignment rounds to the nearest
-                            ' integer. For example, 61 fields give (61 - 4) / 19 = 3 rows. A
-                            ' leftover of ten or more fields rounds up, and the copy loop then
-                            ' reads past the end of ppp, which the outer Catch reports as a wrong
-                            ' file. Fewer than four fields give zero rows.
-                            KolChast = (ppp.Length - 4) / 19
+                            ' VB "\" divides as integers and drops any remainder. For example, 61
+                            ' fields give (61 - 4) \ 19 = 3 rows. Leftover fields after the last
+                            ' whole row are ignored. Fewer than four fields give zero rows.
+                            KolChast = (ppp.Length - 4) \ 19
                         Catch
                             MsgBox("Вы выбрали не файл с электрическим расчетом!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                             ' Exit Sub skips the final line that shows the grid, so it is shown
