@@ -71,6 +71,7 @@ Partial Public Class Form2
                             '*********выпуклая**********
                             If TextBox54.Text = "0" Then
                                 TextBox54.Text = Format(Max - bnd, "0.00")
+                                TextBox154.Text = Format((bnd), "0.00")
                             Else
                                 ' Comparing a String with a Double converts the text to Double, so
                                 ' this is a numeric test that keeps the smallest clearance across
@@ -112,12 +113,13 @@ Partial Public Class Form2
                                         ' = 4.5, Y1 = 2 gives 1/4*2*2.5 = 1.25.
                                         Dim hTT As Double = e / (2 * alfa) * Y1 * (B_H - Y1)
                                         ' Keeps this row's lowest clearance Max - L - hTT, and
-                                        ' TextBox154 receives the sag at that same sample.
+                                        ' TextBox154 receives the sag at that same sample when it
+                                        ' is also below the overall minimum.
                                         If Sechenia_soedineni > Max - L - hTT Then
                                             Sechenia_soedineni = Max - L - hTT
                                             Y = Y1
                                             S = L
-                                            TextBox154.Text = Format((hTT), "0.00")
+                                            If TextBox54.Text = "0" OrElse TextBox54.Text > Max - L - hTT Then TextBox154.Text = Format((hTT), "0.00")
                                         End If
                                     Next
                                 Catch ex As Exception
@@ -150,7 +152,7 @@ Partial Public Class Form2
                                             Sechenia_soedineni = Max - L - hTT
                                             Y = Y2
                                             S = L
-                                            TextBox154.Text = Format((hTT), "0.00")
+                                            If TextBox54.Text = "0" OrElse TextBox54.Text > Max - L - hTT Then TextBox154.Text = Format((hTT), "0.00")
                                         End If
                                     Next
                                 Catch ex As Exception
@@ -189,7 +191,7 @@ Partial Public Class Form2
                                         Sechenia_soedineni = Max - L - hTT
                                         Y = hy
                                         S = L
-                                        TextBox154.Text = Format((hTT), "0.00")
+                                        If TextBox54.Text = "0" OrElse TextBox54.Text > Max - L - hTT Then TextBox154.Text = Format((hTT), "0.00")
                                     End If
                                 Next
                             Catch ex As Exception
@@ -219,7 +221,7 @@ Partial Public Class Form2
                                         Sechenia_soedineni = Max - L - hTT
                                         Y = hy
                                         S = L
-                                        TextBox154.Text = Format((hTT), "0.00")
+                                        If TextBox54.Text = "0" OrElse TextBox54.Text > Max - L - hTT Then TextBox154.Text = Format((hTT), "0.00")
                                     End If
                                 Next
                             Catch ex As Exception
@@ -305,13 +307,14 @@ Partial Public Class Form2
                                                 Sechenia_soedineni = Max - L - hTT
                                                 Y = hKr
                                                 S = L
-                                                TextBox149.Text = Format((hTT), "0.00")
+                                                If TextBox49.Text = "0" OrElse TextBox49.Text > Math.Abs(Max - L - hTT) Then TextBox149.Text = Format((hTT), "0.00")
                                             End If
                                         Next
                                     Catch ex As Exception
                                     End Try
-                                    ' The sign is dropped, so an overlap and a gap of the same
-                                    ' size show the same number. OPRGabar keeps the sign.
+                                    ' The sign only tells whether the wire passes over or under
+                                    ' the crossed line, so it is dropped: the clearance is the
+                                    ' distance either way. OPRGabar (ground) keeps the sign.
                                     Sechenia_soedineni = Math.Abs(Sechenia_soedineni)
                                     If TextBox49.Text = "0" Then
                                         TextBox49.Text = Format(Sechenia_soedineni, "0.00")
@@ -335,7 +338,7 @@ Partial Public Class Form2
                                                 Sechenia_soedineni = Max - L - hTT
                                                 Y = hKr
                                                 S = L
-                                                TextBox149.Text = Format((hTT), "0.00")
+                                                If TextBox49.Text = "0" OrElse TextBox49.Text > Math.Abs(Max - L - hTT) Then TextBox149.Text = Format((hTT), "0.00")
                                             End If
                                         Next
                                     Catch ex As Exception
@@ -385,7 +388,7 @@ Partial Public Class Form2
                                                 Sechenia_soedineni = Max - L - hTT
                                                 Y = hKr
                                                 S = L
-                                                TextBox149.Text = Format((hTT), "0.00")
+                                                If TextBox49.Text = "0" OrElse TextBox49.Text > Math.Abs(Max - L - hTT) Then TextBox149.Text = Format((hTT), "0.00")
                                             End If
                                         Next
                                     Catch ex As Exception
@@ -413,7 +416,7 @@ Partial Public Class Form2
                                                 Sechenia_soedineni = Max - L - hTT
                                                 Y = hKr
                                                 S = L
-                                                TextBox149.Text = Format((hTT), "0.00")
+                                                If TextBox49.Text = "0" OrElse TextBox49.Text > Math.Abs(Max - L - hTT) Then TextBox149.Text = Format((hTT), "0.00")
                                             End If
                                         Next
                                     Catch ex As Exception
@@ -494,6 +497,7 @@ Partial Public Class Form2
     Sub editStart(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView9.EditingControlShowing
         Try
             If DataGridView9.RowCount > 0 Then
+                RemoveHandler DataGridView9.EditingControl.TextChanged, AddressOf CellEditing
                 If DataGridView9.CurrentCell.ColumnIndex = 1 Then AddHandler DataGridView9.EditingControl.TextChanged, AddressOf CellEditing
             End If
         Catch ex As Exception
@@ -503,6 +507,7 @@ Partial Public Class Form2
     Sub editStart1(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView14.EditingControlShowing
         Try
             If DataGridView14.RowCount > 0 Then
+                RemoveHandler DataGridView14.EditingControl.TextChanged, AddressOf CellEditing1
                 If DataGridView14.CurrentCell.ColumnIndex = 1 Then AddHandler DataGridView14.EditingControl.TextChanged, AddressOf CellEditing1
             End If
         Catch ex As Exception
@@ -514,6 +519,7 @@ Partial Public Class Form2
             If DataGridView50.RowCount > 0 Then
                 ' Columns 1 to 3 are filtered; column 3 holds the link number that is matched as
                 ' text.
+                RemoveHandler DataGridView50.EditingControl.TextChanged, AddressOf CellEditing2
                 If DataGridView50.CurrentCell.ColumnIndex = 1 Or DataGridView50.CurrentCell.ColumnIndex = 2 Or DataGridView50.CurrentCell.ColumnIndex = 3 Then AddHandler DataGridView50.EditingControl.TextChanged, AddressOf CellEditing2
             End If
         Catch ex As Exception
@@ -523,6 +529,7 @@ Partial Public Class Form2
     Sub editStart3(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView51.EditingControlShowing
         Try
             If DataGridView51.RowCount > 0 Then
+                RemoveHandler DataGridView51.EditingControl.TextChanged, AddressOf CellEditing4
                 If DataGridView51.CurrentCell.ColumnIndex = 3 Or DataGridView51.CurrentCell.ColumnIndex = 2 Or DataGridView51.CurrentCell.ColumnIndex = 0 Then AddHandler DataGridView51.EditingControl.TextChanged, AddressOf CellEditing4
             End If
         Catch ex As Exception
