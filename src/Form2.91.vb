@@ -20,11 +20,11 @@ Partial Public Class Form2
                 If Regex.IsMatch(tb.Text, invalid) Then
 
                     Dim cp As Integer
-                    cp = tb.SelectionStart
+                    cp = Regex.Replace(tb.Text.Substring(0, tb.SelectionStart), invalid, "").Length
                     tb.Text = Regex.Replace(tb.Text, invalid, "")
-                    ' Removing characters shifts the text left, so the caret is moved back one
-                    ' place to where the rejected character was typed.
-                    tb.SelectionStart = cp - 1
+                    ' Removing characters shifts the text left, so the caret is moved back by the
+                    ' number of rejected characters that stood before it.
+                    tb.SelectionStart = cp
 
                     Dim H_center As Integer = CInt(Me.Height / 2)
                     Dim W_center As Integer = CInt(Me.Width / 2)
@@ -54,9 +54,9 @@ Partial Public Class Form2
                 If Regex.IsMatch(tb.Text, invalid) Then
 
                     Dim cp As Integer
-                    cp = tb.SelectionStart
+                    cp = Regex.Replace(tb.Text.Substring(0, tb.SelectionStart), invalid, "").Length
                     tb.Text = Regex.Replace(tb.Text, invalid, "")
-                    tb.SelectionStart = cp - 1
+                    tb.SelectionStart = cp
 
                     Dim H_center As Integer = CInt(Me.Height / 2)
                     Dim W_center As Integer = CInt(Me.Width / 2)
@@ -204,8 +204,8 @@ Partial Public Class Form2
                     End If
 
                     ' The crossing parameters are stored in the block's attribute at index 14, so
-                    ' the block must have at least 15 attributes. If it has fewer, the exception
-                    ' is swallowed, nothing is written and no toast appears.
+                    ' the block must have at least 15 attributes. If it has fewer, the error
+                    ' is reported, nothing is written and no toast appears.
                     str_do(14).TextString = txtserv
 
                     Try
@@ -217,9 +217,11 @@ Partial Public Class Form2
                     Catch ex As Exception
                     End Try
                 Catch ex As Exception
+                    MsgBox("Параметры пересечения не сохранены!!!" & vbCrLf & ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                 End Try
             End If
         Catch ex As System.Exception
+            MsgBox("Параметры пересечения не сохранены!!!" & vbCrLf & ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
         End Try
     End Sub
 
