@@ -219,14 +219,15 @@ ShowResult:
 
                 'определяем число горизонтальных электродов
                 Dim arrayg0(10, 3)
+                Dim arrayg0k(10, 3) ' контурный горизонтальный
                 Try
-                    ' These lines overwrite the rod table filled above, so the chisv lookup
-                    ' further down reads these values for the contour layout.
-                    arrayv0(0, 0) = 4 : arrayv0(0, 1) = 0.45 : arrayv0(0, 2) = 0.55 : arrayv0(0, 3) = 0.65
-                    arrayv0(1, 0) = 5 : arrayv0(1, 1) = 0.4 : arrayv0(1, 2) = 0.48 : arrayv0(1, 3) = 0.64
-                    arrayv0(2, 0) = 8 : arrayv0(2, 1) = 0.36 : arrayv0(2, 2) = 0.43 : arrayv0(2, 3) = 0.6
-                    arrayv0(3, 0) = 10 : arrayv0(3, 1) = 0.34 : arrayv0(3, 2) = 0.4 : arrayv0(3, 3) = 0.56
-                    arrayv0(4, 0) = 20 : arrayv0(4, 1) = 0.27 : arrayv0(4, 2) = 0.32 : arrayv0(4, 3) = 0.45
+                    ' Horizontal coefficients for the contour layout are kept apart from the rod
+                    ' table filled above, which the chisv lookup further down reads.
+                    arrayg0k(0, 0) = 4 : arrayg0k(0, 1) = 0.45 : arrayg0k(0, 2) = 0.55 : arrayg0k(0, 3) = 0.65
+                    arrayg0k(1, 0) = 5 : arrayg0k(1, 1) = 0.4 : arrayg0k(1, 2) = 0.48 : arrayg0k(1, 3) = 0.64
+                    arrayg0k(2, 0) = 8 : arrayg0k(2, 1) = 0.36 : arrayg0k(2, 2) = 0.43 : arrayg0k(2, 3) = 0.6
+                    arrayg0k(3, 0) = 10 : arrayg0k(3, 1) = 0.34 : arrayg0k(3, 2) = 0.4 : arrayg0k(3, 3) = 0.56
+                    arrayg0k(4, 0) = 20 : arrayg0k(4, 1) = 0.27 : arrayg0k(4, 2) = 0.32 : arrayg0k(4, 3) = 0.45
 
                     arrayg0(0, 0) = 4 : arrayg0(0, 1) = 0.77 : arrayg0(0, 2) = 0.89 : arrayg0(0, 3) = 0.92
                     arrayg0(1, 0) = 5 : arrayg0(1, 1) = 0.74 : arrayg0(1, 2) = 0.86 : arrayg0(1, 3) = 0.9
@@ -377,7 +378,8 @@ ShowResult:
                 Label236.Visible = True
 
             Catch ex As Exception
-
+                MsgBox("Ошибка расчета: " & ex.Message, vbOKOnly + vbCritical + vbSystemModal, "Ошибка")
+                Exit Sub
             End Try
 
             Try
@@ -388,7 +390,7 @@ ShowResult:
             End Try
 
         Catch ex As Exception
-
+            MsgBox("Ошибка в исходных данных: " & ex.Message, vbOKOnly + vbCritical + vbSystemModal, "Ошибка")
         End Try
     End Sub
 
