@@ -252,7 +252,10 @@ Partial Public Class Form200
                 Next
                 ' After all sections, a header left as the last row had no items under it, so it
                 ' is removed.
-                If DataGridView500.Item(0, DataGridView500.Rows.Count - 1).Style.BackColor = Color.FromArgb(255, 192, 192) Then DataGridView500.Rows.RemoveAt(DataGridView500.Rows.Count - 1)
+                If DataGridView500.Item(0, DataGridView500.Rows.Count - 1).Style.BackColor = Color.FromArgb(255, 192, 192) Then
+                    DataGridView500.Rows.RemoveAt(DataGridView500.Rows.Count - 1)
+                    If PSORT3 = "0" Then nomer = nomer - 1
+                End If
             Else
                 ' Without sections, DataGridView23 is cleared here, and with PSORT3 = "1" also after
                 ' each category is copied. Every category is passed an empty section name.
