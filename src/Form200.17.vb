@@ -16,9 +16,9 @@ Partial Public Class Form200
                        ByRef STANDARTKol As Integer, ByRef INSTRUMENT As Object, ByRef INSTRUMENTKol As Integer, ByRef DEREVO As Object, ByRef DEREVOKol As Integer,
                        ByRef SBORUZEL As Object, ByRef SBORUZELKol As Integer,
                        ByRef MATPROKAT As Object, ByRef MATPROKATKol As Integer)
-        ' Any exception stops the whole call silently. Rows written before the failure stay, and
-        ' the count stays as it was. If a list's array is full, the first write to the new row
-        ' throws before the count is raised, so the item is dropped with no error.
+        ' Any exception stops the whole call with a message from the Catch. Rows written before
+        ' the failure stay, and the count stays as it was. If a list's array is full, the first
+        ' write to the new row throws before the count is raised, so the item is not added.
         Try
             ' The scan runs in catalogue order. Only the first row whose key equals el is used,
             ' because of the Exit For at the end of the match branch.
@@ -578,6 +578,7 @@ Partial Public Class Form200
             Next i
 
         Catch ex As Exception
+            MsgBox(ex.Message, vbCritical + vbSystemModal, "Ошибка")
         End Try
 
     End Sub
