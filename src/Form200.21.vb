@@ -135,7 +135,8 @@ Partial Public Class Form200
                 If (DataGridView500.Item(1, DataGridView500.CurrentRow.Index).Style.BackColor <> Color.Yellow) And (DataGridView500.Item(1, DataGridView500.CurrentRow.Index).Style.BackColor <> Color.FromArgb(255, 192, 192)) Then
                     Dim ind() As String
                     Dim kuda As Integer = DataGridView500.CurrentRow.Index
-                    ind = DataGridView500.Item(0, kuda).Value.ToString.Split(".")
+                    ind = Convert.ToString(DataGridView500.Item(0, kuda).Value).Split(".")
+                    If ind.Length = 1 AndAlso ind(0) = "" Then ind = New String() {}
                     DataGridView500.Rows.RemoveAt(DataGridView500.CurrentRow.Index)
 
                     For i As Integer = kuda To DataGridView500.Rows.Count - 1 Step +1
@@ -222,7 +223,7 @@ Partial Public Class Form200
             End If
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical Or MsgBoxStyle.SystemModal, "Ошибка")
         End Try
     End Sub
 
