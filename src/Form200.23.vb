@@ -67,6 +67,9 @@ Partial Public Class Form200
                     Catch ex As Exception
                         ' Any failure to start Word or open the template ends the export here.
                         MsgBox("Программа не может ОТКРЫТЬ WORD!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                        Try
+                            If CriticalErr = 1 Then objAppWord.Quit()
+                        Catch : End Try
                         GoTo ERR55
                     End Try
                     ' Word stays hidden while the table is filled and is shown only after SaveAs.
@@ -138,7 +141,11 @@ Partial Public Class Form200
                             objAppWord.Visible = True
                             If CriticalErr = 1 Then objAppWord.Quit()
                         End If
-                    Catch : End Try
+                    Catch sx As Exception
+                        MsgBox("Программа не может СОХРАНИТЬ документ!!!" & vbCrLf & sx.Message,
+                               MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                        CloseWordDoc(objWorkBookWord, objAppWord, CriticalErr)
+                    End Try
                 End If
             Else
                 ' i4 plays the role CriticalErr plays above: it is 1 only when this method started
@@ -191,6 +198,9 @@ Partial Public Class Form200
                         End If
                     Catch ex As Exception
                         MsgBox("Программа не может ОТКРЫТЬ WORD!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                        Try
+                            If i4 = 1 Then objAppWord4.Quit()
+                        Catch : End Try
                         GoTo ERR55
                     End Try
                     objAppWord4.Visible = False 'невидимый режим
@@ -252,7 +262,11 @@ Partial Public Class Form200
                             ' user already had open stays running.
                             If i4 = 1 Then objAppWord4.Quit()
                         End If
-                    Catch : End Try
+                    Catch sx4 As Exception
+                        MsgBox("Программа не может СОХРАНИТЬ документ!!!" & vbCrLf & sx4.Message,
+                               MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                        CloseWordDoc(objWorkBookWord4, objAppWord4, i4)
+                    End Try
                 End If
             End If
         Catch : End Try
