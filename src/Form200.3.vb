@@ -136,6 +136,7 @@ Partial Public Class Form200
             Совместная_работа_ZENTATIX.КаталогTableAdapter1.Fill(Совместная_работа_ZENTATIX.Database1DataSet1.Каталог)
             Совместная_работа_ZENTATIX.Каталог_для_КЛTableAdapter1.Fill(Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ)
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
 
 
         End Try
@@ -217,9 +218,9 @@ Partial Public Class Form200
                     m = 0
                     For j = 0 To Совместная_работа_ZENTATIX.Database1DataSet1.Опора.Rows.Count - 1
 
-                        ' The comparison is between untyped cell values. Any exception ends the
-                        ' whole scan, and only the projects added before it remain in the list.
-                        If Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(I).Item(1) = Совместная_работа_ZENTATIX.Database1DataSet1.Опора.Rows(j).Item(11) Then
+                        ' The comparison is between untyped cell values; a support without a
+                        ' project (null column 11) is passed over.
+                        If Not IsDBNull(Совместная_работа_ZENTATIX.Database1DataSet1.Опора.Rows(j).Item(11)) AndAlso Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows(I).Item(1) = Совместная_работа_ZENTATIX.Database1DataSet1.Опора.Rows(j).Item(11) Then
 
                             m = 1
                             ' The first matching support is enough, so the inner scan stops there.
