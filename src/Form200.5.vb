@@ -17,15 +17,14 @@ Partial Public Class Form200
                         ' removal for any list of up to 100 wires.
                         Dim KV As Integer = 100
                         For i = 0 To My.Forms.Совместная_работа_ZENTATIX.Database1DataSet1.Опора.Count - 1
-                            If My.Forms.Совместная_работа_ZENTATIX.Database1DataSet1.Опора.Rows(i).Item(11) = ComboBox100.Text Then
-                                If CInt(My.Forms.Совместная_работа_ZENTATIX.Database1DataSet1.Опора.Rows(i).Item(3)) < KV Then
+                            If My.Forms.Совместная_работа_ZENTATIX.Database1DataSet1.Опора.Rows(i).Item(11).ToString = ComboBox100.Text Then
+                                If IsNumeric(My.Forms.Совместная_работа_ZENTATIX.Database1DataSet1.Опора.Rows(i).Item(3)) AndAlso CInt(My.Forms.Совместная_работа_ZENTATIX.Database1DataSet1.Опора.Rows(i).Item(3)) < KV Then
                                     KV = My.Forms.Совместная_работа_ZENTATIX.Database1DataSet1.Опора.Rows(i).Item(3)
                                 End If
                             End If
                         Next
                         ' With KV = 2, three wires may drop to two, but two may not drop to
-                        ' one. If the scan throws, for example on a non-numeric Item(3), this
-                        ' check is skipped and removal goes ahead.
+                        ' one. Rows with a non-numeric Item(3) are left out of the scan.
                         If DataGridView3.Rows.Count <= KV Then
                             MsgBox("Для данного типового проекта нельзя больше удалить провод!!!", 0 + 64 + 4096, "Сообщение")
                             ' Jumps past every rebuild step, so all tables keep their state
@@ -44,8 +43,12 @@ Partial Public Class Form200
                         DataGridView3.CurrentCell = Nothing
                     End If
                     If DataGridView3.Rows.Count > 1 Then
-                        ' Needs a current row. Without one the exception is swallowed and the
-                        ' header keeps the old count.
+                        ' Needs a current row. Without one a message is shown and nothing is
+                        ' rebuilt.
+                        If DataGridView3.CurrentRow Is Nothing Then
+                            MsgBox("Выберите провод для удаления!!!", 0 + 64 + 4096, "Сообщение")
+                            GoTo Konec
+                        End If
                         DataGridView3.Rows.RemoveAt(DataGridView3.CurrentRow.Index)
                         DataGridView3.Columns(0).HeaderText = "Провод" + " (" + DataGridView3.Rows.Count.ToString + " шт." + ")"
                     End If
