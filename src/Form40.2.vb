@@ -71,17 +71,17 @@ Partial Public Class Form40
 
                 ' Unlike the locks above, this tests the live cell value. A "-----" sheet number
                 ' locks both the sheet and the page number.
-                If r.Cells("НомерЛиста").Value = "-----" Then
+                If Convert.ToString(r.Cells("НомерЛиста").Value) = "-----" Then
                     r.Cells("НомерЛиста").ReadOnly = True
                     r.Cells("НомерСтраницы").ReadOnly = True
 
                 End If
 
-                If r.Cells("Приложение").Value = "-----" Then
+                If Convert.ToString(r.Cells("Приложение").Value) = "-----" Then
                     r.Cells("Приложение").ReadOnly = True
                 End If
                 ' An exception here skips the rest of this row's highlighting but not the other
-                ' rows. In this handler it also skips the CHECK tick below.
+                ' rows. In this handler the Catch still sets the CHECK tick.
                 Try
 
                     If r.Cells("НомерЛиста").Value = massiv(r.Index, 3) Then
@@ -128,12 +128,11 @@ Partial Public Class Form40
                     Else
                         r.Cells("Шифр").Style.BackColor = Color.Yellow
                     End If
-                    ' Ticked last, so a row whose comparison throws stays editable but keeps its
-                    ' previous check state.
+                    ' Ticked last; a row whose comparison throws is ticked in the Catch below.
                     r.Cells("CHECK").Value = True
 
                 Catch ex As Exception
-
+                    r.Cells("CHECK").Value = True
                 End Try
 
             Next
@@ -238,13 +237,13 @@ Partial Public Class Form40
                     End If
 
 
-                    If r.Cells("НомерЛиста").Value = "-----" Then
+                    If Convert.ToString(r.Cells("НомерЛиста").Value) = "-----" Then
                         r.Cells("НомерЛиста").ReadOnly = True
                         r.Cells("НомерСтраницы").ReadOnly = True
 
                     End If
 
-                    If r.Cells("Приложение").Value = "-----" Then
+                    If Convert.ToString(r.Cells("Приложение").Value) = "-----" Then
                         r.Cells("Приложение").ReadOnly = True
                     End If
                     Try
@@ -376,13 +375,13 @@ Partial Public Class Form40
                     End If
 
 
-                    If r.Cells("НомерЛиста").Value = "-----" Then
+                    If Convert.ToString(r.Cells("НомерЛиста").Value) = "-----" Then
                         r.Cells("НомерЛиста").ReadOnly = True
                         r.Cells("НомерСтраницы").ReadOnly = True
 
                     End If
 
-                    If r.Cells("Приложение").Value = "-----" Then
+                    If Convert.ToString(r.Cells("Приложение").Value) = "-----" Then
                         r.Cells("Приложение").ReadOnly = True
                     End If
                     Try
