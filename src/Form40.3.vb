@@ -75,6 +75,7 @@ Partial Public Class Form40
                 Dim m As Integer = 1
                 Dim лист As System.Windows.Forms.DataGridViewRow
                 Dim монохромн As Integer = 0
+                Dim ошибкаПечати As Boolean = False
 
                 Try
 
@@ -146,7 +147,8 @@ Partial Public Class Form40
                             End If
                         Next
                 Catch ex As Exception
-
+                    ошибкаПечати = True
+                    MsgBox("Ошибка при печати листов:" & vbLf & ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                 End Try
                 Try
                     ' The application in apps is closed once here, after all sheets, not after
@@ -190,7 +192,9 @@ Partial Public Class Form40
                 Next
 
 
-                MsgBox("Полученные файлы см. в папке:" & vbLf & newPath, MsgBoxStyle.Information + MsgBoxStyle.SystemModal, "Сообщение")
+                If Not ошибкаПечати Then
+                    MsgBox("Полученные файлы см. в папке:" & vbLf & newPath, MsgBoxStyle.Information + MsgBoxStyle.SystemModal, "Сообщение")
+                End If
 
 
             End If
@@ -208,37 +212,34 @@ Partial Public Class Form40
     ' newPath (the drawing's folder\PDF), adding them to files(k...). apps stays open with the
     ' drawing for the next call; fl = 1 once it is started.
     Private Sub PDF(put As String, file As String, ByRef newPath As String, podpis As Integer, ByRef apps As Object, ByRef fl As Integer, files() As String, fil As String, ByRef k As Integer, монохромн As Integer)
-        Try
-            Dim path = IO.Path.Combine(put, file)
-            If newPath = "" Then newPath = IO.Path.GetDirectoryName(path) & "\PDF"
-            IO.Directory.CreateDirectory(newPath)
-            If fl = 0 Then
-                apps = CreateObject(progIDstr)
-                fl = 1
-            Else
-                apps.ActiveDocument.Close(False)
-            End If
-            Dim doc = apps.Documents.Open(path, True)
-            Dim pos = 0
-            For i = 0 To doc.Layouts.Count - 1
-                Dim lay = doc.Layouts.Item(i)
-                If lay.Name <> "Model" Then
-                    pos = pos + 1
-                    If Array.IndexOf(fil.Split("#"), CStr(pos)) >= 0 Then
-                        doc.SetVariable("CTAB", lay.Name)
-                        For Each ent In lay.Block
-                            If podpis = 0 And ent.Layer = "Слой_Подписи" Then ent.Visible = False
-                        Next
-                        lay.ConfigName = "DWG To PDF.pc3"
-                        If монохромн > 0 Then lay.StyleSheet = If(монохромн = 1, "monochrome.ctb", "")
-                        files(k) = newPath & "\" & IO.Path.GetFileNameWithoutExtension(file) & " - " & lay.Name & ".pdf"
-                        doc.Plot.PlotToFile(files(k), "DWG To PDF.pc3")
-                        k = k + 1
-                    End If
+        Dim path = IO.Path.Combine(put, file)
+        If newPath = "" Then newPath = IO.Path.GetDirectoryName(path) & "\PDF"
+        IO.Directory.CreateDirectory(newPath)
+        If fl = 0 Then
+            apps = CreateObject(progIDstr)
+            fl = 1
+        Else
+            apps.ActiveDocument.Close(False)
+        End If
+        Dim doc = apps.Documents.Open(path, True)
+        Dim pos = 0
+        For i = 0 To doc.Layouts.Count - 1
+            Dim lay = doc.Layouts.Item(i)
+            If lay.Name <> "Model" Then
+                pos = pos + 1
+                If Array.IndexOf(fil.Split("#"), CStr(pos)) >= 0 Then
+                    doc.SetVariable("CTAB", lay.Name)
+                    For Each ent In lay.Block
+                        If podpis = 0 And ent.Layer = "Слой_Подписи" Then ent.Visible = False
+                    Next
+                    lay.ConfigName = "DWG To PDF.pc3"
+                    If монохромн > 0 Then lay.StyleSheet = If(монохромн = 1, "monochrome.ctb", "")
+                    files(k) = newPath & "\" & IO.Path.GetFileNameWithoutExtension(file) & " - " & lay.Name & ".pdf"
+                    doc.Plot.PlotToFile(files(k), "DWG To PDF.pc3")
+                    k = k + 1
                 End If
-            Next
-        Catch ex As Exception
-        End Try
+            End If
+        Next
     End Sub
 
 End Class
