@@ -22,7 +22,9 @@ Partial Public Class Инфо
 
                 ' Image.FromFile keeps the file locked while the image is alive. The path and FOTO
                 ' are set only after the load succeeds.
+                Dim oldImage As Image = PictureBox1.Image
                 PictureBox1.Image = Image.FromFile(choof.FileNames(0))
+                If oldImage IsNot Nothing Then oldImage.Dispose()
                 kartinka = choof.FileNames(0)
                 FOTO = 1
             End If
@@ -74,9 +76,8 @@ Partial Public Class Инфо
                         Dim MainString As String = DataGridView2.Rows(6).Cells(1).Value.ToString
                         Dim SubString() As String = MainString.Split("-"c)
                         ' And binds tighter than Or, so the value is cleared when either side is
-                        ' off its own list. The left side stops at 35, while the right also allows
-                        ' 110 and 220: "6-110" passes, but "110-220" is cleared.
-                        If SubString(0) <> "0,4" And SubString(0) <> "1" And SubString(0) <> "6" And SubString(0) <> "10" And SubString(0) <> "20" And SubString(0) <> "35" And SubString(0) <> "" Or SubString(1) <> "0,4" And SubString(1) <> "1" And SubString(1) <> "6" And SubString(1) <> "10" And SubString(1) <> "20" And SubString(1) <> "35" And SubString(1) <> "110" And SubString(1) <> "220" And SubString(1) <> "" Then
+                        ' off the list, or when there are more than two parts.
+                        If SubString.Length > 2 Or SubString(0) <> "0,4" And SubString(0) <> "1" And SubString(0) <> "6" And SubString(0) <> "10" And SubString(0) <> "20" And SubString(0) <> "35" And SubString(0) <> "110" And SubString(0) <> "220" And SubString(0) <> "" Or SubString(1) <> "0,4" And SubString(1) <> "1" And SubString(1) <> "6" And SubString(1) <> "10" And SubString(1) <> "20" And SubString(1) <> "35" And SubString(1) <> "110" And SubString(1) <> "220" And SubString(1) <> "" Then
                             DataGridView2.Rows(6).Cells(1).Value = ""
                             MsgBox("Выбери из значений: 0,4, 1, 6, 10, 20, 35, 110, 220 интервал через ""-"" !!!", +MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                         End If
