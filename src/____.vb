@@ -62,15 +62,19 @@ Partial Public Class Инфо
                         Try
                             ' One pass both finds the highest id and looks for a duplicate. The
                             ' duplicate key is grid row 0 against column 1, together with grid row
-                            ' 3 against column 11.
+                            ' 9 against column 11.
                             For i As Integer = 0 To Form1.Database1DataSet1._Стойка_ж_б.Rows.Count - 1
                                 If Form1.Database1DataSet1._Стойка_ж_б.Rows(i)(0) > maxi Then
                                     maxi = Form1.Database1DataSet1._Стойка_ж_б.Rows(i)(0)
                                 End If
-                                If DataGridView2.Rows(0).Cells(1).Value = Form1.Database1DataSet1._Стойка_ж_б.Rows(i)(1) And DataGridView2.Rows(3).Cells(1).Value = Form1.Database1DataSet1._Стойка_ж_б.Rows(i)(11) Then
-                                    MsgBox("Такая позиция уже существует в КАТАЛОГЕ!!!", MsgBoxStyle.SystemModal + vbCritical, Title:="Ошибка")
-                                    GoTo EXITT
-                                End If
+                                Try
+                                    If DataGridView2.Rows(0).Cells(1).Value = Form1.Database1DataSet1._Стойка_ж_б.Rows(i)(1) And DataGridView2.Rows(9).Cells(1).Value = Form1.Database1DataSet1._Стойка_ж_б.Rows(i)(11) Then
+                                        MsgBox("Такая позиция уже существует в КАТАЛОГЕ!!!", MsgBoxStyle.SystemModal + vbCritical, Title:="Ошибка")
+                                        GoTo EXITT
+                                    End If
+                                Catch ex As Exception
+
+                                End Try
                             Next
                         Catch ex As Exception
 
@@ -165,11 +169,11 @@ Partial Public Class Инфо
                             Catch ex As Exception
 
                             End Try
-                            ' Skips both the edit code and the EXITT restore.
-                            GoTo EXIT00
                         Catch ex As Exception
 
                         End Try
+                        ' Skips both the edit code and the EXITT restore.
+                        GoTo EXIT00
 
                     Catch ex As Exception
 
@@ -214,10 +218,14 @@ Partial Public Class Инфо
                                 ' A duplicate has the same grid row 0 in column 1 and the same
                                 ' grid row 2 in column 10. The row whose id equals
                                 ' Каталог.NomKatalog does not count.
-                                If DataGridView2.Rows(0).Cells(1).Value = Form1.Database1DataSet1.Каталог.Rows(i)(1) And DataGridView2.Rows(2).Cells(1).Value = Form1.Database1DataSet1.Каталог.Rows(i)(10) And Form1.Database1DataSet1.Каталог.Rows(i)(0) <> Каталог.NomKatalog Then
-                                    MsgBox("Такая позиция уже существует в КАТАЛОГЕ!!!", MsgBoxStyle.SystemModal + vbCritical, Title:="Ошибка")
-                                    GoTo EXITT
-                                End If
+                                Try
+                                    If DataGridView2.Rows(0).Cells(1).Value = Form1.Database1DataSet1.Каталог.Rows(i)(1) And DataGridView2.Rows(2).Cells(1).Value = Form1.Database1DataSet1.Каталог.Rows(i)(10) And Form1.Database1DataSet1.Каталог.Rows(i)(0) <> Каталог.NomKatalog Then
+                                        MsgBox("Такая позиция уже существует в КАТАЛОГЕ!!!", MsgBoxStyle.SystemModal + vbCritical, Title:="Ошибка")
+                                        GoTo EXITT
+                                    End If
+                                Catch ex As Exception
+
+                                End Try
                             Next
                         Catch ex As Exception
 
@@ -243,7 +251,7 @@ Partial Public Class Инфо
                             Next
                             ' Price grid rows with both cells empty are removed, so they add no
                             ' empty segment to the joined price and unit strings.
-                            For i As Integer = 0 To DataGridView1.Rows.Count - 1
+                            For i As Integer = DataGridView1.Rows.Count - 1 To 0 Step -1
                                 If DataGridView1.Rows(i).Cells(1).Value = Nothing Then
                                     DataGridView1.Rows(i).Cells(1).Value = ""
                                 End If
@@ -524,7 +532,7 @@ Partial Public Class Инфо
 
                             ' Same duplicate key as on create, but the edited support itself is
                             ' excluded.
-                            If DataGridView2.Rows(0).Cells(1).Value = Form1.Database1DataSet1._Стойка_ж_б.Rows(i)(1) And DataGridView2.Rows(3).Cells(1).Value = Form1.Database1DataSet1._Стойка_ж_б.Rows(i)(11) And Form1.Database1DataSet1._Стойка_ж_б.Rows(i)(0) <> Каталог.NomKatalog Then
+                            If DataGridView2.Rows(0).Cells(1).Value = Form1.Database1DataSet1._Стойка_ж_б.Rows(i)(1) And DataGridView2.Rows(9).Cells(1).Value = Form1.Database1DataSet1._Стойка_ж_б.Rows(i)(11) And Form1.Database1DataSet1._Стойка_ж_б.Rows(i)(0) <> Каталог.NomKatalog Then
                                 MsgBox("Такая стойка уже существует в КАТАЛОГЕ!!!", MsgBoxStyle.SystemModal + vbCritical, Title:="Ошибка")
                                 GoTo EXITT
                             End If
@@ -619,7 +627,8 @@ Partial Public Class Инфо
                         Form1.Database1DataSet1.Опора.AcceptChanges()
 
                     Catch ex As Exception
-
+                        MsgBox("Не удалось сохранить, обратитесь к автору!", MsgBoxStyle.SystemModal + vbCritical, Title:="Ошибка")
+                        GoTo EXITT
                     End Try
 
                     ' Каталог.NomDGV is the row of the edited item in Каталог.DGV, so that row is
@@ -702,7 +711,7 @@ Partial Public Class Инфо
                             DataGridView2.Rows(i).Cells(1).Value = ""
                         End If
                     Next
-                    For i As Integer = 0 To DataGridView1.Rows.Count - 1
+                    For i As Integer = DataGridView1.Rows.Count - 1 To 0 Step -1
                         If DataGridView1.Rows(i).Cells(1).Value = Nothing Then
                             DataGridView1.Rows(i).Cells(1).Value = ""
                         End If
@@ -771,7 +780,8 @@ Partial Public Class Инфо
                             Form1.Database1DataSet1.Каталог.Rows(i)(9) = ed
                             Form1.Database1DataSet1.Каталог.Rows(i)(10) = DataGridView2.Rows(2).Cells(1).Value
                             ' Column 11 is rewritten on every edit, and without a newly picked
-                            ' picture it becomes "".
+                            ' picture it keeps its previous value.
+                            Dim oldKartinka As Object = Form1.Database1DataSet1.Каталог.Rows(i)(11)
                             Form1.Database1DataSet1.Каталог.Rows(i)(11) = ""
                             Try
 
@@ -792,7 +802,7 @@ Partial Public Class Инфо
                                     End If
                                     kartinka = ""
                                 Else
-                                    Form1.Database1DataSet1.Каталог.Rows(i)(11) = ""
+                                    Form1.Database1DataSet1.Каталог.Rows(i)(11) = oldKartinka
                                 End If
                             Catch ex As Exception
 
@@ -942,7 +952,8 @@ Partial Public Class Инфо
                     Form1.Database1DataSet1.Опора.AcceptChanges()
 
                 Catch ex As Exception
-
+                    MsgBox("Не удалось сохранить, обратитесь к автору!", MsgBoxStyle.SystemModal + vbCritical, Title:="Ошибка")
+                    GoTo EXITT
                 End Try
 
                 Try
