@@ -134,18 +134,15 @@ Partial Public Class Кабель_редактор
                                         ' and is skipped by the Catch.
                                         strlayer = Regex.Matches(searchText, "[0-9]+(\[0-9]+)?").Cast(Of Object).Select(Function(M) CType(M, Match)).Select(Function(M) M.Groups(0).Value).ToArray()
 
-                                        ' Both sides add the new element's own Kolco(1), and the
-                                        ' branch follows Kolco.Length rather than strlayer, so the
-                                        ' test below only compares first numbers. Example: a new
-                                        ' "5.2" against a row "5.1" gives 50002 < 50002, which is
-                                        ' false, so the scan goes on. Against "6.1" it gives 50002
-                                        ' < 60002, and the new row lands before "6.1". A new
-                                        ' element therefore goes after every row with the same
-                                        ' first number.
-                                        If Kolco.Length = 1 Then
+                                        ' The row's key is built from its own numbers, as DelKolco
+                                        ' is for the new element. Example: a new "5.2" against a
+                                        ' row "5.1" gives 50002 < 50001, which is false, so the
+                                        ' scan goes on. Against "5.3" it gives 50002 < 50003, and
+                                        ' the new row lands before "5.3".
+                                        If strlayer.Length = 1 Then
                                             chislo2 = CDbl(strlayer(0)) * 10000
                                         Else
-                                            chislo2 = CDbl(strlayer(0)) * 10000 + CDbl(Kolco(1))
+                                            chislo2 = CDbl(strlayer(0)) * 10000 + CDbl(strlayer(1))
                                         End If
 
                                         If DelKolco < chislo2 Then
@@ -346,9 +343,8 @@ Partial Public Class Кабель_редактор
                                                     End If
                                                     ' For a Муфта the part before "#" must contain "^",
                                                     ' because it is split into columns 24 and 25.
-                                                    ' Without a "^", PSmas(1) throws. Column 18 and the
-                                                    ' cells after it are then left unset, while the row
-                                                    ' stays inserted.
+                                                    ' Without a "^", PSmas(1) throws. The inserted row is
+                                                    ' then removed again and the error is shown.
                                                     Dim PSmas As String() = textPS.Split("^")
                                                     textPS = PSmas(0)
                                                     textPS2 = PSmas(1)
@@ -455,12 +451,15 @@ Partial Public Class Кабель_редактор
                                                 End Try
 
                                             Catch ex As Exception
+                                                DataGridView1.Rows.RemoveAt(a)
+                                                MsgBox(ex.Message, MsgBoxStyle.SystemModal + MsgBoxStyle.Critical + 0, "Ошибка")
+                                                GoTo stopissue
                                             End Try
 
-                                            ' This runs even if filling the new row stopped
-                                            ' partway, because the Try above swallows errors. The
-                                            ' clicked DataGridView4 row is removed only once a row
-                                            ' has been inserted.
+                                            ' This runs only once the new row has been filled; if
+                                            ' filling it throws, the row is removed and the error
+                                            ' shown. The clicked DataGridView4 row is removed only
+                                            ' once a row has been inserted.
                                             DataGridView1.ClearSelection()
                                             DataGridView1.Rows(a).Selected = True
 
@@ -1012,14 +1011,15 @@ Partial Public Class Кабель_редактор
                         ' that, so a failed Delete leaves the row in place.
                         myRefParAc.Delete()
                         DataGridView4.Rows.Remove(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex))
-                    Catch ex As Exception
-                    End Try
 
-                    Try
-                        Dim t = New ToastForm(rng.Next(2000, 2000), "Элемент удален!!!")
-                        t.Height = rng.Next(100, 100)
-                        t.Show()
-                    Catch
+                        Try
+                            Dim t = New ToastForm(rng.Next(2000, 2000), "Элемент удален!!!")
+                            t.Height = rng.Next(100, 100)
+                            t.Show()
+                        Catch
+                        End Try
+                    Catch ex As Exception
+                        MsgBox(ex.Message, MsgBoxStyle.SystemModal + MsgBoxStyle.Critical + 0, "Ошибка")
                     End Try
                     ' Refreshes the CAD application after the change.
                     AcadApp.Update()
