@@ -22,13 +22,13 @@ Partial Public Class Экспресс_панель
 
     ''' <summary>
     ''' Runs the main cable window's own menu command through PerformClick, so behaviour stays
-    ''' identical to that menu; any exception it raises is dropped here.
+    ''' identical to that menu; any exception it raises is reported to the user here.
     ''' </summary>
     Private Sub ToolStripMenuItem42_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem42.Click
         Try
             Кабель_основная.ToolStripMenuItem16.PerformClick()
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
 
@@ -36,7 +36,7 @@ Partial Public Class Экспресс_панель
         Try
             Кабель_основная.ToolStripMenuItem17.PerformClick()
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
 
