@@ -340,6 +340,10 @@ Private Sub ZNACKI(IND As Integer, TEKST As String)
                     End Try
                     ' Reached when no marker of this type was found at the point, or when the
                     ' search failed, since its errors are swallowed above.
+                    If DataGridView1(IND, DataGridView1.CurrentCell.RowIndex).Value = False Then
+                        koff = 0
+                        Exit Sub
+                    End If
                     Dim Blk As Object
                     Try
                         ' If the definition is missing, InsertBlock1 on form1 is called and the
