@@ -416,6 +416,7 @@ Partial Public Class Редактор
                                         ' call before it makes no grid write here.
                                         koff = 1
                                         DataGridView1(18, DataGridView1.CurrentCell.RowIndex).Value = NAZ
+                                        koff = 0
                                         ' The Tag of column 11 receives NUMER2, and the Tag of
                                         ' column 13 receives Kolvo(4) when Kolvo has that entry
                                         ' and it is non-empty, otherwise "".
@@ -583,6 +584,7 @@ Partial Public Class Редактор
                                         ' below can append each rebuilt entry to an empty cell.
                                         DataGridView1(19, DataGridView1.CurrentCell.RowIndex).Value = ""
                                         koff = 0
+                                        Try
                                         For i146 = 0 To MAS2.Length - 1
                                             Dim NAZ5 = ""
                                             Dim MAS3() = MAS2(i146).Split("*")
@@ -642,6 +644,11 @@ Partial Public Class Редактор
                                             End If
                                             koff = 0
                                         Next
+                                        Catch ex As Exception
+                                            koff = 1
+                                            DataGridView1(19, DataGridView1.CurrentCell.RowIndex).Value = CABELIOT
+                                            koff = 0
+                                        End Try
 
 
                                         Exit For
@@ -1022,7 +1029,9 @@ Partial Public Class Редактор
                                             End If
                                         End If
                                         Form1.SPEC(NAZ, PROVODA, NUMER, NUMER2)
+                                        koff = 1
                                         DataGridView1(18, DataGridView1.CurrentCell.RowIndex).Value = NAZ
+                                        koff = 0
                                         DataGridView1(11, DataGridView1.CurrentCell.RowIndex).Tag = NUMER2
                                         DataGridView1(13, DataGridView1.CurrentCell.RowIndex).Tag = ""
                                         If Kolvo.Length <> 4 Then
@@ -1065,7 +1074,9 @@ Partial Public Class Редактор
                                             Next
                                             ' Items with no template entry are dropped, as in the
                                             ' column 9 rebuild.
+                                            koff = 1
                                             DataGridView1(21, DataGridView1.CurrentCell.RowIndex).Value = SPECDOPSTR
+                                            koff = 0
                                         End If
                                     Catch ex As Exception
 
@@ -1141,7 +1152,11 @@ Partial Public Class Редактор
                                                                     Form1.SPECmag(CABELI, PROVPRG, PROVOTV)
                                                                 End If
 
-                                                                DataGridView1(19, i1234).Value = CABELI
+                                                                If m121 = 0 Then
+                                                                    DataGridView1(19, i1234).Value = CABELI
+                                                                Else
+                                                                    DataGridView1(19, i1234).Value = DataGridView1(19, i1234).Value + "^" + CABELI
+                                                                End If
                                                             Next
                                                         End If
                                                         If PROVODS <> "" And PROVODS <> "0" Then
@@ -1252,7 +1267,7 @@ Partial Public Class Редактор
                         If DataGridView1(4, e.RowIndex).Value.Contains("""") = True Or DataGridView1(4, e.RowIndex).Value.Contains(",") = True Or DataGridView1(4, e.RowIndex).Value.Contains("<") = True Or DataGridView1(4, e.RowIndex).Value.Contains(">") = True Or DataGridView1(4, e.RowIndex).Value.Contains("/") = True Or DataGridView1(4, e.RowIndex).Value.Contains("\") = True Or DataGridView1(4, e.RowIndex).Value.Contains(":") = True Or DataGridView1(4, e.RowIndex).Value.Contains(";") = True Or DataGridView1(4, e.RowIndex).Value.Contains("?") = True Or DataGridView1(4, e.RowIndex).Value.Contains("|") = True Or DataGridView1(4, e.RowIndex).Value.Contains("*") = True Or DataGridView1(4, e.RowIndex).Value.Contains("=") = True Or DataGridView1(4, e.RowIndex).Value.Contains("`") = True Then
                             MsgBox("Не допускается употребление следующих символов: "" , < > / \ : ; ? | * = `", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                         End If
-                        DataGridView1(4, e.RowIndex).Value = DataGridView1(4, e.RowIndex).Value.Replace(",", "").Replace("<", "").Replace(">", "").Replace("/", "").Replace("\", "").Replace("""", "").Replace(":", "").Replace(";", "").Replace("?", "").Replace("*", "").Replace("|", "").Replace("`", "")
+                        DataGridView1(4, e.RowIndex).Value = DataGridView1(4, e.RowIndex).Value.Replace(",", "").Replace("<", "").Replace(">", "").Replace("/", "").Replace("\", "").Replace("""", "").Replace(":", "").Replace(";", "").Replace("?", "").Replace("*", "").Replace("|", "").Replace("`", "").Replace("=", "")
                         ' Column 5 always takes the cleaned name. Column 6 takes it only when
                         ' Form1.GRUP is 1.
                         DataGridView1(5, e.RowIndex).Value = DataGridView1(4, e.RowIndex).Value
@@ -1266,14 +1281,14 @@ Partial Public Class Редактор
                         If DataGridView1(5, e.RowIndex).Value.Contains("""") = True Or DataGridView1(5, e.RowIndex).Value.Contains(",") = True Or DataGridView1(5, e.RowIndex).Value.Contains("<") = True Or DataGridView1(5, e.RowIndex).Value.Contains(">") = True Or DataGridView1(5, e.RowIndex).Value.Contains("/") = True Or DataGridView1(5, e.RowIndex).Value.Contains("\") = True Or DataGridView1(5, e.RowIndex).Value.Contains(":") = True Or DataGridView1(5, e.RowIndex).Value.Contains(";") = True Or DataGridView1(5, e.RowIndex).Value.Contains("?") = True Or DataGridView1(5, e.RowIndex).Value.Contains("|") = True Or DataGridView1(5, e.RowIndex).Value.Contains("*") = True Or DataGridView1(5, e.RowIndex).Value.Contains("=") = True Or DataGridView1(5, e.RowIndex).Value.Contains("`") = True Then
                             MsgBox("Не допускается употребление следующих символов: "" , < > / \ : ; ? | * = `", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                         End If
-                        DataGridView1(5, e.RowIndex).Value = DataGridView1(5, e.RowIndex).Value.Replace(",", "").Replace("<", "").Replace(">", "").Replace("/", "").Replace("\", "").Replace("""", "").Replace(":", "").Replace(";", "").Replace("?", "").Replace("*", "").Replace("|", "").Replace("`", "")
+                        DataGridView1(5, e.RowIndex).Value = DataGridView1(5, e.RowIndex).Value.Replace(",", "").Replace("<", "").Replace(">", "").Replace("/", "").Replace("\", "").Replace("""", "").Replace(":", "").Replace(";", "").Replace("?", "").Replace("*", "").Replace("|", "").Replace("`", "").Replace("=", "")
                     End If
 
                     If e.ColumnIndex = 6 Then
                         If DataGridView1(6, e.RowIndex).Value.Contains("""") = True Or DataGridView1(6, e.RowIndex).Value.Contains(",") = True Or DataGridView1(6, e.RowIndex).Value.Contains("<") = True Or DataGridView1(6, e.RowIndex).Value.Contains(">") = True Or DataGridView1(6, e.RowIndex).Value.Contains("/") = True Or DataGridView1(6, e.RowIndex).Value.Contains("\") = True Or DataGridView1(6, e.RowIndex).Value.Contains(":") = True Or DataGridView1(6, e.RowIndex).Value.Contains(";") = True Or DataGridView1(6, e.RowIndex).Value.Contains("?") = True Or DataGridView1(6, e.RowIndex).Value.Contains("|") = True Or DataGridView1(6, e.RowIndex).Value.Contains("*") = True Or DataGridView1(6, e.RowIndex).Value.Contains("=") = True Or DataGridView1(6, e.RowIndex).Value.Contains("`") = True Then
                             MsgBox("Не допускается употребление следующих символов: "" , < > / \ : ; ? | * = `", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                         End If
-                        DataGridView1(6, e.RowIndex).Value = DataGridView1(6, e.RowIndex).Value.Replace(",", "").Replace("<", "").Replace(">", "").Replace("/", "").Replace("\", "").Replace("""", "").Replace(":", "").Replace(";", "").Replace("?", "").Replace("*", "").Replace("|", "").Replace("`", "")
+                        DataGridView1(6, e.RowIndex).Value = DataGridView1(6, e.RowIndex).Value.Replace(",", "").Replace("<", "").Replace(">", "").Replace("/", "").Replace("\", "").Replace("""", "").Replace(":", "").Replace(";", "").Replace("?", "").Replace("*", "").Replace("|", "").Replace("`", "").Replace("=", "")
                     End If
                     If e.ColumnIndex = 3 Then
                         Try
@@ -1303,6 +1318,7 @@ Partial Public Class Редактор
                             If SpStr.Length > 3 Then
                                 DataGridView1(3, e.RowIndex).Value = DataGridView1(3, e.RowIndex).ToolTipText.Replace("На трассе: ", "")
                                 MsgBox("Введите корректный номер опоры", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                                Exit Try
                             End If
                             ' koff covers the renumbering of the branch rows below.
                             koff = 1
