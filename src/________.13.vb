@@ -220,7 +220,7 @@ Partial Public Class Редактор
                             ' and keeps the largest count. For example, "a;b;c" gives 3, so the
                             ' list becomes "Все", "Линия №1", "Линия №2", "Линия №3". An empty
                             ' cell still counts as one part.
-                            Dim m() As String = DataGridView1.Item(9, i).Value.ToString.Split(";")
+                            Dim m() As String = Convert.ToString(DataGridView1.Item(9, i).Value).Split(";")
                             If m.Length > max Then max = m.Length
                         End If
                     Next i
