@@ -205,9 +205,10 @@ Partial Public Class Редактор
                         Next
                     End If
                 Catch ex As Exception
+                    MsgBox(ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                    GoTo 12
                 End Try
-                ' This point is reached only when no matching marker was found, or when the search
-                ' failed.
+                ' This point is reached only when no matching marker was found.
                 If DataGridView1.Item(IND, strok).Value = True Then
                     Try
                         ' Up to three insert attempts are made, with Form1.InsertBlock1 called
