@@ -15,6 +15,7 @@ Partial Public Class Редактор
                 Dim partrasst(500) As String
                 Dim kolrasst As Integer = 0
                 Dim parstr As String = ""
+                Dim parlist As New List(Of String) From {""}
                 Редактор_спецификация.CheckedListBox1.Items.Clear()
                 Dim zz As Integer
                 For etap = 0 To DataGridView1.Rows.Count - 1
@@ -23,10 +24,10 @@ Partial Public Class Редактор
 
                         Try
                             Dim parznach As Object = DataGridView1.Item(9, etap).Value
-                            ' parstr is the concatenation of every column-9 value already listed,
-                            ' so a row whose value is a substring of it adds nothing. A failing
+                            ' parlist holds every column-9 value already listed, so a row whose
+                            ' value equals one of them, or is empty, adds nothing. A failing
                             ' row is skipped by the empty Catch.
-                            If parstr.Contains(parznach) = False Then
+                            If parlist.Contains(parznach) = False Then
                                 Dim masspar() As String
                                 masspar = parznach.Split(";")
                                 For m = 0 To masspar.Length - 1
@@ -36,21 +37,22 @@ Partial Public Class Редактор
                                     ' separator.
                                     If pt.StartsWith(" ") Then pt = pt.Remove(0, 1)
 
-                                    Редактор_спецификация.CheckedListBox1.Items.Add(pt)
+                                    Dim idx As Integer = Редактор_спецификация.CheckedListBox1.Items.Add(pt)
                                     ' SelectedIndex 0 checks every part. Any other index n checks
                                     ' only the part at position n - 1 of the row being split.
                                     If ToolStripComboBox1.Text <> "" Then
                                         If ToolStripComboBox1.SelectedIndex = 0 Then
-                                            Редактор_спецификация.CheckedListBox1.SetItemChecked(m, True)
+                                            Редактор_спецификация.CheckedListBox1.SetItemChecked(idx, True)
                                         Else
                                             If m = ToolStripComboBox1.SelectedIndex - 1 Then
-                                                Редактор_спецификация.CheckedListBox1.SetItemChecked(m, True)
+                                                Редактор_спецификация.CheckedListBox1.SetItemChecked(idx, True)
                                             End If
                                         End If
                                     End If
 
                                 Next
                                 parstr += parznach
+                                parlist.Add(parznach)
                             End If
                         Catch ex As Exception
 
@@ -236,7 +238,8 @@ Partial Public Class Редактор
                     GoTo Obnovlenie
                 End If
             Catch ex As Exception
-
+                ZNA1 = 0
+                GoTo Obnovlenie
             End Try
         Else
             Try
