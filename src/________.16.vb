@@ -21,7 +21,7 @@ Partial Public Class Редактор
                 ' the whole build without a message.
                 Dim newarray(500) As String
                 Dim nk As Integer = 0
-                Dim speuz As String = ""
+                Dim speuz As New List(Of String) From {""}
 
                 Редактор_спецификация.CheckedListBox1.Items.Clear()
 
@@ -31,8 +31,8 @@ Partial Public Class Редактор
                         Try
                             Dim ftftf As Object = DataGridView1.Item(9, i).Value
 
-                            ' A row's column 9 text is listed only when it does not already occur
-                            ' anywhere inside the concatenated text of earlier rows.
+                            ' A row's column 9 text is listed only when it is not empty and no
+                            ' earlier row had the same text.
                             If Not speuz.Contains(ftftf) Then
                                 Dim p() As String = ftftf.Split(";")
                                 For ik As Integer = 0 To p.Length - 1
@@ -43,15 +43,15 @@ Partial Public Class Редактор
                                     If forfor3.StartsWith(" ") Then
                                         forfor3 = forfor3.Remove(0, 1)
                                     End If
-                                    Редактор_спецификация.CheckedListBox1.Items.Add(forfor3)
+                                    Dim newIdx As Integer = Редактор_спецификация.CheckedListBox1.Items.Add(forfor3)
                                     ' Combo index 0 checks every item; index n checks only the
                                     ' n-th part (ik = n - 1).
                                     If ToolStripComboBox1.Text <> "" Then
                                         If ToolStripComboBox1.SelectedIndex = 0 Then
-                                            Редактор_спецификация.CheckedListBox1.SetItemChecked(ik, True)
+                                            Редактор_спецификация.CheckedListBox1.SetItemChecked(newIdx, True)
                                         Else
                                             If ik = ToolStripComboBox1.SelectedIndex - 1 Then
-                                                Редактор_спецификация.CheckedListBox1.SetItemChecked(ik, True)
+                                                Редактор_спецификация.CheckedListBox1.SetItemChecked(newIdx, True)
                                             End If
 
                                         End If
@@ -59,7 +59,7 @@ Partial Public Class Редактор
 
                                     End If
                                 Next
-                                speuz = speuz + ftftf
+                                speuz.Add(ftftf)
                             End If
 
                         Catch ex As Exception
@@ -280,6 +280,8 @@ Partial Public Class Редактор
 
                 End If
             Catch ex As Exception
+                ZNA1 = 0
+                GoTo Обновить
             End Try
 
         Else
@@ -329,9 +331,11 @@ Partial Public Class Редактор
                     End If
 
                 Next
-                ' The last eligible row is always marked; if no row qualified, bm is still 0 and
-                ' row 0 is marked.
-                DataGridView1.Item(stroka1, bm).Value = True
+                ' The last eligible row is always marked; if no row qualified, nothing is marked
+                ' here.
+                If bk = 1 Then
+                    DataGridView1.Item(stroka1, bm).Value = True
+                End If
                 DataGridView1.ClearSelection()
                 DataGridView1.CurrentCell = Nothing
             Catch ex As Exception
