@@ -15,7 +15,7 @@ Partial Public Class Редактор
                 Dim w, r, r1 As Integer
                 Dim m As Integer
                 Dim bufZ As Object
-                Dim pos1() As String, pos2 As String = ""
+                Dim pos1() As String, pos2 As New List(Of String) From {""}
                 r = 0
                 Редактор_спецификация.CheckedListBox1.Items.Clear()
                 For w = 0 To DataGridView1.Rows.Count - 1
@@ -25,9 +25,8 @@ Partial Public Class Редактор
                         Редактор_спецификация.kol += 1
                         Try
                             bufZ = DataGridView1.Item(9, w).Value
-                            ' pos2 is the concatenation of every column 9 text handled so far. A
-                            ' row whose text already occurs inside it, as an exact repeat or as a
-                            ' substring, adds no new list items.
+                            ' pos2 holds every column 9 text handled so far. A row whose text is
+                            ' one of them, or empty, adds no new list items.
                             If Not pos2.Contains(bufZ) Then
                                 pos1 = bufZ.Split(";")
 
@@ -40,16 +39,15 @@ Partial Public Class Редактор
                                     Редактор_спецификация.CheckedListBox1.Items.Add(strsrav1)
                                     If ToolStripComboBox1.Text <> "" Then
                                         ' Index 0 of the combo ticks every item. Index n ticks
-                                        ' only the item at position n - 1 of this row's list,
-                                        ' because r1 restarts at 0 for each row.
+                                        ' only the item at position n - 1 of this row's list.
                                         If ToolStripComboBox1.SelectedIndex = 0 Then
-                                            Редактор_спецификация.CheckedListBox1.SetItemChecked(r1, True)
+                                            Редактор_спецификация.CheckedListBox1.SetItemChecked(Редактор_спецификация.CheckedListBox1.Items.Count - 1, True)
                                         Else
-                                            If r1 = ToolStripComboBox1.SelectedIndex - 1 Then Редактор_спецификация.CheckedListBox1.SetItemChecked(r1, True)
+                                            If r1 = ToolStripComboBox1.SelectedIndex - 1 Then Редактор_спецификация.CheckedListBox1.SetItemChecked(Редактор_спецификация.CheckedListBox1.Items.Count - 1, True)
                                         End If
                                     End If
                                 Next
-                                pos2 += bufZ
+                                pos2.Add(bufZ)
                             End If
                         Catch ex As Exception
                         End Try
@@ -225,6 +223,8 @@ Partial Public Class Редактор
                 End If
 
             Catch ex As Exception
+                ZNA1 = 0
+                GoTo UpdateRows
             End Try
         Else
             Dim i, i1 As Integer
@@ -241,8 +241,7 @@ Partial Public Class Редактор
             Try
                 For i2 = 0 To DataGridView1.Rows.Count - 1
                     ' Only the first and the last qualifying rows get True, and rows with "Отв. №"
-                    ' in column 2 are excluded. If no row qualifies, i1 stays 0 and row 0 is
-                    ' marked.
+                    ' in column 2 are excluded. If no row qualifies, no row is marked.
                     If DataGridView1.Rows(i2).Visible = True And DataGridView1.Item(1, i2).Value = True And DataGridView1.Item(2, i2).Value <> "Отв. №" And DataGridView1.Item(stroka1, i2).Tag <> 1 Then
                         If i = 0 Then
                             DataGridView1.Item(stroka1, i2).Value = True
@@ -251,7 +250,7 @@ Partial Public Class Редактор
                         i1 = i2
                     End If
                 Next
-                DataGridView1.Item(stroka1, i1).Value = True
+                If i = 1 Then DataGridView1.Item(stroka1, i1).Value = True
                 DataGridView1.ClearSelection()
                 DataGridView1.CurrentCell = Nothing
             Catch ex As Exception
@@ -345,7 +344,7 @@ Partial Public Class Редактор
             End Try
         End If
         ' Every path that set ZNA1 to 1 reaches this line, so the next click starts with ZNA1 = 0.
-        ' The GoTo jumps bypass it, but on those paths ZNA1 was never set.
+        ' The GoTo jumps bypass it, but those paths leave ZNA1 at 0.
         ZNA1 = 0
 ' Every path ends here, including the early exits, so each selected row is refreshed through IZM.
 UpdateRows:
