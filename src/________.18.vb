@@ -597,8 +597,8 @@ Partial Public Class Редактор
             ' Reached only when the loop finishes without a jump to Finish.
             MsgBox("Команда выполнена УСПЕШНО!!!", MsgBoxStyle.Information + vbSystemModal, "Сообщение")
 
-        Catch
-
+        Catch ex As Exception
+            MsgBox("Команда прервана: " & ex.Message, MsgBoxStyle.Critical + vbSystemModal, "Ошибка")
         End Try
 
 Finish:
