@@ -482,9 +482,10 @@ Partial Public Class Редактор
             Next
 
             ' This message appears only when the loop finishes without an exception; any exception
-            ' in the loop skips it silently.
+            ' in the loop skips it and shows an error message instead.
             MsgBox("Команда выполнена УСПЕШНО!!!", vbInformation + vbSystemModal, "Сообщение")
         Catch ex As Exception
+            MsgBox("Команда прервана: " & ex.Message, vbCritical + vbSystemModal, "Ошибка")
         End Try
 
 Выход:
