@@ -447,9 +447,9 @@ Partial Public Class Редактор
 
                             vardynamicblockpropertiesBl(13).value = TextBox5.Text * Mashtab / 1000
                             vardynamicblockpropertiesBl(15).value = TextBox4.Text * Mashtab / 1000
-                            Dim L1 As Double = RasstKrep / 2000
+                            Dim L1 As Double = RasstKrep * Mashtab / 2000
                             Dim A1 As Double = 0
-                            ' Half of RasstKrep, not scaled by Mashtab, is divided by the scaled
+                            ' Half of RasstKrep, scaled by Mashtab, is divided by the scaled
                             ' property 15. For example, RasstKrep = 1000, TextBox4 = 2000 and
                             ' Mashtab = 1 give asin(0.5 / 2) ≈ 0.2527, so property 56 ≈ 0.505 rad.
                             ' Math.Asin returns NaN when the ratio exceeds 1.
@@ -729,6 +729,7 @@ Partial Public Class Редактор
                 End If
             Next
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
 
 
