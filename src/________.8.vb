@@ -31,8 +31,8 @@ Partial Public Class Редактор
         If Otvet1 = vbNo Or Otvet1 = vbCancel Or Otvet1 = vbAbort Or Otvet1 = vbIgnore Then
         Else
             Try
-                ' Timer1 is re-enabled only after a successful fill, and Timer4 is not re-enabled
-                ' in this method.
+                ' Timer1 is re-enabled once the fill has run, whether or not it succeeds, and
+                ' Timer4 is not re-enabled in this method.
                 Timer1.Enabled = False
                 Timer4.Enabled = False
             Catch ex As Exception
@@ -455,7 +455,7 @@ Partial Public Class Редактор
                 Catch ex As Exception
                 End Try
                 ' The grid was hidden while rows were added. An exception inside the fill skips
-                ' this line, which leaves the grid hidden and Timer1 off.
+                ' this line; the catch below then shows the grid and turns Timer1 back on.
                 DataGridView1.Visible = True
                 Timer1.Enabled = True
                 ' Clearing CurrentCell leaves no cell selected after the fill.
@@ -464,6 +464,9 @@ Partial Public Class Редактор
                 MsgBox("Команда выполнена УСПЕШНО!!!", vbOKOnly + vbInformation + vbSystemModal, "Сообщение")
                 Me.Text = "Редактор трассы для файла: " + Activdoc.Name
             Catch ex As Exception
+                DataGridView1.Visible = True
+                Timer1.Enabled = True
+                MsgBox("Ошибка: " + ex.Message, vbOKOnly + vbCritical + vbSystemModal, "Ошибка")
             End Try
         End If
 ' Every exit path passes here, including cancel, the MOZHNO99 check, no running CAD and a busy
