@@ -211,7 +211,7 @@ Vib:            Try
                 End Try
 
             Catch ex As Exception
-
+                MsgBox("Ошибка: " & ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
             End Try
 
         Catch ex As Exception
