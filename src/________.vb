@@ -77,10 +77,10 @@ Partial Public Class Привязка
                 Else
                     l1 = l1
                     ' Radii grow from l1 = radius by the lateral distances. Example: radius 10,
-                    ' rasst1 = 3 and rasst2 = 1.5 give l2 = 14.5. l3 subtracts rasst3 instead of
-                    ' adding it.
+                    ' rasst1 = 3 and rasst2 = 1.5 give l2 = 14.5. l3 adds rasst3 in the same
+                    ' way.
                     l2 = l1 + (rasst1 + rasst2) 'всегда меняет расстояние 1
-                    l3 = l1 + (rasst1 - rasst3) 'расстояние 2
+                    l3 = l1 + (rasst1 + rasst3) 'расстояние 2
                     l4 = l1 + (rasst1 + rasst4) 'расстояние 3
                     l5 = l1 + (rasst1 + rasst5) 'расстояние 4
                     l6 = l1 + (rasst1 + rasst6) 'расстояние 5
