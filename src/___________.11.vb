@@ -22,7 +22,11 @@ Partial Public Class База_данных
                             ' Projects and poles are linked by value, column 1 of Проект against
                             ' column 11 of Опора. For 10 projects and 500 poles this makes up to
                             ' 5000 comparisons.
-                            If Form1.Database1DataSet1.Проект.Rows(jj).Item(1) = Form1.Database1DataSet1.Опора.Rows(Iskat).Item(11) Then
+                            If Form1.Database1DataSet1.Проект.Rows(jj).RowState <> System.Data.DataRowState.Deleted AndAlso _
+                               Form1.Database1DataSet1.Опора.Rows(Iskat).RowState <> System.Data.DataRowState.Deleted AndAlso _
+                               Not IsDBNull(Form1.Database1DataSet1.Проект.Rows(jj).Item(1)) AndAlso _
+                               Not IsDBNull(Form1.Database1DataSet1.Опора.Rows(Iskat).Item(11)) AndAlso _
+                               Form1.Database1DataSet1.Проект.Rows(jj).Item(1) = Form1.Database1DataSet1.Опора.Rows(Iskat).Item(11) Then
                                 K = 1   'элемент был найден поэтому K=1 и по новой искать в базе не надо 
                                 Exit For
                             End If
