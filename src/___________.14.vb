@@ -758,62 +758,101 @@ Partial Public Class База_данных
 
 
                 ' With ComboBox2 at 1 or 2, an empty or non-numeric TextBox28 makes the
-                ' multiplication throw. The outer catch then ends the handler before the grid and
-                ' stoica are updated.
-                If ComboBox2.SelectedIndex = 1 Then
-                    Dim as4a As Double = 0
-                    If TextBox32.Text <> "" Then
-                        as4a = TextBox32.Text
-
+                ' multiplication throw. The inner catch then skips only the diagram choice, and the
+                ' grid and stoica are still updated.
+                Try
+                    If ComboBox2.SelectedIndex = 1 Or ComboBox2.SelectedIndex = 2 Then
+                        PictureBox_1.Visible = False
+                        PictureBox_1K.Visible = False
+                        PictureBox_1T.Visible = False
+                        PictureBox_2.Visible = False
+                        PictureBox_2K.Visible = False
+                        PictureBox_2T.Visible = False
+                        PictureBox_2TK.Visible = False
+                        PictureBox_3.Visible = False
+                        PictureBox_3K.Visible = False
+                        PictureBox_3T.Visible = False
+                        PictureBox_3TK.Visible = False
                     End If
-                    If as4a >= TextBox28.Text * 1000 Then
-                        If ComboBox10.SelectedIndex = 0 Then
-                            PictureBox_2.Visible = True
-                        Else
-                            PictureBox_2K.Visible = True
+                    If ComboBox2.SelectedIndex = 1 Then
+                        Dim as4a As Double = 0
+                        If TextBox32.Text <> "" Then
+                            as4a = TextBox32.Text
+
                         End If
+                        If as4a >= TextBox28.Text * 1000 Then
+                            If ComboBox10.SelectedIndex = 0 Then
+                                PictureBox_2.Visible = True
+                            ElseIf ComboBox10.SelectedIndex = 1 Then
+                                PictureBox_2K.Visible = True
+                            ElseIf ComboBox10.SelectedIndex = 2 Then
+                                If ComboBox11.SelectedIndex = 0 Then
+                                    PictureBox_2T.Visible = True
+                                Else
+                                    PictureBox_2TK.Visible = True
+                                End If
+                            End If
 
-                    Else
-                        If ComboBox10.SelectedIndex = 0 Then
-                            PictureBox_1.Visible = True
                         Else
-                            PictureBox_1K.Visible = True
-                        End If
-                    End If
-                End If
-                If ComboBox2.SelectedIndex = 2 Then
-                    Dim rb As Double = 0
-                    Dim xs As Double = 0
-                    If TextBox32.Text <> "" Then
-                        rb = TextBox32.Text
-
-                    End If
-                    If TextBox33.Text <> "" Then
-                        xs = TextBox33.Text
-
-                    End If
-                    If rb >= TextBox28.Text * 1000 And xs >= TextBox28.Text * 1000 Then
-                        If ComboBox10.SelectedIndex = 0 Then
-                            PictureBox_3.Visible = True
-                        Else
-                            PictureBox_3K.Visible = True
-                        End If
-
-                    ElseIf rb < TextBox28.Text * 1000 And xs < TextBox28.Text * 1000 Then
-                        If ComboBox10.SelectedIndex = 0 Then
-                            PictureBox_1.Visible = True
-                        Else
-                            PictureBox_1K.Visible = True
-                        End If
-
-                    Else
-                        If ComboBox10.SelectedIndex = 0 Then
-                            PictureBox_2.Visible = True
-                        Else
-                            PictureBox_2K.Visible = True
+                            If ComboBox10.SelectedIndex = 0 Then
+                                PictureBox_1.Visible = True
+                            ElseIf ComboBox10.SelectedIndex = 1 Then
+                                PictureBox_1K.Visible = True
+                            ElseIf ComboBox10.SelectedIndex = 2 Then
+                                PictureBox_1T.Visible = True
+                            End If
                         End If
                     End If
-                End If
+                    If ComboBox2.SelectedIndex = 2 Then
+                        Dim rb As Double = 0
+                        Dim xs As Double = 0
+                        If TextBox32.Text <> "" Then
+                            rb = TextBox32.Text
+
+                        End If
+                        If TextBox33.Text <> "" Then
+                            xs = TextBox33.Text
+
+                        End If
+                        If rb >= TextBox28.Text * 1000 And xs >= TextBox28.Text * 1000 Then
+                            If ComboBox10.SelectedIndex = 0 Then
+                                PictureBox_3.Visible = True
+                            ElseIf ComboBox10.SelectedIndex = 1 Then
+                                PictureBox_3K.Visible = True
+                            ElseIf ComboBox10.SelectedIndex = 2 Then
+                                If ComboBox11.SelectedIndex = 0 Then
+                                    PictureBox_3T.Visible = True
+                                Else
+                                    PictureBox_3TK.Visible = True
+                                End If
+                            End If
+
+                        ElseIf rb < TextBox28.Text * 1000 And xs < TextBox28.Text * 1000 Then
+                            If ComboBox10.SelectedIndex = 0 Then
+                                PictureBox_1.Visible = True
+                            ElseIf ComboBox10.SelectedIndex = 1 Then
+                                PictureBox_1K.Visible = True
+                            ElseIf ComboBox10.SelectedIndex = 2 Then
+                                PictureBox_1T.Visible = True
+                            End If
+
+                        Else
+                            If ComboBox10.SelectedIndex = 0 Then
+                                PictureBox_2.Visible = True
+                            ElseIf ComboBox10.SelectedIndex = 1 Then
+                                PictureBox_2K.Visible = True
+                            ElseIf ComboBox10.SelectedIndex = 2 Then
+                                If ComboBox11.SelectedIndex = 0 Then
+                                    PictureBox_2T.Visible = True
+                                Else
+                                    PictureBox_2TK.Visible = True
+                                End If
+                            End If
+                        End If
+                    End If
+                Catch ex As Exception
+
+                End Try
                 ' The grid write comes before the stoica rebuild. If DataGridView1 has no row 0,
                 ' the exception goes to the outer catch and the rebuild is skipped as well.
                 If ComboBox30.Text <> "" Then
