@@ -144,8 +144,9 @@ Partial Public Class База_данных
                             If ComboBox10.SelectedIndex = 2 Then PictureBox_1T.Visible = True
 
                         Else
-                            ' ComboBox10 index 0 has no case in this branch, so it shows no
-                            ' diagram.
+                            ' Exactly one length reaches the threshold, so the scheme-2 diagram
+                            ' shows.
+                            If ComboBox10.SelectedIndex = 0 Then PictureBox_2.Visible = True
                             If ComboBox10.SelectedIndex = 1 Then PictureBox_2K.Visible = True
                             If ComboBox10.SelectedIndex = 2 Then
                                 If ComboBox11.SelectedIndex = 0 Then PictureBox_2T.Visible = True Else PictureBox_2TK.Visible = True
