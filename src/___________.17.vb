@@ -41,7 +41,7 @@ Partial Public Class База_данных
             ' Clearing the selection and setting it back selects the project again, so the stored
             ' data is shown in place of the unsaved edits.
             If otvet = MsgBoxResult.No Then
-                If ListBox1.Items.Count > 1 Then
+                If ListBox1.Items.Count > 0 Then
                     ListBox1.ClearSelected()
                     ListBox1.SelectedIndex = cx
                 End If
@@ -238,6 +238,13 @@ Partial Public Class База_данных
                                     End If
                                 End If
                             Next
+                            If yu(0) = 0 Or yu(2) = 0 Or yu(3) = 0 Then
+                                For ii = 0 To ListBox1.Items.Count - 1
+                                    If ListBox1.Items(ii).ToString.Replace("!", "") = STARPROECT Then
+                                        ListBox1.Items(ii) = TextBox9.Text & "!"
+                                    End If
+                                Next
+                            End If
                         Catch ex As Exception
                         End Try
                         ' Going through index 0 first makes the selection change even when cx is
@@ -351,10 +358,11 @@ Partial Public Class База_данных
                             DataGridView10.Item(6, DataGridView10.RowCount - 1).Style.Alignment = DataGridViewContentAlignment.MiddleCenter
                             DataGridView10.Item(6, DataGridView10.RowCount - 1).Style.Alignment = DataGridViewContentAlignment.MiddleCenter
                             ' The number is the integer part of the previous row's number plus
-                            ' one. For example, "12.3" and "12" both give "13". This needs a row
-                            ' before the new one. Otherwise it throws, and the rest of this block,
-                            ' including the selection, is skipped.
-                            If DataGridView10.Item(0, DataGridView10.RowCount - 2).Value.ToString.Contains(".") Then
+                            ' one. For example, "12.3" and "12" both give "13". With no row
+                            ' before the new one, the number is "1".
+                            If DataGridView10.RowCount < 2 Then
+                                DataGridView10.Item(0, DataGridView10.RowCount - 1).Value = "1"
+                            ElseIf DataGridView10.Item(0, DataGridView10.RowCount - 2).Value.ToString.Contains(".") Then
                                 DataGridView10.Item(0, DataGridView10.RowCount - 1).Value = CStr(CInt( _
                                     DataGridView10.Item(0, DataGridView10.RowCount - 2).Value.ToString.Substring(0, _
                                     DataGridView10.Item(0, DataGridView10.RowCount - 2).Value.ToString.IndexOf("."))) + 1)
