@@ -52,8 +52,8 @@ Partial Public Class База_данных
                 End Try
 
                 ' ClearSelected and then the old index force a fresh SelectedIndexChanged even
-                ' though the index is the same. With one item or none the list is left alone.
-                If ListBox1.Items.Count > 1 Then
+                ' though the index is the same. With no item the list is left alone.
+                If ListBox1.Items.Count > 0 Then
                     ListBox1.ClearSelected()
                     ListBox1.SelectedIndex = VYBOROPOR
                 End If
@@ -116,6 +116,8 @@ Partial Public Class База_данных
                                 End If
                             End If
                         Catch ex As Exception
+                            MsgBox("Проверьте размеры опоры!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                            Exit Sub
                         End Try
                         ' The project name must be empty or equal to a ListBox1 item. The "!"
                         ' marks added further down are ignored when matching.
@@ -491,7 +493,8 @@ Partial Public Class База_данных
 
                             End If
                         Catch ex As Exception
-
+                            MsgBox("Проверьте размеры опоры!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                            Exit Sub
                         End Try
 
 
@@ -907,7 +910,7 @@ Partial Public Class База_данных
                             Catch ex As Exception
                             End Try
                             Try
-                                If Form1.Database1DataSet1.Опора.Rows.Count > 23 Then
+                                If Form1.Database1DataSet1.Опора.Columns.Count > 23 Then
                                     Dim nn As String = ""
 
                                     ' Checkboxes 100 to 107 append digits in this order: 1, 2, 3,
@@ -1061,6 +1064,8 @@ Partial Public Class База_данных
                                 End If
                             End If
                         Catch ex As Exception
+                            MsgBox("Проверьте размеры опоры!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                            Exit Sub
                         End Try
                         Try
                             Dim nn As Integer = 0
@@ -1388,7 +1393,8 @@ Partial Public Class База_данных
 
                             End If
                         Catch ex As Exception
-
+                            MsgBox("Проверьте размеры опоры!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                            Exit Sub
                         End Try
 
                         Try
@@ -1739,7 +1745,7 @@ Partial Public Class База_данных
                                     End Try
 
                                     Try
-                                        If Form1.Database1DataSet1.Опора.Rows.Count > 23 Then
+                                        If Form1.Database1DataSet1.Опора.Columns.Count > 23 Then
                                             Dim nn As String = ""
 
                                             If CheckBox100.Checked = True Then nn = nn + "1"
@@ -1817,7 +1823,7 @@ Partial Public Class База_данных
                                         If Form1.Database1DataSet1.Опора.Rows(i).Item(14) = "ОУА" Then QAS(3) = 1
                                         If QAS(0) = 1 And QAS(2) = 1 And QAS(3) = 1 Then
                                             For j As Integer = 0 To ListBox1.Items.Count - 1
-                                                If ListBox1.Items(j).ToString.Replace("!", "") = DataGridView2(1, 0).Value Then
+                                                If ListBox1.Items(j).ToString.Replace("!", "") = StarPR Then
                                                     ListBox1.Items(j) = ListBox1.Items(j).ToString.Replace("!", "")
                                                     Exit For
                                                 End If
