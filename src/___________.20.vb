@@ -62,6 +62,7 @@ Partial Public Class Кабель_меню
                             BlockRef2.Layer = Кабель_основная.starBlock.Layer
 
                             attblt2(0).TextString = Кабель_основная.TextBox2.Text & Кабель_основная.TextBox3.Text
+                            Кабель_основная.TextBox3.Text = Кабель_основная.TextBox3.Text + 1
                             Try
 
 
