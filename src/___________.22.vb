@@ -160,7 +160,7 @@ Partial Public Class Кабель_меню
                     End If
                 End If
             Catch ex As Exception
-
+                MsgBox(ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, Title:="Ошибка")
             End Try
 
         Catch ex As Exception
