@@ -50,8 +50,9 @@ Partial Public Class Кабель_меню
                             ' then re-read into row 1001, so the checks and coordinates below use
                             ' the new block.
                             Try
-                                Кабель_основная.starBlock.Delete()
+                                Dim endMarker As Object = Кабель_основная.starBlock
                                 Кабель_основная.starBlock = Кабель_основная.Activdoc.HandleToObject(Кабель_основная.masKABEL2024(1001, 3))
+                                endMarker.Delete()
                                 Call Кабель_основная.infoKL2024(Кабель_основная.starBlock, 1001)
                                 If Кабель_основная.masKABEL2024(1001, 5) = "" Then
                                     MsgBox("От этого блока УЛ продолжить НЕЛЬЗЯ (удалите его)!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
@@ -131,7 +132,9 @@ Partial Public Class Кабель_меню
                             Кабель_основная.TN(0) = insPoint(0) + dynProps(3).value * System.Math.Cos(dynProps(4).value)
                             Кабель_основная.TN(1) = insPoint(1) + dynProps(3).value * System.Math.Sin(dynProps(4).value)
                         Catch ex As Exception
-
+                            Me.Hide()
+                            Кабель_основная.ToolStripButton5.PerformClick()
+                            GoTo 1
                         End Try
 
                         Кабель_основная.FunActiv()
