@@ -12,7 +12,7 @@ Partial Public Class Выбор_трубы
             ' Получаем рабочий стол
             Dim desktopRec As Rectangle = SystemInformation.WorkingArea
             ' Получаем область, которую займет окно (и меняем ее, если надо)
-            Dim windowRec As Rectangle = DirectCast(Marshal.PtrToStructure(New IntPtr(IntPtr.Size * 2) + CInt(m.LParam), GetType(Rectangle)), Rectangle)
+            Dim windowRec As Rectangle = DirectCast(Marshal.PtrToStructure(New IntPtr(m.LParam.ToInt64() + IntPtr.Size * 2), GetType(Rectangle)), Rectangle)
             ' Случай выхода за левую границу
             If windowRec.X <= desktopRec.Left + DISTANCE Then
                 ' Window edits go straight into the WINDOWPOS block that LParam points to, before
@@ -22,7 +22,7 @@ Partial Public Class Выбор_трубы
                 Marshal.WriteInt32(m.LParam, IntPtr.Size * 2, desktopRec.Left)
             End If
             ' Случай выхода за правую границу
-            If windowRec.X + windowRec.Width >= desktopRec.Width - DISTANCE Then
+            If windowRec.X + windowRec.Width >= desktopRec.Right - DISTANCE Then
                 ' windowRec was read before the left write, so this test still sees the requested
                 ' X. If the window is too wide for both tests to pass, this write runs second and
                 ' wins. Example: Right 1920, width 800 gives X = 1120.
@@ -35,7 +35,7 @@ Partial Public Class Выбор_трубы
                 Marshal.WriteInt32(m.LParam, IntPtr.Size * 2 + 4, desktopRec.Top)
             End If
             ' Случай выхода за нижнюю границу
-            If windowRec.Y + windowRec.Height >= desktopRec.Height - DISTANCE Then
+            If windowRec.Y + windowRec.Height >= desktopRec.Bottom - DISTANCE Then
                 ' This runs after the top test, so a window taller than the working area ends up
                 ' aligned to the bottom. Example: Bottom 1040, height 600 gives Y = 440.
                 Marshal.WriteInt32(m.LParam, IntPtr.Size * 2 + 4, desktopRec.Bottom - windowRec.Height)
