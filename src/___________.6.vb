@@ -12,7 +12,7 @@ Partial Public Class Добавить_КЛ
     ''' handled; any other value does nothing and the dialog stays open.
     ''' </summary>
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        ' Every error is swallowed here. An exception after Rows.Add leaves the partly filled row
+        ' Every error is reported here. An exception after Rows.Add leaves the partly filled row
         ' in its grid, and the Close of that block is not reached, so the dialog stays open.
         Try
             ' The blocks are separate Ifs, not ElseIf, and Close does not leave the method. Only
@@ -33,7 +33,7 @@ Partial Public Class Добавить_КЛ
                 Редактор_траншеи.DataGridView1.Item(1, Редактор_траншеи.DataGridView1.RowCount - 1).Style.Alignment = DataGridViewContentAlignment.MiddleLeft
                 Редактор_траншеи.DataGridView1.Item(6, Редактор_траншеи.DataGridView1.RowCount - 1).Style.Alignment = DataGridViewContentAlignment.MiddleLeft
                 'Добавляем next
-                If Первоначальная_База.DataGridView6.Item(3, NomPoz).Value = "Слой" Then
+                If ComboBox1.SelectedItem <> "!Кабельная продукция" AndAlso Первоначальная_База.DataGridView6.Item(3, NomPoz).Value = "Слой" Then
                     ' For a layer item, an area quantity goes to column 2 while column 3 is
                     ' blanked and locked. Any other unit blanks and locks column 2 and uses column
                     ' 3, and non-layer items always use column 3.
@@ -141,7 +141,7 @@ Partial Public Class Добавить_КЛ
                 Редактор_траншеи.DataGridView1T.Item(1, Редактор_траншеи.DataGridView1T.RowCount - 1).Style.Alignment = DataGridViewContentAlignment.MiddleLeft
                 Редактор_траншеи.DataGridView1T.Item(6, Редактор_траншеи.DataGridView1T.RowCount - 1).Style.Alignment = DataGridViewContentAlignment.MiddleLeft
                 'Добавляем next
-                If Первоначальная_База.DataGridView6.Item(3, NomPoz).Value = "Слой" Then
+                If ComboBox1.SelectedItem <> "!Кабельная продукция" AndAlso Первоначальная_База.DataGridView6.Item(3, NomPoz).Value = "Слой" Then
                     ' The same layer rule applies: area goes to column 2 with column 3 locked, and
                     ' otherwise column 2 is locked.
                     If ComboBox6.Text = "м2" Then
@@ -232,7 +232,7 @@ Partial Public Class Добавить_КЛ
                 Редактор_траншеи.DataGridView1D.Item(1, Редактор_траншеи.DataGridView1D.RowCount - 1).Style.Alignment = DataGridViewContentAlignment.MiddleLeft
                 Редактор_траншеи.DataGridView1D.Item(6, Редактор_траншеи.DataGridView1D.RowCount - 1).Style.Alignment = DataGridViewContentAlignment.MiddleLeft
                 'Добавляем next
-                If Первоначальная_База.DataGridView6.Item(3, NomPoz).Value = "Слой" Then
+                If ComboBox1.SelectedItem <> "!Кабельная продукция" AndAlso Первоначальная_База.DataGridView6.Item(3, NomPoz).Value = "Слой" Then
                     ' The layer rule again decides between column 2 and column 3 for the quantity.
                     If ComboBox6.Text = "м2" Then
                         Редактор_траншеи.DataGridView1D.Item(2, Редактор_траншеи.DataGridView1D.RowCount - 1).Value = TextBox5.Text
@@ -965,9 +965,9 @@ Partial Public Class Добавить_КЛ
                     Кабель_спецификация.DataGridView3.Item(1, Кабель_спецификация.DataGridView3.RowCount - 1).Style.Alignment = DataGridViewContentAlignment.MiddleLeft
                     Кабель_спецификация.DataGridView3.Item(2, Кабель_спецификация.DataGridView3.RowCount - 1).Value = True ' Next
 
-                    ' The layer test reads DataGridView6 at NomPoz, whichever list the item came
-                    ' from.
-                    If Первоначальная_База.DataGridView6.Item(3, NomPoz).Value = "Слой" Then
+                    ' The layer test reads DataGridView6 at NomPoz, so it is skipped for cable,
+                    ' whose NomPoz points into DataGridView7.
+                    If ComboBox1.SelectedItem <> "!Кабельная продукция" AndAlso Первоначальная_База.DataGridView6.Item(3, NomPoz).Value = "Слой" Then
                         If ComboBox6.Text = "м2" Then
                             If Кабель_спецификация.KOFSPEC = 1 Then
                                 Кабель_спецификация.DataGridView3.Item(3, Кабель_спецификация.DataGridView3.RowCount - 1).Value = TextBox5.Text
@@ -1633,6 +1633,7 @@ Partial Public Class Добавить_КЛ
                 Close()
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, vbCritical + vbSystemModal, "Ошибка")
         End Try
 
 
