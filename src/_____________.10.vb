@@ -438,7 +438,7 @@ Partial Public Class Кабель_Расчет
             If Me.ComboBox202.Text = "13) Кабели проложены в плоскости в трубах на расстоянии друг от друга" Then
                 S = S_dist2
             End If
-            If Me.ComboBox202.Text = "14) Кабели проложены в трубах в заполненном футляре, футляры в воздухе вплотную друг к другу горизонтально" Then
+            If Me.ComboBox202.Text = "14) Кабели проложены в трубах в заполненном футляре, футляр в воздухе" Then
                 S = D_trub
             End If
             rezultat(31) = S
@@ -460,7 +460,7 @@ Partial Public Class Кабель_Расчет
             'per20, per80, kper - сопротивление экрана кабеля
 
             Dim per20 As Double
-            If Me.DataGridView1.Item(1, 13).Value = "Cu" Then
+            If Me.DataGridView1.Item(1, 13).Value = "Медь" Then
                 per20 = 0.000000017241
             Else
                 per20 = 0.000000028264
@@ -577,8 +577,8 @@ Partial Public Class Кабель_Расчет
                 Me.TextBox305.Text = Format(f1_1, "0.000")
             End If
             If LL = 0 Then
-                Me.TextBox301.Text = "---"
-                Me.TextBox305.Text = "---"
+                Me.TextBox302.Text = "---"
+                Me.TextBox306.Text = "---"
                 b1 = 0
                 f2_1 = 0
                 X_Fazn_B1 = 0
@@ -1154,18 +1154,21 @@ Partial Public Class Кабель_Расчет
             Dim HTO2 As Double = 1 / (2 * Math.PI) * RhoT_zasyp * Math.Log(Math.Sqrt((4 * H_gl * H_gl + S_cep * S_cep) / (S_cep * S_cep)))
             Dim HTO3 As Double = 1 / (2 * Math.PI) * RhoT_zasyp * Math.Log(Math.Sqrt(((2 * H_gl + 0.5 * Math.Sqrt(2) * S_dist2) ^ 2 + (S_cep + 0.5 * Math.Sqrt(2) * S_dist2) ^ 2) / (0.5 * S_dist2 * S_dist2 + (S_cep + 0.5 * Math.Sqrt(2) * S_dist2) ^ 2)))
             '------------------------------------------------------------------------------------------------------------
-            Dim HTO4 As Double = X0_3P_G + (N_cep - 1) * (HTO1 + HTO2 + HTO3)
+            Dim HTO4 As Double = X0_3P_G
+            If N_cep > 1 Then HTO4 += (N_cep - 1) * (HTO1 + HTO2 + HTO3)
             Dim XTOVAR As Double = 1 / (2 * Math.PI) * RhoT_zasyp * (Math.Log(YA + Math.Sqrt(YA * YA - 1)) + 2 * Math.Log(Math.Sqrt((2 * H_gl + 0.5 * Math.Sqrt(3) * S_dist2) ^ 2 + (0.5 * S_dist2) ^ 2) / S_dist2))
             rezultat(110) = XTOVAR
             '----------------------------------------------------
             Dim XTOVAR1 As Double = 1 / (2 * Math.PI) * RhoT_zasyp * Math.Log(Math.Sqrt(((2 * H_gl + 0.5 * Math.Sqrt(3) * S_dist2) ^ 2 + (S_cep - 0.5 * S_dist2) ^ 2) / (0.75 * S_dist2 * S_dist2 + (S_cep - 0.5 * S_dist2) ^ 2)))
             Dim XTOVAR2 As Double = 1 / (2 * Math.PI) * RhoT_zasyp * Math.Log(Math.Sqrt((4 * H_gl * H_gl + S_cep * S_cep) / (S_cep * S_cep)))
             Dim XTOVAR3 As Double = 1 / (2 * Math.PI) * RhoT_zasyp * Math.Log(Math.Sqrt(((2 * H_gl + 0.5 * Math.Sqrt(3) * S_dist2) ^ 2 + (S_cep + 0.5 * S_dist2) ^ 2) / (0.75 * S_dist2 * S_dist2 + (S_cep + 0.5 * S_dist2) ^ 2)))
-            Dim HTO5 As Double = XTOVAR + (N_cep - 1) * (XTOVAR1 + XTOVAR2 + XTOVAR3)
+            Dim HTO5 As Double = XTOVAR
+            If N_cep > 1 Then HTO5 += (N_cep - 1) * (XTOVAR1 + XTOVAR2 + XTOVAR3)
 
             Dim X0_3D4 As Double = 1 / (2 * Math.PI) * RhoT_zasyp * (Math.Log(YA + Math.Sqrt(YA * YA - 1)) + 2 * Math.Log(Math.Sqrt(4 * H_gl * H_gl + S_dist2 * S_dist2) / S_dist2))
             Dim X0_3D4_sos As Double = 1 / (2 * Math.PI) * RhoT_zasyp * (Math.Log(Math.Sqrt(4 * H_gl * H_gl + (S_cep - S_dist2) * (S_cep - S_dist2)) / (S_cep - S_dist2)) + Math.Log(Math.Sqrt(4 * H_gl * H_gl + S_cep * S_cep) / S_cep) + Math.Log(Math.Sqrt(4 * H_gl * H_gl + (S_cep + S_dist2) * (S_cep + S_dist2)) / (S_cep + S_dist2)))
-            Dim X0_3D4_itog As Double = X0_3D4 + (N_cep - 1) * X0_3D4_sos
+            Dim X0_3D4_itog As Double = X0_3D4
+            If N_cep > 1 Then X0_3D4_itog += (N_cep - 1) * X0_3D4_sos
             rezultat(111) = X0_3D4_itog
             '--------------------------------------------------------------------------------
             Dim A_2Uk_Tg_AP As Double = 2 * H_gl * 1000 / HTO
@@ -1385,9 +1388,12 @@ Partial Public Class Кабель_Расчет
             ' numerator is negative and Math.Sqrt returns NaN.
             Dim I_dop_tmp As Double = Math.Sqrt((L10 - QL * (0.5 * X0_K_TP + 1 * (X3_K_TST + X4_K_TP + Y_FP_TST))) / (Rtc3 * X0_K_TP + 1 * Rtc3 * X3_K_TST * (1 + RT0) + 1 * Rtc3 * (1 + RT0 + XC_material) * (X4_K_TP + Y_FP_TST)))
             Dim T_pov As Double = T_okr + (I_dop_tmp * I_dop_tmp * Rtc3 * (1 + RT0 + XC_material) + QL) * 1 * Y_FP_TST
+            Dim K_bct As Double = 0
+            If (Me.ComboBox202.Text = "6) Кабели проложены в трубах треугольником вплотную, >=0.5D от стены" Or Me.ComboBox202.Text = "9) Кабели проложены треугольником в трубах" Or Me.ComboBox202.Text = "10) Кабели проложены в плоскости в трубах" Or Me.ComboBox202.Text = "11) Кабели проложены ромбом в трубах (резервная труба нижняя) на расстоянии друг от друга" Or Me.ComboBox202.Text = "12) Кабели проложены равносторонним треугольником в трубах на расстоянии друг от друга" Or Me.ComboBox202.Text = "13) Кабели проложены в плоскости в трубах на расстоянии друг от друга" Or Me.ComboBox202.Text = "14) Кабели проложены в трубах в заполненном футляре, футляр в воздухе") Then K_bct = 1
             Do While (Math.Abs(Tc - T_pov) > 0.001)
                 Tc = T_pov
                 bct1 = TebP / (1 + 0.1 * (Lambda + beta * Tc) * l)
+                Y_FP_TST = XKOMP + K_bct * (bct1 - bct)
                 I_dop_tmp = Math.Sqrt((L10 - QL * (0.5 * X0_K_TP + 1 * (X3_K_TST + X4_K_TP + Y_FP_TST))) / (Rtc3 * X0_K_TP + 1 * Rtc3 * X3_K_TST * (1 + RT0) + 1 * Rtc3 * (1 + RT0 + XC_material) * (X4_K_TP + Y_FP_TST)))
                 T_pov = T_okr + (I_dop_tmp * I_dop_tmp * Rtc3 * (1 + RT0 + XC_material) + QL) * 1 * Y_FP_TST
             Loop
@@ -1444,10 +1450,10 @@ Partial Public Class Кабель_Расчет
             Next
             Dim Sum_Men_Kits_Ust As Double = 0
             For i18 = 0 To Me.DataGridView20.RowCount - 1 Step 1
-                ' Points are turned into commas before CDbl, so the value parses under a culture
-                ' whose decimal separator is a comma. Empty cells were set to the string "0"
+                ' Points are turned into the current culture's decimal separator before CDbl.
+                ' Empty cells were set to the string "0"
                 ' above, so Replace always has a String to work on.
-                Sum_Men_Kits_Ust += CDbl(Me.DataGridView20.Item(1, i18).Value.Replace(".", ","))
+                Sum_Men_Kits_Ust += CDbl(Me.DataGridView20.Item(1, i18).Value.Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
             Next
 
 
@@ -1708,13 +1714,13 @@ Partial Public Class Кабель_Расчет
             Dim Term11 As Double = Term11st * Term13st * 0.001
             rezultat(156) = Term11
             '-------------------------------------- расчет для экрана -----------------
-            If Me.DataGridView1.Item(1, 13).Value = "Cu" Then
+            If Me.DataGridView1.Item(1, 13).Value = "Медь" Then
                 per20 = 0.00000001724 'удельное сопротивление меди, Ом*м
             Else
                 per20 = 0.000000028264
             End If
             Dim RT_2 As Double = 0
-            If Me.DataGridView1.Item(1, 13).Value = "Cu" Then
+            If Me.DataGridView1.Item(1, 13).Value = "Медь" Then
                 RT_2 = 3450000 'удельная теплоемкость меди
             Else
                 RT_2 = 2500000
@@ -1722,7 +1728,7 @@ Partial Public Class Кабель_Расчет
             rezultat(158) = RT_2
 
             Dim TK_2 As Double = 0
-            If Me.DataGridView1.Item(1, 13).Value = "Cu" Then
+            If Me.DataGridView1.Item(1, 13).Value = "Медь" Then
                 TK_2 = 234.5 ' материал медь
             Else
                 TK_2 = 228
