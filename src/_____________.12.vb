@@ -241,7 +241,7 @@ Partial Public Class Кабель_Расчет
             If ComboBox202.Text = "11) Кабели проложены ромбом в трубах (резервная труба нижняя) на расстоянии друг от друга" Then Dobm_n = WI
             If ComboBox202.Text = "12) Кабели проложены равносторонним треугольником в трубах на расстоянии друг от друга" Then Dobm_n = WI
             If ComboBox202.Text = "13) Кабели проложены в плоскости в трубах на расстоянии друг от друга" Then Dobm_n = WI
-            If ComboBox202.Text = "14) Кабели проложены в трубах в заполненном футляре, футляры в воздухе вплотную друг к другу горизонтально" Then Dobm_n = DN
+            If ComboBox202.Text = "14) Кабели проложены в трубах в заполненном футляре, футляр в воздухе" Then Dobm_n = DN
             rezultat(31) = Dobm_n
 
             Dim muB2_son As Double = ((B_n ^ 4) / (192 + 0.8 * B_n ^ 4)) * ((DW / Dobm_n) ^ 2) * (0.312 * (DW / Dobm_n) ^ 2 + 1.18 / ((B_n ^ 4) / (192 + 0.8 * B_n ^ 4) + 0.27))
@@ -257,8 +257,8 @@ Partial Public Class Кабель_Расчет
             rezultat(34) = Ro_lu_sp
 
             Dim ro_med As Double = 0
-            ' Any column 13 text other than "Cu" selects 2.8264e-8.
-            If Me.DataGridView1.Item(1, 13).Value = "Cu" Then ro_med = 0.000000017241 Else ro_med = 0.000000028264
+            ' Any column 13 text other than "Медь" selects 2.8264e-8.
+            If Me.DataGridView1.Item(1, 13).Value = "Медь" Then ro_med = 0.000000017241 Else ro_med = 0.000000028264
             rezultat(36) = ro_med
             Dim k2 As Double = 1.05
             rezultat(37) = k2
@@ -951,11 +951,15 @@ Partial Public Class Кабель_Расчет
             Dim t_tr_new As Double = DH_min15 + (I_pr * I_pr * Ro_lu_sp * (1 + Kzfa2_4_1_76 + max_karkasa) + q) * 1 * K_p_3
             ' Stops when successive temperatures differ by no more than 0.001. A NaN temperature
             ' also ends it, since the comparison is then False.
+            Dim n_T4_1 As Double = 0
+            If ComboBox202.Text = "6) Кабели проложены в трубах треугольником вплотную, >=0.5D от стены" Or ComboBox202.Text = "9) Кабели проложены треугольником в трубах" Or ComboBox202.Text = "10) Кабели проложены в плоскости в трубах" Or ComboBox202.Text = "11) Кабели проложены ромбом в трубах (резервная труба нижняя) на расстоянии друг от друга" Or ComboBox202.Text = "12) Кабели проложены равносторонним треугольником в трубах на расстоянии друг от друга" Or ComboBox202.Text = "13) Кабели проложены в плоскости в трубах на расстоянии друг от друга" Or ComboBox202.Text = "14) Кабели проложены в трубах в заполненном футляре, футляр в воздухе" Then n_T4_1 = 1
+            Dim K_p_3_tr As Double = K_p_3
             While Abs(t_tr - t_tr_new) > 0.001
                 t_tr = t_tr_new
                 T4_1t = U_tr / (1 + 0.1 * (V_tr + Y_tr * t_tr) * De_tr)
-                I_pr = Sqrt((t4lmin - q * (0.5 * D_vst_cos + 1 * (D_e_1_son + d_e_otekan_n1_n2 + K_p_3))) / (Ro_lu_sp * D_vst_cos + 1 * Ro_lu_sp * D_e_1_son * (1 + Kzfa2_4_1_76) + 1 * Ro_lu_sp * (1 + Kzfa2_4_1_76 + max_karkasa) * (d_e_otekan_n1_n2 + K_p_3)))
-                t_tr_new = DH_min15 + (I_pr * I_pr * Ro_lu_sp * (1 + Kzfa2_4_1_76 + max_karkasa) + q) * 1 * K_p_3
+                K_p_3_tr = K_p_3 + n_T4_1 * (T4_1t - T4_1)
+                I_pr = Sqrt((t4lmin - q * (0.5 * D_vst_cos + 1 * (D_e_1_son + d_e_otekan_n1_n2 + K_p_3_tr))) / (Ro_lu_sp * D_vst_cos + 1 * Ro_lu_sp * D_e_1_son * (1 + Kzfa2_4_1_76) + 1 * Ro_lu_sp * (1 + Kzfa2_4_1_76 + max_karkasa) * (d_e_otekan_n1_n2 + K_p_3_tr)))
+                t_tr_new = DH_min15 + (I_pr * I_pr * Ro_lu_sp * (1 + Kzfa2_4_1_76 + max_karkasa) + q) * 1 * K_p_3_tr
             End While
             rezultat(133) = t_tr
             T4_1t = U_tr / (1 + 0.1 * (V_tr + Y_tr * t_tr) * De_tr)
@@ -983,7 +987,7 @@ Partial Public Class Кабель_Расчет
             Next
             Dim W_vn As Double = 0
             For r As Integer = 0 To DataGridView20.RowCount - 1
-                W_vn += CDbl(DataGridView20.Item(1, r).Value.Replace(",", "."))
+                W_vn += CDbl(DataGridView20.Item(1, r).Value)
             Next
             ' W_sum starts from the load Power_U. It is then rebuilt from I_vn until two
             ' successive totals differ by at most 0.001. A zero L_ov makes every rise Infinity.
@@ -1155,12 +1159,12 @@ Partial Public Class Кабель_Расчет
             Dim I_kz_jila As Double = eps_kz * I_ad * 0.001
             rezultat(156) = I_kz_jila
 
-            If Me.DataGridView1.Item(1, 13).Value = "Cu" Then ro_med = 0.00000001724 Else ro_med = 0.000000028264
+            If Me.DataGridView1.Item(1, 13).Value = "Медь" Then ro_med = 0.00000001724 Else ro_med = 0.000000028264
             Dim sigma_ekr As Double = 0
-            If Me.DataGridView1.Item(1, 13).Value = "Cu" Then sigma_ekr = 3450000.0 Else sigma_ekr = 2500000.0
+            If Me.DataGridView1.Item(1, 13).Value = "Медь" Then sigma_ekr = 3450000.0 Else sigma_ekr = 2500000.0
             rezultat(158) = sigma_ekr
             Dim beta_ekr As Double = 0
-            If Me.DataGridView1.Item(1, 13).Value = "Cu" Then beta_ekr = 234.5 Else beta_ekr = 228
+            If Me.DataGridView1.Item(1, 13).Value = "Медь" Then beta_ekr = 234.5 Else beta_ekr = 228
             rezultat(159) = beta_ekr
             Dim K_ekr As Double = Sqrt(sigma_ekr * (beta_ekr + 20) * 0.000000000001 / ro_med)
             rezultat(157) = K_ekr
