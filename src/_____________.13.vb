@@ -148,6 +148,7 @@ Partial Public Class Кабель_основная
 
                 'Проверяем в цикле все объекты на чертеже
                 For cn = 0 To Activdoc.PickfirstSelectionSet.Count - 1
+                  Try
 
                     o = Activdoc.PickfirstSelectionSet.Item(cn)
                     ent = o
@@ -355,7 +356,7 @@ Partial Public Class Кабель_основная
                                                         ' Example: for segment (0,0)-(10,0) and a pipe at
                                                         ' (4,0.5), AD is 6.0208, BE is 4.0311, AC is 10.026
                                                         ' and HAD is 0.5.
-                                                        Dim HAD As Double = (2 * Math.Sqrt(AC * (AC - AB) * (AC - AD) * (AC - BE))) / AB
+                                                        Dim HAD As Double = (2 * Math.Sqrt(Math.Max(0, AC * (AC - AB) * (AC - AD) * (AC - BE)))) / AB
 
 
                                                         ' A pipe is taken when its distance from the line,
@@ -424,7 +425,7 @@ Partial Public Class Кабель_основная
                                     ' The duplicate is listed without the text before its first
                                     ' number. Example: "Л12-3" gives "12-3". Replace removes every
                                     ' occurrence of that prefix, not just the leading one.
-                                    Sovpadenie(maxxx) = str_for_przd.Replace(str_for_przd.Substring(0, str_for_przd.IndexOf(numbers(0))), "")
+                                    Sovpadenie(maxxx) = If(str_for_przd.IndexOf(numbers(0)) = 0, str_for_przd, str_for_przd.Replace(str_for_przd.Substring(0, str_for_przd.IndexOf(numbers(0))), ""))
                                     maxxx = maxxx + 1
 
                                 Else
@@ -550,7 +551,7 @@ Partial Public Class Кабель_основная
                                                         AD = Math.Sqrt((massiv(n, 1) - sravniem_gnb(0)) * (massiv(n, 1) - sravniem_gnb(0)) + (massiv(n, 2) - sravniem_gnb(1)) * (massiv(n, 2) - sravniem_gnb(1)))
                                                         BE = Math.Sqrt((sravniem_Insertionpoint(0) - massiv(n, 1)) * (sravniem_Insertionpoint(0) - massiv(n, 1)) + (sravniem_Insertionpoint(1) - massiv(n, 2)) * (sravniem_Insertionpoint(1) - massiv(n, 2)))
                                                         AC = (AB + AD + BE) / 2
-                                                        Dim HAD As Double = (2 * Math.Sqrt(AC * (AC - AB) * (AC - AD) * (AC - BE))) / AB
+                                                        Dim HAD As Double = (2 * Math.Sqrt(Math.Max(0, AC * (AC - AB) * (AC - AD) * (AC - BE)))) / AB
 
 
                                                         ' Same distance-and-ends test as in the one-number
@@ -628,6 +629,9 @@ Partial Public Class Кабель_основная
                             End If
                         End If
                     End If
+                  Catch ex As System.Exception
+
+                  End Try
                 Next
             Catch ex As System.Exception
 
