@@ -10,9 +10,10 @@ Partial Public Class Редактор_БАЗЫ
     Private Sub startForm()
 
         Try
-            Dim f As New fStatus
-            ' ShowDialog blocks the caller until fStatus is closed.
-            f.ShowDialog()
+            Using f As New fStatus
+                ' ShowDialog blocks the caller until fStatus is closed.
+                f.ShowDialog()
+            End Using
         Catch ex As Exception
 
         End Try
