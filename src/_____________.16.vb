@@ -97,7 +97,7 @@ Partial Public Class Редактор_БАЗЫ
         ' ignored. Any error ends linking for all remaining rows.
         Try
             For i = 0 To DataGridView2.RowCount - 1
-                If DataGridView2.Item(11, i).Value <> "" Then
+                If Not IsDBNull(DataGridView2.Item(11, i).Value) AndAlso DataGridView2.Item(11, i).Value <> "" Then
                     Dim f As String() = DataGridView2.Item(11, i).Value.ToString.Split(New Char() {"^"c})
                     If f.Length = DataGridView1.RowCount Then
                         For j = 0 To f.Length - 1
@@ -134,7 +134,7 @@ Partial Public Class Редактор_БАЗЫ
         Try
             For i = 0 To DataGridView3.RowCount - 1
                 For j = 0 To DataGridView1.RowCount - 1
-                    If DataGridView3.Item(12, i).Value = DataGridView1.Item(2, j).Value Then
+                    If Not IsDBNull(DataGridView3.Item(12, i).Value) AndAlso Not IsDBNull(DataGridView1.Item(2, j).Value) AndAlso DataGridView3.Item(12, i).Value = DataGridView1.Item(2, j).Value Then
                         If DataGridView1.Item(1, j).Tag = "" Then
                             DataGridView1.Item(1, j).Tag = DataGridView3.Item(2, i).Value
                         Else
