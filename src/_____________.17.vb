@@ -22,13 +22,19 @@ Partial Public Class Редактор_БАЗЫ
             If response = vbNo Or response = vbCancel Or
                 response = vbAbort Or response = vbIgnore Then Exit Try
             Try
-                ' A filled catalog grid means a database was loaded before. Rebuilding the
-                ' controls drops that load's image columns, tags and marks, so they are not added
-                ' a second time. The load handler is then run again for the rebuilt controls. If
-                ' the file dialog is cancelled afterwards, the previous data is already gone.
-                If DataGridView50.RowCount <> 0 Then
+                ' A data source on the catalog grid means a database was loaded before.
+                ' Rebuilding the controls drops that load's image columns, tags and marks, so they
+                ' are not added a second time. The load handler is then run again for the rebuilt
+                ' controls. If the file dialog is cancelled afterwards, the previous data is
+                ' already gone.
+                If DataGridView50.DataSource IsNot Nothing Then
                     Me.Visible = False
+                    Dim старые(Me.Controls.Count - 1) As Control
+                    Me.Controls.CopyTo(старые, 0)
                     Me.Controls.Clear()
+                    For Each c As Control In старые
+                        c.Dispose()
+                    Next
                     Me.InitializeComponent()
                     Me.Update()
                     Me.Refresh()
@@ -83,14 +89,15 @@ Partial Public Class Редактор_БАЗЫ
                     dataadapter50.Fill(dataset50)
                     DataGridView50.DataSource = dataset50.Tables(0)
                 Catch ex As Exception
-                    ' Any missing table or failed fill lands here. Exit Try leaves only this inner
-                    ' block, so the code after it still runs with whatever grids were filled.
+                    ' Any missing table or failed fill lands here. After the message the load
+                    ' ends, so nothing below runs with partly filled grids.
                     Try
                         MsgBox("Выберите базу данных для ЛЭП ПРО!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                         cn.Close()
                         Exit Try
                     Catch
                     End Try
+                    Exit Sub
                 End Try
                 cn.Close()
                 ' Each tab page is selected once so that every grid has been shown before its
@@ -434,7 +441,7 @@ Partial Public Class Редактор_БАЗЫ
                     DataGridView10.Item(0, i).Tag = "" ' Провода типового проекта
                     DataGridView10.Item(1, i).Tag = "" ' Марки опор типового проекта
                     ' The project code's tooltip shows the hidden column 3.
-                    DataGridView10.Item(2, i).ToolTipText = DataGridView10.Item(3, i).Value
+                    DataGridView10.Item(2, i).ToolTipText = Convert.ToString(DataGridView10.Item(3, i).Value)
                 Next
                 For i As Integer = 0 To DataGridView20.RowCount - 1
                     DataGridView20.Item(0, i).Value = CStr(i + 1)
@@ -533,12 +540,12 @@ Partial Public Class Редактор_БАЗЫ
                             ' the same wires or poles listed in another order count as a
                             ' difference. DataGridView1 must carry tags in the same "^" and "#"
                             ' format for equal projects to match.
-                            If DataGridView10.Item(2, i).Value = DataGridView1.Item(2, j).Value Then
+                            If РавныЗначения(DataGridView10.Item(2, i).Value, DataGridView1.Item(2, j).Value) Then
                                 'сверка информации о типовом проекте по всем полям
                                 If DataGridView10.Item(0, i).Tag = DataGridView1.Item(0, j).Tag And DataGridView10.Item(1, i).Tag = DataGridView1.Item(1, j).Tag And
-                                DataGridView10.Item(3, i).Value = DataGridView1.Item(3, j).Value And
-                                DataGridView10.Item(4, i).Value = DataGridView1.Item(4, j).Value And
-                                DataGridView10.Item(5, i).Value = DataGridView1.Item(5, j).Value Then
+                                РавныЗначения(DataGridView10.Item(3, i).Value, DataGridView1.Item(3, j).Value) And
+                                РавныЗначения(DataGridView10.Item(4, i).Value, DataGridView1.Item(4, j).Value) And
+                                РавныЗначения(DataGridView10.Item(5, i).Value, DataGridView1.Item(5, j).Value) Then
                                     ' Status tag codes shared with the second pass: "1" means
                                     ' matching, "0" means same key with differing fields, and "2"
                                     ' means present on one side only. The tag on the DataGridView1
@@ -624,27 +631,27 @@ Partial Public Class Редактор_БАЗЫ
                                 ' flag list, so a change in project membership alone leaves the
                                 ' wire marked as matching; it shows only on the project rows,
                                 ' through their wire tags.
-                                If DataGridView20.Item(4, i).Value = DataGridView2.Item(4, j).Value And
-                                   DataGridView20.Item(5, i).Value = DataGridView2.Item(5, j).Value And
-                                   DataGridView20.Item(6, i).Value = DataGridView2.Item(6, j).Value And
-                                   DataGridView20.Item(9, i).Value = DataGridView2.Item(9, j).Value And
-                                   DataGridView20.Item(12, i).Value = DataGridView2.Item(12, j).Value And
-                                   DataGridView20.Item(13, i).Value = DataGridView2.Item(13, j).Value And
-                                   DataGridView20.Item(14, i).Value = DataGridView2.Item(14, j).Value And
-                                   DataGridView20.Item(15, i).Value = DataGridView2.Item(15, j).Value And
-                                   DataGridView20.Item(16, i).Value = DataGridView2.Item(16, j).Value And
-                                   DataGridView20.Item(17, i).Value = DataGridView2.Item(17, j).Value And
-                                   DataGridView20.Item(18, i).Value = DataGridView2.Item(18, j).Value And
-                                   DataGridView20.Item(19, i).Value = DataGridView2.Item(19, j).Value And
-                                   DataGridView20.Item(20, i).Value = DataGridView2.Item(20, j).Value And
-                                   DataGridView20.Item(21, i).Value = DataGridView2.Item(21, j).Value And
-                                   DataGridView20.Item(22, i).Value = DataGridView2.Item(22, j).Value And
-                                   DataGridView20.Item(23, i).Value = DataGridView2.Item(23, j).Value And
-                                   DataGridView20.Item(24, i).Value = DataGridView2.Item(24, j).Value And
-                                   DataGridView20.Item(25, i).Value = DataGridView2.Item(25, j).Value And
-                                   DataGridView20.Item(26, i).Value = DataGridView2.Item(26, j).Value And
-                                   DataGridView20.Item(27, i).Value = DataGridView2.Item(27, j).Value And
-                                   DataGridView20.Item(28, i).Value = DataGridView2.Item(28, j).Value Then
+                                If РавныЗначения(DataGridView20.Item(4, i).Value, DataGridView2.Item(4, j).Value) And
+                                   РавныЗначения(DataGridView20.Item(5, i).Value, DataGridView2.Item(5, j).Value) And
+                                   РавныЗначения(DataGridView20.Item(6, i).Value, DataGridView2.Item(6, j).Value) And
+                                   РавныЗначения(DataGridView20.Item(9, i).Value, DataGridView2.Item(9, j).Value) And
+                                   РавныЗначения(DataGridView20.Item(12, i).Value, DataGridView2.Item(12, j).Value) And
+                                   РавныЗначения(DataGridView20.Item(13, i).Value, DataGridView2.Item(13, j).Value) And
+                                   РавныЗначения(DataGridView20.Item(14, i).Value, DataGridView2.Item(14, j).Value) And
+                                   РавныЗначения(DataGridView20.Item(15, i).Value, DataGridView2.Item(15, j).Value) And
+                                   РавныЗначения(DataGridView20.Item(16, i).Value, DataGridView2.Item(16, j).Value) And
+                                   РавныЗначения(DataGridView20.Item(17, i).Value, DataGridView2.Item(17, j).Value) And
+                                   РавныЗначения(DataGridView20.Item(18, i).Value, DataGridView2.Item(18, j).Value) And
+                                   РавныЗначения(DataGridView20.Item(19, i).Value, DataGridView2.Item(19, j).Value) And
+                                   РавныЗначения(DataGridView20.Item(20, i).Value, DataGridView2.Item(20, j).Value) And
+                                   РавныЗначения(DataGridView20.Item(21, i).Value, DataGridView2.Item(21, j).Value) And
+                                   РавныЗначения(DataGridView20.Item(22, i).Value, DataGridView2.Item(22, j).Value) And
+                                   РавныЗначения(DataGridView20.Item(23, i).Value, DataGridView2.Item(23, j).Value) And
+                                   РавныЗначения(DataGridView20.Item(24, i).Value, DataGridView2.Item(24, j).Value) And
+                                   РавныЗначения(DataGridView20.Item(25, i).Value, DataGridView2.Item(25, j).Value) And
+                                   РавныЗначения(DataGridView20.Item(26, i).Value, DataGridView2.Item(26, j).Value) And
+                                   РавныЗначения(DataGridView20.Item(27, i).Value, DataGridView2.Item(27, j).Value) And
+                                   РавныЗначения(DataGridView20.Item(28, i).Value, DataGridView2.Item(28, j).Value) Then
                                     ' Status codes "1", "0" and "2" mean the same as for projects,
                                     ' kept in status column 29 on both grids. Add column 31 is
                                     ' cleared on rows found in both.
@@ -730,23 +737,23 @@ Partial Public Class Редактор_БАЗЫ
                                 ' Poles are paired on brand plus project (columns 2 and 12
                                 ' concatenated). Columns 11, 14 and 23 to 26 are outside the field
                                 ' check.
-                                If DataGridView30.Item(3, i).Value = DataGridView3.Item(3, j).Value And
-                                   DataGridView30.Item(4, i).Value = DataGridView3.Item(4, j).Value And
-                                   DataGridView30.Item(5, i).Value = DataGridView3.Item(5, j).Value And
-                                   DataGridView30.Item(6, i).Value = DataGridView3.Item(6, j).Value And
-                                   DataGridView30.Item(7, i).Value = DataGridView3.Item(7, j).Value And
-                                   DataGridView30.Item(8, i).Value = DataGridView3.Item(8, j).Value And
-                                   DataGridView30.Item(9, i).Value = DataGridView3.Item(9, j).Value And
-                                   DataGridView30.Item(10, i).Value = DataGridView3.Item(10, j).Value And
-                                   DataGridView30.Item(13, i).Value = DataGridView3.Item(13, j).Value And
-                                   DataGridView30.Item(15, i).Value = DataGridView3.Item(15, j).Value And
-                                   DataGridView30.Item(16, i).Value = DataGridView3.Item(16, j).Value And
-                                   DataGridView30.Item(17, i).Value = DataGridView3.Item(17, j).Value And
-                                   DataGridView30.Item(18, i).Value = DataGridView3.Item(18, j).Value And
-                                   DataGridView30.Item(19, i).Value = DataGridView3.Item(19, j).Value And
-                                   DataGridView30.Item(20, i).Value = DataGridView3.Item(20, j).Value And
-                                   DataGridView30.Item(21, i).Value = DataGridView3.Item(21, j).Value And
-                                   DataGridView30.Item(22, i).Value = DataGridView3.Item(22, j).Value Then
+                                If РавныЗначения(DataGridView30.Item(3, i).Value, DataGridView3.Item(3, j).Value) And
+                                   РавныЗначения(DataGridView30.Item(4, i).Value, DataGridView3.Item(4, j).Value) And
+                                   РавныЗначения(DataGridView30.Item(5, i).Value, DataGridView3.Item(5, j).Value) And
+                                   РавныЗначения(DataGridView30.Item(6, i).Value, DataGridView3.Item(6, j).Value) And
+                                   РавныЗначения(DataGridView30.Item(7, i).Value, DataGridView3.Item(7, j).Value) And
+                                   РавныЗначения(DataGridView30.Item(8, i).Value, DataGridView3.Item(8, j).Value) And
+                                   РавныЗначения(DataGridView30.Item(9, i).Value, DataGridView3.Item(9, j).Value) And
+                                   РавныЗначения(DataGridView30.Item(10, i).Value, DataGridView3.Item(10, j).Value) And
+                                   РавныЗначения(DataGridView30.Item(13, i).Value, DataGridView3.Item(13, j).Value) And
+                                   РавныЗначения(DataGridView30.Item(15, i).Value, DataGridView3.Item(15, j).Value) And
+                                   РавныЗначения(DataGridView30.Item(16, i).Value, DataGridView3.Item(16, j).Value) And
+                                   РавныЗначения(DataGridView30.Item(17, i).Value, DataGridView3.Item(17, j).Value) And
+                                   РавныЗначения(DataGridView30.Item(18, i).Value, DataGridView3.Item(18, j).Value) And
+                                   РавныЗначения(DataGridView30.Item(19, i).Value, DataGridView3.Item(19, j).Value) And
+                                   РавныЗначения(DataGridView30.Item(20, i).Value, DataGridView3.Item(20, j).Value) And
+                                   РавныЗначения(DataGridView30.Item(21, i).Value, DataGridView3.Item(21, j).Value) And
+                                   РавныЗначения(DataGridView30.Item(22, i).Value, DataGridView3.Item(22, j).Value) Then
                                     ' For poles, status is in column 27 and add column 29 is
                                     ' cleared on rows found in both grids.
                                     DataGridView30.Item(27, i).Value = My.Resources.Resources.равно ' знак "равно" соответствие проекта
@@ -1039,12 +1046,18 @@ Partial Public Class Редактор_БАЗЫ
             MsgBox("База данных НЕ загружена!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
             ToolStripLabel1.Text = "База данных НЕ загружена!"
         End Try
-        ' This is reached on every path: after success, after failure, after a declined prompt and
-        ' after a cancelled dialog.
+        ' This is reached after success, after failure, after a declined prompt and after a
+        ' cancelled dialog; a failed table fill exits after its message.
         DataGridView10.Visible = True
         ProgressBar1.Value = 0
         ProgressBar1.Visible = False
         GroupBox1.Visible = True
     End Sub
+
+    ' DBNull on either side is compared as an empty string.
+    Private Shared Function РавныЗначения(a As Object, b As Object) As Boolean
+        If a Is DBNull.Value OrElse b Is DBNull.Value Then Return Convert.ToString(a) = Convert.ToString(b)
+        Return a = b
+    End Function
 
 End Class
