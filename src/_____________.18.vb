@@ -122,7 +122,7 @@ Partial Public Class Редактор_БАЗЫ
                 End If
 
                 Редактор_БАЗЫ_Info.Text = "Информация по типовому проекту"
-                Редактор_БАЗЫ_Info.Show(Me)
+                If Редактор_БАЗЫ_Info.Visible Then Редактор_БАЗЫ_Info.Activate() Else Редактор_БАЗЫ_Info.Show(Me)
                 Редактор_БАЗЫ_Info.DataGridView1.CurrentCell = Nothing
                 Редактор_БАЗЫ_Info.DataGridView1.ClearSelection()
                 Редактор_БАЗЫ_Info.DataGridView2.CurrentCell = Nothing
@@ -276,10 +276,11 @@ Partial Public Class Редактор_БАЗЫ
                         DataGridView2.CurrentCell = Nothing
                         DataGridView2.EndEdit()
                         ' Each "^" item is one wire as three "#"-separated fields, for example
-                        ' "A#B#C^D#E#F". When the wire table has rows, an item with fewer than
-                        ' three fields throws in the flag loop below. The outer catch then skips
-                        ' the rest of the wire step, the save included.
+                        ' "A#B#C^D#E#F". A project without wires has no items. When the wire
+                        ' table has rows, an item with fewer than three fields throws in the flag
+                        ' loop below, and the add ends with the error's message.
                         Dim massPR() As String = DataGridView10(0, e.RowIndex).Tag.ToString.Split("^")
+                        If DataGridView10(0, e.RowIndex).Tag.ToString = "" Then massPR = New String() {}
                         ' Column 10 of each wire holds one "0" or "1" flag per project,
                         ' "^"-separated, in the order of DataGridView1 rows. The new project is
                         ' the last row, so every existing wire gets one flag appended: "1" if it
@@ -562,7 +563,7 @@ Partial Public Class Редактор_БАЗЫ
                         Next
 
                     Catch ex As Exception
-
+                        Throw
                     End Try
 
                     'Таблица "Опора"_______________________________________________________________________________________________________________
@@ -1081,7 +1082,7 @@ Partial Public Class Редактор_БАЗЫ
                         End If
 
                     Catch ex As Exception
-
+                        Throw
                     End Try
 
                     Try
@@ -1098,7 +1099,8 @@ Partial Public Class Редактор_БАЗЫ
                 End If
             End If
         Catch ex As Exception
-
+            ' A header click (row -1) throws in the column branches and stays silent.
+            If e.RowIndex >= 0 Then MsgBox(ex.Message, MsgBoxStyle.Critical, "Сообщение")
         End Try
         ' Runs after every click on any column, after a cancel and after a caught error, so the
         ' toolbar is always restored.
