@@ -156,8 +156,9 @@ Partial Public Class Редактор_БАЗЫ
                                 ' Rows 0 to 24 match the 25 rows created above. In the right grid
                                 ' the value is in column 0 and the label in column 1, the reverse
                                 ' of the left grid, so left column 1 is compared with right column
-                                ' 0. An exception on any row stops marking of the rows after it.
+                                ' 0. An exception on a row leaves only that row unmarked.
                                 For ii = 0 To 24
+                                    Try
                                     If Редактор_БАЗЫ_Info.DataGridView1.Item(1, ii).Value = Редактор_БАЗЫ_Info.DataGridView2.Item(0, ii).Value Then
                                         Редактор_БАЗЫ_Info.DataGridView1.Item(2, ii).Value = My.Resources.равно
                                     Else
@@ -165,6 +166,8 @@ Partial Public Class Редактор_БАЗЫ
                                         Редактор_БАЗЫ_Info.DataGridView1.Item(1, ii).Style.ForeColor = Color.Red
                                         Редактор_БАЗЫ_Info.DataGridView2.Item(0, ii).Style.ForeColor = Color.Red
                                     End If
+                                    Catch ex As Exception
+                                    End Try
                                 Next
                                 ' Row 7 holds the same hint text on both sides, so the loop always
                                 ' marks it equal. This check runs after the loop to replace that
@@ -195,7 +198,7 @@ Partial Public Class Редактор_БАЗЫ
                 End If
 
                 Редактор_БАЗЫ_Info.Text = "Информация по проводу"
-                Редактор_БАЗЫ_Info.Show(Me)
+                If Редактор_БАЗЫ_Info.Visible Then Редактор_БАЗЫ_Info.Activate() Else Редактор_БАЗЫ_Info.Show(Me)
 
                 Редактор_БАЗЫ_Info.DataGridView1.CurrentCell = Nothing
                 Редактор_БАЗЫ_Info.DataGridView1.ClearSelection()
