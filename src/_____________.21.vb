@@ -67,7 +67,7 @@ Partial Public Class Редактор_БАЗЫ
                         Catch ex As Exception
                         End Try
                     Next
-                    If sss = "" Then
+                    If DataGridView3(13, e.RowIndex).Value.ToString() = "" Then
                         Редактор_БАЗЫ_Info.DataGridView1(1, 10).ToolTipText = "Спецификация не заполнена!"
                     Else
                         Редактор_БАЗЫ_Info.DataGridView1(1, 10).ToolTipText = sss
@@ -123,7 +123,7 @@ Partial Public Class Редактор_БАЗЫ
                         Catch ex As Exception
                         End Try
                     Next
-                    If sss = "" Then
+                    If DataGridView3(17, e.RowIndex).Value.ToString() = "" Then
                         Редактор_БАЗЫ_Info.DataGridView1(1, 14).ToolTipText = "Спецификация не заполнена!"
                     Else
                         Редактор_БАЗЫ_Info.DataGridView1(1, 14).ToolTipText = sss
@@ -253,7 +253,7 @@ Partial Public Class Редактор_БАЗЫ
                                     Catch ex As Exception
                                     End Try
                                 Next
-                                If sss = "" Then
+                                If DataGridView30(13, p).Value.ToString() = "" Then
                                     Редактор_БАЗЫ_Info.DataGridView2(0, 10).ToolTipText = "Спецификация не заполнена!"
                                 Else
                                     Редактор_БАЗЫ_Info.DataGridView2(0, 10).ToolTipText = sss
@@ -301,7 +301,7 @@ Partial Public Class Редактор_БАЗЫ
                                     Catch ex As Exception
                                     End Try
                                 Next
-                                If sss = "" Then
+                                If DataGridView30(17, p).Value.ToString() = "" Then
                                     Редактор_БАЗЫ_Info.DataGridView2(0, 14).ToolTipText = "Спецификация не заполнена!"
                                 Else
                                     Редактор_БАЗЫ_Info.DataGridView2(0, 14).ToolTipText = sss
@@ -430,7 +430,7 @@ Partial Public Class Редактор_БАЗЫ
                     Next
                 End If
                 Редактор_БАЗЫ_Info.Text = "Информация по опоре"
-                Редактор_БАЗЫ_Info.Show(Me)
+                If Редактор_БАЗЫ_Info.Visible Then Редактор_БАЗЫ_Info.Activate() Else Редактор_БАЗЫ_Info.Show(Me)
                 Редактор_БАЗЫ_Info.DataGridView1.CurrentCell = Nothing
                 Редактор_БАЗЫ_Info.DataGridView1.ClearSelection()
                 Редактор_БАЗЫ_Info.DataGridView2.CurrentCell = Nothing
