@@ -119,7 +119,7 @@ Partial Public Class Редактор_БАЗЫ
 
                     Next
 
-                    If sttmp = "" Then
+                    If sttmp = "Основная спецификация:" & chr(13) Then
                         Редактор_БАЗЫ_Info.DataGridView2.Item(0, 10).ToolTipText = "Спецификация не заполнена!"
                     Else
                         Редактор_БАЗЫ_Info.DataGridView2.Item(0, 10).ToolTipText = sttmp
@@ -198,7 +198,7 @@ Partial Public Class Редактор_БАЗЫ
 
                     Next
 
-                    If sttmp = "" Then
+                    If DataGridView30.Item(17, e.RowIndex).Value.ToString = "" Then
                         Редактор_БАЗЫ_Info.DataGridView2.Item(0, 14).ToolTipText = "Спецификация не заполнена!"
                     Else
                         Редактор_БАЗЫ_Info.DataGridView2.Item(0, 14).ToolTipText = sttmp
@@ -408,7 +408,7 @@ Partial Public Class Редактор_БАЗЫ
 
                                 Next
 
-                                If sttmp = "" Then
+                                If sttmp = "Основная спецификация:" & chr(13) Then
                                     Редактор_БАЗЫ_Info.DataGridView1.Item(1, 10).ToolTipText = "Спецификация не заполнена!"
                                 Else
                                     Редактор_БАЗЫ_Info.DataGridView1.Item(1, 10).ToolTipText = sttmp
@@ -475,7 +475,7 @@ Partial Public Class Редактор_БАЗЫ
 
                                 Next
 
-                                If sttmp = "" Then
+                                If DataGridView3.Item(17, A).Value.ToString = "" Then
                                     Редактор_БАЗЫ_Info.DataGridView1.Item(1, 14).ToolTipText = "Спецификация не заполнена!"
                                 Else
                                     Редактор_БАЗЫ_Info.DataGridView1.Item(1, 14).ToolTipText = sttmp
@@ -660,7 +660,7 @@ Partial Public Class Редактор_БАЗЫ
 
                 Редактор_БАЗЫ_Info.Text = "Информация по опоре"
 
-                Редактор_БАЗЫ_Info.Show(Me)
+                If Редактор_БАЗЫ_Info.Visible Then Редактор_БАЗЫ_Info.Activate() Else Редактор_БАЗЫ_Info.Show(Me)
                 Редактор_БАЗЫ_Info.DataGridView1.CurrentCell = Nothing
                 Редактор_БАЗЫ_Info.DataGridView1.ClearSelection()
 
@@ -1215,7 +1215,13 @@ Partial Public Class Редактор_БАЗЫ
                     ' unchanged, so a later Update does not send them again.
                     If nalbd1 = 1 Then ' Если строки опорном БД, то обновляем основную базу данных и в ручную записываем tag
                         DataGridView3.Update()
-                        ОпораTableAdapter.Update(Database1DataSet1.Опора)
+                        Try
+                            ОпораTableAdapter.Update(Database1DataSet1.Опора)
+                        Catch ex As Exception
+                            MsgBox(ex.Message, MsgBoxStyle.Critical + vbSystemModal, "Ошибка")
+                            DRow.RejectChanges()
+                            DataGridView30.Item(27, A20).Tag = "2"
+                        End Try
                         Database1DataSet1.Опора.AcceptChanges()
 
                         'Перезаписываем значение после обноления с помощью массива mrkop
