@@ -545,12 +545,12 @@ Partial Public Class Form2
                 ' removed.
                 Dim Uh As String = "[^0-9,-]"
                 If Regex.IsMatch(TextB.Text, Uh) Then
-                    Dim Pos As Integer = TextB.SelectionStart
+                    Dim Pos As Integer = Regex.Replace(TextB.Text.Substring(0, TextB.SelectionStart), Uh, "").Length
                     TextB.Text = Regex.Replace(TextB.Text, Uh, "")
-                    ' Assumes exactly one character was removed. Setting Text raises TextChanged
-                    ' again, and that nested call finds nothing left to strip. If Pos is 0, the
-                    ' assignment throws and the tooltip is skipped.
-                    TextB.SelectionStart = Pos - 1
+                    ' The caret goes back by the number of rejected characters before it. Setting
+                    ' Text raises TextChanged again, and that nested call finds nothing left to
+                    ' strip.
+                    TextB.SelectionStart = Pos
                     ' Places the tooltip at the middle of the form. Converting the halves to
                     ' Integer rounds to even.
                     Dim TY As Integer = Me.Height / 2
@@ -572,9 +572,9 @@ Partial Public Class Form2
                 Dim TextB As DataGridViewTextBoxEditingControl = sender
                 Dim Uh As String = "[^0-9,-]"
                 If Regex.IsMatch(TextB.Text, Uh) Then
-                    Dim Pos As Integer = TextB.SelectionStart
+                    Dim Pos As Integer = Regex.Replace(TextB.Text.Substring(0, TextB.SelectionStart), Uh, "").Length
                     TextB.Text = Regex.Replace(TextB.Text, Uh, "")
-                    TextB.SelectionStart = Pos - 1
+                    TextB.SelectionStart = Pos
                     Dim TY As Integer = Me.Height / 2
                     Dim TX As Integer = Me.Width / 2
                     Tt.ForeColor = Color.White
