@@ -566,9 +566,10 @@ Partial Public Class Form200
                             Exit For
                         End If
                     Next
-                    ' Row above the assembly, saved before the assembly row is removed. Every
-                    ' part's search starts from here, so parts land near where the assembly stood.
-                    Dim row As Integer = e.RowIndex - 1
+                    ' Row above the assembly (row 0 when the assembly is first), saved before the
+                    ' assembly row is removed. Every part's search starts from here, so parts land
+                    ' near where the assembly stood.
+                    Dim row As Integer = Math.Max(e.RowIndex - 1, 0)
                     DataGridView5.Rows.RemoveAt(e.RowIndex)
                     Dim ff As Integer = 0
                     For m = 0 To massiv.Length - 1
@@ -634,6 +635,8 @@ Partial Public Class Form200
                                             If DataGridView5.Item(0, r).Style.BackColor = Color.FromArgb(255, 192, 192) Then
                                                 If strokazamena = -1 Then
                                                     Dim plyz As Integer = r
+                                                    DataGridView5.Rows.Insert(plyz)
+                                                    strokazamena = plyz
                                                     DataGridView5.CurrentCell = DataGridView5.Item(1, strokazamena)
                                                     Exit For
                                                 End If
