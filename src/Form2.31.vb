@@ -593,7 +593,7 @@ Partial Public Class Form2
                             Exit For
                         End If
                     Next
-                    Dim rowa As Integer = e.RowIndex - 1
+                    Dim rowa As Integer = Math.Max(e.RowIndex - 1, 0)
 
                     '!!!удаляем строку
                     DataGridView5.Rows.RemoveAt(e.RowIndex)
