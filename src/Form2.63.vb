@@ -310,9 +310,9 @@ Partial Public Class Form2
                         End If
                     Next
 
-                    ' delnom is the row just above the removed assembly. Each part's placement
-                    ' search below starts from that position.
-                    delnom = e.RowIndex - 1
+                    ' delnom is the row just above the removed assembly (row 0 when the assembly
+                    ' is first). Each part's placement search below starts from that position.
+                    delnom = Math.Max(e.RowIndex - 1, 0)
                     ' The assembly row is removed before any part is placed. A part whose name
                     ' matches no catalogue row is skipped, so nothing replaces it.
                     DataGridView13.Rows.RemoveAt(e.RowIndex)
