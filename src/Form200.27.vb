@@ -325,9 +325,11 @@ Partial Public Class Form200
                         Try
                             If System.IO.File.Exists(put & "Поопорная спецификация.dwg") = True Then
                                 acDoc = acapp.Documents.Open(put & "Поопорная спецификация.dwg", True)
+                                acapp.Visible = True
                             Else
                                 If System.IO.File.Exists(Application.StartupPath & "\Файлы\Поопорная спецификация.dwg") = True Then
                                     acDoc = acapp.Documents.Open(Application.StartupPath & "\Файлы\Поопорная спецификация.dwg", True)
+                                    acapp.Visible = True
                                 Else
                                     MsgBox("ШАБЛОН отсутствуют!!!", vbCritical + 4096, "Ошибка")
                                     GoTo 1
