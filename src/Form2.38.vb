@@ -333,9 +333,11 @@ Partial Public Class Form2
                         Try
                             If File.Exists(put & "Поопорная спецификация.dwg") Then
                                 acadDoc = acadApp.Documents.Open(put & "Поопорная спецификация.dwg", True)
+                                acadApp.Visible = True
                             Else
                                 If File.Exists(Application.StartupPath & "\Файлы\Поопорная спецификация.dwg") Then
                                     acadDoc = acadApp.Documents.Open(Application.StartupPath & "\Файлы\Поопорная спецификация.dwg", True)
+                                    acadApp.Visible = True
                                 Else
                                     MsgBox("ШАБЛОН отсутствуют!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                                     GoTo Finish
