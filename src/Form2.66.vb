@@ -123,10 +123,12 @@ Partial Public Class Form2
                             ' opens it read-only, so only the SaveAs copy receives the changes.
                             If System.IO.File.Exists(put + "Поопорная спецификация.dwg") Then
                                 k = ACADexApp.Documents.Open(put + "Поопорная спецификация.dwg", True)
+                                ACADexApp.Visible = True
                             Else
 
                                 If System.IO.File.Exists(Application.StartupPath + "\Файлы\" + "Поопорная спецификация.dwg") Then
                                     k = ACADexApp.Documents.Open(Application.StartupPath + "\Файлы\" + "Поопорная спецификация.dwg", True)
+                                    ACADexApp.Visible = True
                                 Else
                                     MsgBox("ШАБЛОН отсутствуют!!!", vbOKOnly + vbSystemModal + MsgBoxStyle.Critical, "Ошибка") : GoTo 1
                                 End If
