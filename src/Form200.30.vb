@@ -321,7 +321,7 @@ Partial Public Class Form200
                     If result = vbNo Or result = vbCancel Or result = vbAbort Or result = vbIgnore Then Exit Sub
 
                     Dim r1 As Integer = DataGridView330.CurrentRow.Index
-                    Dim r2 As Integer = 0
+                    Dim r2 As Integer = r1
 
                     ' r2 becomes the last row before the next category or section.
                     For i = r1 + 1 To DataGridView330.Rows.Count - 1
@@ -345,7 +345,7 @@ Partial Public Class Form200
                     If result = vbNo Or result = vbCancel Or result = vbAbort Or result = vbIgnore Then Exit Sub
 
                     Dim r1 As Integer = DataGridView330.CurrentRow.Index
-                    Dim r2 As Integer = 0
+                    Dim r2 As Integer = r1
 
                     ' A section block ends only at the next section row, so its categories and
                     ' items go too.
@@ -402,7 +402,7 @@ Partial Public Class Form200
                         If result = vbNo Or result = vbCancel Or result = vbAbort Or result = vbIgnore Then Exit Sub
 
                         Dim r1 As Integer = DataGridView330.CurrentRow.Index
-                        Dim r2 As Integer = 0
+                        Dim r2 As Integer = r1
 
                         For i = r1 + 1 To DataGridView330.Rows.Count - 1
                             If DataGridView330.Item(1, i).Style.BackColor = Color.Yellow Or DataGridView330.Item(1, i).Style.BackColor = Color.FromArgb((255), (192), (192)) Then Exit For
@@ -423,7 +423,7 @@ Partial Public Class Form200
 
 
                         Dim r1 As Integer = DataGridView330.CurrentRow.Index
-                        Dim r2 As Integer = 0
+                        Dim r2 As Integer = r1
 
                         For i = r1 + 1 To DataGridView330.Rows.Count - 1
                             If DataGridView330.Item(1, i).Style.BackColor = Color.FromArgb((255), (192), (192)) Then Exit For
@@ -443,7 +443,7 @@ Partial Public Class Form200
     End Sub
 
     ''' <summary>
-    ''' Sorts the rows between each pair of section rows alphabetically by column 1.
+    ''' Sorts the rows after each section row, up to the next one or the end, alphabetically by column 1.
     ''' </summary>
     Private Sub ToolStripButton71_Click(sender As Object, e As EventArgs) Handles ToolStripButton71.Click
         Try
