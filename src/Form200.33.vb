@@ -214,7 +214,7 @@ Partial Public Class Form200
                         ' A catalog row with column 2 filled puts that text in grid column 1 and
                         ' the column 1 text in grid column 2. Without it, grid column 1 gets
                         ' column 1 and column 2 is cleared. The analog lookup relies on this.
-                        If Совместная_работа_ZENTATIX.Database1DataSet1.Каталог.Rows(i).Item(2) <> "" Then
+                        If Совместная_работа_ZENTATIX.Database1DataSet1.Каталог.Rows(i).Item(2).ToString <> "" Then
                             DataGridView500(1, stroka10).Value = Совместная_работа_ZENTATIX.Database1DataSet1.Каталог.Rows(i).Item(2)
                             DataGridView500(2, stroka10).Value = Совместная_работа_ZENTATIX.Database1DataSet1.Каталог.Rows(i).Item(1)
                         Else
