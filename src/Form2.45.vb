@@ -235,7 +235,7 @@ Partial Public Class Form2
                             ' This mirrors the lookup on mouse down. When catalogue column 2 is
                             ' filled, catalogue column 1 goes to grid column 2, where the lookup
                             ' reads it, so the swapped row can be matched again.
-                            If Form1.Database1DataSet1.Каталог.Rows(f).Item(2) <> "" Then
+                            If Form1.Database1DataSet1.Каталог.Rows(f).Item(2).ToString <> "" Then
                                 DataGridView500.Item(1, stroka10).Value = Form1.Database1DataSet1.Каталог.Rows(f).Item(2)
                                 DataGridView500.Item(2, stroka10).Value = Form1.Database1DataSet1.Каталог.Rows(f).Item(1)
                             Else
