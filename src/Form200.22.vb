@@ -41,7 +41,7 @@ Partial Public Class Form200
                         ' text. The "АНАЛОГИ" item never matches, and with duplicates the first
                         ' row wins because of Exit For.
                         If Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows(i).Item(1) + " " + Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows(i).Item(9) = namepost11 And namepost11 <> "АНАЛОГИ" Then
-                            If Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows(i).Item(2) <> "" Then
+                            If Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows(i).Item(2).ToString <> "" Then
                                 DataGridView5.Item(1, stroka20).Value = Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows(i).Item(2)
                                 DataGridView5.Item(2, stroka20).Value = Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows(i).Item(1)
                             Else
@@ -94,7 +94,7 @@ Partial Public Class Form200
                 Else
                     For i As Integer = 0 To Совместная_работа_ZENTATIX.Database1DataSet1.Каталог.Rows.Count - 1
                         If Совместная_работа_ZENTATIX.Database1DataSet1.Каталог.Rows(i).Item(1) + " " + Совместная_работа_ZENTATIX.Database1DataSet1.Каталог.Rows(i).Item(10) = namepost11 And namepost11 <> "АНАЛОГИ" Then
-                            If Совместная_работа_ZENTATIX.Database1DataSet1.Каталог.Rows(i).Item(2) <> "" Then
+                            If Совместная_работа_ZENTATIX.Database1DataSet1.Каталог.Rows(i).Item(2).ToString <> "" Then
                                 DataGridView5.Item(1, stroka20).Value = Совместная_работа_ZENTATIX.Database1DataSet1.Каталог.Rows(i).Item(2)
                                 DataGridView5.Item(2, stroka20).Value = Совместная_работа_ZENTATIX.Database1DataSet1.Каталог.Rows(i).Item(1)
                             Else
