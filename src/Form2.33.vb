@@ -32,7 +32,7 @@ Partial Public Class Form2
                             ' When column 2 is filled it becomes the shown name and column 1 moves
                             ' to grid column 2. Otherwise column 1 is the name and column 2 is
                             ' cleared.
-                            If Form1.Database1DataSet1.Каталог_для_КЛ.Rows(u)(2) <> "" Then
+                            If Form1.Database1DataSet1.Каталог_для_КЛ.Rows(u)(2).ToString <> "" Then
                                 DataGridView5.Item(1, stroka20).Value = Form1.Database1DataSet1.Каталог_для_КЛ.Rows(u)(2)
                                 DataGridView5.Item(2, stroka20).Value = Form1.Database1DataSet1.Каталог_для_КЛ.Rows(u)(1)
                             Else
@@ -82,7 +82,7 @@ Partial Public Class Form2
                 Else
                     For u As Integer = 0 To Form1.Database1DataSet1.Каталог.Rows.Count - 1
                         If (Form1.Database1DataSet1.Каталог.Rows(u)(1) + " " + Form1.Database1DataSet1.Каталог.Rows(u)(10)) = comanda And comanda <> "АНАЛОГИ" Then
-                            If Form1.Database1DataSet1.Каталог.Rows(u)(2) <> "" Then
+                            If Form1.Database1DataSet1.Каталог.Rows(u)(2).ToString <> "" Then
                                 DataGridView5.Item(1, stroka20).Value = Form1.Database1DataSet1.Каталог.Rows(u)(2)
                                 DataGridView5.Item(2, stroka20).Value = Form1.Database1DataSet1.Каталог.Rows(u)(1)
                             Else
