@@ -1430,13 +1430,13 @@ Module Двойники
                                 Try
                                     ' put1 is joined to the stored name by plain concatenation, so
                                     ' the separator must come from put1 or from the stored name.
-                                    ' Image.FromFile keeps the file open while the image is in
-                                    ' use.
+                                    ' The picture is read from a copy, so the file is not kept
+                                    ' open, and the one it replaces is freed.
                                     If IO.File.Exists(put1 + Database1DataSet1.Кабель.Rows(i).Item(37)) Then
-                                        Кабель_информация.PictureBox1.Image = Image.FromFile(put1 + Database1DataSet1.Кабель.Rows(i).Item(37))
+                                        ReplacePicture(Кабель_информация.PictureBox1, LoadImageCopy(put1 + Database1DataSet1.Кабель.Rows(i).Item(37)))
                                         Кабель_информация.PictureBox1.Visible = True
                                     Else
-                                        Кабель_информация.PictureBox1.Image = Nothing
+                                        ReplacePicture(Кабель_информация.PictureBox1, Nothing)
                                         Кабель_информация.PictureBox1.Visible = False
                                     End If
                                 Catch ex As Exception
@@ -1566,10 +1566,10 @@ Module Двойники
                             Else
                                 Try
                                     If IO.File.Exists(put1 + Database1DataSet1.Каталог_для_КЛ.Rows(i).Item(10)) Then
-                                        Кабель_информация.PictureBox1.Image = Image.FromFile(put1 + Database1DataSet1.Каталог_для_КЛ.Rows(i).Item(10))
+                                        ReplacePicture(Кабель_информация.PictureBox1, LoadImageCopy(put1 + Database1DataSet1.Каталог_для_КЛ.Rows(i).Item(10)))
                                         Кабель_информация.PictureBox1.Visible = True
                                     Else
-                                        Кабель_информация.PictureBox1.Image = Nothing
+                                        ReplacePicture(Кабель_информация.PictureBox1, Nothing)
                                         Кабель_информация.PictureBox1.Visible = False
                                     End If
                                 Catch ex As Exception
