@@ -60,6 +60,7 @@ Partial Public Class Редактор
 
                     filterType(1) = 8
                     filterData(1) = Imaliniy
+                    sset.Delete()
                     sset = Activdoc.SelectionSets.Add("Sokol7")
                     sset.Select(5, , , filterType, filterData)
                 End If
@@ -214,7 +215,7 @@ Partial Public Class Редактор
                                             If Form1.progIDstr = "AutoCAD.Application" Then
                                                 ' Field 2 is the label with that prefix removed.
                                                 ' Example: "A5-3" gives "5-3".
-                                                trassa(CInt(au(0)), CInt(au(1)), 2, ht) = Su.Replace(Su.Substring(0, Su.IndexOf(au(0))), "")
+                                                trassa(CInt(au(0)), CInt(au(1)), 2, ht) = If(Su.IndexOf(au(0)) <> 0, Su.Replace(Su.Substring(0, Su.IndexOf(au(0))), ""), Su)
                                                 trassa(CInt(au(0)), CInt(au(1)), 4, ht) = atr(7).TextString
                                                 trassa(CInt(au(0)), CInt(au(1)), 5, ht) = atr(8).TextString
                                                 trassa(CInt(au(0)), CInt(au(1)), 6, ht) = atr(1).TextString.ToString.Remove(0, atr(1).TextString.ToString.IndexOf("\P") + 2)
@@ -225,7 +226,7 @@ Partial Public Class Редактор
                                                 trassa(CInt(au(0)), CInt(au(1)), 12, 0) = CStr(ht)
                                             End If
                                             If Form1.progIDstr = "NanoCAD.Application" Or Form1.progIDstr = "BricscadApp.AcadApplication" Then
-                                                trassa(CInt(au(0)), CInt(au(1)), 2, ht) = Su.Replace(Su.Substring(0, Su.IndexOf(au(0))), "")
+                                                trassa(CInt(au(0)), CInt(au(1)), 2, ht) = If(Su.IndexOf(au(0)) <> 0, Su.Replace(Su.Substring(0, Su.IndexOf(au(0))), ""), Su)
                                                 trassa(CInt(au(0)), CInt(au(1)), 4, ht) = atr(7).TextString
                                                 trassa(CInt(au(0)), CInt(au(1)), 5, ht) = atr(8).TextString
                                                 trassa(CInt(au(0)), CInt(au(1)), 6, ht) = atr(1).TextString.ToString.Remove(0, atr(1).TextString.ToString.IndexOf("\P") + 2)
