@@ -59,6 +59,7 @@ Partial Public Class Редактор
                     selectType(1) = 8
                     selectValue(1) = Imaliniy
 
+                    Blok.Delete()
                     Blok = Activdoc.SelectionSets.Add("Brirolio7")
                     Blok.Select(5, , , selectType, selectValue)
 
