@@ -47,6 +47,7 @@ Partial Public Class Совместная_работа_ZENTATIX
                     Val(0) = "insert"
                     SimArr(1) = CInt(8)  'Проверка в каком слое
                     Val(1) = Imaliniy
+                    SSet.Delete()
                     SSet = Activdoc.SelectionSets.Add("Sokol7")
                     SSet.Select(5, , , SimArr, Val)
                 End If
