@@ -106,7 +106,7 @@ Partial Public Class Редактор_БАЗЫ
                     End If
 
                     Редактор_БАЗЫ_Info.Text = "Информация по стойке опоры"
-                    Редактор_БАЗЫ_Info.Show(Me)                '//и окно инф по одной разновидности стойки
+                    If Редактор_БАЗЫ_Info.Visible Then Редактор_БАЗЫ_Info.Activate() Else Редактор_БАЗЫ_Info.Show(Me)                '//и окно инф по одной разновидности стойки
                     Редактор_БАЗЫ_Info.DataGridView1.CurrentCell = Nothing
                     Редактор_БАЗЫ_Info.DataGridView1.ClearSelection()
                     Редактор_БАЗЫ_Info.DataGridView2.CurrentCell = Nothing
