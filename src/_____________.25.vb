@@ -309,7 +309,7 @@ Partial Public Class Редактор_БАЗЫ
                 End If
 
                 Редактор_БАЗЫ_Info.Text = "Информация по позиции каталога"
-                Редактор_БАЗЫ_Info.Show(Me)
+                If Редактор_БАЗЫ_Info.Visible Then Редактор_БАЗЫ_Info.Activate() Else Редактор_БАЗЫ_Info.Show(Me)
                 Редактор_БАЗЫ_Info.DataGridView1.CurrentCell = Nothing
                 Редактор_БАЗЫ_Info.DataGridView1.ClearSelection()
                 Редактор_БАЗЫ_Info.DataGridView2.CurrentCell = Nothing
