@@ -312,7 +312,7 @@ Partial Public Class Редактор_БАЗЫ
                     Next
                 End If
                 ZENTATIX.Редактор_БАЗЫ_Info.Text = "Информация по позиции каталога"
-                ZENTATIX.Редактор_БАЗЫ_Info.Show(Me)
+                If ZENTATIX.Редактор_БАЗЫ_Info.Visible Then ZENTATIX.Редактор_БАЗЫ_Info.Activate() Else ZENTATIX.Редактор_БАЗЫ_Info.Show(Me)
                 ZENTATIX.Редактор_БАЗЫ_Info.DataGridView1.CurrentCell = Nothing
                 ZENTATIX.Редактор_БАЗЫ_Info.DataGridView1.ClearSelection()
                 ZENTATIX.Редактор_БАЗЫ_Info.DataGridView2.CurrentCell = Nothing
