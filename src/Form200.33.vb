@@ -196,7 +196,7 @@ Partial Public Class Form200
         End Try
     End Sub
 
-    Private Sub ContextMenuStrip100_Click(sender As Object, e As ToolStripItemClickedEventArgs) Handles ContextMenuStrip100.Click
+    Private Sub ContextMenuStrip100_Click(sender As Object, e As ToolStripItemClickedEventArgs) Handles ContextMenuStrip100.ItemClicked
         Try
             If e.ClickedItem.Text = "АНАЛОГИ" Then Exit Sub
             Dim Message, Capt As String
