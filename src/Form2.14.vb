@@ -22,8 +22,8 @@ Partial Public Class Form2
                     ' min is 2.
                     Dim min As Integer = 100
                     For i3017 = 0 To Form1.Database1DataSet1.Опора.Rows.Count - 1
-                        If Form1.Database1DataSet1.Опора.Rows(i3017).Item(11) = ComboBox100.Text Then
-                            If CInt(Form1.Database1DataSet1.Опора.Rows(i3017).Item(3)) < min Then
+                        If Form1.Database1DataSet1.Опора.Rows(i3017).Item(11).ToString = ComboBox100.Text Then
+                            If IsNumeric(Form1.Database1DataSet1.Опора.Rows(i3017).Item(3)) AndAlso CInt(Form1.Database1DataSet1.Опора.Rows(i3017).Item(3)) < min Then
                                 min = Form1.Database1DataSet1.Опора.Rows(i3017).Item(3)
                             End If
                         End If
@@ -48,8 +48,13 @@ Partial Public Class Form2
                         DataGridView3.CurrentCell = Nothing
                     End If
                     If DataGridView3.Rows.Count >= 2 Then
-                        ' With no current row this throws, the empty Catch absorbs it, and the
-                        ' rebuild runs with the wire count unchanged.
+                        ' Needs a current row. Without one a message is shown and nothing is
+                        ' rebuilt.
+                        If DataGridView3.CurrentRow Is Nothing Then
+                            MsgBox("Выберите провод для удаления!!!", MsgBoxStyle.Information + MsgBoxStyle.OkOnly + MsgBoxStyle.SystemModal, "Сообщение")
+                            pred = 0
+                            Exit Sub
+                        End If
                         DataGridView3.Rows.RemoveAt(DataGridView3.CurrentRow.Index)
                         DataGridView3.Columns(0).HeaderText = "Провод (" & DataGridView3.Rows.Count & " шт.)"
                     End If
