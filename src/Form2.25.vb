@@ -264,6 +264,7 @@ Partial Public Class Form2
                 ' section produced no items.
                 If DataGridView500.Item(0, DataGridView500.Rows.Count - 1).Style.BackColor = Color.FromArgb(255, 192, 192) Then
                     DataGridView500.Rows.RemoveAt(DataGridView500.Rows.Count - 1)
+                    If PSORT3 = "0" Then nomer = nomer - 1
                 End If
             Else
                 ' Cleared once for the whole run. With PSORT3 = "1", the category loop below also
