@@ -1899,6 +1899,7 @@ Module Двойники
                 ' removed and no empty group remains at the end.
                 If DataGridView5.Item(0, DataGridView5.Rows.Count - 1).Style.BackColor = Color.FromArgb(255, 192, 192) Then
                     DataGridView5.Rows.RemoveAt(DataGridView5.Rows.Count - 1)
+                    If PSORT3 = "0" Then nomer = nomer - 1
                 End If
 
             Else
