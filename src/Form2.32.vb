@@ -24,7 +24,7 @@ Partial Public Class Form2
 #Region "ContextMenuStrip"
     ''' <summary>
     ''' Deletes the current row, or the whole category or section when the current row is a header,
-    ''' in whichever grid PVidSPEC selects. Any error ends the handler silently.
+    ''' in whichever grid PVidSPEC selects. Any error ends the handler with a message.
     ''' </summary>
     Private Sub ToolStripButton15_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton15.Click
         Try
@@ -144,7 +144,8 @@ Partial Public Class Form2
 
                     Dim i As Integer
                     i = DataGridView500.CurrentRow.Index
-                    Otv = Me.DataGridView500.Item(0, i).Value.ToString.Split("."c)
+                    Otv = Convert.ToString(Me.DataGridView500.Item(0, i).Value).Split("."c)
+                    If Otv.Length = 1 AndAlso Otv(0) = "" Then Otv = New String() {}
                     DataGridView500.Rows.RemoveAt(DataGridView500.CurrentRow.Index)
                     For i = i To DataGridView500.Rows.Count - 1
                         If DataGridView500.Item(1, i).Style.BackColor = Color.Yellow Or DataGridView500.Item(1, i).Style.BackColor = Color.FromArgb(255, 192, 192) Then Exit For
@@ -223,7 +224,7 @@ Partial Public Class Form2
                 End Try
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical Or MsgBoxStyle.SystemModal, "Ошибка")
         End Try
     End Sub
     ''' <summary>
