@@ -60,6 +60,9 @@ Partial Public Class Form2
                     End If
                 Catch ex As Exception
                     MsgBox("Программа не может ОТКРЫТЬ WORD!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                    Try
+                        If proverkaopened = 1 Then app.Quit()
+                    Catch : End Try
                     GoTo Konec
                 End Try
                 ' Word stays hidden while the table is filled and is shown again after saving or
@@ -135,7 +138,9 @@ Partial Public Class Form2
                         If proverkaopened = 1 Then app.Quit()
                     End If
                 Catch ex As Exception
-
+                    MsgBox("Программа не может СОХРАНИТЬ документ!!!" & vbCrLf & ex.Message,
+                           MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                    CloseWordDoc(doc, app, proverkaopened)
                 End Try
 
             Else 'объёмы
@@ -178,6 +183,9 @@ Partial Public Class Form2
                     End If
                 Catch ex As Exception
                     MsgBox("Программа не может ОТКРЫТЬ WORD!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                    Try
+                        If proverkaopened = 1 Then app.Quit()
+                    Catch : End Try
                     GoTo Konec
                 End Try
 
@@ -258,7 +266,9 @@ Partial Public Class Form2
                         If proverkaopened = 1 Then app.Quit()
                     End If
                 Catch ex As Exception
-
+                    MsgBox("Программа не может СОХРАНИТЬ документ!!!" & vbCrLf & ex.Message,
+                           MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                    CloseWordDoc(doc, app, proverkaopened)
                 End Try
 
             End If
