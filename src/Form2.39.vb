@@ -12,6 +12,7 @@ Partial Public Class Form2
         Try
             If DataGridView2.RowCount > 0 Then
                 If DataGridView2.CurrentCell.ColumnIndex = 2 Then
+                    RemoveHandler DataGridView2.EditingControl.TextChanged, AddressOf CellEditing20
                     AddHandler DataGridView2.EditingControl.TextChanged, AddressOf CellEditing20
                 End If
             End If
@@ -64,6 +65,7 @@ Partial Public Class Form2
         Try
             If DataGridView6.RowCount > 0 Then
                 If DataGridView6.CurrentCell.ColumnIndex = 1 Then
+                    RemoveHandler DataGridView6.EditingControl.TextChanged, AddressOf CellEditing21
                     AddHandler DataGridView6.EditingControl.TextChanged, AddressOf CellEditing21
                 End If
             End If
@@ -107,6 +109,7 @@ Partial Public Class Form2
         Try
             If DataGridView7.RowCount > 0 Then
                 If DataGridView7.CurrentCell.ColumnIndex = 1 Then
+                    RemoveHandler DataGridView7.EditingControl.TextChanged, AddressOf CellEditing22
                     AddHandler DataGridView7.EditingControl.TextChanged, AddressOf CellEditing22
                 End If
             End If
