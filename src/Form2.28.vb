@@ -22,8 +22,8 @@ Partial Public Class Form2
     Sub KZapolnenie1(ByRef Razdel As String, ByRef el As Object, ByRef el1 As Object, ByRef ZHB As Object, ByRef ZHBKol As Integer, ByRef ARM As Object, ByRef ARMKol As Integer, ByRef STAL As Object, ByRef STALKol As Integer, ByRef ELECTROT As Object, ByRef ELECTROTKol As Integer, ByRef MATER As Object, ByRef MATERKol As Integer, ByRef STANDART As Object, ByRef STANDARTKol As Integer, ByRef INSTRUMENT As Object, ByRef INSTRUMENTKol As Integer, ByRef DEREVO As Object, ByRef DEREVOKol As Integer, ByRef SBORUZEL As Object, ByRef SBORUZELKol As Integer, ByRef MATPROKAT As Object, ByRef MATPROKATKol As Integer) ' Запонение основных массивов для ввода данных в ведомость ресурсов
 
         ' Any exception, for example el1 not convertible to Double or an array row beyond its
-        ' upper bound, ends the method silently. Entries and counts written before the exception
-        ' stay as they are.
+        ' upper bound, ends the method with a message from the Catch. Entries and counts written
+        ' before the exception stay as they are.
         Try
             ' The catalogue table on Form1 is scanned in row order, and only the first row whose
             ' key equals el is used.
@@ -582,6 +582,7 @@ Partial Public Class Form2
             Next
 
         Catch ex As Exception
+            MsgBox(ex.Message, vbCritical + vbSystemModal, "Ошибка")
         End Try
 
     End Sub
