@@ -146,13 +146,13 @@ Partial Public Class Form200
                 ' Corner poles are a terrain share of what remains after the fixed types. Example:
                 ' 26 - (3 + 2 + 2) = 19, and "Средняя" gives Fix(3.8) = 3. Any other combo text
                 ' leaves UGL at 0.
-                If ComboBox103.Text = "Простая" Then UGL = CInt(Fix((SOS - (OUA + OPE + OA)) * 0.1))
-                If ComboBox103.Text = "Средняя" Then UGL = CInt(Fix((SOS - (OUA + OPE + OA)) * 0.2))
-                If ComboBox103.Text = "Сложная" Then UGL = CInt(Fix((SOS - (OUA + OPE + OA)) * 0.3))
+                If ComboBox103.Text = "Простая" Then UGL = CInt(Fix(System.Math.Max(0, SOS - (OUA + OPE + OA)) * 0.1))
+                If ComboBox103.Text = "Средняя" Then UGL = CInt(Fix(System.Math.Max(0, SOS - (OUA + OPE + OA)) * 0.2))
+                If ComboBox103.Text = "Сложная" Then UGL = CInt(Fix(System.Math.Max(0, SOS - (OUA + OPE + OA)) * 0.3))
 
-                ' Anchor poles take the rest, so the counts add up to SOS. In the example: 26 - (3
-                ' + 2 + 2 + 3) = 16.
-                ANKER = SOS - (OUA + OPE + OA + UGL)
+                ' Anchor poles take the rest, never below zero, so the counts add up to SOS when the
+                ' route is long enough. In the example: 26 - (3 + 2 + 2 + 3) = 16.
+                ANKER = System.Math.Max(0, SOS - (OUA + OPE + OA + UGL))
                 Dim flag As Integer = 0
                 Dim flagugl As Integer = 0
                 Dim flaganker As Integer = 0
