@@ -126,8 +126,7 @@ Partial Public Class Form200
                 ' Column 10 of each Провода_Ункомтех row holds "^"-separated flags, one per Проект
                 ' row in table order, so the project row index i is also the field index. With
                 ' "1^0^1", the projects at rows 0 and 2 use that wire. If Проект has a fourth row,
-                ' Str(3) throws and the Catch below ends this submenu. Projects from row 3 onward
-                ' are then never added to it, though rows 0 to 2 stay.
+                ' Str has no field 3 and that project is taken as not flagged on this wire.
                 For i = 0 To Совместная_работа_ZENTATIX.Database1DataSet1.Проект.Rows.Count - 1
                     For j = 0 To Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
                         ' Wires whose column 2 is one of these six sizes are never looked at,
@@ -142,7 +141,7 @@ Partial Public Class Form200
                             'Попадание значений из строки провод в сплитстринг 
                             Dim Str() As String = Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(10).ToString.Split("^")
                             'Сравнение есть ли в строке с заданным индексом 1, Если - ДА, то проект проверяется - относится ли он к данной строке в таблице проводов
-                            If Str(i) = "1" Then
+                            If i < Str.Length AndAlso Str(i) = "1" Then
                                 ' A project flagged on wires of several types lands in each
                                 ' matching submenu (390 to 420), one entry per type.
                                 If Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(1) = "СИП-2" Then
@@ -181,7 +180,7 @@ Partial Public Class Form200
                             'Попадание значений из строки провод в сплитстринг 
                             Dim Str() As String = Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(10).ToString.Split("^")
                             'Сравнение есть ли в строке с заданным индексом 1, Если - ДА, то проект проверяется - относится ли он к данной строке в таблице проводов
-                            If Str(i) = "1" Then
+                            If i < Str.Length AndAlso Str(i) = "1" Then
                                 ' Same scan as the СИП-2 block; only the wire type and the target
                                 ' submenu differ.
                                 If Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(1) = "СИП-3" Then
@@ -211,7 +210,7 @@ Partial Public Class Form200
                             'Попадание значений из строки провод в сплитстринг 
                             Dim Str() As String = Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(10).ToString.Split("^")
                             'Сравнение есть ли в строке с заданным индексом 1, Если - ДА, то проект проверяется - относится ли он к данной строке в таблице проводов
-                            If Str(i) = "1" Then
+                            If i < Str.Length AndAlso Str(i) = "1" Then
                                 ' Same scan as the СИП-2 block, filling the СИП-4 submenu.
                                 If Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(1) = "СИП-4" Then
                                     'Проверка - есть ли проект в комбобоксе этапов. Если - есть, то добавление его в соотв. перечень
@@ -240,7 +239,7 @@ Partial Public Class Form200
                             'Попадание значений из строки провод в сплитстринг 
                             Dim Str() As String = Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(10).ToString.Split("^")
                             'Сравнение есть ли в строке с заданным индексом 1, Если - ДА, то проект проверяется - относится ли он к данной строке в таблице проводов
-                            If Str(i) = "1" Then
+                            If i < Str.Length AndAlso Str(i) = "1" Then
                                 ' Same scan as the СИП-2 block, filling the АС submenu.
                                 If Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(1) = "АС" Then
                                     'Проверка - есть ли проект в комбобоксе этапов. Если - есть, то добавление его в соотв. перечень
