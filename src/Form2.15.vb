@@ -121,11 +121,11 @@ Partial Public Class Form2
                 ' f3 takes 10, 20 or 30 percent of what is left after the fixed counts, depending
                 ' on terrain. Worked: f1 = 23, f5 = 3, f6 = 2, f4 = 2 on "Средняя" gives (23 - 7)
                 ' * 0.2 = 3.2, truncated to 3; f2 then gets 23 - 10 = 13. Any other terrain text
-                ' leaves f3 at 0.
-                If ComboBox103.Text = "Простая" Then f3 = Math.Truncate((f1 - (f5 + f6 + f4)) * 0.1)
-                If ComboBox103.Text = "Средняя" Then f3 = Math.Truncate((f1 - (f5 + f6 + f4)) * 0.2)
-                If ComboBox103.Text = "Сложная" Then f3 = Math.Truncate((f1 - (f5 + f6 + f4)) * 0.3)
-                f2 = f1 - (f5 + f6 + f4 + f3)
+                ' leaves f3 at 0. Neither count goes below zero on a short route.
+                If ComboBox103.Text = "Простая" Then f3 = Math.Truncate(Math.Max(0, f1 - (f5 + f6 + f4)) * 0.1)
+                If ComboBox103.Text = "Средняя" Then f3 = Math.Truncate(Math.Max(0, f1 - (f5 + f6 + f4)) * 0.2)
+                If ComboBox103.Text = "Сложная" Then f3 = Math.Truncate(Math.Max(0, f1 - (f5 + f6 + f4)) * 0.3)
+                f2 = Math.Max(0, f1 - (f5 + f6 + f4 + f3))
 
                 Dim pp As Integer = 0
                 Dim pp2 As Integer = 0
