@@ -143,10 +143,9 @@ Partial Public Class Form2
 
                             ' The flag is picked by the project's row position i, not by its name,
                             ' so the flags stay correct only while project rows keep their order.
-                            ' This index is read before the type check below. A column 10 with
-                            ' fewer than i+1 parts on any remaining wire row raises an exception
-                            ' and ends this group, even if that wire is of another type.
-                            If NewStr(i) = "1" Then
+                            ' A column 10 with fewer than i+1 parts counts as not flagged for
+                            ' that project.
+                            If i < NewStr.Length AndAlso NewStr(i) = "1" Then
 
 
                                 If CBool(Form1.Database1DataSet1.Провода_Ункомтех.Rows(a).Item(1) = "СИП-2") = True Then
@@ -192,7 +191,7 @@ Partial Public Class Form2
 
                             Dim NewStr As String() = Form1.Database1DataSet1.Провода_Ункомтех.Rows(a).Item(10).ToString.Split({"^"c})
 
-                            If NewStr(i) = "1" Then
+                            If i < NewStr.Length AndAlso NewStr(i) = "1" Then
 
                                 If CBool(Form1.Database1DataSet1.Провода_Ункомтех.Rows(a).Item(1) = "СИП-3") = True Then
                                     If ComboBox100.Items.Contains(Form1.Database1DataSet1.Проект.Rows(i).Item(1)) = True Then
@@ -233,7 +232,7 @@ Partial Public Class Form2
 
                             Dim newstr As String() = Form1.Database1DataSet1.Провода_Ункомтех.Rows(a).Item(10).ToString.Split({"^"c})
 
-                            If newstr(i) = "1" Then
+                            If i < newstr.Length AndAlso newstr(i) = "1" Then
 
 
                                 If CBool(Form1.Database1DataSet1.Провода_Ункомтех.Rows(a).Item(1) = "СИП-4") = True Then
@@ -275,7 +274,7 @@ Partial Public Class Form2
 
                             Dim NewStr As String() = Form1.Database1DataSet1.Провода_Ункомтех.Rows(a).Item(10).ToString.Split({"^"c})
 
-                            If NewStr(i) = "1" Then
+                            If i < NewStr.Length AndAlso NewStr(i) = "1" Then
 
                                 If CBool(Form1.Database1DataSet1.Провода_Ункомтех.Rows(a).Item(1) = "АС") = True Then
                                     If ComboBox100.Items.Contains(Form1.Database1DataSet1.Проект.Rows(i).Item(1)) = True Then
