@@ -50,8 +50,7 @@ Partial Public Class Form2
                             ' items.
                             If i <= 1000 Then
                                 ' Items whose column 4 is "0" are neither listed nor marked. The
-                                ' prefix pass can still pull them in later, because that pass does
-                                ' not check column 4.
+                                ' prefix pass below skips them as well.
                                 If MASSIV(i, 4) <> "0" Then
                                     DataGridView23.Rows.Add()
                                     ' When the code in column 0 is empty, the text in column 1
@@ -91,7 +90,7 @@ Partial Public Class Form2
                                     ' The "1" flag in column 7 keeps an item from being listed
                                     ' twice. That covers items already placed in the first 1001
                                     ' and items pulled into an earlier prefix group.
-                                    If MASSIV(sd, 7) <> "1" And MASSIV(sd, 10) = razd Then
+                                    If MASSIV(sd, 7) <> "1" And MASSIV(sd, 10) = razd And MASSIV(sd, 4) <> "0" Then
                                         ' Both codes must be longer than five characters, or
                                         ' Substring(0, 5) would throw. Codes of five characters or
                                         ' fewer never join a group. And is not short-circuited, so
@@ -124,7 +123,7 @@ Partial Public Class Form2
                                     ' This runs once per i, after the whole scan, so item i
                                     ' follows its prefix group. It is added only if the scan did
                                     ' not already list it.
-                                    If sd = KOL - 1 And MASSIV(i, 7) <> "1" Then
+                                    If sd = KOL - 1 And MASSIV(i, 7) <> "1" And MASSIV(i, 4) <> "0" Then
                                         DataGridView23.Rows.Add()
                                         If MASSIV(i, 0) <> "" Then
                                             DataGridView23.Item(1, DataGridView23.Rows.Count - 1).Value = MASSIV(i, 0)
@@ -196,7 +195,7 @@ Partial Public Class Form2
                             ' Same prefix grouping as above, applied to all rows without the
                             ' section filter.
                             For sd = 0 To KOL - 1
-                                If MASSIV(sd, 7) <> "1" Then
+                                If MASSIV(sd, 7) <> "1" And MASSIV(sd, 4) <> "0" Then
                                     If MASSIV(i - 1, 0).Length > 5 And MASSIV(sd, 0).Length > 5 Then
                                         If MASSIV(i - 1, 0).Substring(0, 5) = MASSIV(sd, 0).Substring(0, 5) Then
                                             DataGridView23.Rows.Add()
@@ -222,7 +221,7 @@ Partial Public Class Form2
                                         End If
                                     End If
                                 End If
-                                If sd = KOL - 1 And MASSIV(i, 7) <> "1" Then
+                                If sd = KOL - 1 And MASSIV(i, 7) <> "1" And MASSIV(i, 4) <> "0" Then
                                     DataGridView23.Rows.Add()
                                     If MASSIV(i, 0) <> "" Then
                                         DataGridView23.Item(1, DataGridView23.Rows.Count - 1).Value = MASSIV(i, 0)
