@@ -53,7 +53,7 @@ Partial Public Class Form2
                             ' order. Only later items go through the prefix grouping.
                             If k <= 1000 Then
                                 ' An item whose column 4 is "0" is left out here and stays
-                                ' unmarked, so the grouping scan can still match it.
+                                ' unmarked; the grouping scan skips it as well.
                                 If MASSIV(k, 4) <> "0" Then
                                     DataGridView23.Rows.Add()
                                     ' Without a code, the name moves into column 1 and column 2
@@ -98,7 +98,7 @@ Partial Public Class Form2
                                 ' characters or fewer never match. A Nothing code raises an error,
                                 ' which ends the listing.
                                 For i = 0 To KOL - 1
-                                    If MASSIV(i, 7) <> "1" And MASSIV(i, 10) = razd Then
+                                    If MASSIV(i, 7) <> "1" And MASSIV(i, 10) = razd And MASSIV(i, 4) <> "0" Then
                                         If MASSIV(k - 1, 0).Length > 5 And MASSIV(i, 0).Length > 5 Then
                                             If MASSIV(k - 1, 0).Substring(0, 5) = MASSIV(i, 0).Substring(0, 5) Then
                                                 DataGridView23.Rows.Add()
@@ -128,7 +128,7 @@ Partial Public Class Form2
                                     ' Once the scan reaches its last index, item k is added only
                                     ' if the grouping above has not already placed it, so it is
                                     ' not listed twice.
-                                    If i = KOL - 1 And MASSIV(k, 7) <> "1" Then
+                                    If i = KOL - 1 And MASSIV(k, 7) <> "1" And MASSIV(k, 4) <> "0" Then
                                         DataGridView23.Rows.Add()
                                         If MASSIV(k, 0) <> "" Then
                                             DataGridView23.Item(1, DataGridView23.Rows.Count - 1).Value = MASSIV(k, 0)
@@ -207,7 +207,7 @@ Partial Public Class Form2
                             ' This is the same grouping as the section branch. It matches on the
                             ' first five characters of the code of item k-1.
                             For i = 0 To KOL - 1
-                                If MASSIV(i, 7) <> "1" Then
+                                If MASSIV(i, 7) <> "1" And MASSIV(i, 4) <> "0" Then
                                     If MASSIV(k - 1, 0).Length > 5 And MASSIV(i, 0).Length > 5 Then
                                         If MASSIV(k - 1, 0).Substring(0, 5) = MASSIV(i, 0).Substring(0, 5) Then
                                             DataGridView23.Rows.Add()
@@ -236,7 +236,7 @@ Partial Public Class Form2
                                 End If
                                 ' Item k is added after the scan only if grouping has not already
                                 ' placed it.
-                                If i = KOL - 1 And MASSIV(k, 7) <> "1" Then
+                                If i = KOL - 1 And MASSIV(k, 7) <> "1" And MASSIV(k, 4) <> "0" Then
                                     DataGridView23.Rows.Add()
                                     If MASSIV(k, 0) <> "" Then
                                         DataGridView23.Item(1, DataGridView23.Rows.Count - 1).Value = MASSIV(k, 0)
