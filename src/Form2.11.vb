@@ -341,14 +341,15 @@ Partial Public Class Form2
         Try
 
             ' Anything but digits and commas is stripped, with the comma as the decimal separator.
-            ' For example, "12.5a" becomes "125" and the caret moves back one place.
+            ' For example, "12.5a" becomes "125" and the caret moves back by the number of
+            ' rejected characters that stood before it.
             If DataGridView1.CurrentCell.ColumnIndex = 2 Or DataGridView1.CurrentCell.ColumnIndex = 3 Or DataGridView1.CurrentCell.ColumnIndex = 5 Or DataGridView1.CurrentCell.ColumnIndex = 6 Or DataGridView1.CurrentCell.ColumnIndex = 9 Or DataGridView1.CurrentCell.ColumnIndex = 10 Then
                 Dim TextboxEditing As DataGridViewTextBoxEditingControl = CType(sender, DataGridViewTextBoxEditingControl)
                 Dim CellText As String = "[^0-9,]"
                 If System.Text.RegularExpressions.Regex.IsMatch(TextboxEditing.Text, CellText) Then
-                    Dim curpos As Integer = TextboxEditing.SelectionStart
+                    Dim curpos As Integer = System.Text.RegularExpressions.Regex.Replace(TextboxEditing.Text.Substring(0, TextboxEditing.SelectionStart), CellText, "").Length
                     TextboxEditing.Text = System.Text.RegularExpressions.Regex.Replace(TextboxEditing.Text, CellText, "")
-                    TextboxEditing.SelectionStart = curpos - 1
+                    TextboxEditing.SelectionStart = curpos
 
                     Dim toolTipLoacation As Integer = CInt(Me.Height / 2)
                     Dim toolTipLoacation2 As Integer = CInt(Me.Width / 2)
@@ -370,9 +371,9 @@ Partial Public Class Form2
                     Dim TextboxEditing As DataGridViewTextBoxEditingControl = CType(sender, DataGridViewTextBoxEditingControl)
                     Dim CellText As String = "[^0-9,]"
                     If System.Text.RegularExpressions.Regex.IsMatch(TextboxEditing.Text, CellText) Then
-                        Dim curpos As Integer = TextboxEditing.SelectionStart
+                        Dim curpos As Integer = System.Text.RegularExpressions.Regex.Replace(TextboxEditing.Text.Substring(0, TextboxEditing.SelectionStart), CellText, "").Length
                         TextboxEditing.Text = System.Text.RegularExpressions.Regex.Replace(TextboxEditing.Text, CellText, "")
-                        TextboxEditing.SelectionStart = curpos - 1
+                        TextboxEditing.SelectionStart = curpos
 
                         Dim toolTipLoacation As Integer = CInt(Me.Height / 2)
                         Dim toolTipLoacation2 As Integer = CInt(Me.Width / 2)
