@@ -13,11 +13,11 @@ Partial Public Class Form2
                 If DataGridView4(2, DataGridView4.CurrentCell.RowIndex).Value = "шт." Then
                     Dim pattern As String = "[^0-9]"
                     If System.Text.RegularExpressions.Regex.IsMatch(tb.Text, pattern) Then
-                        Dim position As Integer = tb.SelectionStart
+                        Dim position As Integer = System.Text.RegularExpressions.Regex.Replace(tb.Text.Substring(0, tb.SelectionStart), pattern, "").Length
                         tb.Text = System.Text.RegularExpressions.Regex.Replace(tb.Text, pattern, "")
-                        ' Moves the caret back by one, matching the single character a keystroke
-                        ' adds.
-                        tb.SelectionStart = position - 1
+                        ' Moves the caret back by the number of rejected characters that stood
+                        ' before it.
+                        tb.SelectionStart = position
                         ' "/" divides as Double, and assigning to Integer rounds to the nearest
                         ' even number: a width of 801 gives 400. The tip appears at the form
                         ' centre for 3000 ms.
@@ -33,9 +33,9 @@ Partial Public Class Form2
                 Else
                     Dim pattern As String = "[^0-9,]"
                     If System.Text.RegularExpressions.Regex.IsMatch(tb.Text, pattern) Then
-                        Dim position As Integer = tb.SelectionStart
+                        Dim position As Integer = System.Text.RegularExpressions.Regex.Replace(tb.Text.Substring(0, tb.SelectionStart), pattern, "").Length
                         tb.Text = System.Text.RegularExpressions.Regex.Replace(tb.Text, pattern, "")
-                        tb.SelectionStart = position - 1
+                        tb.SelectionStart = position
                         Dim my1 As Integer = Me.Height / 2
                         Dim mx1 As Integer = Me.Width / 2
                         Tt.ForeColor = Color.White
@@ -285,9 +285,9 @@ Partial Public Class Form2
 
                 Dim pattern As String = "[^0-9]"
                 If System.Text.RegularExpressions.Regex.IsMatch(tb.Text, pattern) Then
-                    Dim position As Integer = tb.SelectionStart
+                    Dim position As Integer = System.Text.RegularExpressions.Regex.Replace(tb.Text.Substring(0, tb.SelectionStart), pattern, "").Length
                     tb.Text = System.Text.RegularExpressions.Regex.Replace(tb.Text, pattern, "")
-                    tb.SelectionStart = position - 1
+                    tb.SelectionStart = position
                     Dim my1 As Integer = Me.Height / 2
                     Dim mx1 As Integer = Me.Width / 2
                     Tt.ForeColor = Color.White
