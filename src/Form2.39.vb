@@ -34,13 +34,13 @@ Partial Public Class Form2
                 ' separators are all stripped and only a non-negative whole number can remain.
                 Dim pattern As String = "[^0-9]"
                 If System.Text.RegularExpressions.Regex.IsMatch(txtInput.Text, pattern) Then
-                    Dim pos As Integer = txtInput.SelectionStart
+                    Dim pos As Integer = System.Text.RegularExpressions.Regex.Replace(txtInput.Text.Substring(0, txtInput.SelectionStart), pattern, "").Length
                     txtInput.Text =
                     System.Text.RegularExpressions.Regex.Replace(txtInput.Text,
                                                                  pattern, "")
-                    ' Rewriting Text moves the caret, so it goes back to where it was, one place
-                    ' left to account for the removed character.
-                    txtInput.SelectionStart = pos - 1
+                    ' Rewriting Text moves the caret, so it goes back to where it was, less the
+                    ' rejected characters that stood before it.
+                    txtInput.SelectionStart = pos
 
                     ' Integer assignment rounds the halved size, e.g. a height of 601 gives 300.5,
                     ' stored as 300.
@@ -81,11 +81,11 @@ Partial Public Class Form2
                                                DataGridViewTextBoxEditingControl)
                 Dim pattern As String = "[^0-9]"
                 If System.Text.RegularExpressions.Regex.IsMatch(txtInput.Text, pattern) Then
-                    Dim pos As Integer = txtInput.SelectionStart
+                    Dim pos As Integer = System.Text.RegularExpressions.Regex.Replace(txtInput.Text.Substring(0, txtInput.SelectionStart), pattern, "").Length
                     txtInput.Text =
                     System.Text.RegularExpressions.Regex.Replace(txtInput.Text,
                                                                  pattern, "")
-                    txtInput.SelectionStart = pos - 1
+                    txtInput.SelectionStart = pos
 
                     Dim Y As Integer = (Me.Height) / 2
                     Dim X As Integer = (Me.Width) / 2
@@ -127,11 +127,11 @@ Partial Public Class Form2
                 ' values like 12,5 pass.
                 Dim pattern As String = "[^0-9,]"
                 If System.Text.RegularExpressions.Regex.IsMatch(txtInput.Text, pattern) Then
-                    Dim pos As Integer = txtInput.SelectionStart
+                    Dim pos As Integer = System.Text.RegularExpressions.Regex.Replace(txtInput.Text.Substring(0, txtInput.SelectionStart), pattern, "").Length
                     txtInput.Text =
                     System.Text.RegularExpressions.Regex.Replace(txtInput.Text,
                                                                  pattern, "")
-                    txtInput.SelectionStart = pos - 1
+                    txtInput.SelectionStart = pos
 
                     Dim Y As Integer = (Me.Height) / 2
                     Dim X As Integer = (Me.Width) / 2
