@@ -382,12 +382,12 @@ Partial Public Class Form2
             If DataGridView500.CurrentCell.ColumnIndex > 11 Then
                 Dim txt As DataGridViewTextBoxEditingControl = CType(sender, DataGridViewTextBoxEditingControl)
                 ' Anything but digits and comma is removed, so "1.5" becomes "15". The caret moves
-                ' back one place, which assumes a single character was removed.
+                ' back by the number of rejected characters that stood before it.
                 Dim strPattern As String = "[^0-9,]"
                 If Regex.IsMatch(txt.Text, strPattern) Then
-                    Dim intCursor As Integer = txt.SelectionStart
+                    Dim intCursor As Integer = Regex.Replace(txt.Text.Substring(0, txt.SelectionStart), strPattern, "").Length
                     txt.Text = Regex.Replace(txt.Text, strPattern, "")
-                    txt.SelectionStart = intCursor - 1
+                    txt.SelectionStart = intCursor
 
                     Dim H As Integer = Me.Height / 2
                     Dim W As Integer = Me.Width / 2
