@@ -213,11 +213,11 @@ Partial Public Class Form2
                 ' Only digits and the comma pass. Points, minus signs and spaces are removed.
                 Dim pattern As String = "[^0-9,]"
                 If Regex.IsMatch(edit.Text, pattern) Then
-                    ' Setting Text moves the caret to the start. It is put back one place left of
-                    ' where it was, which is where the removed character sat.
-                    Dim correctText As Integer = edit.SelectionStart
+                    ' Setting Text moves the caret to the start. It is put back where it was, less
+                    ' the rejected characters that stood before it.
+                    Dim correctText As Integer = Regex.Replace(edit.Text.Substring(0, edit.SelectionStart), pattern, "").Length
                     edit.Text = Regex.Replace(edit.Text, pattern, "")
-                    edit.SelectionStart = correctText - 1
+                    edit.SelectionStart = correctText
 
                     ' The height goes into xz and the width into yz, and they are passed as (yz,
                     ' xz). This puts the tip at the form centre, so an 800x600 form shows it at
