@@ -24,12 +24,11 @@ Partial Public Class Form200
                 Dim patternStr As String = "[^0-9]"
                 Dim IsNum As Boolean = System.Text.RegularExpressions.Regex.IsMatch(tb.Text, patternStr)
                 If IsNum = True Then
-                    Dim curpos As Integer = tb.SelectionStart
+                    Dim curpos As Integer = System.Text.RegularExpressions.Regex.Replace(tb.Text.Substring(0, tb.SelectionStart), patternStr, "").Length
                     tb.Text = System.Text.RegularExpressions.Regex.Replace(tb.Text, patternStr, "")
-                    ' Typing adds one character and the replace removes it, so the caret steps
-                    ' back one place. For example, "12a" with the caret at 3 becomes "12" with the
-                    ' caret at 2.
-                    tb.SelectionStart = curpos - 1
+                    ' The caret steps back by the number of rejected characters that stood before
+                    ' it. For example, "12a" with the caret at 3 becomes "12" with the caret at 2.
+                    tb.SelectionStart = curpos
                     ' The Integer assignment rounds half to even. A height of 601 gives 300.5,
                     ' which becomes 300.
                     Dim hh As Integer = Me.Height / 2
@@ -65,9 +64,9 @@ Partial Public Class Form200
                 Dim patternStr As String = "[^0-9]"
                 Dim IsNum As Boolean = System.Text.RegularExpressions.Regex.IsMatch(tb.Text, patternStr)
                 If IsNum = True Then
-                    Dim curpos As Integer = tb.SelectionStart
+                    Dim curpos As Integer = System.Text.RegularExpressions.Regex.Replace(tb.Text.Substring(0, tb.SelectionStart), patternStr, "").Length
                     tb.Text = System.Text.RegularExpressions.Regex.Replace(tb.Text, patternStr, "")
-                    tb.SelectionStart = curpos - 1
+                    tb.SelectionStart = curpos
                     Dim hh As Integer = Me.Height / 2
                     Dim ww As Integer = Me.Width / 2
                     Tt.ForeColor = Color.White
@@ -102,9 +101,9 @@ Partial Public Class Form200
                 Dim patternStr As String = "[^0-9,]"
                 Dim IsNum As Boolean = System.Text.RegularExpressions.Regex.IsMatch(tb.Text, patternStr)
                 If IsNum = True Then
-                    Dim curpos As Integer = tb.SelectionStart
+                    Dim curpos As Integer = System.Text.RegularExpressions.Regex.Replace(tb.Text.Substring(0, tb.SelectionStart), patternStr, "").Length
                     tb.Text = System.Text.RegularExpressions.Regex.Replace(tb.Text, patternStr, "")
-                    tb.SelectionStart = curpos - 1
+                    tb.SelectionStart = curpos
                     Dim hh As Integer = Me.Height / 2
                     Dim ww As Integer = Me.Width / 2
                     Tt.ForeColor = Color.White
