@@ -343,14 +343,14 @@ Partial Public Class Form200
                 Dim tb As DataGridViewTextBoxEditingControl = DirectCast(sender, DataGridViewTextBoxEditingControl)
                 Dim pattern As String = "[^0-9,]"
                 ' Only digits and commas are allowed. Anything else is stripped, and the cursor
-                ' moves back one place, assuming a single character was typed.
+                ' moves back by the number of rejected characters that stood before it.
                 If System.Text.RegularExpressions.Regex.IsMatch(tb.Text, pattern) Then
                     ' Here we define the position within the string
-                    Dim selectionIndex = tb.SelectionStart
+                    Dim selectionIndex = System.Text.RegularExpressions.Regex.Replace(tb.Text.Substring(0, tb.SelectionStart), pattern, "").Length
                     ' Here we remove any unwanted letters/characters
                     tb.Text = System.Text.RegularExpressions.Regex.Replace(tb.Text, pattern, "")
-                    ' Here we place the cursor in position (ommitting one space)
-                    tb.SelectionStart = selectionIndex - 1
+                    ' Here we place the cursor in position (ommitting the removed characters before it)
+                    tb.SelectionStart = selectionIndex
                     Dim Height3 As Integer
                     Height3 = Me.Height / 2
                     Dim Width3 As Integer
