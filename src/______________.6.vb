@@ -16,6 +16,7 @@ Partial Public Class Кабель_каталог
             If DataGridView2.RowCount > 0 Then
 
                 If DataGridView2.CurrentCell.RowIndex = 6 Then
+                    RemoveHandler DataGridView2.EditingControl.TextChanged, AddressOf CellEditing2
                     AddHandler DataGridView2.EditingControl.TextChanged, AddressOf CellEditing2
                 End If
             End If
@@ -34,11 +35,11 @@ Partial Public Class Кабель_каталог
                 Dim rx As String = "[^0-9,-]"
                 If System.Text.RegularExpressions.Regex.IsMatch(TB.Text, rx) Then
                     ' Setting Text moves the caret, so its position is saved first.
-                    Dim selStart As Integer = TB.SelectionStart
+                    Dim selStart As Integer = System.Text.RegularExpressions.Regex.Replace(TB.Text.Substring(0, TB.SelectionStart), rx, "").Length
                     TB.Text = System.Text.RegularExpressions.Regex.Replace(TB.Text, rx, "")
-                    ' This steps back one place for the one character just typed. With the caret
-                    ' at 3 after "12a", it ends at 2, after "12".
-                    TB.SelectionStart = selStart - 1
+                    ' This steps back by the number of rejected characters that stood before it.
+                    ' With the caret at 3 after "12a", it ends at 2, after "12".
+                    TB.SelectionStart = selStart
                     ' This is the centre of the form. The tooltip offset is relative to Me, and it
                     ' stays up for 3000 ms.
                     Dim Py As Integer = Me.Height / 2
