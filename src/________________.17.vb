@@ -567,6 +567,7 @@ Partial Public Class Редактор_траншеи
         Try
             If DataGridView1.RowCount > 0 Then
                 If DataGridView1.CurrentCell.ColumnIndex = 2 Or DataGridView1.CurrentCell.ColumnIndex = 3 Or DataGridView1.CurrentCell.ColumnIndex = 5 Then
+                    RemoveHandler DataGridView1.EditingControl.TextChanged, AddressOf CellEditing
                     AddHandler DataGridView1.EditingControl.TextChanged, AddressOf CellEditing
                 End If
 
