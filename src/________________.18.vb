@@ -23,12 +23,11 @@ Partial Public Class Редактор_траншеи
                 If DataGridView1.Item(4, DataGridView1.CurrentCell.RowIndex).Value = "шт." Or DataGridView1.Item(4, DataGridView1.CurrentCell.RowIndex).Value = "компл." Then
                     Dim MyPattern As String = "[^0-9]" ' МОЖНО ВВОДИТЬ ТОЛЬКО ЦЕЛЫЕ ЗНАЧЕНИЯ
                     If System.Text.RegularExpressions.Regex.IsMatch(tb.Text, MyPattern) Then
-                        Dim conv As Integer = tb.SelectionStart
+                        Dim conv As Integer = System.Text.RegularExpressions.Regex.Replace(tb.Text.Substring(0, tb.SelectionStart), MyPattern, "").Length
                         tb.Text = System.Text.RegularExpressions.Regex.Replace(tb.Text, MyPattern, "")
-                        ' Moves the caret back one place for the single removed character. With
-                        ' the caret at 0 this throws, and the outer catch swallows it after the
-                        ' text is already cleaned.
-                        tb.SelectionStart = conv - 1
+                        ' Moves the caret back by the number of rejected characters that stood
+                        ' before it.
+                        tb.SelectionStart = conv
                         Dim mssgY As Integer = CInt(Me.Height / 2)
                         Dim mssgX As Integer = CInt(Me.Width / 2)
                         Tt.ForeColor = Color.White
@@ -41,9 +40,9 @@ Partial Public Class Редактор_траншеи
                 Else
                     Dim MyPattern As String = "[^0-9,-]" 'МОЖНО ВВОДИТЬ ТОЛЬКО ЦЕЛЫЕ С ЗАПЯТОЙ
                     If System.Text.RegularExpressions.Regex.IsMatch(tb.Text, MyPattern) Then
-                        Dim conv As Integer = tb.SelectionStart
+                        Dim conv As Integer = System.Text.RegularExpressions.Regex.Replace(tb.Text.Substring(0, tb.SelectionStart), MyPattern, "").Length
                         tb.Text = System.Text.RegularExpressions.Regex.Replace(tb.Text, MyPattern, "")
-                        tb.SelectionStart = conv - 1
+                        tb.SelectionStart = conv
                         Dim mssgY As Integer = CInt(Me.Height / 2)
                         Dim mssgX As Integer = CInt(Me.Width / 2)
                         Tt.ForeColor = Color.White
@@ -60,9 +59,9 @@ Partial Public Class Редактор_траншеи
                 Dim tb As DataGridViewTextBoxEditingControl = CType(sender, DataGridViewTextBoxEditingControl)
                 Dim MyPattern As String = "[^0-9,-]" 'МОЖНО ВВОДИТЬ ТОЛЬКО ЦЕЛЫЕ С ЗАПЯТОЙ
                 If System.Text.RegularExpressions.Regex.IsMatch(tb.Text, MyPattern) Then
-                    Dim conv As Integer = tb.SelectionStart
+                    Dim conv As Integer = System.Text.RegularExpressions.Regex.Replace(tb.Text.Substring(0, tb.SelectionStart), MyPattern, "").Length
                     tb.Text = System.Text.RegularExpressions.Regex.Replace(tb.Text, MyPattern, "")
-                    tb.SelectionStart = conv - 1
+                    tb.SelectionStart = conv
                     Dim mssgY As Integer = CInt(Me.Height / 2)
                     Dim mssgX As Integer = CInt(Me.Width / 2)
                     Tt.ForeColor = Color.White
