@@ -394,6 +394,7 @@ Partial Public Class Редактор_траншеи
                 'Проверяем правильнгость номера столбца
                 If DataGridView1T.CurrentCell.ColumnIndex = 2 Or DataGridView1T.CurrentCell.ColumnIndex = 3 Or DataGridView1T.CurrentCell.ColumnIndex = 5 Then
                     'Присваиваем функцию обработки события
+                    RemoveHandler DataGridView1T.EditingControl.TextChanged, New EventHandler(AddressOf CellEditing1)
                     AddHandler DataGridView1T.EditingControl.TextChanged, New EventHandler(AddressOf CellEditing1)
                 End If
             End If
@@ -415,12 +416,12 @@ Partial Public Class Редактор_траншеи
                 If DataGridView1T.Item(4, DataGridView1T.CurrentCell.RowIndex).Value = "шт." Or DataGridView1T.Item(4, DataGridView1T.CurrentCell.RowIndex).Value = "компл." Then
                     pattern = "[^0-9]"
                     If Regex.IsMatch(tb.Text, pattern) Then
-                        ' The caret steps back by one because typically a single typed character
-                        ' is removed. With "5x" and the caret at 2, the text becomes "5" and the
+                        ' The caret steps back by the number of rejected characters that stood
+                        ' before it. With "5x" and the caret at 2, the text becomes "5" and the
                         ' caret 1.
-                        Dim selst As Integer = tb.SelectionStart
+                        Dim selst As Integer = Regex.Replace(tb.Text.Substring(0, tb.SelectionStart), pattern, "").Length
                         tb.Text = Regex.Replace(tb.Text, pattern, "")
-                        tb.SelectionStart = selst - 1
+                        tb.SelectionStart = selst
                         ' "/" yields a Double, which is rounded on assignment to Integer. A height
                         ' of 601 gives 300.5, which rounds to 300.
                         Dim HH As Integer = Me.Height / 2
@@ -436,9 +437,9 @@ Partial Public Class Редактор_траншеи
                     ' A "." is removed here rather than converted. Typing "3." leaves "3".
                     pattern = "[^0-9,-]"
                     If Regex.IsMatch(tb.Text, pattern) Then
-                        Dim selst As Integer = tb.SelectionStart
+                        Dim selst As Integer = Regex.Replace(tb.Text.Substring(0, tb.SelectionStart), pattern, "").Length
                         tb.Text = Regex.Replace(tb.Text, pattern, "")
-                        tb.SelectionStart = selst - 1
+                        tb.SelectionStart = selst
 
                         Dim HH As Integer = Me.Height / 2
                         Dim WW As Integer = Me.Width / 2
@@ -456,9 +457,9 @@ Partial Public Class Редактор_траншеи
                 Dim pattern As String
                 pattern = "[^0-9,-]"
                 If Regex.IsMatch(tb.Text, pattern) Then
-                    Dim selst As Integer = tb.SelectionStart
+                    Dim selst As Integer = Regex.Replace(tb.Text.Substring(0, tb.SelectionStart), pattern, "").Length
                     tb.Text = Regex.Replace(tb.Text, pattern, "")
-                    tb.SelectionStart = selst - 1
+                    tb.SelectionStart = selst
 
                     Dim HH As Integer = Me.Height / 2
                     Dim WW As Integer = Me.Width / 2
