@@ -417,6 +417,7 @@ Partial Public Class Редактор_траншеи
                     ' The editing control is reused across columns, so a handler attached here
                     ' stays live when another column is edited. For that reason CellEditing2
                     ' checks the column again.
+                    RemoveHandler DataGridView1D.EditingControl.TextChanged, AddressOf CellEditing2
                     AddHandler DataGridView1D.EditingControl.TextChanged, AddressOf CellEditing2
                 End If
             End If
@@ -440,15 +441,14 @@ Partial Public Class Редактор_траншеи
                 If DataGridView1D.Item(4, DataGridView1D.CurrentCell.RowIndex).Value = "шт." Or DataGridView1D.Item(4, DataGridView1D.CurrentCell.RowIndex).Value = "компл." Then
                     pattern = "[^0-9]"
                     If Regex.IsMatch(tb.Text, pattern) Then
-                        Dim b2 As Integer = tb.SelectionStart
+                        Dim b2 As Integer = Regex.Replace(tb.Text.Substring(0, tb.SelectionStart), pattern, "").Length
                         ' Assigning Text raises TextChanged again, and the nested call finds
                         ' nothing to remove. A typed point is dropped, not turned into a comma, so
                         ' typing 1.5 leaves 15.
                         tb.Text = Regex.Replace(tb.Text, pattern, "")
-                        ' This assumes one character was removed just before the caret. If b2 is
-                        ' 0, the value is -1, the assignment throws, and the catch skips the
-                        ' balloon.
-                        tb.SelectionStart = b2 - 1
+                        ' The caret moves back by the number of rejected characters that stood
+                        ' before it.
+                        tb.SelectionStart = b2
                         ' Height / 2 is floating-point division, and the conversion to Integer
                         ' rounds half to even. A height of 601 gives 300, and 603 gives 302.
                         Dim y As Integer = (Me.Height) / 2
@@ -466,9 +466,9 @@ Partial Public Class Редактор_траншеи
                     ' and minus signs are not checked.
                     pattern = "[^0-9,-]"
                     If Regex.IsMatch(tb.Text, pattern) Then
-                        Dim b2 As Integer = tb.SelectionStart
+                        Dim b2 As Integer = Regex.Replace(tb.Text.Substring(0, tb.SelectionStart), pattern, "").Length
                         tb.Text = Regex.Replace(tb.Text, pattern, "")
-                        tb.SelectionStart = b2 - 1
+                        tb.SelectionStart = b2
                         Dim y As Integer = (Me.Height) / 2
                         Dim x As Integer = (Me.Width) / 2
                         Tt.ForeColor = Color.White
@@ -486,9 +486,9 @@ Partial Public Class Редактор_траншеи
                 Dim pattern As String
                 pattern = "[^0-9,-]"
                 If Regex.IsMatch(tb.Text, pattern) Then
-                    Dim b2 As Integer = tb.SelectionStart
+                    Dim b2 As Integer = Regex.Replace(tb.Text.Substring(0, tb.SelectionStart), pattern, "").Length
                     tb.Text = Regex.Replace(tb.Text, pattern, "")
-                    tb.SelectionStart = b2 - 1
+                    tb.SelectionStart = b2
                     Dim y As Integer = (Me.Height) / 2
                     Dim x As Integer = (Me.Width) / 2
                     Tt.ForeColor = Color.White
