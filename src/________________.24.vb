@@ -25,6 +25,7 @@ Partial Public Class Редактор_траншеи
         Try
             If DataGridView2U.RowCount > 0 Then
                 If DataGridView2U.CurrentCell.ColumnIndex = 4 Then
+                    RemoveHandler DataGridView2U.EditingControl.TextChanged, AddressOf CellEditing2U
                     AddHandler DataGridView2U.EditingControl.TextChanged, AddressOf CellEditing2U
                 End If
             End If
@@ -43,17 +44,15 @@ Partial Public Class Редактор_траншеи
                 If DataGridView2U.Item(5, DataGridView2U.CurrentCell.RowIndex).Value = "шт." Or DataGridView2U.Item(5, DataGridView2U.CurrentCell.RowIndex).Value = "компл." Then
                     Dim TextSecond As String = "[^0-9]"
                     If Regex.IsMatch(N.Text, TextSecond) = True Then
-                        Dim pos = N.SelectionStart
+                        Dim pos = Regex.Replace(N.Text.Substring(0, N.SelectionStart), TextSecond, "").Length
                         ' Assigning Text raises TextChanged again and re-enters this method. The
                         ' second pass finds nothing to strip, so the recursion stops after one
                         ' level.
                         N.Text = Regex.Replace(N.Text, TextSecond, "")
-                        ' Assigning Text moves the caret, so the saved position is restored one
-                        ' place back, on the assumption that a single character was typed just
-                        ' before the caret. For example, typing "a" after "12" gives caret 3 and
-                        ' text "12", so the caret lands at 2. If a computed position is negative,
-                        ' the exception falls into the empty Catch.
-                        N.SelectionStart = pos - 1
+                        ' Assigning Text moves the caret, so the saved position is restored, less
+                        ' the rejected characters that stood before the caret. For example, typing
+                        ' "a" after "12" gives caret 3 and text "12", so the caret lands at 2.
+                        N.SelectionStart = pos
                         ' Show takes the x position before the y position. Width/2 is passed as x
                         ' and Height/2 as y, which places the tip at the centre of the form. It
                         ' disappears after 3000 ms.
@@ -68,9 +67,9 @@ Partial Public Class Редактор_траншеи
                 Else
                     Dim TextSecond As String = "[^0-9,]"
                     If Regex.IsMatch(N.Text, TextSecond) = True Then
-                        Dim pos = N.SelectionStart
+                        Dim pos = Regex.Replace(N.Text.Substring(0, N.SelectionStart), TextSecond, "").Length
                         N.Text = Regex.Replace(N.Text, TextSecond, "")
-                        N.SelectionStart = pos - 1
+                        N.SelectionStart = pos
                         Dim X As Integer = Me.Height / 2
                         Dim y As Integer = Me.Width / 2
                         Tt.ForeColor = Color.White
@@ -502,6 +501,7 @@ Partial Public Class Редактор_траншеи
         Try
             If DataGridView2G.RowCount > 0 Then
                 If DataGridView2G.CurrentCell.ColumnIndex = 4 Then
+                    RemoveHandler DataGridView2G.EditingControl.TextChanged, AddressOf CellEditing2g
                     AddHandler DataGridView2G.EditingControl.TextChanged, AddressOf CellEditing2g
                 End If
             End If
@@ -519,11 +519,11 @@ Partial Public Class Редактор_траншеи
                 If DataGridView2G.Item(5, DataGridView2G.CurrentCell.RowIndex).Value = "шт." Or DataGridView2G.Item(5, DataGridView2G.CurrentCell.RowIndex).Value = "компл." Then
                     Dim TextSecond As String = "[^0-9]"
                     If Regex.IsMatch(N.Text, TextSecond) = True Then
-                        Dim pos = N.SelectionStart
+                        Dim pos = Regex.Replace(N.Text.Substring(0, N.SelectionStart), TextSecond, "").Length
                         N.Text = Regex.Replace(N.Text, TextSecond, "")
-                        ' The caret is put one place before its saved position, assuming one
-                        ' rejected character was typed there.
-                        N.SelectionStart = pos - 1
+                        ' The caret is put back by the number of rejected characters that stood
+                        ' before it.
+                        N.SelectionStart = pos
                         Dim X As Integer = Me.Height / 2
                         Dim y As Integer = Me.Width / 2
                         Tt.ForeColor = Color.White
@@ -535,9 +535,9 @@ Partial Public Class Редактор_траншеи
                 Else
                     Dim TextSecond As String = "[^0-9,]"
                     If Regex.IsMatch(N.Text, TextSecond) = True Then
-                        Dim pos = N.SelectionStart
+                        Dim pos = Regex.Replace(N.Text.Substring(0, N.SelectionStart), TextSecond, "").Length
                         N.Text = Regex.Replace(N.Text, TextSecond, "")
-                        N.SelectionStart = pos - 1
+                        N.SelectionStart = pos
                         Dim X As Integer = Me.Height / 2
                         Dim y As Integer = Me.Width / 2
                         Tt.ForeColor = Color.White
