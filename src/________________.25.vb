@@ -123,6 +123,7 @@ Partial Public Class Редактор_траншеи
                 If DataGridView3G.CurrentCell.ColumnIndex = 0 Or
                         DataGridView3G.CurrentCell.ColumnIndex = 2 Then
 
+                    RemoveHandler DataGridView3G.EditingControl.TextChanged, AddressOf CellEditing3g
                     AddHandler DataGridView3G.EditingControl.TextChanged, AddressOf CellEditing3g
 
 
@@ -146,13 +147,13 @@ Partial Public Class Редактор_траншеи
                 Dim pattern As String = "[^0-9,]"
 
                 If Regex.IsMatch(edit.Text, pattern) Then
-                    Dim selectStart As Integer = edit.SelectionStart
+                    Dim selectStart As Integer = Regex.Replace(edit.Text.Substring(0, edit.SelectionStart), pattern, "").Length
 
                     ' Assigning Text re-raises TextChanged. The cleaned text no longer matches, so
                     ' the nested call does nothing.
                     edit.Text = Regex.Replace(edit.Text, pattern, "")
-                    ' Steps the caret back over the one typed character that was removed.
-                    edit.SelectionStart = selectStart - 1
+                    ' Steps the caret back over the rejected characters that stood before it.
+                    edit.SelectionStart = selectStart
 
                     ' Height / 2 is a Double and is rounded on assignment to Integer. The tooltip
                     ' appears at the form's centre in client coordinates for 3000 ms.
@@ -183,6 +184,7 @@ Partial Public Class Редактор_траншеи
                 If DataGridView100.CurrentCell.ColumnIndex = 3 Or
                         DataGridView100.CurrentCell.ColumnIndex = 7 Then
 
+                    RemoveHandler DataGridView100.EditingControl.TextChanged, AddressOf CellEditing100
                     AddHandler DataGridView100.EditingControl.TextChanged, AddressOf CellEditing100
 
 
@@ -213,10 +215,10 @@ Partial Public Class Редактор_траншеи
 
 
                 If Regex.IsMatch(edit.Text, pattern) Then
-                    Dim selectStart As Integer = edit.SelectionStart
+                    Dim selectStart As Integer = Regex.Replace(edit.Text.Substring(0, edit.SelectionStart), pattern, "").Length
 
                     edit.Text = Regex.Replace(edit.Text, pattern, "")
-                    edit.SelectionStart = selectStart - 1
+                    edit.SelectionStart = selectStart
 
                     Dim d As Integer = Me.Height / 2
                     Dim g As Integer = Me.Width / 2
@@ -257,10 +259,10 @@ Partial Public Class Редактор_траншеи
 
 
                 If Regex.IsMatch(edit.Text, pattern) Then
-                    Dim selectStart As Integer = edit.SelectionStart
+                    Dim selectStart As Integer = Regex.Replace(edit.Text.Substring(0, edit.SelectionStart), pattern, "").Length
 
                     edit.Text = Regex.Replace(edit.Text, pattern, "")
-                    edit.SelectionStart = selectStart - 1
+                    edit.SelectionStart = selectStart
 
                     Dim d As Integer = Me.Height / 2
                     Dim g As Integer = Me.Width / 2
@@ -330,6 +332,7 @@ Partial Public Class Редактор_траншеи
                 If DataGridView2P.CurrentCell.ColumnIndex = 3 Or
                         DataGridView2P.CurrentCell.ColumnIndex = 7 Then
 
+                    RemoveHandler DataGridView2P.EditingControl.TextChanged, AddressOf CellEditing1P
                     AddHandler DataGridView2P.EditingControl.TextChanged, AddressOf CellEditing1P
 
 
@@ -362,10 +365,10 @@ Partial Public Class Редактор_траншеи
 
 
                 If Regex.IsMatch(edit.Text, pattern) Then
-                    Dim selectStart As Integer = edit.SelectionStart
+                    Dim selectStart As Integer = Regex.Replace(edit.Text.Substring(0, edit.SelectionStart), pattern, "").Length
 
                     edit.Text = Regex.Replace(edit.Text, pattern, "")
-                    edit.SelectionStart = selectStart - 1
+                    edit.SelectionStart = selectStart
 
                     Dim d As Integer = Me.Height / 2
                     Dim g As Integer = Me.Width / 2
@@ -403,10 +406,10 @@ Partial Public Class Редактор_траншеи
 
 
                 If Regex.IsMatch(edit.Text, pattern) Then
-                    Dim selectStart As Integer = edit.SelectionStart
+                    Dim selectStart As Integer = Regex.Replace(edit.Text.Substring(0, edit.SelectionStart), pattern, "").Length
 
                     edit.Text = Regex.Replace(edit.Text, pattern, "")
-                    edit.SelectionStart = selectStart - 1
+                    edit.SelectionStart = selectStart
 
                     Dim d As Integer = Me.Height / 2
                     Dim g As Integer = Me.Width / 2
@@ -441,6 +444,7 @@ Partial Public Class Редактор_траншеи
                 If DataGridView2O.CurrentCell.ColumnIndex = 3 Or
                         DataGridView2O.CurrentCell.ColumnIndex = 7 Then
 
+                    RemoveHandler DataGridView2O.EditingControl.TextChanged, AddressOf CellEditing1O
                     AddHandler DataGridView2O.EditingControl.TextChanged, AddressOf CellEditing1O
 
 
@@ -473,10 +477,10 @@ Partial Public Class Редактор_траншеи
 
 
                 If Regex.IsMatch(edit.Text, pattern) Then
-                    Dim selectStart As Integer = edit.SelectionStart
+                    Dim selectStart As Integer = Regex.Replace(edit.Text.Substring(0, edit.SelectionStart), pattern, "").Length
 
                     edit.Text = Regex.Replace(edit.Text, pattern, "")
-                    edit.SelectionStart = selectStart - 1
+                    edit.SelectionStart = selectStart
 
                     Dim d As Integer = Me.Height / 2
                     Dim g As Integer = Me.Width / 2
@@ -514,10 +518,10 @@ Partial Public Class Редактор_траншеи
 
 
                 If Regex.IsMatch(edit.Text, pattern) Then
-                    Dim selectStart As Integer = edit.SelectionStart
+                    Dim selectStart As Integer = Regex.Replace(edit.Text.Substring(0, edit.SelectionStart), pattern, "").Length
 
                     edit.Text = Regex.Replace(edit.Text, pattern, "")
-                    edit.SelectionStart = selectStart - 1
+                    edit.SelectionStart = selectStart
 
                     Dim d As Integer = Me.Height / 2
                     Dim g As Integer = Me.Width / 2
@@ -552,6 +556,7 @@ Partial Public Class Редактор_траншеи
                 If DataGridView2M.CurrentCell.ColumnIndex = 3 Or
                         DataGridView2M.CurrentCell.ColumnIndex = 5 Then
 
+                    RemoveHandler DataGridView2M.EditingControl.TextChanged, AddressOf CellEditing2m
                     AddHandler DataGridView2M.EditingControl.TextChanged, AddressOf CellEditing2m
 
 
