@@ -346,6 +346,7 @@ Partial Public Class Механика_Редактор_опоры
                 ' CurrentCell is Nothing when no cell is current. The exception this raises is
                 ' caught and no filter is attached.
                 If DataGridView51R.CurrentCell.ColumnIndex > 2 And DataGridView51R.CurrentCell.ColumnIndex < 10 Then
+                    RemoveHandler DataGridView51R.EditingControl.TextChanged, AddressOf CellEditing3
                     AddHandler DataGridView51R.EditingControl.TextChanged, AddressOf CellEditing3
                 End If
             End If
@@ -367,13 +368,13 @@ Partial Public Class Механика_Редактор_опоры
                 Dim ctlEdit As DataGridViewTextBoxEditingControl = CType(sender, DataGridViewTextBoxEditingControl)
                 Dim pattern As String = "[^0-9,-]"
                 If Regex.IsMatch(ctlEdit.Text, pattern) Then
-                    Dim selstart As Integer = ctlEdit.SelectionStart
+                    Dim selstart As Integer = Regex.Replace(ctlEdit.Text.Substring(0, ctlEdit.SelectionStart), pattern, "").Length
                     ' Setting Text raises TextChanged again. The cleaned text no longer matches,
                     ' so the second call does nothing.
                     ctlEdit.Text = Regex.Replace(ctlEdit.Text, pattern, "")
-                    ' The caret moves back one place to sit where the removed character was. For
-                    ' example, typing "." into "12|" gives "12" with the caret at 2.
-                    ctlEdit.SelectionStart = selstart - 1
+                    ' The caret moves back by the number of rejected characters that stood before
+                    ' it. For example, typing "." into "12|" gives "12" with the caret at 2.
+                    ctlEdit.SelectionStart = selstart
 
                     ' The tooltip is placed at the middle of the form in form coordinates. An
                     ' 800×600 form shows it at (400, 300) for 3000 ms.
