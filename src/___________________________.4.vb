@@ -167,6 +167,7 @@ Partial Public Class Редактор_траншеи_и_скважины
                 If DataGridView1.CurrentCell.ColumnIndex = 2 Then
                     ' The editing control is reused across cells, so CellEditing1 checks the
                     ' column again before filtering.
+                    RemoveHandler DataGridView1.EditingControl.TextChanged, AddressOf CellEditing1
                     AddHandler DataGridView1.EditingControl.TextChanged, AddressOf CellEditing1
                 End If
             End If
@@ -184,13 +185,13 @@ Partial Public Class Редактор_траншеи_и_скважины
                 Dim textBox As DataGridViewTextBoxEditingControl = CType(sender, DataGridViewTextBoxEditingControl)
                 Dim pattern As String = "[^0-9]"
                 If System.Text.RegularExpressions.Regex.IsMatch(textBox.Text, pattern) Then
-                    Dim cursor As Integer = textBox.SelectionStart
+                    Dim cursor As Integer = System.Text.RegularExpressions.Regex.Replace(textBox.Text.Substring(0, textBox.SelectionStart), pattern, "").Length
                     ' Setting Text raises TextChanged again; the cleaned text no longer matches,
                     ' so the re-entry changes nothing.
                     textBox.Text = _
                         System.Text.RegularExpressions.Regex.Replace(textBox.Text, pattern, "")
-                    ' Moves the caret back one place for the one rejected keystroke.
-                    textBox.SelectionStart = cursor - 1
+                    ' Moves the caret back by the number of rejected characters before it.
+                    textBox.SelectionStart = cursor
                     ' The division gives a Double that is rounded on assignment; a height of 601
                     ' gives 300, since 300.5 rounds to even. The tip shows near the form's centre
                     ' for 3000 ms.
@@ -595,6 +596,7 @@ mb:
                 'Координаты Х Y
                 If DataGridView1T.CurrentCell.ColumnIndex = 2 Or DataGridView1T.CurrentCell.ColumnIndex = 3 Or DataGridView1T.CurrentCell.ColumnIndex = 8 Then
                     ' The editing control is shared, so CellEditing2 repeats the column check.
+                    RemoveHandler DataGridView1T.EditingControl.TextChanged, AddressOf CellEditing2
                     AddHandler DataGridView1T.EditingControl.TextChanged, AddressOf CellEditing2
                 End If
             End If
@@ -615,9 +617,9 @@ mb:
                 Dim textBox As DataGridViewTextBoxEditingControl = CType(sender, DataGridViewTextBoxEditingControl)
                 Dim pattern As String = "[^0-9-]"
                 If System.Text.RegularExpressions.Regex.IsMatch(textBox.Text, pattern) Then
-                    Dim cursor As Integer = textBox.SelectionStart
+                    Dim cursor As Integer = System.Text.RegularExpressions.Regex.Replace(textBox.Text.Substring(0, textBox.SelectionStart), pattern, "").Length
                     textBox.Text = System.Text.RegularExpressions.Regex.Replace(textBox.Text, pattern, "")
-                    textBox.SelectionStart = cursor - 1
+                    textBox.SelectionStart = cursor
                     Dim winH As Integer = Me.Height / 2
                     Dim winW As Integer = Me.Width / 2
                     Me.Tt.ForeColor = Color.White
@@ -633,9 +635,9 @@ mb:
                 Dim textBox As DataGridViewTextBoxEditingControl = CType(sender, DataGridViewTextBoxEditingControl)
                 Dim pattern As String = "[^0-9]"
                 If System.Text.RegularExpressions.Regex.IsMatch(textBox.Text, pattern) Then
-                    Dim cursor As Integer = textBox.SelectionStart
+                    Dim cursor As Integer = System.Text.RegularExpressions.Regex.Replace(textBox.Text.Substring(0, textBox.SelectionStart), pattern, "").Length
                     textBox.Text = System.Text.RegularExpressions.Regex.Replace(textBox.Text, pattern, "")
-                    textBox.SelectionStart = cursor - 1
+                    textBox.SelectionStart = cursor
                     Dim winH As Integer = Me.Height / 2
                     Dim winW As Integer = Me.Width / 2
                     Me.Tt.ForeColor = Color.White
