@@ -294,6 +294,7 @@ Partial Public Class Редактор_траншеи_и_скважины
                 ' Only the coordinate columns (2, 3) and columns 6 and 7 get live character
                 ' filtering.
                 If DataGridView1K.CurrentCell.ColumnIndex = 2 Or DataGridView1K.CurrentCell.ColumnIndex = 3 Or DataGridView1K.CurrentCell.ColumnIndex = 6 Or DataGridView1K.CurrentCell.ColumnIndex = 7 Then
+                    RemoveHandler DataGridView1K.EditingControl.TextChanged, AddressOf CellEditing3
                     AddHandler DataGridView1K.EditingControl.TextChanged, AddressOf CellEditing3
                     Exit Sub
                 End If
@@ -315,13 +316,13 @@ Partial Public Class Редактор_траншеи_и_скважины
                 Dim tb As DataGridViewTextBoxEditingControl = DirectCast(sender, DataGridViewTextBoxEditingControl)
                 Dim strPattern As String = "[^0-9-]"
                 If Regex.IsMatch(tb.Text, strPattern) Then
-                    Dim cursorpos As Integer = tb.SelectionStart
+                    Dim cursorpos As Integer = Regex.Replace(tb.Text.Substring(0, tb.SelectionStart), strPattern, "").Length
                     tb.Text = Regex.Replace(tb.Text, strPattern, "")
-                    ' The caret moves back one place because the rejected character is taken to be
-                    ' the one just typed before it. For example, "12a" with the caret at 3 becomes
+                    ' The caret moves back by the number of rejected characters that stood before
+                    ' it. For example, "12a" with the caret at 3 becomes
                     ' "12" with the caret at 2. Setting tb.Text raises TextChanged again, but the
                     ' cleaned text no longer matches, so that second pass does nothing.
-                    tb.SelectionStart = cursorpos - 1
+                    tb.SelectionStart = cursorpos
 
                     Dim H As Integer
                     Dim W As Integer
@@ -340,9 +341,9 @@ Partial Public Class Редактор_траншеи_и_скважины
                 Dim tb As DataGridViewTextBoxEditingControl = DirectCast(sender, DataGridViewTextBoxEditingControl)
                 Dim strPattern As String = "[^0-9,]"
                 If Regex.IsMatch(tb.Text, strPattern) Then
-                    Dim cursorpos As Integer = tb.SelectionStart
+                    Dim cursorpos As Integer = Regex.Replace(tb.Text.Substring(0, tb.SelectionStart), strPattern, "").Length
                     tb.Text = Regex.Replace(tb.Text, strPattern, "")
-                    tb.SelectionStart = cursorpos - 1
+                    tb.SelectionStart = cursorpos
 
                     Dim H As Integer
                     Dim W As Integer
@@ -362,9 +363,9 @@ Partial Public Class Редактор_траншеи_и_скважины
 
                 If Regex.IsMatch(tb.Text, strPattern) Then
 
-                    Dim cursorpos As Integer = tb.SelectionStart
+                    Dim cursorpos As Integer = Regex.Replace(tb.Text.Substring(0, tb.SelectionStart), strPattern, "").Length
                     tb.Text = Regex.Replace(tb.Text, strPattern, "")
-                    tb.SelectionStart = cursorpos - 1
+                    tb.SelectionStart = cursorpos
 
                     Dim H As Integer
                     Dim W As Integer
