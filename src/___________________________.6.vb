@@ -126,8 +126,8 @@ Partial Public Class Редактор_траншеи_и_скважины
     End Sub
 
     ''' <summary>
-    ''' This handler is attached on every edit start and never removed, so CellEditing4 checks the
-    ''' current column again itself.
+    ''' This handler is attached anew on every edit start and stays on after the edit, so
+    ''' CellEditing4 checks the current column again itself.
     ''' </summary>
     Public Sub EditStart4(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView1P.EditingControlShowing
         Try
@@ -135,6 +135,7 @@ Partial Public Class Редактор_траншеи_и_скважины
                 ' Columns 2 and 3 accept whole numbers and columns 6 and 7 accept decimals. Other
                 ' columns get no input filter.
                 If DataGridView1P.CurrentCell.ColumnIndex = 2 Or DataGridView1P.CurrentCell.ColumnIndex = 3 Or DataGridView1P.CurrentCell.ColumnIndex = 6 Or DataGridView1P.CurrentCell.ColumnIndex = 7 Then
+                    RemoveHandler DataGridView1P.EditingControl.TextChanged, New EventHandler(AddressOf CellEditing4)
                     AddHandler DataGridView1P.EditingControl.TextChanged, New EventHandler(AddressOf CellEditing4)
                 End If
             End If
@@ -150,13 +151,12 @@ Partial Public Class Редактор_траншеи_и_скважины
                 ' anywhere and any number of times.
                 Dim regex As String = "[^0-9-]"
                 If System.Text.RegularExpressions.Regex.IsMatch(GetText.Text, regex) Then
-                    Dim CursorPosition As Integer = GetText.SelectionStart
+                    Dim CursorPosition As Integer = System.Text.RegularExpressions.Regex.Replace(GetText.Text.Substring(0, GetText.SelectionStart), regex, "").Length
                     GetText.Text = System.Text.RegularExpressions.Regex.Replace(GetText.Text, regex, "")
-                    ' Assigning Text moves the caret to the start, so it is restored one place
-                    ' back for the single removed character. For example, typing "a" at the end of
-                    ' "12" gives caret 3, then text "12" and caret 2. A caret of 0 gives -1, which
-                    ' throws, and the outer Try then skips the tooltip.
-                    GetText.SelectionStart = CursorPosition - 1
+                    ' Assigning Text moves the caret to the start, so it is restored less the
+                    ' rejected characters that stood before it. For example, typing "a" at the end of
+                    ' "12" gives caret 3, then text "12" and caret 2.
+                    GetText.SelectionStart = CursorPosition
                     ' The tooltip goes to the centre of the form, with the width giving x and the
                     ' height giving y. An 800x600 form shows it at (400, 300) for 3000 ms.
                     Dim A1 As Integer = CInt((Me.Height) / 2)
@@ -175,9 +175,9 @@ Partial Public Class Редактор_траншеи_и_скважины
                 ' character.
                 Dim regex As String = "[^0-9,]"
                 If System.Text.RegularExpressions.Regex.IsMatch(GetText.Text, regex) Then
-                    Dim CursorPosition As Integer = GetText.SelectionStart
+                    Dim CursorPosition As Integer = System.Text.RegularExpressions.Regex.Replace(GetText.Text.Substring(0, GetText.SelectionStart), regex, "").Length
                     GetText.Text = System.Text.RegularExpressions.Regex.Replace(GetText.Text, regex, "")
-                    GetText.SelectionStart = CursorPosition - 1
+                    GetText.SelectionStart = CursorPosition
                     Dim A1 As Integer = CInt((Me.Height) / 2)
                     Dim B1 As Integer = CInt((Me.Width) / 2)
                     Tt.ForeColor = Color.White
