@@ -284,6 +284,7 @@ Partial Public Class Редактор_траншеи_и_скважины
                 If DataGridView1L.CurrentCell.ColumnIndex = 2 Or DataGridView1L.CurrentCell.ColumnIndex = 3 Or DataGridView1L.CurrentCell.ColumnIndex = 6 Or DataGridView1L.CurrentCell.ColumnIndex = 7 Or DataGridView1L.CurrentCell.ColumnIndex = 8 Then
                     ' CellEditing5 checks the column again on each change, because the editing
                     ' control can serve other columns later.
+                    RemoveHandler DataGridView1L.EditingControl.TextChanged, AddressOf CellEditing5
                     AddHandler DataGridView1L.EditingControl.TextChanged, AddressOf CellEditing5 'Добавляем обработчик, ввод текста
                 End If
             End If
@@ -300,13 +301,13 @@ Partial Public Class Редактор_траншеи_и_скважины
                 ' Columns 2 and 3 accept digits and minus; columns 6-8 below accept digits only.
                 Dim rx As String = "[^0-9-]" 'Регулярное выражение
                 If Regex.IsMatch(tb.Text, rx) Then
-                    Dim cursorPosition As Integer = tb.SelectionStart
+                    Dim cursorPosition As Integer = Regex.Replace(tb.Text.Substring(0, tb.SelectionStart), rx, "").Length
                     ' Setting Text raises TextChanged again, but the cleaned text no longer
                     ' matches, so the second pass does nothing.
                     tb.Text = Regex.Replace(tb.Text, rx, "")
-                    ' Steps back over one removed character, e.g. typing "a" at the end of "12"
-                    ' gives "12a", caret 3, then "12", caret 2.
-                    tb.SelectionStart = cursorPosition - 1
+                    ' Steps back over the removed characters before the caret, e.g. typing "a" at
+                    ' the end of "12" gives "12a", caret 3, then "12", caret 2.
+                    tb.SelectionStart = cursorPosition
 
                     ' Integer conversion rounds the half, e.g. a height of 601 gives 300.
                     Dim VtY As Integer = (Me.Height / 2)
@@ -323,9 +324,9 @@ Partial Public Class Редактор_траншеи_и_скважины
                 Dim tb As DataGridViewTextBoxEditingControl = CType(sender, DataGridViewTextBoxEditingControl)
                 Dim rx As String = "[^0-9]" 'Регулярное выражение
                 If Regex.IsMatch(tb.Text, rx) Then
-                    Dim cursorPosition As Integer = tb.SelectionStart
+                    Dim cursorPosition As Integer = Regex.Replace(tb.Text.Substring(0, tb.SelectionStart), rx, "").Length
                     tb.Text = Regex.Replace(tb.Text, rx, "")
-                    tb.SelectionStart = cursorPosition - 1
+                    tb.SelectionStart = cursorPosition
 
                     Dim VtY As Integer = (Me.Height / 2)
                     Dim VtX As Integer = (Me.Width / 2)
