@@ -56,11 +56,11 @@ Module Двойники
                     regex = "[^0-9,]"
                 End If
                 If System.Text.RegularExpressions.Regex.IsMatch(tb.Text, regex) Then
-                    Dim pos As Integer = tb.SelectionStart
+                    Dim pos As Integer = System.Text.RegularExpressions.Regex.Replace(tb.Text.Substring(0, tb.SelectionStart), regex, "").Length
                     tb.Text = System.Text.RegularExpressions.Regex.Replace(tb.Text, regex, "")
-                    ' This puts the caret back where the rejected character was typed, assuming
-                    ' exactly one character was removed.
-                    tb.SelectionStart = pos - 1
+                    ' This moves the caret back by the number of rejected characters that stood
+                    ' before it.
+                    tb.SelectionStart = pos
                     Dim x As Integer = 1 * f.Height / 2
                     Dim y As Integer = 1 * f.Width / 2
                     Tt.ForeColor = Color.White
@@ -83,9 +83,9 @@ Module Двойники
                 Dim tb As DataGridViewTextBoxEditingControl = DirectCast(sender, DataGridViewTextBoxEditingControl)
                 Dim regex As String = "[^0-9,]"
                 If System.Text.RegularExpressions.Regex.IsMatch(tb.Text, regex) Then
-                    Dim pos As Integer = tb.SelectionStart
+                    Dim pos As Integer = System.Text.RegularExpressions.Regex.Replace(tb.Text.Substring(0, tb.SelectionStart), regex, "").Length
                     tb.Text = System.Text.RegularExpressions.Regex.Replace(tb.Text, regex, "")
-                    tb.SelectionStart = pos - 1
+                    tb.SelectionStart = pos
                     Dim x As Integer = 1 * f.Height / 2
                     Dim y As Integer = 1 * f.Width / 2
                     Tt.ForeColor = Color.White
