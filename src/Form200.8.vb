@@ -18,12 +18,11 @@ Partial Public Class Form200
                 If Me.DataGridView4.Item(2, Me.DataGridView4.CurrentCell.RowIndex).Value = "шт." Then
                     Dim pattern As String = "[^0-9]"
                     If System.Text.RegularExpressions.Regex.IsMatch(Edit.Text, pattern) Then
-                        Dim CaretPos As Integer = Edit.SelectionStart
+                        Dim CaretPos As Integer = System.Text.RegularExpressions.Regex.Replace(Edit.Text.Substring(0, Edit.SelectionStart), pattern, "").Length
                         Edit.Text = System.Text.RegularExpressions.Regex.Replace(Edit.Text, pattern, "")
-                        ' Assumes one bad character was just typed before the caret. When the
-                        ' caret is at 0 this gives -1, which throws and is swallowed by the empty
-                        ' Catch.
-                        Edit.SelectionStart = CaretPos - 1
+                        ' The caret moves back by the number of rejected characters that stood
+                        ' before it.
+                        Edit.SelectionStart = CaretPos
                         ' VB "/" yields a Double that is rounded to even on assignment, e.g. a
                         ' height of 601 gives 300.5, stored as 300.
                         Dim HoBr As Integer = Me.Height / 2
@@ -37,9 +36,9 @@ Partial Public Class Form200
                 Else
                     Dim pattern As String = "[^0-9,]" 'разрешаем только цифры
                     If System.Text.RegularExpressions.Regex.IsMatch(Edit.Text, pattern) Then
-                        Dim CaretPos As Integer = Edit.SelectionStart
+                        Dim CaretPos As Integer = System.Text.RegularExpressions.Regex.Replace(Edit.Text.Substring(0, Edit.SelectionStart), pattern, "").Length
                         Edit.Text = System.Text.RegularExpressions.Regex.Replace(Edit.Text, pattern, "")
-                        Edit.SelectionStart = CaretPos - 1
+                        Edit.SelectionStart = CaretPos
                         Dim HoBr As Integer = Me.Height / 2
                         Dim woBr As Integer = Me.Width / 2
                         Me.Tt.ForeColor = Color.White
@@ -281,9 +280,9 @@ Partial Public Class Form200
                 Dim Edit As DataGridViewTextBoxEditingControl = CType(sender, DataGridViewTextBoxEditingControl)
                 Dim pattern As String = "[^0-9]" 'разрешаем только цифры
                 If System.Text.RegularExpressions.Regex.IsMatch(Edit.Text, pattern) Then
-                    Dim CaretPos As Integer = Edit.SelectionStart
+                    Dim CaretPos As Integer = System.Text.RegularExpressions.Regex.Replace(Edit.Text.Substring(0, Edit.SelectionStart), pattern, "").Length
                     Edit.Text = System.Text.RegularExpressions.Regex.Replace(Edit.Text, pattern, "")
-                    Edit.SelectionStart = CaretPos - 1
+                    Edit.SelectionStart = CaretPos
                     Dim HoBr As Integer = Me.Height / 2
                     Dim woBr As Integer = Me.Width / 2
                     Me.Tt.ForeColor = Color.White
