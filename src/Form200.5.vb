@@ -95,7 +95,7 @@ Partial Public Class Form200
 
                 Try
                     For i = 0 To My.Forms.Совместная_работа_ZENTATIX.Database1DataSet1.Опора.Rows.Count - 1
-                        If My.Forms.Совместная_работа_ZENTATIX.Database1DataSet1.Опора.Rows(i).Item(11) = ComboBox100.Text Then
+                        If My.Forms.Совместная_работа_ZENTATIX.Database1DataSet1.Опора.Rows(i).Item(11).ToString = ComboBox100.Text Then
                             ' Only pole types built for exactly the current number of wires
                             ' are listed, compared as text.
                             If My.Forms.Совместная_работа_ZENTATIX.Database1DataSet1.Опора.Rows(i).Item(3) = CStr(DataGridView3.Rows.Count) Then
