@@ -87,7 +87,7 @@ Partial Public Class Form2
                 Try
 
                     For i3017 = 0 To Form1.Database1DataSet1.Опора.Rows.Count - 1
-                        If Form1.Database1DataSet1.Опора.Rows(i3017).Item(11) = ComboBox100.Text Then
+                        If Form1.Database1DataSet1.Опора.Rows(i3017).Item(11).ToString = ComboBox100.Text Then
                             ' Only rows of this project whose wire count equals the count left
                             ' after removal become span rows, so the span set follows the new wire
                             ' count.
