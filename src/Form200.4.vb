@@ -35,7 +35,7 @@ Partial Public Class Form200
                     ' A pole is listed only when Item(11) equals ComboBox100.Text and Item(3)
                     ' equals ComboBox37.Text. Rows keep the data set's order.
                     For k As Integer = 0 To Совместная_работа_ZENTATIX.Database1DataSet1.Опора.Rows.Count - 1
-                        If Совместная_работа_ZENTATIX.Database1DataSet1.Опора.Rows(k).Item(11) = ComboBox100.Text Then
+                        If Not IsDBNull(Совместная_работа_ZENTATIX.Database1DataSet1.Опора.Rows(k).Item(11)) AndAlso Совместная_работа_ZENTATIX.Database1DataSet1.Опора.Rows(k).Item(11) = ComboBox100.Text Then
                             If Совместная_работа_ZENTATIX.Database1DataSet1.Опора.Rows(k).Item(3) = ComboBox37.Text Then
 
                                 DataGridView2.Rows.Add()
