@@ -71,7 +71,7 @@ Partial Public Class Form2
                             For k = 0 To Form1.Database1DataSet1.Опора.Rows.Count - 1
                                 ' Column 11 of Опора links a pole to its project by name, and
                                 ' column 3 is its wire count, added once per distinct value.
-                                If Form1.Database1DataSet1.Опора.Rows.Item(k).Item(11) = ComboBox100.Text Then
+                                If Not IsDBNull(Form1.Database1DataSet1.Опора.Rows.Item(k).Item(11)) AndAlso Form1.Database1DataSet1.Опора.Rows.Item(k).Item(11) = ComboBox100.Text Then
                                     If Not ComboBox37.Items.Contains(Form1.Database1DataSet1.Опора.Rows.Item(k).Item(3)) Then
                                         ComboBox37.Items.Add(Form1.Database1DataSet1.Опора.Rows.Item(k).Item(3))
                                     End If
@@ -172,7 +172,7 @@ Partial Public Class Form2
         End Try
         Try
             For i = 0 To Form1.Database1DataSet1.Опора.Rows.Count - 1
-                If Form1.Database1DataSet1.Опора.Rows.Item(i).Item(11) = ComboBox100.Text Then
+                If Not IsDBNull(Form1.Database1DataSet1.Опора.Rows.Item(i).Item(11)) AndAlso Form1.Database1DataSet1.Опора.Rows.Item(i).Item(11) = ComboBox100.Text Then
                     ' A pole is listed when its wire count in column 3 equals the number of wire
                     ' rows. In ВЛН 0,4кВ mode it is also listed when that count equals the one
                     ' picked in ComboBox37. In that mode the wire grid keeps one row, so poles
