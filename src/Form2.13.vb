@@ -51,7 +51,7 @@ Partial Public Class Form2
 
                 Try
                     For i As Integer = 0 To Form1.Database1DataSet1.Опора.Rows.Count - 1 Step 1
-                        If Form1.Database1DataSet1.Опора.Rows(i)(11) = ComboBox100.Text Then
+                        If Not IsDBNull(Form1.Database1DataSet1.Опора.Rows(i)(11)) AndAlso Form1.Database1DataSet1.Опора.Rows(i)(11) = ComboBox100.Text Then
 
                             If Form1.Database1DataSet1.Опора.Rows(i)(3) = ComboBox37.Text Then
 
