@@ -142,7 +142,7 @@ Partial Public Class Form2
                                 ' A catalog row matches on column 0 against item 1 and on the cell
                                 ' tooltip against item 11. Exit For stops at the first match, so
                                 ' only that row's type code in item 14 is read.
-                                If DataGridView2.Item(0, i).Value = Form1.Database1DataSet1.Опора.Rows(u).Item(1) And DataGridView2.Item(0, i).ToolTipText = Form1.Database1DataSet1.Опора.Rows(u).Item(11) Then
+                                If DataGridView2.Item(0, i).Value = Form1.Database1DataSet1.Опора.Rows(u).Item(1) And DataGridView2.Item(0, i).ToolTipText = Form1.Database1DataSet1.Опора.Rows(u).Item(11).ToString Then
                                     ' The pp flags let only the first grid row of each type code
                                     ' receive a count. Later rows of the same type keep the 0 set
                                     ' earlier.
