@@ -168,7 +168,7 @@ Partial Public Class Form200
                             ' cell tooltip (column 11). Column 14 gives the pole type. Only the
                             ' first catalogue match is used.
                             For ih = 0 To Совместная_работа_ZENTATIX.Database1DataSet1.Опора.Rows.Count - 1
-                                If DataGridView2.Item(0, i).Value = Совместная_работа_ZENTATIX.Database1DataSet1.Опора.Rows(ih).Item(1) And DataGridView2.Item(0, i).ToolTipText = Совместная_работа_ZENTATIX.Database1DataSet1.Опора.Rows(ih).Item(11) Then
+                                If DataGridView2.Item(0, i).Value = Совместная_работа_ZENTATIX.Database1DataSet1.Опора.Rows(ih).Item(1) And DataGridView2.Item(0, i).ToolTipText = Совместная_работа_ZENTATIX.Database1DataSet1.Опора.Rows(ih).Item(11).ToString Then
 
                                     ' Each type is written to only the first project row of that
                                     ' type. flaganul keeps the anchor row; with none, flag stays 0
