@@ -373,7 +373,7 @@ Partial Public Class Form2
                     '''Заполняем опору 
                     Try
                         For i As Integer = 0 To Form1.Database1DataSet1.Опора.Count - 1
-                            If Form1.Database1DataSet1.Опора.Rows(i)(11) = ComboBox11.Text Then ''''ТИП
+                            If Not IsDBNull(Form1.Database1DataSet1.Опора.Rows(i)(11)) AndAlso Form1.Database1DataSet1.Опора.Rows(i)(11) = ComboBox11.Text Then ''''ТИП
                                 'если в столбце "дочерний" это единица
                                 If Form1.Database1DataSet1.Опора.Rows(i)(3) = "1" Then '3
                                     ComboBox30.Items.Add(Form1.Database1DataSet1.Опора.Rows(i)(1))
