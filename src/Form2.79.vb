@@ -321,7 +321,7 @@ Partial Public Class Form2
                 End Try
                 Try
                     For o = 0 To Form1.Database1DataSet1.Опора.Rows.Count - 1
-                        If Form1.Database1DataSet1.Опора.Rows.Item(o).Item(11) = ComboBox11.Text Then
+                        If Not IsDBNull(Form1.Database1DataSet1.Опора.Rows.Item(o).Item(11)) AndAlso Form1.Database1DataSet1.Опора.Rows.Item(o).Item(11) = ComboBox11.Text Then
                             ' Only poles of the selected project whose Item(3) equals the new wire
                             ' count, compared as text, are offered.
                             If Form1.Database1DataSet1.Опора.Rows.Item(o).Item(3) = CStr(DataGridView8.Rows.Count) Then
