@@ -112,7 +112,7 @@ Partial Public Class Механика_Редактор_опоры
                     ' model list. For the current model, they also supply the options for
                     ' ComboBox4.
                     For k As Integer = 0 To Form1.Database1DataSet1.Опора.Count - 1
-                        If Form1.Database1DataSet1.Опора.Rows(k).Item(11) = Механика.DataGridView1P.Item(i, 2).Value Then
+                        If Not IsDBNull(Form1.Database1DataSet1.Опора.Rows(k).Item(11)) AndAlso Form1.Database1DataSet1.Опора.Rows(k).Item(11) = Механика.DataGridView1P.Item(i, 2).Value Then
                             If Form1.Database1DataSet1.Опора.Rows(k).Item(3).ToString.Contains("+") Then
                                 Dim l As String() = Form1.Database1DataSet1.Опора.Rows(k).Item(3).ToString.Split("+")
                                 ' Only the part before "+" in catalogue column 3 is compared with
