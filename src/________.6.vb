@@ -20,7 +20,7 @@ Partial Public Class Редактор
 
                 ' A row matches when column 11 equals grid column 8 and column 1 equals grid
                 ' column 10 of row i. Exit For below means only the first matching row is used.
-                If Form1.Database1DataSet1.Опора.Rows(ii)(11) = DataGridView1.Item(8, i).Value And Form1.Database1DataSet1.Опора.Rows(ii)(1) = DataGridView1.Item(10, i).Value Then
+                If Form1.Database1DataSet1.Опора.Rows(ii)(11).ToString = DataGridView1.Item(8, i).Value And Form1.Database1DataSet1.Опора.Rows(ii)(1) = DataGridView1.Item(10, i).Value Then
 
 
                     'АРМАТУРА
