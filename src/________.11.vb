@@ -107,7 +107,7 @@ Partial Public Class Редактор
                                                     ' by Опора column 11 equalling column 8.
                                                     For i23 = 0 To Form1.Database1DataSet1.Опора.Rows.Count - 1
                                                         If Form1.Database1DataSet1.Опора.Rows(i23)(1) = DataGridView1(10, DataGridView1.CurrentCell.RowIndex).Value Then
-                                                            If Form1.Database1DataSet1.Опора.Rows(i23)(11) = DataGridView1(8, DataGridView1.CurrentCell.RowIndex).Value Then
+                                                            If Form1.Database1DataSet1.Опора.Rows(i23)(11).ToString = DataGridView1(8, DataGridView1.CurrentCell.RowIndex).Value Then
                                                                 If ZNA = 0 Then
                                                                     ' Pole column 3 must equal the number of ;-separated
                                                                     ' wires. Example: "A; B; C" needs "3".
@@ -272,7 +272,7 @@ Partial Public Class Редактор
                                             Try
                                                 For i23 = 0 To Form1.Database1DataSet1.Опора.Rows.Count - 1
                                                     If Form1.Database1DataSet1.Опора.Rows(i23)(1) = DataGridView1(10, DataGridView1.CurrentCell.RowIndex).Value Then
-                                                        If Form1.Database1DataSet1.Опора.Rows(i23)(11) = DataGridView1(8, DataGridView1.CurrentCell.RowIndex).Value Then
+                                                        If Form1.Database1DataSet1.Опора.Rows(i23)(11).ToString = DataGridView1(8, DataGridView1.CurrentCell.RowIndex).Value Then
                                                             If ZNA = 0 Then
                                                                 If Form1.Database1DataSet1.Опора.Rows(i23)(3) = CStr(PROVODA.Length) Then
                                                                     DataGridView1(10, DataGridView1.CurrentCell.RowIndex).Style.BackColor = Color.White
@@ -364,7 +364,7 @@ Partial Public Class Редактор
                                 For i12ads = 0 To Form1.Database1DataSet1.Опора.Rows.Count - 1
                                     ' The pole row must match on both name, column 1, and line,
                                     ' column 11.
-                                    If Form1.Database1DataSet1.Опора.Rows(i12ads)(1) = DataGridView1(10, DataGridView1.CurrentCell.RowIndex).Value And Form1.Database1DataSet1.Опора.Rows(i12ads)(11) = DataGridView1(8, DataGridView1.CurrentCell.RowIndex).Value Then
+                                    If Form1.Database1DataSet1.Опора.Rows(i12ads)(1) = DataGridView1(10, DataGridView1.CurrentCell.RowIndex).Value And Form1.Database1DataSet1.Опора.Rows(i12ads)(11).ToString = DataGridView1(8, DataGridView1.CurrentCell.RowIndex).Value Then
                                         Dim Kolvo = Form1.Database1DataSet1.Опора.Rows(i12ads)(12).ToString.Split("^")
                                         Dim SECHENIE = Form1.Database1DataSet1.Опора.Rows(i12ads)(4).ToString.Split("^")
                                         Dim Matereial = Form1.Database1DataSet1.Опора.Rows(i12ads)(5).ToString.Split("^")
@@ -444,7 +444,7 @@ Partial Public Class Редактор
                         Try
                             If DataGridView1(21, DataGridView1.CurrentCell.RowIndex).Value <> "0" And DataGridView1(21, DataGridView1.CurrentCell.RowIndex).Value <> "" Then
                                 For i12ads = 0 To Form1.Database1DataSet1.Опора.Rows.Count - 1
-                                    If Form1.Database1DataSet1.Опора.Rows(i12ads)(1) = DataGridView1(10, DataGridView1.CurrentCell.RowIndex).Value And Form1.Database1DataSet1.Опора.Rows(i12ads)(11) = DataGridView1(8, DataGridView1.CurrentCell.RowIndex).Value Then
+                                    If Form1.Database1DataSet1.Опора.Rows(i12ads)(1) = DataGridView1(10, DataGridView1.CurrentCell.RowIndex).Value And Form1.Database1DataSet1.Опора.Rows(i12ads)(11).ToString = DataGridView1(8, DataGridView1.CurrentCell.RowIndex).Value Then
                                         Dim SPECDOPSTR = ""
                                         ' Column 21 is a ^-separated list of "name;n*…" items,
                                         ' where n is a 1-based wire position.
@@ -523,7 +523,7 @@ Partial Public Class Редактор
                             ' The branch types rebuild only columns 21 and 19.
                             If DataGridView1(21, DataGridView1.CurrentCell.RowIndex).Value <> "0" And DataGridView1(21, DataGridView1.CurrentCell.RowIndex).Value <> "" Then
                                 For i12ads = 0 To Form1.Database1DataSet1.Опора.Rows.Count - 1
-                                    If Form1.Database1DataSet1.Опора.Rows(i12ads)(1) = DataGridView1(10, DataGridView1.CurrentCell.RowIndex).Value And Form1.Database1DataSet1.Опора.Rows(i12ads)(11) = DataGridView1(8, DataGridView1.CurrentCell.RowIndex).Value Then
+                                    If Form1.Database1DataSet1.Опора.Rows(i12ads)(1) = DataGridView1(10, DataGridView1.CurrentCell.RowIndex).Value And Form1.Database1DataSet1.Опора.Rows(i12ads)(11).ToString = DataGridView1(8, DataGridView1.CurrentCell.RowIndex).Value Then
                                         Dim SPECDOPSTR = ""
                                         Dim PROVOD() As String = DataGridView1(21, DataGridView1.CurrentCell.RowIndex).Value.Split("^")
                                         For i120 = 0 To PROVOD.Length - 1
@@ -576,7 +576,7 @@ Partial Public Class Редактор
                         Try
                             If DataGridView1(19, DataGridView1.CurrentCell.RowIndex).Value <> "" And DataGridView1(19, DataGridView1.CurrentCell.RowIndex).Value <> "0" Then
                                 For i12ads = 0 To Form1.Database1DataSet1.Опора.Rows.Count - 1
-                                    If Form1.Database1DataSet1.Опора.Rows(i12ads)(1) = DataGridView1(10, DataGridView1.CurrentCell.RowIndex).Value And Form1.Database1DataSet1.Опора.Rows(i12ads)(11) = DataGridView1(8, DataGridView1.CurrentCell.RowIndex).Value Then
+                                    If Form1.Database1DataSet1.Опора.Rows(i12ads)(1) = DataGridView1(10, DataGridView1.CurrentCell.RowIndex).Value And Form1.Database1DataSet1.Опора.Rows(i12ads)(11).ToString = DataGridView1(8, DataGridView1.CurrentCell.RowIndex).Value Then
                                         Dim CABELIOT As String = DataGridView1(19, DataGridView1.CurrentCell.RowIndex).Value
                                         Dim MAS2() As String = DataGridView1(19, DataGridView1.CurrentCell.RowIndex).Value.Split("^")
                                         koff = 1
@@ -675,7 +675,7 @@ Partial Public Class Редактор
                     Dim ZNA = 0
                     For i12 = 0 To Form1.Database1DataSet1.Опора.Rows.Count - 1
                         If Form1.Database1DataSet1.Опора.Rows(i12)(1) = DataGridView1(10, DataGridView1.CurrentCell.RowIndex).Value Then
-                            If Form1.Database1DataSet1.Опора.Rows(i12)(11) = DataGridView1(8, DataGridView1.CurrentCell.RowIndex).Value Then
+                            If Form1.Database1DataSet1.Опора.Rows(i12)(11).ToString = DataGridView1(8, DataGridView1.CurrentCell.RowIndex).Value Then
                                 Dim STR3() = DataGridView1(9, e.RowIndex).Value.ToString.Split(";")
                                 ' IND11 stays 0 when no project has this line name.
                                 Dim IND11 = 0
@@ -990,7 +990,7 @@ Partial Public Class Редактор
                         ' Only "0" skips this rebuild, so an empty column 18 is rebuilt too.
                         If DataGridView1(18, DataGridView1.CurrentCell.RowIndex).Value <> "0" Then
                             For i12ads = 0 To Form1.Database1DataSet1.Опора.Rows.Count - 1
-                                If Form1.Database1DataSet1.Опора.Rows(i12ads)(1) = DataGridView1(10, DataGridView1.CurrentCell.RowIndex).Value And Form1.Database1DataSet1.Опора.Rows(i12ads)(11) = DataGridView1(8, DataGridView1.CurrentCell.RowIndex).Value Then
+                                If Form1.Database1DataSet1.Опора.Rows(i12ads)(1) = DataGridView1(10, DataGridView1.CurrentCell.RowIndex).Value And Form1.Database1DataSet1.Опора.Rows(i12ads)(11).ToString = DataGridView1(8, DataGridView1.CurrentCell.RowIndex).Value Then
 
                                     Try
                                         Dim Kolvo = Form1.Database1DataSet1.Опора.Rows(i12ads)(12).ToString.Split("^")
