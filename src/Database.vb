@@ -63,7 +63,7 @@ Partial Public Class База_данных
                     For i As Integer = 0 To Form1.Database1DataSet1.Опора.Rows.Count - 1
                         ' A pole matches on the mark in column 1 only when Item(11) is empty. Exit
                         ' For at the end of this block means only the first match is loaded.
-                        If Form1.Database1DataSet1.Опора.Rows(i).Item(1) = DataGridView10.Item(1, e.RowIndex).Value And Form1.Database1DataSet1.Опора.Rows(i).Item(11) = "" Then
+                        If Form1.Database1DataSet1.Опора.Rows(i).Item(1) = DataGridView10.Item(1, e.RowIndex).Value And Form1.Database1DataSet1.Опора.Rows(i).Item(11).ToString = "" Then
                             Try
                                 DataGridView2.Rows.Clear()
                                 ' Six rows are needed because rows 0 to 5 are filled with label
