@@ -308,7 +308,7 @@ Partial Public Class База_данных
                     End Try
 
                     Try
-                        If Form1.Database1DataSet1.Опора.Rows.Count > 23 Then
+                        If Form1.Database1DataSet1.Опора.Columns.Count > 23 Then
                             ' A DBNull or empty column 23 is derived from the type text in column
                             ' 2, ignoring case. It is 1 when the text contains "анкер" and 2 when
                             ' it contains "концев", with the later check winning if both appear.
@@ -1086,7 +1086,7 @@ Partial Public Class База_данных
                         CheckBox105.Checked = False
                         CheckBox106.Checked = False
                         CheckBox107.Checked = False
-                        If Form1.Database1DataSet1.Опора.Rows.Count > 23 Then
+                        If Form1.Database1DataSet1.Опора.Columns.Count > 22 Then
                             If Not Form1.Database1DataSet1.Опора.Rows(i).Item(22) Is DBNull.Value Then
                                 If Form1.Database1DataSet1.Опора.Rows(i).Item(22).ToString.Contains("1") = True Then
                                     CheckBox100.Checked = True
