@@ -103,7 +103,9 @@ Partial Public Class Кабель_меню
                             Кабель_основная.TN(1) = ip(1) + (property0(3).value * Math.Sin(property0(4).value))
 
                         Catch ex As Exception
-
+                            Me.Hide()
+                            Кабель_основная.ToolStripButton5.PerformClick()
+                            GoTo ShowMenu
                         End Try
 
                         Кабель_основная.FunActiv()
