@@ -43,13 +43,14 @@ Partial Public Class Кабель_меню
                             End If
 
                             Dim konec As String = Кабель_основная.masKABEL2024(1001, 12)
-                            ' An end marker is deleted and replaced by the block whose handle is
-                            ' in column 3. The row was already read, so the handle is still
-                            ' available after Delete. The row is then reloaded for that block.
+                            ' An end marker is replaced by the block whose handle is in column 3
+                            ' and deleted once that block is found. The row is then reloaded for
+                            ' that block.
                             If konec = "7. Конец (выноска)" Or konec = "8. Конец (без выноски)" Then
                                 Try
-                                    Кабель_основная.starBlock.Delete
+                                    Dim endMarker As Object = Кабель_основная.starBlock
                                     Кабель_основная.starBlock = Кабель_основная.Activdoc.HandleToObject(Кабель_основная.masKABEL2024(1001, 3))
+                                    endMarker.Delete
                                     Кабель_основная.infoKL2024(Кабель_основная.starBlock, 1001)
 
                                     NPVID = (Кабель_основная.masKABEL2024(1001, 5) = "")
@@ -60,7 +61,7 @@ Partial Public Class Кабель_меню
                                 Catch ex As System.Exception
 
                                     ' Reached when the stored handle no longer resolves; the end
-                                    ' marker is already deleted by then.
+                                    ' marker is kept.
                                     MsgBox("От этой точки продолжить НЕЛЬЗЯ (удалите её)!!!", vbCritical + vbSystemModal, "Ошибка")
 
                                     GoTo Metka2
