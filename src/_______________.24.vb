@@ -86,14 +86,15 @@ Partial Public Class Кабель_основная
                             Exit Sub
                         End If
 
-                        ' End markers are not continued from. The marker is deleted and the object
-                        ' whose handle is in column 3 is loaded in its place. Deletion comes
-                        ' first, so if the lookup fails the sub exits with the marker already
-                        ' gone.
+                        ' End markers are not continued from. The object whose handle is in
+                        ' column 3 is loaded in place of the marker, and the marker is deleted
+                        ' once it is found, so if the lookup fails the sub exits with the marker
+                        ' kept.
                         If masKABEL2024(1001, 12) = "7. Конец (выноска)" Or masKABEL2024(1001, 12) = "8. Конец (без выноски)" Then
                             Try
-                                kabel.Delete()
+                                Dim endMarker As Object = kabel
                                 kabel = Activdoc.HandleToObject(masKABEL2024(1001, 3))
+                                endMarker.Delete()
                                 Call infoKL2024(kabel, 1001)
                                 If masKABEL2024(1001, 5) = "" Then
                                     MsgBox("От этого блока УЛ продолжить НЕЛЬЗЯ (удалите его)!!!", Buttons:=MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, Title:="Ошибка")
@@ -202,8 +203,9 @@ Partial Public Class Кабель_основная
                                     ' sub with a message.
                                     Call kabel.GetXData("KVL_proekt", xdataType, xdataValue)
                                     If xdataValue(1) <> "" And xdataValue(1) <> "0" Then
-                                        kabel.Delete()
+                                        Dim endMarker As Object = kabel
                                         kabel = Activdoc.HandleToObject(xdataValue(1))
+                                        endMarker.Delete()
                                         m = kabel.GetAttributes
                                         p = kabel.GetDynamicBlockProperties
                                     End If
