@@ -14,13 +14,13 @@ Partial Public Class Кабель_основная
             ' The rectangle is read two pointer widths into the block at LParam. X is written back
             ' at that offset and Y four bytes after it, matching Rectangle's Int32 layout of X, Y,
             ' Width, Height.
-            Dim frm As Rectangle = CType(PtrToStructure(New IntPtr(IntPtr.Size * 2) + CInt(m.LParam), GetType(Rectangle)), Rectangle)
+            Dim frm As Rectangle = CType(PtrToStructure(New IntPtr(m.LParam.ToInt64() + IntPtr.Size * 2), GetType(Rectangle)), Rectangle)
             If Not frm.X > s.Left + DISTANCE Then WriteInt32(m.LParam, IntPtr.Size * 2, s.Left)
             ' This writes to the same field as the left check, so for a window wider than the
             ' working area the right edge wins.
-            If Not frm.X + frm.Width < s.Width - DISTANCE Then WriteInt32(m.LParam, IntPtr.Size * 2, s.Right - frm.Width)
+            If Not frm.X + frm.Width < s.Right - DISTANCE Then WriteInt32(m.LParam, IntPtr.Size * 2, s.Right - frm.Width)
             If Not frm.Y > s.Top + DISTANCE Then WriteInt32(m.LParam, IntPtr.Size * 2 + 4, s.Top)
-            If Not frm.Y + frm.Height < s.Height - DISTANCE Then WriteInt32(m.LParam, IntPtr.Size * 2 + 4, s.Bottom - frm.Height)
+            If Not frm.Y + frm.Height < s.Bottom - DISTANCE Then WriteInt32(m.LParam, IntPtr.Size * 2 + 4, s.Bottom - frm.Height)
         End If
         MyBase.WndProc(m)
     End Sub
