@@ -11,19 +11,19 @@ Partial Public Class Кабель_редактор1
             Dim bounds As Rectangle = SystemInformation.WorkingArea
             ' WINDOWPOS holds two handles before x, y, cx, cy, so the proposed bounds start at
             ' twice the pointer size (8 bytes on 32-bit, 16 on 64-bit).
-            Dim rect As Rectangle = DirectCast(System.Runtime.InteropServices.Marshal.PtrToStructure(CType(IntPtr.Size * 2, IntPtr) + CInt(m.LParam), GetType(System.Drawing.Rectangle)), Rectangle)
+            Dim rect As Rectangle = DirectCast(System.Runtime.InteropServices.Marshal.PtrToStructure(New IntPtr(m.LParam.ToInt64() + IntPtr.Size * 2), GetType(System.Drawing.Rectangle)), Rectangle)
             If Not (rect.X > bounds.Left + DISTANCE) Then
                 ' Within DISTANCE of the left edge, e.g. x = 5, x becomes the work-area left.
                 System.Runtime.InteropServices.Marshal.WriteInt32(m.LParam, IntPtr.Size * 2, bounds.Left)
             End If
-            If Not (rect.X + rect.Width < bounds.Width - DISTANCE) Then
+            If Not (rect.X + rect.Width < bounds.Right - DISTANCE) Then
                 System.Runtime.InteropServices.Marshal.WriteInt32(m.LParam, IntPtr.Size * 2, bounds.Right - rect.Width)
             End If
             If Not (rect.Y > bounds.Top + DISTANCE) Then
                 ' The +4 skips x to reach y.
                 System.Runtime.InteropServices.Marshal.WriteInt32(m.LParam, IntPtr.Size * 2 + 4, bounds.Top)
             End If
-            If Not (rect.Y + rect.Height < bounds.Height - DISTANCE) Then
+            If Not (rect.Y + rect.Height < bounds.Bottom - DISTANCE) Then
                 System.Runtime.InteropServices.Marshal.WriteInt32(m.LParam, IntPtr.Size * 2 + 4, bounds.Bottom - rect.Height)
             End If
         End If
