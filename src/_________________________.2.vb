@@ -51,7 +51,7 @@ Partial Public Class Механика_редактор_профиля
             Dim r = SystemInformation.WorkingArea
             ' LParam points to a WINDOWPOS, whose x, y, cx and cy follow two handle-sized fields,
             ' so they are read here as a Rectangle.
-            Dim pos = CType(Marshal.PtrToStructure(New IntPtr(IntPtr.Size * 2) + CInt(m.LParam), GetType(Rectangle)), Rectangle)
+            Dim pos = CType(Marshal.PtrToStructure(New IntPtr(m.LParam.ToInt64() + IntPtr.Size * 2), GetType(Rectangle)), Rectangle)
             ' A window within 10 pixels of an edge, or past it, is pinned to that edge. With the
             ' left edge at 0, X = 8 snaps to 0 and X = 11 stays.
             If (pos.X > r.Left + DISTANCE) Then
@@ -61,7 +61,7 @@ Partial Public Class Механика_редактор_профиля
 
             ' This runs after the left check, so when both apply the right edge wins. Top and
             ' bottom work the same way.
-            If (pos.X + pos.Width < r.Width - DISTANCE) Then
+            If (pos.X + pos.Width < r.Right - DISTANCE) Then
             Else
                 Marshal.WriteInt32(m.LParam, IntPtr.Size * 2, r.Right - pos.Width)
             End If
@@ -71,7 +71,7 @@ Partial Public Class Механика_редактор_профиля
                 Marshal.WriteInt32(m.LParam, IntPtr.Size * 2 + 4, r.Top)
             End If
 
-            If (pos.Y + pos.Height < r.Height - DISTANCE) Then
+            If (pos.Y + pos.Height < r.Bottom - DISTANCE) Then
             Else
                 Marshal.WriteInt32(m.LParam, IntPtr.Size * 2 + 4, r.Bottom - pos.Height)
             End If
