@@ -14,19 +14,19 @@ Public Class Кабельное_освещение_Выровнять
             RC = System.Windows.Forms.SystemInformation.WorkingArea
             Dim pos As System.Drawing.Rectangle = CType( _
             System.Runtime.InteropServices.Marshal.PtrToStructure( _
-            New IntPtr(CInt(m.LParam) + IntPtr.Size * 2), _
+            New IntPtr(m.LParam.ToInt64() + IntPtr.Size * 2), _
             GetType(System.Drawing.Rectangle)),  _
             System.Drawing.Rectangle)
             If pos.X <= RC.Left + DISTANCE  Then _
               System.Runtime.InteropServices.Marshal.WriteInt32( _
               m.LParam, IntPtr.Size * 2, RC.Left)
-            If pos.X + pos.Width >= RC.Width - DISTANCE Then _
+            If pos.X + pos.Width >= RC.Right - DISTANCE Then _
               System.Runtime.InteropServices.Marshal.WriteInt32( _
               m.LParam, IntPtr.Size * 2, RC.Right - pos.Width)
             If pos.Y <= RC.Top + DISTANCE Then _
               System.Runtime.InteropServices.Marshal.WriteInt32( _
               m.LParam, IntPtr.Size * 2 + 4, RC.Top)
-            If pos.Y + pos.Height >= RC.Height - DISTANCE Then _
+            If pos.Y + pos.Height >= RC.Bottom - DISTANCE Then _
               System.Runtime.InteropServices.Marshal.WriteInt32( _
               m.LParam, IntPtr.Size * 2 + 4, RC.Bottom - pos.Height)
         End If
