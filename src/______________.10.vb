@@ -95,13 +95,13 @@ Partial Public Class Первоначальная
             If pos.X <= TargetWindow.Left + DISTANCE Then
                 Marshal.WriteInt32(m.LParam, IntPtr.Size * 2, TargetWindow.Left)
             End If
-            If pos.X + pos.Width >= TargetWindow.Width - DISTANCE Then
+            If pos.X + pos.Width >= TargetWindow.Right - DISTANCE Then
                 Marshal.WriteInt32(m.LParam, IntPtr.Size * 2, TargetWindow.Right - pos.Width)
             End If
             If pos.Y <= TargetWindow.Top + DISTANCE Then
                 Marshal.WriteInt32(m.LParam, IntPtr.Size * 2 + 4, TargetWindow.Top)
             End If
-            If pos.Y + pos.Height >= TargetWindow.Height - DISTANCE Then
+            If pos.Y + pos.Height >= TargetWindow.Bottom - DISTANCE Then
                 Marshal.WriteInt32(m.LParam, IntPtr.Size * 2 + 4, TargetWindow.Bottom - pos.Height)
             End If
         End If
