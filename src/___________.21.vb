@@ -65,6 +65,7 @@ Partial Public Class Кабель_меню
                             Dim paramdin2 = newObj.GetDynamicBlockProperties
                             newObj.Layer = Кабель_основная.starBlock.Layer
                             k(0).TextString = Кабель_основная.TextBox2.Text & Кабель_основная.TextBox3.Text
+                            Кабель_основная.TextBox3.Text = Кабель_основная.TextBox3.Text + 1
                             Try
 
                                 If Кабель_основная.DataGridView1.RowCount > 0 Then
@@ -173,6 +174,7 @@ Partial Public Class Кабель_меню
                         Dim paramdin2 = newObj.GetDynamicBlockProperties
                         newObj.Layer = Кабель_основная.starBlock.Layer
                         k(0).TextString = Кабель_основная.TextBox2.Text & Кабель_основная.TextBox3.Text
+                        Кабель_основная.TextBox3.Text = Кабель_основная.TextBox3.Text + 1
                         Try
 
                             If Кабель_основная.DataGridView1.RowCount > 0 Then
