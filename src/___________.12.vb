@@ -25,7 +25,7 @@ Partial Public Class База_данных
             For i = 0 To Form1.Database1DataSet1.Опора.Rows.Count - 1
                 ' The design name is compared with "!" stripped, the same text written to the grid
                 ' below.
-                If Form1.Database1DataSet1.Опора.Rows(i).Item(1) = ListBox3.SelectedItem And Form1.Database1DataSet1.Опора.Rows(i).Item(11) = ListBox1.SelectedItem.ToString.Replace("!", "") Then
+                If Form1.Database1DataSet1.Опора.Rows(i).Item(1) = ListBox3.SelectedItem And Form1.Database1DataSet1.Опора.Rows(i).Item(11).ToString = ListBox1.SelectedItem.ToString.Replace("!", "") Then
                     Try
                         DataGridView2.Rows.Clear()
                         ' Six rows, one for each of the fixed rows filled in the main section.
