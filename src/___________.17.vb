@@ -123,7 +123,7 @@ Partial Public Class База_данных
                         If TextBox9.ReadOnly = False And TextBox9.Text <> STARPROECT Then
                             Try
                                 For i = 0 To Form1.Database1DataSet1.Опора.Rows.Count - 1
-                                    If Form1.Database1DataSet1.Опора.Rows(i)(11) = STARPROECT Then
+                                    If Form1.Database1DataSet1.Опора.Rows(i)(11).ToString = STARPROECT Then
                                         Form1.Database1DataSet1.Опора.Rows(i)(11) = TextBox9.Text
                                     End If
                                 Next
@@ -210,7 +210,7 @@ Partial Public Class База_данных
                             yu(2) = 0
                             yu(3) = 0
                             For i = 0 To Form1.Database1DataSet1.Опора.Rows.Count - 1
-                                If Form1.Database1DataSet1.Опора.Rows(i)(11) = TextBox9.Text Then
+                                If Form1.Database1DataSet1.Опора.Rows(i)(11).ToString = TextBox9.Text Then
                                     If Form1.Database1DataSet1.Опора.Rows(i)(14) = "ОП" Then
                                         yu(0) = 1
                                     End If
