@@ -152,7 +152,7 @@ Partial Public Class База_данных
                                 If Form1.Database1DataSet1.Опора.Rows(i)(0) > nomerLEP Then
                                     nomerLEP = Form1.Database1DataSet1.Опора.Rows(i)(0)
                                 End If
-                                If DataGridView2(1, 1).Value = Form1.Database1DataSet1.Опора.Rows(i)(1) And DataGridView2(1, 0).Value = Form1.Database1DataSet1.Опора.Rows(i)(11) Then
+                                If DataGridView2(1, 1).Value = Form1.Database1DataSet1.Опора.Rows(i)(1) And DataGridView2(1, 0).Value = Form1.Database1DataSet1.Опора.Rows(i)(11).ToString Then
                                     MsgBox("Опора с такой маркой и типовым проектом уже существует!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                                     Exit Sub
                                 End If
@@ -950,7 +950,7 @@ Partial Public Class База_данных
                                 QAS(2) = 0
                                 QAS(3) = 0
                                 For i As Integer = 0 To Form1.Database1DataSet1.Опора.Rows.Count - 1
-                                    If Form1.Database1DataSet1.Опора.Rows(i).Item(11) = DataGridView2(1, 0).Value Then
+                                    If Form1.Database1DataSet1.Опора.Rows(i).Item(11).ToString = DataGridView2(1, 0).Value Then
                                         If Form1.Database1DataSet1.Опора.Rows(i).Item(14) = "ОП" Then QAS(0) = 1
                                         If Form1.Database1DataSet1.Опора.Rows(i).Item(14) = "ОА" Then QAS(2) = 1
                                         If Form1.Database1DataSet1.Опора.Rows(i).Item(14) = "ОУА" Then QAS(3) = 1
@@ -986,7 +986,7 @@ Partial Public Class База_данных
                                 QAS(2) = 0
                                 QAS(3) = 0
                                 For i As Integer = 0 To Form1.Database1DataSet1.Опора.Rows.Count - 1
-                                    If Form1.Database1DataSet1.Опора.Rows(i).Item(11) = StarPR Then
+                                    If Form1.Database1DataSet1.Опора.Rows(i).Item(11).ToString = StarPR Then
                                         If Form1.Database1DataSet1.Опора.Rows(i).Item(14) = "ОП" Then QAS(0) = 1
                                         If Form1.Database1DataSet1.Опора.Rows(i).Item(14) = "ОА" Then QAS(2) = 1
                                         If Form1.Database1DataSet1.Опора.Rows(i).Item(14) = "ОУА" Then QAS(3) = 1
@@ -1093,7 +1093,7 @@ Partial Public Class База_данных
                             For i As Integer = 0 To Form1.Database1DataSet1.Опора.Rows.Count - 1
                                 ' The row whose id equals NomerOpora is left out, so saving a
                                 ' support under its own mark and project passes.
-                                If DataGridView2(1, 1).Value = Form1.Database1DataSet1.Опора.Rows(i)(1) And DataGridView2(1, 0).Value = Form1.Database1DataSet1.Опора.Rows(i)(11) And NomerOpora <> Form1.Database1DataSet1.Опора.Rows(i).Item(0) Then
+                                If DataGridView2(1, 1).Value = Form1.Database1DataSet1.Опора.Rows(i)(1) And DataGridView2(1, 0).Value = Form1.Database1DataSet1.Опора.Rows(i)(11).ToString And NomerOpora <> Form1.Database1DataSet1.Опора.Rows(i).Item(0) Then
                                     MsgBox("Опора с такой маркой и типовым проектом уже существует!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                                     Exit Sub
                                 End If
@@ -1531,7 +1531,7 @@ Partial Public Class База_данных
                                     If DataGridView2(1, 0).Value = Nothing Then
                                         DataGridView2(1, 0).Value = ""
                                     End If
-                                    If Form1.Database1DataSet1.Опора.Rows(i)(11) <> DataGridView2(1, 0).Value Then NNN = 1
+                                    If Form1.Database1DataSet1.Опора.Rows(i)(11).ToString <> DataGridView2(1, 0).Value Then NNN = 1
                                     Form1.Database1DataSet1.Опора.Rows(i)(11) = DataGridView2(1, 0).Value
                                     Form1.Database1DataSet1.Опора.Rows(i)(20) = DataGridView2(1, 5).Value
                                     Form1.Database1DataSet1.Опора.Rows(i)(12) = spec
@@ -1784,7 +1784,7 @@ Partial Public Class База_данных
                                 QAS(2) = 0
                                 QAS(3) = 0
                                 For i As Integer = 0 To Form1.Database1DataSet1.Опора.Rows.Count - 1
-                                    If Form1.Database1DataSet1.Опора.Rows(i).Item(11) = DataGridView2(1, 0).Value Then
+                                    If Form1.Database1DataSet1.Опора.Rows(i).Item(11).ToString = DataGridView2(1, 0).Value Then
                                         If Form1.Database1DataSet1.Опора.Rows(i).Item(14) = "ОП" Then QAS(0) = 1
                                         If Form1.Database1DataSet1.Опора.Rows(i).Item(14) = "ОА" Then QAS(2) = 1
                                         If Form1.Database1DataSet1.Опора.Rows(i).Item(14) = "ОУА" Then QAS(3) = 1
@@ -1817,7 +1817,7 @@ Partial Public Class База_данных
                                 QAS(2) = 0
                                 QAS(3) = 0
                                 For i As Integer = 0 To Form1.Database1DataSet1.Опора.Rows.Count - 1
-                                    If Form1.Database1DataSet1.Опора.Rows(i).Item(11) = StarPR Then
+                                    If Form1.Database1DataSet1.Опора.Rows(i).Item(11).ToString = StarPR Then
                                         If Form1.Database1DataSet1.Опора.Rows(i).Item(14) = "ОП" Then QAS(0) = 1
                                         If Form1.Database1DataSet1.Опора.Rows(i).Item(14) = "ОА" Then QAS(2) = 1
                                         If Form1.Database1DataSet1.Опора.Rows(i).Item(14) = "ОУА" Then QAS(3) = 1
