@@ -27,18 +27,17 @@ Partial Public Class Редактор
                 ' dialog or a message.
                 Dim sp(0 To 500) As String          'Массив спецификаций
                 Dim ss As Integer = 0
-                Dim znas As String = ""
+                Dim znas As New List(Of String) From {""}
                 Редактор_спецификация.CheckedListBox1.Items.Clear()
                 For i = 0 To DataGridView1.Rows.Count - 1
                     If DataGridView1.Rows(i).Visible = True And DataGridView1.Item(1, i).Value = True Then
                         Редактор_спецификация.kol = Редактор_спецификация.kol + 1
                         Try                 'добавление всех знаков в список
-                            ' An empty cell makes the Contains call throw; the Catch skips only
+                            ' An empty cell makes the Split call throw; the Catch skips only
                             ' this row's symbols, and its type is still collected below.
                             Dim SSS As Object = DataGridView1.Item(9, i).Value
-                            ' znas is the concatenation of every symbol list already added, so a
-                            ' list that appears anywhere inside that text, even as part of a
-                            ' longer list, is not added again.
+                            ' znas holds every symbol list already added, so the same list, or
+                            ' an empty one, is not added again.
                             If znas.Contains(SSS) = False Then
                                 Dim splt() As String = SSS.Split(";")
                                 For s = 0 To splt.Length - 1
@@ -62,7 +61,7 @@ Partial Public Class Редактор
 
                                     End If
                                 Next
-                                znas += SSS
+                                znas.Add(SSS)
 
                             End If
                         Catch ex As Exception
@@ -239,7 +238,8 @@ Partial Public Class Редактор
                     GoTo Obnovlenie
                 End If
             Catch ex As Exception
-
+                ZNA1 = 0
+                GoTo Obnovlenie
             End Try
 
         Else
