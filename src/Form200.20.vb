@@ -723,7 +723,7 @@ Partial Public Class Form200
                                     ' goes to column 1 and column 2 is blank. This is why the
                                     ' information lookups fall back to column 1 when column 2 is
                                     ' empty.
-                                    If Совместная_работа_ZENTATIX.Database1DataSet1.Каталог.Rows(y).Item(2) <> "" Then
+                                    If Совместная_работа_ZENTATIX.Database1DataSet1.Каталог.Rows(y).Item(2).ToString <> "" Then
                                         DataGridView5.Item(1, strokazamena).Value = Совместная_работа_ZENTATIX.Database1DataSet1.Каталог.Rows(y).Item(2)
                                         DataGridView5.Item(2, strokazamena).Value = Совместная_работа_ZENTATIX.Database1DataSet1.Каталог.Rows(y).Item(1)
                                     Else
