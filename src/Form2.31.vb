@@ -830,7 +830,7 @@ lll:
                                     ' When catalogue column 2 is empty, the brand goes into grid
                                     ' column 1 and column 2 stays blank. A reused row is
                                     ' overwritten the same way.
-                                    If Form1.Database1DataSet1.Каталог.Rows(e11111)(2) <> "" Then
+                                    If Form1.Database1DataSet1.Каталог.Rows(e11111)(2).ToString <> "" Then
                                         DataGridView5.Item(1, rowNomer).Value = Form1.Database1DataSet1.Каталог.Rows(e11111)(2)
                                         DataGridView5.Item(2, rowNomer).Value = Form1.Database1DataSet1.Каталог.Rows(e11111)(1)
                                     Else
