@@ -637,7 +637,7 @@ promejytok:
                                     ' When Item(2) is empty, column 2 is left empty. The reuse
                                     ' search above compares column 2 with Item(1), so it does not
                                     ' find rows written this way unless Item(1) is also empty.
-                                    If Form1.Database1DataSet1.Каталог.Rows(n).Item(2) <> "" Then
+                                    If Form1.Database1DataSet1.Каталог.Rows(n).Item(2).ToString <> "" Then
                                         DataGridView13.Item(1, yyyu).Value = Form1.Database1DataSet1.Каталог.Rows(n).Item(2)
                                         DataGridView13.Item(2, yyyu).Value = Form1.Database1DataSet1.Каталог.Rows(n).Item(1)
                                     Else
