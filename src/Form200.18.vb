@@ -98,12 +98,12 @@ Partial Public Class Form200
                 Try
                     For i = 0 To Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
                         ' Column 10 of a wire row holds "^"-separated flags, one per project row,
-                        ' read at position mass2. On a row whose name matches, a list shorter than
-                        ' mass2 + 1 throws and drops the wire.
+                        ' read at position mass2. A list shorter than mass2 + 1 counts as not
+                        ' flagged for this project.
                         Dim Kol_nit As String() = Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(10).ToString.Split("^")
                         ' A catalogue row matches when "column 1 column 2" equals the grid name
                         ' and its flag for the current project is "1". The first match wins.
-                        If (Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(1).ToString & " " & Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(2).ToString) = DataGridView3(0, j).Value AndAlso Kol_nit(mass2) = "1" Then
+                        If (Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(1).ToString & " " & Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(2).ToString) = DataGridView3(0, j).Value AndAlso mass2 < Kol_nit.Length AndAlso Kol_nit(mass2) = "1" Then
                             ' DataGridView5 always holds the header row here, so this loop runs at
                             ' least once.
                             For j1 = 0 To DataGridView5.Rows.Count - 1
