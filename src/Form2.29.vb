@@ -99,10 +99,10 @@ Partial Public Class Form2
                     For j1 = 0 To Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
                         ' Column 10 of the wire catalogue is a ^-separated list of flags in Проект
                         ' row order. For example "1^0^1" with h = 1 gives "0", and the wire is
-                        ' skipped for this project. On a row whose name matches, a list shorter
-                        ' than h + 1 throws, which ends the catalogue search for this wire only.
+                        ' skipped for this project. A list shorter than h + 1 counts as not
+                        ' flagged for this project.
                         Dim words() As String = Form1.Database1DataSet1.Провода_Ункомтех.Rows.Item(j1).Item(10).ToString.Split(New Char() {"^"c})
-                        If Form1.Database1DataSet1.Провода_Ункомтех.Rows.Item(j1).Item(1).ToString + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows.Item(j1).Item(2).ToString = DataGridView3.Item(0, y).Value AndAlso words(h) = "1" Then
+                        If Form1.Database1DataSet1.Провода_Ункомтех.Rows.Item(j1).Item(1).ToString + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows.Item(j1).Item(2).ToString = DataGridView3.Item(0, y).Value AndAlso h < words.Length AndAlso words(h) = "1" Then
                             ' Rows merge by the name in column 2. A match adds this wire's length
                             ' to the existing quantity, and no match by the last row appends a new
                             ' row. The loop bound is fixed when the loop starts, so the appended
