@@ -108,11 +108,11 @@ Partial Public Class Form2
                                 ' Column 10 of the wire catalog holds one "^"-separated flag per
                                 ' project, read at the position nomoper3. A wire is counted under
                                 ' its catalog rules only when the flag for the selected project is
-                                ' "1". If the flag string is shorter than the project index, the
-                                ' lookup throws and the catch below drops this wire entirely.
+                                ' "1". A flag string shorter than the project index counts as not
+                                ' flagged for that project.
                                 Dim pg As String() = Form1.Database1DataSet1.Провода_Ункомтех.Rows(c6).Item(10).ToString.Split("^")
                                 If Form1.Database1DataSet1.Провода_Ункомтех.Rows(c6).Item(1).ToString & " " & Form1.Database1DataSet1.Провода_Ункомтех.Rows(c6).Item(2).ToString = DataGridView3.Item(0, c4).Value _
-                                    AndAlso pg(nomoper3) = "1" Then
+                                    AndAlso nomoper3 < pg.Length AndAlso pg(nomoper3) = "1" Then
                                     ' Existing list rows are searched by name, so a wire repeated
                                     ' in DataGridView3 adds to one total. The section header added
                                     ' above guarantees at least one row, so the check on the last
