@@ -124,11 +124,11 @@ Partial Public Class Form200
 
                             ' Column 10 of the wire catalog holds one "^"-separated flag per
                             ' project, in project row order; masSTR(ii2) = "1" marks the wire for
-                            ' the chosen project. For the matching wire, a list shorter than ii2 + 1
-                            ' throws, and the Catch below drops the rest of this DataGridView3 row.
+                            ' the chosen project. A list shorter than ii2 + 1 counts as not flagged
+                            ' for that project.
                             Dim masSTR() As String = Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(ii3).Item(10).ToString.Split("^")
 
-                            If Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(ii3).Item(1).ToString & " " & Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(ii3).Item(2).ToString = DataGridView3(0, k).Value AndAlso masSTR(ii2) = "1" Then
+                            If Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(ii3).Item(1).ToString & " " & Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(ii3).Item(2).ToString = DataGridView3(0, k).Value AndAlso ii2 < masSTR.Length AndAlso masSTR(ii2) = "1" Then
 
                                 ' The header row added above gives this search at least one row to
                                 ' visit, which is what lets the last-row test below add the first
