@@ -94,11 +94,10 @@ Partial Public Class Form200
                     For i2 = 0 To Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
                         ' Item(10) holds one '^'-separated flag per project row, in the order of
                         ' Проект, and "1" enables the wire for the selected project. A list
-                        ' shorter than ff + 1 throws, and the Catch below ends the search for this
-                        ' wire.
+                        ' shorter than ff + 1 counts as not flagged for that project.
                         Dim тест As String() = Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(i2).Item(10).ToString.Split("^")
 
-                        If Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(i2).Item(1).ToString & " " & Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(i2).Item(2).ToString = DataGridView3.Item(0, j).Value And тест(ff) = "1" Then
+                        If Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(i2).Item(1).ToString & " " & Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(i2).Item(2).ToString = DataGridView3.Item(0, j).Value And ff < тест.Length AndAlso тест(ff) = "1" Then
                             ' Row 0 (totals) and the section header have an empty column 2, so
                             ' they never match. Because the header row was added above, the
                             ' last-row branch is reached when no earlier row holds this wire. VB
