@@ -103,12 +103,11 @@ Partial Public Class Form2
                     For ki As Integer = 0 To Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
                         Dim Stroki() As String
                         ' Item(10) holds one "^"-separated flag per project, in the row order of
-                        ' Проект. Only "1" lets the wire into this specification. If the list has
-                        ' fewer entries than proy, the indexing throws and the Catch skips this
-                        ' wire.
+                        ' Проект. Only "1" lets the wire into this specification. A list with
+                        ' fewer entries than proy + 1 counts as not flagged for that project.
                         Stroki = Form1.Database1DataSet1.Провода_Ункомтех.Rows(ki).Item(10).ToString().Split("^")
 
-                        If Form1.Database1DataSet1.Провода_Ункомтех.Rows(ki).Item(1).ToString & " " & Form1.Database1DataSet1.Провода_Ункомтех.Rows(ki).Item(2).ToString = DataGridView3.Item(0, j).Value And Stroki(proy) = "1" Then
+                        If Form1.Database1DataSet1.Провода_Ункомтех.Rows(ki).Item(1).ToString & " " & Form1.Database1DataSet1.Провода_Ункомтех.Rows(ki).Item(2).ToString = DataGridView3.Item(0, j).Value And proy < Stroki.Length AndAlso Stroki(proy) = "1" Then
                             ' A row that already has this name in column 2 gets the length added
                             ' instead of a duplicate row. The loop bound is fixed when the loop
                             ' starts, so a row appended at the last index ends the loop.
