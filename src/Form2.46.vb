@@ -93,22 +93,21 @@ Partial Public Class Form2
                             End Try
                             '------------------------
                             For i = 0 To Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
-                                ' If column 10 has fewer flags than the project index, indexing
-                                ' throws. The inner Try then leaves this row without a catalogue
-                                ' length or red mark.
+                                ' If column 10 has fewer flags than the project index, the wire
+                                ' counts as not flagged for that project.
                                 Dim mass_pr As String() = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(10).ToString.Split("^")
                                 ' A catalogue entry matches when columns 1 and 2, joined by one
                                 ' space, equal the row name and its flag for this project is "1".
                                 ' And evaluates both sides, so the flag lookup runs even when the
                                 ' names differ.
-                                If Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(1) + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(2) = str And mass_pr(stroka_pr) = "1" Then
+                                If Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(1) + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(2) = str And stroka_pr < mass_pr.Length AndAlso mass_pr(stroka_pr) = "1" Then
                                     DataGridView201.Item(4, DataGridView201.Rows.Count - 1).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(7) 'определяем расчетную длину из сортамента провода
                                     Exit For
                                 Else
                                     ' The red mark on column 3 is decided only at the last
                                     ' catalogue row, after the whole catalogue was scanned without
                                     ' Exit For. An empty catalogue leaves the row unmarked.
-                                    If i = Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1 And (Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(1) + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(2) <> str Or mass_pr(stroka_pr) = "1") Then
+                                    If i = Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1 And (Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(1) + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(2) <> str Or (stroka_pr < mass_pr.Length AndAlso mass_pr(stroka_pr) = "1")) Then
                                         DataGridView201.Item(3, DataGridView201.Rows.Count - 1).Style.BackColor = System.Drawing.Color.Red
                                     End If
                                 End If
@@ -155,11 +154,11 @@ Partial Public Class Form2
                                         '------------------------
                                         For i = 0 To Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
                                             Dim mass_pr As String() = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(10).ToString.Split("^")
-                                            If Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(1) + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(2) = str And mass_pr(stroka_pr) = "1" Then
+                                            If Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(1) + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(2) = str And stroka_pr < mass_pr.Length AndAlso mass_pr(stroka_pr) = "1" Then
                                                 DataGridView201.Item(4, DataGridView201.Rows.Count - 1).Value = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(7) 'определяем расчетную длину из сортамента провода
                                                 Exit For
                                             Else
-                                                If i = Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1 And (Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(1) + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(2) <> str Or mass_pr(stroka_pr) = "1") Then
+                                                If i = Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1 And (Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(1) + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(2) <> str Or (stroka_pr < mass_pr.Length AndAlso mass_pr(stroka_pr) = "1")) Then
                                                     DataGridView201.Item(3, DataGridView201.Rows.Count - 1).Style.BackColor = System.Drawing.Color.Red
                                                 End If
                                             End If
