@@ -88,16 +88,16 @@ Partial Public Class Редактор
                                         ' flag for this project is "1". Column 10 is a ^-separated
                                         ' list with one entry per Проект row, in row order.
                                         ' Example: "1^0^1" allows the wire for project rows 0 and
-                                        ' 2 only. A list shorter than the project index throws,
-                                        ' and the catch leaves the colours as they were.
-                                        If Form1.Database1DataSet1.Провода_Ункомтех.Rows(i13)(1) + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows(i13)(2) = VIBROPROV And COROK5(IND) = "1" Then
+                                        ' 2 only. A list shorter than the project index does not
+                                        ' allow it.
+                                        If Form1.Database1DataSet1.Провода_Ункомтех.Rows(i13)(1) + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows(i13)(2) = VIBROPROV And IND < COROK5.Length AndAlso COROK5(IND) = "1" Then
 
                                             Dim COROK2 = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i13)(10).ToString.Split("^")
                                             ' COROK2 is the same split as COROK5. The two tests
                                             ' differ only in their index, i12 against IND, and IND
                                             ' normally equals i12 because both come from the same
                                             ' search of Проект column 1.
-                                            If COROK2(i12) = "1" Then
+                                            If i12 < COROK2.Length AndAlso COROK2(i12) = "1" Then
                                                 DataGridView1(9, DataGridView1.CurrentCell.RowIndex).Style.BackColor = Color.White
                                                 DataGridView1(9, DataGridView1.CurrentCell.RowIndex).Style.ForeColor = Color.Black
 
@@ -262,10 +262,10 @@ Partial Public Class Редактор
                                 End Try
                                 For i13 = 0 To Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
                                     Dim COROK5 = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i13)(10).ToString.Split("^")
-                                    If Form1.Database1DataSet1.Провода_Ункомтех.Rows(i13)(1) + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows(i13)(2) = VIBROPROV And COROK5(IND) = "1" Then
+                                    If Form1.Database1DataSet1.Провода_Ункомтех.Rows(i13)(1) + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows(i13)(2) = VIBROPROV And IND < COROK5.Length AndAlso COROK5(IND) = "1" Then
 
                                         Dim COROK2 = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i13)(10).ToString.Split("^")
-                                        If COROK2(i12) = "1" Then
+                                        If i12 < COROK2.Length AndAlso COROK2(i12) = "1" Then
                                             DataGridView1(9, DataGridView1.CurrentCell.RowIndex).Style.BackColor = Color.White
                                             DataGridView1(9, DataGridView1.CurrentCell.RowIndex).Style.ForeColor = Color.Black
 
@@ -724,7 +724,7 @@ Partial Public Class Редактор
                                             ' checks above, using IND11.
                                             For i123 = 0 To Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
                                                 Dim COROK5 = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i123)(10).ToString.Split("^")
-                                                If Form1.Database1DataSet1.Провода_Ункомтех.Rows(i123)(1) + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows(i123)(2) = PROVODOTV And COROK5(IND11) = "1" Then
+                                                If Form1.Database1DataSet1.Провода_Ункомтех.Rows(i123)(1) + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows(i123)(2) = PROVODOTV And IND11 < COROK5.Length AndAlso COROK5(IND11) = "1" Then
                                                     DataGridView1(9, DataGridView1.CurrentCell.RowIndex).Style.BackColor = Color.White
                                                     DataGridView1(9, DataGridView1.CurrentCell.RowIndex).Style.ForeColor = Color.Black
                                                     ' Both outcomes push i13 to the last index: a match
