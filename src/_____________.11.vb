@@ -9,6 +9,7 @@ Partial Public Class Кабель_Расчет
         Dim f As New fStatus
         ' Blocks until the status dialog closes.
         f.ShowDialog()
+        f.Dispose()
 
     End Sub
     ''' <summary>
