@@ -9,6 +9,7 @@ Partial Public Class Кабель_основная
             Dim newForm = New fStatus
             ' Modal call blocks until the dialog closes; any exception is discarded.
             newForm.ShowDialog()
+            newForm.Dispose()
         Catch ex As Exception
 
         End Try
