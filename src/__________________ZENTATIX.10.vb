@@ -184,6 +184,7 @@ Partial Public Class Совместная_работа_ZENTATIX
         Try
             Dim f As New Успешно
             f.ShowDialog()
+            f.Dispose()
         Catch ex As Exception
 
         End Try
@@ -192,6 +193,7 @@ Partial Public Class Совместная_работа_ZENTATIX
         Try
             Dim f As New fStatus
             f.ShowDialog()
+            f.Dispose()
         Catch ex As Exception
 
         End Try
