@@ -540,10 +540,10 @@ Module Двойники
                                 ' The drawing path is put1 joined to column 6. If the load fails
                                 ' the picture is cleared, and the combo box is set to index 1
                                 ' either way.
-                                PictureBox72.Image = System.Drawing.Image.FromFile(put1 + DataGridView10K(6, e.RowIndex).Value)
+                                ReplacePicture(PictureBox72, LoadImageCopy(put1 + DataGridView10K(6, e.RowIndex).Value))
                                 ToolStripComboBox3.SelectedIndex = 1
                             Catch ex As Exception
-                                PictureBox72.Image = Nothing
+                                ReplacePicture(PictureBox72, Nothing)
                                 ToolStripComboBox3.SelectedIndex = 1
                             End Try
 
@@ -625,10 +625,10 @@ Module Двойники
                             End Try
                         Next
                         Try
-                            PictureBox72.Image = System.Drawing.Image.FromFile(put1 + DataGridView10K(6, e.RowIndex).Value)
+                            ReplacePicture(PictureBox72, LoadImageCopy(put1 + DataGridView10K(6, e.RowIndex).Value))
                             ToolStripComboBox3.SelectedIndex = 1
                         Catch ex As Exception
-                            PictureBox72.Image = Nothing
+                            ReplacePicture(PictureBox72, Nothing)
                             ToolStripComboBox3.SelectedIndex = 1
                         End Try
                     End If
