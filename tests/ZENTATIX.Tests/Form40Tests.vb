@@ -116,6 +116,21 @@ Public Class Form40Tests
         Assert.Equal({"Сообщение"}, answered.ToArray())
     End Sub
 
+    ' A ticked sheet whose drawing is missing: the error is shown, not that the files are ready.
+    <Fact>
+    Public Sub MissingDrawingIsReported()
+        ZENTATIX.My.MyProject.Forms.Form10.put = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "f40" & Guid.NewGuid().ToString("N"))).FullName & "\"
+        Dim f = Open({"Лист1|Чертеж|План|1|1|-|Ш|Т|1|П|A.dwg|"})
+        f.ToolStripMenuItem27.PerformClick()
+        f.DataGridView1.Rows(0).Cells("Принтер").Value = "DWG To PDF"
+        answered.Clear()
+        Dim t = AnswerYes()
+        f.ToolStripButton7.PerformClick()
+        t.Stop()
+        f.Close()
+        Assert.Equal({"Сообщение", "Ошибка"}, answered.ToArray())
+    End Sub
+
     Private Shared answered As New List(Of String)
 
     ' Answers Yes to each message box as it comes up (the timer ticks inside its modal loop).
