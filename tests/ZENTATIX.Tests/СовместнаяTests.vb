@@ -396,4 +396,60 @@ Public Class СовместнаяTests
             s.Dispose() : f.Enabled = True : f.Hide()
         End Try
     End Sub
+    ' Инфо's save on a copy of the catalogue database, with these rows (id, then column: value) in the table first.
+    Private Shared Sub InfoSave(table As String, rows As Object()(), fill As Action(Of ZENTATIX.Инфо), check As Action(Of ZENTATIX.Database1DataSet1))
+        Dim dir = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Database1.sdf"), Path.Combine(dir, "Database1.sdf"))
+        AppDomain.CurrentDomain.SetData("DataDirectory", dir)
+        Try
+            Dim f1 = ZENTATIX.My.MyProject.Forms.Form1
+            f1.Show() : f1.Hide()
+            Dim t = f1.Database1DataSet1.Tables(table)
+            For Each v In rows
+                Dim r = t.NewRow
+                For c = 0 To v.Length - 1 Step 2 : r(v(c)) = v(c + 1) : Next
+                t.Rows.Add(r)
+            Next
+            If table = "Каталог" Then f1.КаталогTableAdapter1.Update(f1.Database1DataSet1.Каталог) Else f1.Стойка_ж_бTableAdapter1.Update(f1.Database1DataSet1._Стойка_ж_б)
+            Dim i = ZENTATIX.My.MyProject.Forms.Инфо
+            i.DataGridView2.RowCount = 14
+            fill(i)
+            Answer()
+            i.ToolStripButton2.PerformClick()
+            Dim ds As New ZENTATIX.Database1DataSet1
+            Call New КаталогTableAdapter().Fill(ds.Каталог)
+            Call New Стойка_ж_бTableAdapter().Fill(ds._Стойка_ж_б)
+            check(ds)
+        Finally
+            AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
+            ZENTATIX.My.MyProject.Forms.Каталог.DGV = ZENTATIX.My.MyProject.Forms.Каталог.DataGridView1
+            ZENTATIX.My.MyProject.Forms.Form1.Dispose()
+        End Try
+    End Sub
+
+    ' A support made beside one without a maker takes the next free id and is saved.
+    <Fact>
+    Public Sub NewSupportBesideOneWithoutMaker()
+        InfoSave("Стойка ж/б", {New Object() {0, 1, 1, "СВ95"}, New Object() {0, 2, 1, "СВ110", 11, "Завод"}},
+                 Sub(i)
+                     i.Text = "Создать позицию в каталоге"
+                     ZENTATIX.My.MyProject.Forms.Каталог.DGV = ZENTATIX.My.MyProject.Forms.Каталог.DataGridView4
+                     i.ComboBox1.Text = "Железобетонные элементы"
+                     i.DataGridView2(1, 0).Value = "СВ164" : i.DataGridView2(1, 1).Value = "Стойка" : i.DataGridView2(1, 9).Value = "Завод"
+                 End Sub,
+                 Sub(ds) Assert.Equal({"1 СВ95", "2 СВ110", "3 СВ164"}, ds._Стойка_ж_б.Rows.Cast(Of DataRow).Select(Function(r) r(0) & " " & r(1))))
+    End Sub
+
+    ' An entry edited without a new picture keeps its picture.
+    <Fact>
+    Public Sub EditedEntryKeepsItsPicture()
+        InfoSave("Каталог", {New Object() {0, 7, 1, "Зажим", 10, "Завод", 11, "зажим.png"}},
+                 Sub(i)
+                     i.Text = "Информация"
+                     ZENTATIX.My.MyProject.Forms.Каталог.NomKatalog = 7
+                     i.ComboBox1.Text = "Арматура"
+                     i.DataGridView2(1, 0).Value = "Зажим" : i.DataGridView2(1, 2).Value = "Завод" : i.DataGridView2(1, 8).Value = "шт."
+                 End Sub,
+                 Sub(ds) Assert.Equal("зажим.png", ds.Каталог.Rows(0)(11)))
+    End Sub
 End Class
