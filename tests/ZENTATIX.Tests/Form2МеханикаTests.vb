@@ -221,4 +221,15 @@ Public Class Form2МеханикаTests
         Next
     End Sub
 
+    ' J16: the ground (ComboBox28 «Земля») under a level span, both poles at 5 m with hooks at 8 m: the least
+    ' clearance is at mid-span, hook height less the sag there, and the sag shown with it (TextBox154) is that sag.
+    <Fact>
+    Public Sub LevelSpanOverGroundShowsItsSag()
+        Dim seen As New List(Of String), f = Участок(seen)
+        f.TextBox27.Text = "5" : f.ComboBox28.SelectedIndex = 0
+        Рассчитать(f, seen, "-5").Stop()
+        Dim sag = CDbl(f.DataGridView17(If(f.RadioButton4.Checked, 4, 7), 0).Value)
+        Assert.Equal({Format(8 - sag, "0.00"), Format(sag, "0.00")}, {f.TextBox54.Text, f.TextBox154.Text})
+    End Sub
+
 End Class
