@@ -232,4 +232,21 @@ Public Class Form2МеханикаTests
         Assert.Equal({Format(8 - sag, "0.00"), Format(sag, "0.00")}, {f.TextBox54.Text, f.TextBox154.Text})
     End Sub
 
+    ' J16: a second wire's result (row 2 of DataGridView17) with half the load, so a smaller sag and larger
+    ' clearances: РАСЧЕТ keeps the first wire's least clearances and the sags shown with them.
+    <Fact>
+    Public Sub SecondWireWithLargerClearanceKeepsTheSag()
+        Dim seen As New List(Of String), f = Участок(seen)
+        f.ComboBox32.SelectedIndex = 0 : f.TextBox55.Text = "1" : f.TextBox56.Text = "2"
+        Рассчитать(f, seen, "-5").Stop()
+        Dim was = {f.TextBox54.Text, f.TextBox154.Text, f.TextBox49.Text, f.TextBox149.Text}, g = f.DataGridView17
+        g.Rows.Add(g.Rows(0).Cells.Cast(Of DataGridViewCell).Select(Function(c) c.Value).ToArray())
+        g(5, 1).Value = CStr(CDbl(g(5, 1).Value) / 2) : g(8, 1).Value = CStr(CDbl(g(8, 1).Value) / 2)
+        f.DataGridView50.Rows.Add("2", "0", "300", "2")
+        Dim t = Да(seen)
+        f.ToolStripButton28.PerformClick()
+        t.Stop()
+        Assert.Equal(was, {f.TextBox54.Text, f.TextBox154.Text, f.TextBox49.Text, f.TextBox149.Text})
+    End Sub
+
 End Class
