@@ -222,4 +222,22 @@ Public Class Form2ПрофильTests
         f.ToolStripButton41.PerformClick()
         Assert.Equal({"100,00 Ом·м", "33,99 Ом", "5", "17,86 Ом", "2"}, {f.Label232.Text, f.Label236.Text, f.Label239.Text, f.Label242.Text, f.Label248.Text})
     End Sub
+
+    ' J18: earthing as a contour 20 × 10 m: rods 5 m Ø16 mm at 0,7 m in soil of 100 Ом·м, strip 40 mm, Rн 4 Ом.
+    ' Rв = 0,366·100·(lg(10/0,016) + ½·lg(17,8/7,8))/5 = 21,78 Ом; 10 rods (10·0,55·4 > 21,78), ηг 0,34:
+    ' Rг = 0,366·100·lg(2·60²/(0,7·0,04))/(60·0,34) = 9,71 Ом; rod 9,71·4/5,71 = 6,80 Ом; the rod table of the
+    ' contour gives nв 0,62 (6·0,62·6,80 > 21,78), so 21,78/(6,80·0,62) = 5,16: 6 rods.
+    <Fact>
+    Public Sub КонтурныйЗаземлитель()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form2
+        For Each b In {f.ComboBox35, f.ComboBox36, f.ComboBox350}
+            If b.Items.Count = 0 Then b.Items.AddRange({"0", "1", "2"})
+        Next
+        f.ComboBox35.SelectedIndex = 1 : f.ComboBox36.SelectedIndex = 0 : f.ComboBox350.SelectedIndex = 0
+        f.TextBox60.Text = "4" : f.TextBox61.Text = "2" : f.TextBox62.Text = "100" : f.TextBox63.Text = "100" : f.TextBox64.Text = "16"
+        f.TextBox70.Text = "5" : f.TextBox65.Text = "1" : f.TextBox68.Text = "0,7" : f.TextBox71.Text = "20" : f.TextBox69.Text = "10"
+        f.TextBox67.Text = "40" : f.TextBox66.Text = "1"
+        f.ToolStripButton41.PerformClick()
+        Assert.Equal({"21,78 Ом", "10", "9,71 Ом", "6,80 Ом", "6", ": где, nв = 0,62"}, {f.Label236.Text, f.Label239.Text, f.Label242.Text, f.Label247.Text, f.Label248.Text, f.Label249.Text})
+    End Sub
 End Class
