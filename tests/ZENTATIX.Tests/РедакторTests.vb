@@ -159,4 +159,18 @@ Public Class РедакторTests
             Assert.Equal({"1]ЗУ-1*Заземлитель", "1]ЗУ-1*Заземлитель", "1]ЗУ-1*Заземлитель"}, Enumerable.Range(0, 3).Select(Function(i) CStr(r.DataGridView1(21, i).Value).Split("^"c).Last()))
         End Using
     End Sub
+
+    ' A pole number of more than three groups is refused and restored; its branch at the same point keeps that number.
+    <Fact>
+    Public Sub НеверныйНомерНеПеренумеровываетОтветвление()
+        Using New Отвечать()
+            Dim r = Загрузить()
+            r.DataGridView1(2, 2).Value = "Отв. №" : r.DataGridView1(3, 2).Value = "2-1"
+            r.DataGridView1(11, 2).Value = r.DataGridView1(11, 1).Value
+            r.DataGridView1.CurrentCell = r.DataGridView1(3, 1)
+            r.DataGridView1(3, 1).Value = "1-2-3-4"
+            Assert.Equal({"2", "2-1"}, {CStr(r.DataGridView1(3, 1).Value), CStr(r.DataGridView1(3, 2).Value)})
+            r.Hide()
+        End Using
+    End Sub
 End Class
