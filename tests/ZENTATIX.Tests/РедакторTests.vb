@@ -173,4 +173,18 @@ Public Class РедакторTests
             r.Hide()
         End Using
     End Sub
+
+    ' A branch's cable entry that cannot be rebuilt (its pole's catalogue row holds no cable values) stays in column 19
+    ' as it was when the branch's wire is edited.
+    <Fact>
+    Public Sub КабельОтветвленияНеСтираетсяПриОшибке()
+        Using New Отвечать()
+            Dim r = Загрузить()
+            r.DataGridView1(25, 0).Value = "3. Ответвление" : r.DataGridView1(19, 0).Value = "1ф*A;1*B"
+            r.DataGridView1.CurrentCell = r.DataGridView1(9, 0)
+            r.DataGridView1(9, 0).Value = "СИП-2 3х70"
+            Assert.Equal("1ф*A;1*B", CStr(r.DataGridView1(19, 0).Value))
+            r.Hide()
+        End Using
+    End Sub
 End Class
