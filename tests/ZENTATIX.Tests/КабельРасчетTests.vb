@@ -186,4 +186,16 @@ Public Class КабельРасчетTests
             End Using
         Next
     End Sub
+    ' One circuit (the designer's default, no spacing between circuits) in pipes laid as a triangle at a distance gives a current.
+    <Fact>
+    Public Sub OneCircuitInSpacedPipesGivesACurrent()
+        Dim f = Форма()
+        Входные(f)
+        f.ComboBox202.SelectedIndex = 11
+        f.TextBox204.Text = "160" : f.TextBox205.Text = "9" : f.TextBox207.Text = "400"
+        f.TRAN = 1
+        f.ToolStripButton2.PerformClick()
+        f.TRAN = 0 : f.Hide()
+        Assert.InRange(CDbl(f.TextBox101.Text), 100, 1000)
+    End Sub
 End Class
