@@ -198,4 +198,17 @@ Public Class КабельРасчетTests
         f.TRAN = 0 : f.Hide()
         Assert.InRange(CDbl(f.TextBox101.Text), 100, 1000)
     End Sub
+    ' The catalogue's copper screen («Медь») carries more short-circuit current than an aluminium one of the same section.
+    <Fact>
+    Public Sub CopperScreenCarriesMoreShortCircuitCurrent()
+        Dim f = Форма()
+        Входные(f)
+        f.TRAN = 1
+        f.ToolStripButton2.PerformClick()
+        Dim медь = CDbl(f.TextBox105.Text)
+        f.DataGridView1.Item(1, 13).Value = "Алюминий"
+        f.ToolStripButton2.PerformClick()
+        f.TRAN = 0 : f.Hide()
+        Assert.InRange(медь / CDbl(f.TextBox105.Text), 1.3, 2)
+    End Sub
 End Class
