@@ -478,4 +478,26 @@ Public Class БазаДанныхTests
             AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
         End Try
     End Sub
+    ' Adding a typical project that has no wires gives each own wire the flag "0" for it and brings its pole over.
+    <Fact>
+    Public Sub РедакторДобавляетПроектБезПроводов()
+        Dim own = База(П1.Replace("'П1'", "'П0'"), "INSERT INTO [Провода Ункомтех] (Номер, СИП, [Марка провода], Проект) VALUES (1, 'СИП-2', 'СИП-2 3х50', '1')")
+        Dim other = База(П1, О1)
+        AppDomain.CurrentDomain.SetData("DataDirectory", Path.GetDirectoryName(own))
+        Try
+            Dim f = ZENTATIX.My.MyProject.Forms.Редактор_БАЗЫ
+            f.Show()
+            Dim t = Отвечать(f.OpenFileDialog1, other)
+            f.ToolStripButton14.PerformClick()
+            GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.DataGridView10, {New DataGridViewCellEventArgs(11, 0)})
+            t.Stop()
+            Assert.Equal("1^0", Значение(own, "SELECT Проект FROM [Провода Ункомтех] WHERE Номер = 1"))
+            Assert.Equal(1L, Значение(own, "SELECT COUNT(*) FROM Опора WHERE Проект = 'П1' AND Имя = 'О1'"))
+            ZENTATIX.My.MyProject.Forms.Первоначальная.MOZHNO10 = 1
+            f.Close()
+            ZENTATIX.My.MyProject.Forms.Первоначальная.Hide()
+        Finally
+            AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
+        End Try
+    End Sub
 End Class
