@@ -452,4 +452,19 @@ Public Class СовместнаяTests
                  End Sub,
                  Sub(ds) Assert.Equal("зажим.png", ds.Каталог.Rows(0)(11)))
     End Sub
+
+    ' The bill of works: deleting a category with no items under it removes the category row.
+    <Fact>
+    Public Sub EmptyCategoryIsDeleted()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form200, g = f.DataGridView330
+        f.Show() : f.Hide()
+        g.Rows.Clear()
+        For Each n In {"Р1", "К1", "К2", "а"} : g.Rows.Add("", n) : Next
+        g(1, 0).Style.BackColor = System.Drawing.Color.FromArgb(255, 192, 192)
+        For Each i In {1, 2} : g(1, i).Style.BackColor = System.Drawing.Color.Yellow : Next
+        g.CurrentCell = g(1, 1)
+        Answer("Yes|OK", 2)
+        f.ToolStripButton70.PerformClick()
+        Assert.Equal({"Р1", "К2", "а"}, g.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(1).Value)))
+    End Sub
 End Class
