@@ -467,4 +467,19 @@ Public Class СовместнаяTests
         f.ToolStripButton70.PerformClick()
         Assert.Equal({"Р1", "К2", "а"}, g.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(1).Value)))
     End Sub
+
+    ' Splitting an assembly in the first row, with a section header further down: its part goes in before the header.
+    <Fact>
+    Public Sub SplitFirstRowAssemblyKeepsItsPart()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form200, g = f.DataGridView5
+        f.Show() : f.Hide() : Project(f)
+        g.Rows.Clear() : g.Rows.Add(3)
+        g(2, 0).Value = "Узел" : g(5, 0).Value = "3" : g(10, 0).Value = "Зажим ПС Завод*2*шт."
+        g(2, 1).Value = "СВ95-3"
+        g(0, 2).Style.BackColor = System.Drawing.Color.FromArgb(255, 192, 192)
+        g.Columns(11).Visible = True : g.CurrentCell = g(11, 0)
+        Answer()
+        GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(11, 0)})
+        Assert.Equal({"СВ95-3|", "Зажим ПС|6", "|"}, g.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(2).Value & "|" & r.Cells(5).Value))
+    End Sub
 End Class
