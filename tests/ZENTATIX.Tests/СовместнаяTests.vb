@@ -482,4 +482,30 @@ Public Class СовместнаяTests
         GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(11, 0)})
         Assert.Equal({"СВ95-3|", "Зажим ПС|6", "|"}, g.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(2).Value & "|" & r.Cells(5).Value))
     End Sub
+
+    ' A support row with no project (empty Проект cell) ahead of a project's own supports leaves that project
+    ' in Form200's project list.
+    <Fact>
+    Public Sub SupportWithoutProjectKeepsProjectList()
+        Dim dir = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Database1.sdf"), Path.Combine(dir, "Database1.sdf"))
+        AppDomain.CurrentDomain.SetData("DataDirectory", dir)
+        Try
+            Dim ds As New ZENTATIX.Database1DataSet1
+            ds.Проект.Rows.Add(1, "ТП-10")
+            Call New ПроектTableAdapter().Update(ds.Проект)
+            ds.Опора.Rows.Add(0, "П0")
+            ds.Опора.Rows.Add(1, "П1").Item(11) = "ТП-10"
+            Call New ОпораTableAdapter().Update(ds.Опора)
+            Dim z = ZENTATIX.My.MyProject.Forms.Совместная_работа_ZENTATIX
+            z.Show()
+            Wait(Function() z.ToolStripButton21.Text = "Обновить файл")
+            z.ToolStripButton6.PerformClick()
+            Dim f = ZENTATIX.My.MyProject.Forms.Form200
+            Assert.Equal({"ТП-10"}, f.ComboBox100.Items.Cast(Of Object).Select(Function(o) o.ToString))
+            f.Hide() : z.Hide()
+        Finally
+            AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
+        End Try
+    End Sub
 End Class
