@@ -508,4 +508,17 @@ Public Class СовместнаяTests
             AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
         End Try
     End Sub
+
+    ' The per-pole grid (PVidSPEC 2): deleting a row with no number deletes it and leaves the others' numbers.
+    <Fact>
+    Public Sub UnnumberedRowOfPerPoleListIsDeleted()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form200, g = f.DataGridView500
+        f.Show() : f.Hide()
+        g.Rows.Clear()
+        For Each r In {"1.1|А", "|Б", "1.2|В"} : g.Rows.Add(r.Split("|"c)) : Next
+        g.CurrentCell = g(1, 1)
+        f.PVidSPEC = 2
+        GetType(ToolStripItem).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.ToolStripButton15, {EventArgs.Empty})
+        Assert.Equal({"1.1|А", "1.2|В"}, g.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value & "|" & r.Cells(1).Value))
+    End Sub
 End Class
