@@ -521,4 +521,19 @@ Public Class СовместнаяTests
         GetType(ToolStripItem).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.ToolStripButton15, {EventArgs.Empty})
         Assert.Equal({"1.1|А", "1.2|В"}, g.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value & "|" & r.Cells(1).Value))
     End Sub
+
+    ' Removing a wire while no wire is picked removes none and keeps the pole counts entered.
+    <Fact>
+    Public Sub WireRemovalWithoutPickKeepsPoleCounts()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form200
+        f.Show() : f.Hide()
+        Project(f)
+        GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.Button26, {EventArgs.Empty})
+        f.DataGridView2(2, 1).Value = "5"
+        f.DataGridView3.CurrentCell = Nothing
+        Answer("OK")
+        f.ToolStripMenuItem14.PerformClick()
+        Assert.Equal(2, f.DataGridView3.Rows.Count)
+        Assert.Equal({"ТП-10|", "П3|5"}, f.DataGridView2.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value & "|" & r.Cells(2).Value))
+    End Sub
 End Class
