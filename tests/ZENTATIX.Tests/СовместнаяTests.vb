@@ -536,4 +536,18 @@ Public Class СовместнаяTests
         Assert.Equal(2, f.DataGridView3.Rows.Count)
         Assert.Equal({"ТП-10|", "П3|5"}, f.DataGridView2.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value & "|" & r.Cells(2).Value))
     End Sub
+
+    ' РАСЧЕТ on a route shorter than its fixed poles (400 m at 500 m spans: 1 pole against the 2 end anchors):
+    ' the intermediates get 0, not a negative count.
+    <Fact>
+    Public Sub ShortRouteGivesNoNegativePoleCount()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form200
+        f.Show() : f.Hide()
+        Project(f)
+        f.TextBox101.Text = "400" : f.TextBox102.Text = "500" : f.ComboBox103.Text = "Простая"
+        f.DataGridView3(0, 0).Value = "СИП-2 3х50"
+        Answer("Yes|Да|OK", 2)
+        GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.Button5, {EventArgs.Empty})
+        Assert.Equal({"0", "2"}, {f.DataGridView2(2, 1).Value, f.DataGridView2(2, 2).Value})
+    End Sub
 End Class
