@@ -550,4 +550,26 @@ Public Class СовместнаяTests
         GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.Button5, {EventArgs.Empty})
         Assert.Equal({"0", "2"}, {f.DataGridView2(2, 1).Value, f.DataGridView2(2, 2).Value})
     End Sub
+
+    ' The СИП-2 submenu of the projects menu lists each project flagged on a СИП-2 wire, also the project added
+    ' after a wire's flags were saved (its flag list is then shorter).
+    <Fact>
+    Public Sub WireSubmenuListsLaterProject()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form200
+        f.Show() : f.Hide()
+        Dim ds = ZENTATIX.My.MyProject.Forms.Совместная_работа_ZENTATIX.Database1DataSet1
+        ds.Проект.Clear() : ds.Провода_Ункомтех.Clear()
+        ds.Проект.Rows.Add(1, "ТП-10", "Типовой проект", "ВЛИ 0,4кВ")
+        ds.Проект.Rows.Add(2, "ТП-11", "Типовой проект", "ВЛИ 0,4кВ")
+        For Each w In {({"3х50", "1"}), ({"3х70", "0^1"})}
+            Dim r = ds.Провода_Ункомтех.NewRow()
+            For j = 1 To ds.Провода_Ункомтех.Columns.Count - 1 : If ds.Провода_Ункомтех.Columns(j).DataType Is GetType(String) Then r(j) = ""
+            Next
+            r(0) = ds.Провода_Ункомтех.Rows.Count + 1 : r(1) = "СИП-2" : r(2) = w(0) : r(10) = w(1)
+            ds.Провода_Ункомтех.Rows.Add(r)
+        Next
+        f.ComboBox100.Items.Clear() : f.ComboBox100.Items.AddRange({"ТП-10", "ТП-11"})
+        GetType(ToolStripDropDown).GetMethod("OnOpening", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.ContextMenuStrip50, {New ComponentModel.CancelEventArgs})
+        Assert.Equal({"ТП-10", "ТП-11"}, f.ToolStripMenuItem390.DropDownItems.Cast(Of ToolStripItem).Select(Function(i) i.Text))
+    End Sub
 End Class
