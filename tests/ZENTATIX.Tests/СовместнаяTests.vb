@@ -572,4 +572,17 @@ Public Class СовместнаяTests
         GetType(ToolStripDropDown).GetMethod("OnOpening", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.ContextMenuStrip50, {New ComponentModel.CancelEventArgs})
         Assert.Equal({"ТП-10", "ТП-11"}, f.ToolStripMenuItem390.DropDownItems.Cast(Of ToolStripItem).Select(Function(i) i.Text))
     End Sub
+
+    ' A pole type with no project (empty Проект cell) ahead of the project's poles leaves them in Form200's pole list.
+    <Fact>
+    Public Sub PoleWithoutProjectKeepsPoleList()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form200
+        f.Show() : f.Hide()
+        Dim pr = Project(f), ds = ZENTATIX.My.MyProject.Forms.Совместная_работа_ZENTATIX.Database1DataSet1
+        Dim r = ds.Опора.NewRow()
+        r(0) = 0 : r(1) = "П0" : r(3) = "1"
+        ds.Опора.Rows.InsertAt(r, 0)
+        f.ComboBox100.SelectedIndex = -1 : f.ComboBox100.Text = pr
+        Assert.Equal({"ТП-10", "П1", "П2"}, f.DataGridView2.Rows.Cast(Of DataGridViewRow).Select(Function(x) CStr(x.Cells(0).Value)))
+    End Sub
 End Class
