@@ -500,4 +500,21 @@ Public Class БазаДанныхTests
             AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
         End Try
     End Sub
+
+    ' Boxes ticked on an edited pole are saved in its Оборудование field, a digit per box: the first gives "1", the sixth "5".
+    <Fact>
+    Public Sub ФлагиОпорыСохраняются()
+        Dim own = База(П1, О1)
+        Dim f = Опора(own)
+        Try
+            f.CheckBox100.Checked = True : f.CheckBox105.Checked = True
+            Dim t = Отвечать()
+            f.ToolStripButton14.PerformClick()
+            t.Stop()
+            Assert.Equal("15", Значение(own, "SELECT Оборудование FROM Опора WHERE Номер = 1"))
+            f.Close()
+        Finally
+            AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
+        End Try
+    End Sub
 End Class
