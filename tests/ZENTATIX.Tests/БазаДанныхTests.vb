@@ -517,4 +517,19 @@ Public Class БазаДанныхTests
             AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
         End Try
     End Sub
+    ' A pole's stored Оборудование digits tick their boxes when the pole is chosen: "15" the first and the sixth.
+    <Fact>
+    Public Sub ФлагиОпорыЧитаются()
+        Form1Из(База(П1, О1, "UPDATE Опора SET Оборудование = '15'"))
+        Try
+            Dim f = ZENTATIX.My.MyProject.Forms.База_данных
+            f.Show()
+            f.ListBox1.SelectedIndex = 0
+            f.ListBox3.SelectedItem = "О1"
+            Assert.Equal({True, False, True}, {f.CheckBox100.Checked, f.CheckBox101.Checked, f.CheckBox105.Checked})
+            f.Close()
+        Finally
+            AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
+        End Try
+    End Sub
 End Class
