@@ -532,4 +532,22 @@ Public Class БазаДанныхTests
             AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
         End Try
     End Sub
+    ' The first project added to a base without projects is selected in the list after the save.
+    <Fact>
+    Public Sub ПервыйПроектДобавляется()
+        Form1Из(База())
+        Try
+            Dim f = ZENTATIX.My.MyProject.Forms.База_данных
+            f.Show()
+            f.ToolStripButton20.PerformClick()
+            f.TextBox9.Text = "П2"
+            Dim t = Отвечать()
+            f.ToolStripButton19.PerformClick()
+            t.Stop()
+            Assert.Equal("П2!", f.ListBox1.SelectedItem)
+            f.Close()
+        Finally
+            AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
+        End Try
+    End Sub
 End Class
