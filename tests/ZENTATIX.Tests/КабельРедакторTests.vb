@@ -293,4 +293,24 @@ Public Class КабельРедакторTests
             End Using
         Next
     End Sub
+
+    ' ОБНОВИТЬ of a block numbered 5.2 in the drawing (unnumbered when the route was read) puts its row between 5.1 and 5.3.
+    <Fact>
+    Public Sub UpdatedElementKeepsTheNumberOrder()
+        Dim h As New List(Of String)
+        Dim d = Трасса(h, "Кабельная линия")
+        d.HandleToObject(h(0)).GetAttributes()(0).TextString = "5.1"
+        d.HandleToObject(h(1)).GetAttributes()(0).TextString = "Б"
+        d.HandleToObject(h(2)).GetAttributes()(0).TextString = "5.3"
+        Dim f = Редактор()
+        Answer("OK", 1)
+        f.ToolStripButton1.PerformClick()
+        d.HandleToObject(h(1)).GetAttributes()(0).TextString = "5.2"
+        f.DataGridView4.CurrentCell = f.DataGridView4.Item(21, 0)
+        Answer("Yes", 1)
+        GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.DataGridView4, {New DataGridViewCellEventArgs(21, 0)})
+        Assert.Equal({"5.1", "5.2", "5.3"}, From r As DataGridViewRow In f.DataGridView1.Rows Select CStr(r.Cells(3).Value))
+        f.Hide()
+        Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", Nothing)
+    End Sub
 End Class
