@@ -187,4 +187,20 @@ Public Class РедакторTests
             r.Hide()
         End Using
     End Sub
+
+    ' With "Все" lines chosen, the specification's list ticks every wire part of the ticked poles, those of later poles too.
+    <Fact>
+    Public Sub СписокПроводовОтмеченВесь()
+        Using New Отвечать()
+            Dim r = Загрузить()
+            For i = 0 To 2 : r.DataGridView1(9, i).Value = If(i = 0, "A;B", "C;D") : Next
+            r.ToolStripButton20.PerformClick()
+            Assert.Equal("Все", r.ToolStripComboBox1.Text)
+            r.stroka1 = 39 ' no brand has a "10]" entry, so no specification dialog opens
+            r.ToolStripMenuItem33.PerformClick()
+            Dim s = ZENTATIX.My.MyProject.Forms.Редактор_спецификация, отмечены = s.CheckedListBox1.CheckedItems.Cast(Of String).ToArray()
+            s.Dispose() ' never shown, so the windows' disposal would leave its hidden rows to the next test
+            Assert.Equal({"A", "B", "C", "D"}, отмечены)
+        End Using
+    End Sub
 End Class
