@@ -162,4 +162,18 @@ Public Class Form2СпецификацияTests
         f.DataGridView60(1, 0).Value = "1"
         Assert.Equal("4.1|Разрядник РДИП|3", List(f).Last)
     End Sub
+
+    ' A project added after a wire's flags were saved: the first catalogue row of that wire has no flag for it and
+    ' counts as not flagged; the later row of the same wire flagged for the project gives the list its wire.
+    <Fact>
+    Public Sub WireFlaggedOnLaterCatalogueRowIsListed()
+        Dim f = Project("5"), ds = ZENTATIX.My.MyProject.Forms.Form1.Database1DataSet1
+        ds.Проект.Clear() : ds.Провода_Ункомтех.Clear()
+        Row(ds.Проект, "1", "ТП-4", "2", "Типовой проект", "3", "ВЛИ 0,4кВ")
+        Row(ds.Проект, "1", "ТП-5", "2", "Типовой проект", "3", "ВЛИ 0,4кВ")
+        For Each flags In {"1", "0^1"}
+            Row(ds.Провода_Ункомтех, "1", "СИП-2", "2", "3х50", "4", "600", "5", "Провод самонесущий", "10", flags)
+        Next
+        Assert.Equal("1.1|СИП-2 3х50|210", List(f)(1))
+    End Sub
 End Class
