@@ -180,17 +180,7 @@ Partial Public Class Form2
                         End If
                     End If
                 Catch ex As Exception
-                    Try
-                        thread1.Abort()
-                    Catch ex2 As Exception
-
-                    End Try
-                    oBook.Close(False)
-                    oExcel.Visible = True
-                    If ttt = 1 Then
-                        oExcel.Quit()
-                    End If
-                    MsgBox("Программа не может СОХРАНИТЬ СПЕЦИФИКАЦИЮ!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                    SpecificationNotSaved(oBook, oExcel, ttt)
                 End Try
 
             End If
@@ -300,17 +290,7 @@ Partial Public Class Form2
                         End If
                     End If
                 Catch ex As Exception
-                    Try
-                        thread1.Abort()
-                    Catch ex2 As Exception
-
-                    End Try
-                    oBook.Close(False)
-                    oExcel.Visible = True
-                    If ttt = 1 Then
-                        oExcel.Quit()
-                    End If
-                    MsgBox("Программа не может СОХРАНИТЬ СПЕЦИФИКАЦИЮ!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                    SpecificationNotSaved(oBook, oExcel, ttt)
                 End Try
             End If
 
@@ -433,17 +413,7 @@ Partial Public Class Form2
                         End If
                     End If
                 Catch ex As Exception
-                    Try
-                        thread1.Abort()
-                    Catch ex2 As Exception
-
-                    End Try
-                    oBook.Close(False)
-                    oExcel.Visible = True
-                    If ttt = 1 Then
-                        oExcel.Quit()
-                    End If
-                    MsgBox("Программа не может СОХРАНИТЬ СПЕЦИФИКАЦИЮ!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                    SpecificationNotSaved(oBook, oExcel, ttt)
                 End Try
 
 
@@ -462,5 +432,21 @@ Partial Public Class Form2
         Catch ex As Exception
 
         End Try
+    End Sub
+
+    ' A failed save: the status thread stops, the workbook closes unsaved, Excel shows again and is
+    ' quit when this export started it (ttt = 1), and the user is told.
+    Private Sub SpecificationNotSaved(oBook As Object, oExcel As Object, ttt As Integer)
+        Try
+            thread1.Abort()
+        Catch ex As Exception
+
+        End Try
+        oBook.Close(False)
+        oExcel.Visible = True
+        If ttt = 1 Then
+            oExcel.Quit()
+        End If
+        MsgBox("Программа не может СОХРАНИТЬ СПЕЦИФИКАЦИЮ!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
     End Sub
 End Class
