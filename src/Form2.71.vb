@@ -246,23 +246,7 @@ Partial Public Class Form2
                             ' type split by "\P", 2 the project, 6 the line kind, 7 a '*'-joined
                             ' pair and 14 the crossings.
                             Autideintif = attributes(1).TextString 'Номер опоры
-                            Try
-                                ' Each \W width code is cut from its start up to the next ';'
-                                ' after it, or up to the next '}' when no ';' follows. If a cut
-                                ' fails, the text is left as far as the loop got.
-                                Do While Autideintif.Contains("\W")
-                                    Dim start As Integer = Autideintif.IndexOf("\W")
-                                    Dim [end] As Integer
-                                    If Autideintif.IndexOf(";", start) >= 0 Then
-                                        [end] = Autideintif.IndexOf(";", start)
-                                    Else
-                                        [end] = Autideintif.IndexOf("}", start)
-                                    End If
-                                    Autideintif = Autideintif.Remove(start, [end] - start + 1)
-                                Loop
-                            Catch xx As Exception
-
-                            End Try
+                            Autideintif = БезКодовШирины(Autideintif)
                             ' Only the text before the first "\P" paragraph break is kept as the
                             ' pole number, and "{\L" underline codes and braces are dropped. A
                             ' label without "\P" makes Remove throw, which ends the whole scan
@@ -897,20 +881,7 @@ Partial Public Class Form2
 
                                 ' As in the start-pole pass, \W width codes are stripped here
                                 ' before the number is extracted.
-                                Try
-                                    Do While Autideintif.Contains("\W")
-                                        Dim start As Integer = Autideintif.IndexOf("\W")
-                                        Dim [end] As Integer
-                                        If Autideintif.IndexOf(";", start) >= 0 Then
-                                            [end] = Autideintif.IndexOf(";", start)
-                                        Else
-                                            [end] = Autideintif.IndexOf("}", start)
-                                        End If
-                                        Autideintif = Autideintif.Remove(start, [end] - start + 1)
-                                    Loop
-                                Catch xx As Exception
-
-                                End Try
+                                Autideintif = БезКодовШирины(Autideintif)
                                 Autideintif = Autideintif.Remove(Autideintif.IndexOf("\P"), Autideintif.Length - Autideintif.IndexOf("\P")).Replace("{\L", "").Replace("}", "")
 
                                 If Form1.progIDstr = "NanoCAD.Application" Or Form1.progIDstr = "BricscadApp.AcadApplication" Then Autideintif = Autideintif.Replace("%%U", "")
@@ -1040,4 +1011,23 @@ Partial Public Class Form2
         ToolStripTextBox1.Visible = False
     End Sub
 
+    ' Each \W width code is cut from its start up to the next ';' after it, or up to the next '}'
+    ' when no ';' follows. If a cut fails, the text is left as far as the loop got.
+    Private Function БезКодовШирины(Autideintif As String) As String
+        Try
+            Do While Autideintif.Contains("\W")
+                Dim start As Integer = Autideintif.IndexOf("\W")
+                Dim [end] As Integer
+                If Autideintif.IndexOf(";", start) >= 0 Then
+                    [end] = Autideintif.IndexOf(";", start)
+                Else
+                    [end] = Autideintif.IndexOf("}", start)
+                End If
+                Autideintif = Autideintif.Remove(start, [end] - start + 1)
+            Loop
+        Catch xx As Exception
+
+        End Try
+        Return Autideintif
+    End Function
 End Class
