@@ -92,14 +92,7 @@ Public Class Form40Tests
         Directory.CreateDirectory(dir)
         File.WriteAllLines(Path.Combine(dir, "A.dwg"), {"ZENTATIX-CAD 1"})
         ZENTATIX.My.MyProject.Forms.Form10.put = dir & "\"
-        Dim f = Open({"Лист1|Чертеж|План|1|1|-|Ш|Т|1|П|A.dwg|"})
-        f.ToolStripMenuItem27.PerformClick()
-        f.DataGridView1.Rows(0).Cells("Принтер").Value = "DWG To PDF"
-        answered.Clear()
-        Dim t = AnswerYes()
-        f.ToolStripButton7.PerformClick()
-        t.Stop()
-        f.Close()
+        PrintOneSheet()
         Assert.Equal(2, answered.Count)
         Assert.Equal({"A - Лист1.pdf"}, Directory.GetFiles(Path.Combine(dir, "PDF")).Select(Function(p) Path.GetFileName(p)).ToArray())
     End Sub
@@ -120,6 +113,12 @@ Public Class Form40Tests
     <Fact>
     Public Sub MissingDrawingIsReported()
         ZENTATIX.My.MyProject.Forms.Form10.put = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "f40" & Guid.NewGuid().ToString("N"))).FullName & "\"
+        PrintOneSheet()
+        Assert.Equal({"Сообщение", "Ошибка"}, answered.ToArray())
+    End Sub
+
+    ' Prints the one sheet of A.dwg (in Form10.put) to PDF, answering Yes to each message; answered holds their titles.
+    Private Shared Sub PrintOneSheet()
         Dim f = Open({"Лист1|Чертеж|План|1|1|-|Ш|Т|1|П|A.dwg|"})
         f.ToolStripMenuItem27.PerformClick()
         f.DataGridView1.Rows(0).Cells("Принтер").Value = "DWG To PDF"
@@ -128,7 +127,6 @@ Public Class Form40Tests
         f.ToolStripButton7.PerformClick()
         t.Stop()
         f.Close()
-        Assert.Equal({"Сообщение", "Ошибка"}, answered.ToArray())
     End Sub
 
     Private Shared answered As New List(Of String)

@@ -27,6 +27,13 @@ Public Class СовместнаяTests
         Return o
     End Function
 
+    ' Points the program at a fresh copy of the shipped Database1.sdf; the caller's Finally sets DataDirectory back.
+    Private Shared Sub КопияБазы()
+        Dim dir = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Database1.sdf"), Path.Combine(dir, "Database1.sdf"))
+        AppDomain.CurrentDomain.SetData("DataDirectory", dir)
+    End Sub
+
     ' Clicks the buttons named (default "Yes") of the next message boxes or dialogs, times windows closed by a click.
     Private Shared Sub Answer(Optional names As String = "Yes|Да", Optional times As Integer = 1)
         Dim q = "search --onlyvisible --name ^(" & names & ")$"
@@ -334,9 +341,7 @@ Public Class СовместнаяTests
     ' A new position saved in Инфо is in the catalogue after a new Fill.
     <Fact>
     Public Sub NewCataloguePositionIsSaved()
-        Dim dir = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
-        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Database1.sdf"), Path.Combine(dir, "Database1.sdf"))
-        AppDomain.CurrentDomain.SetData("DataDirectory", dir)
+        КопияБазы()
         Try
             Dim f1 = ZENTATIX.My.MyProject.Forms.Form1
             f1.Show() : f1.Hide()
@@ -398,9 +403,7 @@ Public Class СовместнаяTests
     End Sub
     ' Инфо's save on a copy of the catalogue database, with these rows (id, then column: value) in the table first.
     Private Shared Sub InfoSave(table As String, rows As Object()(), fill As Action(Of ZENTATIX.Инфо), check As Action(Of ZENTATIX.Database1DataSet1))
-        Dim dir = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
-        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Database1.sdf"), Path.Combine(dir, "Database1.sdf"))
-        AppDomain.CurrentDomain.SetData("DataDirectory", dir)
+        КопияБазы()
         Try
             Dim f1 = ZENTATIX.My.MyProject.Forms.Form1
             f1.Show() : f1.Hide()
@@ -487,9 +490,7 @@ Public Class СовместнаяTests
     ' in Form200's project list.
     <Fact>
     Public Sub SupportWithoutProjectKeepsProjectList()
-        Dim dir = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
-        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Database1.sdf"), Path.Combine(dir, "Database1.sdf"))
-        AppDomain.CurrentDomain.SetData("DataDirectory", dir)
+        КопияБазы()
         Try
             Dim ds As New ZENTATIX.Database1DataSet1
             ds.Проект.Rows.Add(1, "ТП-10")
