@@ -49,11 +49,10 @@ Partial Public Class Редактор_БАЗЫ
 
                 If DataGridView40.RowCount <> 0 Then
                     For i As Integer = 0 To DataGridView40.RowCount - 1
-                        ' A match needs grade (column 2) and maker (column 12) to agree. When both
-                        ' cells hold strings, + joins them, so "СВ110-5" with "М" compares as
-                        ' "СВ110-5М". In the second grid the label goes to column 1 and the value
-                        ' to column 0.
-                        If DataGridView4(2, e.RowIndex).Value + DataGridView4(12, e.RowIndex).Value = DataGridView40(2, i).Value + DataGridView40(12, i).Value Then
+                        ' A match needs grade (column 2) and maker (column 12) to agree. Each
+                        ' column is compared on its own. In the second grid the label goes to
+                        ' column 1 and the value to column 0.
+                        If РавныЗначения(DataGridView4(2, e.RowIndex).Value, DataGridView40(2, i).Value) AndAlso РавныЗначения(DataGridView4(12, e.RowIndex).Value, DataGridView40(12, i).Value) Then
                             Редактор_БАЗЫ_Info.DataGridView2(1, 0).Value = "Марка стойки"
                             Редактор_БАЗЫ_Info.DataGridView2(0, 0).Value = DataGridView40(2, i).Value
                             Редактор_БАЗЫ_Info.DataGridView2(1, 1).Value = "Описание стойки"
@@ -77,9 +76,9 @@ Partial Public Class Редактор_БАЗЫ
                             Редактор_БАЗЫ_Info.DataGridView2(1, 10).Value = "ГОСТ"
                             Редактор_БАЗЫ_Info.DataGridView2(0, 10).Value = DataGridView40(13, i).Value
                             ' This inner Try lets the window still widen if a comparison throws,
-                            ' but rows after the failing one stay unmarked.
-                            Try
-                                For d As Integer = 0 To 10
+                            ' and only the row that failed stays unmarked.
+                            For d As Integer = 0 To 10
+                                Try
                                     ' Row d holds the same property in both grids because both
                                     ' were filled in the same order. Column 2 of the first grid
                                     ' takes the equal or unequal icon.
@@ -90,9 +89,9 @@ Partial Public Class Редактор_БАЗЫ
                                         Редактор_БАЗЫ_Info.DataGridView1(1, d).Style.ForeColor = Color.Red
                                         Редактор_БАЗЫ_Info.DataGridView2(0, d).Style.ForeColor = Color.Red
                                     End If
-                                Next
-                            Catch ex As Exception
-                            End Try
+                                Catch ex As Exception
+                                End Try
+                            Next
 
                             Редактор_БАЗЫ_Info.DataGridView1.Columns(2).Visible = True
                             Редактор_БАЗЫ_Info.SplitContainer1.Panel2Collapsed = False
