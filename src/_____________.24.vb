@@ -4,8 +4,8 @@ Partial Public Class Редактор_БАЗЫ
 
     ''' <summary>
     ''' Column 15 opens the comparison window. Column 16 adds the pole to the local table, but only
-    ''' for rows tagged "2". Any exception is swallowed, and the toolbar is restored at the end
-    ''' whichever column was clicked.
+    ''' for rows tagged "2". A failure to add or save the pole is reported, any other exception is
+    ''' swallowed, and the toolbar is restored at the end whichever column was clicked.
     ''' </summary>
     Private Sub DataGridView40_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView40.CellClick
         Try
@@ -176,9 +176,9 @@ Partial Public Class Редактор_БАЗЫ
 
                                 End Try
                                 z11 = z11 + 1                   'прибавляем к номеру последнего ключа  +1, для заполнения нового
-                                ' y11 is set as soon as the key is computed. From then on, the
-                                ' save and the marker refresh at 196 run even if building the row
-                                ' fails later.
+                                ' y11 is set as soon as the key is computed. If building the row
+                                ' fails later, the error is reported and neither the save nor the
+                                ' toast runs.
                                 y11 = 1
                             Else
                                 z11 = z11 + 1                   'прибавляем к номеру последнего ключа  +1, для заполнения нового
@@ -214,12 +214,18 @@ Partial Public Class Редактор_БАЗЫ
                             DataGridView40.Item(0, f11).Style.ForeColor = Color.Black
                             DataGridView40.Item(12, f11).Style.ForeColor = Color.Black
                         Catch ex As Exception
-
+                            MsgBox(ex.Message, MsgBoxStyle.Critical + TopMostMsg, "Сообщение")
+                            Throw
                         End Try
                         If y11 = 1 Then         '//если произошла добавка, то запускаем обновление листа БД
                             DataGridView4.Update()
 
-                            Стойка_ж_бTableAdapter.Update(Database1DataSet1._Стойка_ж_б)
+                            Try
+                                Стойка_ж_бTableAdapter.Update(Database1DataSet1._Стойка_ж_б)
+                            Catch ex As Exception
+                                MsgBox("Ошибка сохранения стоек: " & ex.Message, MsgBoxStyle.Critical + TopMostMsg, "Сообщение")
+                                Throw
+                            End Try
                             Database1DataSet1._Стойка_ж_б.AcceptChanges()                 '//подтверждаем изменения
 
                             Try
