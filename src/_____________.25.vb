@@ -46,7 +46,7 @@ Partial Public Class Редактор_БАЗЫ
                     Dim znach_IZ() As String = DataGridView5.Item(10, e.RowIndex).Value.ToString.Split("^")
                     ' When the two lists have different counts, no text is built and the tooltip
                     ' reports that the properties are not filled.
-                    If name_IZ.Length = znach_IZ.Length Then
+                    If name_IZ.Length = znach_IZ.Length AndAlso (name_IZ.Length > 1 OrElse name_IZ(0) <> "" OrElse znach_IZ(0) <> "") Then
                         For i = 0 To name_IZ.Length - 1
                             name_IZM = name_IZM + name_IZ(i) + " - " + znach_IZ(i) + vbCr
                         Next
@@ -113,7 +113,7 @@ Partial Public Class Редактор_БАЗЫ
 
                 End Try
                 Редактор_БАЗЫ_Info.DataGridView1.Item(0, 15).Value = "Наименование по СТО"
-                Редактор_БАЗЫ_Info.DataGridView1.Item(1, 15).Value = DataGridView5.Item(19, e.RowIndex).Value.ToString.Replace("^", " - ")
+                Редактор_БАЗЫ_Info.DataGridView1.Item(1, 15).Value = Convert.ToString(DataGridView5.Item(19, e.RowIndex).Value).Replace("^", " - ")
                 Редактор_БАЗЫ_Info.DataGridView1.Item(0, 16).Value = "Позиция заменена на:"
                 Редактор_БАЗЫ_Info.DataGridView1.Item(1, 16).Value = DataGridView5.Item(20, e.RowIndex).Value
                 Редактор_БАЗЫ_Info.DataGridView1.Item(0, 17).Value = "Если комплект, то состав"
@@ -157,7 +157,7 @@ Partial Public Class Редактор_БАЗЫ
                                 Dim name_IZM As String = ""
                                 Dim name_IZ() As String = DataGridView50.Item(9, i).Value.ToString.Split("^")
                                 Dim znach_IZ() As String = DataGridView50.Item(10, i).Value.ToString.Split("^")
-                                If name_IZ.Length = znach_IZ.Length Then
+                                If name_IZ.Length = znach_IZ.Length AndAlso (name_IZ.Length > 1 OrElse name_IZ(0) <> "" OrElse znach_IZ(0) <> "") Then
                                     ' Uses i2 so that the outer row index i keeps pointing at the
                                     ' matched row. The pairing rule is the same as for the
                                     ' selected row.
@@ -224,7 +224,7 @@ Partial Public Class Редактор_БАЗЫ
 
                             End Try
                             Редактор_БАЗЫ_Info.DataGridView2.Item(1, 15).Value = "Наименование по СТО"
-                            Редактор_БАЗЫ_Info.DataGridView2.Item(0, 15).Value = DataGridView50.Item(19, i).Value.ToString.Replace("^", " - ")
+                            Редактор_БАЗЫ_Info.DataGridView2.Item(0, 15).Value = Convert.ToString(DataGridView50.Item(19, i).Value).Replace("^", " - ")
                             Редактор_БАЗЫ_Info.DataGridView2.Item(1, 16).Value = "Позиция заменена на:"
                             Редактор_БАЗЫ_Info.DataGridView2.Item(0, 16).Value = DataGridView50.Item(20, i).Value
                             Редактор_БАЗЫ_Info.DataGridView2.Item(1, 17).Value = "Если комплект, то состав"
