@@ -95,7 +95,12 @@ Partial Public Class Редактор_БАЗЫ
             ' either case.
             If iddd = 1 Then
                 DataGridView4.Update()
-                Стойка_ж_бTableAdapter.Update(Database1DataSet1._Стойка_ж_б)
+                Try
+                    Стойка_ж_бTableAdapter.Update(Database1DataSet1._Стойка_ж_б)
+                Catch ex As Exception
+                    MsgBox("Ошибка сохранения стоек: " & ex.Message, MsgBoxStyle.Critical + TopMostMsg, "Сообщение")
+                    Throw
+                End Try
                 Database1DataSet1._Стойка_ж_б.AcceptChanges()
                 Try
                     For g = 0 To DataGridView4.RowCount - 1
@@ -260,7 +265,12 @@ Partial Public Class Редактор_БАЗЫ
             Next
             If iddd = 1 Then
                 DataGridView5.Update()
-                КаталогTableAdapter.Update(Database1DataSet1.Каталог)
+                Try
+                    КаталогTableAdapter.Update(Database1DataSet1.Каталог)
+                Catch ex As Exception
+                    MsgBox("Ошибка сохранения каталога: " & ex.Message, MsgBoxStyle.Critical + TopMostMsg, "Сообщение")
+                    Throw
+                End Try
                 Database1DataSet1.Каталог.AcceptChanges()
                 Try
                     For g = 0 To DataGridView5.RowCount - 1
