@@ -411,7 +411,7 @@ Partial Public Class Кабель_Расчет
                                                     ' d11 ≈ 6.083, d22 ≈ 4.123, p ≈ 10.103, s = 5, so h
                                                     ' = 1.
                                                     p = (Dmin + d11 + d22) / 2
-                                                    s = Math.Sqrt(p * (p - Dmin) * (p - d11) * (p - d22))
+                                                    s = Math.Sqrt(Math.Max(0.0, p * (p - Dmin) * (p - d11) * (p - d22)))
                                                     h = ((2 * s) / Dmin)
 
                                                     ' A pipe matches when its offset, less 0.001, is
@@ -419,7 +419,7 @@ Partial Public Class Кабель_Расчет
                                                     ' must also be shorter than the segment, so pipes
                                                     ' beyond either end are rejected. A zero-length
                                                     ' segment rejects every pipe.
-                                                    If Format(h - 0.001, "0.000") <= Format(CDbl(dynBlockProperties(24).value), "0.000") And Dmin > d11 And Dmin > d22 Then
+                                                    If Math.Round(h - 0.001, 3) <= Math.Round(CDbl(dynBlockProperties(24).value), 3) And Dmin > d11 And Dmin > d22 Then
 
                                                         If kolvostyk = 0 Then
                                                             btih = MASSIV(f, 5)
