@@ -271,13 +271,11 @@ Partial Class Кабель_Расчет
                                         Else
                                             zd = ""
                                         End If
-                                        ' The text before '#' must contain a '^'. Otherwise
-                                        ' elem(1) throws, the outer Catch takes over, and this
-                                        ' row's remaining cells, including the pipe lists, stay
-                                        ' unset.
+                                        ' The text before '#' is split at '^'. Without a '^'
+                                        ' zd1 stays empty.
                                         Dim elem As String() = zd.Split("^")
                                         zd = elem(0)
-                                        zd1 = elem(1)
+                                        If elem.Length > 1 Then zd1 = elem(1)
                                         DataGridView2(18, DataGridView2.RowCount - 1).Value = Dn
                                         DataGridView2(24, DataGridView2.RowCount - 1).Value = zd
                                         DataGridView2(25, DataGridView2.RowCount - 1).Value = zd1
@@ -415,7 +413,7 @@ Partial Class Кабель_Расчет
                                                         ' dynamic property 24 and the pipe is closer to each
                                                         ' end than the run is long. The second rule drops
                                                         ' points lying beyond either end of the run.
-                                                        If Format(Visota - 0.001, "0.000") <= Format(CDbl(EntBlkRef(24).value), "0.000") And KABEL > KABEL1 And KABEL > KABEL2 Then
+                                                        If Math.Round(Visota - 0.001, 3, MidpointRounding.AwayFromZero) <= Math.Round(CDbl(EntBlkRef(24).value), 3, MidpointRounding.AwayFromZero) And KABEL > KABEL1 And KABEL > KABEL2 Then
                                                             If kolor1 = 0 Then
                                                                 strLength = MASSIV_XY(r, 5)
                                                             Else : strLength = strLength + ";" + MASSIV_XY(r, 5)
