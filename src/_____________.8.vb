@@ -258,11 +258,11 @@ Partial Public Class Кабель_Расчет
                                 ' gives "12". It must equal the field text exactly.
                                 otr = DataGridView2(14, i).Value.ToString.Remove(0, DataGridView2(14, i).Value.ToString.IndexOf(o(0)))
                             End If
-                            If otr = TextBox49.Text Then
+                            If TextBox49.Text <> "" And otr = TextBox49.Text Then
                                 tR = CInt(DataGridView2.Item(3, i).Value)
                                 sob1 = 1
                             End If
-                            If otr = TextBox50.Text Then
+                            If TextBox50.Text <> "" And otr = TextBox50.Text Then
                                 tK = CInt(DataGridView2.Item(3, i).Value)
                                 Message11 = CStr(DataGridView2.Item(2, i).Value)
                                 sob2 = 1
@@ -703,7 +703,7 @@ Partial Public Class Кабель_Расчет
             End If
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, vbCritical + vbSystemModal, "Ошибка")
         End Try
 Konec:
         ProgressBar1.Visible = False
