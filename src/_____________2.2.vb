@@ -78,8 +78,9 @@ Partial Public Class Кабель_проект2
                                     DataGridView3.Rows.Add()
                                     DataGridView3.Item(1, DataGridView3.RowCount - 1).Value = cepi(q * vr)
                                     ' VARIAN is 0 here when variants were loaded. With no variants
-                                    ' it still holds the value from the previously shown line.
-                                    If cepi(q * vr + 1 + VARIAN) = "1" Then
+                                    ' it still holds the value from the previously shown line, so
+                                    ' no flag is read and the box stays unchecked.
+                                    If DataGridView2.RowCount > 0 AndAlso cepi(q * vr + 1 + VARIAN) = "1" Then
                                         DataGridView3.Item(3, DataGridView3.RowCount - 1).Value = True
                                     Else
                                         DataGridView3.Item(3, DataGridView3.RowCount - 1).Value = False
