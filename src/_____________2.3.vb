@@ -8,9 +8,10 @@ Partial Public Class Кабель_проект2
     Private Sub ToolStripMenuItem7_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem7.Click
         Try
             ' Column 1 of the current row holds the specification name. If no cell is current,
-            ' this throws and the outer Catch ends the whole handler silently, with no message and
+            ' this throws and the outer Catch ends the whole handler with an error message and
             ' no toast.
             Dim Texttt As String = DataGridView4.Item(1, DataGridView4.CurrentCell.RowIndex).Value
+            Dim opened As Boolean = False
             ' The row index picks the category. Row 0 is "Открытая траншея", rows 1 and 2 are both
             ' "Коммуникация", row 3 is "Дорога", row 4 is "Закрытый переход" and row 5 is
             ' "Металлоконструкции". Any other row opens nothing.
@@ -41,6 +42,7 @@ Partial Public Class Кабель_проект2
                             Редактор_траншеи.TabControl100.SelectedIndex = 0
                             Редактор_траншеи.TabControl101.SelectedIndex = 0
                             Редактор_траншеи.ComboBox1.Text = Texttt
+                            opened = True
                         Catch ex As Exception
 
                         End Try
@@ -69,6 +71,7 @@ Partial Public Class Кабель_проект2
                             Редактор_траншеи.ComboBox1T.Text = Texttt
                             Редактор_траншеи.TabControl100.SelectedIndex = 0
                             Редактор_траншеи.TabControl101.SelectedIndex = 1
+                            opened = True
                         Catch ex As Exception
 
                         End Try
@@ -95,6 +98,7 @@ Partial Public Class Кабель_проект2
                             Редактор_траншеи.ComboBox1T.Text = Texttt
                             Редактор_траншеи.TabControl100.SelectedIndex = 0
                             Редактор_траншеи.TabControl101.SelectedIndex = 1
+                            opened = True
                         Catch ex As Exception
 
                         End Try
@@ -121,6 +125,7 @@ Partial Public Class Кабель_проект2
                             Редактор_траншеи.ComboBox1D.Text = Texttt
                             Редактор_траншеи.TabControl100.SelectedIndex = 0
                             Редактор_траншеи.TabControl101.SelectedIndex = 2
+                            opened = True
                         Catch ex As Exception
 
                         End Try
@@ -147,6 +152,7 @@ Partial Public Class Кабель_проект2
                             Редактор_траншеи.ComboBox1G.Text = Texttt
                             Редактор_траншеи.TabControl100.SelectedIndex = 0
                             Редактор_траншеи.TabControl101.SelectedIndex = 3
+                            opened = True
                         Catch ex As Exception
 
                         End Try
@@ -173,6 +179,7 @@ Partial Public Class Кабель_проект2
                             Редактор_траншеи.ComboBox1M.Text = Texttt
                             Редактор_траншеи.TabControl100.SelectedIndex = 0
                             Редактор_траншеи.TabControl101.SelectedIndex = 4
+                            opened = True
                         Catch ex As Exception
 
                         End Try
@@ -181,20 +188,22 @@ Partial Public Class Кабель_проект2
                     End If
                 End If
             End If
-            ' This runs after every pass that reaches it, including the message-box branches and
-            ' rows above 5.
-            Try
-                ' Random.Next returns the lower bound when both bounds are equal, so this always
-                ' passes 2000, and the height below is always 100. If rng is Nothing, the inner
-                ' Catch hides the error and no toast appears.
-                Dim ngn As New ToastForm(rng.Next(2000, 2000), "Команда выполнена успешно!!!")
-                ngn.Height = rng.Next(100, 100)
-                ngn.Show()
-            Catch ex As Exception
+            ' This runs only after one of the editor branches above has finished opening the
+            ' editor.
+            If opened Then
+                Try
+                    ' Random.Next returns the lower bound when both bounds are equal, so this
+                    ' always passes 2000, and the height below is always 100. If rng is Nothing,
+                    ' the inner Catch hides the error and no toast appears.
+                    Dim ngn As New ToastForm(rng.Next(2000, 2000), "Команда выполнена успешно!!!")
+                    ngn.Height = rng.Next(100, 100)
+                    ngn.Show()
+                Catch ex As Exception
 
-            End Try
+                End Try
+            End If
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.SystemModal + MsgBoxStyle.Critical, "Сообщение")
         End Try
     End Sub
 
@@ -214,7 +223,7 @@ Partial Public Class Кабель_проект2
                     ' row is not added.
                     Dim dd1 As Integer = 0
                     If ToolStripComboBox1.Text <> "!Все" Then 'И ВСЕХ ТИПОВ
-                        If Первоначальная_База.DataGridView7.Item(5, gin).Value <> ToolStripComboBox1.Text Then
+                        If "" & Первоначальная_База.DataGridView7.Item(5, gin).Value <> ToolStripComboBox1.Text Then
                             dd1 = 1
                         End If
                     End If
@@ -222,11 +231,11 @@ Partial Public Class Кабель_проект2
                     If ToolStripComboBox2.Text <> "!Все" Then
                         ' This choice keeps only rows whose maker cell is empty.
                         If ToolStripComboBox2.Text = "!Производитель отсутствует" Then
-                            If Первоначальная_База.DataGridView7.Item(4, gin).Value <> "" Then
+                            If "" & Первоначальная_База.DataGridView7.Item(4, gin).Value <> "" Then
                                 dd1 = 1
                             End If
                         Else
-                            If Первоначальная_База.DataGridView7.Item(4, gin).Value <> ToolStripComboBox2.Text Then
+                            If "" & Первоначальная_База.DataGridView7.Item(4, gin).Value <> ToolStripComboBox2.Text Then
                                 dd1 = 1
                             End If
                         End If
@@ -234,22 +243,23 @@ Partial Public Class Кабель_проект2
                     End If
 
                     If ToolStripComboBox3.Text <> "!Все" Then 'И ВСЕХ МАРОК
-                        If Первоначальная_База.DataGridView7.Item(7, gin).Value <> ToolStripComboBox3.Text Then
+                        If "" & Первоначальная_База.DataGridView7.Item(7, gin).Value <> ToolStripComboBox3.Text Then
                             dd1 = 1
                         End If
                     End If
 
-                    ' An exception on any row stops the loop, leaving only the items added before
-                    ' it.
+                    ' An exception on any row stops the loop; the list is then emptied and a
+                    ' message is shown.
                     If dd1 = 0 Then
                         ' Each item is the name and the maker joined by a space. For example, "A"
                         ' and "B" give "A B"; a row with no maker ends in a trailing space.
-                        ToolStripComboBox4.Items.Add(Первоначальная_База.DataGridView7.Item(1, gin).Value + " " + Первоначальная_База.DataGridView7.Item(4, gin).Value)
+                        ToolStripComboBox4.Items.Add(Первоначальная_База.DataGridView7.Item(1, gin).Value & " " & Первоначальная_База.DataGridView7.Item(4, gin).Value)
                     End If
                 Next
             End If
         Catch ex As Exception
-
+            ToolStripComboBox4.Items.Clear()
+            MsgBox(ex.Message, MsgBoxStyle.SystemModal + MsgBoxStyle.Critical, "Сообщение")
         End Try
     End Sub
 
