@@ -83,44 +83,47 @@ Partial Public Class Первоначальная
             ' opens and closes a closed connection itself on Fill and Update.
             Dim cn As SQLiteConnection = New SQLiteConnection(SQLite_DB)
             cn.Open()
-            Dim SQL As String = "SELECT * FROM Проект"
-            daПроект = New SQLiteDataAdapter(SQL, cn)
-            Dim cb As New SQLiteCommandBuilder(daПроект)
-            ' GetUpdateCommand throws for a table without a primary key. That also skips filling
-            ' every later table in the same Try.
-            daПроект.UpdateCommand = cb.GetUpdateCommand()
-            daПроект.Fill(dsПроект)
-            Первоначальная_База.DataGridView1.DataSource = dsПроект.Tables(0).DefaultView
+            Try
+                Dim SQL As String = "SELECT * FROM Проект"
+                daПроект = New SQLiteDataAdapter(SQL, cn)
+                Dim cb As New SQLiteCommandBuilder(daПроект)
+                ' GetUpdateCommand throws for a table without a primary key. That also skips
+                ' filling every later table in the same Try.
+                daПроект.UpdateCommand = cb.GetUpdateCommand()
+                daПроект.Fill(dsПроект)
+                Первоначальная_База.DataGridView1.DataSource = dsПроект.Tables(0).DefaultView
 
-            SQL = "SELECT * FROM Каталог"
-            daКаталог = New SQLiteDataAdapter(SQL, cn)
-            Dim cb4 As New SQLiteCommandBuilder(daКаталог)
-            daКаталог.UpdateCommand = cb4.GetUpdateCommand()
-            daКаталог.Fill(dsКаталог)
-            Первоначальная_База.DataGridView2.DataSource = dsКаталог.Tables(0).DefaultView
+                SQL = "SELECT * FROM Каталог"
+                daКаталог = New SQLiteDataAdapter(SQL, cn)
+                Dim cb4 As New SQLiteCommandBuilder(daКаталог)
+                daКаталог.UpdateCommand = cb4.GetUpdateCommand()
+                daКаталог.Fill(dsКаталог)
+                Первоначальная_База.DataGridView2.DataSource = dsКаталог.Tables(0).DefaultView
 
-            SQL = "SELECT * FROM Опора"
-            daОпора = New SQLiteDataAdapter(SQL, cn)
-            Dim cb3 As New SQLiteCommandBuilder(daОпора)
-            daОпора.UpdateCommand = cb3.GetUpdateCommand()
-            daОпора.Fill(dsОпора)
-            Первоначальная_База.DataGridView3.DataSource = dsОпора.Tables(0).DefaultView
+                SQL = "SELECT * FROM Опора"
+                daОпора = New SQLiteDataAdapter(SQL, cn)
+                Dim cb3 As New SQLiteCommandBuilder(daОпора)
+                daОпора.UpdateCommand = cb3.GetUpdateCommand()
+                daОпора.Fill(dsОпора)
+                Первоначальная_База.DataGridView3.DataSource = dsОпора.Tables(0).DefaultView
 
-            SQL = "SELECT * FROM Стойка"
-            daСтойка = New SQLiteDataAdapter(SQL, cn)
-            Dim cb5 As New SQLiteCommandBuilder(daСтойка)
-            daСтойка.UpdateCommand = cb5.GetUpdateCommand()
-            daСтойка.Fill(dsСтойка)
-            Первоначальная_База.DataGridView4.DataSource = dsСтойка.Tables(0).DefaultView
+                SQL = "SELECT * FROM Стойка"
+                daСтойка = New SQLiteDataAdapter(SQL, cn)
+                Dim cb5 As New SQLiteCommandBuilder(daСтойка)
+                daСтойка.UpdateCommand = cb5.GetUpdateCommand()
+                daСтойка.Fill(dsСтойка)
+                Первоначальная_База.DataGridView4.DataSource = dsСтойка.Tables(0).DefaultView
 
-            SQL = "SELECT * FROM Провод"
-            daПровод = New SQLiteDataAdapter(SQL, cn)
-            Dim cb2 As New SQLiteCommandBuilder(daПровод)
-            daПровод.UpdateCommand = cb2.GetUpdateCommand()
-            daПровод.Fill(dsПровод)
-            Первоначальная_База.DataGridView5.DataSource = dsПровод.Tables(0).DefaultView
+                SQL = "SELECT * FROM Провод"
+                daПровод = New SQLiteDataAdapter(SQL, cn)
+                Dim cb2 As New SQLiteCommandBuilder(daПровод)
+                daПровод.UpdateCommand = cb2.GetUpdateCommand()
+                daПровод.Fill(dsПровод)
+                Первоначальная_База.DataGridView5.DataSource = dsПровод.Tables(0).DefaultView
 
-            cn.Close()
+            Finally
+                cn.Close()
+            End Try
         Catch ex As Exception
 
         End Try
@@ -312,6 +315,8 @@ Partial Public Class Первоначальная
                             Dim stream As System.IO.Stream = webClient.OpenRead(url)
                             Dim reader As System.IO.StreamReader = New System.IO.StreamReader(stream)
                             Dim result = reader.ReadToEnd
+                            reader.Close()
+                            webClient.Dispose()
                         End If
                     Catch ex As Exception
 
@@ -383,6 +388,7 @@ Partial Public Class Первоначальная
                     Dim stream As System.IO.Stream = webClient.OpenRead(url)
                     Dim reader As System.IO.StreamReader = New System.IO.StreamReader(stream)
                     Dim result = reader.ReadToEnd
+                    reader.Close()
                     If result.Contains("Версия программы_") Then
                         ' The offset 17 is the length of the marker "Версия программы_", so the 8
                         ' characters right after it are taken. If fewer than 8 follow, Substring
@@ -412,10 +418,10 @@ Partial Public Class Первоначальная
                         Dim result2 As String = sr.ReadToEnd()
                         sr.Close()
                         If result2.Contains("Версия программы ZENTATIX_") Then
-                            ' The offset 21 is the length of "Версия программы ZENTATIX_", and 9
+                            ' The offset 26 is the length of "Версия программы ZENTATIX_", and 9
                             ' characters are taken. This is one more than the primary source, so
                             ' the two sources are not interchangeable.
-                            Dim ty As String = result2.Substring(result2.IndexOf("Версия программы ZENTATIX_") + 21, 9)
+                            Dim ty As String = result2.Substring(result2.IndexOf("Версия программы ZENTATIX_") + 26, 9)
                             If ty <> "" Then
                                 If Label6.Text <> ty Then
                                     Label7.Text = "На сайте можно скачать обновление программы!!!"
@@ -434,12 +440,13 @@ Partial Public Class Первоначальная
                         Dim streamа As System.IO.Stream = webClient.OpenRead(urlа)
                         Dim readerа As System.IO.StreamReader = New System.IO.StreamReader(streamа)
                         Dim resultа = readerа.ReadToEnd
+                        readerа.Close()
                         If resultа.Contains("Новое видео ZENTATIX(") Then
-                            ' The offset 16 is the length of "Новое видео ZENTATIX(". The 50 characters
+                            ' The offset 21 is the length of "Новое видео ZENTATIX(". The 50 characters
                             ' after it are copied up to the first ")", so "abc)xyz" yields "abc".
                             ' Fewer than 50 trailing characters throw, and no video notice is
                             ' shown.
-                            Dim br As String = resultа.Substring(resultа.IndexOf("Новое видео ZENTATIX(") + 16, 50)
+                            Dim br As String = resultа.Substring(resultа.IndexOf("Новое видео ZENTATIX(") + 21, 50)
                             Dim br1 As String = ""
                             For ii As Integer = 0 To br.Length - 1
                                 If br.Substring(ii, 1) <> ")" Then
@@ -465,7 +472,7 @@ Partial Public Class Первоначальная
                             Dim result2 As String = sr.ReadToEnd()
                             sr.Close()
                             If result2.Contains("Новое видео ZENTATIX(") Then
-                                Dim br As String = result2.Substring(result2.IndexOf("Новое видео ZENTATIX(") + 16, 50)
+                                Dim br As String = result2.Substring(result2.IndexOf("Новое видео ZENTATIX(") + 21, 50)
                                 Dim br1 As String = ""
                                 For ii As Integer = 0 To br.Length - 1
                                     If br.Substring(ii, 1) <> ")" Then
@@ -484,6 +491,7 @@ Partial Public Class Первоначальная
                     Catch ex As Exception
 
                     End Try
+                    webClient.Dispose()
                 Catch ex As Exception
 
                 End Try
