@@ -1,5 +1,6 @@
 Imports Microsoft.Office.Interop
 Imports System.IO
+Imports System.Collections.Generic
 
 Partial Public Class Изменение_тома
     Inherits System.Windows.Forms.Form
@@ -318,7 +319,28 @@ Partial Public Class Изменение_тома
                                                                                 ' overwritten; counting upward would copy row 0 into
                                                                                 ' every row. Example: rows 3..0 holding A, B, C, D
                                                                                 ' become B, C, D and the new record, and A is
-                                                                                ' dropped. Column 4 is not copied.
+                                                                                ' dropped. Column 4 text is not copied; the signature
+                                                                                ' images are moved down with their rows instead.
+                                                                                Try
+                                                                                    Dim podpisi_sdvig As New List(Of Object)
+                                                                                    For Each r In loc_doc_cad.Layouts.Item(i).Block
+                                                                                        If r.ObjectName = "AcDbRasterImage" AndAlso r.Layer = "Слой_Подписи" Then podpisi_sdvig.Add(r)
+                                                                                    Next
+                                                                                    For Each r In podpisi_sdvig
+                                                                                        Dim r_origin = r.Origin
+                                                                                        If Math.Abs(r_origin(0) - (insertionPoint(0) - 150)) < 0.01 Then
+                                                                                            Dim r_dy As Double = r_origin(1) - insertionPoint(1)
+                                                                                            If Math.Abs(r_dy - 40) < 0.01 Then
+                                                                                                r.Delete()
+                                                                                            ElseIf r_dy > 44.99 And r_dy < 55.01 Then
+                                                                                                r_origin(1) = r_origin(1) - 5
+                                                                                                r.Origin = r_origin
+                                                                                            End If
+                                                                                        End If
+                                                                                    Next
+                                                                                Catch ex As Exception
+
+                                                                                End Try
                                                                                 For stroka = 3 To 1 Step -1
                                                                                     AcadTable.SetText(stroka, 0, AcadTable.GetText(stroka - 1, 0))
                                                                                     AcadTable.SetText(stroka, 1, AcadTable.GetText(stroka - 1, 1))
@@ -503,8 +525,11 @@ Partial Public Class Изменение_тома
                                     ' This also runs when the catch above jumps to Zavershenie, so
                                     ' a drawing changed partway is saved. Drawings whose title did
                                     ' not match are saved and closed too.
-                                    loc_doc_cad.Save()
-                                    loc_doc_cad.Close(Nothing)
+                                    If loc_doc_cad IsNot Nothing Then
+                                        loc_doc_cad.Save()
+                                        loc_doc_cad.Close(Nothing)
+                                        loc_doc_cad = Nothing
+                                    End If
                                 End Try
                             End If
                             If File_list_name(b).ToLower.Contains(".docx") Then
