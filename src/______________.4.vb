@@ -262,11 +262,12 @@ Partial Public Class Кабель_каталог
                             End If
                         Next
                     Catch ex As Exception
-
+                        MsgBox(ex.Message, MsgBoxStyle.Critical + TopMostMsg, capt)
+                        Exit Sub
                     End Try
 
-                    ' The list row is removed regardless of the outcome of the catalog step, which
-                    ' has its own Try.
+                    ' The list row is removed only when the catalog step, which has its own Try,
+                    ' completes.
                     DataGridView1.Rows.RemoveAt(e.RowIndex)
                     Try
                         ' Each follow-up step has its own Try, so a failure in one does not skip
@@ -378,9 +379,14 @@ Partial Public Class Кабель_каталог
                     Label10.Visible = True
                     Label11.Visible = True
                     Label12.Visible = True
+                    Label20.Visible = False
+                    Label10.Text = "L1, мм"
+                    Label11.Text = "L2, мм"
+                    Label12.Text = "L3, мм"
                     TextBox3.Visible = True
                     TextBox4.Visible = True
                     TextBox5.Visible = True
+                    TextBox6.Visible = False
                     TextBox3.Text = "0"
                     TextBox4.Text = "0"
                     TextBox5.Text = "0"
@@ -401,9 +407,11 @@ Partial Public Class Кабель_каталог
                     Label10.Visible = False
                     Label11.Visible = False
                     Label12.Visible = False
+                    Label20.Visible = False
                     TextBox3.Visible = False
                     TextBox4.Visible = False
                     TextBox5.Visible = False
+                    TextBox6.Visible = False
                 End If
             End If
         Catch ex As Exception
