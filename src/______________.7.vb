@@ -406,7 +406,9 @@ Partial Public Class Кабель_основная
                         Next
                         ' Raises ComboBox5_SelectedIndexChanged, which fills the trench, crossing
                         ' and grid data for the first section.
-                        ComboBox5.SelectedIndex = 0
+                        If ComboBox5.Items.Count > 0 Then
+                            ComboBox5.SelectedIndex = 0
+                        End If
                     End If
                 Next
 
