@@ -95,18 +95,20 @@ Partial Public Class Механика_Редактор_опоры
                     ComboBox1.Text = Механика.DataGridView1P.Item(i, 2).Value
                     Label1.BackColor = Color.DarkGreen
                 End If
+                ' Row 7 of the span after the support lists its wires. The last support has no
+                ' span after it; that, like an empty cell, reads as no wires.
+                Dim prolet As String = ""
+                If i + 1 < Механика.DataGridView1P.ColumnCount Then prolet = "" & Механика.DataGridView1P.Item(i + 1, 7).Value
                 Try
                     Dim xz As String = CStr(0)
                     Dim kx As Integer = 0
 
-                    ' A null in row 7 throws here, and the catch skips the rest of this block. The
-                    ' model, option and TextBox1 then stay blank.
-                    If Механика.DataGridView1P.Item(i + 1, 7).Value.ToString.Contains("+") Then
+                    If prolet.Contains("+") Then
                         ' kx is the length of the span's row 7 text before any "+", with spaces
                         ' and commas removed. For example, "1, 2, 3+x" becomes "123", so kx is 3.
-                        kx = Механика.DataGridView1P.Item(i + 1, 7).Value.ToString.Substring(0, Механика.DataGridView1P.Item(i + 1, 7).Value.ToString.IndexOf("+")).Replace(" ", "").Replace(",", "").Length
+                        kx = prolet.Substring(0, prolet.IndexOf("+")).Replace(" ", "").Replace(",", "").Length
                     Else
-                        kx = Механика.DataGridView1P.Item(i + 1, 7).Value.ToString.Replace(" ", "").Replace(",", "").Length
+                        kx = prolet.Replace(" ", "").Replace(",", "").Length
                     End If
                     ' Catalogue rows of this support type whose column 3 equals kx supply the
                     ' model list. For the current model, they also supply the options for
@@ -180,6 +182,10 @@ Partial Public Class Механика_Редактор_опоры
                         Label5.BackColor = Color.DarkGreen
                     End If
                 Catch ex As Exception
+                    Label2.BackColor = Color.Red
+                    Label4.BackColor = Color.Red
+                    Label5.BackColor = Color.Red
+                    MsgBox(ex.Message, MsgBoxStyle.Critical Or MsgBoxStyle.SystemModal, "Ошибка")
                 End Try
                 ' Only "А" in row 4 means anchor. Any other value, empty included, shows as
                 ' intermediate.
@@ -203,7 +209,7 @@ Partial Public Class Механика_Редактор_опоры
                 Try
                     Механика.DataGridView81.RowCount = 0
                     For k As Integer = 0 To Механика.DataGridView8P.RowCount - 1
-                        If Механика.DataGridView1P.Item(i + 1, 7).Value.ToString.Contains(k + 1) Then
+                        If prolet.Contains(k + 1) Then
                             Механика.DataGridView81.Rows.Add()
                             Механика.DataGridView81.Item(1, Механика.DataGridView81.RowCount - 1).Value = Механика.DataGridView8P.Item(1, k).Value
                             Механика.DataGridView81.Item(4, Механика.DataGridView81.RowCount - 1).Value = Механика.DataGridView8P.Item(4, k).Value
@@ -276,6 +282,7 @@ Partial Public Class Механика_Редактор_опоры
                         End If
                     End If
                 Catch ex As Exception
+                    MsgBox(ex.Message, MsgBoxStyle.Critical Or MsgBoxStyle.SystemModal, "Ошибка")
                 End Try
                 Try
                     ' A Tag of "0" or "" means there are no crossings. TextBox45 then keeps
