@@ -545,7 +545,7 @@ Partial Public Class Экспресс_панель
                                             End If
 
                                             CableAng3 = CableAng2
-                                            If jjj = 0 Then
+                                            If jjj = 0 And MMM > 0 Then
                                                 MAS1(MMM - 1, 0) = Wp21(0)
                                                 MAS1(MMM - 1, 1) = Wp21(1)
                                                 MAS1(MMM - 1, 3) = DataGridView2.Item(6, jj).Value
@@ -671,7 +671,7 @@ Partial Public Class Экспресс_панель
 
                                             CableAng3 = CableAng2
 
-                                            If jjj = 0 Then
+                                            If jjj = 0 And MMM > 0 Then
                                                 MAS1(MMM - 1, 0) = Wp21(0)
                                                 MAS1(MMM - 1, 1) = Wp21(1)
                                                 MAS1(MMM - 1, 3) = DataGridView2.Item(6, jj).Value
