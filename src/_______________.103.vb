@@ -156,6 +156,7 @@ Partial Public Class Экспресс_панель
             End Try
 
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical + vbSystemModal, "Сообщение")
         End Try
 ' Every path ends here, so the progress form is closed even if it was never shown.
 KONEC2:
