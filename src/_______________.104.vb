@@ -667,6 +667,7 @@ Partial Public Class Экспресс_панель
             End If
 
         Catch ex As Exception
+            MsgBox(ex.Message, vbSystemModal + vbCritical, "Ошибка")
         End Try
 Выход:
         ' Every exit path passes here, so the progress form is always closed.
