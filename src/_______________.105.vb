@@ -306,9 +306,9 @@ Partial Public Class Экспресс_панель
 
                                             ' A point whose column 8 is "0" does not open a new
                                             ' sheet row. Instead, its label becomes the end label
-                                            ' of the last row. Row 0 always opens one, so there is
-                                            ' a row to attach to.
-                                            If DataGridView2(8, i).Value <> "0" Or i = 0 Then
+                                            ' of the last row. Row 0 and the first kept point of a
+                                            ' route always open one, so there is a row to attach to.
+                                            If DataGridView2(8, i).Value <> "0" Or i = 0 Or kolp = 0 Then
                                                 DataGridView3.Rows.Add()
                                                 Dim ppp2(2) As Double
                                                 Dim ppp3(2) As Double
@@ -446,7 +446,7 @@ Partial Public Class Экспресс_панель
                             MASSIVPAM(massNamlin(inadz))
                             Try
                                 For i = 0 To DataGridView10.RowCount - 2
-                                    If perechislvet.Contains(" " + DataGridView10(2, i).Value + " ") = False Then
+                                    If perechislvet.Contains(" " + DataGridView10(3, i).Value + " ") = False Then
                                         For is1 = i + 1 To DataGridView10.RowCount - 1
                                             If DataGridView10(3, i).Value = DataGridView10(3, is1).Value Then
                                                 perechislvet = perechislvet + " " + DataGridView10(3, i).Value + " "
@@ -730,6 +730,7 @@ pp5:
                                 Catch ex As Exception
 
                                 End Try
+                                Try
                                 ' Row 1 of the template table is the header, so data starts at row
                                 ' 2. Rows are added once the template's own rows run out.
                                 Dim nomsim = 2
@@ -765,6 +766,15 @@ pp5:
 
                                 End Try
                                 MsgBox("Ведомость опор СФОРМИРОВАНА и открыта!!!", MsgBoxStyle.OkOnly + MsgBoxStyle.Information + MsgBoxStyle.SystemModal, "Сообщение")
+                                Catch ex As Exception
+                                    Try
+                                        wrdDoc6.Close(False)
+                                    Catch ex1 As Exception
+                                    End Try
+                                    wrdApp6.Visible = True
+                                    If ff1 = 1 Then wrdApp6.Quit()
+                                    MsgBox(ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                                End Try
 
                             Else
                                 wrdDoc6.Close()
