@@ -4,11 +4,11 @@ Partial Public Class Экспресс_панель
     Inherits System.Windows.Forms.Form
 
     Private Sub ToolStripMenuItem78_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem78.Click
-        ' Errors raised by the main window's command are swallowed, so a failed command gives no
-        ' message.
+        ' Errors raised by the main window's command are shown to the user in a message.
         Try
             Кабель_основная.ToolStripMenuItem32.PerformClick()
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
@@ -20,6 +20,7 @@ Partial Public Class Экспресс_панель
         Try
             Кабель_основная.ToolStripMenuItem32.PerformClick()
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
