@@ -95,7 +95,8 @@ Partial Public Class Экспресс_панель
             ' Only a lightweight polyline is accepted as the road axis.
             If osDor.ObjectName = "AcDbPolyline" Then
                 ' Each row holds: type (0 line, 1 arc), length, start, end, arc centre, radius.
-                ' More than 3001 pieces overflow the array, and the outer handler ends silently.
+                ' More than 3001 pieces overflow the array, and the outer handler ends the
+                ' command with a message.
                 Dim massDOR(0 To 3000, 0 To 5) As Object
                 Dim mmm As Integer = 0
                 Dim RES As Object = osDor.Explode
@@ -283,7 +284,7 @@ Partial Public Class Экспресс_панель
                                                             Dim NOM As String = ""
                                                             ' The pole number is read from the first attribute.
                                                             ' A block with no attributes throws here, and the
-                                                            ' outer handler ends the command without a message.
+                                                            ' outer handler ends the command with a message.
                                                             NOM = atr4(0).TextString
 
                                                             Dim DataArr() As String
@@ -482,6 +483,7 @@ Partial Public Class Экспресс_панель
                             ' Word is hidden while the table is filled and shown again after
                             ' saving or cancelling.
                             ApWord.Visible = False
+                            Try
 
 
                             SaveFileDialog1.FileName = "Ведомость опор"
@@ -561,6 +563,17 @@ Partial Public Class Экспресс_панель
                                 If flagwrd = 1 Then ApWord.Quit
 
                             End If
+                            Catch ex As Exception
+                                Try
+                                    thread1.Abort()
+                                Catch
+                                End Try
+                                Try
+                                    ApWord.Visible = True
+                                Catch
+                                End Try
+                                MsgBox("Ведомость опор НЕ СФОРМИРОВАНА: " + ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                            End Try
 
                         End If
                     Catch ex As Exception
@@ -575,7 +588,11 @@ Partial Public Class Экспресс_панель
             End If
 
         Catch ex As Exception
-
+            Try
+                Form4.Close()
+            Catch
+            End Try
+            MsgBox("Ошибка: " + ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
         End Try
     End Sub
 
