@@ -362,10 +362,9 @@ Partial Public Class Экспресс_панель
                                                         ' first segment runs from the insertion point to the
                                                         ' point offset by properties 0 and 1.
                                                         If (ptelip11(0) >= pointptas1(0) And ptelip11(0) <= pointptas2(0) And array1(j222, 5) = 0) Or (ptelip11(0) >= pointptas1(0) And ptelip11(0) <= pointptas2(0) And array1(j222, 5) = 1) Then
-                                                            ' Above or below is decided against the start Y of
-                                                            ' the segment, not against its height at the utility
-                                                            ' X.
-                                                            If attributesDC11(0).value > pointptas1(1) Then
+                                                            ' Above or below is decided against the height of
+                                                            ' the segment at the utility X.
+                                                            If attributesDC11(0).value > pointptas2(1) - (pointptas2(1) - pointptas1(1)) * (pointptas2(0) - ptelip11(0)) / (pointptas2(0) - pointptas1(0)) Then
                                                                 ReDim pointptas4(2)
                                                                 pointptas4(0) = ptelip11(0)
                                                                 ' Linear interpolation of the segment height at the
@@ -497,9 +496,9 @@ Partial Public Class Экспресс_панель
                                                                 pointptas1 = pointptas2
                                                                 pointptas2 = pointptas3
 
-                                                                ' Above or below is decided against the Y of the
-                                                                ' second point, which is now held in pointptas1.
-                                                                If attributesDC11(0).value > pointptas1(1) Then
+                                                                ' Above or below is decided against the height of
+                                                                ' the second segment at the utility X.
+                                                                If attributesDC11(0).value > pointptas2(1) - (pointptas2(1) - pointptas1(1)) * (pointptas2(0) - ptelip11(0)) / (pointptas2(0) - pointptas1(0)) Then
                                                                     ReDim pointptas4(2)
                                                                     pointptas4(0) = ptelip11(0)
                                                                     pointptas4(1) = pointptas2(1) - (pointptas2(1) - pointptas1(1)) * (pointptas2(0) - pointptas4(0)) / (pointptas2(0) - pointptas1(0))
@@ -914,14 +913,14 @@ Partial Public Class Экспресс_панель
                                                                         peresech = 1
                                                                     End If
                                                                 Else
-                                                                    ' A sloping hole is compared over its whole Y span,
-                                                                    ' not its height at the utility X. It counts as
-                                                                    ' crossing when the base or the top of the utility
-                                                                    ' lies within that span. Example: a hole falling
-                                                                    ' from Y 10 to Y 4 and a utility with base 6 and top
-                                                                    ' 7 give a crossing, shown as 0.00 in red.
+                                                                    ' A sloping hole is compared at its height at the
+                                                                    ' utility X. It counts as crossing when that height
+                                                                    ' lies between the base and the top of the utility.
+                                                                    ' Example: a hole falling from (0,10) to (6,4) and a
+                                                                    ' utility at X 3 with base 6 and top 7 give a
+                                                                    ' crossing, shown as 0.00 in red.
                                                                     If pointptas1(1) > pointptas2(1) Then
-                                                                        If (pointptas1(1) >= baba1 And pointptas2(1) <= baba1) Or (pointptas1(1) >= verh1 And pointptas2(1) <= verh1) Then
+                                                                        If verh1 >= pointptas2(1) - (pointptas2(1) - pointptas1(1)) * (pointptas2(0) - ptelip11(0)) / (pointptas2(0) - pointptas1(0)) And baba1 <= pointptas2(1) - (pointptas2(1) - pointptas1(1)) * (pointptas2(0) - ptelip11(0)) / (pointptas2(0) - pointptas1(0)) Then
                                                                             Профиль_Габарит.DataGridView1.Item(1, Профиль_Габарит.DataGridView1.RowCount - 1).Value = Format(0, "0.00")
                                                                             Профиль_Габарит.DataGridView1.Item(1, Профиль_Габарит.DataGridView1.RowCount - 1).Style.ForeColor = Color.Red
                                                                             ReDim newptaa13(2)
@@ -936,7 +935,7 @@ Partial Public Class Экспресс_панель
                                                                         End If
                                                                     End If
                                                                     If pointptas1(1) < pointptas2(1) Then
-                                                                        If (pointptas2(1) >= baba1 And pointptas1(1) <= baba1) Or (pointptas2(1) >= verh1 And pointptas1(1) <= verh1) Then
+                                                                        If verh1 >= pointptas2(1) - (pointptas2(1) - pointptas1(1)) * (pointptas2(0) - ptelip11(0)) / (pointptas2(0) - pointptas1(0)) And baba1 <= pointptas2(1) - (pointptas2(1) - pointptas1(1)) * (pointptas2(0) - ptelip11(0)) / (pointptas2(0) - pointptas1(0)) Then
                                                                             Профиль_Габарит.DataGridView1.Item(1, Профиль_Габарит.DataGridView1.RowCount - 1).Value = Format(0, "0.00")
                                                                             Профиль_Габарит.DataGridView1.Item(1, Профиль_Габарит.DataGridView1.RowCount - 1).Style.ForeColor = Color.Red
                                                                             ReDim newptaa13(2)
@@ -955,11 +954,14 @@ Partial Public Class Экспресс_панель
                                                         Catch ex As Exception
 
                                                         End Try
+                                                        ' A crossing keeps the clearance at zero for the
+                                                        ' holes that follow.
+                                                        If peresech = 1 Then diff1 = 0
                                                         ' The distance is measured only when this hole was
                                                         ' not found crossing the utility. Above or below is
-                                                        ' decided against the Y of the left hole end.
+                                                        ' decided against the hole line at the utility X.
                                                         If peresech = 0 Then
-                                                            If attributesDC11(0).value > pointptas1(1) Then
+                                                            If attributesDC11(0).value > pointptas2(1) - (pointptas2(1) - pointptas1(1)) * (pointptas2(0) - ptelip11(0)) / (pointptas2(0) - pointptas1(0)) Then
                                                                 If tipkom = "8) Пусто" Then
                                                                     For ii11 = 0 To ii - 1
                                                                         ReDim pointptas12(2)
@@ -1071,7 +1073,7 @@ Partial Public Class Экспресс_панель
                                                                     End If
                                                                 End If
                                                                 If tipkom = "3) Сооружение" Or tipkom = "7) Кабели и телефоны №4" Then
-                                                                    ' Above the hole start, the lower face is the
+                                                                    ' Above the hole line, the lower face is the
                                                                     ' nearest one. Structures and №4 cables are
                                                                     ' therefore measured from their base, with d11 reset
                                                                     ' to 0, rather than from the top used when the
@@ -1234,7 +1236,7 @@ Partial Public Class Экспресс_панель
                                                                         End If
                                                                     End If
                                                                 End If
-                                                                ' Below the hole start, the upper face is the
+                                                                ' Below the hole line, the upper face is the
                                                                 ' nearest one. A structure is measured at base plus
                                                                 ' property 18 and a №4 cable at base plus 0.1. The
                                                                 ' width comes from property 16, or property 12 for
@@ -1381,9 +1383,9 @@ Partial Public Class Экспресс_панель
                 ' yy counts every utility row collected, including rows with no clearance. With
                 ' none, no register is made.
                 If yy > 0 Then
+                    Dim Ov11 = New Object()
                     Try
                         Dim tabl1 = New Object()
-                        Dim Ov11 = New Object()
                         Dim oDoc11 = New Object()
                         ' kol_vo_stran = 1 marks a Word instance started by this command. Only
                         ' such an instance is quit when the save is cancelled; a Word that was
@@ -1595,7 +1597,17 @@ Partial Public Class Экспресс_панель
                             End If
                         End If
                     Catch ex As Exception
+                        Try
+                            thread1.Abort()
+                        Catch ex1 As Exception
 
+                        End Try
+                        Try
+                            Ov11.Visible = True
+                        Catch ex1 As Exception
+
+                        End Try
+                        MsgBox("Ошибка при формировании ведомости пересечений: " & ex.Message, 16 + 4096, "Ошибка")
                     End Try
 
                 Else
