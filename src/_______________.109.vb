@@ -113,6 +113,10 @@ Partial Public Class Экспресс_панель
             Catch ex As Exception
 
             End Try
+            Dim objWord = Nothing
+            Dim doc = Nothing
+            Dim objDoc = Nothing
+            Dim Shet = 0
             Try
 
                 If DataGridView1.RowCount > 0 Then
@@ -120,10 +124,6 @@ Partial Public Class Экспресс_панель
                     ' route and not the order of picking.
                     DataGridView1.Sort(DataGridView1.Columns.Item(3), System.ComponentModel.ListSortDirection.Ascending)
 
-                    Dim objWord = Nothing
-                    Dim doc = Nothing
-                    Dim objDoc = Nothing
-                    Dim Shet = 0
                     Try
                         ' A template in put1 is used first. The copy under the program's Файлы
                         ' folder is used only when that one is missing.
@@ -225,7 +225,22 @@ Partial Public Class Экспресс_панель
                     End If
                 End If
             Catch ex As Exception
-
+                Try
+                    thread1.Abort()
+                Catch
+                End Try
+                Try
+                    objDoc.Close(False)
+                Catch
+                End Try
+                Try
+                    objWord.Visible = True
+                    If Shet = 1 Then
+                        objWord.Quit()
+                    End If
+                Catch
+                End Try
+                MsgBox("Ошибка формирования ведомости: " & ex.Message, vbOKOnly + vbSystemModal + vbCritical, "Ошибка")
             End Try
 
         Catch ex As Exception
