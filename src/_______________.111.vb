@@ -151,6 +151,7 @@ Partial Public Class Экспресс_панель
                     ' box accumulate across all lines, so one statement covers every line.
                     Dim MASSIVLIN() As String = Namelinii.Split("^")
                     For p3 As Integer = 0 To MASSIVLIN.Length - 1
+                        Try
                         'данные для формирования стола запроса
                         Dim Формируем_предложение_строки As String = ""
                         Dim Массив_одинаковых_участков As String = ""
@@ -359,16 +360,8 @@ Partial Public Class Экспресс_панель
                                         Dim FFFRRR = 0
                                         Dim namelineoneR As String
 
-                                        ' A crossing is written to BLOK only when no route is
-                                        ' chosen in ToolStripComboBox4 (index 0 or none). It is
-                                        ' also not written in the case tested here: no route list,
-                                        ' a single line and an empty NameliniiV. KolLin is still
-                                        ' set at 426 in every case, so such crossings suppress the
-                                        ' "not found" message without adding a row.
-                                        If ToolStripComboBox4.Items.Count = 0 And MASSIVLIN.Length = 1 And NameliniiV = "" Then
-
-                                        Else
-                                            If ToolStripComboBox4.SelectedIndex <= 0 Then
+                                        ' Every selected crossing is written to BLOK, and KolLin
+                                        ' is set at 426.
                                                 namelineoneR = DataGridView2.Item(18, i1).Value
                                                 Nameline1 = DataGridView2.Item(24, i1).Tag
                                                 KOLzapicey += 1
@@ -517,8 +510,6 @@ Partial Public Class Экспресс_панель
                                                         BLOK(KOLzapicey - 1, 4) = CStr(di)
                                                     End If
                                                 End If
-                                            End If
-                                        End If
 
                                         KolLin = 1
                                     Else
@@ -553,6 +544,8 @@ Partial Public Class Экспресс_панель
                                 XY1(1) = XY(1) + 60
                             End If
                         End If
+                        Catch
+                        End Try
                     Next
                 End If
             Catch
@@ -667,7 +660,7 @@ Partial Public Class Экспресс_панель
                                                 ' that is not a number throws into the Catch of the
                                                 ' Try at 499, and the remaining rows and the totals
                                                 ' are not written.
-                                                planfXXX = BLOK(j, 4)
+                                                planfXXX = BLOK(j, 4).ToString.Split("^")(0)
                                                 kol1 = kol1 + 1
                                                 plan12 = plan12 + planfXXX
                                             End If
