@@ -773,7 +773,7 @@ Partial Public Class Экспресс_панель
 
                             For i = 0 To DataGridView10.RowCount - 2
 
-                                If message.Contains(" " + DataGridView10(2, i).Value + " ") = False Then
+                                If message.Contains(" " + DataGridView10(3, i).Value + " ") = False Then
 
                                     For j = i + 1 To DataGridView10.RowCount - 1
                                         If DataGridView10(3, i).Value = DataGridView10(3, j).Value Then
