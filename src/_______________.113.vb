@@ -69,7 +69,7 @@ Partial Public Class Экспресс_панель
                             If Filttt(k).ToLower.Contains(".dwg") Then
                                 Dim bbs As Integer = 0
                                 Кабель_основная.FunCADplus(bbs, AcadApp, j)
-                                If bbs = 1 Then Exit Sub
+                                If bbs = 1 Then Exit Try
                                 Try
                                     Dim Fii As New FileInfo(Filttt(k))
                                     AcadApp.Visible = False
@@ -88,7 +88,7 @@ Partial Public Class Экспресс_панель
                                 Catch ex As Exception
                                     ' Finally still runs before leaving, and the remaining files
                                     ' are not processed.
-                                    Exit Sub
+                                    Throw
                                 Finally
                                     Doc.SetVariable("Filedia", 1)
                                     Doc.Close(False)
