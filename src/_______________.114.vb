@@ -111,6 +111,7 @@ GetPoly:
 
                     End Try
                     Dim PrevHandle As String = ""
+                    Dim TriedConv As New System.Collections.Generic.List(Of String)
                     ' Elevation and width are zeroed so that the route and each candidate
                     ' share the same values before _JOIN. Candidates are flattened the same
                     ' way when scanned.
@@ -188,6 +189,8 @@ StartSearch:
                                     ' object, so the current set no longer holds it. Only one
                                     ' conversion happens per pass.
                                     If SSet1.ObjectName <> "AcDbPolyline" Then
+                                        If TriedConv.Contains(SSet1.Handle) Then Continue For
+                                        TriedConv.Add(SSet1.Handle)
                                         Dim HandleCom1 As String
                                         HandleCom1 = "(handent " & Chr(34) & SSet1.Handle & Chr(34) & ")" & Chr(13)
                                         Кабель_основная.Activdoc.SendCommand("_PEDIT" & Chr(13) & HandleCom1 & Chr(13) & Chr(13))
@@ -250,7 +253,7 @@ StartSearch:
                             End Try
                             Try
                                 Dim LN As Integer = 0
-                                ' Segment tables with rows 0 to 1000. Column 0 is the kind (0
+                                ' Segment tables, first sized to rows 0 to 1000. Column 0 is the kind (0
                                 ' line, 1 arc). Columns 1–2 hold the start x,y and columns 3–4
                                 ' the end x,y. Column 5 holds the length for a line or the
                                 ' radius for an arc. Column 6 holds the arc centre array and
@@ -267,6 +270,7 @@ StartSearch:
                                     ' erased afterwards, so the drawing keeps no trace of
                                     ' them.
                                     Expl = doc1.Explode
+                                    ReDim StarrrArc(Expl.length, 8)
                                     For II = 0 To Expl.length - 1
                                         If Expl(II).ObjectName = "AcDbLine" Then
                                             Dim PPOLY1(2) As Double
@@ -706,6 +710,7 @@ StartSearch:
                                                         Dim HandleCom1 As String
                                                         HandleCom1 = "(handent " & Chr(34) & doc1.Handle & Chr(34) & ")" & Chr(13)
                                                         Кабель_основная.Activdoc.SendCommand("_PEDIT" & Chr(13) & HandleCom1 & Chr(13) & Chr(13))
+                                                        doc1 = Кабель_основная.Activdoc.ModelSpace.Item(Кабель_основная.Activdoc.ModelSpace.Count - 1)
                                                     Catch ex As Exception
 
                                                     End Try
@@ -1115,6 +1120,7 @@ StartSearch:
                                                             Dim HandleCom1 As String
                                                             HandleCom1 = "(handent " & Chr(34) & doc1.Handle & Chr(34) & ")" & Chr(13)
                                                             Кабель_основная.Activdoc.SendCommand("_PEDIT" & Chr(13) & HandleCom1 & Chr(13) & Chr(13))
+                                                            doc1 = Кабель_основная.Activdoc.ModelSpace.Item(Кабель_основная.Activdoc.ModelSpace.Count - 1)
                                                         Catch ex As Exception
 
                                                         End Try
