@@ -94,6 +94,7 @@ Partial Public Class Кабель_основная
             svoistva(17) = ""
             svoistva(18) = ""
             svoistva(19) = ""
+            svoistva(20) = ""
             svoistva(21) = ""
             svoistva(22) = ""
             svoistva(23) = ""
