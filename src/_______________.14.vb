@@ -136,9 +136,11 @@ Partial Public Class Кабель_основная
                         Кабель_информация.PictureBox1.Visible = False
                     Else
                         ' Any failure while loading is swallowed. A file that is not a readable
-                        ' image leaves the box's image and visibility as they were before this
-                        ' call.
+                        ' image clears and hides the picture.
                         Try
+                            ' The previous image is released before a new one is loaded.
+                            If Кабель_информация.PictureBox1.Image IsNot Nothing Then Кабель_информация.PictureBox1.Image.Dispose()
+                            Кабель_информация.PictureBox1.Image = Nothing
                             ' A missing file both clears and hides the picture. This prevents an
                             ' image from an earlier lookup staying on screen.
                             If System.IO.File.Exists(put + Первоначальная_База.DataGridView7.Item(37, XXX).Value) = True Then
@@ -149,6 +151,8 @@ Partial Public Class Кабель_основная
                                 Кабель_информация.PictureBox1.Visible = False
                             End If
                         Catch ex As Exception
+                            Кабель_информация.PictureBox1.Image = Nothing
+                            Кабель_информация.PictureBox1.Visible = False
                         End Try
                     End If
                     Кабель_информация.DataGridView1.Rows.Add()
@@ -289,8 +293,11 @@ Partial Public Class Кабель_основная
                     If Первоначальная_База.DataGridView6.Item(DISTANCE, XXX).Value = "" Then
                         Кабель_информация.PictureBox1.Visible = False
                     Else
-                        ' Load failures are ignored. The picture box keeps its previous state.
+                        ' A file that is not a readable image clears and hides the picture.
                         Try
+                            ' The previous image is released before a new one is loaded.
+                            If Кабель_информация.PictureBox1.Image IsNot Nothing Then Кабель_информация.PictureBox1.Image.Dispose()
+                            Кабель_информация.PictureBox1.Image = Nothing
                             ' A missing file clears and hides the picture, so no image from an
                             ' earlier lookup remains visible.
                             If System.IO.File.Exists(put + Первоначальная_База.DataGridView6.Item(DISTANCE, XXX).Value) = True Then
@@ -301,7 +308,8 @@ Partial Public Class Кабель_основная
                                 Кабель_информация.PictureBox1.Visible = False
                             End If
                         Catch ex As Exception
-
+                            Кабель_информация.PictureBox1.Image = Nothing
+                            Кабель_информация.PictureBox1.Visible = False
                         End Try
 
 
