@@ -159,7 +159,7 @@ TAK:                    If Первоначальная_База.DataGridView2(1
                                 ' quantity 6, types "A; B; C", row r supports A, alternative X
                                 ' supports B, nothing supports C. Then vm is 1, each share is 6/2
                                 ' = 3, and the result is "item*3*шт.*X*3*шт." with nothing for C.
-                                Dim i As Integer = 0
+                                Dim i As Double = 0
                                 Dim StrokaOs As String = ""
                                 For q = 0 To prov1.Length - 1
                                     Dim Prov2 As String = prov1(q)
@@ -176,12 +176,12 @@ TAK:                    If Первоначальная_База.DataGridView2(1
                                                         If Первоначальная_База.DataGridView2(1, a1).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, a1).Value = BoxAnalog(p) Then
                                                             If Первоначальная_База.DataGridView2(16, a1).Value.Contains(Prov2) = True Then
                                                                 If OpoznProverkaAnalog = "" Then
-                                                                    If (CInt(Mass(b * 3 + 5)) / (prov1.Length) + i) <= CInt(Mass(b * 3 + 5)) Then
+                                                                    If Math.Round(CInt(Mass(b * 3 + 5)) / (prov1.Length) + i, 9) <= CInt(Mass(b * 3 + 5)) Then
                                                                         OpoznProverkaAnalog = OpoznProverkaAnalog + Первоначальная_База.DataGridView2(1, a1).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, a1).Value + "*" + CStr(CInt(Mass(b * 3 + 5)) / (prov1.Length - vm)) + "*шт."
                                                                         i = i + CInt(Mass(b * 3 + 5)) / (prov1.Length - vm)
                                                                     End If
                                                                 Else
-                                                                    If (CInt(Mass(b * 3 + 5)) / (prov1.Length) + i) <= CInt(Mass(b * 3 + 5)) Then
+                                                                    If Math.Round(CInt(Mass(b * 3 + 5)) / (prov1.Length) + i, 9) <= CInt(Mass(b * 3 + 5)) Then
                                                                         OpoznProverkaAnalog = OpoznProverkaAnalog + "*" + Первоначальная_База.DataGridView2(1, a1).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, a1).Value + "*" + CStr(CInt(Mass(b * 3 + 5)) / (prov1.Length - vm)) + "*шт."
                                                                         i = i + CInt(Mass(b * 3 + 5)) / (prov1.Length - vm)
                                                                     End If
@@ -201,12 +201,12 @@ TAK:                    If Первоначальная_База.DataGridView2(1
                                         ' Row r supports this type itself, so its share stays
                                         ' under the item's own designation.
                                         If OpoznProverkaAnalog = "" Then
-                                            If (CInt(Mass(b * 3 + 5)) / (prov1.Length - vm) + i) <= CInt(Mass(b * 3 + 5)) Then
+                                            If Math.Round(CInt(Mass(b * 3 + 5)) / (prov1.Length - vm) + i, 9) <= CInt(Mass(b * 3 + 5)) Then
                                                 OpoznProverkaAnalog = OpoznProverkaAnalog + Mass(b * 3 + 4) + "*" + CStr(CInt(Mass(b * 3 + 5)) / (prov1.Length - vm)) + "*шт."
                                                 i = i + CInt(Mass(b * 3 + 5)) / (prov1.Length - vm)
                                             End If
                                         Else
-                                            If (CInt(Mass(b * 3 + 5)) / (prov1.Length - vm) + i) <= CInt(Mass(b * 3 + 5)) Then
+                                            If Math.Round(CInt(Mass(b * 3 + 5)) / (prov1.Length - vm) + i, 9) <= CInt(Mass(b * 3 + 5)) Then
                                                 OpoznProverkaAnalog = OpoznProverkaAnalog + "*" + Mass(b * 3 + 4) + "*" + CStr(CInt(Mass(b * 3 + 5)) / (prov1.Length - vm)) + "*шт."
                                                 i = i + CInt(Mass(b * 3 + 5)) / (prov1.Length - vm)
                                             End If
@@ -257,10 +257,10 @@ TAK:                    If Первоначальная_База.DataGridView2(1
                                                 ' when the string is rebuilt.
                                                 If massiv(u * 3) = massiv(w * 3) And massiv(w * 3) <> "-0" Then
                                                     If massiv(u * 3 + 2) = "шт." Then
-                                                        ' Piece quantities are summed as integers, so CInt
-                                                        ' rounds a fractional share such as 3.5; other units
-                                                        ' are summed to two decimals.
-                                                        massiv(u * 3 + 1) = CInt(massiv(u * 3 + 1)) + CInt(massiv(w * 3 + 1))
+                                                        ' Piece quantities are summed as they are, so a
+                                                        ' fractional share such as 3.5 is not rounded; other
+                                                        ' units are summed to two decimals.
+                                                        massiv(u * 3 + 1) = CDbl(massiv(u * 3 + 1)) + CDbl(massiv(w * 3 + 1))
                                                     Else
                                                         massiv(u * 3 + 1) = Format(CDbl(massiv(u * 3 + 1)) + CDbl(massiv(w * 3 + 1)), "0.00")
                                                     End If
