@@ -116,6 +116,7 @@ Partial Public Class Кабель_основная
                                         Dim kolprov = 0
                                         Dim oom1 As String = ""
                                         Dim oom11 As String = ""
+                                        Dim otv3start As String = otv3
                                         Try
                                             For j = 0 To Первоначальная_База.DataGridView5.Rows.Count - 1
                                                 ' Columns 11 and 15 of the matched conductor row are
@@ -207,11 +208,12 @@ Partial Public Class Кабель_основная
                                                             ' In a single-line If, both statements after Else
                                                             ' belong to the Else. For quantity 4, the column-11
                                                             ' and column-15 values must both be matched by the
-                                                            ' same alternative. Otherwise otv3 and the count are
-                                                            ' cleared and the next alternative is tried. Setting
+                                                            ' same alternative. Otherwise otv3 returns to what it
+                                                            ' held before this conductor, the count is cleared
+                                                            ' and the next alternative is tried. Setting
                                                             ' zzz to its last value ends the outer loop after
                                                             ' this pass.
-                                                            If kolprov = 2 Then zzz = promez.Length - 1 Else otv3 = "" : kolprov = 0
+                                                            If kolprov = 2 Then zzz = promez.Length - 1 Else otv3 = otv3start : kolprov = 0
                                                         End If
                                                         If marsamm1 <> "" And marsamm2 <> "" Then
                                                             Dim snach = marsamm1.Split("-")
@@ -236,7 +238,7 @@ Partial Public Class Кабель_основная
                                                                     kolprov += 1
                                                                 End If
                                                             End If
-                                                            If kolprov = 2 Then zzz = promez.Length - 1 Else otv3 = "" : kolprov = 0
+                                                            If kolprov = 2 Then zzz = promez.Length - 1 Else otv3 = otv3start : kolprov = 0
                                                         End If
 
                                                     End If
@@ -283,7 +285,7 @@ Partial Public Class Кабель_основная
                                                                     kolprov += 1
                                                                 End If
                                                             End If
-                                                            If kolprov = 2 Then zzz = promez.Length - 1 Else otv3 = "" : kolprov = 0
+                                                            If kolprov = 2 Then zzz = promez.Length - 1 Else otv3 = otv3start : kolprov = 0
                                                         End If
                                                     End If
                                                     Try
@@ -568,9 +570,9 @@ obrabotka:
                                                 If wer(x * 3 + 2) = "шт." Then
                                                     ' Quantities are summed into the first occurrence.
                                                     ' Example: "A*3*шт.*B*1*шт.*A*1*шт." becomes
-                                                    ' "A*4*шт.*B*1*шт.". CInt rounds fractional shares
-                                                    ' before adding, with .5 going to the even number.
-                                                    wer(x * 3 + 1) = CStr(CInt(wer(x * 3 + 1)) + CInt(wer(x1 * 3 + 1)))
+                                                    ' "A*4*шт.*B*1*шт.". Fractional shares are added
+                                                    ' as they are, without rounding.
+                                                    wer(x * 3 + 1) = CStr(CDbl(wer(x * 3 + 1)) + CDbl(wer(x1 * 3 + 1)))
                                                 Else
                                                     wer(x * 3 + 1) = Format(CDbl(wer(x * 3 + 1)) + CDbl(wer(x1 * 3 + 1)), "0.00")
                                                 End If
