@@ -158,6 +158,9 @@ www:
                                 If t1.StartsWith(" ") Then
                                     t1 = t1.Remove(0, 1)
                                 End If
+                                If otv1.StartsWith(" ") Then
+                                    otv1 = otv1.Remove(0, 1)
+                                End If
                                 ' Special case for exactly "4" pieces on a СИП-2 main line: 3
                                 ' clamps for the phase cores and 1 for the neutral, which sums
                                 ' back to 4.
@@ -225,24 +228,26 @@ www:
                                                         ' The phase section is compared as exact text. The
                                                         ' neutral comparison below ignores "." versus "," as
                                                         ' the decimal mark.
-                                                        If magsips = magf Then
+                                                        If magsips = magf And gg = 0 Then
                                                             If zametka = "" Then
                                                                 zametka = zametka + Первоначальная_База.DataGridView2.Item(1, j).Value + " " + Первоначальная_База.DataGridView2.Item(DISTANCE, j).Value + "*" + "3" + "*" + "шт."
                                                             Else
                                                                 zametka = zametka + "*" + Первоначальная_База.DataGridView2.Item(1, j).Value + " " + Первоначальная_База.DataGridView2.Item(DISTANCE, j).Value + "*" + "3" + "*" + "шт."
                                                             End If
                                                             vb = vb + 1
+                                                            gg = 1
                                                         End If
                                                         ' If phase and neutral sections are equal, one
                                                         ' analogue receives both 3 and 1. The merge below
                                                         ' then sums them to 4.
-                                                        If magsipsneutr.Replace(".", ",") = magf.Replace(".", ",") Then
+                                                        If magsipsneutr.Replace(".", ",") = magf.Replace(".", ",") And gg2 = 0 Then
                                                             If zametka = "" Then
                                                                 zametka = zametka + Первоначальная_База.DataGridView2.Item(1, j).Value + " " + Первоначальная_База.DataGridView2.Item(DISTANCE, j).Value + "*" + "1" + "*" + "шт."
                                                             Else
                                                                 zametka = zametka + "*" + Первоначальная_База.DataGridView2.Item(1, j).Value + " " + Первоначальная_База.DataGridView2.Item(DISTANCE, j).Value + "*" + "1" + "*" + "шт."
                                                             End If
                                                             vb = vb + 1
+                                                            gg2 = 1
                                                         End If
                                                         ' Both roles are found, so the analogue search
                                                         ' stops.
