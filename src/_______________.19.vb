@@ -62,6 +62,7 @@ Partial Public Class Кабель_основная
                     ' The photo path is База_данных.put followed by column 11. FOTO becomes 1 only
                     ' when that file exists and loads; otherwise the bundled placeholder is shown.
                     ' Image.FromFile keeps the file open while the image is in use.
+                    Dim oldImage As Image = Инфо.PictureBox1.Image
                     Try
                         If System.IO.File.Exists(База_данных.put + Первоначальная_База.DataGridView2.Item(11, i).Value) Then
                             Инфо.PictureBox1.Image = Image.FromFile(База_данных.put + Первоначальная_База.DataGridView2.Item(11, i).Value)
@@ -70,8 +71,11 @@ Partial Public Class Кабель_основная
                             Инфо.PictureBox1.Image = My.Resources.photo
                         End If
                     Catch ex As Exception
-
+                        Инфо.PictureBox1.Image = My.Resources.photo
                     End Try
+                    If oldImage IsNot Nothing AndAlso oldImage IsNot Инфо.PictureBox1.Image Then
+                        oldImage.Dispose()
+                    End If
 
 
 
@@ -121,13 +125,12 @@ Partial Public Class Кабель_основная
                                 Инфо.DataGridView2.Rows(DISTANCE).Cells(1).Value = ""
                             Else
 
-                                ' Column 18 holds "name^decoding". A value without a caret makes
-                                ' stom(1) throw. The enclosing Try then skips the replacement,
-                                ' components, codes and specifications steps.
+                                ' Column 18 holds "name^decoding". A value without a caret leaves
+                                ' the decoding cell empty.
                                 Dim stom As String() = Первоначальная_База.DataGridView2.Item(18, i).Value.ToString.Split("^")
 
                                 Инфо.DataGridView2.Rows(9).Cells(1).Value = stom(0)
-                                Инфо.DataGridView2.Rows(DISTANCE).Cells(1).Value = stom(1)
+                                Инфо.DataGridView2.Rows(DISTANCE).Cells(1).Value = If(stom.Length > 1, stom(1), "")
 
                             End If
 
