@@ -46,9 +46,9 @@ Partial Public Class Кабель_основная
                 ' Column 10 holds one "^"-separated flag per project row. For example, "1^0^1"
                 ' with nomm = 1 gives "0", so the wire is skipped for that project.
                 Dim nt As String() = Первоначальная_База.DataGridView5.Item(10, i).Value.ToString.Split("^")
-                ' With And, nt(nomm) is evaluated for every row. A row with fewer flags than nomm
-                ' + 1 throws, and the Try then ends the whole search.
-                If Первоначальная_База.DataGridView5.Item(1, i).Value.ToString + " " + Первоначальная_База.DataGridView5.Item(2, i).Value.ToString = ima And nt(nomm) = "1" Then
+                ' With AndAlso, nt(nomm) is evaluated only for the row whose name matches, so other
+                ' rows with fewer flags than nomm + 1 do not end the search.
+                If Первоначальная_База.DataGridView5.Item(1, i).Value.ToString + " " + Первоначальная_База.DataGridView5.Item(2, i).Value.ToString = ima AndAlso nt(nomm) = "1" Then
                     Информация1.RichTextBox1.Text = Первоначальная_База.DataGridView5.Item(5, i).Value.ToString
                     Информация1.DataGridView1.Rows.Clear()
                     Информация1.DataGridView1.RowCount = 16
@@ -267,8 +267,8 @@ err_:
             xRecord.GetXRecordData(dxfCodes, dataValues)
 
             Dim a As Object() = TryCast(dataValues, Object())
-            If a.Length > 0 Then
-                Return a.ToString
+            If a IsNot Nothing AndAlso a.Length > 0 Then
+                Return a(0).ToString
             End If
         End If
 
