@@ -213,6 +213,7 @@ Partial Public Class Кабель_основная
 
                 End Try
                 Try
+                    Dim dlina = Len(rezult)
                     For ii = 0 To i - 1
                         ' Entries that were unmatched or had a count of 0 keep one copy.
                         For P = 1 To spisok(ii, 2)
@@ -220,9 +221,9 @@ Partial Public Class Кабель_основная
                         Next
                     Next
                     ' Drops the trailing "; ". For example, "2х(A); B" with A matched and column
-                    ' 21 not "1" gives "A; A; B". If nothing was added to an empty rezult, this
-                    ' throws and rezult stays empty.
-                    rezult = rezult.Substring(0, rezult.Length - 2)
+                    ' 21 not "1" gives "A; A; B". If nothing was added, rezult is left as it
+                    ' was.
+                    If Len(rezult) > dlina Then rezult = rezult.Substring(0, rezult.Length - 2)
                 Catch ex As Exception
 
                 End Try
