@@ -104,7 +104,7 @@ Partial Public Class Кабель_основная
                         ' swallows, ending the whole method.
                         dblline = vardynamicblockpropertiesBlPAM(0).value
                         intline = CInt(Fix(dblline))
-                        If dblline - intline >= 0.1 Then
+                        If CDec(dblline) - intline >= 0.1D Then
                             intline = intline + 1
                         End If
 
@@ -113,7 +113,7 @@ Partial Public Class Кабель_основная
 
                         dblpipe = vardynamicblockpropertiesBlPAM(35).value
                         intpipe = CInt(Fix(dblpipe))
-                        If dblpipe - intpipe >= 0.1 Then
+                        If CDec(dblpipe) - intpipe >= 0.1D Then
                             intpipe = intpipe + 1
                         End If
 
@@ -186,7 +186,7 @@ Partial Public Class Кабель_основная
                         dblline = vardynamicblockpropertiesBlPAM(0).value
                         intline = CInt(Fix(dblline))
 
-                        If dblline - intline >= 0.1 Then
+                        If CDec(dblline) - intline >= 0.1D Then
                             intline = intline + 1
                         End If
 
@@ -195,7 +195,7 @@ Partial Public Class Кабель_основная
 
                         dblL2 = vardynamicblockpropertiesBlPAM(2).value
                         intL2 = CInt(Fix(dblL2))
-                        If dblL2 - intL2 >= 0.1 Then
+                        If CDec(dblL2) - intL2 >= 0.1D Then
                             intL2 = intL2 + 1
                         End If
 
@@ -205,7 +205,7 @@ Partial Public Class Кабель_основная
 
                         dblL4 = vardynamicblockpropertiesBlPAM(4).value
                         intL4 = CInt(Fix(dblL4))
-                        If dblL4 - intL4 >= 0.1 Then
+                        If CDec(dblL4) - intL4 >= 0.1D Then
                             intL4 = intL4 + 1
                         End If
 
@@ -276,7 +276,7 @@ Partial Public Class Кабель_основная
 
                         dblline = vardynamicblockpropertiesBlPAM(0).value
                         intline = CInt(Fix(dblline))
-                        If dblline - intline >= 0.1 Then
+                        If CDec(dblline) - intline >= 0.1D Then
                             intline = intline + 1
                         End If
 
@@ -285,7 +285,7 @@ Partial Public Class Кабель_основная
 
                         dblpipe = vardynamicblockpropertiesBlPAM(35).value
                         intpipe = CInt(Fix(dblpipe))
-                        If dblpipe - intpipe >= 0.1 Then
+                        If CDec(dblpipe) - intpipe >= 0.1D Then
                             intpipe = intpipe + 1
                         End If
 
@@ -367,7 +367,7 @@ Partial Public Class Кабель_основная
                         dblline = vardynamicblockpropertiesBlPAM(0).value
                         intline = CInt(Fix(dblline))
 
-                        If dblline - intline >= 0.1 Then
+                        If CDec(dblline) - intline >= 0.1D Then
                             intline = intline + 1
                         End If
 
@@ -376,7 +376,7 @@ Partial Public Class Кабель_основная
 
                         dblL2 = vardynamicblockpropertiesBlPAM(2).value
                         intL2 = CInt(Fix(dblL2))
-                        If dblL2 - intL2 >= 0.1 Then
+                        If CDec(dblL2) - intL2 >= 0.1D Then
                             intL2 = intL2 + 1
                         End If
 
@@ -386,7 +386,7 @@ Partial Public Class Кабель_основная
 
                         dblL4 = vardynamicblockpropertiesBlPAM(4).value
                         intL4 = CInt(Fix(dblL4))
-                        If dblL4 - intL4 >= 0.1 Then
+                        If CDec(dblL4) - intL4 >= 0.1D Then
                             intL4 = intL4 + 1
                         End If
 
