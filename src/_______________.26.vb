@@ -113,7 +113,7 @@ Partial Public Class Кабель_основная
                             MsgBox("Выбери кабельную линию!!!", vbCritical + vbSystemModal, "Ошибка")
                             Exit While
                         End If
-                    ElseIf ent1.ObjectName = "AcDbMline" And prov = 1 Then
+                    ElseIf ent2.ObjectName = "AcDbMline" And prov = 1 Then
                     Else
                         MsgBox("Выбери кабельную линию!!!", vbCritical + vbSystemModal, "Ошибка")
                         Exit While
@@ -344,7 +344,7 @@ Partial Public Class Кабель_основная
                     End If
 
                     'Проверка на стыковку отрезков линий
-                    If (rotat(0) = coord21(0) And rotat(1) = coord21(1)) Or (rotat2(0) = coord11(0) And rotat2(1) = coord11(1)) Then
+                    If (Abs(rotat(0) - coord21(0)) <= 0.1 And Abs(rotat(1) - coord21(1)) <= 0.1) Or (Abs(rotat2(0) - coord11(0)) <= 0.1 And Abs(rotat2(1) - coord11(1)) <= 0.1) Then
                     Else
                         MsgBox("Участки не стыкуются друг с другом!!!", vbInformation + vbSystemModal, "Сообщение")
                     End If
@@ -352,7 +352,7 @@ Partial Public Class Кабель_основная
                     Try
 
                         Dim vb1 As Boolean
-                        vb1 = rotat2(0) = coord11(0) And rotat2(1) = coord11(1)
+                        vb1 = Abs(rotat2(0) - coord11(0)) <= 0.1 And Abs(rotat2(1) - coord11(1)) <= 0.1
 
                         If vb1 Then
                             '0020 Делаем так, чтобы у новых участков, которые проходили сопряжение нумерация шла правильно
