@@ -30,7 +30,7 @@ Partial Public Class Кабель_основная
             GoTo 1
         End If
         ' This catches only an empty field or the literal "0". Other non-numeric text fails later
-        ' in CDbl, and that error is swallowed without drawing.
+        ' in CDbl, and that error is reported without drawing.
         If TextBox9.Text = "" Or TextBox9.Text = "0" Then
             MsgBox("Установите радиус КЛ!!!", MsgBoxStyle.Critical Or MsgBoxStyle.SystemModal, "Ошибка")
             GoTo 1
@@ -175,10 +175,10 @@ Partial Public Class Кабель_основная
                     Dim Layer As String = bl1.Layer
                     Dim Xdata As String = ""
 
-                    ' This is an exact comparison, unlike the rounded check above. Anything short
-                    ' of an exact match, including a match only after rounding, takes the Else
-                    ' branch, which treats bl1 as the earlier segment.
-                    If (result1(0) = ref2(0) And result1(1) = ref2(1)) Then
+                    ' This uses the same rounded comparison as the check above. Anything that does
+                    ' not match after rounding takes the Else branch, which treats bl1 as the
+                    ' earlier segment.
+                    If (Format(result1(0), "0.000") = Format(ref2(0), "0.000") And Format(result1(1), "0.000") = Format(ref2(1), "0.000")) Then
 
                         Try
                             Dim flg11 As Integer = 0
@@ -352,6 +352,7 @@ Partial Public Class Кабель_основная
                         End Try
                     End If
                 Catch ex As Exception
+                    MsgBox(ex.Message, MsgBoxStyle.Critical Or MsgBoxStyle.SystemModal, "Ошибка")
                 End Try
             Loop
         Catch ex As Exception
