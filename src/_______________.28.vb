@@ -138,6 +138,7 @@ Partial Public Class Кабель_основная
             ' This is reached only after the XData has been written.
             sohr = 1
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical Or MsgBoxStyle.SystemModal, "Ошибка")
         End Try
     End Sub
 
