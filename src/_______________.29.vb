@@ -230,7 +230,7 @@ Partial Class Кабель_основная
                     End If
                 End If
             Catch ex As Exception
-
+                MsgBox(ex.Message, vbSystemModal + vbCritical, "Ошибка")
             End Try
             Try
                 If DataGridView100.RowCount > 0 Then
@@ -242,7 +242,7 @@ Partial Class Кабель_основная
                             If DataGridView100.Item(2, o).Value = Nothing Then DataGridView100.Item(2, o).Value = ""
                             If DataGridView100.Item(1, o).Value = "" Or DataGridView100.Item(1, o).Value = Nothing Then
                                 DataGridView100.Rows.RemoveAt(o)
-                                o = 0
+                                o = -1
                             End If
                         Next
                     Catch ex As Exception
@@ -378,7 +378,7 @@ Partial Class Кабель_основная
             sohr = 1
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, vbSystemModal + vbCritical, "Ошибка")
         End Try
 
     End Sub
