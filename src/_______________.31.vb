@@ -6,7 +6,7 @@ Partial Public Class Кабель_основная
 
     ''' <summary>
     ''' Applies the form's edits to the crossing block whose handle is ObhandleKL. Each step has its
-    ''' own silent Try, so one failure does not stop the later steps.
+    ''' own Try, so one failure does not stop the later steps.
     ''' </summary>
     Private Sub PRIMENITG()
 
@@ -129,6 +129,7 @@ Partial Public Class Кабель_основная
 
                 End If
             Catch ex As Exception
+                MsgBox("Ошибка ввода длин прокола: " & ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly + MsgBoxStyle.SystemModal, "Ошибка")
             End Try
 
             Try
@@ -144,7 +145,7 @@ Partial Public Class Кабель_основная
             End Try
 
             ' The rotation is saved and zeroed so text widths are measured along X. It is put back
-            ' at the end of the measuring block, so that restore must stay after every
+            ' after the measuring block, so that restore must stay after every
             ' measurement.
             Dim ygolvrash = 0.0
             Try
@@ -213,8 +214,11 @@ Partial Public Class Кабель_основная
                     dynprops(62).value = dynprops(60).value / 2
                 End If
 
-                dynprops(14).value = ygolvrash
 
+            Catch ex As Exception
+            End Try
+            Try
+                dynprops(14).value = ygolvrash
             Catch ex As Exception
             End Try
 
@@ -262,7 +266,7 @@ Partial Public Class Кабель_основная
             End Try
 
         Catch ex As Exception
-
+            MsgBox("Изменения не применены: " & ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly + MsgBoxStyle.SystemModal, "Ошибка")
         End Try
     End Sub
 End Class
