@@ -151,7 +151,8 @@ Partial Public Class Кабель_основная
                     End If
                 End If
             Catch ex As Exception
-
+                MsgBox("Неверный размер!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, "Ошибка")
+                Exit Sub
             End Try
             Try
 
@@ -168,8 +169,8 @@ Partial Public Class Кабель_основная
             End Try
 
             ' The rotation is saved and set to 0 so the X difference between insertion and
-            ' alignment points measures text width along the block axis. It is restored at the end
-            ' of the measuring block.
+            ' alignment points measures text width along the block axis. It is restored after the
+            ' measuring block.
             Dim Ugol As Double = 0
             Try
                 Ugol = properties(13).value 'угол
@@ -222,6 +223,10 @@ Partial Public Class Кабель_основная
                         properties(33).value = properties(27).value / 2
                     End If
                 End If
+            Catch ex As Exception
+
+            End Try
+            Try
                 properties(13).value = Ugol
             Catch ex As Exception
 
@@ -231,7 +236,7 @@ Partial Public Class Кабель_основная
                 If DataGridView100.RowCount > 0 Then
                     Try
                         For j = 0 To DataGridView100.RowCount - 1
-
+                            If j > DataGridView100.RowCount - 1 Then Exit For
 
                             ' Empty cells in column 2 become "" so the ToString calls that build
                             ' the cable list never hit Nothing.
@@ -244,9 +249,9 @@ Partial Public Class Кабель_основная
 
                                 DataGridView100.Rows.RemoveAt(j)
                                 ' The For upper bound is fixed when the loop starts, and j is
-                                ' incremented right after this reset, so scanning resumes at row
-                                ' 1.
-                                j = 0
+                                ' incremented right after this step back, so the row that moved
+                                ' into position j is checked next.
+                                j = j - 1
                             End If
                         Next
                     Catch ex As Exception
