@@ -108,14 +108,13 @@ Partial Public Class Кабель_основная
                                 ' Rows without an object name are dropped before serialising, so
                                 ' no "*value" entries without a name are written. Column 2 is set
                                 ' to "" so CStr(...).Replace below always gets a string.
-                                For i = 0 To DataGridView100.RowCount - 1
+                                For i = DataGridView100.RowCount - 1 To 0 Step -1
                                     If DataGridView100.Item(2, i).Value = Nothing Then
                                         DataGridView100.Item(2, i).Value = ""
                                     End If
                                     If DataGridView100.Item(1, i).Value = "" Or DataGridView100.Item(1, i).Value = Nothing Then
 
                                         DataGridView100.Rows.RemoveAt(i)
-                                        i = 0
                                     End If
                                 Next
                             Catch ex As Exception
@@ -675,14 +674,13 @@ Partial Public Class Кабель_основная
                             IZMNAIM1 = 1
                             '-------стираем пустые строки------
                             Try
-                                For i = 0 To DataGridView100.RowCount - 1
+                                For i = DataGridView100.RowCount - 1 To 0 Step -1
                                     If DataGridView100.Item(2, i).Value = Nothing Then
                                         DataGridView100.Item(2, i).Value = ""
                                     End If
                                     If DataGridView100.Item(1, i).Value = "" Or DataGridView100.Item(1, i).Value = Nothing Then
 
                                         DataGridView100.Rows.RemoveAt(i)
-                                        i = 0
                                     End If
                                 Next
                             Catch ex As Exception
@@ -782,6 +780,7 @@ Partial Public Class Кабель_основная
                     End Try
 
                     IZMNAIM1 = 0
+                    koff = 0
                     Try
                         ' Proverca runs in its own Try, so its failure cannot skip resetting the
                         ' grid focus below.
@@ -969,7 +968,7 @@ Partial Public Class Кабель_основная
 
                     '-------стираем пустые строки------
                     Try
-                        For i = 0 To DataGridView100.RowCount - 1
+                        For i = DataGridView100.RowCount - 1 To 0 Step -1
                             ' In group mode column 2 is blanked for every row before the loop, so
                             ' each block receives entries written as "name*" with no value. For
                             ' example, two rows A and B give "A*^B*".
@@ -977,7 +976,6 @@ Partial Public Class Кабель_основная
                             If DataGridView100.Item(1, i).Value = "" Or DataGridView100.Item(1, i).Value = Nothing Then
 
                                 DataGridView100.Rows.RemoveAt(i)
-                                i = 0
                             End If
                         Next
                     Catch ex As Exception
@@ -1050,6 +1048,7 @@ Partial Public Class Кабель_основная
                 ProgressBar1.Value = 0
                 IZMNAIM1 = 0
                 SvoistvIZM = 0
+                koff = 0
 
                 DataGridView100.Focus()
                 DataGridView100.ClearSelection()
@@ -1067,6 +1066,10 @@ Partial Public Class Кабель_основная
             ProgressBar1.Visible = False
             ToolStrip7.Visible = True
             ProgressBar1.Value = 0
+            IZMNAIM1 = 0
+            SvoistvIZM = 0
+            koff = 0
+            If kolBLOK <> 1 Then GroupBox3.Enabled = True
 
         End Try
     End Sub
