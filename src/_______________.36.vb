@@ -83,11 +83,12 @@ Partial Public Class Кабель_основная
                         vardynamicblockpropertiesBlPAM.item(60).value = r1 * 2
                         vardynamicblockpropertiesBlPAM.item(62).value = vardynamicblockpropertiesBlPAM.item(60).value / 2
                     End If
+                Catch ex As Exception
+                Finally
                     vardynamicblockpropertiesBlPAM.item(14).value = n
                     ' Item 16 is written back as a Short, so the saved value must fit the Short
                     ' range.
                     vardynamicblockpropertiesBlPAM.item(16).value = CShort(nnn)
-                Catch ex As Exception
                 End Try
                 ' Each step has its own Try, so a failure in one does not stop the later steps.
                 ' Update runs even after earlier failures.
