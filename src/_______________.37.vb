@@ -84,6 +84,9 @@ Partial Public Class Кабель_основная
                         vardynamicblockpropertiesBlPAM(60).value = ch1 * 2
                         vardynamicblockpropertiesBlPAM(62).value = vardynamicblockpropertiesBlPAM(60).value / 2
                     End If
+                Catch ex As Exception
+                End Try
+                Try
                     ' The saved values go back only after measuring. If the saving step threw
                     ' early, they are still 0 and 0 is written back.
                     vardynamicblockpropertiesBlPAM(14).value = vartoch
