@@ -147,11 +147,11 @@ Partial Public Class Кабель_основная
             Timer1.Enabled = False
             Try
                 FunActiv()
-                Отметка.T1 = Activdoc.Utility.GetPoint(, "Укажите 1-ую точку земли")   'Вызов точки
+                Отметка.T1 = Activdoc.Utility.GetPoint(, "Укажите 2-ую точку земли")   'Вызов точки
                 Отметка.Show()
                 Отметка.Location = New Drawing.Point(Cursor.Position.X, Cursor.Position.Y)
                 Отметка.kof = 1
-                Отметка.Text = "Отметка земли (заполни Z - 1ой точки)"
+                Отметка.Text = "Отметка земли (заполни Z - 2ой точки)"
                 Отметка.TextBox1.Visible = True
                 Отметка.Activate()
                 Отметка.TextBox1.Select()
