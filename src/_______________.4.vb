@@ -1134,7 +1134,7 @@ Partial Public Class Кабель_основная
                                         If progIDstr <> "NanoCAD.Application" Then
                                             Try
                                                 If ComboBox1.SelectedIndex = 0 And o = 1 Then
-                                                    If VLCount2 = 0 Then
+                                                    If VLCount1 = 0 Then
                                                         SrT = b(DISTANCE).value
                                                         SrT2 = b(12).value
                                                         SrPt(0) = SrT(0) + T2(0)
@@ -1162,7 +1162,7 @@ Partial Public Class Кабель_основная
                                                             TOCHKAstar(9).value = Math.Sqrt((DistSr(0) - (SrCross(0) - ym(0))) * (DistSr(0) - (SrCross(0) - ym(0))) + (DistSr(1) - (SrCross(1) - ym(1))) * (DistSr(1) - (SrCross(1) - ym(1))))
                                                         End If
                                                     End If
-                                                    VLCount2 = 0
+                                                    VLCount1 = 0
                                                     DistSr = b(DISTANCE).value
                                                     AcalSr = b(12).value
                                                     SrBl(0) = DistSr(0) + T2(0)
