@@ -53,8 +53,8 @@ Partial Public Class Кабель_основная
 
         FunActiv()
         Try
-            ' The outer Catch swallows anything from the block handling and still falls
-            ' through to label1, usually with star at 0.
+            ' The outer Catch swallows anything from the block handling and falls through
+            ' to label1 with star set to 1.
             Try
                 If (progIDstr = "AutoCAD.Application") Then
 
@@ -280,12 +280,13 @@ Partial Public Class Кабель_основная
                             End If
                         End If
 
-                        ' Variants 8, 13 and 14 feed CheckBox5M from the 32/40 pair, and
-                        ' variants 8, 12 and 13 feed CheckBox6M from the 38/41 pair. Variant 8
+                        ' Variants 8, 9, 13 and 14 feed CheckBox5M from the 32/40 pair, and
+                        ' variants 8, 11, 12 and 13 feed CheckBox6M from the 38/41 pair. Variant 8
                         ' therefore fills all three optional rows.
                         If (properbloka(8).value = "8) 3 Линии с ВОЛС" _
                             Or properbloka(8).value = "13) 3 Линии с ВОЛС (2 шт.нет ср)" _
-                            Or properbloka(8).value = "14) 3 Линии с ВОЛС (2 шт.нет н)") Then
+                            Or properbloka(8).value = "14) 3 Линии с ВОЛС (2 шт.нет н)" _
+                            Or properbloka(8).value = "9) 3 Линии с ВОЛС (1 шт. в)") Then
                             CheckBox5M.Checked = True
                             TextBox6M.Text = CType(properbloka(32).value, String).Replace(".", ",")
                             If properbloka(40).value = 1 Then
@@ -299,7 +300,8 @@ Partial Public Class Кабель_основная
 
                         If (properbloka(8).value = "8) 3 Линии с ВОЛС" _
                             Or properbloka(8).value = "13) 3 Линии с ВОЛС (2 шт.нет ср)" _
-                            Or properbloka(8).value = "12) 3 Линии с ВОЛС (2 шт.нет в)") Then
+                            Or properbloka(8).value = "12) 3 Линии с ВОЛС (2 шт.нет в)" _
+                            Or properbloka(8).value = "11) 3 Линии с ВОЛС (1 шт. н)") Then
                             CheckBox6M.Checked = True
                             TextBox8M.Text = CType(properbloka(38).value, String).Replace(".", ",")
                             If properbloka(41).value = 1 Then
@@ -401,7 +403,8 @@ Partial Public Class Кабель_основная
 
                         If (properbloka(8).value = "8) 3 Линии с ВОЛС" _
                             Or properbloka(8).value = "13) 3 Линии с ВОЛС (2 шт.нет ср)" _
-                            Or properbloka(8).value = "14) 3 Линии с ВОЛС (2 шт.нет н)") Then
+                            Or properbloka(8).value = "14) 3 Линии с ВОЛС (2 шт.нет н)" _
+                            Or properbloka(8).value = "9) 3 Линии с ВОЛС (1 шт. в)") Then
                             CheckBox5.Checked = True
                             TextBox6.Text = CType(properbloka(32).value, String).Replace(".", ",")
                             If properbloka(40).value = 1 Then
@@ -415,7 +418,8 @@ Partial Public Class Кабель_основная
 
                         If (properbloka(8).value = "8) 3 Линии с ВОЛС" _
                             Or properbloka(8).value = "13) 3 Линии с ВОЛС (2 шт.нет ср)" _
-                            Or properbloka(8).value = "12) 3 Линии с ВОЛС (2 шт.нет в)") Then
+                            Or properbloka(8).value = "12) 3 Линии с ВОЛС (2 шт.нет в)" _
+                            Or properbloka(8).value = "11) 3 Линии с ВОЛС (1 шт. н)") Then
                             CheckBox6.Checked = True
                             TextBox8.Text = CType(properbloka(38).value, String).Replace(".", ",")
                             If properbloka(41).value = 1 Then
@@ -461,11 +465,11 @@ Partial Public Class Кабель_основная
                 End Try
             End If
         Catch ex As Exception
-
+            star = 1
         End Try
 
 label1:
-        ' star = 1 marks a rejected or cancelled pick. The form is shown again only when
+        ' star = 1 marks a rejected, cancelled or failed pick. The form is shown again only when
         ' VIDpostr is 0.
         If star = 1 And VIDpostr = 0 Then
             MyBase.Show()
