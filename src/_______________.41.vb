@@ -87,13 +87,12 @@ Partial Public Class Кабель_основная
         Try
             Try
                 If DataGridView3.RowCount > 0 Then
-                    For r As Integer = 0 To DataGridView3.RowCount - 1 Step 1
-                        ' Rows whose second column is empty are dropped before drawing. Because
-                        ' removal shifts the later rows up, the counter is reset and the scan
-                        ' starts again near the top.
-                        If DataGridView3.Item(1, r).Value = "" Or DataGridView3.Item(1, r).Value = Nothing Then
+                    For r As Integer = DataGridView3.RowCount - 1 To 0 Step -1
+                        ' Rows whose second column is empty are dropped before drawing. The scan
+                        ' runs from the bottom up, so removal never shifts a row still to be
+                        ' checked; the blank new-row line is skipped.
+                        If Not DataGridView3.Rows(r).IsNewRow AndAlso (DataGridView3.Item(1, r).Value = "" Or DataGridView3.Item(1, r).Value = Nothing) Then
                             DataGridView3.Rows.RemoveAt(r)
-                            r = 0
                         End If
                     Next
                     ' Clearing the current cell and the selection leaves no row in edit state once
