@@ -452,7 +452,7 @@ Partial Public Class Кабель_основная
                                 End If
                             End If
 
-                            If (dynprops(8).value = "8) 3 Линии с ВОЛС" Or dynprops(8).value = "13) 3 Линии с ВОЛС (2 шт.нет ср)" Or dynprops(8).value = "14) 3 Линии с ВОЛС (2 шт.нет н)") Then
+                            If (dynprops(8).value = "8) 3 Линии с ВОЛС" Or dynprops(8).value = "9) 3 Линии с ВОЛС (1 шт. в)" Or dynprops(8).value = "13) 3 Линии с ВОЛС (2 шт.нет ср)" Or dynprops(8).value = "14) 3 Линии с ВОЛС (2 шт.нет н)") Then
                                 CheckBox5.Checked = True
                                 TextBox6.Text = CStr(dynprops(32).value).Replace(".", ",")
                                 If dynprops(40).value = 1 Then
@@ -463,7 +463,7 @@ Partial Public Class Кабель_основная
                                     Button1.Tag = "1"
                                 End If
                             End If
-                            If (dynprops(8).value = "8) 3 Линии с ВОЛС" Or dynprops(8).value = "13) 3 Линии с ВОЛС (2 шт.нет ср)" Or dynprops(8).value = "12) 3 Линии с ВОЛС (2 шт.нет в)") Then
+                            If (dynprops(8).value = "8) 3 Линии с ВОЛС" Or dynprops(8).value = "11) 3 Линии с ВОЛС (1 шт. н)" Or dynprops(8).value = "13) 3 Линии с ВОЛС (2 шт.нет ср)" Or dynprops(8).value = "12) 3 Линии с ВОЛС (2 шт.нет в)") Then
                                 CheckBox6.Checked = True
                                 TextBox8.Text = CStr(dynprops(38).value).Replace(".", ",")
                                 If dynprops(41).value = 1 Then
@@ -498,6 +498,8 @@ Partial Public Class Кабель_основная
                 MsgBox("Выберите кабельную линию (кроме ГНБ)!!!", vbSystemModal + vbCritical, "Ошибка")
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, vbSystemModal + vbCritical, "Ошибка")
+            pf = 1
         End Try
 
 Finish:
