@@ -104,11 +104,10 @@ Partial Public Class Кабель_основная
                         ' after this call.
                         infoKL2024(ent, 1001)
 
-                        ' Exit Sub skips label 100, so the form is not shown again on this
-                        ' path.
+                        ' GoTo 100 lets label 100 show the form again on this path.
                         If masKABEL2024(1001, 5) = "" Then
                             MsgBox("От этого блока УЛ построить трубный блок НЕЛЬЗЯ (удалите его)!!!", vbOKOnly + vbCritical + vbSystemModal, "Ошибка")
-                            Exit Sub
+                            GoTo 100
                         End If
                         ' End-point types "7." and "8." are refused.
                         If masKABEL2024(1001, 12) = "7. Конец (выноска)" Or masKABEL2024(1001, 12) = "8. Конец (без выноски)" Then
@@ -181,12 +180,12 @@ Partial Public Class Кабель_основная
                                 MM2(0) = MM2(0) + 0.0001
                             End If
 
-                            ' Swaps the picks so that MM1 is always the one nearer to
-                            ' masPoint2. This keeps polopoit2000 as the pipe end closest to
-                            ' the line's start, and the pipe vector then points along the line
-                            ' direction.
-                            If Math.Sqrt(((masPoint2(0) - MM2(0)) ^ 2 + (masPoint2(1) - MM2(1)) ^ 2)) < _
-                                Math.Sqrt(((masPoint2(0) - MM1(0)) ^ 2 + (masPoint2(1) - MM1(1)) ^ 2)) Then
+                            ' Swaps the picks so that MM1 is always the one whose projection
+                            ' comes first along the line from masPoint2 to masPoint1. This
+                            ' keeps polopoit2000 as the pipe end closest to the line's start,
+                            ' and the pipe vector then points along the line direction.
+                            If (MM2(0) - masPoint2(0)) * (masPoint1(0) - masPoint2(0)) + (MM2(1) - masPoint2(1)) * (masPoint1(1) - masPoint2(1)) < _
+                                (MM1(0) - masPoint2(0)) * (masPoint1(0) - masPoint2(0)) + (MM1(1) - masPoint2(1)) * (masPoint1(1) - masPoint2(1)) Then
                                 Dim masXXXXX(2) As Double
                                 masXXXXX = MM2
                                 MM2 = MM1
@@ -210,18 +209,18 @@ Partial Public Class Кабель_основная
                             ' the foot of the perpendicular. For example, with masPoint2 =
                             ' (0,0), masPoint1 = (10,0) and MM1 = (3,4): r11 = 4, razmer120000
                             ' = 5 and rr2000 = 3.
-                            rr2000 = Math.Sqrt(razmer120000 * razmer120000 - r11 * r11)
+                            rr2000 = Math.Sqrt(razmer120000 * razmer120000 - r11 * r11) * If((MM1(0) - masPoint2(0)) * (masPoint1(0) - masPoint2(0)) + (MM1(1) - masPoint2(1)) * (masPoint1(1) - masPoint2(1)) < 0, -1, 1)
 
-                            ' rr2000 comes from a square root, so it is never negative. The
-                            ' projected point therefore always lies on the ray from masPoint2
-                            ' through masPoint1. In the example above it is (3,0).
+                            ' rr2000 takes the sign of the projection onto the direction from
+                            ' masPoint2 to masPoint1, so a point behind masPoint2 lands before
+                            ' it on the line. In the example above it is (3,0).
                             polopoit2000(0) = rr2000 * (masPoint1(0) - masPoint2(0)) / razmRay1 + masPoint2(0)
                             polopoit2000(1) = rr2000 * (masPoint1(1) - masPoint2(1)) / razmRay1 + masPoint2(1)
                             polopoit2000(2) = 0
 
                             r11 = Math.Abs(AA2000 * MM2(0) + bb2000 * MM2(1) + cc2000) / Math.Sqrt(AA2000 * AA2000 + bb2000 * bb2000)
                             razmer120000 = Math.Sqrt((masPoint2(0) - MM2(0)) * (masPoint2(0) - MM2(0)) + (masPoint2(1) - MM2(1)) * (masPoint2(1) - MM2(1)))
-                            rr2000 = Math.Sqrt(razmer120000 * razmer120000 - r11 * r11)
+                            rr2000 = Math.Sqrt(razmer120000 * razmer120000 - r11 * r11) * If((MM2(0) - masPoint2(0)) * (masPoint1(0) - masPoint2(0)) + (MM2(1) - masPoint2(1)) * (masPoint1(1) - masPoint2(1)) < 0, -1, 1)
 
                             polopoit12000(0) = rr2000 * (masPoint1(0) - masPoint2(0)) / razmRay1 + masPoint2(0)
                             polopoit12000(1) = rr2000 * (masPoint1(1) - masPoint2(1)) / razmRay1 + masPoint2(1)
@@ -242,10 +241,12 @@ Partial Public Class Кабель_основная
                                 ' (0,0) and (10,0) and n = 2: o1 = 6 and winx1 = (-2,0).
                                 Dim o1 As Double = (iprojN + rrr) / iprojN
                                 Dim winx1(2), winx2(2) As Double
-                                winx1(0) = (o1 * polopoit2000(0) - polopoit12000(0)) / (o1 - 1)
-                                winx1(1) = (o1 * polopoit2000(1) - polopoit12000(1)) / (o1 - 1)
+                                winx1(0) = If(rrr = 0, polopoit2000(0) - iprojN * (masPoint1(0) - masPoint2(0)) / razmRay1, (o1 * polopoit2000(0) - polopoit12000(0)) / (o1 - 1))
+                                winx1(1) = If(rrr = 0, polopoit2000(1) - iprojN * (masPoint1(1) - masPoint2(1)) / razmRay1, (o1 * polopoit2000(1) - polopoit12000(1)) / (o1 - 1))
                                 winx1(2) = 0
                                 If rrr = 0 Then
+                                    polopoit12000(0) = polopoit2000(0) + iprojN * (masPoint1(0) - masPoint2(0)) / razmRay1
+                                    polopoit12000(1) = polopoit2000(1) + iprojN * (masPoint1(1) - masPoint2(1)) / razmRay1
                                 Else
                                     ' o1 is recomputed as (n + r) / r, so winx2 lands n beyond
                                     ' the far end. In the example, o1 = 1.2 and winx2 =
@@ -344,7 +345,7 @@ Partial Public Class Кабель_основная
                         If TextBox34.Text = "0" Then
 
                         Else
-                            hga = TextBox34.Text / 1000
+                            hga = TextBox34.Text.Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator) / 1000
                         End If
                         Try
                             ' The whole cable-count mapping shares one Try. An exception
@@ -567,8 +568,8 @@ Partial Public Class Кабель_основная
                                 MM2(0) = MM2(0) + 0.0001
                             End If
 
-                            If Math.Sqrt(((masPoint2(0) - MM2(0)) ^ 2 + (masPoint2(1) - MM2(1)) ^ 2)) < _
-                                Math.Sqrt(((masPoint2(0) - MM1(0)) ^ 2 + (masPoint2(1) - MM1(1)) ^ 2)) Then
+                            If (MM2(0) - masPoint2(0)) * (masPoint1(0) - masPoint2(0)) + (MM2(1) - masPoint2(1)) * (masPoint1(1) - masPoint2(1)) < _
+                                (MM1(0) - masPoint2(0)) * (masPoint1(0) - masPoint2(0)) + (MM1(1) - masPoint2(1)) * (masPoint1(1) - masPoint2(1)) Then
                                 Dim masXXXXX(2) As Double
                                 masXXXXX = MM2
                                 MM2 = MM1
@@ -584,7 +585,7 @@ Partial Public Class Кабель_основная
 
                             razmRay1 = Math.Sqrt((masPoint2(0) - masPoint1(0)) * (masPoint2(0) - masPoint1(0)) + _
                                                  (masPoint2(1) - masPoint1(1)) * (masPoint2(1) - masPoint1(1)))
-                            rr = Math.Sqrt(razmer12 * razmer12 - r11 * r11)
+                            rr = Math.Sqrt(razmer12 * razmer12 - r11 * r11) * If((MM1(0) - masPoint2(0)) * (masPoint1(0) - masPoint2(0)) + (MM1(1) - masPoint2(1)) * (masPoint1(1) - masPoint2(1)) < 0, -1, 1)
 
                             PolPerp1(0) = rr * (masPoint1(0) - masPoint2(0)) / razmRay1 + masPoint2(0)
                             PolPerp1(1) = rr * (masPoint1(1) - masPoint2(1)) / razmRay1 + masPoint2(1)
@@ -592,7 +593,7 @@ Partial Public Class Кабель_основная
 
                             r11 = Math.Abs(AA * MM2(0) + bb * MM2(1) + cc) / Math.Sqrt(AA * AA + bb * bb)
                             razmer12 = Math.Sqrt((masPoint2(0) - MM2(0)) * (masPoint2(0) - MM2(0)) + (masPoint2(1) - MM2(1)) * (masPoint2(1) - MM2(1)))
-                            rr = Math.Sqrt(razmer12 * razmer12 - r11 * r11)
+                            rr = Math.Sqrt(razmer12 * razmer12 - r11 * r11) * If((MM2(0) - masPoint2(0)) * (masPoint1(0) - masPoint2(0)) + (MM2(1) - masPoint2(1)) * (masPoint1(1) - masPoint2(1)) < 0, -1, 1)
 
                             polopoit2(0) = rr * (masPoint1(0) - masPoint2(0)) / razmRay1 + masPoint2(0)
                             polopoit2(1) = rr * (masPoint1(1) - masPoint2(1)) / razmRay1 + masPoint2(1)
@@ -605,10 +606,12 @@ Partial Public Class Кабель_основная
                                 Dim rrr As Double = Math.Sqrt((polopoit2(0) - PolPerp1(0)) * (polopoit2(0) - PolPerp1(0)) + (polopoit2(1) - PolPerp1(1)) * (polopoit2(1) - PolPerp1(1)))
                                 Dim o1 As Double = (iprojN + rrr) / iprojN
                                 Dim winx1(2), winx2(2) As Double
-                                winx1(0) = (o1 * PolPerp1(0) - polopoit2(0)) / (o1 - 1)
-                                winx1(1) = (o1 * PolPerp1(1) - polopoit2(1)) / (o1 - 1)
+                                winx1(0) = If(rrr = 0, PolPerp1(0) - iprojN * (masPoint1(0) - masPoint2(0)) / razmRay1, (o1 * PolPerp1(0) - polopoit2(0)) / (o1 - 1))
+                                winx1(1) = If(rrr = 0, PolPerp1(1) - iprojN * (masPoint1(1) - masPoint2(1)) / razmRay1, (o1 * PolPerp1(1) - polopoit2(1)) / (o1 - 1))
                                 winx1(2) = 0
                                 If rrr = 0 Then
+                                    polopoit2(0) = PolPerp1(0) + iprojN * (masPoint1(0) - masPoint2(0)) / razmRay1
+                                    polopoit2(1) = PolPerp1(1) + iprojN * (masPoint1(1) - masPoint2(1)) / razmRay1
                                 Else
                                     o1 = (iprojN + rrr) / rrr
                                 End If
@@ -706,7 +709,7 @@ Partial Public Class Кабель_основная
                         If TextBox34.Text = "0" Then
 
                         Else
-                            hga = TextBox34.Text / 1000
+                            hga = TextBox34.Text.Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator) / 1000
                         End If
                         Try
 
