@@ -586,8 +586,10 @@ Partial Public Class Кабель_основная
                         Next
                         ' Setting index 0 raises ComboBox11_SelectedIndexChanged, which fills the
                         ' controls. If the record has no complete group, the list is empty and
-                        ' this throws. The outer Catch then also skips the TextBox1 sync.
-                        ComboBox11.SelectedIndex = 0
+                        ' no index is set.
+                        If ComboBox11.Items.Count > 0 Then
+                            ComboBox11.SelectedIndex = 0
+                        End If
                     End If
 
 
