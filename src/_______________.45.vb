@@ -271,16 +271,16 @@ Partial Public Class Кабель_основная
                                                         ' pipe 3 off its middle gives sides 10, √34 and √34,
                                                         ' area 15, distance 2 * 15 / 10 = 3.
                                                         FORMUL41 = (FORMUL11 + FORMUL21 + FORMUL31) / 2
-                                                        FORMUL51 = 2 * Math.Sqrt(FORMUL41 * (FORMUL41 - FORMUL11) *
+                                                        FORMUL51 = 2 * Math.Sqrt(Math.Max(0, FORMUL41 * (FORMUL41 - FORMUL11) *
                                                                                  (FORMUL41 - FORMUL21) *
-                                                                                 (FORMUL41 - FORMUL31)) / FORMUL11
+                                                                                 (FORMUL41 - FORMUL31))) / FORMUL11
                                                         ' A pipe is taken when its distance less 0.001 is at
-                                                        ' most Dynamic(24). Both sides are compared as the
-                                                        ' texts Format returns. Both end distances must be
-                                                        ' shorter than the segment, which drops pipes lying
-                                                        ' far past either end.
-                                                        If Format(FORMUL51 - 0.001, "0.000") <=
-                                                            Format(CDbl(Dynamic(24).value), "0.000") And
+                                                        ' most Dynamic(24). Both sides are compared as
+                                                        ' numbers rounded to three decimals. Both end
+                                                        ' distances must be shorter than the segment, which
+                                                        ' drops pipes lying far past either end.
+                                                        If Math.Round(FORMUL51 - 0.001, 3, MidpointRounding.AwayFromZero) <=
+                                                            Math.Round(CDbl(Dynamic(24).value), 3, MidpointRounding.AwayFromZero) And
                                                             FORMUL11 > FORMUL21 And FORMUL11 > FORMUL31 Then
                                                             If DLDD = 0 Then PointMuf1 = MASSIV1000(ii1, 5) _
                                                             Else PointMuf1 = PointMuf1 + ";" + MASSIV1000(ii1, 5)
@@ -307,12 +307,12 @@ Partial Public Class Кабель_основная
                                     ' never lowered, so a larger value passed in stays.
                                     If CInt(JJ(0)) > maxx Then maxx = CInt(JJ(0))
                                 End If
-                            Else
+                            ElseIf JJ.Length > 1 Then
                                 ' A section slot is taken per pair of line and section numbers.
                                 If trassa(CInt(JJ(0)), CInt(JJ(1)), 0) <> Nothing Then
                                     ' Records the name from its first number on, with every copy
                                     ' of the leading text removed: "КЛ 3.2" gives "3.2".
-                                    Sovpadenie(h) = LiniaName.Replace(LiniaName.Substring(0, LiniaName.IndexOf(JJ(0))), "") : h = h + 1
+                                    Sovpadenie(h) = If(LiniaName.IndexOf(JJ(0)) = 0, LiniaName, LiniaName.Replace(LiniaName.Substring(0, LiniaName.IndexOf(JJ(0))), "")) : h = h + 1
                                 Else
                                     trassa(CInt(JJ(0)), CInt(JJ(1)), 0) = Block.Handle
                                     trassa(CInt(JJ(0)), CInt(JJ(1)), 1) = InsP
@@ -400,11 +400,11 @@ Partial Public Class Кабель_основная
                                                                                (CoorPoint(1) - MASSIV1000(ii1, 2))))
 
                                                         FORMUL41 = (FORMUL11 + FORMUL21 + FORMUL31) / 2
-                                                        FORMUL51 = 2 * Math.Sqrt(FORMUL41 * (FORMUL41 - FORMUL11) *
+                                                        FORMUL51 = 2 * Math.Sqrt(Math.Max(0, FORMUL41 * (FORMUL41 - FORMUL11) *
                                                                                  (FORMUL41 - FORMUL21) *
-                                                                                 (FORMUL41 - FORMUL31)) / FORMUL11
-                                                        If Format(FORMUL51 - 0.001, "0.000") <=
-                                                            Format(CDbl(Dynamic(24).value), "0.000") And
+                                                                                 (FORMUL41 - FORMUL31))) / FORMUL11
+                                                        If Math.Round(FORMUL51 - 0.001, 3, MidpointRounding.AwayFromZero) <=
+                                                            Math.Round(CDbl(Dynamic(24).value), 3, MidpointRounding.AwayFromZero) And
                                                             FORMUL11 > FORMUL21 And FORMUL11 > FORMUL31 Then
                                                             If DLDD = 0 Then PointMuf1 = MASSIV1000(ii1, 5) _
                                                             Else PointMuf1 = PointMuf1 + ";" + MASSIV1000(ii1, 5)
