@@ -28,9 +28,9 @@ Partial Public Class Кабель_основная
                                 Dim XY1 As Double() = DataGridView2.Item(13, j).Value
                                 Dim X1 As Double = XY1(0)
                                 Dim Y1 As Double = XY1(1)
-                                ' Exact Double equality, unlike the two-decimal match used when
-                                ' chaining below.
-                                If X = X1 And Y = Y1 Then
+                                ' Two-decimal match, the same as the one used when chaining
+                                ' below.
+                                If Format(X1, "0.00") = Format(X, "0.00") And Format(Y1, "0.00") = Format(Y, "0.00") Then
                                     vvod = 1
                                     Exit For
                                 End If
