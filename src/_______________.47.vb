@@ -491,12 +491,12 @@ DALSHE:
                                                     ' the pipe's perpendicular distance from the line.
                                                     ' Example: ends (0,0) and (10,0) with a pipe at
                                                     ' (4,0.3) give 0.3.
-                                                    Areaa = 2 * Math.Sqrt(D3 * (D3 - Izmerenie) * (D3 - D1) * (D3 - D2)) / Izmerenie
+                                                    Areaa = 2 * Math.Sqrt(Math.Max(0, D3 * (D3 - Izmerenie) * (D3 - D1) * (D3 - D2))) / Izmerenie
                                                     ' The pipe is taken when that distance, less 0.001,
                                                     ' is within dynamic property 24. It also must be no
                                                     ' farther from either end than the line is long,
                                                     ' which rejects pipes beyond the ends.
-                                                    If (Format(Areaa - 0.001, "0.000") <= Format(CDbl(T_BLOK(24).value), "0.000")) And (Izmerenie > D1) And (Izmerenie > D2) Then
+                                                    If (Math.Round(Areaa - 0.001, 3, MidpointRounding.AwayFromZero) <= Math.Round(CDbl(T_BLOK(24).value), 3, MidpointRounding.AwayFromZero)) And (Izmerenie > D1) And (Izmerenie > D2) Then
                                                         If Perem_izmer_nadpisey = 0 Then
                                                             myTXT1 = TXTMassiv(vv, 5)
                                                         Else
@@ -819,8 +819,8 @@ DALSHE2:
                                                     D1 = Math.Sqrt(((TXTMassiv(vv, 1) - myPoin3(0)) * (TXTMassiv(vv, 1) - myPoin3(0))) + ((TXTMassiv(vv, 2) - myPoin3(1)) * (TXTMassiv(vv, 2) - myPoin3(1))))
                                                     D2 = Math.Sqrt(((myPoin1(0) - TXTMassiv(vv, 1)) * (myPoin1(0) - TXTMassiv(vv, 1))) + ((myPoin1(1) - TXTMassiv(vv, 2)) * (myPoin1(1) - TXTMassiv(vv, 2))))
                                                     Dim D3 As Double = (myVVVIZM + D1 + D2) / 2 'For the semi-perimeter
-                                                    Dim Areaa As Double = 2 * Math.Sqrt(D3 * (D3 - myVVVIZM) * (D3 - D1) * (D3 - D2)) / myVVVIZM
-                                                    If (Format(Areaa - 0.001, "0.000") <= Format(Areaa2, "0.000")) And (myVVVIZM > D1) And (myVVVIZM > D2) Then
+                                                    Dim Areaa As Double = 2 * Math.Sqrt(Math.Max(0, D3 * (D3 - myVVVIZM) * (D3 - D1) * (D3 - D2))) / myVVVIZM
+                                                    If (Math.Round(Areaa - 0.001, 3, MidpointRounding.AwayFromZero) <= Math.Round(Areaa2, 3, MidpointRounding.AwayFromZero)) And (myVVVIZM > D1) And (myVVVIZM > D2) Then
                                                         If Perem_izmer_nadpisey = 0 Then
                                                             myVar6 = TXTMassiv(vv, 5)
                                                         Else
