@@ -443,12 +443,12 @@ Partial Public Class Кабель_основная
                                                         ' (0,0)-(10,0) and pipe (5,0.3) give area 1.5 and r
                                                         ' = 0.3.
                                                         Dim p = (distanse + distanse1 + distanse2) / 2
-                                                        Dim r = (2 * Sqrt((p * (p - distanse) * (p - distanse1) * (p - distanse2)))) / distanse
+                                                        Dim r = (2 * Sqrt(Max(0.0, (p * (p - distanse) * (p - distanse1) * (p - distanse2))))) / distanse
                                                         ' The 0.001 gives one thousandth of slack. Requiring
                                                         ' the segment to be longer than both distances
                                                         ' rejects pipes beyond either end. Example: pipe
                                                         ' (12,0) is 12 from the start of a 10-long segment.
-                                                        If (Format(r - 0.001, "0.000") <= Format(CDbl(dynPropColl(24).value), "0.000")) And (distanse > distanse1) And (distanse > distanse2) Then
+                                                        If (CDbl(Format(r - 0.001, "0.000")) <= CDbl(Format(CDbl(dynPropColl(24).value), "0.000"))) And (distanse > distanse1) And (distanse > distanse2) Then
                                                             If countdelite = 0 Then ResUzel = mass2(i, 5) Else ResUzel = ResUzel + ";" + mass2(i, 5)
                                                             If countdelite = 0 Then ResMest = mass2(i, 6) Else ResMest = ResMest + ";" + mass2(i, 6)
                                                             If countdelite = 0 Then KANAL = mass2(i, DISTANCE) Else KANAL = KANAL + ";" + mass2(i, DISTANCE)
@@ -716,8 +716,8 @@ Partial Public Class Кабель_основная
                                                     distanse1 = Sqrt(((mass2(ii, 1) - OtregN(0)) * (mass2(ii, 1) - OtregN(0))) + ((mass2(ii, 2) - OtregN(1)) * (mass2(ii, 2) - OtregN(1))))
                                                     distanse2 = Sqrt(((Otreg(0) - mass2(ii, 1)) * (Otreg(0) - mass2(ii, 1))) + ((Otreg(1) - mass2(ii, 2)) * (Otreg(1) - mass2(ii, 2))))
                                                     p = (distanse + distanse1 + distanse2) / 2
-                                                    r = (2 * Sqrt((p * (p - distanse) * (p - distanse1) * (p - distanse2)))) / distanse
-                                                    If (Format(r - 0.001, "0.000") <= Format((ShirinaMuf), "0.000")) And (distanse > distanse1) And (distanse > distanse2) Then
+                                                    r = (2 * Sqrt(Max(0.0, (p * (p - distanse) * (p - distanse1) * (p - distanse2))))) / distanse
+                                                    If (CDbl(Format(r - 0.001, "0.000")) <= CDbl(Format((ShirinaMuf), "0.000"))) And (distanse > distanse1) And (distanse > distanse2) Then
                                                         If countraspred = 0 Then RaspredUzel = mass2(ii, 5) Else RaspredUzel = RaspredUzel + ";" + mass2(ii, 5)
                                                         If countraspred = 0 Then RaspredMest = mass2(ii, 6) Else RaspredMest = RaspredMest + ";" + mass2(ii, 6)
                                                         If countraspred = 0 Then RaspredKANAL = mass2(ii, DISTANCE) Else RaspredKANAL = RaspredKANAL + ";" + mass2(ii, DISTANCE)
