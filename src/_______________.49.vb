@@ -215,6 +215,8 @@ Partial Public Class Кабель_основная
                                 Try
                                     MASSIVVIBtab(strmass(cikll), ssetObj)
                                 Catch ex As Exception
+                                    MsgBox("Ошибка загрузки линии: " + strmass(cikll) + Chr(13) + ex.Message, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                                    GoTo continuee0
                                 End Try
                             Else
                                 Try
@@ -223,6 +225,8 @@ Partial Public Class Кабель_основная
                                     'Неполадки с объемом носителя данных. Недостаточный объем диска. 
                                     'Чтобы освободить дисковое пространство, удалите нужные файлы или попробуйте сохранить этот файл на другом диске.
                                     'System.IO.IOException Namelinii = 6116
+                                    MsgBox("Ошибка загрузки линии: " + strmass(cikll) + Chr(13) + ex.Message, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                                    GoTo continuee0
                                 End Try
                             End If
                             ' After loading, later runs reuse DataGridView2 until OKOF is set back
@@ -327,6 +331,10 @@ Partial Public Class Кабель_основная
                             Next
                             If zifr1 = 0 Or zifr2 = 0 Then
                                 MsgBox("Такие муфты не найдены!!!", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                                If RadioButton4.Checked = True Or strmass.Length > 1 Then
+                                    DataGridView2.RowCount = 0
+                                    OKOF = 0
+                                End If
                                 ' This leaves the whole command, not just this route, so later
                                 ' routes are not drawn.
                                 GoTo vix
