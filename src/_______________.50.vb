@@ -508,6 +508,8 @@ Partial Public Class Кабель_основная
                     Activdoc.SendCommand("_SELECT" + Chr(13) + sx + Chr(13))
 
                 Catch ex As Exception
+                    MsgBox("AutoCAD не выполнил команду: " + ex.Message, vbCritical + vbSystemModal, "Ошибка")
+                    GoTo Выход
                 End Try
 
             End If
