@@ -448,7 +448,7 @@ Partial Public Class Кабель_основная
                                         ' value at the same position in 24.
                                         Dim s1() = DataGridView2(24, m).Value.ToString.Split(";")
                                         Dim s2() = DataGridView2(25, m).Value.ToString.Split(";")
-                                        For i1 = 0 To s1.Length
+                                        For i1 = 0 To s1.Length - 1
                                             If s2(i1) <> "" Then
                                                 dlina_vsego_fact += s2(i1)
                                             Else
@@ -474,7 +474,7 @@ Partial Public Class Кабель_основная
                                         Try
                                             Dim s1() = DataGridView2(24, m).Value.ToString.Split(";")
                                             Dim s2() = DataGridView2(25, m).Value.ToString.Split(";")
-                                            For i1 = 0 To s1.Length
+                                            For i1 = 0 To s1.Length - 1
                                                 If s2(i1) <> "" Then
                                                     dlina_vsego_fact += s2(i1)
                                                 Else
@@ -505,8 +505,8 @@ Partial Public Class Кабель_основная
                                                     ' A length in field 1 of the selected cable's entry
                                                     ' replaces both column 9 and column 8 for that
                                                     ' cable.
-                                                    dlina_plan += epp(1)
-                                                    If DataGridView2(6, m).Value = "ГНБ" Then dlina_truba += epp(1)
+                                                    dlina_plan += CDbl(epp(1).Replace(".", ","))
+                                                    If DataGridView2(6, m).Value = "ГНБ" Then dlina_truba += CDbl(epp(1).Replace(".", ","))
                                                 End If
                                                 ' Joint kinds are counted only when a specific cable
                                                 ' is selected. "Соед." and "Тран." each add to their
@@ -623,7 +623,7 @@ Partial Public Class Кабель_основная
                                     Try
                                         Dim s1() = DataGridView22(24, m).Value.ToString.Split(";")
                                         Dim s2() = DataGridView22(25, m).Value.ToString.Split(";")
-                                        For i1 = 0 To s1.Length
+                                        For i1 = 0 To s1.Length - 1
                                             If s2(i1) <> "" Then
                                                 dlina_vsego_fact += s2(i1)
                                             Else
@@ -646,7 +646,7 @@ Partial Public Class Кабель_основная
                                         Try
                                             Dim s1() = DataGridView22(24, m).Value.ToString.Split(";")
                                             Dim s2() = DataGridView22(25, m).Value.ToString.Split(";")
-                                            For i1 = 0 To s1.Length
+                                            For i1 = 0 To s1.Length - 1
                                                 If s2(i1) <> "" Then
                                                     dlina_vsego_fact += s2(i1)
                                                 Else
@@ -672,7 +672,7 @@ Partial Public Class Кабель_основная
                                                         dlina_plan += DataGridView22(8, m).Value
                                                     End If
                                                 Else
-                                                    dlina_plan += epp(1)
+                                                    dlina_plan += CDbl(epp(1).Replace(".", ","))
                                                 End If
 
                                                 Try
