@@ -175,6 +175,9 @@ Partial Public Class Кабель_основная
                     Dim str11 As String = ""
                     Dim str22 As String = ""
                     Dim idic1 As Integer = 0
+                    NumPIC = CType(NACH, Double)
+                    gsg = Int(NumPIC / PICKETL)
+                    skok = PICKETL + gsg * PICKETL
                     Try
                         ' When OKOF is 0, the routine for the chosen mode is called with this line
                         ' name and OKOF is then set. A pass with OKOF already 1 only resets the
@@ -458,12 +461,12 @@ Partial Public Class Кабель_основная
                                 Try
                                     If ComboBox3.Items.Count = 0 Then
                                         ' Column 9 takes precedence over column 8 as the section
-                                        ' length. The text is converted with the current culture,
-                                        ' so "." is replaced by "," first. If the conversion
+                                        ' length. The text is read with either "." or "," as the
+                                        ' decimal separator. If the conversion
                                         ' throws, this row adds nothing to NumPIC.
                                         If DataGridView2.Item(9, ii).Value <> "" And DataGridView2.Item(9, ii).Value <> Nothing Then
                                             Try
-                                                NumPIC = NumPIC + DataGridView2.Item(9, ii).Value.ToString.Replace(".", ",") : Rasstoyanie = DataGridView2.Item(9, ii).Value.ToString.Replace(".", ",")
+                                                NumPIC = NumPIC + Double.Parse(DataGridView2.Item(9, ii).Value.ToString.Replace(",", "."), System.Globalization.CultureInfo.InvariantCulture) : Rasstoyanie = Double.Parse(DataGridView2.Item(9, ii).Value.ToString.Replace(",", "."), System.Globalization.CultureInfo.InvariantCulture)
                                             Catch ex As Exception
                                             End Try
                                         Else
@@ -473,7 +476,7 @@ Partial Public Class Кабель_основная
                                         If ComboBox3.SelectedIndex <= 0 Then
                                             If DataGridView2.Item(9, ii).Value <> "" And DataGridView2.Item(9, ii).Value <> Nothing Then
                                                 Try
-                                                    NumPIC = NumPIC + DataGridView2.Item(9, ii).Value.ToString.Replace(".", ",") : Rasstoyanie = DataGridView2.Item(9, ii).Value.ToString.Replace(".", ",")
+                                                    NumPIC = NumPIC + Double.Parse(DataGridView2.Item(9, ii).Value.ToString.Replace(",", "."), System.Globalization.CultureInfo.InvariantCulture) : Rasstoyanie = Double.Parse(DataGridView2.Item(9, ii).Value.ToString.Replace(",", "."), System.Globalization.CultureInfo.InvariantCulture)
                                                 Catch ex As Exception
                                                 End Try
                                             Else
@@ -487,7 +490,7 @@ Partial Public Class Кабель_основная
                                                     If MasIZ(1) = "" Then
                                                         If DataGridView2.Item(9, ii).Value <> "" And DataGridView2.Item(9, ii).Value <> Nothing Then
                                                             Try
-                                                                NumPIC = NumPIC + DataGridView2.Item(9, ii).Value.ToString.Replace(".", ",") : Rasstoyanie = DataGridView2.Item(9, ii).Value.ToString.Replace(".", ",")
+                                                                NumPIC = NumPIC + Double.Parse(DataGridView2.Item(9, ii).Value.ToString.Replace(",", "."), System.Globalization.CultureInfo.InvariantCulture) : Rasstoyanie = Double.Parse(DataGridView2.Item(9, ii).Value.ToString.Replace(",", "."), System.Globalization.CultureInfo.InvariantCulture)
                                                             Catch ex As Exception
                                                             End Try
                                                         Else
