@@ -285,14 +285,14 @@ Partial Public Class Кабель_основная
                                             ' label "Муфта 12" becomes "12" and must equal the
                                             ' typed text exactly.
                                             If ss.Length <> 0 Then stroka1 = DataGridView2.Item(14, nnn).Value.ToString.Remove(0, DataGridView2.Item(14, nnn).Value.ToString.IndexOf((ss(0))))
-                                            If stroka1 = TextBox49.Text Then
+                                            If TextBox49.Text <> "" And stroka1 = TextBox49.Text Then
                                                 ' The coupling's column 3 value becomes the bound,
                                                 ' so the same inclusive range test as point mode
                                                 ' applies.
                                                 nomerotsm = DataGridView2.Item(3, nnn).Value
                                                 math1 = 1
                                             End If
-                                            If stroka1 = TextBox50.Text Then
+                                            If TextBox50.Text <> "" And stroka1 = TextBox50.Text Then
                                                 nomerdoTT = DataGridView2.Item(3, nnn).Value
                                                 math2 = 1
                                             End If
