@@ -297,9 +297,9 @@ Partial Public Class Кабель_основная
                         mass(c10, 1) = tZAKR1(1)
                     End If
                     ' The distance is rounded to three decimals before comparing. If row 1
-                    ' lies farther from row 0 than the whole length, rows 1..c10-1 are
+                    ' lies farther from row 0 than RAST, rows 1..c10-1 are
                     ' reversed in place. Example: c10 = 4 turns rows 1,2,3 into 3,2,1.
-                    If Val(Format(Math.Sqrt((mass(0, 0) - mass(1, 0)) ^ 2 + (mass(0, 1) - mass(1, 1)) ^ 2), "0.000")) > iZakr Then
+                    If Val(Format(Math.Sqrt((mass(0, 0) - mass(1, 0)) ^ 2 + (mass(0, 1) - mass(1, 1)) ^ 2), "0.000")) > RAST Then
                         Dim mass10(c10, 1) As Object
                         Dim b10 As Integer = c10 - 1
                         For k10 As Integer = 1 To c10 - 1
@@ -361,8 +361,8 @@ Partial Public Class Кабель_основная
             Dim mass11(1000, 4) As Object
             ' Label text for each plan station. An empty row means that station gets no mark.
             Dim mass00name(1000) As Object
-            ' Starting upper bound for the smallest x. Marks at x ≥ 5000 never set the start.
-            Dim dlina As Object = 5000
+            ' Starting upper bound for the smallest x.
+            Dim dlina As Object = Double.MaxValue
             Dim dlinatrassi As Object = 0
             Dim c4 As Object = 0
             Dim c5 As Object = 0
@@ -429,6 +429,7 @@ Partial Public Class Кабель_основная
                 ' The profile is opened in the same CAD session. Activdoc still refers to the
                 ' plan.
                 DocProfile = AcadApp.Documents.Open(OpenFilePath)
+                Try
                 Dim blkRecId As Object = DocProfile.ModelSpace
 
                 ' One step per model space object plus one per station.
@@ -488,6 +489,13 @@ Partial Public Class Кабель_основная
                         End If
                     End If
                 Next
+                Catch
+                    Try
+                        DocProfile.Close(Nothing)
+                    Catch
+                    End Try
+                    Throw
+                End Try
 
                 Dim iZ100 As Integer = 0
                 Dim oFictPoint1 As Object = Nothing
@@ -540,6 +548,7 @@ Partial Public Class Кабель_основная
                             aa2 = oFictPoint1.getdynamicblockproperties
                             ptr(0).Textstring = iZ100 & "*"
                             aa2(0).value = ipoint00_POL(1)
+                            i445 = iZ100
 
                             For iTochki As Object = 0 To c4 - 1
                                 rt1(0) = mass00(iTochki, 0)
@@ -564,8 +573,8 @@ Partial Public Class Кабель_основная
                                             ' Axis level by linear interpolation. Example: rt1
                                             ' (0,10), rt2 (10,5), x = 4 gives 10 − 5·4/10 = 8.
                                             aa2(2).value = ((rt2(1) - rt1(1)) * (dlinatrassi - rt1(0))) / (rt2(0) - rt1(0)) + rt1(1)
-                                            ' Label rows advance only when a pipe segment covers
-                                            ' the station.
+                                            ' Each station writes its own label row; an uncovered
+                                            ' station leaves its row empty.
                                             mass00name(i445) = Format(aa2(2).value + CDbl(HowDistance.Replace(".", ",")), "0.00") & " о.тр."
                                             i445 = i445 + 1
                                         End If
@@ -677,6 +686,7 @@ Partial Public Class Кабель_основная
                             ' Numbers count down so profile marks match the plan row numbers.
                             ptr(0).Textstring = (kons - iZ100 + 1) & "*"
                             aa2(0).value = ipoint00_POL(1)
+                            i445 = kons - iZ100 + 1
 
                             For iTochki As Object = 0 To c4 - 1
                                 rt1(0) = mass00(iTochki, 0)
@@ -874,7 +884,8 @@ Partial Public Class Кабель_основная
                     MsgBox("Команда выполнена УСПЕШНО!!!", MsgBoxStyle.Information + MsgBoxStyle.SystemModal, "Сообщение")
                 End If
             End If
-        Catch
+        Catch ex As Exception
+            MsgBox("Ошибка при расстановке отметок ЗП!!!" & vbCr & ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
         End Try
 
 1:          For ish As Integer = 0 To ToolStrip1.Items.Count - 1
