@@ -194,6 +194,8 @@ Partial Public Class Кабель_основная
                                     Dim i111 As Double = TochTaskSngl1 - i11
                                     Dim i1111 As Double = Int(i111 * 60)
                                     Dim i11111 As Double = Math.Round(((i111 * 60) - i1111) * 60)
+                                    If i11111 >= 60 Then i11111 = 0 : i1111 = i1111 + 1
+                                    If i1111 >= 60 Then i1111 = 0 : i11 = i11 + 1
                                     AllMas(kol1, 2) = CStr(i11 & "° " & i1111 & "' " & i11111 & "ʺ")
                                 End If
                                 ' This is the straight-line distance in drawing units with two
@@ -227,6 +229,8 @@ Partial Public Class Кабель_основная
                                     Dim i111 As Double = TochTaskSngl1 - i11
                                     Dim i1111 As Double = Int(i111 * 60)
                                     Dim i11111 As Double = Math.Round(((i111 * 60) - i1111) * 60)
+                                    If i11111 >= 60 Then i11111 = 0 : i1111 = i1111 + 1
+                                    If i1111 >= 60 Then i1111 = 0 : i11 = i11 + 1
                                     AllMas(kol1, 2) = CStr(i11 & "° " & i1111 & "' " & i11111 & "ʺ")
                                 End If
                                 AllMas(kol1, 3) = Format(Math.Sqrt(((XX1 - XX2) * (XX1 - XX2)) + ((YY1 - YY2) * (YY1 - YY2))), "0.00")
@@ -346,6 +350,8 @@ Partial Public Class Кабель_основная
                                     Dim i111 As Double = TochTaskSngl1 - i11
                                     Dim i1111 As Double = Int(i111 * 60)
                                     Dim i11111 As Double = Math.Round(((i111 * 60) - i1111) * 60)
+                                    If i11111 >= 60 Then i11111 = 0 : i1111 = i1111 + 1
+                                    If i1111 >= 60 Then i1111 = 0 : i11 = i11 + 1
                                     AllMas(kol1, 2) = CStr(i11 & "° " & i1111 & "' " & i11111 & "ʺ")
                                 End If
                                 AllMas(kol1, 3) = Format(Math.Sqrt(((XX1 - XX2) * (XX1 - XX2)) + ((YY1 - YY2) * (YY1 - YY2))), "0.00")
@@ -374,6 +380,8 @@ Partial Public Class Кабель_основная
                                     Dim i111 As Double = TochTaskSngl1 - i11
                                     Dim i1111 As Double = Int(i111 * 60)
                                     Dim i11111 As Double = Math.Round(((i111 * 60) - i1111) * 60)
+                                    If i11111 >= 60 Then i11111 = 0 : i1111 = i1111 + 1
+                                    If i1111 >= 60 Then i1111 = 0 : i11 = i11 + 1
                                     AllMas(kol1, 2) = CStr(i11 & "° " & i1111 & "' " & i11111 & "ʺ")
                                 End If
                                 AllMas(kol1, 3) = Format(Math.Sqrt(((XX1 - XX2) * (XX1 - XX2)) + ((YY1 - YY2) * (YY1 - YY2))), "0.00")
