@@ -2,6 +2,7 @@ Imports System.Runtime.InteropServices.Marshal
 Imports System.Data.SqlClient
 Imports System.Management
 Imports System.Reflection
+Imports System.Collections.Generic
 Imports iTextSharp.text
 Imports iTextSharp.text.pdf
 
@@ -88,6 +89,7 @@ Partial Public Class Кабель_основная
                     ' Mode 5 selects from the whole drawing, so no points are passed.
                     SSet.Select(5, Missing.Value, Missing.Value, acFilterType, acFilterData)
                     Dim ent As Object
+                    Dim exploded As New List(Of Object)
                     Dim blkatts As Object
                     Dim content As Object
                     Dim vertAlign As Object
@@ -109,10 +111,11 @@ Partial Public Class Кабель_основная
                         ToolStrip1.Items.Item(iq).Visible = False
                     Next
                     ToolStripProgressBar1.Visible = True
-                    ' An exception anywhere in this pass stops processing of the remaining blocks.
-                    ' The purge, the deletion pass and the toolbar restore still run.
+                    ' An exception on one block stops processing of that block only; the loop goes
+                    ' on with the next one. The purge, the deletion pass and the toolbar restore still run.
                     Try
                         For Each ent In SSet
+                            Try
                             ' EffectiveName is compared instead of Name, so anonymous
                             ' dynamic-block copies match their real block name.
                             If ent.ObjectName = "AcDbBlockReference" Then
@@ -444,7 +447,12 @@ Partial Public Class Кабель_основная
                                         End If
                                     Next q
                                 End If
+                                If ent.EffectiveName = "Кабельная линия" Or ent.EffectiveName = "ГНБ" Or ent.EffectiveName = "Труба" Or ent.EffectiveName = "Муфта" Or ent.EffectiveName = "Пикет" Or ent.EffectiveName = "Пикетаж" Then
+                                    exploded.Add(ent)
+                                End If
                             End If
+                            Catch
+                            End Try
                         Next
                     Catch
                     End Try
@@ -460,9 +468,9 @@ Partial Public Class Кабель_основная
                     Try
                         Dim ee As Object
                         ' Originals are deleted only after every block has been exploded, because
-                        ' Explode needs the reference to exist. Every selected entity is deleted,
-                        ' whatever its name.
-                        For Each ee In SSet
+                        ' Explode needs the reference to exist. Only route references processed
+                        ' without error are deleted.
+                        For Each ee In exploded
                             ToolStripProgressBar1.PerformStep()
                             ee.Delete()
                         Next
