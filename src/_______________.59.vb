@@ -123,6 +123,8 @@ Partial Public Class Кабель_основная
                         Activdoc.SaveAs(SaveFileDialog1.FileName)
 
                     Catch ex As Exception
+                        MsgBox("Ошибка сохранения файла!!! " & ex.Message, MsgBoxStyle.SystemModal + MsgBoxStyle.Critical, "Ошибка")
+                        Exit Sub
                     End Try
                     MsgBox("Команда выполнена УСПЕШНО!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Information, "Сообщение")
                 End If
@@ -231,7 +233,8 @@ Partial Public Class Кабель_основная
 
 
                     Catch ex As Exception
-
+                        MsgBox("Ошибка сохранения файла!!! " & ex.Message, MsgBoxStyle.SystemModal + MsgBoxStyle.Critical, "Ошибка")
+                        Exit Sub
                     End Try
 
                     MsgBox("Команда выполнена УСПЕШНО!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Information, "Сообщение")
@@ -346,7 +349,8 @@ Partial Public Class Кабель_основная
 
 
                     Catch ex As Exception
-
+                        MsgBox("Ошибка сохранения файла!!! " & ex.Message, MsgBoxStyle.SystemModal + MsgBoxStyle.Critical, "Ошибка")
+                        Exit Sub
                     End Try
 
                     MsgBox("Команда выполнена УСПЕШНО!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Information, "Сообщение")
