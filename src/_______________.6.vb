@@ -90,7 +90,7 @@ Partial Public Class Кабель_основная
             ColorCAD(42, 0) = 204 : ColorCAD(42, 1) = 153 : ColorCAD(42, 2) = 0
             ColorCAD(43, 0) = 204 : ColorCAD(43, 1) = 178 : ColorCAD(43, 2) = 102
             ColorCAD(44, 0) = 153 : ColorCAD(44, 1) = 114 : ColorCAD(44, 2) = 0
-            ColorCAD(45, 0) = 153 : ColorCAD(45, 1) = 133 : ColorCAD(45, 2) = 176
+            ColorCAD(45, 0) = 153 : ColorCAD(45, 1) = 133 : ColorCAD(45, 2) = 76
             ColorCAD(46, 0) = 127 : ColorCAD(46, 1) = 95 : ColorCAD(46, 2) = 0
             ColorCAD(47, 0) = 127 : ColorCAD(47, 1) = 111 : ColorCAD(47, 2) = 63
             ColorCAD(48, 0) = 76 : ColorCAD(48, 1) = 57 : ColorCAD(48, 2) = 0
@@ -291,7 +291,7 @@ Partial Public Class Кабель_основная
             ColorCAD(214, 0) = 153 : ColorCAD(214, 1) = 0 : ColorCAD(214, 2) = 153
             ColorCAD(215, 0) = 153 : ColorCAD(215, 1) = 76 : ColorCAD(215, 2) = 153
             ColorCAD(216, 0) = 127 : ColorCAD(216, 1) = 0 : ColorCAD(216, 2) = 127
-            ColorCAD(217, 0) = 127 : ColorCAD(217, 1) = 63 : ColorCAD(217, 2) = 79
+            ColorCAD(217, 0) = 127 : ColorCAD(217, 1) = 63 : ColorCAD(217, 2) = 127
             ColorCAD(218, 0) = 76 : ColorCAD(218, 1) = 0 : ColorCAD(218, 2) = 76
             ColorCAD(219, 0) = 76 : ColorCAD(219, 1) = 38 : ColorCAD(219, 2) = 76
 
