@@ -309,11 +309,11 @@ Partial Public Class Кабель_основная
                                         cod1 = DataGridView2.Rows(i).Cells(14).Value.ToString.Remove(0,
                                                         DataGridView2.Rows(i).Cells(14).Value.ToString.IndexOf(matchL01(0)))
                                     End If
-                                    If cod1 = TextBox49.Text Then
+                                    If TextBox49.Text <> "" And cod1 = TextBox49.Text Then
                                         dlinaO = CInt(DataGridView2.Rows(i).Cells(3).Value)
                                         nuf = 1
                                     End If
-                                    If cod1 = TextBox50.Text Then
+                                    If TextBox50.Text <> "" And cod1 = TextBox50.Text Then
                                         dlinaDO = CInt(DataGridView2.Rows(i).Cells(3).Value)
                                         nuf2 = 1
                                     End If
