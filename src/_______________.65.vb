@@ -552,7 +552,7 @@ Partial Class Кабель_редактор
             End If
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
         End Try
 
     End Sub
