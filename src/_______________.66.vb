@@ -224,7 +224,7 @@ Partial Public Class Кабель_редактор
                         Catch ex As Exception
 
                         End Try
-                        DataGridView1(14, DataGridView1.RowCount - 1).ReadOnly = True
+                        DataGridView1(14, i).ReadOnly = True
 
 
                     End If
@@ -607,15 +607,15 @@ Konec_bloka:
 
 
                     ' Output length = k × polyline length + b. With "1.02*5" and length 100 it is
-                    ' 107, shown as "107,00". This and the writes below go to the last row of
-                    ' DataGridView2, not to row i of DataGridView1.
-                    DataGridView2(8, DataGridView2.RowCount - 1).Value = Format(((polil_koef(0) * NewBlock_OBNOV.Length) + polil_koef(1)), "0.00").Replace(".", ",")
+                    ' 107, shown as "107,00". This and the writes below go to row i of
+                    ' DataGridView1.
+                    DataGridView1(8, i).Value = Format(((polil_koef(0) * NewBlock_OBNOV.Length) + polil_koef(1)), "0.00").Replace(".", ",")
 
                     ' Both "" and "0" in entry 3 display as an empty cell.
                     If id_pokaz(3) <> "" And id_pokaz(3) <> "0" Then
-                        DataGridView2(9, DataGridView2.RowCount - 1).Value = id_pokaz(3)
+                        DataGridView1(9, i).Value = id_pokaz(3)
                     Else
-                        DataGridView2(9, DataGridView2.RowCount - 1).Value = ""
+                        DataGridView1(9, i).Value = ""
                     End If
 
                     Dim zapom_name2 = ""
@@ -625,18 +625,18 @@ Konec_bloka:
                         zapom_name2 = ""
                     End If
 
-                    DataGridView2(18, DataGridView2.RowCount - 1).Value = polil_new
-                    DataGridView2(24, DataGridView2.RowCount - 1).Value = zapom_name2
+                    DataGridView1(18, i).Value = polil_new
+                    DataGridView1(24, i).Value = zapom_name2
                     ' Columns 10 and 11 get the "Z" empty marker. Their Tags carry the raw
                     ' coordinate array and its length.
-                    DataGridView2(10, DataGridView2.RowCount - 1).Value = "Z"
-                    DataGridView2(11, DataGridView2.RowCount - 1).Value = "Z"
+                    DataGridView1(10, i).Value = "Z"
+                    DataGridView1(11, i).Value = "Z"
 
-                    DataGridView2(4, DataGridView2.RowCount - 1).Value = NewBlock_OBNOV.Layer
+                    DataGridView1(4, i).Value = NewBlock_OBNOV.Layer
 
                     Try
-                        DataGridView2(10, DataGridView2.RowCount - 1).Tag = NewBlock_OBNOV.Coordinates
-                        DataGridView2(11, DataGridView2.RowCount - 1).Tag = NewBlock_OBNOV.Coordinates.Length
+                        DataGridView1(10, i).Tag = NewBlock_OBNOV.Coordinates
+                        DataGridView1(11, i).Tag = NewBlock_OBNOV.Coordinates.Length
                         Dim koord() As Double = NewBlock_OBNOV.Coordinates
                         Dim koord_len As Double = NewBlock_OBNOV.Coordinates.Length
                         Dim Rgb_0(2) As Double
@@ -651,8 +651,8 @@ Konec_bloka:
                         Rgb_1(1) = koord(koord_len - 1)
                         Rgb_1(2) = 0
 
-                        DataGridView2(12, DataGridView2.RowCount - 1).Value = (Format(Rgb_0(0), "0.0000") & "; " & Format(Rgb_0(1), "0.0000"))
-                        DataGridView2(13, DataGridView2.RowCount - 1).Value = (Format(Rgb_1(0), "0.0000") & "; " & Format(Rgb_1(1), "0.0000"))
+                        DataGridView1(12, i).Value = (Format(Rgb_0(0), "0.0000") & "; " & Format(Rgb_0(1), "0.0000"))
+                        DataGridView1(13, i).Value = (Format(Rgb_1(0), "0.0000") & "; " & Format(Rgb_1(1), "0.0000"))
                     Catch ex As Exception
                     End Try
                 Catch ex As Exception
