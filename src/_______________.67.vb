@@ -56,11 +56,10 @@ Partial Public Class Кабель_редактор
                     Me.DataGridView1.Item(0, i).Value = ent.Handle
                     Try
                         Me.DataGridView1.Item(2, i).Value = Строка.Substring(0, Строка.IndexOf(matches(0)))
-                        ' When the prefix is empty the whole text goes to column 3, because
-                        ' String.Replace throws on an empty search string. Replace also removes
-                        ' every other occurrence of the prefix, not only the leading one.
+                        ' When the prefix is empty the whole text goes to column 3. Otherwise
+                        ' only the leading prefix is cut off, and the rest of the text is kept.
                         If Me.DataGridView1.Item(2, i).Value <> "" Then
-                            Me.DataGridView1.Item(3, i).Value = Строка.Replace(Me.DataGridView1.Item(2, i).Value, "")
+                            Me.DataGridView1.Item(3, i).Value = Строка.Substring(CStr(Me.DataGridView1.Item(2, i).Value).Length)
                         Else
                             Me.DataGridView1.Item(3, i).Value = Строка
                         End If
