@@ -148,6 +148,7 @@ Partial Public Class Кабель_редактор
                             ReDim fType(0)
                             ReDim fData(0)
                             fType(0) = 0 : fData(0) = "insert"
+                            selection1.Delete()
                             selection1 = Activdoc.SelectionSets.Add("Brirolio37")
                             selection1.Select(5, , , fType, fData)
                         End If
@@ -235,14 +236,15 @@ Partial Public Class Кабель_редактор
                                 DataGridView1.Item(1, DataGridView1.RowCount - 1).Value = True
                                 DataGridView1.Item(1, DataGridView1.RowCount - 1).Tag = ""
                                 DataGridView1.Rows(DataGridView1.RowCount - 1).HeaderCell.ContextMenuStrip = ContextMenuStrip7
+                                ILINE = ""
                                 Try
                                     Dim CODEKABEL As String = DataGridView2.Item(2, I1).Value
                                     Dim str As String = CODEKABEL
                                     Dim substrings = From M In Regex.Matches(str, "[0-9]+(\[0-9]+)?") Select M
                                     ' A code with no digits leaves NAMEKABEL empty, so
                                     ' NAMEKABEL(0) throws. The Catch then leaves columns 2 and 3
-                                    ' unset, and ILINE keeps the value from the previous cable of
-                                    ' this layer, which this cable's object rows will show.
+                                    ' unset, and ILINE stays empty, as it is cleared for each
+                                    ' cable.
                                     Dim NAMEKABEL() = (From M As Match In substrings Select M.Groups(0).Value).ToArray
                                     ' The cable code is cut at its first run of digits: the text
                                     ' before the run goes to column 2 and the rest to column 3.
@@ -766,12 +768,13 @@ Partial Public Class Кабель_редактор
                                                 ARRPLINE(COUNTARR, 0) = 1
                                                 ARRPLINE(COUNTARR, 1) = POLILINECOORD(J).ArcLength
                                                 ' For arcs, the end points are taken from polyline
-                                                ' vertices J and J+1 rather than from the piece.
+                                                ' vertices J and J+1 (vertex 0 after the last one of
+                                                ' a closed polyline) rather than from the piece.
                                                 ' Piece J therefore has to be the segment that
                                                 ' starts at vertex J, which holds as long as Explode
                                                 ' returns one piece per segment in vertex order.
                                                 ARRPLINE(COUNTARR, 2) = PLINECAD.Coordinate(J)
-                                                ARRPLINE(COUNTARR, 3) = PLINECAD.Coordinate(J + 1)
+                                                ARRPLINE(COUNTARR, 3) = PLINECAD.Coordinate(If(PLINECAD.Closed AndAlso J + 1 = POLILINECOORD.length, 0, J + 1))
                                                 ARRPLINE(COUNTARR, 4) = POLILINECOORD(J).Center
                                                 ARRPLINE(COUNTARR, 5) = POLILINECOORD(J).Radius
                                                 COUNTARR += 1
@@ -1216,13 +1219,13 @@ Partial Public Class Кабель_редактор
                                                     Dim HK As Double = (2 * Math.Sqrt(P * (P - DLINA) * (P - DLINA1) * (P - DLINA2))) / DLINA
                                                     ' In offset mode for universal lines, HK (found by
                                                     ' Heron's formula as in the cable offset test) minus
-                                                    ' 0.001 is formatted to three decimals. It is
+                                                    ' 0.001 is rounded to three decimals. It is
                                                     ' compared with half of masKABEL2024(1001, 13),
-                                                    ' formatted the same way. Taking off 0.001 lets a
+                                                    ' rounded the same way. Taking off 0.001 lets a
                                                     ' distance just over the limit pass: HK 0.5008
-                                                    ' formats to "0.500", the same as a halved value of
+                                                    ' rounds to 0.500, the same as a halved value of
                                                     ' 0.5.
-                                                    If Format(HK - 0.001, "0.000") <= Format((Кабель_основная.masKABEL2024(1001, 13) / 2), "0.000") And DLINA > DLINA1 And DLINA > DLINA2 Then
+                                                    If Math.Round(HK - 0.001, 3, MidpointRounding.AwayFromZero) <= Math.Round(CDbl(Кабель_основная.masKABEL2024(1001, 13)) / 2, 3, MidpointRounding.AwayFromZero) And DLINA > DLINA1 And DLINA > DLINA2 Then
                                                         Try
                                                             DataGridView1.Rows.Add()
                                                             DataGridView1.Item(1, DataGridView1.RowCount - 1).Tag = ""
@@ -1517,7 +1520,7 @@ Partial Public Class Кабель_редактор
                                                         ' column 19 value in place of the shared limit. The
                                                         ' object must also be nearer to each end than the
                                                         ' segment is long.
-                                                        If Format(HK - 0.001, "0.000") <= Format(UGOL_CENTR, "0.000") And DO_OTREZ > DLINA1 And DO_OTREZ > DLINA2 Then
+                                                        If Math.Round(HK - 0.001, 3, MidpointRounding.AwayFromZero) <= Math.Round(UGOL_CENTR, 3, MidpointRounding.AwayFromZero) And DO_OTREZ > DLINA1 And DO_OTREZ > DLINA2 Then
                                                             Try
                                                                 DataGridView1.Rows.Add()
                                                                 DataGridView1.Item(1, DataGridView1.RowCount - 1).Tag = ""
@@ -1676,6 +1679,8 @@ Partial Public Class Кабель_редактор
                 End If
             Next
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+            GoTo 10
         End Try
 
         Try
@@ -1750,10 +1755,11 @@ Partial Public Class Кабель_редактор
         DataGridView1.CurrentCell = Nothing
         MsgBox("Команда выполнена УСПЕШНО!!!", MsgBoxStyle.OkOnly + MsgBoxStyle.Information + MsgBoxStyle.SystemModal, "Сообщение")
         Me.Text = "Редактор трассы для файла: " + Activdoc.Name
-        ' DLINA() runs only on the path that reaches the end. Both jumps to label 10 skip it,
+        ' DLINA() runs only on the path that reaches the end. Every jump to label 10 skips it,
         ' along with the success message.
         DLINA()
 10:
+        DataGridView1.Visible = True
         ToolStripProgressBar1.Visible = False
         ToolStripProgressBar1.Value = 0
         koff = 0
