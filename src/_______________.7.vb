@@ -112,50 +112,50 @@ Partial Public Class Кабель_основная
             ' dynamic properties, so the old block is read with the indices of the layout being
             ' drawn now. Every numeric index follows the property order of the "Кабельная линия"
             ' definition. The properties hold offsets from the block's insertion point, and adding
-            ' T2 turns them into drawing coordinates.
+            ' N, the old block's insertion point, turns them into drawing coordinates.
             If CheckBox1.Checked = False And CheckBox3.Checked = False Then
                 TOKOUT = starDynBlock(9).value
                 rassttok = starDynBlock(DISTANCE).value 'расстояние до тока
                 rasst134 = starDynBlock(12).value
-                rasstT1TSTARNfin(0) = rassttok(0) + T2(0)
-                rasstT1TSTARNfin(1) = rassttok(1) + T2(1)
+                rasstT1TSTARNfin(0) = rassttok(0) + N(0)
+                rasstT1TSTARNfin(1) = rassttok(1) + N(1)
                 rasstT1TSTARNfin(2) = 0
-                rasstT1TSTARNstar(0) = rasst134(0) + T2(0)
-                rasstT1TSTARNstar(1) = rasst134(1) + T2(1)
+                rasstT1TSTARNstar(0) = rasst134(0) + N(0)
+                rasstT1TSTARNstar(1) = rasst134(1) + N(1)
                 rasstT1TSTARNstar(2) = 0
             End If
             If (CheckBox1.Checked = True And CheckBox3.Checked = False) Or (CheckBox1.Checked = False And CheckBox3.Checked = True) Then
                 rassttok = starDynBlock(17).value
                 rasst134 = starDynBlock(19).value
-                rasstT1TSTARNfin(0) = rassttok(0) + T2(0)
-                rasstT1TSTARNfin(1) = rassttok(1) + T2(1)
+                rasstT1TSTARNfin(0) = rassttok(0) + N(0)
+                rasstT1TSTARNfin(1) = rassttok(1) + N(1)
                 rasstT1TSTARNfin(2) = 0
-                rasstT1TSTARNstar(0) = rasst134(0) + T2(0)
-                rasstT1TSTARNstar(1) = rasst134(1) + T2(1)
+                rasstT1TSTARNstar(0) = rasst134(0) + N(0)
+                rasstT1TSTARNstar(1) = rasst134(1) + N(1)
                 rasstT1TSTARNstar(2) = 0
                 rasst2 = starDynBlock(21).value
                 rasst234 = starDynBlock(23).value
-                rasstT1TSTARNfin2(0) = rasst2(0) + T2(0)
-                rasstT1TSTARNfin2(1) = rasst2(1) + T2(1)
+                rasstT1TSTARNfin2(0) = rasst2(0) + N(0)
+                rasstT1TSTARNfin2(1) = rasst2(1) + N(1)
                 rasstT1TSTARNfin2(2) = 0
-                rasstT1TSTARNstar2(0) = rasst234(0) + T2(0)
-                rasstT1TSTARNstar2(1) = rasst234(1) + T2(1)
+                rasstT1TSTARNstar2(0) = rasst234(0) + N(0)
+                rasstT1TSTARNstar2(1) = rasst234(1) + N(1)
                 rasstT1TSTARNstar2(2) = 0
                 rasstTvNMINFIN = starDynBlock(29).value 'tvNmin
                 rasstVn = starDynBlock(31).value 'vn
-                rasstvNMINFIN(0) = rasstTvNMINFIN(0) + T2(0)
-                rasstvNMINFIN(1) = rasstTvNMINFIN(1) + T2(1)
+                rasstvNMINFIN(0) = rasstTvNMINFIN(0) + N(0)
+                rasstvNMINFIN(1) = rasstTvNMINFIN(1) + N(1)
                 rasstvNMINFIN(2) = 0
-                rasstvNpt(0) = rasstVn(0) + T2(0)
-                rasstvNpt(1) = rasstVn(1) + T2(1)
+                rasstvNpt(0) = rasstVn(0) + N(0)
+                rasstvNpt(1) = rasstVn(1) + N(1)
                 rasstvNpt(2) = 0
                 rasstTfin = starDynBlock(35).value 'tvfin
                 rasstTfinN = starDynBlock(37).value 'Nfin
-                rasstTfinPt(0) = rasstTfin(0) + T2(0)
-                rasstTfinPt(1) = rasstTfin(1) + T2(1)
+                rasstTfinPt(0) = rasstTfin(0) + N(0)
+                rasstTfinPt(1) = rasstTfin(1) + N(1)
                 rasstTfinPt(2) = 0
-                rasstTfinNPt(0) = rasstTfinN(0) + T2(0)
-                rasstTfinNPt(1) = rasstTfinN(1) + T2(1)
+                rasstTfinNPt(0) = rasstTfinN(0) + N(0)
+                rasstTfinNPt(1) = rasstTfinN(1) + N(1)
                 rasstTfinNPt(2) = 0
             End If
             ' With three lines, the one-line points (DISTANCE and 12) are read as well. They feed
@@ -163,43 +163,43 @@ Partial Public Class Кабель_основная
             If CheckBox1.Checked = True And CheckBox3.Checked = True Then
                 rassttok = starDynBlock(17).value
                 rasst134 = starDynBlock(19).value
-                rasstT1TSTARNfin(0) = rassttok(0) + T2(0)
-                rasstT1TSTARNfin(1) = rassttok(1) + T2(1)
+                rasstT1TSTARNfin(0) = rassttok(0) + N(0)
+                rasstT1TSTARNfin(1) = rassttok(1) + N(1)
                 rasstT1TSTARNfin(2) = 0
-                rasstT1TSTARNstar(0) = rasst134(0) + T2(0)
-                rasstT1TSTARNstar(1) = rasst134(1) + T2(1)
+                rasstT1TSTARNstar(0) = rasst134(0) + N(0)
+                rasstT1TSTARNstar(1) = rasst134(1) + N(1)
                 rasstT1TSTARNstar(2) = 0
                 rasst2 = starDynBlock(21).value
                 rasst234 = starDynBlock(23).value
-                rasstT1TSTARNfin2(0) = rasst2(0) + T2(0)
-                rasstT1TSTARNfin2(1) = rasst2(1) + T2(1)
+                rasstT1TSTARNfin2(0) = rasst2(0) + N(0)
+                rasstT1TSTARNfin2(1) = rasst2(1) + N(1)
                 rasstT1TSTARNfin2(2) = 0
-                rasstT1TSTARNstar2(0) = rasst234(0) + T2(0)
-                rasstT1TSTARNstar2(1) = rasst234(1) + T2(1)
+                rasstT1TSTARNstar2(0) = rasst234(0) + N(0)
+                rasstT1TSTARNstar2(1) = rasst234(1) + N(1)
                 rasstT1TSTARNstar2(2) = 0
                 rasstpoced = starDynBlock(DISTANCE).value
                 rasstNpoced = starDynBlock(12).value
-                rasstNmin(0) = rasstpoced(0) + T2(0)
-                rasstNmin(1) = rasstpoced(1) + T2(1)
+                rasstNmin(0) = rasstpoced(0) + N(0)
+                rasstNmin(1) = rasstpoced(1) + N(1)
                 rasstNmin(2) = 0
-                rasstNfin(0) = rasstNpoced(0) + T2(0)
-                rasstNfin(1) = rasstNpoced(1) + T2(1)
+                rasstNfin(0) = rasstNpoced(0) + N(0)
+                rasstNfin(1) = rasstNpoced(1) + N(1)
                 rasstNfin(2) = 0
                 rasstTvNMINFIN = starDynBlock(29).value 'tvNmin
                 rasstVn = starDynBlock(31).value 'vn
-                rasstvNMINFIN(0) = rasstTvNMINFIN(0) + T2(0)
-                rasstvNMINFIN(1) = rasstTvNMINFIN(1) + T2(1)
+                rasstvNMINFIN(0) = rasstTvNMINFIN(0) + N(0)
+                rasstvNMINFIN(1) = rasstTvNMINFIN(1) + N(1)
                 rasstvNMINFIN(2) = 0
-                rasstvNpt(0) = rasstVn(0) + T2(0)
-                rasstvNpt(1) = rasstVn(1) + T2(1)
+                rasstvNpt(0) = rasstVn(0) + N(0)
+                rasstvNpt(1) = rasstVn(1) + N(1)
                 rasstvNpt(2) = 0
                 rasstTfin = starDynBlock(35).value 'tvfin
                 rasstTfinN = starDynBlock(37).value 'Nfin
-                rasstTfinPt(0) = rasstTfin(0) + T2(0)
-                rasstTfinPt(1) = rasstTfin(1) + T2(1)
+                rasstTfinPt(0) = rasstTfin(0) + N(0)
+                rasstTfinPt(1) = rasstTfin(1) + N(1)
                 rasstTfinPt(2) = 0
-                rasstTfinNPt(0) = rasstTfinN(0) + T2(0)
-                rasstTfinNPt(1) = rasstTfinN(1) + T2(1)
+                rasstTfinNPt(0) = rasstTfinN(0) + N(0)
+                rasstTfinNPt(1) = rasstTfinN(1) + N(1)
                 rasstTfinNPt(2) = 0
             End If
         End If
