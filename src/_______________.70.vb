@@ -134,7 +134,9 @@ Partial Public Class Кабель_редактор
                         ii = ii + Name3
                     End If
                 Next a
-            Catch
+            Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Critical Or MsgBoxStyle.SystemModal, "Ошибка")
+                GoTo a1
             End Try
             ' Removal runs as its own pass after all refreshes, so the indices passed to
             ' OBNOVLENIEVSE above stay fixed while rows are processed. Rows that are checked,
@@ -285,10 +287,10 @@ a1:
                     For col As Integer = 0 To DataGridView1.Columns.Count - 1
                         '1
                         If DataGridView1(col, row.Index).Style.BackColor <> Color.Yellow Then
-                            If Первоначальная.STILLEPRPO = 1 Then DataGridView1(col, row.Index).Style.BackColor = Color.DarkGreen
+                            If Первоначальная.STILLEPRPO = 0 Then DataGridView1(col, row.Index).Style.BackColor = Color.DarkGreen
                             If Первоначальная.STILLEPRPO = 1 Then DataGridView1(col, row.Index).Style.BackColor = Color.Gray
-                            ' Text turns white on every non-yellow cell. The back colour changes
-                            ' only when STILLEPRPO is 1.
+                            ' Text turns white on every non-yellow cell. The back colour is dark
+                            ' green when STILLEPRPO is 0 and gray when it is 1.
                             DataGridView1(col, row.Index).Style.ForeColor = Color.White
                         End If
                         '1
@@ -395,7 +397,7 @@ a1:
                 For col As Integer = 0 To DataGridView1.Columns.Count - 1
                     '1
                     If DataGridView1(col, row.Index).Style.BackColor <> Color.Yellow Then
-                        If Первоначальная.STILLEPRPO = 1 Then DataGridView1(col, row.Index).Style.BackColor = Color.DarkGreen
+                        If Первоначальная.STILLEPRPO = 0 Then DataGridView1(col, row.Index).Style.BackColor = Color.DarkGreen
                         If Первоначальная.STILLEPRPO = 1 Then DataGridView1(col, row.Index).Style.BackColor = Color.Gray
                         DataGridView1(col, row.Index).Style.ForeColor = Color.White
                     End If
