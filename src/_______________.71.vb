@@ -88,7 +88,7 @@ Partial Public Class Кабель_редактор
                         For x As Integer = 0 To DataGridView1.Columns.Count() - 1 Step +1
 
                             If DataGridView1.Item(x, rowindex.Index).Style.BackColor <> Color.Yellow Then
-                                If Первоначальная.STILLEPRPO = 1 Then
+                                If Первоначальная.STILLEPRPO = 0 Then
                                     DataGridView1.Item(x, rowindex.Index).Style.BackColor = Color.DarkGreen
                                 End If
 
@@ -206,7 +206,7 @@ Partial Public Class Кабель_редактор
                         For x As Integer = 0 To DataGridView1.Columns.Count() - 1 Step +1
 
                             If DataGridView1.Item(x, rowindex.Index).Style.BackColor <> Color.Yellow Then
-                                If Первоначальная.STILLEPRPO = 1 Then
+                                If Первоначальная.STILLEPRPO = 0 Then
                                     DataGridView1.Item(x, rowindex.Index).Style.BackColor = Color.DarkGreen
                                 End If
 
@@ -309,7 +309,7 @@ Partial Public Class Кабель_редактор
                         For x As Integer = 0 To DataGridView1.Columns.Count() - 1 Step +1
 
                             If DataGridView1.Item(x, rowindex.Index).Style.BackColor <> Color.Yellow Then
-                                If Первоначальная.STILLEPRPO = 1 Then
+                                If Первоначальная.STILLEPRPO = 0 Then
                                     DataGridView1.Item(x, rowindex.Index).Style.BackColor = Color.DarkGreen
                                 End If
 
