@@ -233,7 +233,7 @@ Partial Public Class Кабель_редактор
                        "Количество кабельных муфт, шт. - " & Mufta, MsgBoxStyle.Information + MsgBoxStyle.SystemModal, "Сообщение")
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
         End Try
 
     End Sub
