@@ -35,8 +35,8 @@ Partial Public Class Кабель_редактор
             MsgBox("Файл: " & Me.Text.Replace("Редактор трассы для файла: ", "") & " - ЗАКРЫТ!!!", vbOKOnly + vbCritical + vbSystemModal + vbDefaultButton1, "Ошибка") : Exit Sub
         End Try
         Try
-            ' Any exception here, such as a bad row index or an empty cell, is swallowed and the
-            ' command continues.
+            ' Any exception here, such as a bad row index or an empty cell, stops the command
+            ' with a message.
             If DataGridView1.Item(1, stroka).Value = True Then
                 If DataGridView1.Item(6, stroka).Value <> "Кабельная линия" And DataGridView1.Item(6, stroka).Value <> "Закрытый переход" And DataGridView1.Item(6, stroka).Value <> "Муфта" Then
                     MsgBox("У трубного блока Z не определяют!!!", vbOKOnly + vbCritical + vbSystemModal + vbDefaultButton1, "Ошибка") : Exit Sub
@@ -45,6 +45,7 @@ Partial Public Class Кабель_редактор
                 MsgBox("Только для активной ячейки!!!", vbOKOnly + vbCritical + vbSystemModal + vbDefaultButton1, "Ошибка") : Exit Sub
             End If
         Catch ex As Exception
+            MsgBox("Только для активной ячейки!!!", vbOKOnly + vbCritical + vbSystemModal + vbDefaultButton1, "Ошибка") : Exit Sub
         End Try
         'Автонаведение на объект
         Try
