@@ -194,8 +194,8 @@ Partial Class Кабель_редактор
                 Exit Sub
             End Try
 
-            ' Errors in the column 4 branch are swallowed, and unlike the other columns the row is
-            ' not removed.
+            ' Errors in the column 4 branch restore the last applied name, and unlike the other
+            ' columns the row is not removed.
             Try
                 If e.ColumnIndex = 4 Then
                     If DataGridView1(4, e.RowIndex).Value.Contains(Chr(34)) = True Or DataGridView1(4, e.RowIndex).Value.Contains(",") = True Or DataGridView1(4, e.RowIndex).Value.Contains("<") = True Or DataGridView1(4, e.RowIndex).Value.Contains(">") = True Or DataGridView1(4, e.RowIndex).Value.Contains("/") = True Or DataGridView1(4, e.RowIndex).Value.Contains("\") = True Or DataGridView1(4, e.RowIndex).Value.Contains(":") = True Or DataGridView1(4, e.RowIndex).Value.Contains(";") = True Or DataGridView1(4, e.RowIndex).Value.Contains("?") = True Or DataGridView1(4, e.RowIndex).Value.Contains("|") = True Or DataGridView1(4, e.RowIndex).Value.Contains("*") = True Or DataGridView1(4, e.RowIndex).Value.Contains("=") = True Or DataGridView1(4, e.RowIndex).Value.Contains("`") = True Then
@@ -211,9 +211,8 @@ Partial Class Кабель_редактор
                     Try
                         ' Assigning a layer that does not exist throws. The catch creates it with
                         ' the colour and lineweight of "Кабель_КЛ" and tries again. If "Кабель_КЛ"
-                        ' is absent, no layer is added and the retry throws into the empty Catch.
-                        ' The object then keeps its layer, while the tooltip and the list below
-                        ' still take the new name.
+                        ' is absent, no layer is added and the retry failure is passed on to the
+                        ' outer Catch, which restores the cell to the name still on the object.
                         BlockPAM.Layer = DataGridView1.Rows(e.RowIndex).Cells(4).Value
                     Catch ex As Exception
                         Try
@@ -229,6 +228,7 @@ Partial Class Кабель_редактор
                             Next
                             BlockPAM.Layer = DataGridView1.Rows(e.RowIndex).Cells(4).Value
                         Catch
+                            Throw
                         End Try
                     End Try
 
@@ -243,6 +243,10 @@ Partial Class Кабель_редактор
 
                 End If
             Catch ex As Exception
+                koff = 1
+                DataGridView1(4, e.RowIndex).Value = DataGridView1(4, e.RowIndex).ToolTipText.Replace("На трассе: ", "")
+                koff = 0
+                MsgBox("Не удалось назначить слой: " + ex.Message, MsgBoxStyle.SystemModal + MsgBoxStyle.Critical, "Ошибка")
             End Try
 
             Try
