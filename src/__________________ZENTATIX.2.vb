@@ -156,7 +156,7 @@ Sub SPEC(ByRef specif As String, ByVal prov As String, ByVal otvet As String, By
                             Catch ex As Exception
 
                             End Try
-                            Dim kolvo_2 As Integer = 0
+                            Dim kolvo_2 As Double = 0
                             Dim marker3 As String = ""
                             For i2 = 0 To prov_2_1.Length - 1
                                 Dim marz As String = prov_2_1(i2)
@@ -177,7 +177,7 @@ Sub SPEC(ByRef specif As String, ByVal prov As String, ByVal otvet As String, By
                                                                 ' the quantity. In this branch the test share is
                                                                 ' quantity over all customers; for customers the row
                                                                 ' covers it is quantity over customers less kolvo.
-                                                                If (CInt(prov_2(I * 3 + 5)) / prov_2_1.Length + kolvo_2) <= CInt(prov_2(I * 3 + 5)) Then
+                                                                If Math.Round(CInt(prov_2(I * 3 + 5)) / prov_2_1.Length + kolvo_2, 9) <= CInt(prov_2(I * 3 + 5)) Then
                                                                     ' Share is quantity / (customers - kolvo). Example:
                                                                     ' 6 pieces, 3 customers and kolvo 0 give three
                                                                     ' entries of 2, with kolvo_2 running 2, 4, 6.
@@ -185,7 +185,7 @@ Sub SPEC(ByRef specif As String, ByVal prov As String, ByVal otvet As String, By
                                                                     kolvo_2 = kolvo_2 + CInt(prov_2(I * 3 + 5)) / (prov_2_1.Length - kolvo)
                                                                 End If
                                                             Else
-                                                                If (CInt(prov_2(I * 3 + 5)) / prov_2_1.Length + kolvo_2) <= CInt(prov_2(I * 3 + 5)) Then
+                                                                If Math.Round(CInt(prov_2(I * 3 + 5)) / prov_2_1.Length + kolvo_2, 9) <= CInt(prov_2(I * 3 + 5)) Then
                                                                     mary = mary + "*" + Database1DataSet1.Каталог.Rows(IZM1).Item(1) + " " + Database1DataSet1.Каталог.Rows(IZM1).Item(DISTANCE) + "*" + CStr(CInt(prov_2(I * 3 + 5)) / (prov_2_1.Length - kolvo)) + "*" + "шт."
                                                                     kolvo_2 = kolvo_2 + CInt(prov_2(I * 3 + 5)) / (prov_2_1.Length - kolvo)
                                                                 End If
@@ -204,14 +204,14 @@ Sub SPEC(ByRef specif As String, ByVal prov As String, ByVal otvet As String, By
                                     End If
                                 Else
                                     If mary = "" Then
-                                        If (CInt(prov_2(I * 3 + 5)) / (prov_2_1.Length - kolvo) + kolvo_2) <= CInt(prov_2(I * 3 + 5)) Then
+                                        If Math.Round(CInt(prov_2(I * 3 + 5)) / (prov_2_1.Length - kolvo) + kolvo_2, 9) <= CInt(prov_2(I * 3 + 5)) Then
                                             ' A customer listed in column 16 keeps the current
                                             ' name, which may already be the replacement.
                                             mary = mary + prov_2((I * 3 + 4)) + "*" + CStr(CInt(prov_2(I * 3 + 5)) / (prov_2_1.Length - kolvo)) + "*шт."
                                             kolvo_2 = kolvo_2 + CInt(prov_2(I * 3 + 5)) / (prov_2_1.Length - kolvo)
                                         End If
                                     Else
-                                        If (CInt(prov_2(I * 3 + 5)) / (prov_2_1.Length - kolvo) + kolvo_2) <= CInt(prov_2(I * 3 + 5)) Then
+                                        If Math.Round(CInt(prov_2(I * 3 + 5)) / (prov_2_1.Length - kolvo) + kolvo_2, 9) <= CInt(prov_2(I * 3 + 5)) Then
                                             mary = mary + "*" + prov_2((I * 3 + 4)) + "*" + CStr(CInt(prov_2(I * 3 + 5)) / (prov_2_1.Length - kolvo)) + "*шт."
                                             kolvo_2 = kolvo_2 + CInt(prov_2(I * 3 + 5)) / (prov_2_1.Length - kolvo)
                                         End If
