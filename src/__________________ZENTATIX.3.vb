@@ -120,6 +120,7 @@ Partial Public Class Совместная_работа_ZENTATIX
                                         Dim qq1 As Integer = 0
                                         Dim prov105 As String = ""
                                         Dim prov104 As String = ""
+                                        Dim ooooStart As String = oooo
                                         Try
                                             ' The first wire row keyed by columns 1 and 2 gives
                                             ' the two cross-sections in columns 11 and 15. An
@@ -214,13 +215,13 @@ Partial Public Class Совместная_работа_ZENTATIX
                                                             End If
                                                             ' For quantity 4 both parts must come from the same
                                                             ' analog. Setting zn to its last value ends the
-                                                            ' analog loop after this pass; otherwise oooo and
-                                                            ' the counter are cleared before the next analog is
-                                                            ' tried.
+                                                            ' analog loop after this pass; otherwise oooo returns
+                                                            ' to what it held before this wire and the counter is
+                                                            ' cleared before the next analog is tried.
                                                             If qq1 = 2 Then
                                                                 zn = analogs.Length - 1
                                                             Else
-                                                                oooo = ""
+                                                                oooo = ooooStart
                                                                 qq1 = 0
                                                             End If
                                                         End If
@@ -250,7 +251,7 @@ Partial Public Class Совместная_работа_ZENTATIX
                                                             If qq1 = 2 Then
                                                                 zn = analogs.Length - 1
                                                             Else
-                                                                oooo = ""
+                                                                oooo = ooooStart
                                                                 qq1 = 0
                                                             End If
                                                         End If
@@ -304,7 +305,7 @@ Partial Public Class Совместная_работа_ZENTATIX
                                                             If qq1 = 2 Then
                                                                 zn = analogs.Length - 1
                                                             Else
-                                                                oooo = ""
+                                                                oooo = ooooStart
                                                                 qq1 = 0
                                                             End If
                                                         End If
@@ -606,10 +607,10 @@ Partial Public Class Совместная_работа_ZENTATIX
                                             ' dropped when oooo is rebuilt.
                                             If specList333(t * 3) = specList333(queue * 3) And specList333(queue * 3) <> "-0" Then
                                                 If specList333(t * 3 + 2) = "шт." Then
-                                                    ' Every line built above uses шт., so the integer
-                                                    ' sum applies. Other units would be summed as
-                                                    ' numbers with two decimals.
-                                                    specList333(t * 3 + 1) = CInt(specList333(t * 3 + 1)) + CInt(specList333(queue * 3 + 1))
+                                                    ' Every line built above uses шт.; its shares are
+                                                    ' added as they are, without rounding. Other units
+                                                    ' would be summed as numbers with two decimals.
+                                                    specList333(t * 3 + 1) = CDbl(specList333(t * 3 + 1)) + CDbl(specList333(queue * 3 + 1))
                                                 Else
                                                     specList333(t * 3 + 1) = Format(CDbl(specList333(t * 3 + 1)) + CDbl(specList333(queue * 3 + 1)), "0.00")
 
