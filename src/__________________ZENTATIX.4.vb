@@ -59,19 +59,23 @@ Partial Public Class Совместная_работа_ZENTATIX
                     Catch ex As Exception
 
                     End Try
+                    Dim oldImage As Image = Инфо.PictureBox1.Image
                     Try
                         ' The path is a plain concatenation of Инфо.put and column 11. The
-                        ' FOTO flag becomes 1 only when a file was actually loaded; a missing file
-                        ' shows the placeholder image. Image.FromFile keeps the file open until
-                        ' the image is disposed.
+                        ' FOTO flag becomes 1 only when a file was actually loaded; a missing or
+                        ' unreadable file shows the placeholder image. Image.FromFile keeps the
+                        ' file open until the image is disposed.
                         If IO.File.Exists(Инфо.put + Database1DataSet1.Каталог.Rows(ii)(11)) Then
                             Инфо.PictureBox1.Image = System.Drawing.Image.FromFile(Инфо.put + Database1DataSet1.Каталог.Rows(ii)(11)) : Инфо.FOTO = 1
                         Else
                             Инфо.PictureBox1.Image = My.Resources.photo
                         End If
                     Catch ex As Exception
-
+                        Инфо.PictureBox1.Image = My.Resources.photo
                     End Try
+                    If oldImage IsNot Nothing AndAlso oldImage IsNot Инфо.PictureBox1.Image Then
+                        oldImage.Dispose()
+                    End If
                     ' Clearing and then setting RowCount produces fresh empty rows. Any field
                     ' skipped below because its column is DBNull stays blank.
                     Try
@@ -108,7 +112,7 @@ Partial Public Class Совместная_работа_ZENTATIX
                                 ' 9 and the second to row DISTANCE.
                                 Dim ms() As String = Database1DataSet1.Каталог.Rows(ii)(18).ToString.Split("^")
                                 Инфо.DataGridView2.Rows(9).Cells(1).Value = ms(0)
-                                Инфо.DataGridView2.Rows(DISTANCE).Cells(1).Value = ms(1)
+                                Инфо.DataGridView2.Rows(DISTANCE).Cells(1).Value = If(ms.Length > 1, ms(1), "")
                             End If
 
 
