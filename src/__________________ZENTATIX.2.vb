@@ -257,9 +257,9 @@ Sub SPEC(ByRef specif As String, ByVal prov As String, ByVal otvet As String, By
                                             ' how a customer listed twice ends up as one entry.
                                             If masds(IZp * 3) = masds(IZp2 * 3) And masds(IZp2 * 3) <> "-0" Then
                                                 If masds(IZp * 3 + 2) = "шт." Then
-                                                    ' Pieces are summed as integers; other units as
-                                                    ' decimals with two places.
-                                                    masds(IZp * 3 + 1) = CInt(masds(IZp * 3 + 1)) + CInt(masds(IZp2 * 3 + 1))
+                                                    ' Pieces are summed as they are, without rounding;
+                                                    ' other units as decimals with two places.
+                                                    masds(IZp * 3 + 1) = CDbl(masds(IZp * 3 + 1)) + CDbl(masds(IZp2 * 3 + 1))
                                                 Else
                                                     masds(IZp * 3 + 1) = Format(CDbl(masds(IZp * 3 + 1)) + CDbl(masds(IZp2 * 3 + 1)), "0.00")
                                                 End If
