@@ -18,7 +18,7 @@ Partial Public Class Кабель_редактор1
             ' With an empty grid nothing is written and the dialog stays open.
             If DataGridView100.RowCount > 0 Then
                 Try
-                    For var As Integer = 0 To DataGridView100.RowCount - 1
+                    For var As Integer = DataGridView100.RowCount - 1 To 0 Step -1
                         ' Column 2 is set to "" when empty, so the .Replace calls below always
                         ' work on a string.
                         If DataGridView100.Item(2, var).Value = Nothing Then
@@ -28,7 +28,6 @@ Partial Public Class Кабель_редактор1
                         ' built, so they never reach the drawing.
                         If (DataGridView100.Item(1, var).Value = "" Or DataGridView100.Item(1, var).Value = Nothing) Then
                             DataGridView100.Rows.RemoveAt(var)
-                            var = 0
                         End If
                     Next
                 Catch ex As Exception
