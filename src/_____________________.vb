@@ -28,13 +28,13 @@ Partial Public Class Кабель_редактор1
             If DataGridView100.RowCount > 0 Then
 
                 Try
-                    For Row = 0 To DataGridView100.RowCount - 1
+                    For Row = DataGridView100.RowCount - 1 To 0 Step -1
                         ' A missing column 2 becomes "" so later CStr and Replace calls get a
-                        ' string. Rows with no name in column 1 are dropped.
+                        ' string. Rows with no name in column 1 are dropped, from the bottom up,
+                        ' so a removal never shifts a row still to be checked.
                         If DataGridView100.Item(2, Row).Value = Nothing Then DataGridView100.Item(2, Row).Value = ""
                         If DataGridView100.Item(1, Row).Value = "" Or DataGridView100.Item(1, Row).Value = Nothing Then
                             DataGridView100.Rows.RemoveAt(Row)
-                            Row = 0
                         End If
 
 
