@@ -191,6 +191,12 @@ Partial Public Class Кабель_редактор
                                     vardynamicblockpropertiesBlPAM(62).value = vardynamicblockpropertiesBlPAM(60).value / 2
                                 End If
 
+                            Catch ex As Exception
+
+                            End Try
+
+                            Try
+                                If тип = "Муфта" Then Exit Try
 
                                 ' Rotation is restored before property 16, the reverse of the
                                 ' order they were changed in.
