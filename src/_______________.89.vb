@@ -347,7 +347,7 @@ Partial Public Class Экспресс_панель
                                                         ' distance from the route axis. Example: route
                                                         ' (0,0)-(10,0) with a pipe at (4,0.25) gives a1 ≈
                                                         ' 6.0052, b1 ≈ 4.0078, p ≈ 10.0065 and hx = 0.25.
-                                                        Dim hx = (2 * Math.Sqrt(p * (p - dlinaTrass) * (p - a1) * (p - b1))) / dlinaTrass
+                                                        Dim hx = (2 * Math.Sqrt(Math.Max(0, p * (p - dlinaTrass) * (p - a1) * (p - b1)))) / dlinaTrass
                                                         ' A pipe counts as inside a multi-line route when
                                                         ' its distance from the axis, less a 0.001 margin,
                                                         ' is compared against half the route width
@@ -357,7 +357,7 @@ Partial Public Class Экспресс_панель
                                                         ' because such a point is farther than the route
                                                         ' length from the opposite end. Example: half width
                                                         ' 0.25 and hx 0.25 compare 0.249 with 0.250.
-                                                        If Format(hx - 0.001, "0.000") <= Format(CDbl(My.Forms.Кабель_основная.masKABEL2024(1001, 13)) / 2, "0.000") And dlinaTrass > a1 And dlinaTrass > b1 Then
+                                                        If Math.Round(hx - 0.001, 3, MidpointRounding.AwayFromZero) <= Math.Round(CDbl(My.Forms.Кабель_основная.masKABEL2024(1001, 13)) / 2, 3, MidpointRounding.AwayFromZero) And dlinaTrass > a1 And dlinaTrass > b1 Then
                                                             If flt1 = 0 Then vinosk = masTRUB(ik, 5) Else vinosk = vinosk + ";" + masTRUB(ik, 5)
                                                             If flt1 = 0 Then kodkontr = masTRUB(ik, 6) Else kodkontr = kodkontr + ";" + masTRUB(ik, 6)
                                                             If flt1 = 0 Then zaglush = masTRUB(ik, DISTANCE) Else zaglush = zaglush + ";" + masTRUB(ik, DISTANCE)
@@ -656,8 +656,8 @@ Partial Public Class Экспресс_панель
                                                         Dim a1 As Double = Math.Sqrt((masTRUB(ik, 1) - pPoint(0)) * (masTRUB(ik, 1) - pPoint(0)) + (masTRUB(ik, 2) - pPoint(1)) * (masTRUB(ik, 2) - pPoint(1)))
                                                         Dim b1 As Double = Math.Sqrt((iinsPoint(0) - masTRUB(ik, 1)) * (iinsPoint(0) - masTRUB(ik, 1)) + (iinsPoint(1) - masTRUB(ik, 2)) * (iinsPoint(1) - masTRUB(ik, 2)))
                                                         Dim p = (dlinaTrass + a1 + b1) / 2
-                                                        Dim hx = (2 * Math.Sqrt(p * (p - dlinaTrass) * (p - a1) * (p - b1))) / dlinaTrass
-                                                        If Format(hx - 0.001, "0.000") <= Format(CDbl(itemPropert(24).value), "0.000") And dlinaTrass > a1 And dlinaTrass > b1 Then
+                                                        Dim hx = (2 * Math.Sqrt(Math.Max(0, p * (p - dlinaTrass) * (p - a1) * (p - b1)))) / dlinaTrass
+                                                        If Math.Round(hx - 0.001, 3, MidpointRounding.AwayFromZero) <= Math.Round(CDbl(itemPropert(24).value), 3, MidpointRounding.AwayFromZero) And dlinaTrass > a1 And dlinaTrass > b1 Then
                                                             If flt1 = 0 Then vinosk = masTRUB(ik, 5) Else vinosk = vinosk + ";" + masTRUB(ik, 5)
                                                             If flt1 = 0 Then kodkontr = masTRUB(ik, 6) Else kodkontr = kodkontr + ";" + masTRUB(ik, 6)
                                                             If flt1 = 0 Then zaglush = masTRUB(ik, DISTANCE) Else zaglush = zaglush + ";" + masTRUB(ik, DISTANCE)
@@ -1077,8 +1077,8 @@ Partial Public Class Экспресс_панель
                                                 Dim a1 As Double = Math.Sqrt((masTRUB(ik, 1) - pp4(0)) * (masTRUB(ik, 1) - pp4(0)) + (masTRUB(ik, 2) - pp4(1)) * (masTRUB(ik, 2) - pp4(1)))
                                                 Dim b1 As Double = Math.Sqrt((pp3(0) - masTRUB(ik, 1)) * (pp3(0) - masTRUB(ik, 1)) + (pp3(1) - masTRUB(ik, 2)) * (pp3(1) - masTRUB(ik, 2)))
                                                 Dim p = (bb2 + a1 + b1) / 2
-                                                Dim hx = (2 * Math.Sqrt(p * (p - bb2) * (p - a1) * (p - b1))) / bb2
-                                                If Format(hx - 0.001, "0.000") <= Format(l1, "0.000") And bb2 > a1 And bb2 > b1 Then
+                                                Dim hx = (2 * Math.Sqrt(Math.Max(0, p * (p - bb2) * (p - a1) * (p - b1)))) / bb2
+                                                If Math.Round(hx - 0.001, 3, MidpointRounding.AwayFromZero) <= Math.Round(l1, 3, MidpointRounding.AwayFromZero) And bb2 > a1 And bb2 > b1 Then
                                                     If flt1 = 0 Then vinosk = masTRUB(ik, 5) Else vinosk = vinosk + ";" + masTRUB(ik, 5)
                                                     If flt1 = 0 Then kodkontr = masTRUB(ik, 6) Else kodkontr = kodkontr + ";" + masTRUB(ik, 6)
                                                     If flt1 = 0 Then zaglush = masTRUB(ik, DISTANCE) Else zaglush = zaglush + ";" + masTRUB(ik, DISTANCE)
