@@ -461,7 +461,7 @@ Partial Public Class Совместная_работа_ZENTATIX
                                                 ' Segment 10 and pipe at (5,0.3): both side
                                                 ' distances are 5.00899, and the height comes out at
                                                 ' 0.3.
-                                                Dim HHH As Double = 2 * Sqrt(dlinastoronip * (dlinastoronip - dlinastoroni) * (dlinastoronip - dlinastoroni1) * (dlinastoronip - dlinastoroni2)) / dlinastoroni
+                                                Dim HHH As Double = 2 * Sqrt(Max(0.0, dlinastoronip * (dlinastoronip - dlinastoroni) * (dlinastoronip - dlinastoroni1) * (dlinastoronip - dlinastoroni2))) / dlinastoroni
                                                 ' The pipe matches when its height, less 0.001, is
                                                 ' no more than the half-spacing stored in mas(c,
                                                 ' 19). Both pipe-to-end distances must also be
@@ -860,7 +860,7 @@ Partial Public Class Совместная_работа_ZENTATIX
                                                     dlinastoroni1 = Sqrt((mas(c, 1) - MPt2(0)) * (mas(c, 1) - MPt2(0)) + (mas(c, 2) - MPt2(1)) * (mas(c, 2) - MPt2(1)))
                                                     dlinastoroni2 = Sqrt((Mpt(0) - mas(c, 1)) * (Mpt(0) - mas(c, 1)) + (Mpt(1) - mas(c, 2)) * (Mpt(1) - mas(c, 2)))
                                                     dlinastoronip = (dlinastoroni + dlinastoroni1 + dlinastoroni2) / 2
-                                                    HHH = 2 * Sqrt(dlinastoronip * (dlinastoronip - dlinastoroni) * (dlinastoronip - dlinastoroni1) * (dlinastoronip - dlinastoroni2)) / dlinastoroni
+                                                    HHH = 2 * Sqrt(Max(0.0, dlinastoronip * (dlinastoronip - dlinastoroni) * (dlinastoronip - dlinastoroni1) * (dlinastoronip - dlinastoroni2))) / dlinastoroni
                                                     ' Same rule as for multilines: the height less 0.001
                                                     ' must be within dyn(24), and both pipe-to-end
                                                     ' distances must be shorter than the segment.
