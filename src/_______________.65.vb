@@ -78,16 +78,17 @@ Partial Class Кабель_редактор
                         Else
                             objDynBlock(15).value = CShort(1)
                         End If
-                        ' Dots become commas because CDbl parses with the current culture. For
-                        ' example, "0.35" is read as 0.35 where the decimal separator is a comma.
-                        objDynBlock(13).value = CDbl(ssss(4).Replace(".", ","))
+                        ' Dots and commas become the culture's decimal separator because CDbl parses
+                        ' with the current culture. For example, "0.35" is read as 0.35 where the
+                        ' decimal separator is a comma.
+                        objDynBlock(13).value = CDbl(ssss(4).Replace(",", ".").Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
                     End If
                     If ssss(0) = "3) 2 Линии" Or ssss(0) = "4) 2 Линии с ВОЛС (2 шт.)" Or ssss(0) = "5) 2 Линии с ВОЛС (1 шт.в)" _
                                    Or ssss(0) = "6) 2 Линии с ВОЛС (1 шт.н)" Then
                         objDynBlock(24).value = CDbl(ssss(1))
                         objDynBlock(26).value = CDbl(ssss(2))
-                        objDynBlock(32).value = CDbl(ssss(3).Replace(".", ","))
-                        objDynBlock(38).value = CDbl(ssss(5).Replace(".", ","))
+                        objDynBlock(32).value = CDbl(ssss(3).Replace(",", ".").Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
+                        objDynBlock(38).value = CDbl(ssss(5).Replace(",", ".").Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
                         If ssss(6) = "0" Then
                             objDynBlock(40).value = CShort(0)
                         Else
@@ -105,9 +106,9 @@ Partial Class Кабель_редактор
                                    Or ssss(0) = "14) 3 Линии с ВОЛС (2 шт.нет н)" Then
                         objDynBlock(24).value = CDbl(ssss(1))
                         objDynBlock(26).value = CDbl(ssss(2))
-                        objDynBlock(32).value = CDbl(ssss(3).Replace(".", ","))
-                        objDynBlock(13).value = CDbl(ssss(4).Replace(".", ","))
-                        objDynBlock(38).value = CDbl(ssss(5).Replace(".", ","))
+                        objDynBlock(32).value = CDbl(ssss(3).Replace(",", ".").Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
+                        objDynBlock(13).value = CDbl(ssss(4).Replace(",", ".").Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
+                        objDynBlock(38).value = CDbl(ssss(5).Replace(",", ".").Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
                         If ssss(6) = "0" Then
                             objDynBlock(40).value = CShort(0)
                         Else
