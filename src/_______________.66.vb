@@ -102,9 +102,8 @@ Partial Public Class Кабель_редактор
                         ' prefix, so the whole label goes to column 3.
                         DataGridView1(2, i).Value = polil.Substring(0, polil.IndexOf(matches(0)))
                         If DataGridView1(2, i).Value <> "" Then
-                            ' Replace removes every occurrence of the prefix, not only the leading
-                            ' one.
-                            DataGridView1(3, i).Value = polil.Replace(DataGridView1(2, i).Value, "")
+                            ' Only the leading prefix is cut off, and the rest of the text is kept.
+                            DataGridView1(3, i).Value = polil.Substring(CStr(DataGridView1(2, i).Value).Length)
                         Else
                             DataGridView1(3, i).Value = polil
                         End If
@@ -588,7 +587,7 @@ Konec_bloka:
                     Try
                         DataGridView1(2, i).Value = polil.Substring(0, polil.IndexOf(matches(0)))
                         If DataGridView1(2, i).Value <> "" Then
-                            DataGridView1(3, i).Value = polil.Replace(DataGridView1(2, i).Value, "")
+                            DataGridView1(3, i).Value = polil.Substring(CStr(DataGridView1(2, i).Value).Length)
                         Else
                             DataGridView1(3, i).Value = polil
                         End If
