@@ -253,9 +253,9 @@ Partial Public Class Кабель_редактор
                                     ' in column 3.
                                     DataGridView1.Item(2, DataGridView1.RowCount - 1).Value = CODEKABEL.Substring(0, CODEKABEL.IndexOf(NAMEKABEL(0)))
                                     If DataGridView1.Item(2, DataGridView1.RowCount - 1).Value <> "" Then
-                                        ' Replace removes every occurrence of the prefix, not only
-                                        ' the leading one. Example: "AB12AB" gives "12".
-                                        DataGridView1.Item(3, DataGridView1.RowCount - 1).Value = CODEKABEL.Replace(DataGridView1.Item(2, DataGridView1.RowCount - 1).Value, "")
+                                        ' Only the leading prefix is cut off. Example: "AB12AB"
+                                        ' gives "12AB".
+                                        DataGridView1.Item(3, DataGridView1.RowCount - 1).Value = CODEKABEL.Substring(CStr(DataGridView1.Item(2, DataGridView1.RowCount - 1).Value).Length)
                                     Else
                                         DataGridView1.Item(3, DataGridView1.RowCount - 1).Value = CODEKABEL
                                     End If
