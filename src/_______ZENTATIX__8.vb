@@ -162,7 +162,7 @@ Partial Public Class Кабель_редактор
                                                     ' column 3 keeps the whole text. An error here only
                                                     ' leaves these cells unset.
                                                     DataGridView1.Item(2, a).Value = strlayerTrassa.Substring(0, strlayerTrassa.IndexOf(Kolco(0)))
-                                                    If DataGridView1.Item(2, a).Value <> "" Then DataGridView1.Item(3, a).Value = strlayerTrassa.Replace(DataGridView1.Item(2, a).Value, "") Else DataGridView1.Item(3, a).Value = strlayerTrassa
+                                                    If DataGridView1.Item(2, a).Value <> "" Then DataGridView1.Item(3, a).Value = strlayerTrassa.Substring(CStr(DataGridView1.Item(2, a).Value).Length) Else DataGridView1.Item(3, a).Value = strlayerTrassa
                                                     ' Every filled cell gets the tooltip "На трассе: "
                                                     ' followed by the value as read from the drawing.
                                                     DataGridView1.Item(2, a).ToolTipText = "На трассе: " + DataGridView1.Item(2, a).Value
