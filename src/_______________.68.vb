@@ -306,7 +306,7 @@ Partial Public Class Кабель_редактор
                                     End Try
                                     ' A property string containing "15) Точка" sets the shown
                                     ' length to 0.
-                                    If DataGridView2.Item(17, DataGridView2.RowCount - 1).Value.ToString().Contains("15) Точка") Then
+                                    If Convert.ToString(DataGridView2.Item(17, DataGridView2.RowCount - 1).Value).Contains("15) Точка") Then
                                         DataGridView2.Item(8, DataGridView2.RowCount - 1).Value = "0"
                                     End If
 
@@ -363,7 +363,7 @@ Partial Public Class Кабель_редактор
                                     Catch ex As Exception
 
                                     End Try
-                                    If DataGridView2.Item(17, DataGridView2.RowCount - 1).Value.ToString().Contains("15) Точка") Then
+                                    If Convert.ToString(DataGridView2.Item(17, DataGridView2.RowCount - 1).Value).Contains("15) Точка") Then
                                         DataGridView2.Item(8, DataGridView2.RowCount - 1).Value = "0"
                                     End If
                                     Dim zm1 As String = ""
