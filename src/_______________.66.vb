@@ -185,7 +185,7 @@ Partial Public Class Кабель_редактор
                         ' If the packing above failed, column 17 keeps its previous value, and
                         ' that value is what is tested here. A row whose property text contains
                         ' "15) Точка" gets no length.
-                        If DataGridView1(17, i).Value.ToString.Contains("15) Точка") Then DataGridView1(8, i).Value = ""
+                        If System.Convert.ToString(DataGridView1(17, i).Value).Contains("15) Точка") Then DataGridView1(8, i).Value = ""
 
                         DataGridView1(17, i).ToolTipText = "На трассе: " & DataGridView1(17, i).Value
                         Dim zapom_name1 = ""
@@ -277,7 +277,7 @@ Partial Public Class Кабель_редактор
                         Catch ex As Exception
 
                         End Try
-                        If DataGridView1(17, i).Value.ToString.Contains("15) Точка") Then DataGridView1(8, i).Value = ""
+                        If System.Convert.ToString(DataGridView1(17, i).Value).Contains("15) Точка") Then DataGridView1(8, i).Value = ""
 
                         DataGridView1(17, i).ToolTipText = "На трассе: " & DataGridView1(17, i).Value
 
