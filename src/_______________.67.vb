@@ -135,9 +135,9 @@ Partial Public Class Кабель_редактор
 
                         End Try
 
-                        ' Column 17 is dereferenced here. If it was never filled, the exception is
-                        ' caught by the outer Try and the rest of this block is skipped.
-                        If Me.DataGridView1.Item(17, i).Value.ToString.Contains("15) Точка") Then
+                        ' Column 17 is read here. If it was never filled, it reads as empty text and
+                        ' the rest of this block still runs.
+                        If Convert.ToString(Me.DataGridView1.Item(17, i).Value).Contains("15) Точка") Then
                             Me.DataGridView1.Item(8, i).Value = ""
                         End If
 
@@ -233,7 +233,7 @@ Partial Public Class Кабель_редактор
 
                         End Try
 
-                        If Me.DataGridView1.Item(17, i).Value.ToString.Contains("15) Точка") Then
+                        If Convert.ToString(Me.DataGridView1.Item(17, i).Value).Contains("15) Точка") Then
                             Me.DataGridView1.Item(8, i).Value = ""
                         End If
 
