@@ -268,7 +268,7 @@ Partial Public Class Кабель_редактор
 
                                                     ' A first field containing "15) Точка" forces the
                                                     ' length in column 8 to "0".
-                                                    If DataGridView1.Item(17, a).Value.ToString.Contains("15) Точка") Then
+                                                    If Convert.ToString(DataGridView1.Item(17, a).Value).Contains("15) Точка") Then
                                                         DataGridView1.Item(8, a).Value = "0"
                                                     End If
 
