@@ -159,7 +159,7 @@ Partial Class Кабель_редактор
                                 ' Yellow cells keep their colours in both branches; only their
                                 ' ReadOnly state changes.
                                 If Not DataGridView1(i, s.Index).Style.BackColor = Color.Yellow Then
-                                    If Первоначальная.STILLEPRPO = 1 Then
+                                    If Первоначальная.STILLEPRPO = 0 Then
                                         DataGridView1(i, s.Index).Style.BackColor = Color.DarkGreen
                                     End If
                                     If Первоначальная.STILLEPRPO = 1 Then
