@@ -263,12 +263,11 @@ Partial Public Class Кабель_Расчет
                                     End If
 
 
-                                    ' The part before '#' must contain '^'. Otherwise
-                                    ' leaderParts(1) throws, the outer Catch takes over, and the
-                                    ' row stays in the grid with columns 18 onward unfilled.
+                                    ' The part before '#' is split at '^'. Without a '^'
+                                    ' MULTIPLELEADER3 stays empty.
                                     leaderParts = MULTIPLELEADER2.Split("^")
                                     MULTIPLELEADER2 = leaderParts(0)
-                                    MULTIPLELEADER3 = leaderParts(1)
+                                    If leaderParts.Length > 1 Then MULTIPLELEADER3 = leaderParts(1)
                                     'для бда
                                     DataGridView2.Item(18, DataGridView2.RowCount - 1).Value = MULTIPLELEADER1
                                     DataGridView2.Item(24, DataGridView2.RowCount - 1).Value = MULTIPLELEADER2
