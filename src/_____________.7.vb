@@ -356,13 +356,11 @@ Partial Public Class Кабель_Расчет
                                     Else
                                         MASDP = ""
                                     End If
-                                    ' The text before '#' in attribute 20 must contain '^'.
-                                    ' Without it, MasSmuf(1) throws, and the outer Try
-                                    ' abandons the rest of this row. Columns 18 and 23–29 and
-                                    ' the pipe matching are then left unfilled for this joint.
+                                    ' The text before '#' in attribute 20 is split at '^'.
+                                    ' Without a '^' SprotSMuf stays empty.
                                     MasSmuf = MASDP.Split("^")
                                     MASDP = MasSmuf(0)
-                                    SprotSMuf = MasSmuf(1)
+                                    If MasSmuf.Length > 1 Then SprotSMuf = MasSmuf(1)
 
                                     DataGridView2.Item(18, DataGridView2.RowCount - 1).Value = DP
                                     DataGridView2.Item(24, DataGridView2.RowCount - 1).Tag = MASDP
