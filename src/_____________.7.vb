@@ -432,8 +432,8 @@ Partial Public Class Кабель_Расчет
                                     ' before the first "\P" is kept. Example:
                                     ' "\W0.8;ГНБ-1\Pxx" becomes "ГНБ-1". If any step throws,
                                     ' Suda keeps what was stripped so far. The loop cannot
-                                    ' repeat endlessly, because a bad range makes Remove
-                                    ' throw.
+                                    ' repeat endlessly, because a code with no ';' or '}'
+                                    ' after it ends the stripping.
                                     If l(13).value = "7) Кривое ГНБ" Then
                                         Dim Suda As String = k(5).TextString
                                         Try
@@ -441,6 +441,7 @@ Partial Public Class Кабель_Расчет
                                                 Dim indexo As Integer = Suda.IndexOf("\W")
                                                 Dim indexo2 As Integer
                                                 If Suda.IndexOf(";", indexo) >= 0 Then indexo2 = Suda.IndexOf(";", indexo) Else indexo2 = Suda.IndexOf("}", indexo)
+                                                If indexo2 < indexo Then Exit Try
                                                 Suda = Suda.Remove(indexo, indexo2 - indexo + 1)
                                             End While
                                             Suda = Suda.Substring(0, Suda.IndexOf("\P")).Replace("{\L", "").Replace("}", "").Replace("%%U", "")
@@ -537,11 +538,11 @@ Partial Public Class Кабель_Расчет
                                                     Dim HH1 As Double = (KRAB + StepTo1 + StepTo2) / 2
                                                     Dim HH2 As Double = 2 * Math.Sqrt(HH1 * (HH1 - KRAB) * (HH1 - StepTo1) * (HH1 - StepTo2)) / KRAB
                                                     ' The height, less 0.001, is checked against
-                                                    ' property 24 after both are formatted to three
+                                                    ' property 24 after both are rounded to three
                                                     ' decimals. The pipe must also be nearer to each
                                                     ' cable end than the cable is long, which keeps
                                                     ' pipes beyond either end out.
-                                                    If Format(HH2 - 0.001, "0.000") <= Format(CDbl(l(24).value), "0.000") And KRAB > StepTo1 And KRAB > StepTo2 Then
+                                                    If Math.Round(HH2 - 0.001, 3) <= Math.Round(CDbl(l(24).value), 3) And KRAB > StepTo1 And KRAB > StepTo2 Then
 
                                                         If PTV = 0 Then NA1 = MAS(U, 5) Else NA1 = NA1 + ";" + MAS(U, 5)
                                                         If PTV = 0 Then NAP1 = MAS(U, 6) Else NAP1 = NAP1 + ";" + MAS(U, 6)
@@ -956,7 +957,7 @@ Partial Public Class Кабель_Расчет
                                                 StepTo22 = Math.Sqrt(((MassiveLinii11(0) - MAS(u, 1)) * (MassiveLinii11(0) - MAS(u, 1))) + ((MassiveLinii11(1) - MAS(u, 2)) * (MassiveLinii11(1) - MAS(u, 2))))
                                                 HH1 = (Krab + StepTo11 + StepTo22) / 2
                                                 HH3 = 2 * Math.Sqrt(HH1 * (HH1 - Krab) * (HH1 - StepTo11) * (HH1 - StepTo22)) / Krab
-                                                If Format(HH3 - 0.001, "0.000") <= Format(StepTo12, "0.000") And Krab > StepTo11 And Krab > StepTo22 Then
+                                                If Math.Round(HH3 - 0.001, 3) <= Math.Round(StepTo12, 3) And Krab > StepTo11 And Krab > StepTo22 Then
 
                                                     If PTV = 0 Then NA1 = MAS(u, 5) Else NA1 = NA1 + ";" + MAS(u, 5)
                                                     If PTV = 0 Then NAP1 = MAS(u, 6) Else NAP1 = NAP1 + ";" + MAS(u, 6)
