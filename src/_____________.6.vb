@@ -408,7 +408,7 @@ Partial Class Кабель_Расчет
                                                         ' distance from the run's line. Sides 10, 6 and 8
                                                         ' give p = 12, area = √(12·2·6·4) = 24 and height 48
                                                         ' / 10 = 4,8.
-                                                        Dim Visota As Double = 2 * Math.Sqrt(p * (p - KABEL) * (p - KABEL1) * (p - KABEL2)) / KABEL
+                                                        Dim Visota As Double = 2 * Math.Sqrt(Math.Max(0.0, p * (p - KABEL) * (p - KABEL1) * (p - KABEL2))) / KABEL
                                                         ' A pipe is taken when that distance is within
                                                         ' dynamic property 24 and the pipe is closer to each
                                                         ' end than the run is long. The second rule drops
