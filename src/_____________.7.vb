@@ -536,7 +536,7 @@ Partial Public Class Кабель_Расчет
                                                     Dim StepTo1 As Double = Math.Sqrt(((MAS(U, 1) - Iznkonechalo(0)) * (MAS(U, 1) - Iznkonechalo(0))) + ((MAS(U, 2) - Iznkonechalo(1)) * (MAS(U, 2) - Iznkonechalo(1))))
                                                     Dim StepTo2 As Double = Math.Sqrt(((Iznachalo(0) - MAS(U, 1)) * (Iznachalo(0) - MAS(U, 1))) + ((Iznachalo(1) - MAS(U, 2)) * (Iznachalo(1) - MAS(U, 2))))
                                                     Dim HH1 As Double = (KRAB + StepTo1 + StepTo2) / 2
-                                                    Dim HH2 As Double = 2 * Math.Sqrt(HH1 * (HH1 - KRAB) * (HH1 - StepTo1) * (HH1 - StepTo2)) / KRAB
+                                                    Dim HH2 As Double = 2 * Math.Sqrt(Math.Max(0.0, HH1 * (HH1 - KRAB) * (HH1 - StepTo1) * (HH1 - StepTo2))) / KRAB
                                                     ' The height, less 0.001, is checked against
                                                     ' property 24 after both are rounded to three
                                                     ' decimals. The pipe must also be nearer to each
@@ -956,7 +956,7 @@ Partial Public Class Кабель_Расчет
                                                 StepTo11 = Math.Sqrt(((MAS(u, 1) - MassiveLinii22(0)) * (MAS(u, 1) - MassiveLinii22(0))) + ((MAS(u, 2) - MassiveLinii22(1)) * (MAS(u, 2) - MassiveLinii22(1))))
                                                 StepTo22 = Math.Sqrt(((MassiveLinii11(0) - MAS(u, 1)) * (MassiveLinii11(0) - MAS(u, 1))) + ((MassiveLinii11(1) - MAS(u, 2)) * (MassiveLinii11(1) - MAS(u, 2))))
                                                 HH1 = (Krab + StepTo11 + StepTo22) / 2
-                                                HH3 = 2 * Math.Sqrt(HH1 * (HH1 - Krab) * (HH1 - StepTo11) * (HH1 - StepTo22)) / Krab
+                                                HH3 = 2 * Math.Sqrt(Math.Max(0.0, HH1 * (HH1 - Krab) * (HH1 - StepTo11) * (HH1 - StepTo22))) / Krab
                                                 If Math.Round(HH3 - 0.001, 3) <= Math.Round(StepTo12, 3) And Krab > StepTo11 And Krab > StepTo22 Then
 
                                                     If PTV = 0 Then NA1 = MAS(u, 5) Else NA1 = NA1 + ";" + MAS(u, 5)
