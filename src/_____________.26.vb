@@ -117,13 +117,13 @@ Partial Public Class Редактор_БАЗЫ
 
                 End Try
                 ZENTATIX.Редактор_БАЗЫ_Info.DataGridView1.Item(0, 15).Value = "Наименование по СТО"
-                ZENTATIX.Редактор_БАЗЫ_Info.DataGridView1.Item(1, 15).Value = DataGridView6.Item(19, e.RowIndex).Value.ToString.Replace("^", " - ")
+                ZENTATIX.Редактор_БАЗЫ_Info.DataGridView1.Item(1, 15).Value = Convert.ToString(DataGridView6.Item(19, e.RowIndex).Value).Replace("^", " - ")
                 ZENTATIX.Редактор_БАЗЫ_Info.DataGridView1.Item(0, 16).Value = "Позиция заменена на:"
                 ZENTATIX.Редактор_БАЗЫ_Info.DataGridView1.Item(1, 16).Value = DataGridView6.Item(20, e.RowIndex).Value
                 ZENTATIX.Редактор_БАЗЫ_Info.DataGridView1.Item(0, 17).Value = "Если комплект, то состав"
-                ' Kit parts are "^"-separated and shown joined with " + ". This row and the
-                ' standard name above have no inner Try, so an exception here goes to the outer
-                ' Catch and the window is not shown at all.
+                ' Kit parts are "^"-separated and shown joined with " + ". This row has no
+                ' inner Try, so an exception here goes to the outer Catch and the window is not
+                ' shown at all.
                 If DataGridView6.Item(21, e.RowIndex).Value = "" Then
                     ZENTATIX.Редактор_БАЗЫ_Info.DataGridView1.Item(1, 17).Value = "Не комплект!"
                 Else
@@ -231,7 +231,7 @@ Partial Public Class Редактор_БАЗЫ
 
                             End Try
                             ZENTATIX.Редактор_БАЗЫ_Info.DataGridView2.Item(1, 15).Value = "Наименование по СТО"
-                            ZENTATIX.Редактор_БАЗЫ_Info.DataGridView2.Item(0, 15).Value = DataGridView50.Item(19, j).Value.ToString.Replace("^", " - ")
+                            ZENTATIX.Редактор_БАЗЫ_Info.DataGridView2.Item(0, 15).Value = Convert.ToString(DataGridView50.Item(19, j).Value).Replace("^", " - ")
                             ZENTATIX.Редактор_БАЗЫ_Info.DataGridView2.Item(1, 16).Value = "Позиция заменена на:"
                             ZENTATIX.Редактор_БАЗЫ_Info.DataGridView2.Item(0, 16).Value = DataGridView50.Item(20, j).Value
                             ZENTATIX.Редактор_БАЗЫ_Info.DataGridView2.Item(1, 17).Value = "Если комплект, то состав"
