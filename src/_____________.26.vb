@@ -47,7 +47,7 @@ Partial Public Class Редактор_БАЗЫ
                     Dim ggg As String = ""
                     Dim rtm() As String = DataGridView6.Item(9, e.RowIndex).Value.ToString.Split("^")
                     Dim tym() As String = DataGridView6.Item(10, e.RowIndex).Value.ToString.Split("^")
-                    If rtm.Length = tym.Length Then
+                    If rtm.Length = tym.Length AndAlso (rtm.Length > 1 OrElse rtm(0) <> "" OrElse tym(0) <> "") Then
                         For j As Integer = 0 To rtm.Length - 1
                             ggg = ggg + rtm(j) + " - " + tym(j) + vbCr
                         Next
@@ -165,7 +165,7 @@ Partial Public Class Редактор_БАЗЫ
                                 Dim ggg As String = ""
                                 Dim rtm() As String = DataGridView50.Item(9, j).Value.ToString.Split("^")
                                 Dim tym() As String = DataGridView50.Item(10, j).Value.ToString.Split("^")
-                                If rtm.Length = tym.Length Then
+                                If rtm.Length = tym.Length AndAlso (rtm.Length > 1 OrElse rtm(0) <> "" OrElse tym(0) <> "") Then
                                     For ff As Integer = 0 To rtm.Length - 1
                                         ggg = ggg + rtm(ff) + " - " + tym(ff) + vbCr
                                     Next
