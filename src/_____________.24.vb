@@ -54,9 +54,9 @@ Partial Public Class Редактор_БАЗЫ
                     If DataGridView40.RowCount <> 0 Then '//запуск если в табл ст-к - ж/б 1+ записей
                         For yuio = 0 To DataGridView4.RowCount - 1
                             ' A local row matches when brand (column 2) and plant (column 12)
-                            ' joined together are equal. Only the first matching row is used,
+                            ' are each equal. Only the first matching row is used,
                             ' because of the Exit For below.
-                            If (DataGridView40.Item(2, e.RowIndex).Value + DataGridView40.Item(12, e.RowIndex).Value) = (DataGridView4.Item(2, yuio).Value + DataGridView4.Item(12, yuio).Value) Then
+                            If РавныЗначения(DataGridView40.Item(2, e.RowIndex).Value, DataGridView4.Item(2, yuio).Value) AndAlso РавныЗначения(DataGridView40.Item(12, e.RowIndex).Value, DataGridView4.Item(12, yuio).Value) Then
                                 .DataGridView1.Item(0, 0).Value = "Марка стойки"
                                 .DataGridView1.Item(1, 0).Value = DataGridView4.Item(2, yuio).Value
                                 .DataGridView1.Item(0, 1).Value = "Описание стойки"
