@@ -732,11 +732,11 @@ Partial Public Class Редактор_БАЗЫ
                         Dim k As Integer = 0
                         For j As Integer = 0 To DataGridView3.RowCount - 1
                             'сверка информации о проекте по всем полям
-                            If DataGridView30.Item(2, i).Value + DataGridView30.Item(12, i).Value = DataGridView3.Item(2, j).Value + DataGridView3.Item(12, j).Value Then
+                            If РавныЗначения(DataGridView30.Item(2, i).Value, DataGridView3.Item(2, j).Value) AndAlso РавныЗначения(DataGridView30.Item(12, i).Value, DataGridView3.Item(12, j).Value) Then
 
-                                ' Poles are paired on brand plus project (columns 2 and 12
-                                ' concatenated). Columns 11, 14 and 23 to 26 are outside the field
-                                ' check.
+                                ' Poles are paired on brand and project (columns 2 and 12, each
+                                ' compared on its own). Columns 11, 14 and 23 to 26 are outside the
+                                ' field check.
                                 If РавныЗначения(DataGridView30.Item(3, i).Value, DataGridView3.Item(3, j).Value) And
                                    РавныЗначения(DataGridView30.Item(4, i).Value, DataGridView3.Item(4, j).Value) And
                                    РавныЗначения(DataGridView30.Item(5, i).Value, DataGridView3.Item(5, j).Value) And
@@ -826,9 +826,9 @@ Partial Public Class Редактор_БАЗЫ
                         Dim k As Integer = 0
                         For j As Integer = 0 To DataGridView4.RowCount - 1
                             'сверка информации по всем полям
-                            If DataGridView40.Item(2, i).Value + DataGridView40.Item(12, i).Value = DataGridView4.Item(2, j).Value + DataGridView4.Item(12, j).Value Then
-                                ' Posts are paired on brand plus maker (columns 2 and 12
-                                ' concatenated). Column 10 is not compared.
+                            If РавныЗначения(DataGridView40.Item(2, i).Value, DataGridView4.Item(2, j).Value) AndAlso РавныЗначения(DataGridView40.Item(12, i).Value, DataGridView4.Item(12, j).Value) Then
+                                ' Posts are paired on brand and maker (columns 2 and 12, each
+                                ' compared on its own). Column 10 is not compared.
                                 If DataGridView40.Item(3, i).Value = DataGridView4.Item(3, j).Value And
                                    DataGridView40.Item(4, i).Value = DataGridView4.Item(4, j).Value And
                                    DataGridView40.Item(5, i).Value = DataGridView4.Item(5, j).Value And
@@ -904,7 +904,7 @@ Partial Public Class Редактор_БАЗЫ
                         Dim k As Integer = 0
                         For j As Integer = 0 To DataGridView5.RowCount - 1
                             ' сверка информации all fields
-                            If DataGridView50.Item(2, i).Value + DataGridView50.Item(11, i).Value = DataGridView5.Item(2, j).Value + DataGridView5.Item(11, j).Value Then
+                            If РавныЗначения(DataGridView50.Item(2, i).Value, DataGridView5.Item(2, j).Value) AndAlso РавныЗначения(DataGridView50.Item(11, i).Value, DataGridView5.Item(11, j).Value) Then
                                 ' Columns 19 to 23 of the loaded row are turned from DBNull into
                                 ' "" before the field check, because "=" on DBNull throws and the
                                 ' catch would end the catalog comparison. The row in DataGridView5
@@ -915,9 +915,9 @@ Partial Public Class Редактор_БАЗЫ
                                         DataGridView50.Item(z, i).Value = ""
                                     End If
                                 Next
-                                ' Catalog rows are paired on brand plus maker (columns 2 and 11
-                                ' concatenated). Up to column 23, only column 8 is left out of the
-                                ' field check.
+                                ' Catalog rows are paired on brand and maker (columns 2 and 11, each
+                                ' compared on its own). Up to column 23, only column 8 is left out of
+                                ' the field check.
                                 If DataGridView50.Item(2, i).Value = DataGridView5.Item(2, j).Value And
                                    DataGridView50.Item(3, i).Value = DataGridView5.Item(3, j).Value And
                                    DataGridView50.Item(4, i).Value = DataGridView5.Item(4, j).Value And
