@@ -318,11 +318,11 @@ Partial Public Class Кабель_основная
                                         ' exactly.
                                         m1 = DataGridView2.Item(14, i).Value.ToString.Remove(0, DataGridView2.Item(14, i).Value.ToString.IndexOf(mass(0)))
                                     End If
-                                    If m1 = TextBox49.Text Then
+                                    If TextBox49.Text <> "" And m1 = TextBox49.Text Then
                                         nomer1 = DataGridView2.Item(3, i).Value
                                         zifr1 = 1
                                     End If
-                                    If m1 = TextBox50.Text Then
+                                    If TextBox50.Text <> "" And m1 = TextBox50.Text Then
                                         nomer2 = DataGridView2.Item(3, i).Value
                                         zifr2 = 1
                                     End If
