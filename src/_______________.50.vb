@@ -260,12 +260,12 @@ Partial Public Class Кабель_основная
                                     Dim mn() As String = (From M As Match In Regex.Matches(DataGridView2.Item(14, ioo).Value, "[0-9]+(\[0-9]+)?") Select M.Groups(0).Value).ToArray
                                     If mn.Length <> 0 Then nnn = DataGridView2.Item(14, ioo).Value.ToString.Remove(0, DataGridView2.Item(14, ioo).Value.ToString.IndexOf(mn(0)))
 
-                                    If nnn = TextBox49.Text Then
+                                    If TextBox49.Text <> "" And nnn = TextBox49.Text Then
                                         nom11 = DataGridView2.Item(3, ioo).Value
                                         razn1 = 1
                                     End If
 
-                                    If nnn = TextBox50.Text Then
+                                    If TextBox50.Text <> "" And nnn = TextBox50.Text Then
                                         nom22 = DataGridView2.Item(3, ioo).Value
                                         razn2 = 1
                                     End If
