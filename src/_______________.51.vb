@@ -328,11 +328,11 @@ Partial Public Class Кабель_основная
                                         ' text the user types in TextBox49 and TextBox50.
                                         regu = DataGridView2(14, x).Value.ToString.Remove(0, DataGridView2(14, x).Value.ToString.IndexOf(mass(0)))
                                     End If
-                                    If regu = TextBox49.Text Then
+                                    If TextBox49.Text <> "" And regu = TextBox49.Text Then
                                         i = DataGridView2(3, x).Value
                                         fty1 = 1
                                     End If
-                                    If regu = TextBox50.Text Then
+                                    If TextBox50.Text <> "" And regu = TextBox50.Text Then
                                         k = DataGridView2(3, x).Value
                                         fty2 = 1
                                     End If
