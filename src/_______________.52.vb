@@ -275,8 +275,8 @@ Partial Public Class Кабель_основная
                                     Dim STR1 As String = ""
                                     Dim colel1() As String = (From M As Match In Regex.Matches(DataGridView2.Item(14, kol).Value, "[0-9]+(\[0-9]+)?") Select M.Groups(0).Value).ToArray
                                     If colel1.Length <> 0 Then STR1 = DataGridView2.Item(14, kol).Value.ToString.Remove(0, DataGridView2.Item(14, kol).Value.ToString.IndexOf(colel1(0)))
-                                    If STR1 = TextBox49.Text Then tip1 = CType(DataGridView2.Item(3, kol).Value, Integer) : sm123 = 1
-                                    If STR1 = TextBox50.Text Then tip2 = CType(DataGridView2.Item(3, kol).Value, Integer) : sm1234 = 1
+                                    If TextBox49.Text <> "" And STR1 = TextBox49.Text Then tip1 = CType(DataGridView2.Item(3, kol).Value, Integer) : sm123 = 1
+                                    If TextBox50.Text <> "" And STR1 = TextBox50.Text Then tip2 = CType(DataGridView2.Item(3, kol).Value, Integer) : sm1234 = 1
                                     If sm123 = 1 And sm1234 = 1 Then Exit For
                                 End If
                             Next
