@@ -508,7 +508,7 @@ metkaLine1E:
                     '--------------------проверка на длинные линии------------
                     Try
                         For j As Integer = 0 To DataGridView10.RowCount - 2
-                            If str3.Contains(" " + DataGridView10(2, j).Value + " ") = False Then
+                            If str3.Contains(" " + DataGridView10(3, j).Value + " ") = False Then
                                 For k = j + 1 To DataGridView10.RowCount - 1
                                     If DataGridView10(3, j).Value = DataGridView10(3, k).Value Then
                                         str3 = str3 + " " + DataGridView10(3, j).Value + " "
