@@ -927,7 +927,7 @@ Partial Public Class Экспресс_панель
                         For izg = 0 To DataGridView10.RowCount - 2
                             ' Unlike the cable check, this one both compares and reports column 3.
                             ' The padded-space test still stops repeats of the same number.
-                            If NEodinNazvUslov5.Contains(" " + DataGridView10(2, izg).Value + " ") = False Then
+                            If NEodinNazvUslov5.Contains(" " + DataGridView10(3, izg).Value + " ") = False Then
                                 For j = izg + 1 To DataGridView10.RowCount - 1
                                     If DataGridView10(3, izg).Value = DataGridView10(3, j).Value Then
                                         NEodinNazvUslov5 = NEodinNazvUslov5 + " " + DataGridView10(3, izg).Value + " "
