@@ -207,12 +207,12 @@ Partial Public Class Редактор_БАЗЫ
                 ' alongside.
                 If DataGridView30.RowCount <> 0 Then
                     For p As Integer = 0 To DataGridView30.RowCount - 1
-                        ' A reference row matches when column 2 and column 12, joined together,
-                        ' are equal in both grids. These are the pole mark and the standard
+                        ' A reference row matches when column 2 and column 12, each compared on
+                        ' its own, are equal in both grids. These are the pole mark and the standard
                         ' design. If nothing matches, the comparison column stays hidden, the
                         ' second panel stays collapsed and the width stays 600.
-                        If DataGridView3(2, e.RowIndex).Value + DataGridView3(12, e.RowIndex).Value = _
-                        DataGridView30(2, p).Value + DataGridView30(12, p).Value Then
+                        If РавныЗначения(DataGridView3(2, e.RowIndex).Value, DataGridView30(2, p).Value) AndAlso _
+                        РавныЗначения(DataGridView3(12, e.RowIndex).Value, DataGridView30(12, p).Value) Then
                             Редактор_БАЗЫ_Info.DataGridView2(1, 0).Value = "Марка опоры"
                             Редактор_БАЗЫ_Info.DataGridView2(0, 0).Value = DataGridView30(2, p).Value
                             Редактор_БАЗЫ_Info.DataGridView2(1, 1).Value = "Описание опоры"
