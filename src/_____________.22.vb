@@ -335,9 +335,9 @@ Partial Public Class Редактор_БАЗЫ
                 ' comparison column.
                 If DataGridView3.RowCount <> 0 Then
                     For A = 0 To DataGridView3.RowCount - 1
-                        ' Local and imported rows are matched on the mark (column 2) joined with
-                        ' the typical project (column 12).
-                        If DataGridView3.Item(2, A).Value + DataGridView3.Item(12, A).Value = DataGridView30.Item(2, e.RowIndex).Value + DataGridView30.Item(12, e.RowIndex).Value Then
+                        ' Local and imported rows are matched on the mark (column 2) and the
+                        ' typical project (column 12), each compared on its own.
+                        If РавныЗначения(DataGridView3.Item(2, A).Value, DataGridView30.Item(2, e.RowIndex).Value) AndAlso РавныЗначения(DataGridView3.Item(12, A).Value, DataGridView30.Item(12, e.RowIndex).Value) Then
 
                             Редактор_БАЗЫ_Info.DataGridView1.Item(0, 0).Value = "Марка опоры"
                             Редактор_БАЗЫ_Info.DataGridView1.Item(1, 0).Value = DataGridView3.Item(2, A).Value
