@@ -133,9 +133,9 @@ Partial Public Class Редактор_БАЗЫ
                 ' the single-panel layout set at the top.
                 If DataGridView50.RowCount <> 0 Then
                     For i = 0 To DataGridView50.RowCount - 1
-                        ' A row matches when brand and maker, taken together with +, are equal and
+                        ' A row matches when brand and maker, each compared on its own, are equal and
                         ' the Tag objects in column 24 are equal. The first such row is used.
-                        If ((DataGridView5.Item(2, e.RowIndex).Value + DataGridView5.Item(11, e.RowIndex).Value) = (DataGridView50.Item(2, i).Value + DataGridView50.Item(11, i).Value)) And (DataGridView5.Item(24, e.RowIndex).Tag = DataGridView50.Item(24, i).Tag) Then
+                        If РавныЗначения(DataGridView5.Item(2, e.RowIndex).Value, DataGridView50.Item(2, i).Value) And РавныЗначения(DataGridView5.Item(11, e.RowIndex).Value, DataGridView50.Item(11, i).Value) And (DataGridView5.Item(24, e.RowIndex).Tag = DataGridView50.Item(24, i).Tag) Then
                             Редактор_БАЗЫ_Info.DataGridView2.Item(1, 0).Value = "Марка позиции"
                             Редактор_БАЗЫ_Info.DataGridView2.Item(0, 0).Value = DataGridView50.Item(2, i).Value
                             Редактор_БАЗЫ_Info.DataGridView2.Item(1, 1).Value = "Наименование позиции"
