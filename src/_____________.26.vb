@@ -139,12 +139,12 @@ Partial Public Class Редактор_БАЗЫ
                     ' When DataGridView50 has no rows, this loop is skipped and the single-item
                     ' layout stays.
                     For j As Integer = 0 To DataGridView50.RowCount - 1
-                        ' An item matches when its mark (column 2) joined with its manufacturer
-                        ' (column 11) equals the same join in the reference row, and the Tag
+                        ' An item matches when its mark (column 2) and its manufacturer (column
+                        ' 11) each equal those of the reference row, and the Tag
                         ' objects of column 24 are also equal. DataGridView2 is mirrored, with the
                         ' caption in column 1 and the value in column 0. The comparison below
                         ' pairs DataGridView1 column 1 with DataGridView2 column 0.
-                        If DataGridView6.Item(2, e.RowIndex).Value + DataGridView6.Item(11, e.RowIndex).Value = DataGridView50.Item(2, j).Value + DataGridView50.Item(11, j).Value And DataGridView6.Item(24, e.RowIndex).Tag = DataGridView50.Item(24, j).Tag Then
+                        If РавныЗначения(DataGridView6.Item(2, e.RowIndex).Value, DataGridView50.Item(2, j).Value) And РавныЗначения(DataGridView6.Item(11, e.RowIndex).Value, DataGridView50.Item(11, j).Value) And DataGridView6.Item(24, e.RowIndex).Tag = DataGridView50.Item(24, j).Tag Then
                             ZENTATIX.Редактор_БАЗЫ_Info.DataGridView2.Item(1, 0).Value = "Марка позиции"
                             ZENTATIX.Редактор_БАЗЫ_Info.DataGridView2.Item(0, 0).Value = DataGridView50.Item(2, j).Value
                             ZENTATIX.Редактор_БАЗЫ_Info.DataGridView2.Item(1, 1).Value = "Наименование позиции"
