@@ -623,10 +623,10 @@ Partial Public Class Редактор_БАЗЫ
                         Dim k As Integer = 0
                         For j As Integer = 0 To DataGridView2.RowCount - 1
                             'сверка информации all fields
-                            If DataGridView20.Item(2, i).Value + DataGridView20.Item(3, i).Value + DataGridView20.Item(8, i).Value =
-                        DataGridView2.Item(2, j).Value + DataGridView2.Item(3, j).Value + DataGridView2.Item(8, j).Value Then
-                                ' Rows are paired on the plain concatenation of type, brand and
-                                ' maker (columns 2, 3 and 8), with no separator. Columns 7, 10 and
+                            If РавныЗначения(DataGridView20.Item(2, i).Value, DataGridView2.Item(2, j).Value) AndAlso РавныЗначения(DataGridView20.Item(3, i).Value, DataGridView2.Item(3, j).Value) AndAlso
+                        РавныЗначения(DataGridView20.Item(8, i).Value, DataGridView2.Item(8, j).Value) Then
+                                ' Rows are paired on type, brand and maker (columns 2, 3 and 8),
+                                ' each compared on its own. Columns 7, 10 and
                                 ' 11 are left out of the field check. Column 11 is the per-project
                                 ' flag list, so a change in project membership alone leaves the
                                 ' wire marked as matching; it shows only on the project rows,
