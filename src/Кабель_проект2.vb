@@ -57,7 +57,7 @@ Partial Public Class Кабель_проект2
             so(1) = String.Join("*", obz)
         End If
         Dim vr = DataGridView2.RowCount + 1, cepi() = so(2).Split("*"c)
-        If so(2) <> "" AndAlso VARIAN >= 0 Then
+        If so(2) <> "" AndAlso VARIAN >= 0 AndAlso DataGridView2.RowCount > 0 Then
             For q = 0 To DataGridView3.RowCount - 1
                 If q * vr + 1 + VARIAN < cepi.Length Then cepi(q * vr + 1 + VARIAN) = If(CBool(DataGridView3.Item(3, q).Value), "1", "0")
             Next
