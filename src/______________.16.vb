@@ -443,7 +443,8 @@ Partial Public Class Редактор
                     newSel.Update()
 
                 Catch ex As Exception
-                    GoTo proverka
+                    MsgBox("Опора не сохранена: " + ex.Message, vbCritical + vbSystemModal, "Ошибка")
+                    GoTo NE_otkr
                 End Try
 
 
