@@ -359,8 +359,8 @@ Partial Public Class Кабель_основная
                                         F5 = DataGridView2.Rows(q).Cells(14).Value.ToString.Remove(0, DataGridView2.Rows(q).Cells(14).Value.ToString.IndexOf(numArray(0)))
                                     End If
                                     ' если номер из данных таблицы находится в массиве тогда присваиваем координаты
-                                    If F5 = TextBox49.Text Then kk = DataGridView2.Rows(q).Cells(3).Value : f3 = 1
-                                    If F5 = TextBox50.Text Then F2 = DataGridView2.Rows(q).Cells(3).Value : F4 = 1
+                                    If TextBox49.Text <> "" And F5 = TextBox49.Text Then kk = DataGridView2.Rows(q).Cells(3).Value : f3 = 1
+                                    If TextBox50.Text <> "" And F5 = TextBox50.Text Then F2 = DataGridView2.Rows(q).Cells(3).Value : F4 = 1
                                     If f3 = 1 And F4 = 1 Then Exit For
                                 End If
 
