@@ -365,15 +365,15 @@ Partial Public Class Кабель_основная
                                 Dim words() As String = collect1.ToArray
                                 If words.Length <> 0 Then
                                     ' The coupling number is column 14 from its first digit on, so
-                                    ' "М 12" gives "12". A value without digits gives "" and can
-                                    ' only match an empty text box.
+                                    ' "М 12" gives "12". A value without digits gives "" and
+                                    ' matches no box.
                                     PODKY = DataGridView2(14, i).Value.ToString.Remove(0, DataGridView2(14, i).Value.ToString.IndexOf(words(0)))
                                 End If
-                                If PODKY = TextBox49.Text Then
+                                If TextBox49.Text <> "" And PODKY = TextBox49.Text Then
                                     PODKYID1 = DataGridView2(3, i).Value
                                     PODKY1 = 1
                                 End If
-                                If PODKY = TextBox50.Text Then
+                                If TextBox50.Text <> "" And PODKY = TextBox50.Text Then
                                     PODKYID2 = DataGridView2(3, i).Value
                                     PODKY2 = 1
                                 End If
