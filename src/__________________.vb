@@ -280,10 +280,10 @@ Partial Public Class Кабель_основная
                                     d1 = matches.Select(Function(M As Match) M.Groups(0).Value).ToArray()
                                     ' The joint number is the label from its first digit on,
                                     ' compared as text. Example: "М 12" gives "12". A label
-                                    ' without digits leaves s1 empty, which matches an empty box.
+                                    ' without digits leaves s1 empty, which matches no box.
                                     If d1.Length <> 0 Then s1 = DataGridView2.Item(14, d).Value.ToString.Remove(0, DataGridView2.Item(14, d).Value.ToString.IndexOf(d1(0)))
-                                    If s1 = TextBox49.Text Then polo1 = DataGridView2.Item(3, d).Value : dd1 = 1
-                                    If s1 = TextBox50.Text Then polo2 = DataGridView2.Item(3, d).Value : dd2 = 1
+                                    If TextBox49.Text <> "" And s1 = TextBox49.Text Then polo1 = DataGridView2.Item(3, d).Value : dd1 = 1
+                                    If TextBox50.Text <> "" And s1 = TextBox50.Text Then polo2 = DataGridView2.Item(3, d).Value : dd2 = 1
                                     If dd1 = 1 And dd2 = 1 Then Exit For
                                 End If
                             Next
