@@ -534,7 +534,8 @@ Partial Public Class ПрофильГНБ_корректировка
 
 
                         Catch ex As Exception
-
+                            MsgBox("Ошибка сохранения файла!!! " & ex.Message, MsgBoxStyle.Critical + vbSystemModal, "Ошибка")
+                            Exit Sub
                         End Try
 
 
