@@ -501,6 +501,8 @@ continuee0:
                     ' The trailing Enters end object picking after the last handle.
                     Activdoc.SendCommand("_SELECT" + Chr(13) + m1L + Chr(13) + Chr(13))
                 Catch ex As Exception
+                    MsgBox("AutoCAD не выполнил команду: " + ex.Message, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                    GoTo vix
                 End Try
 
             End If
