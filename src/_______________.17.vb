@@ -354,10 +354,10 @@ www:
                                             ' counted twice.
                                             If rtyu(oip * 3) = rtyu(yui * 3) And rtyu(yui * 3) <> "-0" Then
                                                 If rtyu(oip * 3 + 2) = "шт." Then
-                                                    ' Pieces ("шт.") are summed as integers. Other units
-                                                    ' are summed as decimals with two places, for
-                                                    ' example 1.5 + 2.25 gives "3.75".
-                                                    rtyu(oip * 3 + 1) = CInt(rtyu(oip * 3 + 1)) + CInt(rtyu(yui * 3 + 1))
+                                                    ' Pieces ("шт.") are summed as they are, without
+                                                    ' rounding. Other units are summed as decimals with
+                                                    ' two places, for example 1.5 + 2.25 gives "3.75".
+                                                    rtyu(oip * 3 + 1) = CDbl(rtyu(oip * 3 + 1)) + CDbl(rtyu(yui * 3 + 1))
                                                 Else
                                                     rtyu(oip * 3 + 1) = Strings.Format(CDbl(rtyu(oip * 3 + 1)) + CDbl(rtyu(yui * 3 + 1)), "0.00")
                                                 End If
