@@ -455,7 +455,28 @@ Partial Public Class Изменение_тома
 
                                                                             If otmetka_tab = 0 Then
                                                                                 ' A single pass: row 0 moves to row 1 and the old
-                                                                                ' row 1 is lost.
+                                                                                ' row 1 is lost. The signature images move down with
+                                                                                ' their rows, and the one of the old row 1 is deleted.
+                                                                                Try
+                                                                                    Dim podpisi_sdvig As New List(Of Object)
+                                                                                    For Each r In loc_doc_cad.Layouts.Item(i).Block
+                                                                                        If r.ObjectName = "AcDbRasterImage" AndAlso r.Layer = "Слой_Подписи" Then podpisi_sdvig.Add(r)
+                                                                                    Next
+                                                                                    For Each r In podpisi_sdvig
+                                                                                        Dim r_origin = r.Origin
+                                                                                        If Math.Abs(r_origin(0) - (insertionPoint(0) - 150)) < 0.01 Then
+                                                                                            Dim r_dy As Double = r_origin(1) - insertionPoint(1)
+                                                                                            If Math.Abs(r_dy - 10) < 0.01 Then
+                                                                                                r.Delete()
+                                                                                            ElseIf Math.Abs(r_dy - 15) < 0.01 Then
+                                                                                                r_origin(1) = r_origin(1) - 5
+                                                                                                r.Origin = r_origin
+                                                                                            End If
+                                                                                        End If
+                                                                                    Next
+                                                                                Catch ex As Exception
+
+                                                                                End Try
                                                                                 For stroka = 1 To 1 Step -1
                                                                                     AcadTable.SetText(stroka, 0, AcadTable.GetText(stroka - 1, 0))
                                                                                     AcadTable.SetText(stroka, 1, AcadTable.GetText(stroka - 1, 1))
