@@ -119,13 +119,13 @@ Partial Public Class Кабель_редактор
                             End If
                             ' CDbl parses with the current culture, so a dot or comma is swapped for the
                             ' culture's decimal separator first. With a comma culture, "2.5" becomes "2,5" and then 2.5.
-                            ' mas(1) and mas(2) are converted unchanged.
+                            ' The fractional fields of the branches below are read the same way.
                             acadObjProp(13).value = CDbl(mas(4).Replace(",", ".").Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
                         End If
 
                         If mas(0) = "3) 2 Линии" Or mas(0) = "4) 2 Линии с ВОЛС (2 шт.)" Or mas(0) = "5) 2 Линии с ВОЛС (1 шт.в)" Or mas(0) = "6) 2 Линии с ВОЛС (1 шт.н)" Then
-                            acadObjProp(24).value = CDbl(mas(1))
-                            acadObjProp(26).value = CDbl(mas(2))
+                            acadObjProp(24).value = CDbl(mas(1).Replace(",", ".").Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
+                            acadObjProp(26).value = CDbl(mas(2).Replace(",", ".").Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
                             acadObjProp(32).value = CDbl(mas(3).Replace(",", ".").Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
                             acadObjProp(38).value = CDbl(mas(5).Replace(",", ".").Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
 
@@ -143,8 +143,8 @@ Partial Public Class Кабель_редактор
                         End If
 
                         If mas(0) = "7) 3 Линии" Or mas(0) = "8) 3 Линии с ВОЛС" Or mas(0) = "9) 3 Линии с ВОЛС (1 шт. в)" Or mas(0) = "10) 3 Линии с ВОЛС (1 шт. ср)" Or mas(0) = "11) 3 Линии с ВОЛС (1 шт. н)" Or mas(0) = "12) 3 Линии с ВОЛС (2 шт.нет в)" Or mas(0) = "13) 3 Линии с ВОЛС (2 шт.нет ср)" Or mas(0) = "14) 3 Линии с ВОЛС (2 шт.нет н)" Then
-                            acadObjProp(24).value = CDbl(mas(1))
-                            acadObjProp(26).value = CDbl(mas(2))
+                            acadObjProp(24).value = CDbl(mas(1).Replace(",", ".").Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
+                            acadObjProp(26).value = CDbl(mas(2).Replace(",", ".").Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
                             acadObjProp(32).value = CDbl(mas(3).Replace(",", ".").Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
                             acadObjProp(13).value = CDbl(mas(4).Replace(",", ".").Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
                             acadObjProp(38).value = CDbl(mas(5).Replace(",", ".").Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
