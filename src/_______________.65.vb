@@ -85,8 +85,8 @@ Partial Class Кабель_редактор
                     End If
                     If ssss(0) = "3) 2 Линии" Or ssss(0) = "4) 2 Линии с ВОЛС (2 шт.)" Or ssss(0) = "5) 2 Линии с ВОЛС (1 шт.в)" _
                                    Or ssss(0) = "6) 2 Линии с ВОЛС (1 шт.н)" Then
-                        objDynBlock(24).value = CDbl(ssss(1))
-                        objDynBlock(26).value = CDbl(ssss(2))
+                        objDynBlock(24).value = CDbl(ssss(1).Replace(",", ".").Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
+                        objDynBlock(26).value = CDbl(ssss(2).Replace(",", ".").Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
                         objDynBlock(32).value = CDbl(ssss(3).Replace(",", ".").Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
                         objDynBlock(38).value = CDbl(ssss(5).Replace(",", ".").Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
                         If ssss(6) = "0" Then
@@ -104,8 +104,8 @@ Partial Class Кабель_редактор
                                    Or ssss(0) = "10) 3 Линии с ВОЛС (1 шт. ср)" Or ssss(0) = "11) 3 Линии с ВОЛС (1 шт. н)" _
                                    Or ssss(0) = "12) 3 Линии с ВОЛС (2 шт.нет в)" Or ssss(0) = "13) 3 Линии с ВОЛС (2 шт.нет ср)" _
                                    Or ssss(0) = "14) 3 Линии с ВОЛС (2 шт.нет н)" Then
-                        objDynBlock(24).value = CDbl(ssss(1))
-                        objDynBlock(26).value = CDbl(ssss(2))
+                        objDynBlock(24).value = CDbl(ssss(1).Replace(",", ".").Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
+                        objDynBlock(26).value = CDbl(ssss(2).Replace(",", ".").Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
                         objDynBlock(32).value = CDbl(ssss(3).Replace(",", ".").Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
                         objDynBlock(13).value = CDbl(ssss(4).Replace(",", ".").Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
                         objDynBlock(38).value = CDbl(ssss(5).Replace(",", ".").Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
