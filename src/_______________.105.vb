@@ -496,8 +496,8 @@ Partial Public Class Экспресс_панель
                                             ' Rows of type "2. Только опора", rows of type "8.
                                             ' Дополнительно", and rows whose column 39 contains
                                             ' "только опора" do not open a sheet row. Their label
-                                            ' becomes the end label of the previous row, and on
-                                            ' row 0 nothing is added.
+                                            ' becomes the end label of the previous row of this
+                                            ' route; before its first sheet row nothing is added.
                                             If DataGridView10(6, i).Value <> "2. Только опора" And DataGridView10(39, i).Value.ToString.Contains("только опора") = False And DataGridView10(6, i).Value <> "8. Дополнительно" Then
                                                 DataGridView3.Rows.Add()
                                                 Dim ppp2(2) As Double
@@ -509,8 +509,9 @@ Partial Public Class Экспресс_панель
 
                                                 DataGridView3(2, DataGridView3.RowCount - 1).Value = DataGridView10(2, i).Value + DataGridView10(3, i).Value
                                                 DataGridView3(3, DataGridView3.RowCount - 1).Value = ""
+                                                kolv = 1
                                             Else
-                                                If i > 0 Then
+                                                If kolv = 1 Then
                                                     DataGridView3(3, DataGridView3.RowCount - 1).Value = DataGridView10(2, i).Value + DataGridView10(3, i).Value
                                                 End If
                                             End If
