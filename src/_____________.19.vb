@@ -92,10 +92,9 @@ Partial Public Class Редактор_БАЗЫ
                 If DataGridView20.RowCount <> 0 Then
                     For i = 0 To DataGridView20.RowCount - 1
                         ' A catalog row matches when type, brand and manufacturer (columns 2, 3
-                        ' and 8) agree. The three values are joined and compared as one text, so
-                        ' only the combined string counts, not each field separately.
-                        If DataGridView2.Item(2, e.RowIndex).Value + DataGridView2.Item(3, e.RowIndex).Value + DataGridView2.Item(8, e.RowIndex).Value =
-                           DataGridView20.Item(2, i).Value + DataGridView20.Item(3, i).Value + DataGridView20.Item(8, i).Value Then
+                        ' and 8) agree, each field compared on its own.
+                        If РавныЗначения(DataGridView2.Item(2, e.RowIndex).Value, DataGridView20.Item(2, i).Value) AndAlso РавныЗначения(DataGridView2.Item(3, e.RowIndex).Value, DataGridView20.Item(3, i).Value) AndAlso
+                           РавныЗначения(DataGridView2.Item(8, e.RowIndex).Value, DataGridView20.Item(8, i).Value) Then
 
                             Редактор_БАЗЫ_Info.DataGridView2.Item(1, 0).Value = "Тип провода" : Редактор_БАЗЫ_Info.DataGridView2.Item(0, 0).Value = DataGridView20.Item(2, i).Value
                             Редактор_БАЗЫ_Info.DataGridView2.Item(1, 1).Value = "Марка провода" : Редактор_БАЗЫ_Info.DataGridView2.Item(0, 1).Value = DataGridView20.Item(3, i).Value
