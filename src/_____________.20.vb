@@ -130,12 +130,12 @@ Partial Public Class Редактор_БАЗЫ
                 Редактор_БАЗЫ_Info.DataGridView2.Item(1, 24).Value = "Прочее..."
                 Редактор_БАЗЫ_Info.DataGridView2.Item(0, 24).Value = DataGridView20.Item(28, e.RowIndex).Value
 
-                ' The local row matches when type, brand and maker (columns 2, 3, 8), joined with
-                ' "+", equal the same three values of a DataGridView2 row. Only the first such row
-                ' is shown (Exit For at 235).
+                ' The local row matches when type, brand and maker (columns 2, 3, 8), each
+                ' compared on its own, equal the same three values of a DataGridView2 row. Only the
+                ' first such row is shown (Exit For at 235).
                 If DataGridView20.RowCount <> 0 Then
                     For i = 0 To DataGridView2.RowCount - 1
-                        If DataGridView20.Item(2, e.RowIndex).Value + DataGridView20.Item(3, e.RowIndex).Value + DataGridView20.Item(8, e.RowIndex).Value = DataGridView2.Item(2, i).Value + DataGridView2.Item(3, i).Value + DataGridView2.Item(8, i).Value Then
+                        If РавныЗначения(DataGridView20.Item(2, e.RowIndex).Value, DataGridView2.Item(2, i).Value) AndAlso РавныЗначения(DataGridView20.Item(3, e.RowIndex).Value, DataGridView2.Item(3, i).Value) AndAlso РавныЗначения(DataGridView20.Item(8, e.RowIndex).Value, DataGridView2.Item(8, i).Value) Then
                             Редактор_БАЗЫ_Info.DataGridView1.Item(0, 0).Value = "Тип провода"
                             Редактор_БАЗЫ_Info.DataGridView1.Item(1, 0).Value = DataGridView2.Item(2, i).Value
                             Редактор_БАЗЫ_Info.DataGridView1.Item(0, 1).Value = "Марка провода"
