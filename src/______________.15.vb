@@ -131,28 +131,31 @@ Partial Public Class Первоначальная
         Try
             Dim cn As SQLiteConnection = New SQLiteConnection(SQLite_DBKL)
             cn.Open()
-            Dim SQL As String = "SELECT * FROM Каталог"
-            daКаталогКЛ = New SQLiteDataAdapter(SQL, cn)
-            Dim cb6 As New SQLiteCommandBuilder(daКаталогКЛ)
-            daКаталогКЛ.UpdateCommand = cb6.GetUpdateCommand()
-            daКаталогКЛ.Fill(dsКаталогКЛ)
-            Первоначальная_База.DataGridView6.DataSource = dsКаталогКЛ.Tables(0).DefaultView
+            Try
+                Dim SQL As String = "SELECT * FROM Каталог"
+                daКаталогКЛ = New SQLiteDataAdapter(SQL, cn)
+                Dim cb6 As New SQLiteCommandBuilder(daКаталогКЛ)
+                daКаталогКЛ.UpdateCommand = cb6.GetUpdateCommand()
+                daКаталогКЛ.Fill(dsКаталогКЛ)
+                Первоначальная_База.DataGridView6.DataSource = dsКаталогКЛ.Tables(0).DefaultView
 
-            SQL = "SELECT * FROM Кабель"
-            daКабель = New SQLiteDataAdapter(SQL, cn)
-            Dim cb7 As New SQLiteCommandBuilder(daКабель)
-            daКабель.UpdateCommand = cb7.GetUpdateCommand()
-            daКабель.Fill(dsКабель)
-            Первоначальная_База.DataGridView7.DataSource = dsКабель.Tables(0).DefaultView
+                SQL = "SELECT * FROM Кабель"
+                daКабель = New SQLiteDataAdapter(SQL, cn)
+                Dim cb7 As New SQLiteCommandBuilder(daКабель)
+                daКабель.UpdateCommand = cb7.GetUpdateCommand()
+                daКабель.Fill(dsКабель)
+                Первоначальная_База.DataGridView7.DataSource = dsКабель.Tables(0).DefaultView
 
-            SQL = "SELECT * FROM Траншея"
-            daТраншея = New SQLiteDataAdapter(SQL, cn)
-            Dim cb8 As New SQLiteCommandBuilder(daТраншея)
-            daТраншея.UpdateCommand = cb8.GetUpdateCommand()
-            daТраншея.Fill(dsТраншея)
-            Первоначальная_База.DataGridView8.DataSource = dsТраншея.Tables(0).DefaultView
+                SQL = "SELECT * FROM Траншея"
+                daТраншея = New SQLiteDataAdapter(SQL, cn)
+                Dim cb8 As New SQLiteCommandBuilder(daТраншея)
+                daТраншея.UpdateCommand = cb8.GetUpdateCommand()
+                daТраншея.Fill(dsТраншея)
+                Первоначальная_База.DataGridView8.DataSource = dsТраншея.Tables(0).DefaultView
 
-            cn.Close()
+            Finally
+                cn.Close()
+            End Try
         Catch ex As Exception
 
         End Try
