@@ -396,6 +396,8 @@ Partial Public Class Кабель_каталог
                     Label10.Visible = True
                     Label11.Visible = True
                     Label12.Visible = False
+                    Label10.Text = "D, мм"
+                    Label11.Text = "S, мм"
                     TextBox3.Visible = True
                     TextBox4.Visible = True
                     TextBox5.Visible = False
