@@ -342,6 +342,10 @@ Partial Public Class Кабель_основная
 
                             If nomer1 > nomer2 Then
                                 MsgBox("Номер 1-ой точки/муфты д.б. больше 2-ой!!!", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                                If RadioButton4.Checked = True Or strmass.Length > 1 Then
+                                    DataGridView2.RowCount = 0
+                                    OKOF = 0
+                                End If
                                 GoTo vix
                             End If
                         End If
