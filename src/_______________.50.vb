@@ -279,6 +279,10 @@ Partial Public Class Кабель_основная
                             Next
                             If razn1 = 0 Or razn2 = 0 Then
                                 MsgBox("Такие муфты не найдены!!!", vbCritical + vbSystemModal, "Ошибка")
+                                If RadioButton4.Checked = True Or mas.Length > 1 Then
+                                    DataGridView2.RowCount = 0
+                                    OKOF = 0
+                                End If
                                 ' Leaving here abandons every line, including ones already
                                 ' collected, so nothing is selected or zoomed.
                                 GoTo Выход
@@ -287,6 +291,10 @@ Partial Public Class Кабель_основная
                             ' 3 for the couplings.
                             If nom11 > nom22 Then
                                 MsgBox("Номер 1-ой точки/муфты д.б. больше 2-ой!!!", vbCritical + vbSystemModal, "Ошибка")
+                                If RadioButton4.Checked = True Or mas.Length > 1 Then
+                                    DataGridView2.RowCount = 0
+                                    OKOF = 0
+                                End If
                                 GoTo Выход
                             End If
                         End If
