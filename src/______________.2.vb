@@ -321,26 +321,7 @@ Partial Public Class Изменение_тома
                                                                                 ' become B, C, D and the new record, and A is
                                                                                 ' dropped. Column 4 text is not copied; the signature
                                                                                 ' images are moved down with their rows instead.
-                                                                                Try
-                                                                                    Dim podpisi_sdvig As New List(Of Object)
-                                                                                    For Each r In loc_doc_cad.Layouts.Item(i).Block
-                                                                                        If r.ObjectName = "AcDbRasterImage" AndAlso r.Layer = "Слой_Подписи" Then podpisi_sdvig.Add(r)
-                                                                                    Next
-                                                                                    For Each r In podpisi_sdvig
-                                                                                        Dim r_origin = r.Origin
-                                                                                        If Math.Abs(r_origin(0) - (insertionPoint(0) - 150)) < 0.01 Then
-                                                                                            Dim r_dy As Double = r_origin(1) - insertionPoint(1)
-                                                                                            If Math.Abs(r_dy - 40) < 0.01 Then
-                                                                                                r.Delete()
-                                                                                            ElseIf r_dy > 44.99 And r_dy < 55.01 Then
-                                                                                                r_origin(1) = r_origin(1) - 5
-                                                                                                r.Origin = r_origin
-                                                                                            End If
-                                                                                        End If
-                                                                                    Next
-                                                                                Catch ex As Exception
-
-                                                                                End Try
+                                                                                СдвигПодписей(loc_doc_cad.Layouts.Item(i).Block, insertionPoint, 40, 45, 55)
                                                                                 For stroka = 3 To 1 Step -1
                                                                                     AcadTable.SetText(stroka, 0, AcadTable.GetText(stroka - 1, 0))
                                                                                     AcadTable.SetText(stroka, 1, AcadTable.GetText(stroka - 1, 1))
@@ -457,26 +438,7 @@ Partial Public Class Изменение_тома
                                                                                 ' A single pass: row 0 moves to row 1 and the old
                                                                                 ' row 1 is lost. The signature images move down with
                                                                                 ' their rows, and the one of the old row 1 is deleted.
-                                                                                Try
-                                                                                    Dim podpisi_sdvig As New List(Of Object)
-                                                                                    For Each r In loc_doc_cad.Layouts.Item(i).Block
-                                                                                        If r.ObjectName = "AcDbRasterImage" AndAlso r.Layer = "Слой_Подписи" Then podpisi_sdvig.Add(r)
-                                                                                    Next
-                                                                                    For Each r In podpisi_sdvig
-                                                                                        Dim r_origin = r.Origin
-                                                                                        If Math.Abs(r_origin(0) - (insertionPoint(0) - 150)) < 0.01 Then
-                                                                                            Dim r_dy As Double = r_origin(1) - insertionPoint(1)
-                                                                                            If Math.Abs(r_dy - 10) < 0.01 Then
-                                                                                                r.Delete()
-                                                                                            ElseIf Math.Abs(r_dy - 15) < 0.01 Then
-                                                                                                r_origin(1) = r_origin(1) - 5
-                                                                                                r.Origin = r_origin
-                                                                                            End If
-                                                                                        End If
-                                                                                    Next
-                                                                                Catch ex As Exception
-
-                                                                                End Try
+                                                                                СдвигПодписей(loc_doc_cad.Layouts.Item(i).Block, insertionPoint, 10, 15, 15)
                                                                                 For stroka = 1 To 1 Step -1
                                                                                     AcadTable.SetText(stroka, 0, AcadTable.GetText(stroka - 1, 0))
                                                                                     AcadTable.SetText(stroka, 1, AcadTable.GetText(stroka - 1, 1))
@@ -920,6 +882,32 @@ Zavershenie:
 
             End Try
 
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
+    ' The signature images of the revision table (raster images on "Слой_Подписи" at X = insertion
+    ' point - 150) move down with their rows: the one dyDelete above the insertion point is deleted,
+    ' those from dyFrom to dyTo above it move down 5.
+    Private Sub СдвигПодписей(block As Object, insertionPoint As Object, dyDelete As Double, dyFrom As Double, dyTo As Double)
+        Try
+            Dim podpisi_sdvig As New List(Of Object)
+            For Each r In block
+                If r.ObjectName = "AcDbRasterImage" AndAlso r.Layer = "Слой_Подписи" Then podpisi_sdvig.Add(r)
+            Next
+            For Each r In podpisi_sdvig
+                Dim r_origin = r.Origin
+                If Math.Abs(r_origin(0) - (insertionPoint(0) - 150)) < 0.01 Then
+                    Dim r_dy As Double = r_origin(1) - insertionPoint(1)
+                    If Math.Abs(r_dy - dyDelete) < 0.01 Then
+                        r.Delete()
+                    ElseIf r_dy > dyFrom - 0.01 And r_dy < dyTo + 0.01 Then
+                        r_origin(1) = r_origin(1) - 5
+                        r.Origin = r_origin
+                    End If
+                End If
+            Next
         Catch ex As Exception
 
         End Try
