@@ -139,8 +139,7 @@ Partial Public Class Кабель_основная
                         ' image clears and hides the picture.
                         Try
                             ' The previous image is released before a new one is loaded.
-                            If Кабель_информация.PictureBox1.Image IsNot Nothing Then Кабель_информация.PictureBox1.Image.Dispose()
-                            Кабель_информация.PictureBox1.Image = Nothing
+                            ReplacePicture(Кабель_информация.PictureBox1, Nothing)
                             ' A missing file both clears and hides the picture. This prevents an
                             ' image from an earlier lookup staying on screen.
                             If System.IO.File.Exists(put + Первоначальная_База.DataGridView7.Item(37, XXX).Value) = True Then
@@ -296,8 +295,7 @@ Partial Public Class Кабель_основная
                         ' A file that is not a readable image clears and hides the picture.
                         Try
                             ' The previous image is released before a new one is loaded.
-                            If Кабель_информация.PictureBox1.Image IsNot Nothing Then Кабель_информация.PictureBox1.Image.Dispose()
-                            Кабель_информация.PictureBox1.Image = Nothing
+                            ReplacePicture(Кабель_информация.PictureBox1, Nothing)
                             ' A missing file clears and hides the picture, so no image from an
                             ' earlier lookup remains visible.
                             If System.IO.File.Exists(put + Первоначальная_База.DataGridView6.Item(DISTANCE, XXX).Value) = True Then

@@ -62,20 +62,16 @@ Partial Public Class Кабель_основная
                     ' The photo path is База_данных.put followed by column 11. FOTO becomes 1 only
                     ' when that file exists and loads; otherwise the bundled placeholder is shown.
                     ' Image.FromFile keeps the file open while the image is in use.
-                    Dim oldImage As Image = Инфо.PictureBox1.Image
                     Try
                         If System.IO.File.Exists(База_данных.put + Первоначальная_База.DataGridView2.Item(11, i).Value) Then
-                            Инфо.PictureBox1.Image = Image.FromFile(База_данных.put + Первоначальная_База.DataGridView2.Item(11, i).Value)
+                            ReplacePicture(Инфо.PictureBox1, Image.FromFile(База_данных.put + Первоначальная_База.DataGridView2.Item(11, i).Value))
                             Инфо.FOTO = 1
                         Else
-                            Инфо.PictureBox1.Image = My.Resources.photo
+                            ReplacePicture(Инфо.PictureBox1, My.Resources.photo)
                         End If
                     Catch ex As Exception
-                        Инфо.PictureBox1.Image = My.Resources.photo
+                        ReplacePicture(Инфо.PictureBox1, My.Resources.photo)
                     End Try
-                    If oldImage IsNot Nothing AndAlso oldImage IsNot Инфо.PictureBox1.Image Then
-                        oldImage.Dispose()
-                    End If
 
 
 

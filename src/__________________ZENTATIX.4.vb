@@ -59,23 +59,19 @@ Partial Public Class Совместная_работа_ZENTATIX
                     Catch ex As Exception
 
                     End Try
-                    Dim oldImage As Image = Инфо.PictureBox1.Image
                     Try
                         ' The path is a plain concatenation of Инфо.put and column 11. The
                         ' FOTO flag becomes 1 only when a file was actually loaded; a missing or
                         ' unreadable file shows the placeholder image. Image.FromFile keeps the
                         ' file open until the image is disposed.
                         If IO.File.Exists(Инфо.put + Database1DataSet1.Каталог.Rows(ii)(11)) Then
-                            Инфо.PictureBox1.Image = System.Drawing.Image.FromFile(Инфо.put + Database1DataSet1.Каталог.Rows(ii)(11)) : Инфо.FOTO = 1
+                            ReplacePicture(Инфо.PictureBox1, System.Drawing.Image.FromFile(Инфо.put + Database1DataSet1.Каталог.Rows(ii)(11))) : Инфо.FOTO = 1
                         Else
-                            Инфо.PictureBox1.Image = My.Resources.photo
+                            ReplacePicture(Инфо.PictureBox1, My.Resources.photo)
                         End If
                     Catch ex As Exception
-                        Инфо.PictureBox1.Image = My.Resources.photo
+                        ReplacePicture(Инфо.PictureBox1, My.Resources.photo)
                     End Try
-                    If oldImage IsNot Nothing AndAlso oldImage IsNot Инфо.PictureBox1.Image Then
-                        oldImage.Dispose()
-                    End If
                     ' Clearing and then setting RowCount produces fresh empty rows. Any field
                     ' skipped below because its column is DBNull stays blank.
                     Try
