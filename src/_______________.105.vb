@@ -768,12 +768,7 @@ pp5:
                                 End Try
                                 MsgBox("Ведомость опор СФОРМИРОВАНА и открыта!!!", MsgBoxStyle.OkOnly + MsgBoxStyle.Information + MsgBoxStyle.SystemModal, "Сообщение")
                                 Catch ex As Exception
-                                    Try
-                                        wrdDoc6.Close(False)
-                                    Catch ex1 As Exception
-                                    End Try
-                                    wrdApp6.Visible = True
-                                    If ff1 = 1 Then wrdApp6.Quit()
+                                    CloseWordDoc(wrdDoc6, wrdApp6, ff1)
                                     MsgBox(ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                                 End Try
 

@@ -229,17 +229,7 @@ Partial Public Class Экспресс_панель
                     thread1.Abort()
                 Catch
                 End Try
-                Try
-                    objDoc.Close(False)
-                Catch
-                End Try
-                Try
-                    objWord.Visible = True
-                    If Shet = 1 Then
-                        objWord.Quit()
-                    End If
-                Catch
-                End Try
+                CloseWordDoc(objDoc, objWord, Shet)
                 MsgBox("Ошибка формирования ведомости: " & ex.Message, vbOKOnly + vbSystemModal + vbCritical, "Ошибка")
             End Try
 
