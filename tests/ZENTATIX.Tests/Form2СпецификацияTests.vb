@@ -176,4 +176,21 @@ Public Class Form2СпецификацияTests
         Next
         Assert.Equal("1.1|СИП-2 3х50|210", List(f)(1))
     End Sub
+
+    ' Two wires that the clamp fits share its 3 pieces a pole, 1,5 each: the list keeps all 3 for each of the 3 poles П3.
+    <Fact>
+    Public Sub ClampSharedByTwoWiresKeepsItsQuantity()
+        Dim f = Project("5"), ds = ZENTATIX.My.MyProject.Forms.Form1.Database1DataSet1
+        Row(ds.Провода_Ункомтех, "1", "СИП-2", "2", "3х70", "4", "600", "5", "Провод самонесущий", "10", "1")
+        ds.Каталог.Rows(0)(16) = "СИП-2 3х50^СИП-2 3х70"
+        ds.Опора.Rows(2)(12) = "Зажим ПС Завод*3*шт.^^^"
+        f.DataGridView3.Rows.Add() : f.DataGridView3(0, 1).Value = "СИП-2 3х70"
+        Try
+            Answer("Yes|OK", 2)
+            GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.Button5, {EventArgs.Empty})
+            Assert.Equal("3.1|Зажим ПС|9", List(f).Last)
+        Finally
+            f.DataGridView3.Rows.RemoveAt(1)
+        End Try
+    End Sub
 End Class
