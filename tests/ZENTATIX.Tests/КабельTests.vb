@@ -111,6 +111,26 @@ Public Class КабельTests
         Assert.Equal("3 ПНД %%C160", b.GetAttributes()(3).TextString)
         f.Close()
     End Sub
+    ' Issue 41: «Применить» on the Труба tab drops every cable row without a name, also two blank rows in a row.
+    <Fact>
+    Public Sub ТрубаБезПустыхСтрок()
+        Dim f = Открыть("")
+        f.InsertBlock1()
+        Dim pt() As Double = {10, 10, 0}
+        Dim b = f.Activdoc.ModelSpace.InsertBlock(pt, "Труба", 1, 1, 1, 0)
+        b.GetAttributes()(6).TextString = "Проект#"
+        f.SVOISTVA_CHTENIE(b)
+        f.TabControl1.SelectedTab = f.TabPage2
+        f.DataGridView100.Rows.Clear()
+        For Each c In {"", "", "Ц1"}
+            Dim r = f.DataGridView100.Rows.Add()
+            f.DataGridView100.Item(1, r).Value = c : f.DataGridView100.Item(2, r).Value = "5"
+        Next
+        f.TextBox12T.Text = "3 ПНД Ø160"
+        f.Button21.PerformClick()
+        Assert.EndsWith("#Ц1*5", CStr(b.GetAttributes()(6).TextString))
+        f.Close()
+    End Sub
     ' Кабель_каталог: the list shows the catalogue items that pass the filters and the search.
     <Fact>
     Public Sub КаталогФильтр()
