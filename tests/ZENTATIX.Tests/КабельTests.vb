@@ -501,4 +501,22 @@ Public Class КабельTests
         Assert.Equal({"1 100 0;0", "2 50 100;0", "3 60 100;50", "4 0 160;50"}, r)
         f.Close()
     End Sub
+    ' Issue 41: a pipe picked from before the line's start (-10,0 to 30,0 on the segment from 0,0) starts at -10,0, 40 long.
+    <Fact>
+    Public Sub ТрубаДоНачалаКабеля()
+        Dim f = Проложить("КЛ-19")
+        Dim h As String = Nothing
+        For Each o In f.Activdoc.ModelSpace : If h Is Nothing Then h = o.Handle
+        Next
+        File.WriteAllText(Environment.GetEnvironmentVariable("ZENTATIX_CAD_PICKS"), h & " 50,0" & vbLf & "-10,0" & vbLf & "30,0" & vbLf)
+        f.TextBox1T.Text = "КЛ-19" : f.TextBox100.Text = "Труба ПНД"
+        Ответить("No")
+        f.ToolStripButton17.PerformClick()
+        Dim r As New List(Of String)
+        For Each o In f.Activdoc.ModelSpace
+            If o.EffectiveName = "Труба" Then r.Add(o.InsertionPoint(0) & " " & CDbl(o.GetDynamicBlockProperties()(0).Value))
+        Next
+        Assert.Equal({"-10 40"}, r)
+        f.Close()
+    End Sub
 End Class
