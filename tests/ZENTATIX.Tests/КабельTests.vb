@@ -519,4 +519,21 @@ Public Class КабельTests
         Assert.Equal({"-10 40"}, r)
         f.Close()
     End Sub
+    ' Issue 41: continuing a joint (ToolStripButton3) from a three-line segment with its upper fibre only keeps that fibre.
+    <Fact>
+    Public Sub МуфтаОтТрехЛинийСВерхнимВОЛС()
+        Dim f = Открыть("0,0" & vbLf & "100,0" & vbLf)
+        f.TextBox1.Text = "КЛ-20" : f.TextBox3.Text = "1" : f.ComboBox12.SelectedIndex = 0
+        f.CheckBox1.Checked = True : f.TextBox4.Text = "600" : f.CheckBox3.Checked = True : f.TextBox5.Text = "600"
+        f.CheckBox5.Checked = True : f.TextBox6.Text = "300"
+        f.ToolStripButton4.PerformClick()
+        Dim h As String = Nothing
+        For Each o In f.Activdoc.ModelSpace : If h Is Nothing Then h = o.Handle
+        Next
+        File.WriteAllText(Environment.GetEnvironmentVariable("ZENTATIX_CAD_PICKS"), h & " 50,0" & vbLf)
+        f.CheckBox5M.Checked = False : f.TextBox24.Text = "2" : f.TextBox25.Text = "1"
+        f.ToolStripButton3.PerformClick()
+        Assert.True(f.CheckBox5M.Checked)
+        f.Close()
+    End Sub
 End Class
