@@ -89,6 +89,28 @@ Public Class КабельРедакторTests
         Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", Nothing)
     End Sub
 
+    ' On a system whose decimal separator is a dot, СОХРАНИТЬ writes a span's fraction (0.35, shown as "0,35") back
+    ' as 0.35, not as 35.
+    <Fact>
+    Public Sub SaveKeepsFractionsUnderADotCulture()
+        Dim c = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+        Try
+            Dim h As New List(Of String)
+            Dim d = Трасса(h, "Кабельная линия")
+            d.HandleToObject(h(0)).GetDynamicBlockProperties()(13).Value = 0.35
+            Dim f = Редактор()
+            Answer("OK", 1)
+            f.ToolStripButton1.PerformClick()
+            f.ToolStripButton2.PerformClick()
+            Assert.Equal(0.35, CDbl(d.HandleToObject(h(0)).GetDynamicBlockProperties()(13).Value))
+            f.Hide()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = c
+            Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", Nothing)
+        End Try
+    End Sub
+
     ' A drawing from the cable template with line КЛ1: spans of 100 and 200 m (the second one a block of that
     ' type) and its end point; h gets the blocks' handles.
     Friend Shared Function Трасса(h As List(Of String), второй As String) As Object
