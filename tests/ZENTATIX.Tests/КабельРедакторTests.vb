@@ -111,6 +111,22 @@ Public Class КабельРедакторTests
         End Try
     End Sub
 
+    ' A new line name in column 4 for which no layer can be made (the template has no "Кабель_КЛ" to copy) is
+    ' refused: the row keeps the name of the layer the block is still on.
+    <Fact>
+    Public Sub UnmadeLayerIsNotShownAsApplied()
+        Dim h As New List(Of String)
+        Dim d = Трасса(h, "Кабельная линия")
+        Dim f = Редактор()
+        Answer("OK", 1)
+        f.ToolStripButton1.PerformClick()
+        Answer("OK", 1)
+        f.DataGridView1.Item(4, 0).Value = "КЛ9"
+        Assert.Equal({"КЛ1", "КЛ1"}, {d.HandleToObject(h(0)).Layer, f.DataGridView1.Item(4, 0).Value})
+        f.Hide()
+        Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", Nothing)
+    End Sub
+
     ' A drawing from the cable template with line КЛ1: spans of 100 and 200 m (the second one a block of that
     ' type) and its end point; h gets the blocks' handles.
     Friend Shared Function Трасса(h As List(Of String), второй As String) As Object
