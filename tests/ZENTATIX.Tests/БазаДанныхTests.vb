@@ -336,6 +336,32 @@ Public Class БазаДанныхTests
             AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
         End Try
     End Sub
+    ' A loaded post whose brand and maker differ from the own post's, though both joined read the same, is new and its info shows no match.
+    <Fact>
+    Public Sub РедакторСравниваетМаркуИЗаводСтойкиПоОтдельности()
+        Const R = "INSERT INTO [Стойка ж/б] (Номер, Марка, Изготовитель) VALUES "
+        Dim own = База(R & "(1, 'СВ110-5', 'М')")
+        Dim other = База(R & "(1, 'СВ110-', '5М')")
+        AppDomain.CurrentDomain.SetData("DataDirectory", Path.GetDirectoryName(own))
+        Try
+            Dim f = ZENTATIX.My.MyProject.Forms.Редактор_БАЗЫ
+            f.Show()
+            Dim t = Отвечать(f.OpenFileDialog1, other)
+            f.ToolStripButton14.PerformClick()
+            t.Stop()
+            Assert.Equal("2", f.DataGridView40(14, 0).Tag)
+            GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.DataGridView4, {New DataGridViewCellEventArgs(15, 0)})
+            Dim i = ZENTATIX.My.MyProject.Forms.Редактор_БАЗЫ_Info
+            Assert.True(i.Visible)
+            Assert.True(i.SplitContainer1.Panel2Collapsed)
+            i.Close()
+            ZENTATIX.My.MyProject.Forms.Первоначальная.MOZHNO10 = 1
+            f.Close()
+            ZENTATIX.My.MyProject.Forms.Первоначальная.Hide()
+        Finally
+            AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
+        End Try
+    End Sub
     ' Saving a pole outside edit mode only tells so and writes nothing.
     <Fact>
     Public Sub ОпораНеСохраняетсяВнеПравки()
