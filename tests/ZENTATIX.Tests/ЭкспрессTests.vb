@@ -125,4 +125,27 @@ Public Class ЭкспрессTests
         n.Close()
         f.Close()
     End Sub
+
+    ' Job 9: the HDD statement of one chosen line with a closed crossing (ГНБ) gets a row for that crossing.
+    <Fact>
+    Public Sub ВедомостьГНБ()
+        Dim f = Панель("КЛ-9")
+        Dim k = ZENTATIX.My.MyProject.Forms.Кабель_основная
+        File.WriteAllText(Environment.GetEnvironmentVariable("ZENTATIX_CAD_PICKS"), "100,50" & vbLf & "100,80" & vbLf & "100,120" & vbLf)
+        k.TextBox1G.Text = "КЛ-9" : k.TextBox3G.Text = "4" : k.TextBox7G.Text = "720"
+        k.ToolStripButton7.PerformClick()
+        Dim dir = Path.Combine(Path.GetTempPath(), "gnb" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dir)
+        File.WriteAllText(Path.Combine(dir, "Ведомость ГНБ.dwg"), "ZENTATIX-CAD 1" & vbLf & "ENT" & vbTab & "M" & vbTab & "AcDbTable" & vbTab & "Rows=%4" & vbTab & "Columns=%9" & vbTab & "InsertionPoint=[0,0,0]" & vbLf)
+        k.put1 = dir & "/"
+        f.Namelinii = "КЛ-9" : f.linii = 1 : f.NameliniiV = ""
+        f.ToolStripComboBox6.SelectedIndex = 0
+        Const Клик = "mousemove --window ID 5 5 click 1"
+        Dim dwg = Path.Combine(dir, "gnb.dwg")
+        Ответы("^Yes$", Клик, "^File name:$", "mousemove --window ID 150 8 click 1 key ctrl+a type " & dwg, "^File name:$", "mousemove --window ID 420 8 click 1", "^OK$", Клик)
+        f.ToolStripMenuItem117.PerformClick()
+        Assert.True(File.Exists(dwg))
+        Assert.Contains(File.ReadAllLines(dwg), Function(l) l.StartsWith("CELL" & vbTab & "2" & vbTab & "0" & vbTab & "ГНБ т."))
+        f.Close()
+    End Sub
 End Class
