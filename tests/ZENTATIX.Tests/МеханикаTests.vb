@@ -129,6 +129,18 @@ Public Class МеханикаРедакторTests
         Assert.Equal({"50,00", "30,00"}, {g(2, 9).Value, g(4, 9).Value})
     End Sub
 
+    ' The last support has no span after it; the editor still shows its stored model and weight.
+    <Fact>
+    Public Sub LastSupportShowsItsModel()
+        Dim m = Трасса()
+        m.DataGridView1P(5, 2).Value = "Ж/б" : m.DataGridView1P(5, 3).Value = "П10-1" : m.DataGridView1P(5, 6).Value = "8" : m.DataGridView1P(5, 14).Value = ""
+        m.DataGridView1P.CurrentCell = m.DataGridView1P(5, 1)
+        m.ToolStripButton15.PerformClick()
+        Dim f = ZENTATIX.My.MyProject.Forms.Механика_Редактор_опоры
+        Assert.Equal(2, f.ToolStripComboBox1.SelectedIndex)
+        Assert.Equal({"П10-1", "8"}, {f.ComboBox2.Text, f.TextBox1.Text})
+    End Sub
+
     ' A road crossing added on «Параметры пересечений» by the editor's routine, then deleted by a
     ' click on its column 10.
     <Fact>
