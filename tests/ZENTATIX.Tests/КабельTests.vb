@@ -223,6 +223,20 @@ Public Class КабельTests
         Assert.Equal("М1*М2", so(4))
         f.Close()
     End Sub
+    ' A line without variants, shown after the second variant of another line, lists all its circuits with their equipment.
+    <Fact>
+    Public Sub ЛинияБезВариантовПослеВарианта()
+        Dim f = Открыть("")
+        f.Activdoc.SummaryInfo.AddCustomInfo("ПРОЕКТ", "КЛ-1^В1*****" & "*В2******^Ц1*1*0*Ц2*0*1#КЛ-2^^Ц3*Ц4*Ц5^^О1*О2*О3")
+        f.ToolStripButton24.PerformClick()
+        Dim p = ZENTATIX.My.MyProject.Forms.Кабель_проект2
+        p.DataGridView2.CurrentCell = p.DataGridView2.Item(1, 1)
+        p.DataGridView1.CurrentCell = p.DataGridView1.Item(1, 1)
+        Assert.Equal({"Ц3", "Ц4", "Ц5"}, p.DataGridView3.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(1).Value)))
+        Assert.Equal({"О1", "О2", "О3"}, p.DataGridView3.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(2).Value)))
+        p.Close()
+        f.Close()
+    End Sub
     ' Job 1 with the project: the variant's circuits go with the laid blocks and come back as the line's circuits.
     <Fact>
     Public Sub ЛинияСВариантомПроекта()
