@@ -237,6 +237,21 @@ Public Class КабельTests
         p.Close()
         f.Close()
     End Sub
+    ' Closing the project on that line keeps its circuit names in "ПРОЕКТ".
+    <Fact>
+    Public Sub ЛинияБезВариантовСохраняетЦепи()
+        Dim f = Открыть("")
+        f.Activdoc.SummaryInfo.AddCustomInfo("ПРОЕКТ", "КЛ-1^В1*****" & "*В2******^Ц1*1*0*Ц2*0*1#КЛ-2^^Ц3*Ц4*Ц5")
+        f.ToolStripButton24.PerformClick()
+        Dim p = ZENTATIX.My.MyProject.Forms.Кабель_проект2
+        p.DataGridView2.CurrentCell = p.DataGridView2.Item(1, 1)
+        p.DataGridView1.CurrentCell = p.DataGridView1.Item(1, 1)
+        p.Close()
+        Dim v As String = ""
+        f.Activdoc.SummaryInfo.GetCustomByKey("ПРОЕКТ", v)
+        Assert.Equal("Ц3*Ц4*Ц5", v.Split("#"c)(1).Split("^"c)(2))
+        f.Close()
+    End Sub
     ' Job 1 with the project: the variant's circuits go with the laid blocks and come back as the line's circuits.
     <Fact>
     Public Sub ЛинияСВариантомПроекта()
