@@ -565,4 +565,23 @@ Public Class КабельTests
         Assert.True(f.CheckBox5M.Checked)
         f.Close()
     End Sub
+    ' Issue 41: «Разбить трассы» (ToolStripMenuItem18) leaves an anonymous copy of another dynamic block (a Маркер) in the drawing.
+    <Fact>
+    Public Sub РазбитьОставляетЧужойБлок()
+        Dim f = Проложить("КЛ-19")
+        Dim pt() As Double = {50, 50, 0}
+        Dim m = f.Activdoc.ModelSpace.InsertBlock(pt, "Маркер", 1, 1, 1, 0)
+        m.Name = "*U7"
+        Using t = Диалоги(Sub(o)
+                          End Sub)
+            f.ToolStripMenuItem18.PerformClick()
+        End Using
+        Dim r As New List(Of String)
+        For Each o In f.Activdoc.ModelSpace
+            If o.ObjectName = "AcDbBlockReference" Then r.Add(o.Handle & " " & o.EffectiveName)
+        Next
+        Assert.Equal({m.Handle & " Маркер"}, r)
+        f.Close()
+    End Sub
+
 End Class
