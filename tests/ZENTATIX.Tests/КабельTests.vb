@@ -584,4 +584,24 @@ Public Class КабельTests
         f.Close()
     End Sub
 
+    ' Issue 41: the line's totals (ToolStripMenuItem10) for a chosen cable count its own length, typed with a point (12.5), for each segment.
+    <Fact>
+    Public Sub ИтогиДлинаКабеляСТочкой()
+        Dim f = Проложить("КЛ-20")
+        For Each o In f.Activdoc.ModelSpace
+            If o.EffectiveName = "Кабельная линия" Then o.GetAttributes()(5).TextString = "#Ц1*12.5"
+        Next
+        f.ToolStripButton21.PerformClick()
+        Ждать(f)
+        f.ComboBox6.SelectedItem = "КЛ-20"
+        f.ComboBox3.SelectedItem = "Ц1"
+        f.RadioButton1.Checked = True
+        Using t = Диалоги(Sub(o)
+                          End Sub)
+            f.ToolStripMenuItem10.PerformClick()
+        End Using
+        Assert.Contains("Общая (установ.) длина: 37,5 м", f.RichTextBox2.Text)
+        f.Close()
+    End Sub
+
 End Class
