@@ -86,7 +86,6 @@ Partial Class Кабель_редактор
                                     ' The row is dropped from the grid when its block cannot be
                                     ' resolved.
                                     MsgBox("Участок трассы был удален!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
-                                    DataGridView1.Rows.RemoveAt(e.RowIndex)
                                     Dim i2 As Integer = e.RowIndex
                                     DataGridView1.CurrentCell = Nothing
                                     If DataGridView1.Rows(i2).Cells(15).Value = True Then
@@ -96,6 +95,7 @@ Partial Class Кабель_редактор
                                         DataGridView1.Rows(i2).Cells(15).Value = True
                                         DataGridView1(15, i2).ToolTipText = "На трассе: С колодцем"
                                     End If
+                                    DataGridView1.Rows.RemoveAt(e.RowIndex)
                                     GoTo 2
                                 End Try
                             Else
@@ -119,7 +119,6 @@ Partial Class Кабель_редактор
                                     BlockPAM.Update()
                                 Catch ex As Exception
                                     MsgBox("Участок трассы был удален!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
-                                    DataGridView1.Rows.RemoveAt(e.RowIndex)
                                     Dim i2 As Integer = e.RowIndex
                                     DataGridView1.CurrentCell = Nothing
                                     If DataGridView1.Rows(i2).Cells(15).Value = True Then
@@ -129,6 +128,7 @@ Partial Class Кабель_редактор
                                         DataGridView1.Rows(i2).Cells(15).Value = True
                                         DataGridView1(15, i2).ToolTipText = "На трассе: С колодцем"
                                     End If
+                                    DataGridView1.Rows.RemoveAt(e.RowIndex)
                                     GoTo 2
                                 End Try
                             End If
