@@ -444,9 +444,8 @@ metka:
 
         Try
             Dim databaseitem11
-            ' Dim AutCadMas(1000) gives 1001 slots, 0 to 1000. A 1002nd ticked row throws when
-            ' stored, and the outer Catch then ends the command before any table row is removed.
-            ' Entities already deleted from the drawing stay deleted.
+            ' Dim AutCadMas(1000) gives 1001 slots, 0 to 1000. The array grows when more ticked
+            ' rows are stored.
             Dim AutCadMas(1000)
             Try
                 For i11 = 0 To 1000
@@ -487,15 +486,19 @@ metka:
                     If (DataGridView1(1, i1).Value = True And DataGridView1.Rows(i1).Visible = True) Then
                         Dim keycur As DataGridViewCell
                         Try
-                            ' Column 0 holds the drawing handle. A failed lookup or delete is
-                            ' ignored and the row is still queued, so the table row goes even when
-                            ' no entity was deleted.
-                            databaseitem11 = Activdoc.HandleToObject(DataGridView1(0, i1).Value)
-                            databaseitem11.Delete()
+                            ' Column 0 holds the drawing handle. A row whose entity is already
+                            ' gone from the drawing is queued; one whose delete fails stays.
+                            databaseitem11 = Nothing
+                            Try
+                                databaseitem11 = Activdoc.HandleToObject(DataGridView1(0, i1).Value)
+                            Catch ex As Exception
+                            End Try
+                            If databaseitem11 IsNot Nothing Then databaseitem11.Delete()
+                            If (coundel11 > UBound(AutCadMas)) Then ReDim Preserve AutCadMas(coundel11)
+                            AutCadMas(coundel11) = DataGridView1.Rows(i1)
+                            coundel11 += 1
                         Catch ex As Exception
                         End Try
-                        AutCadMas(coundel11) = DataGridView1.Rows(i1)
-                        coundel11 += 1
                     End If
                 Next
 
