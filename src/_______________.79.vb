@@ -45,14 +45,14 @@ Partial Public Class Кабель_редактор
                 ' change.
                 Dim row As Integer = .SelectedCells.Item(0).OwningRow.Index
                 Dim Kolich As Integer = 1
-                If row = (nrow - 1) Then Exit Sub
+                If row = (nrow - 1) Then GoTo Finish
                 Dim Col As Integer = .SelectedCells.Item(0).OwningColumn.Index
                 Dim CurRow As DataGridViewRow = .Rows(row)
                 ' Hidden rows and rows whose column 1 holds False are skipped as targets. Once the
                 ' search reaches the last row it gives up and leaves the row in place.
                 Do While Not (.Rows(row + Kolich).Visible) Or (.Rows(row + Kolich).Cells(1).Value = False)
                     Kolich += 1
-                    If row + Kolich = (nrow - 1) Then Exit Sub
+                    If row + Kolich = (nrow - 1) Then GoTo Finish
                 Loop
                 .Rows.Remove(CurRow)
                 ' Remove shifts every later row up by one, so inserting at row + Kolich puts the
@@ -93,14 +93,14 @@ Finish:
                 Dim nrow As Integer = .Rows.Count
                 Dim row As Integer = .SelectedCells.Item(0).OwningRow.Index
                 Dim Kolich As Integer = 1
-                If row = 0 Then Exit Sub
+                If row = 0 Then GoTo Finish
                 Dim Col As Integer = .SelectedCells.Item(0).OwningColumn.Index
                 Dim CurRow As DataGridViewRow = .Rows(row)
 
                 ' Same rule upward; the search gives up on reaching row 0.
                 Do While Not (.Rows(row - Kolich).Visible) Or (.Rows(row - Kolich).Cells(1).Value = False)
                     Kolich += 1
-                    If row - Kolich = 0 Then Exit Sub
+                    If row - Kolich = 0 Then GoTo Finish
                 Loop
 
                 .Rows.Remove(CurRow)
@@ -224,9 +224,8 @@ Finish:
 
                             Try
                                 ' Each pass selects row y and moves it up past one visible checked
-                                ' row. Walking y from the picked row back to i bubbles the picked
-                                ' row up to position i, as long as the rows between are visible
-                                ' and checked.
+                                ' row. After each move y follows the picked row to its new index,
+                                ' so the picked row climbs up to position i.
                                 For y = row To i + 1 Step -1
                                     If DataGridView1.Rows(y).Visible = True Then
                                         'ВЕРХ СТРОКИ ВЫБРАННОЙ
@@ -249,6 +248,7 @@ Finish:
                                                 .Rows.Insert(row1 - Kolich, CurRow)
                                                 .ClearSelection()
                                                 .Rows(row1 - Kolich).Cells(Col).Selected = True
+                                                y = row1 - Kolich + 1
                                             End With
                                         Catch
                                         End Try
@@ -298,6 +298,7 @@ Finish:
                                                                     .Rows.Insert(row1 - Kolich, CurRow)
                                                                     .ClearSelection()
                                                                     .Rows(row1 - Kolich).Cells(Col).Selected = True
+                                                                    y1 = row1 - Kolich + 1
                                                                 End With
                                                             Catch
                                                             End Try
