@@ -107,7 +107,7 @@ Partial Public Class Кабель_редактор
                                 DataGridView3(3, 5).ToolTipText = "На трассе: " + dds(11)
                                 DataGridView3(3, 5).Value = mkgdr(11)
                                 ' A short array on the first splice throws before this point. The
-                                ' outer Catch then skips the hiding and disabling steps below.
+                                ' outer Catch then closes the editor and shows the error.
                                 ercan = 1
                             Else
                                 ' Each later splice adds three columns in this order: name,
@@ -210,6 +210,10 @@ Partial Public Class Кабель_редактор
                 DataGridView1.Enabled = False
                 GroupBox1.Enabled = False
             Catch ex As Exception
+                SplitContainer2.Panel2Collapsed = True
+                ToolStripButton19.Text = "Редактор выноски МУФТЫ"
+                ToolStripButton19.Image = My.Resources.Редактировать.ToBitmap
+                MsgBox(ex.Message, MsgBoxStyle.OkOnly + MsgBoxStyle.SystemModal + MsgBoxStyle.Critical, "Ошибка")
             End Try
         Else
             ' The closing path leaves DataGridView3's columns as they are. The next open trims
