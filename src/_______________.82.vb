@@ -253,6 +253,7 @@ Partial Public Class Кабель_редактор
                                     Dim pza(2) As Double
                                     pa = Link(vd2, 2)
                                     pza = Link(vd2, 3)
+                                    p = New Double(2) {pa(0), pa(1), 0}
                                     ' Starts from the arc length reported by the drawing, not the
                                     ' chord.
                                     Dim LS As Double = Link(vd2, 1)
@@ -298,8 +299,9 @@ Partial Public Class Кабель_редактор
                                                     ' Stays 0 if any step of the arc calculation throws.
                                                     Dim Dizd As Double = 0
                                                     Try
-                                                        ' Chord from the arc start to the pipe start.
-                                                        Dim Linest As Double = Math.Sqrt(Math.Abs((pa(0) - pd(0))) * Math.Abs((pa(0) - pd(0))) + Math.Abs((pa(1) - pd(1))) * Math.Abs((pa(1) - pd(1))))
+                                                        ' Chord from the arc start, or the end of the previous
+                                                        ' matched pipe, to the pipe start.
+                                                        Dim Linest As Double = Math.Sqrt(Math.Abs((p(0) - pd(0))) * Math.Abs((p(0) - pd(0))) + Math.Abs((p(1) - pd(1))) * Math.Abs((p(1) - pd(1))))
                                                         Dim RRRR As Double = Link(vd2, 5)
                                                         ' Central angle in degrees for that chord: 2·asin(c
                                                         ' / 2R). Example: R = 10, chord 10 gives asin(0.5) =
@@ -434,9 +436,12 @@ Partial Public Class Кабель_редактор
                             End If
                             ' A marked row ends the stretch whether or not it was marked.
                             Xyz = 0
+                            SSY = SSX - 1
                         Else
-                            ' The last row closes the open stretch without adding its own length.
+                            ' The last row adds its own length and closes the open stretch.
                             If m = Кабель_редактор11.DataGridView1.RowCount - 1 Then
+                                Xyz = Xyz + L1
+                                If Кабель_редактор11.DataGridView1.Item(4, m - 1).Value = "--//--" Then SSX = m
                                 SSY = Кабель_редактор11.DataGridView1.RowCount - 1
                                 If Xyz <= Lmuft Then
                                     For z = SSX To SSY
@@ -497,6 +502,7 @@ Partial Public Class Кабель_редактор
             Кабель_редактор11.ToolStripButton1.Visible = Mufty : Кабель_редактор11.ToolStripButton2.Visible = Mufty
             Кабель_редактор11.Show(Me)
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
         End Try
     End Sub
 
