@@ -158,6 +158,7 @@ Partial Public Class Редактор_траншеи
                     Try
                         ' The picture path is put plus column 4. If loading fails, for example
                         ' because the file is missing, both remembered paths become empty.
+                        If PictureBox1D.Image IsNot Nothing Then PictureBox1D.Image.Dispose()
                         PictureBox1D.Image = Drawing.Image.FromFile(put + Первоначальная_База.DataGridView8.Item(4, q).Value)
                         PamkartinkaD = put + Первоначальная_База.DataGridView8.Item(4, q).Value
                         PamkartinkaDOLD = put + Первоначальная_База.DataGridView8.Item(4, q).Value
@@ -387,7 +388,7 @@ Partial Public Class Редактор_траншеи
                 NewDataRow(10) = ""
                 NewDataRow(11) = "" 'Согласование перехода
                 NewDataRow(12) = "" 'Ввод КМГ
-                NewDataRow(12) = ""
+                NewDataRow(13) = ""
                 NewDataRow(14) = "" 'Нормативы
                 t.Rows.Add(NewDataRow) 'Добавляем строку и в основную таблицу
                 Первоначальная_База.DataGridView8.DataSource = t
