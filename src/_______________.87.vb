@@ -155,7 +155,7 @@ Partial Public Class Экспресс_панель
                     vardynamicblockpropertiespr(42).value = Math.Sqrt((Pr1(0) - (Peresech(0) - T3(0))) * (Pr1(0) - (Peresech(0) - T3(0))) + (Pr1(1) - (Peresech(1) - T3(1))) * (Pr1(1) - (Peresech(1) - T3(1)))) - LDuga
                 Else
                     ' For parallel segments the corner falls back to NaT1, because Ua is 0. The
-                    ' lengths and the arc below are still computed from that point.
+                    ' lengths below are still computed from that point, but no arc is drawn.
                     Ua = 0
                     Ub = 0
                     Peresech(0) = NaT1(0) + Ua * (NaT2(0) - NaT1(0))
@@ -164,6 +164,7 @@ Partial Public Class Экспресс_панель
                     vardynamicblockpropertiespr(42).value = Math.Sqrt((Pr1(0) - (Peresech(0) - T3(0))) * (Pr1(0) - (Peresech(0) - T3(0))) + (Pr1(1) - (Peresech(1) - T3(1))) * (Pr1(1) - (Peresech(1) - T3(1)))) - LDuga
                 End If
 
+                If Znam <> 0 Then
                 DlinaOtr = Math.Sqrt((Peresech(0) - NaT2(0)) * (Peresech(0) - NaT2(0)) + (Peresech(1) - NaT2(1)) * (Peresech(1) - NaT2(1)))
                 ' Kas1 lies LDuga from the corner, toward NaT2. DlinaOtr is zero when the corner
                 ' falls on NaT2, and the division then gives a non-finite point.
@@ -222,6 +223,7 @@ Partial Public Class Экспресс_панель
                 End If
                 Line1.Delete()
                 Line2.Delete()
+                End If
             End If
 
             ' This step runs only for styles with this fibre line. Its arc goes on the fixed layer
@@ -273,6 +275,7 @@ Partial Public Class Экспресс_панель
                     vardynamicblockpropertiespr(9).value = Math.Sqrt((Pr1(0) - (Peresech(0) - T3(0))) * (Pr1(0) - (Peresech(0) - T3(0))) + (Pr1(1) - (Peresech(1) - T3(1))) * (Pr1(1) - (Peresech(1) - T3(1)))) - LDuga
                 End If
 
+                If Znam <> 0 Then
                 DlinaOtr = Math.Sqrt((Peresech(0) - NaT2(0)) * (Peresech(0) - NaT2(0)) + (Peresech(1) - NaT2(1)) * (Peresech(1) - NaT2(1)))
                 Kas1(0) = Peresech(0) - LDuga * (Peresech(0) - NaT2(0)) / DlinaOtr
                 Kas1(1) = Peresech(1) - LDuga * (Peresech(1) - NaT2(1)) / DlinaOtr
@@ -321,6 +324,7 @@ Partial Public Class Экспресс_панель
                 End If
                 Line1.Delete()
                 Line2.Delete()
+                End If
             End If
 
             ' This step is common to every style with two or three lines and uses radius pz5.
@@ -371,6 +375,7 @@ Partial Public Class Экспресс_панель
                     vardynamicblockpropertiespr(16).value = Math.Sqrt((Pr1(0) - (Peresech(0) - T3(0))) * (Pr1(0) - (Peresech(0) - T3(0))) + (Pr1(1) - (Peresech(1) - T3(1))) * (Pr1(1) - (Peresech(1) - T3(1)))) - LDuga
                 End If
 
+                If Znam <> 0 Then
                 DlinaOtr = Math.Sqrt((Peresech(0) - NaT2(0)) * (Peresech(0) - NaT2(0)) + (Peresech(1) - NaT2(1)) * (Peresech(1) - NaT2(1)))
                 Kas1(0) = Peresech(0) - LDuga * (Peresech(0) - NaT2(0)) / DlinaOtr
                 Kas1(1) = Peresech(1) - LDuga * (Peresech(1) - NaT2(1)) / DlinaOtr
@@ -411,6 +416,7 @@ Partial Public Class Экспресс_панель
                 End If
                 Line1.Delete()
                 Line2.Delete()
+                End If
             End If
 
             ' This step is common to every style with two or three lines and uses radius pz1.
@@ -461,6 +467,7 @@ Partial Public Class Экспресс_панель
                     vardynamicblockpropertiespr(20).value = Math.Sqrt((Pr1(0) - (Peresech(0) - T3(0))) * (Pr1(0) - (Peresech(0) - T3(0))) + (Pr1(1) - (Peresech(1) - T3(1))) * (Pr1(1) - (Peresech(1) - T3(1)))) - LDuga
                 End If
 
+                If Znam <> 0 Then
                 DlinaOtr = Math.Sqrt((Peresech(0) - NaT2(0)) * (Peresech(0) - NaT2(0)) + (Peresech(1) - NaT2(1)) * (Peresech(1) - NaT2(1)))
                 Kas1(0) = Peresech(0) - LDuga * (Peresech(0) - NaT2(0)) / DlinaOtr
                 Kas1(1) = Peresech(1) - LDuga * (Peresech(1) - NaT2(1)) / DlinaOtr
@@ -501,6 +508,7 @@ Partial Public Class Экспресс_панель
                 End If
                 Line1.Delete()
                 Line2.Delete()
+                End If
             End If
 
             ' This step covers the styles with this fibre line and uses radius pz6.
@@ -551,6 +559,7 @@ Partial Public Class Экспресс_панель
                     vardynamicblockpropertiespr(28).value = Math.Sqrt((Pr1(0) - (Peresech(0) - T3(0))) * (Pr1(0) - (Peresech(0) - T3(0))) + (Pr1(1) - (Peresech(1) - T3(1))) * (Pr1(1) - (Peresech(1) - T3(1)))) - LDuga
                 End If
 
+                If Znam <> 0 Then
                 DlinaOtr = Math.Sqrt((Peresech(0) - NaT2(0)) * (Peresech(0) - NaT2(0)) + (Peresech(1) - NaT2(1)) * (Peresech(1) - NaT2(1)))
                 Kas1(0) = Peresech(0) - LDuga * (Peresech(0) - NaT2(0)) / DlinaOtr
                 Kas1(1) = Peresech(1) - LDuga * (Peresech(1) - NaT2(1)) / DlinaOtr
@@ -593,6 +602,7 @@ Partial Public Class Экспресс_панель
                 End If
                 Line1.Delete()
                 Line2.Delete()
+                End If
             End If
 
             ' This step covers the styles with this fibre line and uses radius pz2. It uses the
@@ -644,6 +654,7 @@ Partial Public Class Экспресс_панель
                     vardynamicblockpropertiespr(34).value = Math.Sqrt((Pr1(0) - (Peresech(0) - T3(0))) * (Pr1(0) - (Peresech(0) - T3(0))) + (Pr1(1) - (Peresech(1) - T3(1))) * (Pr1(1) - (Peresech(1) - T3(1)))) - LDuga
                 End If
 
+                If Znam <> 0 Then
                 DlinaOtr = Math.Sqrt((Peresech(0) - NaT2(0)) * (Peresech(0) - NaT2(0)) + (Peresech(1) - NaT2(1)) * (Peresech(1) - NaT2(1)))
                 Kas1(0) = Peresech(0) - LDuga * (Peresech(0) - NaT2(0)) / DlinaOtr
                 Kas1(1) = Peresech(1) - LDuga * (Peresech(1) - NaT2(1)) / DlinaOtr
@@ -686,6 +697,7 @@ Partial Public Class Экспресс_панель
                 End If
                 Line1.Delete()
                 Line2.Delete()
+                End If
             End If
 
         Catch ex As Exception
