@@ -9,7 +9,7 @@ Partial Public Class Экспресс_панель
     ''' </summary>
     Sub SOPRB(ByRef vardynamicblockproperties As Object, ByRef vardynamicblockpropertiespr As Object, ByVal T2 As Double(), ByVal T3 As Double(), ByVal obj2 As Object, ByVal obj1 As Object)
         ' Any exception, such as a missing property index or a value that is not a point array,
-        ' ends the method with no message. Properties already written by earlier sections keep
+        ' ends the method and its message is shown. Properties already written by earlier sections keep
         ' their new values.
         Try
             Dim Drst1lsmall(2) As Double
@@ -369,7 +369,7 @@ Partial Public Class Экспресс_панель
                 vardynamicblockpropertiespr(34).value = Math.Sqrt((Drst3smallpr(0) - (DREN3(0) - T3(0))) * (Drst3smallpr(0) - (DREN3(0) - T3(0))) + (Drst3smallpr(1) - (DREN3(1) - T3(1))) * (Drst3smallpr(1) - (DREN3(1) - T3(1))))
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 
