@@ -12,6 +12,7 @@ Partial Public Class Экспресс_панель
     Dim tr_nomer As Integer = 0 'признак пропущенных номеров точек (-//-)
     ' Set to 1 when any counted pipe has an empty label.
     Dim tr_prov As Integer = 0 'признак труб без выноски
+    Dim tr_dlin As Integer = 0 'признак нечитаемой фактической длины
     If Namelinii = "" Then
       MsgBox("Выберите линию из списка!!!", vbInformation + vbSystemModal, "Сообщение")
       GoTo 222
@@ -242,6 +243,7 @@ Partial Public Class Экспресс_панель
                       GnoySumm = GnoySumm + DataGridView2.Item(9, i1).Value.ToString.Replace(".", ",")
                     End If
                   Catch ex As Exception
+                    tr_dlin = 1
                   End Try
                 Else 'Суммируем общую фактическую длинну (если указана плановая длина и фактическая равна плановой)
                   ' With no installed length, the plan length is counted as installed.
@@ -427,6 +429,7 @@ Partial Public Class Экспресс_панель
                   Try
                     sumzaniatieINN = sumzaniatieINN + DataGridView2.Item(9, i1).Value.ToString.Replace(".", ",")
                   Catch ex As Exception
+                    tr_dlin = 1
                   End Try
                 Else 'Суммируем общую фактическую длинну (если указана плановая длина и фактическая равна плановой)
                   sumzaniatieINN = sumzaniatieINN + DataGridView2.Item(8, i1).Value
@@ -738,6 +741,10 @@ Partial Public Class Экспресс_панель
       If tr_prov = 1 Then
         Параметры_линии.DataGridView2.Rows.Add()
         Параметры_линии.DataGridView2.Item(0, Параметры_линии.DataGridView2.RowCount - 1).Value = "Проверьте выноски труб!"
+      End If
+      If tr_dlin = 1 Then
+        Параметры_линии.DataGridView2.Rows.Add()
+        Параметры_линии.DataGridView2.Item(0, Параметры_линии.DataGridView2.RowCount - 1).Value = "Проверьте фактические длины!"
       End If
       ' The warnings pane is hidden when there is nothing to report.
       If Параметры_линии.DataGridView2.RowCount = 0 Then
