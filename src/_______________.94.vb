@@ -14,8 +14,8 @@ Partial Public Class Экспресс_панель
         Try
             Dim sock As Integer
             sock = 0
-            ' A failed phase stops without notice, and the later phases still run. Causes include
-            ' an empty cell or a value without a ';'.
+            ' A failed head search or chain ordering reports the error and ends the sort; other
+            ' failed phases stop without notice. Causes include an empty cell or a value without a ';'.
             Try
                 For i As Integer = 0 To (DataGridView3.RowCount - 1)
                     Dim la As Integer
@@ -46,7 +46,8 @@ Partial Public Class Экспресс_панель
                     End If
                 Next
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message)
+                Exit Sub
             End Try
 
             Try
@@ -132,7 +133,8 @@ Partial Public Class Экспресс_панель
                     Next
                 Next
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message)
+                Exit Sub
             End Try
 
             Try
