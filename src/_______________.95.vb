@@ -494,6 +494,8 @@ Partial Public Class Экспресс_панель
                                                 If razbit(jj).ObjectName = "AcDbAttributeDefinition" Then
                                                     If razbit(jj).Invisible = True Or razbit(jj).visible = False Or razbit(jj).Layer <> "Кабель_КЛ" Then
                                                         razbit(jj).Delete
+                                                    Else
+                                                        razbit(jj).Delete
                                                     End If
                                                 Else
                                                     Try
@@ -565,7 +567,7 @@ Partial Public Class Экспресс_панель
                                                         Else
                                                             If dgn(jj).ObjectName = "AcDbPolyline" Then
                                                                 Dim kl1 = dgn(jj).Explode()
-                                                                If povtgnb = "2) ГНБ 2 прокола" Or povtgnb = "5) ГШБ 2 прокола" Then
+                                                                If povtgnb = "700) Кривое ГНБ" Then
                                                                     For kl = 0 To kl1.length - 1
                                                                         If itk = 0 And kl = 0 Then
                                                                             kl1(kl).color = "255"
@@ -859,6 +861,7 @@ lo:                         Dim ind11 = 0
                                             Try
                                                 Dim object112 = Object1
                                                 Dim pointpoly1(2) As Double
+                                                kl112 = 0
                                                 ' Coordinates holds x, y pairs, so half its length
                                                 ' is the vertex count; a polyline of 8 values has 4
                                                 ' vertices.
@@ -1195,6 +1198,8 @@ web1:                                   Dim sss = 0
 
 
                             Next
+                            ' A chain started from the last unused entry never reaches the scan.
+                            If paren = 1 Then object11.Layer = "Кабель_полилиния"
 
                         Catch ex As Exception
                         End Try
