@@ -1185,7 +1185,7 @@ TTN:
                                 ' Example: end at (10,0) and nearest pending start at (10.5,0)
                                 ' give a 0.5 long bridge, then the piece is joined from (10.5,0).
                                 ' When nothing is pending, the chain is complete.
-                                If ix3 = 1 And schet1 = 0 Then
+                                If ix3 = 1 And schet1 = 0 And newDOV < 100000 Then
 
                                     vData10(schet) = ot_point(0)
                                     vData10(schet + 1) = ot_point(1)
@@ -1218,7 +1218,6 @@ TTN:
                             Dim pp As Object
                             Try
                                 pp = ppPolyLine.Offset(-razmeroz)
-                                ppPolyLine.Delete()
                                 pp(0).Layer = "Кабель_Охранная зона"
                             Catch ex As Exception
                                 error_text = 1
