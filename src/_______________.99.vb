@@ -414,6 +414,8 @@ Partial Public Class Экспресс_панель
                                         tt = tt - 1
                                     End If
 
+                                ElseIf MyArray(tt, 0) = MyArray(tt - 1, 0) And MyArray(tt, 1) = MyArray(tt - 1, 1) Then
+                                    tt = tt - 1
                                 End If
                             Catch ex As Exception
 
@@ -462,7 +464,7 @@ Partial Public Class Экспресс_панель
                     ' ground-line segments. ArrAtr holds one label per plan station index.
                     Dim MyArray1 = New Object(1000, 4) {}
                     Dim MyArray2 = New Object(1000, 4) {}
-                    Dim ArrAtr = New Object(1000) {}
+                    Dim ArrAtr = New Object(2000) {}
 
                     ' The values 5000 and 0 act as "not found" markers that are checked after
                     ' the scan. End-mark X positions must lie between 0 and 5000 to be picked
@@ -758,6 +760,7 @@ Partial Public Class Экспресс_панель
                                 Dim lin As Object
 
                                 Do While yMIN + Кабель_основная.RAST * shetosh <= yMAX + 0.01 Or shetosh = KolT + 1
+                                    tt2 = shetosh
 
                                     Form4.ProgressBar1.PerformStep()
 
@@ -827,7 +830,7 @@ Partial Public Class Экспресс_панель
 
                                             ' The first borehole whose X range contains the
                                             ' station (±0.001) is used, and Exit For stops at
-                                            ' it. tt2 only advances when a borehole matches.
+                                            ' it. tt2 is set to the station index each step.
                                             If yMAX >= shu(0) - 0.001 And
                                                     yMAX <= E4(0) + 0.001 Then
 
@@ -1010,6 +1013,7 @@ Partial Public Class Экспресс_панель
                                 ' Labels and ArrAtr indices count down from tt so station
                                 ' numbers match the plan.
                                 Do While yMAX - Кабель_основная.RAST * shetosh + 0.001 > yMIN Or shetosh = KolT + 1
+                                    tt2 = KolT - shetosh + 1
 
                                     If shetosh = KolT + 1 Then
 
@@ -1397,11 +1401,13 @@ Partial Public Class Экспресс_панель
 
                                 Next
                             Catch ex As Exception
-
+                                MsgBox(ex.Message, vbCritical + vbSystemModal, "Ошибка")
+                                GoTo konetsprogr
                             End Try
 
                         Catch ex As Exception
-
+                            MsgBox(ex.Message, vbCritical + vbSystemModal, "Ошибка")
+                            GoTo konetsprogr
                         End Try
 
 
