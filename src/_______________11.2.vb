@@ -52,7 +52,7 @@ Partial Public Class Кабель_редактор11
             Dim MaxYmeta = -100000000.0#
             Dim Pd = 0
             ' The box holds the marker diameter, so "4" gives circle radius 2; non-numeric text
-            ' throws into the silent outer Catch.
+            ' throws into the outer Catch, which shows the error.
             Dim prov As Double = ToolStripTextBox1.Text / 2
             For I As Integer = 0 To DataGridView1.RowCount - 1
                 'линейный объект
@@ -134,6 +134,7 @@ Partial Public Class Кабель_редактор11
                 End Try
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, 0 + 16 + 4096, "Ошибка")
         End Try
     End Sub
 
