@@ -27,13 +27,13 @@ Partial Public Class Редактор_траншеи
                 MsgBox("Выберите трубу из списка!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Critical, "Ошибка")
                 Exit Sub
             End If
-            If TextBox11T.Text = "" Or TextBox11T.Text = "0" Then
+            If TextBox11T.Text = "" Or TextBox11T.Text = "0" Or Not IsNumeric(TextBox11T.Text) Then
                 MsgBox("Укажите количество труб!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Critical, "Ошибка")
                 Exit Sub
             End If
 
-            ' The row is added before any conversion. A count that is neither empty nor "0" but
-            ' fails CDbl ends the handler silently with a partly filled row.
+            ' The row is added before any conversion. The count has been checked to be numeric
+            ' above.
             DataGridView1T.Rows.Add()
             ' The number shown is the row's 1-based position right after it is added.
             DataGridView1T.Item(0, DataGridView1T.RowCount - 1).Value = CStr(DataGridView1T.RowCount)
@@ -295,8 +295,12 @@ Partial Public Class Редактор_траншеи
                 MsgBox("Выберите плиту из списка!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Critical, "Ошибка")
                 Exit Sub
             End If
-            If TextBox6T.Text = "" Or TextBox6T.Text = "0" Then
+            If TextBox6T.Text = "" Or TextBox6T.Text = "0" Or Not IsNumeric(TextBox6T.Text) Then
                 MsgBox("Укажите количество плит!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Critical, "Ошибка")
+                Exit Sub
+            End If
+            If Not IsNumeric(TextBox7T.Text) Then
+                MsgBox("Выберите плиту из списка!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Critical, "Ошибка")
                 Exit Sub
             End If
 
@@ -321,8 +325,8 @@ Partial Public Class Редактор_траншеи
 
             DataGridView1T.Item(6, DataGridView1T.RowCount - 1).Style.Alignment = DataGridViewContentAlignment.MiddleLeft
 
-            ' Area equals slab count × the section area in TextBox7T, e.g. 4 × 0.15 = 0.6. If
-            ' TextBox7T is empty, CDbl throws here and the row added above stays partly filled.
+            ' Area equals slab count × the section area in TextBox7T, e.g. 4 × 0.15 = 0.6. Both
+            ' values were checked to be numeric before the row was added.
             DataGridView1T.Item(2, DataGridView1T.RowCount - 1).Value = CStr(CDbl(TextBox6T.Text) * CDbl(TextBox7T.Text))
             DataGridView1T.Item(3, DataGridView1T.RowCount - 1).Value = TextBox6T.Text
             DataGridView1T.Item(4, DataGridView1T.RowCount - 1).Value = "шт."
@@ -446,6 +450,10 @@ Partial Public Class Редактор_траншеи
 
     Private Sub ToolStripButton8_Click(sender As Object, e As EventArgs) Handles ToolStripButton8.Click
         Try
+            If ComboBox2T.SelectedIndex = -1 Then
+                MsgBox("Выберите участок траншеи!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Critical, "Ошибка")
+                Exit Sub
+            End If
 
             Dim ooo As String
             Dim SSSS As String
@@ -460,8 +468,8 @@ Partial Public Class Редактор_траншеи
             ' Only Yes goes on to clear.
             If Result = MsgBoxResult.No Or Result = MsgBoxResult.Cancel Or Result = MsgBoxResult.Abort Or Result = MsgBoxResult.Ignore Then Exit Sub
 
-            ' The grid is cleared before BazaT is touched. With no section selected, SelectedIndex
-            ' is -1, the next line throws, and the grid is empty while BazaT keeps the old value.
+            ' The grid is cleared before BazaT is touched. A section is known to be selected here,
+            ' so SelectedIndex points at a valid BazaT row.
             DataGridView1T.Rows.Clear()
             ' BazaT has one row per section, in combo-box order. Column 6 holds that section's
             ' bill of materials.
