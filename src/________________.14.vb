@@ -21,6 +21,7 @@ Partial Public Class Редактор_траншеи
             TabControl8.Dock = DockStyle.Top
             DataGridView2G.Visible = True
             DataGridView2G.Rows.Clear()
+            If PictureBox1G.Image IsNot Nothing Then PictureBox1G.Image.Dispose()
             PictureBox1G.Image = Nothing
             PamkartinkaG = ""
             TextBox1G.Text = ""
@@ -372,8 +373,8 @@ Partial Public Class Редактор_траншеи
                 MsgBox("Такое название уже существует!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                 GoTo 77
             End If
-            ' The name is listed before the row is saved, so it stays in the list even if the save
-            ' below throws.
+            ' The name is listed before the row is saved; if the save below throws, the name and
+            ' the row are taken off again.
             ComboBox1G.Items.Add(NaimenG)
             Try
 
@@ -384,7 +385,7 @@ Partial Public Class Редактор_траншеи
                 Dr = DT.NewRow()
                 ' The new id is the last grid row's id + 1 (last 41 → new 42), which assumes the
                 ' grid's last row holds the largest id. On an empty grid the index is -1, the Try
-                ' catches the error and nothing is saved.
+                ' catches the error, shows it and nothing is saved.
                 Dr(0) = Первоначальная_База.DataGridView8.Item(0, Первоначальная_База.DataGridView8.Rows.Count - 1).Value + 1
                 Dr(1) = NaimenG
                 Dr(2) = "Закрытый переход"
@@ -404,7 +405,7 @@ Partial Public Class Редактор_траншеи
                 Dr(11) = ""
                 Dr(12) = ""
 
-                Dr(12) = ""
+                Dr(13) = ""
                 Dr(14) = ""
                 ' The row goes into dsТраншея's table, and the adapter's Update then writes it to
                 ' the database.
@@ -417,7 +418,12 @@ Partial Public Class Редактор_траншеи
                 ToolStripLabel1.Text = "Данные добавлены пользователем!"
                 SVOISTVA(4) = ToolStripLabel1.Text
             Catch EX As Exception
-
+                For Each R As DataRow In Первоначальная.dsТраншея.Tables(0).Select("", "", DataViewRowState.Added)
+                    If R(1).ToString = NaimenG Then R.RejectChanges()
+                Next
+                ComboBox1G.Items.Remove(NaimenG)
+                MsgBox(EX.Message, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                GoTo 77
             End Try
 
             ' Selecting the new item raises SelectedIndexChanged, which runs PEREKLG for the new
