@@ -329,10 +329,6 @@ Partial Public Class Кабель_нумерация
                                 ' TextBox2 at 5 and an empty suffix, the lines get "КЛ-4.1", then
                                 ' "КЛ-4.2".
                                 NewExtProgData(1) = TextBox1.Text & CInt(TextBox2.Text) - 1 & "." & br & TextBox3.Text
-                                ' br returns to 1 whenever a cable element is numbered, so each
-                                ' element's lines are counted from .1.
-                                br = br + 1
-
                                 NewExtProgData(2) = data_prov(2)
                                 NewExtProgData(3) = data_prov(3)
                                 NewExtProgData(4) = data_prov(4)
@@ -341,6 +337,9 @@ Partial Public Class Кабель_нумерация
                                 NewExtProgData(7) = data_prov(7)
                                 selObj.SetXData(NewExtProgBuff, NewExtProgData)
                                 selObj.Update()
+                                ' br returns to 1 whenever a cable element is numbered, so each
+                                ' element's lines are counted from .1.
+                                br = br + 1
 
                             Catch ex As Exception
                                 MsgBox("Укажите элемент КЛ!!!", vbCritical + vbSystemModal, "Ошибка")
@@ -349,7 +348,12 @@ Partial Public Class Кабель_нумерация
                             ' If the previous pick was a cable element, the line's field 6 records
                             ' it as the previous element. The element's item 2 points forward to
                             ' this line.
-                            If selObj1.EffectiveName = "Кабельная линия" Or selObj1.EffectiveName = "ГНБ" Or selObj1.EffectiveName = "Муфта" Then
+                            Dim prevIsElement As Boolean = False
+                            Try
+                                prevIsElement = selObj1.EffectiveName = "Кабельная линия" Or selObj1.EffectiveName = "ГНБ" Or selObj1.EffectiveName = "Муфта"
+                            Catch ex As Exception
+                            End Try
+                            If prevIsElement Then
                                 Try
                                     Dim data_prov As Object = Nothing
                                     Dim data_prov2 As Object = Nothing
