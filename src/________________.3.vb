@@ -610,7 +610,7 @@ Partial Public Class Кабель_нумерация
                                 If BHand.ObjectName = "AcDbBlockReference" Then
                                     pEb = BHand.Insertionpoint
                                 Else
-                                    If ent2.ObjectName = "AcDbPolyline" Then
+                                    If BHand.ObjectName = "AcDbPolyline" Then
                                         pEb = BHand.Coordinate(0)
                                     Else
                                         Dim TTT2() As Double = BHand.Coordinates
@@ -857,7 +857,7 @@ Partial Public Class Кабель_нумерация
                                                     rbVal1(3) = edsstr0(3)
                                                     rbVal1(4) = edsstr0(4)
                                                     rbVal1(5) = edsstr0(5)
-                                                    Dim sArr() As String = edsstr0(5).ToString.Split("^")
+                                                    Dim sArr() As String = edsstr0(6).ToString.Split("^")
                                                     If sArr.Length = 2 Then
                                                         rbVal1(6) = ent2.Handle + "^" + sArr(1)
                                                     Else
@@ -890,7 +890,7 @@ Partial Public Class Кабель_нумерация
                                                     rbVal1(3) = edsstr0(3)
                                                     rbVal1(4) = edsstr0(4)
                                                     rbVal1(5) = edsstr0(5)
-                                                    Dim sArr() As String = edsstr0(5).ToString.Split("^")
+                                                    Dim sArr() As String = edsstr0(6).ToString.Split("^")
                                                     If sArr.Length = 2 Then
                                                         rbVal1(6) = sArr(0) + "^" + Eent.Handle
                                                     Else
