@@ -304,10 +304,10 @@ Partial Public Class Кабель_редактор
                                         End If
                                     Else
                                         Try
-                                            ' Unlike the row columns, this value is not converted
+                                            ' Like the row columns, this value is converted
                                             ' from dots to commas before parsing. On failure it
                                             ' falls back to column 8, not column 9.
-                                            my += CDbl(re(1))
+                                            my += CDbl(re(1).Replace(".", ","))
                                         Catch ex As Exception
                                             my += CDbl(DataGridView1.Item(8, i).Value.ToString.Replace(".", ","))
                                         End Try
@@ -338,9 +338,13 @@ Partial Public Class Кабель_редактор
                                             End Try
                                         End If
                                     Else
-                                        ' This parse has no fallback, so an unparseable per-group
-                                        ' length on a non-cable row ends the whole total.
-                                        my2 += CDbl(re(1))
+                                        ' On failure this parse falls back to column 8, as for
+                                        ' cable rows.
+                                        Try
+                                            my2 += CDbl(re(1).Replace(".", ","))
+                                        Catch ex As Exception
+                                            my2 += CDbl(DataGridView1.Item(8, i).Value.ToString.Replace(".", ","))
+                                        End Try
                                     End If
                                     Exit For
                                 End If
