@@ -454,7 +454,7 @@ Partial Public Class Редактор_траншеи
             Catch ex As Exception
 
             End Try
-            ComboBox2.SelectedIndex = 0
+            If ComboBox2.Items.Count > 0 Then ComboBox2.SelectedIndex = 0
 
             CPECIZM()
         Catch ex As Exception
