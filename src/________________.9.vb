@@ -80,6 +80,11 @@ Partial Public Class Редактор_траншеи
                 MsgBox("Укажите количество плит!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                 Exit Sub
             End If
+            If Not IsNumeric(TextBox7.Text) Then
+                MsgBox("Выберите плиту из списка!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                Exit Sub
+            End If
+            Dim plo As String = CStr(TextBox6.Text * TextBox7.Text)
             DataGridView1.Rows.Add()
             ' The number is the row count after adding, so the new row is numbered n.
             DataGridView1(0, DataGridView1.RowCount - 1).Value = CStr(DataGridView1.RowCount)
@@ -105,9 +110,8 @@ Partial Public Class Редактор_траншеи
 
             End Try
             ' Column 2 is the count times the area of one slab, for example 4 × 0.15 = 0.6. The
-            ' row already exists by now, so a conversion failure from here on leaves it partly
-            ' filled.
-            DataGridView1(2, DataGridView1.RowCount - 1).Value = CStr(TextBox6.Text * TextBox7.Text)
+            ' product is worked out before the row is added.
+            DataGridView1(2, DataGridView1.RowCount - 1).Value = plo
             DataGridView1(3, DataGridView1.RowCount - 1).Value = TextBox6.Text
             DataGridView1(4, DataGridView1.RowCount - 1).Value = "шт."
             DataGridView1(6, DataGridView1.RowCount - 1).Style.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -188,7 +192,7 @@ Partial Public Class Редактор_траншеи
                 MsgBox("Выберите трубу из списка!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                 Exit Sub
             End If
-            If TextBox14.Text = "" Or TextBox14.Text = "0" Then
+            If TextBox14.Text = "" Or TextBox14.Text = "0" Or Not IsNumeric(TextBox14.Text) Then
                 MsgBox("Укажите количество труб!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                 Exit Sub
             End If
@@ -389,6 +393,21 @@ Partial Public Class Редактор_траншеи
             ' dirty-state handler.
             stroka10 = e.RowIndex
             stroka11 = e.ColumnIndex
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
+    Private Sub DataGridView1_CellBeginEditQty(sender As Object, e As DataGridViewCellCancelEventArgs) Handles DataGridView1.CellBeginEdit, DataGridView1D.CellBeginEdit
+        Dim g As DataGridView = sender
+        Try
+            If e.ColumnIndex = 3 Then
+                If g(8, e.RowIndex).Value = "Плита" Then
+                    pam = g(3, e.RowIndex).Value
+                Else
+                    pam = ""
+                End If
+            End If
         Catch ex As Exception
 
         End Try
