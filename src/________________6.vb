@@ -229,9 +229,8 @@ Partial Public Class Кабель_основная
         ' array has 1001 rows; a 1002nd group throws inside the outer Try and ends processing of
         ' all remaining line names.
         Dim rez(1000, 7) As Object
-        ' VTREZ counts the used rows of rez. Neither rez nor VTREZ is reset between line names, so
-        ' with several names each saved journal also contains the rows gathered for the names
-        ' before it.
+        ' VTREZ counts the used rows of rez. Both are reset for each line name, so each saved
+        ' journal holds only the rows gathered for its own name.
         Dim VTREZ As Integer = 0
         Try
         ' Namelinii holds line names joined by "^", and they are processed one by one. An empty
@@ -239,6 +238,8 @@ Partial Public Class Кабель_основная
         If Namelinii <> "" Then
             Dim cKavichki As String() = Namelinii.Split(New Char() {"^"})
             For iolp = 0 To cKavichki.Length - 1
+                VTREZ = 0
+                Array.Clear(rez, 0, rez.Length)
 
                 Dim MARKaNAZRKAB As String = ""
                 Dim MARKaNAZROTKR As String = ""
@@ -466,6 +467,7 @@ Partial Public Class Кабель_основная
                                         ' decimal separator is expected.
                                         SUMDline = DataGridView2(9, i).Value.ToString.Replace(".", ",")
                                     Catch
+                                        SUMDline = DataGridView2(8, i).Value
                                     End Try
 
                                 Else
@@ -769,6 +771,7 @@ Partial Public Class Кабель_основная
                                         Try
                                             SUMDline = DataGridView22(9, i).Value.ToString.Replace(".", ",")
                                         Catch
+                                            SUMDline = DataGridView22(8, i).Value
                                         End Try
                                     Else
                                         SUMDline = DataGridView22(8, i).Value
@@ -818,10 +821,9 @@ Partial Public Class Кабель_основная
                                         End Try
                                     Else
                                         ' A new group starts when the column 24 Tag changes or
-                                        ' when the start and end Tags change. The Tags are
-                                        ' compared as one joined string, so the pairs "1","23" and
-                                        ' "12","3" count as equal.
-                                        If TEXTDL1TRUB <> DataGridView22(24, i).Tag Or rez(VTREZ - 1, 2) + rez(VTREZ - 1, 3) <> DataGridView22(2, i).Tag + DataGridView22(3, i).Tag Then
+                                        ' when the start or end Tag changes. The Tags are
+                                        ' compared one by one.
+                                        If TEXTDL1TRUB <> DataGridView22(24, i).Tag Or rez(VTREZ - 1, 2) <> DataGridView22(2, i).Tag Or rez(VTREZ - 1, 3) <> DataGridView22(3, i).Tag Then
                                             TEXTDL1TRUB = DataGridView22(24, i).Tag
                                             VTREZ = VTREZ + 1
                                             rez(VTREZ - 1, 0) = TEXTDL1TRUB
@@ -1000,8 +1002,7 @@ Partial Public Class Кабель_основная
                 End If
                 If RadioButton3.Checked Then
                     ' In coupling mode, row 0 and the last row get the coupling numbers. Row 0 is
-                    ' the first row of rez, which with several line names belongs to the first
-                    ' name.
+                    ' the first row of this line name.
                     rez(0, 2) = "муфта №" + TextBox49.Text
                     rez(VTREZ - 1, 3) = "муфта №" + TextBox50.Text
                 End If
@@ -1720,8 +1721,7 @@ Partial Public Class Кабель_основная
                                                         ' their length. A claimed entry has its pipe name
                                                         ' cleared, so a second cable with the same name
                                                         ' takes the next entries. A cable with no entry
-                                                        ' leaves TRUBD empty; CDbl then throws, and columns
-                                                        ' 3 to 5 of this table row stay unwritten.
+                                                        ' gets empty pipe lines.
                                                         For io4 = 0 To murr.Length - 1
                                                             Dim murr4() As String = murr(io4).Split("*")
                                                             Dim TRUBT As String = ""
@@ -1748,7 +1748,7 @@ Partial Public Class Кабель_основная
                                                             ' cables, pipe length 10 and KABZAPTR 5 give
                                                             ' "2x10.50", written with the culture's decimal
                                                             ' separator.
-                                                            TRUBD = Zapas1 / murr.Length & "x" & Format(CDbl(TRUBD) * (1 + KABZAP1 / 100), "0.00")
+                                                            If TRUBD <> "" Then TRUBD = Zapas1 / murr.Length & "x" & Format(CDbl(TRUBD) * (1 + KABZAP1 / 100), "0.00")
                                                             If io4 = 0 Then
                                                                 TRUBTEXT = TRUBT
                                                                 TRUBDLINA = TRUBD
@@ -1788,9 +1788,14 @@ Partial Public Class Кабель_основная
                                 End Try
 
                                 ' SaveAs writes the filled template under the chosen name. A
-                                ' failure is caught by the outer Try, and the thread is then
-                                ' aborted only at label 10.
-                                acdoc.SaveAs(SaveFileDialog1.FileName)
+                                ' failure is reported and ends the command at label 10, where
+                                ' the thread is aborted.
+                                Try
+                                    acdoc.SaveAs(SaveFileDialog1.FileName)
+                                Catch ex As Exception
+                                    MsgBox("Программа не может СОХРАНИТЬ журнал!!!", vbCritical + vbSystemModal, "Ошибка")
+                                    GoTo 10
+                                End Try
                                 Try
                                     thread1.Abort()
                                 Catch ex As Exception
