@@ -377,14 +377,12 @@ Partial Public Class Кабель_основная
                                                 Exit For
                                             End If
                                         Next
-                                        ' These filter arrays are sized from DISTANCE, but only
-                                        ' entries 0–9 are filled. If DISTANCE is below 10, these
-                                        ' assignments throw, the Try swallows the error, and this
-                                        ' row's pick is skipped.
+                                        ' filtrType1 and filtrData1 hold exactly the ten entries
+                                        ' 0–9 filled below.
                                         Dim filtrType(DISTANCE - 1) As Short
                                         Dim filtrData(DISTANCE - 1) As Object
-                                        Dim filtrType1(DISTANCE - 1) As Short
-                                        Dim filtrData1(DISTANCE - 1) As Object
+                                        Dim filtrType1(9) As Short
+                                        Dim filtrData1(9) As Object
 
                                         ' DXF filter codes: −4 opens and closes an OR group, 0 is
                                         ' the entity type, 8 is the layer. This picks arcs, lines
@@ -1018,7 +1016,7 @@ Met1:
                                     ' No piece touched the chain end, so the nearest eligible
                                     ' endpoint is added as a straight bridging vertex. On the next
                                     ' pass that piece touches within tolerance and gets joined.
-                                    If poo1 = 1 And poo = 0 Then
+                                    If poo1 = 1 And poo = 0 And minmin < 100000 Then
                                         mastochdx(coltochpisk) = mintoch(0)
                                         mastochdx(coltochpisk + 1) = mintoch(1)
                                         coltochpisk = coltochpisk + 2
@@ -1096,6 +1094,8 @@ Met1:
                                         oo(0).Closed = True
                                         oo(0).Layer = "Кабель_Охранная зона"
                                     Catch ex As Exception
+                                        idoff = 1
+                                        idoff2 = 1
                                     End Try
                                     ' The centre chain is only an intermediate. It is removed
                                     ' whether or not stitching worked.
