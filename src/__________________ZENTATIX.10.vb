@@ -15,15 +15,13 @@ Partial Public Class Совместная_работа_ZENTATIX
             Try
                 For h = 0 To DataGridView1.RowCount - 1
                     Dim mar = 0
-                    Dim q1 = Split(DataGridView1.Item(11, h).Value.ToString, ";")
-                    Dim x1 = CDbl(q1(0))
-                    Dim y1 = CDbl(q1(1))
+                    Dim x1 As Double, y1 As Double
+                    If Not TryReadPoint(DataGridView1.Item(11, h).Value, x1, y1) Then Continue For
                     Dim j As Integer
                     For j = 0 To DataGridView1.RowCount - 1
                         If h <> j Then
-                            Dim q2 = Split(DataGridView1.Item(12, j).Value.ToString, ";")
-                            Dim x2 = CDbl(q2(0))
-                            Dim y2 = CDbl(q2(1))
+                            Dim x2 As Double, y2 As Double
+                            If Not TryReadPoint(DataGridView1.Item(12, j).Value, x2, y2) Then Continue For
                             ' Points match when both coordinates agree after rounding to two
                             ' decimals, e.g. 1.231 and 1.234 match as "1.23", but 1.234 and 1.236
                             ' do not.
@@ -70,20 +68,16 @@ Partial Public Class Совместная_работа_ZENTATIX
 
             End Try
             Try
-                Dim q3 As String()
                 Dim x3 = 0.0
                 Dim y3 = 0.0
                 ' For row i, the first later row j that starts where i ends is moved up to i+1.
                 ' With i = 0 and j = 3, h = 3 and h = 2 move it to index 1, and h = 1 is skipped.
                 For i = 0 To DataGridView1.RowCount - 1
-                    q3 = Split(DataGridView1.Item(12, i).Value.ToString, ";")
-                    x3 = CDbl(q3(0))
-                    y3 = CDbl(q3(1))
+                    If Not TryReadPoint(DataGridView1.Item(12, i).Value, x3, y3) Then Continue For
                     For j = i To DataGridView1.RowCount - 1
                         If i <> j Then
-                            Dim q4 = Split(DataGridView1.Item(11, j).Value.ToString, ";")
-                            Dim x4 = CDbl(q4(0))
-                            Dim y4 = CDbl(q4(1))
+                            Dim x4 As Double, y4 As Double
+                            If Not TryReadPoint(DataGridView1.Item(11, j).Value, x4, y4) Then Continue For
                             If Format(x4, "0.00") = Format(x3, "0.00") And Format(y4, "0.00") = Format(y3, "0.00") Then
                                 Try
                                     For h = j To i + 1 Step -1
@@ -125,13 +119,11 @@ Partial Public Class Совместная_работа_ZENTATIX
             ' different test from the two-decimal match above.
             Try
                 For i = DataGridView1.RowCount - 1 To 1 Step -1
-                    Dim q5 = Split(DataGridView1.Item(11, i).Value.ToString, ";")
-                    Dim x5 = CDbl(q5(0))
-                    Dim y5 = CDbl(q5(1))
+                    Dim x5 As Double, y5 As Double
+                    If Not TryReadPoint(DataGridView1.Item(11, i).Value, x5, y5) Then Continue For
                     For j = i - 1 To 0 Step -1
-                        Dim q6 = Split(DataGridView1.Item(11, j).Value.ToString, ";")
-                        Dim x6 = CDbl(q6(0))
-                        Dim y6 = CDbl(q6(1))
+                        Dim x6 As Double, y6 As Double
+                        If Not TryReadPoint(DataGridView1.Item(11, j).Value, x6, y6) Then Continue For
                         If Math.Abs(x6 - x5) < 0.001 And Math.Abs(y6 - y5) < 0.001 Then
                             DataGridView1.Rows.RemoveAt(i)
                             Exit For
@@ -146,6 +138,16 @@ Partial Public Class Совместная_работа_ZENTATIX
 
         End Try
     End Sub
+    Private Function TryReadPoint(ByVal value As Object, ByRef x As Double, ByRef y As Double) As Boolean
+        Try
+            Dim q = Split(value.ToString, ";")
+            x = CDbl(q(0))
+            y = CDbl(q(1))
+            Return True
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
     Public Sub InsertBlock1()
         Try
             ' put1 is joined to the file name with no separator, so it must end with one.
