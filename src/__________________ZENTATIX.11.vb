@@ -251,8 +251,8 @@ Partial Public Class Совместная_работа_ZENTATIX
                                         Dim x0 As String() = DataGridView2.Item(24, i).Value.ToString.Split(";")
                                         Dim y0 As String() = DataGridView2.Item(25, i).Value.ToString.Split(";")
                                         '
-                                        For y1 = 0 To x0.Length
-                                            If y0(y1) <> "" Then
+                                        For y1 = 0 To x0.Length - 1
+                                            If y1 < y0.Length AndAlso y0(y1) <> "" Then
                                                 SUMMPLANgnb += y0(y1)
                                             Else
                                                 SUMMPLANgnb += x0(y1)
@@ -296,8 +296,8 @@ Partial Public Class Совместная_работа_ZENTATIX
                                         Dim x0 As String() = DataGridView22.Item(24, i).Value.ToString.Split(";")
                                         Dim y0 As String() = DataGridView22.Item(25, i).Value.ToString.Split(";")
                                         '
-                                        For y1 = 0 To x0.Length
-                                            If y0(y1) <> "" Then
+                                        For y1 = 0 To x0.Length - 1
+                                            If y1 < y0.Length AndAlso y0(y1) <> "" Then
                                                 SUMMPLANgnb += y0(y1)
                                             Else
                                                 SUMMPLANgnb += x0(y1)
@@ -365,7 +365,8 @@ Partial Public Class Совместная_работа_ZENTATIX
                     '
                 Next
             Catch ex As Exception
-
+                MsgBox(ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                GoTo 1
             End Try
             'выводим окончательный результирующий вывод информации первой таблицы
             If po1 = 1 Then
@@ -531,11 +532,11 @@ Partial Public Class Совместная_работа_ZENTATIX
                                         ' Example: grouping values A, B, A gives (A, 2) and (B, 1)
                                         ' with ii1 = 2.
                                         For j = 0 To ii1
-                                            If massivNIN(j, 0) = KolKab Then
+                                            If j < ii1 AndAlso massivNIN(j, 0) = KolKab Then
                                                 massivNIN(j, 1) = CInt(massivNIN(j, 1)) + 1
                                                 Exit For
                                             End If
-                                            If massivNIN(j, 0) <> KolKab And j = ii1 Then
+                                            If j = ii1 Then
                                                 massivNIN(j, 0) = KolKab
                                                 massivNIN(j, 1) = "1"
                                                 ii1 = ii1 + 1
@@ -613,7 +614,8 @@ Partial Public Class Совместная_работа_ZENTATIX
                     RichTextBox20.Text = ""
                 End If
             Catch ex As Exception
-
+                MsgBox(ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                GoTo 1
             End Try
         End If
         '
