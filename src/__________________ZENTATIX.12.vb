@@ -191,9 +191,9 @@ Partial Public Class Совместная_работа_ZENTATIX
                             If OKOF = 0 Then
                                 Try
                                     MASSIVtab(CheckedListBox1.Items(i))
+                                    OKOF = 1
                                 Catch ex As Exception
                                 End Try
-                                OKOF = 1
                             Else
                                 ToolStripProgressBar1.Minimum = 0
                                 ToolStripProgressBar1.Value = 0
@@ -305,6 +305,7 @@ Partial Public Class Совместная_работа_ZENTATIX
                                         ' index is Length-6, so 9 values give starts 0 and 3,
                                         ' which are two segments.
                                         Dim PLINECOORD As Double() = objr.Coordinates
+                                        ReDim FromM(2), ToM(2)
 
                                         Dim XXX As Double = objr.Coordinates.Length
                                         Dim gh As Double = 0
