@@ -98,10 +98,11 @@ Partial Public Class Совместная_работа_ZENTATIX
         ' throws, the check is skipped and the run continues.
         KABMOZHNO = "0"
         Try
-            Dim spod As New Журнал()
-            If spod.ShowDialog() = DialogResult.OK Then
+            Using spod As New Журнал()
+                If spod.ShowDialog() = DialogResult.OK Then
 
-            End If
+                End If
+            End Using
             If KABMOZHNO = "0" Then GoTo 11111
         Catch ex As Exception
         End Try
@@ -172,6 +173,7 @@ Partial Public Class Совместная_работа_ZENTATIX
                     Dim itemchcek As Boolean
                     itemchcek = CheckedListBox1.GetItemChecked(i8)
                     If itemchcek = True Then
+                      Try
                         '************************************************************************************************************
                         Dim KABNAME As String = ""
                         Dim ok2 As Integer = 0
@@ -282,8 +284,8 @@ Partial Public Class Совместная_работа_ZENTATIX
                                 Dim ok1 As Integer = 1
                                 If ok1 = 1 Then
 
-                                    ' If this handle lookup throws, the Catch around the line loop
-                                    ' ends processing of all remaining cable lines.
+                                    ' If this handle lookup throws, the rest of this cable line is
+                                    ' skipped and reported, and the next checked line is processed.
                                     Dim HANDLE As Object = Activdoc.HandleToObject(DataGridView22(0, f2).Value)
 
                                     '***********************************************
@@ -336,6 +338,9 @@ Partial Public Class Совместная_работа_ZENTATIX
                             IT2 = 1
                         End If
 
+                      Catch ex As Exception
+                        MsgBox("Ошибка при обработке линии: " + CheckedListBox1.Items(i8), MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                      End Try
                     End If  '----> If itemchcek = True Then
 
                     '************************************************************************************************************
