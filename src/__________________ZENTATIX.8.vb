@@ -318,7 +318,7 @@ Partial Public Class Совместная_работа_ZENTATIX
         Try
             If varAttributesBl(0).TextString.ToString() <> "" Then
                 ' Rows are (name, count, repeat, found flag). An entry beyond index 100 throws,
-                ' and parsing stops there.
+                ' and it is dropped.
                 Dim vitiMas(100, 3)
                 Dim z As Integer = 0
                 Dim vitistring = ""
@@ -326,17 +326,18 @@ Partial Public Class Совместная_работа_ZENTATIX
                 Try
                     If vitiMas_string.Length > 0 Then
                         For i = 0 To vitiMas_string.Length - 1
+                          Try
                             vitistring = vitiMas_string(i)
                             ' An empty entry, for example after a trailing ";", makes Substring
-                            ' throw. Parsing stops, and the earlier entries are kept.
+                            ' throw. That entry is skipped, and the other entries are kept.
                             If vitistring.Substring(0, 1) = " " Then
                                 vitistring = vitistring.Remove(0, 1)
                             End If
                             If vitistring.Contains("х(") Then
                                 Dim index11 As Integer = vitistring.IndexOf("х(")
                                 ' "2х(A B)" gives name "A B" and count 2. A non-numeric prefix
-                                ' makes CInt throw before z advances, so that entry and the rest
-                                ' are dropped.
+                                ' makes CInt throw before z advances, so that entry is
+                                ' dropped.
                                 vitiMas(z, 0) = vitistring.Remove(0, index11).Replace("х(", "").Replace(")", "")
                                 vitiMas(z, 1) = CInt(vitistring.Substring(0, index11))
                                 vitiMas(z, 2) = 1
@@ -348,6 +349,8 @@ Partial Public Class Совместная_работа_ZENTATIX
                                 vitiMas(z, 3) = 0
                             End If
                             z += 1
+                          Catch
+                          End Try
                         Next
                     End If
                 Catch ex As Exception
@@ -409,9 +412,7 @@ Partial Public Class Совместная_работа_ZENTATIX
                                                         vitiMas(w, 2) = vitiMas(w, 1)
                                                     End If
                                                 End If
-                                                ' Unlike the project branch, only the first parsed
-                                                ' entry with this name gets its repeat set.
-                                                Exit For
+
                                             End If
                                         Next
                                     Catch ex As Exception
