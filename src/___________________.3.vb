@@ -8,8 +8,8 @@ Partial Public Class Редактор_БАЗЫ
 
     ''' <summary>
     ''' Copies every DataGridView20 row tagged "2" into Провода_Ункомтех, rebuilds its mark list and
-    ''' the project tags in DataGridView1 and DataGridView10, then saves once. Every error is
-    ''' swallowed, so a failure only shows as a missing toast.
+    ''' the project tags in DataGridView1 and DataGridView10, then saves once. An error that
+    ''' reaches the outer handler is shown in a message box and skips the toast.
     ''' </summary>
     Private Sub ToolStripMenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem2.Click
         Dim row As DataRow
@@ -62,7 +62,7 @@ Partial Public Class Редактор_БАЗЫ
                         Next rw
                         Try
                             For i = 0 To Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
-                                If Database1DataSet1.Провода_Ункомтех.Rows(i).Item(0) > DI Then
+                                If Database1DataSet1.Провода_Ункомтех.Rows(i).RowState <> DataRowState.Deleted AndAlso Not IsDBNull(Database1DataSet1.Провода_Ункомтех.Rows(i).Item(0)) AndAlso Database1DataSet1.Провода_Ункомтех.Rows(i).Item(0) > DI Then
                                     DI = Database1DataSet1.Провода_Ункомтех.Rows(i).Item(0)
                                 End If
                             Next i
@@ -314,7 +314,7 @@ Partial Public Class Редактор_БАЗЫ
             End Try
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical + TopMostMsg, "Сообщение")
         End Try
         ' This is outside the outer Try, so it runs after a cancel or an error too.
         ToolStripTextBox1.Visible = False
