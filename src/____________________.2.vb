@@ -296,7 +296,7 @@ Partial Public Class Расстановка_размеров
                 '-5. Выбрать объекты на чертеже
                 Dim ret_CAD As Integer = 0
                 Кабель_основная.FunCAD(ret_CAD, Кабель_основная.AcadApp, Кабель_основная.Activdoc)
-                If ret_CAD = 1 Then Exit Sub
+                If ret_CAD = 1 Then GoTo ExitForm2
                 '1. Сделать АВТОКАД активным
                 Кабель_основная.FunActiv()
                 '2. Объявление переменных
@@ -536,7 +536,8 @@ Partial Public Class Расстановка_размеров
             Catch
             End Try
 
-        Catch
+        Catch ex As Exception
+            MsgBox("Ошибка при заполнении таблицы: " & ex.Message, MsgBoxStyle.SystemModal + MsgBoxStyle.Critical, "Ошибка")
         End Try
 
 ' Reached on success, on a declined prompt and on any caught error. It restores the progress bar,
