@@ -1,6 +1,8 @@
 Partial Public Class Расстановка_размеров
     Inherits Form
 
+    Private OSDORDoc As String = ""
+
     Private Sub ToolStripButton6_Click(sender As Object, e As EventArgs) Handles ToolStripButton6.Click
         Try
             Dim fg As Boolean = ToolStripComboBox1.SelectedIndex = 0
@@ -34,10 +36,10 @@ Partial Public Class Расстановка_размеров
                 Dim k4 As Double() = New Double(2) {}
                 Dim k5 As Double() = New Double(2) {}
                 Try
-                    ' OSDOR keeps the handle of the road axis from an earlier run. If it still
-                    ' resolves in the active drawing, the settings dialog and the axis pick are
+                    ' OSDOR keeps the handle of the road axis from an earlier run. If it was picked
+                    ' in the active drawing (OSDORDoc) and still resolves, the settings dialog and the axis pick are
                     ' skipped and the earlier settings are reused.
-                    If OSDOR <> "" Then
+                    If OSDOR <> "" And OSDORDoc = Кабель_основная.Activdoc.FullName & Кабель_основная.Activdoc.Name Then
                         b = Кабель_основная.Activdoc.HandleToObject(OSDOR)
                         HX = 1
                     End If
@@ -109,6 +111,7 @@ Partial Public Class Расстановка_размеров
                     ' for reuse.
                     If b.ObjectName = "AcDbPolyline" Then
                         OSDOR = b.Handle
+                        OSDORDoc = Кабель_основная.Activdoc.FullName & Кабель_основная.Activdoc.Name
                         ToolStripButton5.Image = My.Resources.__1.ToBitmap()
                     Else
                         MsgBox("Ось дороги д.б. полилинией!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
@@ -375,7 +378,7 @@ Partial Public Class Расстановка_размеров
                 Dim k3 As Double() = New Double(2) {}
                 Dim k4 As Double() = New Double(2) {}
                 Try
-                    If OSDOR <> "" Then
+                    If OSDOR <> "" And OSDORDoc = Кабель_основная.Activdoc.FullName & Кабель_основная.Activdoc.Name Then
                         b = Кабель_основная.Activdoc.HandleToObject(OSDOR)
                         HX = 1
                     End If
@@ -436,6 +439,7 @@ Partial Public Class Расстановка_размеров
 
                     If b.ObjectName = "AcDbPolyline" Then
                         OSDOR = b.Handle
+                        OSDORDoc = Кабель_основная.Activdoc.FullName & Кабель_основная.Activdoc.Name
                         ToolStripButton5.Image = My.Resources.__1.ToBitmap()
                     Else
                         MsgBox("Ось дороги д.б. полилинией!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
@@ -636,6 +640,7 @@ Partial Public Class Расстановка_размеров
                 Exit Try
             End If
         Catch ex As Exception
+            If ToolStripComboBox1.SelectedIndex = 0 Then MsgBox(ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
         End Try
 1:
         ProgressBar1.Visible = False
