@@ -89,7 +89,8 @@ Partial Public Class Механика_Редактор_опоры
                     Exit Sub
                 End If
             Catch ex As Exception
-
+                MsgBox(ex.Message, MsgBoxStyle.Critical Or MsgBoxStyle.SystemModal, "Ошибка")
+                Exit Sub
             End Try
 
             Механика.DataGridView1P.Columns(Механика.stolbec).HeaderText = TextBox1P.Text
@@ -167,7 +168,8 @@ Partial Public Class Механика_Редактор_опоры
                     Next
                 End If
             Catch ex As Exception
-
+                MsgBox(ex.Message, MsgBoxStyle.Critical Or MsgBoxStyle.SystemModal, "Ошибка")
+                Exit Sub
             End Try
 
             Механика.DataGridView1P.Item(Механика.stolbec, 6).Value = TextBox1.Text
