@@ -95,8 +95,8 @@ Partial Public Class Первоначальная_настройки
                             Dim daRow As DataRow = daTable.NewRow()
                             ' The new ID is the last grid row's column 0 plus one, for example 41
                             ' becomes 42. This assumes the last row holds the highest ID. With an
-                            ' empty grid the index is -1 and the section stops at its Catch.
-                            daRow(0) = Первоначальная_База.DataGridView5(0, Первоначальная_База.DataGridView5.Rows.Count - 1).Value + 1
+                            ' empty grid the first ID is 1.
+                            If Первоначальная_База.DataGridView5.Rows.Count = 0 Then daRow(0) = 1 Else daRow(0) = Первоначальная_База.DataGridView5(0, Первоначальная_База.DataGridView5.Rows.Count - 1).Value + 1
                             daRow(1) = Первоначальная_База.DataGridView51(1, I).Value
                             daRow(2) = Первоначальная_База.DataGridView51(2, I).Value
                             daRow(3) = Первоначальная_База.DataGridView51(3, I).Value
@@ -172,7 +172,7 @@ Partial Public Class Первоначальная_настройки
                                 Первоначальная_База.DataGridView1(8, N).Value = Первоначальная_База.DataGridView11(8, I).Value
                                 Первоначальная_База.DataGridView1(9, N).Value = Первоначальная_База.DataGridView11(9, I).Value
                                 Первоначальная_База.DataGridView1(DISTANCE, N).Value = Первоначальная_База.DataGridView11(DISTANCE, I).Value
-                                Первоначальная_База.DataGridView1(11, N).Value = Первоначальная_База.DataGridView11(1, I).Value
+                                Первоначальная_База.DataGridView1(11, N).Value = Первоначальная_База.DataGridView11(11, I).Value
                                 Первоначальная_База.DataGridView1(12, N).Value = ""
                                 Первоначальная_База.DataGridView1(13, N).Value = ""
                                 Первоначальная_База.DataGridView1(14, N).Value = ""
@@ -252,7 +252,7 @@ Partial Public Class Первоначальная_настройки
                             Dim daTable As DataTable = Первоначальная.dsПроект.Tables(0)
                             Dim daRow As DataRow = daTable.NewRow()
                             ' Same ID rule as for wires: last row of DataGridView1 plus one.
-                            daRow(0) = Первоначальная_База.DataGridView1(0, Первоначальная_База.DataGridView1.Rows.Count - 1).Value + 1
+                            If Первоначальная_База.DataGridView1.Rows.Count = 0 Then daRow(0) = 1 Else daRow(0) = Первоначальная_База.DataGridView1(0, Первоначальная_База.DataGridView1.Rows.Count - 1).Value + 1
                             daRow(1) = Первоначальная_База.DataGridView11(1, I).Value
                             daRow(2) = Первоначальная_База.DataGridView11(2, I).Value
                             daRow(3) = Первоначальная_База.DataGridView11(3, I).Value
@@ -383,7 +383,7 @@ Partial Public Class Первоначальная_настройки
                             Dim daTable As DataTable = Первоначальная.dsОпора.Tables(0)
                             Dim daRow As DataRow = daTable.NewRow()
                             ' Same ID rule: last row of DataGridView3 plus one.
-                            daRow(0) = Первоначальная_База.DataGridView3(0, Первоначальная_База.DataGridView3.Rows.Count - 1).Value + 1
+                            If Первоначальная_База.DataGridView3.Rows.Count = 0 Then daRow(0) = 1 Else daRow(0) = Первоначальная_База.DataGridView3(0, Первоначальная_База.DataGridView3.Rows.Count - 1).Value + 1
                             daRow(1) = Первоначальная_База.DataGridView31(1, I).Value
                             daRow(2) = Первоначальная_База.DataGridView31(2, I).Value
                             daRow(3) = Первоначальная_База.DataGridView31(3, I).Value
@@ -517,7 +517,7 @@ Partial Public Class Первоначальная_настройки
                                         Dim daTable As DataTable = Первоначальная.dsКаталог.Tables(0)
                                         Dim daRow As DataRow = daTable.NewRow()
                                         ' Same ID rule: last row of DataGridView2 plus one.
-                                        daRow(0) = Первоначальная_База.DataGridView2(0, Первоначальная_База.DataGridView2.Rows.Count - 1).Value + 1
+                                        If Первоначальная_База.DataGridView2.Rows.Count = 0 Then daRow(0) = 1 Else daRow(0) = Первоначальная_База.DataGridView2(0, Первоначальная_База.DataGridView2.Rows.Count - 1).Value + 1
                                         daRow(1) = Первоначальная_База.DataGridView21(1, I).Value
                                         daRow(2) = Первоначальная_База.DataGridView21(2, I).Value
                                         daRow(3) = Первоначальная_База.DataGridView21(3, I).Value
@@ -544,10 +544,10 @@ Partial Public Class Первоначальная_настройки
                                         If masstros(2) <> "2" Then
                                             Try
                                                 Dim flag As Integer = 0
-                                                ' daRow(21) has not been assigned yet. The value
-                                                ' tested here is the new row's column default, so
-                                                ' with a DBNull or empty default the result is
-                                                ' "^^2".
+                                                ' daRow(21) first takes the project value, which is
+                                                ' then tested; with a DBNull or empty value the
+                                                ' result is "^^2".
+                                                daRow(21) = Первоначальная_База.DataGridView21(21, I).Value
                                                 If daRow(21) IsNot DBNull.Value Then
                                                     If daRow(21) <> "" Then 'А есть ли признак троса в базе
                                                         Dim masstros1() As String = daRow(21).Split("^")
@@ -655,7 +655,7 @@ Partial Public Class Первоначальная_настройки
                             Dim daTable As DataTable = Первоначальная.dsСтойка.Tables(0)
                             Dim daRow As DataRow = daTable.NewRow()
                             ' Same ID rule: last row of DataGridView4 plus one.
-                            daRow(0) = Первоначальная_База.DataGridView4(0, Первоначальная_База.DataGridView4.Rows.Count - 1).Value + 1
+                            If Первоначальная_База.DataGridView4.Rows.Count = 0 Then daRow(0) = 1 Else daRow(0) = Первоначальная_База.DataGridView4(0, Первоначальная_База.DataGridView4.Rows.Count - 1).Value + 1
                             daRow(1) = Первоначальная_База.DataGridView41(1, I).Value
                             daRow(2) = Первоначальная_База.DataGridView41(2, I).Value
                             daRow(3) = Первоначальная_База.DataGridView41(3, I).Value
@@ -708,6 +708,7 @@ Partial Public Class Первоначальная_настройки
                 If IAZIK = 1 Then MsgBox("Command completed successfully!!!", MsgBoxStyle.Information + MsgBoxStyle.SystemModal, "Message")
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal)
         End Try
     End Sub
 End Class
