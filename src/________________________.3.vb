@@ -172,7 +172,7 @@ Partial Public Class ПрофильГНБ_корректировка
                         If masphb = pt0(0) Then
                             Dim pt1 = pt0(1).Split("*")
                             For k As Double = 0 To (pt1.Length / 6) - 1
-                                If pt1(k) = ptype Then
+                                If pt1(k * 6) = ptype Then
                                     If ComboBox3.Items.Contains(pt1(k * 6 + 5)) Then ComboBox3.Text = pt1(k * 6 + 5)
                                     Exit For
                                 End If
