@@ -208,9 +208,10 @@ Partial Public Class ПрофильГНБ_корректировка
                     P2(0) = ppp1(0) + 2 : P2(1) = ppp1(1) + 2 : P2(2) = 0
 
                     ' Window selection only finds objects shown on screen, so the view is zoomed
-                    ' first to span from the insertion point to the far corner of the search
-                    ' square.
-                    If ppp(0) > P1(0) Then Activdoc0.Application.ZoomWindow(ppp, P1) Else Activdoc0.Application.ZoomWindow(ppp, P2)
+                    ' first to span the insertion point and the whole search square.
+                    Dim Pz1(2) As Double : Pz1(0) = Math.Min(ppp(0), P1(0)) : Pz1(1) = Math.Min(ppp(1), P1(1)) : Pz1(2) = 0
+                    Dim Pz2(2) As Double : Pz2(0) = Math.Max(ppp(0), P2(0)) : Pz2(1) = Math.Max(ppp(1), P2(1)) : Pz2(2) = 0
+                    Activdoc0.Application.ZoomWindow(Pz1, Pz2)
                     SSet.Select(1, P1, P2, filterType3, filterData3)
 
                     'Цикл Перебора 
