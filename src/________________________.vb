@@ -173,7 +173,7 @@ Partial Public Class Первоначальная_настройки
                                 Первоначальная_База.DataGridView1.Item(8, j).Value = Первоначальная_База.DataGridView11.Item(8, iiy).Value
                                 Первоначальная_База.DataGridView1.Item(9, j).Value = Первоначальная_База.DataGridView11.Item(9, iiy).Value
                                 Первоначальная_База.DataGridView1.Item(DISTANCE, j).Value = Первоначальная_База.DataGridView11.Item(DISTANCE, iiy).Value
-                                Первоначальная_База.DataGridView1.Item(11, j).Value = Первоначальная_База.DataGridView11.Item(1, iiy).Value
+                                Первоначальная_База.DataGridView1.Item(11, j).Value = Первоначальная_База.DataGridView11.Item(11, iiy).Value
                                 Первоначальная_База.DataGridView1.Item(12, j).Value = ""
                                 Первоначальная_База.DataGridView1.Item(13, j).Value = ""
                                 Первоначальная_База.DataGridView1.Item(14, j).Value = ""
@@ -553,10 +553,10 @@ Partial Public Class Первоначальная_настройки
                                         newrow.Item(18) = Первоначальная_База.DataGridView21.Item(18, iec).Value
                                         newrow.Item(19) = Первоначальная_База.DataGridView21.Item(19, iec).Value
                                         newrow.Item(20) = Первоначальная_База.DataGridView21.Item(20, iec).Value
-                                        ' Column 21 of newrow has not been set from the import at
-                                        ' this point, so these checks read the table's default for
-                                        ' that column, not the imported value. Only the third part
+                                        ' Column 21 of newrow is first set from the import, so
+                                        ' these checks read the imported value. Only the third part
                                         ' is forced to "2".
+                                        newrow.Item(21) = Первоначальная_База.DataGridView21.Item(21, iec).Value
                                         If farr(2) <> "2" Then
                                             Try
                                                 Dim l As Integer = 0
@@ -564,8 +564,8 @@ Partial Public Class Первоначальная_настройки
                                                     If newrow.Item(21) <> "" Then
                                                         Dim farri As String() = newrow.Item(21).Split("^")
                                                         l = 1
-                                                        ' Example: a default of "x" becomes "x^^2", and
-                                                        ' "x^y" or "x^y^1" becomes "x^y^2". A default with
+                                                        ' Example: a value of "x" becomes "x^^2", and
+                                                        ' "x^y" or "x^y^1" becomes "x^y^2". A value with
                                                         ' more than three parts is left as it is.
                                                         If farri.Length = 1 Then
                                                             newrow.Item(21) = farri(0) + "^" + "^" + "2"
@@ -576,7 +576,7 @@ Partial Public Class Первоначальная_настройки
                                                     End If
                                                 End If
                                                 If l = 0 Then
-                                                    ' A DBNull or empty default gives "^^2".
+                                                    ' A DBNull or empty value gives "^^2".
                                                     newrow.Item(21) = "^" + "^" + "2"
                                                 End If
                                             Catch ex As Exception
