@@ -143,6 +143,7 @@ Partial Public Class Редактор_траншеи_и_скважины
                 p(11) = New Point(x1tk - 100 * tt, y1tl + 50 * tt)
                 Dim brush As New Drawing2D.HatchBrush(Drawing2D.HatchStyle.DiagonalBrick, Color.Green, Color.White)
                 e.Graphics.FillPolygon(brush, p)
+                brush.Dispose()
                 ' Thick surface lines over the two ground strips, drawn on top of the hatch.
                 e.Graphics.DrawLine(krai, x1tk - 100 * tt, y1tl, x1tk, y1tl)
                 e.Graphics.DrawLine(krai, x3to + 100 * tt, y3tp, x3to, y3tp)
@@ -230,6 +231,7 @@ Partial Public Class Редактор_траншеи_и_скважины
                         End Try
                         Dim brush1 As New Drawing2D.HatchBrush(per, Color.Gray, Color.White)
                         e.Graphics.FillPolygon(brush1, pp)
+                        brush1.Dispose()
                         ' The outline is drawn after the fill, so layer borders stay visible over
                         ' the hatch.
                         e.Graphics.DrawPolygon(slou, pp)
@@ -280,6 +282,7 @@ Partial Public Class Редактор_траншеи_и_скважины
                         p(3) = New Point(xp - diam2 / 2, yp)
                         Dim brush As New Drawing2D.HatchBrush(schetchik, Color.Gray, Color.White)
                         e.Graphics.FillPolygon(brush, p)
+                        brush.Dispose()
                         ' Tag = 1 on the column 1 cell marks a highlighted item. It gets a gold
                         ' outline and a red dot on its anchor point instead of the black outline.
                         ' The same rule applies to every item type below.
@@ -297,6 +300,7 @@ Partial Public Class Редактор_траншеи_и_скважины
                         p(3) = New Point(xp - diam1 / 2, yp)
                         Dim brush As New Drawing2D.HatchBrush(schetchik, Color.Gray, Color.White)
                         e.Graphics.FillPolygon(brush, p)
+                        brush.Dispose()
                         If DataGridView1P.Item(1, i).Tag = 1 Then
                             e.Graphics.DrawPolygon(planpen, p)
                             e.Graphics.DrawEllipse(planpen2, xp - 1, yp - 1, 2, 2)
@@ -392,6 +396,7 @@ Partial Public Class Редактор_траншеи_и_скважины
                                             e.Graphics.DrawEllipse(YgolPlity, xp1, yp1, diam11, diam11)
                                             Dim brush21 As New Drawing2D.HatchBrush(Drawing2D.HatchStyle.DiagonalCross, Color.Red, Color.White)
                                             e.Graphics.FillEllipse(brush21, xp1, yp1, diam11, diam11)
+                                            brush21.Dispose()
                                             If DataGridView1K.Item(1, i2).Tag = 1 Then
                                                 e.Graphics.DrawEllipse(planpen, xp1, yp1, diam11, diam11)
                                             End If
@@ -441,6 +446,7 @@ Partial Public Class Редактор_траншеи_и_скважины
 
                                             e.Graphics.DrawEllipse(YgolPlity, xp1, yp1, diam11, diam11)
                                             e.Graphics.FillEllipse(brush21, xp1, yp1, diam11, diam11)
+                                            brush21.Dispose()
                                             If DataGridView1K.Item(1, i2).Tag = 1 Then
                                                 e.Graphics.DrawEllipse(planpen, xp1, yp1, diam11, diam11)
                                             End If
@@ -538,6 +544,7 @@ Partial Public Class Редактор_траншеи_и_скважины
 
                                             e.Graphics.DrawEllipse(YgolPlity, xp1, yp1, diam11, diam11)
                                             e.Graphics.FillEllipse(brush21, xp1, yp1, diam11, diam11)
+                                            brush21.Dispose()
                                             If DataGridView1K.Item(1, i2).Tag = 1 Then
                                                 e.Graphics.DrawEllipse(planpen, xp1, yp1, diam11, diam11)
                                             End If
@@ -637,6 +644,7 @@ Partial Public Class Редактор_траншеи_и_скважины
 
                                             e.Graphics.DrawEllipse(YgolPlity, xp1, yp1, diam11, diam11)
                                             e.Graphics.FillEllipse(brush21, xp1, yp1, diam11, diam11)
+                                            brush21.Dispose()
                                             If DataGridView1K.Item(1, i2).Tag = 1 Then
                                                 e.Graphics.DrawEllipse(planpen, xp1, yp1, diam11, diam11)
                                             End If
@@ -679,6 +687,7 @@ Partial Public Class Редактор_траншеи_и_скважины
 
                                             e.Graphics.DrawEllipse(YgolPlity, xp1, yp1, diam11, diam11)
                                             e.Graphics.FillEllipse(brush21, xp1, yp1, diam11, diam11)
+                                            brush21.Dispose()
                                             If DataGridView1K.Item(1, i2).Tag = 1 Then
                                                 e.Graphics.DrawEllipse(planpen, xp1, yp1, diam11, diam11)
                                             End If
@@ -774,6 +783,7 @@ Partial Public Class Редактор_траншеи_и_скважины
 
                                             e.Graphics.DrawEllipse(YgolPlity, xp1, yp1, diam11, diam11)
                                             e.Graphics.FillEllipse(brush21, xp1, yp1, diam11, diam11)
+                                            brush21.Dispose()
                                             If DataGridView1K.Item(1, i2).Tag = 1 Then
                                                 e.Graphics.DrawEllipse(planpen, xp1, yp1, diam11, diam11)
                                             End If
@@ -812,6 +822,7 @@ Partial Public Class Редактор_траншеи_и_скважины
 
                                             e.Graphics.DrawEllipse(YgolPlity, xp1, yp1, diam11, diam11)
                                             e.Graphics.FillEllipse(brush21, xp1, yp1, diam11, diam11)
+                                            brush21.Dispose()
                                             If DataGridView1K.Item(1, i2).Tag = 1 Then
                                                 e.Graphics.DrawEllipse(planpen, xp1, yp1, diam11, diam11)
                                             End If
@@ -875,6 +886,7 @@ Partial Public Class Редактор_траншеи_и_скважины
                                             e.Graphics.DrawEllipse(YgolPlity, xp1, yp1, diam11, diam11)
                                             Dim brush21 As New Drawing2D.HatchBrush(Drawing2D.HatchStyle.DiagonalCross, Color.Red, Color.White)
                                             e.Graphics.FillEllipse(brush21, xp1, yp1, diam11, diam11)
+                                            brush21.Dispose()
                                             If DataGridView1K.Item(1, i2).Tag = 1 Then
                                                 e.Graphics.DrawEllipse(planpen, xp1, yp1, diam11, diam11)
                                             End If
@@ -906,6 +918,7 @@ Partial Public Class Редактор_траншеи_и_скважины
 
                                             e.Graphics.DrawEllipse(YgolPlity, xp1, yp1, diam11, diam11)
                                             e.Graphics.FillEllipse(brush21, xp1, yp1, diam11, diam11)
+                                            brush21.Dispose()
                                             If DataGridView1K.Item(1, i2).Tag = 1 Then
                                                 e.Graphics.DrawEllipse(planpen, xp1, yp1, diam11, diam11)
                                             End If
@@ -989,6 +1002,7 @@ Partial Public Class Редактор_траншеи_и_скважины
                                                     e.Graphics.DrawEllipse(YgolPlity, xp2, yp2, diam11, diam11)
                                                     Dim brush21 As New Drawing2D.HatchBrush(Drawing2D.HatchStyle.DiagonalCross, Color.Red, Color.White)
                                                     e.Graphics.FillEllipse(brush21, xp2, yp2, diam11, diam11)
+                                                    brush21.Dispose()
                                                     If DataGridView1K.Item(1, i2).Tag = 1 Then
                                                         e.Graphics.DrawEllipse(planpen, xp2, yp2, diam11, diam11)
                                                     End If
@@ -1025,6 +1039,7 @@ Partial Public Class Редактор_траншеи_и_скважины
 
                                                     e.Graphics.DrawEllipse(YgolPlity, xp2, yp2, diam11, diam11)
                                                     e.Graphics.FillEllipse(brush21, xp2, yp2, diam11, diam11)
+                                                    brush21.Dispose()
                                                     If DataGridView1K.Item(1, i2).Tag = 1 Then
                                                         e.Graphics.DrawEllipse(planpen, xp2, yp2, diam11, diam11)
                                                     End If
@@ -1105,6 +1120,7 @@ Partial Public Class Редактор_траншеи_и_скважины
 
                                                     e.Graphics.DrawEllipse(YgolPlity, xp2, yp2, diam11, diam11)
                                                     e.Graphics.FillEllipse(brush21, xp2, yp2, diam11, diam11)
+                                                    brush21.Dispose()
                                                     If DataGridView1K.Item(1, i2).Tag = 1 Then
                                                         e.Graphics.DrawEllipse(planpen, xp2, yp2, diam11, diam11)
                                                     End If
@@ -1192,6 +1208,7 @@ Partial Public Class Редактор_траншеи_и_скважины
 
                                                     e.Graphics.DrawEllipse(YgolPlity, xp2, yp2, diam11, diam11)
                                                     e.Graphics.FillEllipse(brush21, xp2, yp2, diam11, diam11)
+                                                    brush21.Dispose()
                                                     If DataGridView1K.Item(1, i2).Tag = 1 Then
                                                         e.Graphics.DrawEllipse(planpen, xp2, yp2, diam11, diam11)
                                                     End If
@@ -1232,6 +1249,7 @@ Partial Public Class Редактор_траншеи_и_скважины
 
                                                     e.Graphics.DrawEllipse(YgolPlity, xp2, yp2, diam11, diam11)
                                                     e.Graphics.FillEllipse(brush21, xp2, yp2, diam11, diam11)
+                                                    brush21.Dispose()
                                                     If DataGridView1K.Item(1, i2).Tag = 1 Then
                                                         e.Graphics.DrawEllipse(planpen, xp2, yp2, diam11, diam11)
                                                     End If
@@ -1315,6 +1333,7 @@ Partial Public Class Редактор_траншеи_и_скважины
 
                                                     e.Graphics.DrawEllipse(YgolPlity, xp2, yp2, diam11, diam11)
                                                     e.Graphics.FillEllipse(brush21, xp2, yp2, diam11, diam11)
+                                                    brush21.Dispose()
                                                     If DataGridView1K.Item(1, i2).Tag = 1 Then
                                                         e.Graphics.DrawEllipse(planpen, xp2, yp2, diam11, diam11)
                                                     End If
@@ -1353,6 +1372,7 @@ Partial Public Class Редактор_траншеи_и_скважины
 
                                                     e.Graphics.DrawEllipse(YgolPlity, xp2, yp2, diam11, diam11)
                                                     e.Graphics.FillEllipse(brush21, xp2, yp2, diam11, diam11)
+                                                    brush21.Dispose()
                                                     If DataGridView1K.Item(1, i2).Tag = 1 Then
                                                         e.Graphics.DrawEllipse(planpen, xp2, yp2, diam11, diam11)
                                                     End If
@@ -1400,6 +1420,7 @@ Partial Public Class Редактор_траншеи_и_скважины
                                                     e.Graphics.DrawEllipse(YgolPlity, xp2, yp2, diam11, diam11)
                                                     Dim brush21 As New Drawing2D.HatchBrush(Drawing2D.HatchStyle.DiagonalCross, Color.Red, Color.White)
                                                     e.Graphics.FillEllipse(brush21, xp2, yp2, diam11, diam11)
+                                                    brush21.Dispose()
                                                     If DataGridView1K.Item(1, i2).Tag = 1 Then
                                                         e.Graphics.DrawEllipse(planpen, xp2, yp2, diam11, diam11)
                                                     End If
@@ -1431,6 +1452,7 @@ Partial Public Class Редактор_траншеи_и_скважины
 
                                                     e.Graphics.DrawEllipse(YgolPlity, xp2, yp2, diam11, diam11)
                                                     e.Graphics.FillEllipse(brush21, xp2, yp2, diam11, diam11)
+                                                    brush21.Dispose()
                                                     If DataGridView1K.Item(1, i2).Tag = 1 Then
                                                         e.Graphics.DrawEllipse(planpen, xp2, yp2, diam11, diam11)
                                                     End If
@@ -1500,6 +1522,7 @@ Partial Public Class Редактор_траншеи_и_скважины
                                                 e.Graphics.DrawEllipse(YgolPlity, xp1, yp1, diam11, diam11)
                                                 Dim brush21 As New Drawing2D.HatchBrush(Drawing2D.HatchStyle.DiagonalCross, Color.Red, Color.White)
                                                 e.Graphics.FillEllipse(brush21, xp1, yp1, diam11, diam11)
+                                                brush21.Dispose()
                                                 If DataGridView1K.Item(1, i2).Tag = 1 Then
                                                     e.Graphics.DrawEllipse(planpen, xp1, yp1, diam11, diam11)
                                                 End If
@@ -1529,6 +1552,7 @@ Partial Public Class Редактор_траншеи_и_скважины
 
                                                 e.Graphics.DrawEllipse(YgolPlity, xp1, yp1, diam11, diam11)
                                                 e.Graphics.FillEllipse(brush21, xp1, yp1, diam11, diam11)
+                                                brush21.Dispose()
                                                 If DataGridView1K.Item(1, i2).Tag = 1 Then
                                                     e.Graphics.DrawEllipse(planpen, xp1, yp1, diam11, diam11)
                                                 End If
@@ -1611,6 +1635,7 @@ Partial Public Class Редактор_траншеи_и_скважины
 
                                                 e.Graphics.DrawEllipse(YgolPlity, xp1, yp1, diam11, diam11)
                                                 e.Graphics.FillEllipse(brush21, xp1, yp1, diam11, diam11)
+                                                brush21.Dispose()
                                                 If DataGridView1K.Item(1, i2).Tag = 1 Then
                                                     e.Graphics.DrawEllipse(planpen, xp1, yp1, diam11, diam11)
                                                 End If
@@ -1704,6 +1729,7 @@ Partial Public Class Редактор_траншеи_и_скважины
 
                                                 e.Graphics.DrawEllipse(YgolPlity, xp1, yp1, diam11, diam11)
                                                 e.Graphics.FillEllipse(brush21, xp1, yp1, diam11, diam11)
+                                                brush21.Dispose()
                                                 If DataGridView1K.Item(1, i2).Tag = 1 Then
                                                     e.Graphics.DrawEllipse(planpen, xp1, yp1, diam11, diam11)
                                                 End If
@@ -1742,6 +1768,7 @@ Partial Public Class Редактор_траншеи_и_скважины
 
                                                 e.Graphics.DrawEllipse(YgolPlity, xp1, yp1, diam11, diam11)
                                                 e.Graphics.FillEllipse(brush21, xp1, yp1, diam11, diam11)
+                                                brush21.Dispose()
                                                 If DataGridView1K.Item(1, i2).Tag = 1 Then
                                                     e.Graphics.DrawEllipse(planpen, xp1, yp1, diam11, diam11)
                                                 End If
@@ -1832,6 +1859,7 @@ Partial Public Class Редактор_траншеи_и_скважины
 
                                                 e.Graphics.DrawEllipse(YgolPlity, xp1, yp1, diam11, diam11)
                                                 e.Graphics.FillEllipse(brush21, xp1, yp1, diam11, diam11)
+                                                brush21.Dispose()
                                                 If DataGridView1K.Item(1, i2).Tag = 1 Then
                                                     e.Graphics.DrawEllipse(planpen, xp1, yp1, diam11, diam11)
                                                 End If
@@ -1868,6 +1896,7 @@ Partial Public Class Редактор_траншеи_и_скважины
 
                                                 e.Graphics.DrawEllipse(YgolPlity, xp1, yp1, diam11, diam11)
                                                 e.Graphics.FillEllipse(brush21, xp1, yp1, diam11, diam11)
+                                                brush21.Dispose()
                                                 If DataGridView1K.Item(1, i2).Tag = 1 Then
                                                     e.Graphics.DrawEllipse(planpen, xp1, yp1, diam11, diam11)
                                                 End If
@@ -1923,6 +1952,7 @@ Partial Public Class Редактор_траншеи_и_скважины
                                                 e.Graphics.DrawEllipse(YgolPlity, xp1, yp1, diam11, diam11)
                                                 Dim brush21 As New Drawing2D.HatchBrush(Drawing2D.HatchStyle.DiagonalCross, Color.Red, Color.White)
                                                 e.Graphics.FillEllipse(brush21, xp1, yp1, diam11, diam11)
+                                                brush21.Dispose()
                                                 If DataGridView1K.Item(1, i2).Tag = 1 Then
                                                     e.Graphics.DrawEllipse(planpen, xp1, yp1, diam11, diam11)
                                                 End If
@@ -1952,6 +1982,7 @@ Partial Public Class Редактор_траншеи_и_скважины
 
                                                 e.Graphics.DrawEllipse(YgolPlity, xp1, yp1, diam11, diam11)
                                                 e.Graphics.FillEllipse(brush21, xp1, yp1, diam11, diam11)
+                                                brush21.Dispose()
                                                 If DataGridView1K.Item(1, i2).Tag = 1 Then
                                                     e.Graphics.DrawEllipse(planpen, xp1, yp1, diam11, diam11)
                                                 End If
@@ -2007,6 +2038,7 @@ Partial Public Class Редактор_траншеи_и_скважины
 
                             Dim brush21 As New Drawing2D.HatchBrush(Drawing2D.HatchStyle.DiagonalCross, Color.Red, Color.White)
                             e.Graphics.FillEllipse(brush21, xp, yp, diam1, diam1)
+                            brush21.Dispose()
                             If DataGridView1K.Item(1, i).Tag = 1 Then
                                 e.Graphics.DrawEllipse(planpen, xp, yp, diam1, diam1)
                                 e.Graphics.DrawEllipse(planpen2, xp + diam1 / 2 - 1, yp + diam1 - 1, 2, 2)
@@ -2040,6 +2072,7 @@ Partial Public Class Редактор_траншеи_и_скважины
                             xp = x2tm + (x4tq - x2tm) / 2 + DataGridView1K.Item(2, i).Value * tt - diam1 / 2
                             yp = y2tn - DataGridView1K.Item(3, i).Value * tt - Math.Sqrt(3) * diam1 / 2 - diam1
                             e.Graphics.FillEllipse(brush21, xp, yp, diam1, diam1)
+                            brush21.Dispose()
                             If DataGridView1K.Item(1, i).Tag = 1 Then
                                 e.Graphics.DrawEllipse(planpen, xp, yp, diam1, diam1)
                             Else
@@ -2091,6 +2124,7 @@ Partial Public Class Редактор_траншеи_и_скважины
                             yp = y2tn - DataGridView1K.Item(3, i).Value * tt - diam1
 
                             e.Graphics.FillEllipse(brush21, xp, yp, diam1, diam1)
+                            brush21.Dispose()
                             If DataGridView1K.Item(1, i).Tag = 1 Then
                                 e.Graphics.DrawEllipse(planpen, xp, yp, diam1, diam1)
                             Else
@@ -2140,6 +2174,7 @@ Partial Public Class Редактор_траншеи_и_скважины
                             yp = y2tn - DataGridView1K.Item(3, i).Value * tt - diam1
 
                             e.Graphics.FillEllipse(brush21, xp, yp, diam1, diam1)
+                            brush21.Dispose()
                             If DataGridView1K.Item(1, i).Tag = 1 Then
                                 e.Graphics.DrawEllipse(planpen, xp, yp, diam1, diam1)
                             Else
@@ -2211,6 +2246,7 @@ Partial Public Class Редактор_траншеи_и_скважины
                                 If per <> 1000 Then
                                     Dim brush1 As New Drawing2D.HatchBrush(per, Color.Gray, Color.White)
                                     e.Graphics.FillPolygon(brush1, p)
+                                    brush1.Dispose()
                                 End If
                                 If DataGridView1L.Item(1, i).Tag = 1 Then
                                     e.Graphics.DrawPolygon(planpen, p)
@@ -2244,6 +2280,7 @@ Partial Public Class Редактор_траншеи_и_скважины
                                 If per <> 1000 Then
                                     Dim brush1 As New Drawing2D.HatchBrush(per, Color.Gray, Color.White)
                                     e.Graphics.FillPolygon(brush1, p)
+                                    brush1.Dispose()
                                 End If
                                 If DataGridView1L.Item(1, i).Tag = 1 Then
                                     e.Graphics.DrawPolygon(planpen, p)
@@ -2286,6 +2323,7 @@ Partial Public Class Редактор_траншеи_и_скважины
                             If per <> 1000 Then
                                 Dim brush1 As New Drawing2D.HatchBrush(per, Color.Gray, Color.White)
                                 e.Graphics.FillPolygon(brush1, p)
+                                brush1.Dispose()
                             End If
                             If DataGridView1L.Item(1, i).Tag = 1 Then
                                 e.Graphics.DrawPolygon(planpen, p)
@@ -2313,9 +2351,9 @@ Partial Public Class Редактор_траншеи_и_скважины
             End Try
 
             Try
-                ' The widths are compared as text. Equal widths typed differently, such as "1000"
-                ' and "1000.0", count as different, and the planks are then not drawn.
-                If TextBox2.Text = TextBox3.Text Then
+                ' The widths are compared as numbers, so equal widths typed differently, such as
+                ' "1000" and "1000.0", count as equal.
+                If w2 = w1 Then
                     If CheckBox1.Checked = True Then
                         Try
                             'Простейшее раскрепление
@@ -2328,6 +2366,7 @@ Partial Public Class Редактор_траншеи_и_скважины
                             p(3) = New Point(x2tm, y2tn)
                             Dim brush As New Drawing2D.HatchBrush(Drawing2D.HatchStyle.Horizontal, Color.Gray, Color.White)
                             e.Graphics.FillPolygon(brush, p)
+                            brush.Dispose()
                             e.Graphics.DrawPolygon(liniamain, p)
                         Catch ex As Exception
 
@@ -2341,6 +2380,7 @@ Partial Public Class Редактор_траншеи_и_скважины
                             p(3) = New Point(x4tq - 30 * tt, y4tr)
                             Dim brush As New Drawing2D.HatchBrush(Drawing2D.HatchStyle.Horizontal, Color.Gray, Color.White)
                             e.Graphics.FillPolygon(brush, p)
+                            brush.Dispose()
                             e.Graphics.DrawPolygon(liniamain, p)
                         Catch ex As Exception
 
@@ -2377,6 +2417,7 @@ Partial Public Class Редактор_траншеи_и_скважины
                     ' The grid step in input units comes from TextBox1R. A blank or non-numeric
                     ' step throws, and no grid is drawn. 10000 caps both loops.
                     Dim st As Single = TextBox1R.Text
+                    If st > 0 Then
                     For i = st To 10000 Step st
                         Dim pp3 As Single = i * tt
                         ' Vertical lines go out symmetrically from the axis while they stay within
@@ -2398,6 +2439,7 @@ Partial Public Class Редактор_траншеи_и_скважины
                             Exit For
                         End If
                     Next
+                    End If
                 End If
             Catch ex As Exception
             End Try
@@ -2415,11 +2457,12 @@ Partial Public Class Редактор_траншеи_и_скважины
                 e.Graphics.DrawLine(krai2, x1tk - 270 * tt, y2tn, x2tm, y2tn)
                 ' Rotating about the dimension's midpoint centres the vertical text on it. With
                 ' the vertical format and the 180° turn, the text reads from bottom to top.
-                ' ResetTransform afterwards returns the Graphics to the identity transform.
+                ' Restoring the saved state afterwards returns the Graphics to the zoom scale.
+                Dim gsH As Drawing2D.GraphicsState = e.Graphics.Save()
                 e.Graphics.TranslateTransform(x1tk - 250 * tt, y1tl + (y2tn - y1tl) / 2)
                 e.Graphics.RotateTransform(180)
                 e.Graphics.DrawString(TextBox1.Text, myFont1m, myBrush1m, 0, 0, sf3)
-                e.Graphics.ResetTransform()
+                e.Graphics.Restore(gsH)
                 Try
                     Dim a1 As Single = 0
                     ' Layer height dimensions, 150·tt left of the top-left corner. Rows run last
@@ -2441,10 +2484,11 @@ Partial Public Class Редактор_траншеи_и_скважины
                             e.Graphics.DrawLine(penDimLine, x1tk - 150 * tt, yy1, x1tk - 150 * tt, yy2)
                             e.Graphics.DrawLine(krai2, x1tk - 170 * tt, yy1, x2tm - pppp, yy1)
                             e.Graphics.DrawLine(krai2, x1tk - 170 * tt, yy2, x2tm - pppp1, yy2)
+                            Dim gsL As Drawing2D.GraphicsState = e.Graphics.Save()
                             e.Graphics.TranslateTransform(x1tk - 150 * tt, yy1 + (yy2 - yy1) / 2)
                             e.Graphics.RotateTransform(180)
                             e.Graphics.DrawString(DataGridView1.Item(2, i).Value, myFont1m, myBrush1m, 0, 0, sf3)
-                            e.Graphics.ResetTransform()
+                            e.Graphics.Restore(gsL)
                             a1 = a1 + DataGridView1.Item(2, i).Value
                         End If
                     Next
@@ -2536,6 +2580,9 @@ Partial Public Class Редактор_траншеи_и_скважины
 
             Catch ex As Exception
             End Try
+            For Each gdiObj As IDisposable In New IDisposable() {myPen, myPen2, penDimLine, planpen, planpen2, grid, krai, krai2, liniamain, slou, truba, cabel, provodnik, YgolPlity, plita, myFont, myBrush, sf, myFont1m, myBrush1m, sf2, sf3, capToUse, aPath}
+                gdiObj.Dispose()
+            Next
         Catch ex As Exception
         End Try
         ' Reached after every section, since each failure above is caught.
