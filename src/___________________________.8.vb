@@ -21,7 +21,7 @@ Partial Public Class Редактор_траншеи_и_скважины
                     If DataGridView1P.Item(1, i).Tag = 1 Then
                         ' The step text is converted to Double under the current culture for every
                         ' row. A non-numeric step throws on the first selected row, leaving
-                        ' earlier grids shifted, and the empty Catch skips PERERISOVKA.
+                        ' earlier grids shifted, and the Catch reports the error and redraws.
                         DataGridView1P.Item(2, i).Value = CStr(CDbl(DataGridView1P.Item(2, i).Value) - TextBox1R.Text)
 
                     End If
@@ -55,7 +55,8 @@ Partial Public Class Редактор_траншеи_и_скважины
                 If TextBox1R.Focused = False Then TextBox1R.Focus()
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message)
+            PERERISOVKA()
         End Try
 
     End Sub
@@ -107,7 +108,8 @@ Partial Public Class Редактор_траншеи_и_скважины
                 If TextBox1R.Focused = False Then TextBox1R.Focus()
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message)
+            PERERISOVKA()
         End Try
     End Sub
 
@@ -177,9 +179,11 @@ Partial Public Class Редактор_траншеи_и_скважины
                 ' that existed when the mirror started and never copies a copy.
                 Dim kolkk As Integer = DataGridView1T.RowCount - 1
                 ' def_uz_u records the zero-based indices of original T rows already copied, so
-                ' later steps skip them. It holds 101 entries; one more copy throws, and the empty
-                ' Catch ends the mirror with the rows added so far.
+                ' later steps skip them. It holds 101 entries; one more copy throws, and the Catch
+                ' reports the error and ends the mirror with the rows added so far. def_uz_c holds
+                ' the zero-based index of each recorded row's copy.
                 Dim def_uz_u(100) As Integer
+                Dim def_uz_c(100) As Integer
                 Dim kkkk As Integer
                 kkkk = 0
 
@@ -224,7 +228,7 @@ Partial Public Class Редактор_траншеи_и_скважины
                         DataGridView1K.Item(1, DataGridView1K.RowCount - 1).ToolTipText = DataGridView1K.Item(1, kk).ToolTipText
                         DataGridView1K.Item(1, DataGridView1K.RowCount - 1).Value = DataGridView1K.Item(1, kk).Value
 
-                        If DataGridView1K.Item(7, DataGridView1K.RowCount - 1).Value = "" Then
+                        If DataGridView1K.Item(7, kk).Value = "" Then
                             DataGridView1K.Item(2, DataGridView1K.RowCount - 1).Value = CStr(CInt(DataGridView1K.Item(2, kk).Value) * (-1))
                         Else
                             DataGridView1K.Item(2, DataGridView1K.RowCount - 1).Value = DataGridView1K.Item(2, kk).Value
@@ -268,6 +272,7 @@ Partial Public Class Редактор_траншеи_и_скважины
                             DataGridView1K.Item(7, DataGridView1K.RowCount - 1).Value = CStr(DataGridView1T.RowCount)
 
                             def_uz_u(kkkk) = uzel_u
+                            def_uz_c(kkkk) = DataGridView1T.RowCount - 1
                             kkkk = kkkk + 1
 
                             ' inner_u keeps the first copy's index, because adding its partner
@@ -291,7 +296,7 @@ Partial Public Class Редактор_траншеи_и_скважины
                                 DataGridView1T.Item(1, DataGridView1T.RowCount - 1).ToolTipText = DataGridView1T.Item(1, uzel_ev).ToolTipText
                                 DataGridView1T.Item(1, DataGridView1T.RowCount - 1).Value = DataGridView1T.Item(1, uzel_ev).Value
 
-                                If DataGridView1T.Item(8, DataGridView1T.RowCount - 1).Value = "" Then
+                                If DataGridView1T.Item(8, uzel_ev).Value = "" Then
                                     DataGridView1T.Item(2, DataGridView1T.RowCount - 1).Value = CStr(CInt(DataGridView1T.Item(2, uzel_ev).Value) * (-1))
                                 Else
                                     DataGridView1T.Item(2, DataGridView1T.RowCount - 1).Value = DataGridView1T.Item(2, uzel_ev).Value
@@ -306,6 +311,7 @@ Partial Public Class Редактор_траншеи_и_скважины
                                 DataGridView1T.Item(8, inner_u).Value = CStr(DataGridView1T.RowCount)
 
                                 def_uz_u(kkkk) = uzel_ev
+                                def_uz_c(kkkk) = DataGridView1T.RowCount - 1
                                 kkkk = kkkk + 1
 
                             End If
@@ -351,6 +357,7 @@ r665:
                             DataGridView1T.Item(7, DataGridView1T.RowCount - 1).Value = DataGridView1T.Item(7, kk).Value
 
                             def_uz_u(kkkk) = kk
+                            def_uz_c(kkkk) = DataGridView1T.RowCount - 1
                             kkkk = kkkk + 1
 
                             Dim inner_u As Integer = DataGridView1T.RowCount - 1
@@ -364,7 +371,7 @@ r665:
                                 kof66 = 0
                                 For kk9 = 0 To kkkk - 1
                                     If def_uz_u(kk9) = uzel_ev Then
-                                        DataGridView1T.Item(8, inner_u).Value = CStr(uzel_ev + 1)
+                                        DataGridView1T.Item(8, inner_u).Value = CStr(def_uz_c(kk9) + 1)
                                         kof66 = 1
                                         GoTo r875
                                     End If
@@ -378,7 +385,7 @@ r665:
                                     DataGridView1T.Item(1, DataGridView1T.RowCount - 1).ToolTipText = DataGridView1T.Item(1, uzel_ev).ToolTipText
                                     DataGridView1T.Item(1, DataGridView1T.RowCount - 1).Value = DataGridView1T.Item(1, uzel_ev).Value
 
-                                    If DataGridView1T.Item(8, DataGridView1T.RowCount - 1).Value = "" Then
+                                    If DataGridView1T.Item(8, uzel_ev).Value = "" Then
                                         DataGridView1T.Item(2, DataGridView1T.RowCount - 1).Value = CStr(CInt(DataGridView1T.Item(2, uzel_ev).Value) * (-1))
                                     Else
                                         DataGridView1T.Item(2, DataGridView1T.RowCount - 1).Value = DataGridView1T.Item(2, uzel_ev).Value
@@ -393,6 +400,7 @@ r665:
                                     ' Recording the partner keeps this loop from copying it again
                                     ' when it reaches that row.
                                     def_uz_u(kkkk) = uzel_ev
+                                    def_uz_c(kkkk) = DataGridView1T.RowCount - 1
                                     kkkk = kkkk + 1
 
                                     DataGridView1T.Item(8, inner_u).Value = CStr(DataGridView1T.RowCount)
@@ -423,7 +431,9 @@ r875:
 
             End If
         Catch ex As Exception
-
+            kof99 = 0
+            MsgBox(ex.Message)
+            PERERISOVKA()
         End Try
 
         kof99 = 0
