@@ -65,7 +65,7 @@ Partial Public Class Кабельное_освещение_Выронять2
                             ' The vertices keep the direction of the polyline.
                             DXF10_MS = Кабельное_освещение.POLY.Coordinate(perexpSTYLE)  ' Координаты начала 
                             Dim DXF11_MS(2) As Double
-                            DXF11_MS = Кабельное_освещение.POLY.Coordinate((perexpSTYLE) + 1)  ' Координаты конца 
+                            DXF11_MS = Кабельное_освещение.POLY.Coordinate(((perexpSTYLE) + 1) Mod ((UBound(Кабельное_освещение.POLY.Coordinates) + 1) \ 2))  ' Координаты конца 
                             Dim DXF10_MS_2D(2) As Double
                             Dim DXF11_MS_2D(2) As Double
                             ' The 3-element copies give the stored arc ends a Z of 0, whatever
@@ -209,7 +209,7 @@ Partial Public Class Кабельное_освещение_Выронять2
                                             Dim summa_MS = 0.0
                                             For perobh_MS = perblocMAS_MS To kolel_MS - 1
                                                 If massparPOINT_MS(perobh_MS, 0) = 0 Then
-                                                    Dim lenAB = CDbl(massparPOINT_MS(perblocMAS_MS, 4))
+                                                    Dim lenAB = CDbl(massparPOINT_MS(perobh_MS, 4))
                                                     Dim DXF101(2) As Double
                                                     DXF101(0) = DXF10_MS(0)
                                                     DXF101(1) = DXF10_MS(1)
@@ -221,19 +221,23 @@ Partial Public Class Кабельное_освещение_Выронять2
                                                     ' line segments, after that length fell short.
                                                     If summa_MS <> 0 Then
                                                         Try
-                                                            Dim LineStartX = DXF10_MS(0)
-                                                            Dim LineStartY = DXF10_MS(1)
-                                                            Dim LineEndX = DXF11_MS(0)
-                                                            Dim LineEndY = DXF11_MS(1)
+                                                            Dim segA_MS(2) As Double
+                                                            Dim segB_MS(2) As Double
+                                                            segA_MS = massparPOINT_MS(perobh_MS, 1)
+                                                            segB_MS = massparPOINT_MS(perobh_MS, 2)
+                                                            Dim LineStartX = segA_MS(0)
+                                                            Dim LineStartY = segA_MS(1)
+                                                            Dim LineEndX = segB_MS(0)
+                                                            Dim LineEndY = segB_MS(1)
                                                             Dim CircleCenterX = DXF101(0)
                                                             Dim CircleCenterY = DXF101(1)
                                                             Dim CircleRadius = lenOSN2_MS
 
-                                                            ' The circle is centered on the line start itself,
-                                                            ' so this reduces to t = ±CircleRadius / |AB|, and
-                                                            ' only the + root can fall in 0..1. Example: start
-                                                            ' (0,0), end (10,0), radius 3 give t = 0.3 and −0.3,
-                                                            ' so the point is (3,0). A zero-length segment makes
+                                                            ' The circle is centered on the fixture and cut
+                                                            ' with this segment; t runs 0..1 from its start to
+                                                            ' its end. Example: fixture (0,0), segment (2,0) to
+                                                            ' (12,0), radius 3 give t = 0.1 and −0.5, so the
+                                                            ' point is (3,0). A zero-length segment makes
                                                             ' t NaN; both range checks fail and no point is set.
                                                             Dim x11 = (((CircleCenterX - LineStartX) * (LineEndX - LineStartX) + (CircleCenterY - LineStartY) * (LineEndY - LineStartY)) + Math.Sqrt((CircleRadius) * (CircleRadius) * ((LineEndX - LineStartX) * (LineEndX - LineStartX) + (LineEndY - LineStartY) * (LineEndY - LineStartY)) - ((LineEndX - LineStartX) * (CircleCenterY - LineStartY) - (CircleCenterX - LineStartX) * (LineEndY - LineStartY)) ^ 2)) / ((LineEndX - LineStartX) * (LineEndX - LineStartX) + (LineEndY - LineStartY) * (LineEndY - LineStartY))
                                                             Dim x12 = (((CircleCenterX - LineStartX) * (LineEndX - LineStartX) + (CircleCenterY - LineStartY) * (LineEndY - LineStartY)) - Math.Sqrt((CircleRadius) * (CircleRadius) * ((LineEndX - LineStartX) * (LineEndX - LineStartX) + (LineEndY - LineStartY) * (LineEndY - LineStartY)) - ((LineEndX - LineStartX) * (CircleCenterY - LineStartY) - (CircleCenterX - LineStartX) * (LineEndY - LineStartY)) ^ 2)) / ((LineEndX - LineStartX) * (LineEndX - LineStartX) + (LineEndY - LineStartY) * (LineEndY - LineStartY))
@@ -408,7 +412,7 @@ Partial Public Class Кабельное_освещение_Выронять2
                                                 ' with summa_MS still 0.
                                                 For perobh_MS = perblocMAS_MS To kolel_MS - 1
                                                     If massparPOINT_MS(perobh_MS, 0) = 0 Then
-                                                        Dim lenAB = CDbl(massparPOINT_MS(perblocMAS_MS, 4))
+                                                        Dim lenAB = CDbl(massparPOINT_MS(perobh_MS, 4))
                                                         Dim DXF101(2) As Double
                                                         DXF101(0) = DXF10_MS(0)
                                                         DXF101(1) = DXF10_MS(1)
@@ -416,10 +420,14 @@ Partial Public Class Кабельное_освещение_Выронять2
                                                         Dim MasOB(2) As Double
                                                         If summa_MS <> 0 Then
                                                             Try
-                                                                Dim LineStartX = DXF10_MS(0)
-                                                                Dim LineStartY = DXF10_MS(1)
-                                                                Dim LineEndX = DXF11_MS(0)
-                                                                Dim LineEndY = DXF11_MS(1)
+                                                                Dim segA_MS(2) As Double
+                                                                Dim segB_MS(2) As Double
+                                                                segA_MS = massparPOINT_MS(perobh_MS, 1)
+                                                                segB_MS = massparPOINT_MS(perobh_MS, 2)
+                                                                Dim LineStartX = segA_MS(0)
+                                                                Dim LineStartY = segA_MS(1)
+                                                                Dim LineEndX = segB_MS(0)
+                                                                Dim LineEndY = segB_MS(1)
                                                                 Dim CircleCenterX = DXF101(0)
                                                                 Dim CircleCenterY = DXF101(1)
                                                                 Dim CircleRadius = lenOSN2_MS
@@ -568,7 +576,7 @@ Partial Public Class Кабельное_освещение_Выронять2
                         Dim DXF10_MS(2) As Double
                         DXF10_MS = Кабельное_освещение.POLY.Coordinate(perexpSTYLE_MS)  ' Координаты начала 
                         Dim DXF11_MS(2) As Double
-                        DXF11_MS = Кабельное_освещение.POLY.Coordinate((perexpSTYLE_MS) + 1)  ' Координаты конца 
+                        DXF11_MS = Кабельное_освещение.POLY.Coordinate(((perexpSTYLE_MS) + 1) Mod ((UBound(Кабельное_освещение.POLY.Coordinates) + 1) \ 2))  ' Координаты конца 
                         Dim DXF10_MS_2D(2) As Double
                         Dim DXF11_MS_2D(2) As Double
                         DXF10_MS_2D(0) = DXF10_MS(0)
@@ -635,7 +643,7 @@ Partial Public Class Кабельное_освещение_Выронять2
                                             Dim summa_MS = 0.0
                                             For perobh_MS = perblocMAS_MS To kolel_MS - 1
                                                 If massparPOINT_MS(perobh_MS, 0) = 0 Then
-                                                    Dim lenAB = CDbl(massparPOINT_MS(perblocMAS_MS, 4))
+                                                    Dim lenAB = CDbl(massparPOINT_MS(perobh_MS, 4))
                                                     Dim DXF101(2) As Double
                                                     DXF101(0) = DXF10_MS(0)
                                                     DXF101(1) = DXF10_MS(1)
@@ -643,10 +651,14 @@ Partial Public Class Кабельное_освещение_Выронять2
                                                     Dim MasOB(2) As Double
                                                     If summa_MS <> 0 Then
                                                         Try
-                                                            Dim LineStartX = DXF10_MS(0)
-                                                            Dim LineStartY = DXF10_MS(1)
-                                                            Dim LineEndX = DXF11_MS(0)
-                                                            Dim LineEndY = DXF11_MS(1)
+                                                            Dim segA_MS(2) As Double
+                                                            Dim segB_MS(2) As Double
+                                                            segA_MS = massparPOINT_MS(perobh_MS, 1)
+                                                            segB_MS = massparPOINT_MS(perobh_MS, 2)
+                                                            Dim LineStartX = segA_MS(0)
+                                                            Dim LineStartY = segA_MS(1)
+                                                            Dim LineEndX = segB_MS(0)
+                                                            Dim LineEndY = segB_MS(1)
                                                             Dim CircleCenterX = DXF101(0)
                                                             Dim CircleCenterY = DXF101(1)
                                                             Dim CircleRadius = lenOSN2_MS
@@ -778,7 +790,7 @@ Partial Public Class Кабельное_освещение_Выронять2
                                                 Dim summa_MS = 0.0
                                                 For perobh_MS = perblocMAS_MS To kolel_MS - 1
                                                     If massparPOINT_MS(perobh_MS, 0) = 0 Then
-                                                        Dim lenAB = CDbl(massparPOINT_MS(perblocMAS_MS, 4))
+                                                        Dim lenAB = CDbl(massparPOINT_MS(perobh_MS, 4))
                                                         Dim DXF101(2) As Double
                                                         DXF101(0) = DXF10_MS(0)
                                                         DXF101(1) = DXF10_MS(1)
@@ -786,10 +798,14 @@ Partial Public Class Кабельное_освещение_Выронять2
                                                         Dim MasOB(2) As Double
                                                         If summa_MS <> 0 Then
                                                             Try
-                                                                Dim LineStartX = DXF10_MS(0)
-                                                                Dim LineStartY = DXF10_MS(1)
-                                                                Dim LineEndX = DXF11_MS(0)
-                                                                Dim LineEndY = DXF11_MS(1)
+                                                                Dim segA_MS(2) As Double
+                                                                Dim segB_MS(2) As Double
+                                                                segA_MS = massparPOINT_MS(perobh_MS, 1)
+                                                                segB_MS = massparPOINT_MS(perobh_MS, 2)
+                                                                Dim LineStartX = segA_MS(0)
+                                                                Dim LineStartY = segA_MS(1)
+                                                                Dim LineEndX = segB_MS(0)
+                                                                Dim LineEndY = segB_MS(1)
                                                                 Dim CircleCenterX = DXF101(0)
                                                                 Dim CircleCenterY = DXF101(1)
                                                                 Dim CircleRadius = lenOSN2_MS
