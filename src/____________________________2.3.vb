@@ -44,8 +44,10 @@ Partial Public Class Кабельное_освещение_Выронять2
             Dim mas(1000, 5) '0-тип, 1-точка1, 2-точка2,3-радиус, 4-длинна , 5-Центр кривой
             Dim i As Integer = 0
             Do
+                Dim rpoly As Object = Nothing
+                i = 0
                 Try
-                    Dim rpoly As Object = Кабельное_освещение.POLY.Explode
+                    rpoly = Кабельное_освещение.POLY.Explode
                     ' Reading the pieces from last to first stores them in reverse route order.
                     ' Walking mas forward from a segment therefore heads toward the polyline's
                     ' start, which is the direction the poles are moved. Pieces that are neither
@@ -95,6 +97,17 @@ Partial Public Class Кабельное_освещение_Выронять2
                     ' the loop again with it.
                     Exit Do
                 Catch ex As Exception
+                    Try
+                        If rpoly IsNot Nothing Then
+                            For I1 = rpoly.length - 1 To 0 Step -1
+                                Try
+                                    rpoly.item(I1).Delete()
+                                Catch
+                                End Try
+                            Next
+                        End If
+                    Catch
+                    End Try
                     ' Also reached when no stored polyline can be exploded, or when it has more
                     ' segments than mas holds.
                     Dim zerot(2) As Double
@@ -231,7 +244,7 @@ Partial Public Class Кабельное_освещение_Выронять2
                                                     Dim Radius As Double = mas(imas, 4)
                                                     Dim point11(2) As Double
                                                     point11(0) = point1(0)
-                                                    point11(1) = point1(0)
+                                                    point11(1) = point1(1)
 
 
                                                     Dim vs As Integer = 0
@@ -260,11 +273,11 @@ Partial Public Class Кабельное_освещение_Выронять2
 
                                                         Try
 
-                                                            Dim x0 As Double = point1(0)
-                                                            Dim y0 As Double = point1(1)
+                                                            Dim x0 As Double = mas(imas1, 1)(0)
+                                                            Dim y0 As Double = mas(imas1, 1)(1)
 
-                                                            Dim x1 As Double = point2(0)
-                                                            Dim y1 As Double = point2(1)
+                                                            Dim x1 As Double = mas(imas1, 2)(0)
+                                                            Dim y1 As Double = mas(imas1, 2)(1)
 
                                                             Dim xA As Double = point11(0)
                                                             Dim yA As Double = point11(1)
@@ -272,9 +285,9 @@ Partial Public Class Кабельное_освещение_Выронять2
                                                             Dim xi, yi, xi1, yi1 As Double
 
 
-                                                            ' Circle–line intersection with D = point2 − point1
-                                                            ' and A = point11. The formula t = ((A − point1)·D ±
-                                                            ' √(rvector²·|D|² − (D × (A − point1))²)) / |D|²
+                                                            ' Circle–line intersection with P = (x0, y0), D = (x1, y1) − P
+                                                            ' and A = point11. The formula t = ((A − P)·D ±
+                                                            ' √(rvector²·|D|² − (D × (A − P))²)) / |D|²
                                                             ' gives the points at distance rvector from A as
                                                             ' fractions of the segment. A negative root term
                                                             ' makes Math.Sqrt return NaN, so both tests below
@@ -456,14 +469,14 @@ Partial Public Class Кабельное_освещение_Выронять2
                                                         Dim Radius As Double = mas(imas, 4)
                                                         Dim point11(2) As Double
                                                         point11(0) = point1(0)
-                                                        point11(1) = point1(0)
+                                                        point11(1) = point1(1)
 
 
                                                         Dim vs As Integer = 0
 
                                                         Dim pmove33(2) As Double
 
-                                                        If ostatok = 0 Then
+                                                        If imas2 = imas Then
                                                             ostatok = ostatok + Radius
                                                             While ostatok > rvector - 0.001
                                                                 ostatok = ostatok - rvector
@@ -476,11 +489,11 @@ Partial Public Class Кабельное_освещение_Выронять2
 
                                                             Try
 
-                                                                Dim x0 As Double = point1(0)
-                                                                Dim y0 As Double = point1(1)
+                                                                Dim x0 As Double = mas(imas2, 1)(0)
+                                                                Dim y0 As Double = mas(imas2, 1)(1)
 
-                                                                Dim x1 As Double = point2(0)
-                                                                Dim y1 As Double = point2(1)
+                                                                Dim x1 As Double = mas(imas2, 2)(0)
+                                                                Dim y1 As Double = mas(imas2, 2)(1)
 
                                                                 Dim xA As Double = point11(0)
                                                                 Dim yA As Double = point11(1)
@@ -724,7 +737,7 @@ Partial Public Class Кабельное_освещение_Выронять2
                                                     Dim Radius As Double = mas(imas, 4)
                                                     Dim point11(2) As Double
                                                     point11(0) = point1(0)
-                                                    point11(1) = point1(0)
+                                                    point11(1) = point1(1)
 
 
                                                     Dim vs As Integer = 0
@@ -744,11 +757,11 @@ Partial Public Class Кабельное_освещение_Выронять2
 
                                                         Try
 
-                                                            Dim x0 As Double = point1(0)
-                                                            Dim y0 As Double = point1(1)
+                                                            Dim x0 As Double = mas(imas1, 1)(0)
+                                                            Dim y0 As Double = mas(imas1, 1)(1)
 
-                                                            Dim x1 As Double = point2(0)
-                                                            Dim y1 As Double = point2(1)
+                                                            Dim x1 As Double = mas(imas1, 2)(0)
+                                                            Dim y1 As Double = mas(imas1, 2)(1)
 
                                                             Dim xA As Double = point11(0)
                                                             Dim yA As Double = point11(1)
@@ -900,14 +913,14 @@ Partial Public Class Кабельное_освещение_Выронять2
                                                         Dim Radius As Double = mas(imas, 4)
                                                         Dim point11(2) As Double
                                                         point11(0) = point1(0)
-                                                        point11(1) = point1(0)
+                                                        point11(1) = point1(1)
 
 
                                                         Dim vs As Integer = 0
 
                                                         Dim pmove33(2) As Double
 
-                                                        If ostatok = 0 Then
+                                                        If imas2 = imas Then
                                                             ostatok = ostatok + Radius
                                                             While ostatok > rvector - 0.001
                                                                 ostatok = ostatok - rvector
@@ -920,11 +933,11 @@ Partial Public Class Кабельное_освещение_Выронять2
 
                                                             Try
 
-                                                                Dim x0 As Double = point1(0)
-                                                                Dim y0 As Double = point1(1)
+                                                                Dim x0 As Double = mas(imas2, 1)(0)
+                                                                Dim y0 As Double = mas(imas2, 1)(1)
 
-                                                                Dim x1 As Double = point2(0)
-                                                                Dim y1 As Double = point2(1)
+                                                                Dim x1 As Double = mas(imas2, 2)(0)
+                                                                Dim y1 As Double = mas(imas2, 2)(1)
 
                                                                 Dim xA As Double = point11(0)
                                                                 Dim yA As Double = point11(1)
