@@ -175,6 +175,7 @@ Partial Public Class Кабель_редактор11
 
                                     Dim z As Integer = 0
                                     Dim Ex_Polyline As Object = Pline.Explode()
+                                    Try
                                     For d As Object = 0 To Ex_Polyline.length - 1
                                         If Ex_Polyline(d).ObjectName = "AcDbLine" Then
                                             rows(z, 0) = 0
@@ -191,11 +192,12 @@ Partial Public Class Кабель_редактор11
                                             ' An AutoCAD arc entity always runs counterclockwise,
                                             ' so its own start and end can be swapped relative to
                                             ' the polyline. Endpoints are taken from polyline
-                                            ' vertices d and d+1 instead. This relies on exploded
+                                            ' vertices d and d+1 instead, wrapping to vertex 0 for
+                                            ' the closing segment of a closed polyline. This relies on exploded
                                             ' entity d being the segment between those two
                                             ' vertices, which is why d and not z is used.
                                             rows(z, 2) = Pline.Coordinate(d)
-                                            rows(z, 3) = Pline.Coordinate(d + 1)
+                                            rows(z, 3) = Pline.Coordinate(If(Pline.Closed, (d + 1) Mod Ex_Polyline.length, d + 1))
                                             rows(z, 4) = Ex_Polyline(d).Center
                                             rows(z, 5) = Ex_Polyline(d).Radius
                                             z += 1
@@ -205,6 +207,17 @@ Partial Public Class Кабель_редактор11
                                         ' it was.
                                         Ex_Polyline(d).Delete()
                                     Next
+                                    Catch
+                                        ' If reading stops early, the remaining pieces are removed
+                                        ' as well before the polyline is abandoned.
+                                        For Each piece As Object In Ex_Polyline
+                                            Try
+                                                piece.Delete()
+                                            Catch
+                                            End Try
+                                        Next
+                                        Throw
+                                    End Try
 
                                     For k As Integer = 0 To z - 1
                                         If rows(k, 0) = 0 Then
@@ -338,8 +351,10 @@ Partial Public Class Кабель_редактор11
 
 
                                             DataGridView1(DISTANCE, DataGridView1.RowCount - 1).ToolTipText = "Показать на трассе!"
-                                            DataGridView1(5, DataGridView1.RowCount - 1).Value = Format(start_point(0), "0.0000") + "; " + Format(start_point(1), "0.0000")
-                                            DataGridView1(5, DataGridView1.RowCount - 1).ToolTipText = Format(end_point(0), "0.0000") + "; " + Format(end_point(1), "0.0000")
+                                            DataGridView1(5, DataGridView1.RowCount - 1).Value = Format(start_point3(0), "0.0000") + "; " + Format(start_point3(1), "0.0000")
+                                            DataGridView1(5, DataGridView1.RowCount - 1).ToolTipText = Format(end_point3(0), "0.0000") + "; " + Format(end_point3(1), "0.0000")
+                                            start_point(0) = start_point3(0)
+                                            start_point(1) = start_point3(1)
 
                                             Dim on_add_line As Integer = 0
                                             Try
@@ -369,10 +384,10 @@ Partial Public Class Кабель_редактор11
 
                                                             Dim plus_length_arc As Double = 0
                                                             Try
-                                                                Dim start_point_length As Double = Math.Sqrt(Math.Abs(start_point3(0) - start_point6(0)) * Math.Abs(start_point3(0) - start_point6(0)) + Math.Abs(start_point3(1) - start_point6(1)) * Math.Abs(start_point3(1) - start_point6(1)))
+                                                                Dim start_point_length As Double = Math.Sqrt(Math.Abs(start_point(0) - start_point6(0)) * Math.Abs(start_point(0) - start_point6(0)) + Math.Abs(start_point(1) - start_point6(1)) * Math.Abs(start_point(1) - start_point6(1)))
                                                                 Dim Arc_Radius As Double = rows(k, 5)
                                                                 ' This is the central angle, in degrees, of the
-                                                                ' chord from the arc start to the pipe start:
+                                                                ' chord from the current start on the arc to the pipe start:
                                                                 ' 2·asin(c/2R), written as 360·asin(c/2R)/π. With R
                                                                 ' = 10 and c = 10, asin(0.5) = π/6, so the angle is
                                                                 ' 60°.
@@ -553,10 +568,16 @@ Partial Public Class Кабель_редактор11
                                     Next
                                 End If
                                 sumLen = 0
+                                first = i + 1
+                                last = i
                             Else
 
                                 If i = DataGridView1.RowCount - 1 Then
                                     last = DataGridView1.RowCount - 1
+                                    sumLen += dblSum
+                                    If DataGridView1(4, i - 1).Value = "--//--" Then
+                                        first = i
+                                    End If
                                     If sumLen <= lowerLimit Then
 
                                         For j As Integer = first To last
