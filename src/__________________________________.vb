@@ -167,6 +167,7 @@ Partial Class Кабельное_освещение_Редактор_опоры
 
             End Try
 
+            Dim failed As Boolean = False
             ' Every row checked in column 0 is updated, not only the current one.
             For i As Integer = 0 To DataGridView3.RowCount - 1 Step 1
                 If DataGridView3.Item(0, i).Value = True Then
@@ -340,6 +341,7 @@ Partial Class Кабельное_освещение_Редактор_опоры
                                         ' uniform scale words(5) and rotation 0. If words(5) is
                                         ' empty, CDbl throws before anything is inserted.
                                         Dim Auto1 = Кабельное_освещение.Activdoc.ModelSpace.InsertBlock(pt, words(0), CDbl(words(5)), CDbl(words(5)), CDbl(words(5)), 0)
+                                        Try
                                         Auto1.Layer = "Кабельное освещение"
 
                                         Dim DynProps = Auto1.GetDynamicBlockProperties
@@ -473,6 +475,11 @@ Partial Class Кабельное_освещение_Редактор_опоры
                                         ' The old block is deleted last, after the new one holds
                                         ' its attributes and XML.
                                         Auto.Delete()
+                                        Catch ex As Exception
+                                            Auto1.Delete()
+                                            Кабельное_освещение.DataGridView100.Item(1, tr1).Value = Auto.Handle
+                                            Throw
+                                        End Try
                                     End If
 
 
@@ -480,20 +487,24 @@ Partial Class Кабельное_освещение_Редактор_опоры
 
 
                             Catch ex As Exception
-
+                                failed = True
                             End Try
 
                         Catch ex As Exception
-
+                            failed = True
                         End Try
                     Catch ex As Exception
-
+                        failed = True
                     End Try
 
                 End If
             Next
 
             Кабельное_освещение.AcadApp.Update()
+            If failed Then
+                MsgBox("Не все выбранные опоры обновлены!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                GoTo ext
+            End If
             Try
                 ' Random.Next with equal bounds returns that bound, so the toast lasts 2000 and is
                 ' 100 high.
