@@ -17,7 +17,7 @@ Partial Public Class Редактор_траншеи_и_скважины
                 End If
             End If
 
-            If e.ColumnIndex = 5 Then
+            If e.ColumnIndex = 5 And e.RowIndex >= 0 Then
                 Dim msg As String = "Вы уверены, что хотите УДАЛИТЬ плиту???"
                 Dim style As MsgBoxStyle = MsgBoxStyle.YesNoCancel
                 Dim title As String = "Сообщение"
