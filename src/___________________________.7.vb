@@ -23,6 +23,7 @@ Partial Public Class Редактор_траншеи_и_скважины
                     Exit Sub
                 Else
                     DataGridView1L.Rows.RemoveAt(e.RowIndex)
+                    If e.RowIndex < POZ Then POZ -= 1
                     ' Renumbers column 0 from 1 so the numbers stay gap-free, e.g. deleting row 2
                     ' of 4 leaves 1, 2, 3.
                     For g = 0 To DataGridView1L.RowCount - 1
