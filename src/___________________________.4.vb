@@ -456,7 +456,7 @@ mb:
                     SendKeys.Send("{F4}")
                 End If
             End If
-            If e.ColumnIndex = 5 Then
+            If e.ColumnIndex = 5 And e.RowIndex >= 0 Then
                 Dim Text = "Вы уверены, что хотите УДАЛИТЬ трубу???"
                 Dim Caption = "Сообщение"
                 Dim Buttons = MsgBoxStyle.YesNoCancel
