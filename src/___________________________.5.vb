@@ -166,7 +166,7 @@ Partial Public Class Редактор_траншеи_и_скважины
                 End If
             End If
 
-            If e.ColumnIndex = 5 Then
+            If e.ColumnIndex = 5 And e.RowIndex >= 0 Then
                 Dim TEXT As String = "Вы уверены, что хотите УДАЛИТЬ кабель???"
                 Dim STYLE As MsgBoxStyle = vbYesNoCancel
                 Dim TITLE As String = "Сообщение"
