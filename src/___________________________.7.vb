@@ -14,7 +14,7 @@ Partial Public Class Редактор_траншеи_и_скважины
     ''' </summary>
     Private Sub DataGridView1l_CellClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1L.CellClick
         Try
-            If e.ColumnIndex = 5 Then
+            If e.ColumnIndex = 5 And e.RowIndex >= 0 Then
                 Dim i As String : Dim z As MsgBoxStyle : Dim a As String : ' переменные
                 i = "Вы уверены, что хотите УДАЛИТЬ позицию???" : z = MsgBoxStyle.YesNoCancel : a = "Сообщение"
                 Dim responce As MsgBoxResult = MsgBox(i, z + MsgBoxStyle.Question + TopMostMsg, a)
@@ -411,7 +411,8 @@ Partial Public Class Редактор_траншеи_и_скважины
                 If Not TextBox1R.Focused Then TextBox1R.Focus()
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message)
+            PERERISOVKA()
         End Try
     End Sub
 
@@ -424,8 +425,8 @@ Partial Public Class Редактор_траншеи_и_скважины
                 If TextBox1R.Text = "0" Or TextBox1R.Text = "" Then TextBox1R.Text = "100"
                 For g = 0 To DataGridView1P.RowCount - 1
                     If DataGridView1P.Item(1, g).Tag = 1 Then
-                        ' A non-numeric step or cell makes CDbl throw; the outer Catch ends the
-                        ' pass, and rows already shifted keep their new values.
+                        ' A non-numeric step or cell makes CDbl throw; the outer Catch reports it
+                        ' and redraws, and rows already shifted keep their new values.
                         DataGridView1P.Item(3, g).Value = CStr(CDbl(DataGridView1P.Item(3, g).Value) - CDbl(TextBox1R.Text))
                         ' E.g. 50 minus 100 gives -50, stored as "0", with one toast for each
                         ' clamped row.
@@ -490,7 +491,8 @@ Partial Public Class Редактор_траншеи_и_скважины
                 If Not TextBox1R.Focused Then TextBox1R.Focus()
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message)
+            PERERISOVKA()
         End Try
     End Sub
 End Class
