@@ -110,8 +110,8 @@ Public Class Кабельное_освещение_Выровнять
                 GoTo KONEC
             End Try
 
-            ' Only an empty box and the literal text 0 are rejected here.
-            If Me.TextBox1.Text = "" Or Me.TextBox1.Text = "0" Then
+            ' An empty box and any text that reads as zero are rejected here.
+            If Me.TextBox1.Text = "" Or Me.TextBox1.Text = "0" OrElse CDbl(Me.TextBox1.Text) = 0 Then
                 MsgBox("Установите корректно расстояние между точками!!!", vbCritical + vbOKOnly + vbSystemModal, "Ошибка")
                 GoTo KONEC
             End If
@@ -146,11 +146,13 @@ Public Class Кабельное_освещение_Выровнять
             ' successful explode.
             Do
                 STOYKA = 2
+                SchetK = 0
+                Dim explode As Object = Nothing
                 Try
 
                     ' Explode returns new line and arc objects and leaves the polyline in place.
                     ' The loop below deletes those copies so the drawing is unchanged.
-                    Dim explode = Кабельное_освещение.POLY.Explode  'разъединяем полилинию на линии и дуги и ЗАПИСЫВАЕМ В МАССИВ, вносим в масив
+                    explode = Кабельное_освещение.POLY.Explode  'разъединяем полилинию на линии и дуги и ЗАПИСЫВАЕМ В МАССИВ, вносим в масив
                     For i = 0 To explode.length - 1
                         If explode(i).ObjectName = "AcDbLine" Then 'линия
                             'получим координаты линии
@@ -199,6 +201,14 @@ Public Class Кабельное_освещение_Выровнять
 
                     Exit Do
                 Catch ex As Exception
+                    If explode IsNot Nothing Then
+                        For i = explode.length - 1 To 0 Step -1
+                            Try
+                                explode(i).Delete()
+                            Catch ex2 As Exception
+                            End Try
+                        Next
+                    End If
                     Кабель_основная.FunActiv()
                     Dim objPolyline As New Object 'получаемый объект
                     Try
@@ -514,10 +524,10 @@ Public Class Кабельное_освещение_Выровнять
                                 Q2 = i 'номер участка последней точки
                                 masPOLY(i, 3) = CoordinatePostKON(0)
                                 masPOLY(i, 4) = CoordinatePostKON(1)
-                                ' The end segment is cut to stop at the end point, with length L1
-                                ' measured from the copied segment start. When L2 is 0 the point
+                                ' The end segment is cut to stop at the end point, with its length
+                                ' measured from the segment's current start. When L2 is 0 the point
                                 ' sits on the segment end and the stored length is kept.
-                                If L2 <> 0 Then masPOLY(i, 5) = L1
+                                If L2 <> 0 Then masPOLY(i, 5) = Math.Sqrt((CoordinatePostKON(0) - masPOLY(i, 1)) ^ 2 + (CoordinatePostKON(1) - masPOLY(i, 2)) ^ 2)
                                 NOM2Ok = 1
                             End If
                         Else 'дуга
@@ -806,6 +816,8 @@ ESL:
                         elemSchet = elemSchet + 1
                     End If
                 Catch ex As Exception
+                    MsgBox("Ошибка расчёта координат точек!!!", vbCritical + vbOKOnly + vbSystemModal, "Ошибка")
+                    GoTo KONEC
                 End Try
 
                 'перемещаем последнюю точку
@@ -1016,9 +1028,10 @@ ESL:
                 'Перенумеровываем точки после вставки
                 Try
                     ' Each number is prefix & counter & suffix. The counter grows by the step in
-                    ' ToolStripTextBox5 and is reset to 1 afterwards. Example: prefix "Т", start
+                    ' ToolStripTextBox5 and is restored to its start value afterwards. Example: prefix "Т", start
                     ' 1, step 2 gives Т1, Т3, Т5. Attribute 0 of each block gets the same text,
                     ' and an error on any row stops numbering the rows after it.
+                    Dim startNom As String = Кабельное_освещение.ToolStripTextBox3.Text
                     For i As Integer = 0 To Кабельное_освещение.DataGridView2.RowCount - 1
                         Кабельное_освещение.DataGridView2.Item(1, i).Value = CStr(Кабельное_освещение.ToolStripTextBox2.Text & Кабельное_освещение.ToolStripTextBox3.Text & Кабельное_освещение.ToolStripTextBox4.Text)
 
@@ -1030,7 +1043,7 @@ ESL:
                         'значение новое для точки на грид
                         Кабельное_освещение.ToolStripTextBox3.Text = CInt(Кабельное_освещение.ToolStripTextBox3.Text) + CInt(Кабельное_освещение.ToolStripTextBox5.Text)
                     Next
-                    Кабельное_освещение.ToolStripTextBox3.Text = "1"
+                    Кабельное_освещение.ToolStripTextBox3.Text = startNom
                 Catch ex As Exception
                 End Try
                 'Обновляем выбор точек после вставки
