@@ -45,6 +45,7 @@ Partial Public Class Расстановка_размеров
         ' as 32-bit integers. The Rectangle is read from that offset, which is 16 bytes in a
         ' 64-bit process.
         Dim wp As Rectangle = Marshal.PtrToStructure(New IntPtr(m.LParam.ToInt64() + 2 * IntPtr.Size), GetType(Rectangle))
+        scr = Screen.FromRectangle(wp).WorkingArea
         'при значении формы равном координате начала или конца рабочей области длча монитора формы и фигуры форм будут равны
         'и программное изменеие координат произведено не будет
         If Not wp.X > scr.Left + DISTANCE Then Marshal.WriteInt32(m.LParam, 2 * IntPtr.Size, scr.Left)
