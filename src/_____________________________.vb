@@ -179,7 +179,7 @@ Public Class Кабельное_освещение_Выровнять
                             ' explode item i being polyline segment i.
                             CoordinateStartCoordinate = Кабельное_освещение.POLY.Coordinate(i)
                             Dim CoordinateEndCoordinate(2) As Double
-                            CoordinateEndCoordinate = Кабельное_освещение.POLY.Coordinate(i + 1)
+                            CoordinateEndCoordinate = Кабельное_освещение.POLY.Coordinate((i + 1) Mod ((UBound(Кабельное_освещение.POLY.Coordinates) + 1) \ 2))
                             masIZNACH(SchetK, 1) = CoordinateStartCoordinate(0) 'координаты точки НАЧАЛА
                             masIZNACH(SchetK, 2) = CoordinateStartCoordinate(1) 'координаты точки НАЧАЛА
                             masIZNACH(SchetK, 3) = CoordinateEndCoordinate(0) 'координаты точки КОНЦА
