@@ -68,7 +68,7 @@ Partial Public Class Кабельное_освещение_Выронять2
                             ' copied, so Z of the stored points is 0.
                             startco = Кабельное_освещение.POLY.Coordinate(I1)
                             Dim endco(2) As Double
-                            endco = Кабельное_освещение.POLY.Coordinate(I1 + 1)
+                            endco = Кабельное_освещение.POLY.Coordinate((I1 + 1) Mod ((UBound(Кабельное_освещение.POLY.Coordinates) + 1) \ 2))
                             Dim startpoi(2) As Double
                             Dim endpoi(2) As Double
 
@@ -659,7 +659,7 @@ Partial Public Class Кабельное_освещение_Выронять2
                         Dim startco(2) As Double
                         startco = Кабельное_освещение.POLY.Coordinate(I1)
                         Dim endco(2) As Double
-                        endco = Кабельное_освещение.POLY.Coordinate(I1 + 1)
+                        endco = Кабельное_освещение.POLY.Coordinate((I1 + 1) Mod ((UBound(Кабельное_освещение.POLY.Coordinates) + 1) \ 2))
                         Dim startpoi(2) As Double
                         Dim endpoi(2) As Double
 
