@@ -144,7 +144,7 @@ Partial Public Class Расстановка_размеров
                         ' can be swapped against the polyline direction. This relies on exploded
                         ' item i being segment i of the polyline.
                         Mas(npolyl, 2) = b.Coordinate(i)
-                        Mas(npolyl, 3) = b.Coordinate(i + 1)
+                        Mas(npolyl, 3) = b.Coordinate((i + 1) Mod ((UBound(b.Coordinates) + 1) \ 2))
                         Mas(npolyl, 4) = blkrefObj(i).Center
                         Mas(npolyl, 5) = blkrefObj(i).Radius
                         npolyl = npolyl + 1
@@ -462,7 +462,7 @@ Partial Public Class Расстановка_размеров
                         Mas(npolyl, 0) = 1
                         Mas(npolyl, 1) = blkrefObj(i).ArcLength
                         Mas(npolyl, 2) = b.Coordinate(i)
-                        Mas(npolyl, 3) = b.Coordinate(i + 1)
+                        Mas(npolyl, 3) = b.Coordinate((i + 1) Mod ((UBound(b.Coordinates) + 1) \ 2))
                         Mas(npolyl, 4) = blkrefObj(i).Center
                         Mas(npolyl, 5) = blkrefObj(i).Radius
                         npolyl = npolyl + 1
