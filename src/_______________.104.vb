@@ -122,7 +122,7 @@ Partial Public Class Экспресс_панель
                     ' to vertex i+1. An arc entity's start and end always run
                     ' counterclockwise, which can be opposite to the polyline's direction.
                     baz(ln, 2) = ss.Coordinate(i)
-                    baz(ln, 3) = ss.Coordinate(i + 1)
+                    baz(ln, 3) = ss.Coordinate((i + 1) Mod ((UBound(ss.Coordinates) + 1) \ 2))
                     baz(ln, 4) = expl(i).Center
                     baz(ln, 5) = expl(i).Radius
                     ln = ln + 1
