@@ -120,7 +120,7 @@ Partial Public Class Экспресс_панель
                         ' Arc ends come from polyline vertices i and i+1. This relies on Explode
                         ' returning pieces in vertex order, so piece i is segment i.
                         massDOR(mmm, 2) = osDor.Coordinate(i)
-                        massDOR(mmm, 3) = osDor.Coordinate(i + 1)
+                        massDOR(mmm, 3) = osDor.Coordinate((i + 1) Mod ((UBound(osDor.Coordinates) + 1) \ 2))
                         massDOR(mmm, 4) = RES(i).Center
 
                         massDOR(mmm, 5) = RES(i).Radius
