@@ -295,7 +295,7 @@ StartSearch:
                                             ' exploded pieces coming back in segment order.
                                             PPOLY1 = doc1.Coordinate(II)
                                             Dim PPOLY2(2) As Double
-                                            PPOLY2 = doc1.Coordinate(II + 1)
+                                            PPOLY2 = doc1.Coordinate((II + 1) Mod ((UBound(doc1.Coordinates) + 1) \ 2))
                                             StarrrArc(PID, 1) = PPOLY1(0)
                                             StarrrArc(PID, 2) = PPOLY1(1)
                                             StarrrArc(PID, 3) = PPOLY2(0)
@@ -337,7 +337,7 @@ StartSearch:
                                             Dim PPOLY1(2) As Double
                                             PPOLY1 = BestNum.Coordinate(II)
                                             Dim PPOLY2(2) As Double
-                                            PPOLY2 = BestNum.Coordinate(II + 1)
+                                            PPOLY2 = BestNum.Coordinate((II + 1) Mod ((UBound(BestNum.Coordinates) + 1) \ 2))
                                             ArrPoly(TT, 1) = PPOLY1(0)
                                             ArrPoly(TT, 2) = PPOLY1(1)
                                             ArrPoly(TT, 3) = PPOLY2(0)
