@@ -130,6 +130,7 @@ Partial Public Class Кабель_редактор
                             Dim Lkk As Integer = 0
                             Dim ss = Selllect.Explode()
                             Dim Html
+                            Try
                             For Html = 0 To ss.length - 1
                                 ' Pieces of other kinds are not stored, so they do not shift the
                                 ' Lkk index.
@@ -143,10 +144,11 @@ Partial Public Class Кабель_редактор
                                 If ss(Html).ObjectName = "AcDbArc" Then
                                     Link(Lkk, 0) = 1
                                     Link(Lkk, 1) = ss(Html).ArcLength
-                                    ' Arc end points come from polyline vertices Html and Html+1.
+                                    ' Arc end points come from polyline vertices Html and Html+1
+                                    ' (vertex 0 for the closing piece of a closed polyline).
                                     ' This relies on the piece index equalling the vertex index.
                                     Link(Lkk, 2) = Selllect.Coordinate(Html)
-                                    Link(Lkk, 3) = Selllect.Coordinate(Html + 1)
+                                    Link(Lkk, 3) = Selllect.Coordinate(If(Selllect.Closed, (Html + 1) Mod ss.length, Html + 1))
                                     Link(Lkk, 4) = ss(Html).Center
                                     Link(Lkk, 5) = ss(Html).Radius
                                     Lkk = Lkk + 1
@@ -155,6 +157,17 @@ Partial Public Class Кабель_редактор
                                 ' remain in the drawing.
                                 ss(Html).Delete()
                             Next
+                            Catch
+                                ' If reading stops early, the remaining pieces are removed as
+                                ' well before the polyline is abandoned.
+                                For Each piece As Object In ss
+                                    Try
+                                        piece.Delete()
+                                    Catch
+                                    End Try
+                                Next
+                                Throw
+                            End Try
                             ' vd2 is the piece index that column 23 Tag of a pipe row is compared
                             ' with.
                             For vd2 = 0 To Lkk - 1
