@@ -835,7 +835,7 @@ Partial Public Class Экспресс_панель
                                             ' which relies on piece j being segment j. Only X
                                             ' and Y of these points are used in the test.
                                             segments(segCount, 2) = itemBr.Coordinate(j)
-                                            segments(segCount, 3) = itemBr.Coordinate(j + 1)
+                                            segments(segCount, 3) = itemBr.Coordinate((j + 1) Mod ((UBound(itemBr.Coordinates) + 1) \ 2))
                                             segments(segCount, 4) = exploded(j).Center
                                             segments(segCount, 5) = exploded(j).Radius
                                             segCount = segCount + 1
