@@ -13,6 +13,7 @@ Partial Public Class Выбор_трубы
             Dim desktopRec As Rectangle = SystemInformation.WorkingArea
             ' Получаем область, которую займет окно (и меняем ее, если надо)
             Dim windowRec As Rectangle = DirectCast(Marshal.PtrToStructure(New IntPtr(m.LParam.ToInt64() + IntPtr.Size * 2), GetType(Rectangle)), Rectangle)
+            desktopRec = Screen.FromRectangle(windowRec).WorkingArea
             ' Случай выхода за левую границу
             If windowRec.X <= desktopRec.Left + DISTANCE Then
                 ' Window edits go straight into the WINDOWPOS block that LParam points to, before
