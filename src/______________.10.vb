@@ -92,6 +92,7 @@ Partial Public Class Первоначальная
             '70 - WM_WINDOWPOSCHANGING message
             Dim TargetWindow = SystemInformation.WorkingArea
             Dim pos As Rectangle = CType(Marshal.PtrToStructure(New IntPtr(m.LParam.ToInt64() + IntPtr.Size * 2), GetType(Rectangle)), Rectangle)
+            TargetWindow = Screen.FromRectangle(pos).WorkingArea
             If pos.X <= TargetWindow.Left + DISTANCE Then
                 Marshal.WriteInt32(m.LParam, IntPtr.Size * 2, TargetWindow.Left)
             End If
