@@ -17,6 +17,7 @@ Public Class Кабельное_освещение_Выровнять
             New IntPtr(m.LParam.ToInt64() + IntPtr.Size * 2), _
             GetType(System.Drawing.Rectangle)),  _
             System.Drawing.Rectangle)
+            RC = Screen.FromRectangle(pos).WorkingArea
             If pos.X <= RC.Left + DISTANCE  Then _
               System.Runtime.InteropServices.Marshal.WriteInt32( _
               m.LParam, IntPtr.Size * 2, RC.Left)
