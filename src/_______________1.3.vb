@@ -158,7 +158,7 @@ Partial Public Class Кабель_редактор1
                             ' copied back from the values just read, and only slot 4 takes the new
                             ' "specification#geometry" text. Code 1001 marks the application name
                             ' and 1000 marks strings. Existing xdata with fewer than 8 values
-                            ' throws, and the outer Catch then skips the write.
+                            ' throws; the Catch below reports it and puts the row's old values back.
                             Dim arrayCodesPer(7) As Short 'Всегда заполнять массив!!!
                             Dim arrayValuesPer(7) 'Всегда заполнять массив!!!
                             arrayCodesPer(0) = 1001 : arrayCodesPer(1) = 1000 : arrayCodesPer(2) = 1000
@@ -172,7 +172,10 @@ Partial Public Class Кабель_редактор1
                             Кабель_редактор.BlockPAM.SetXData(arrayCodesPer, arrayValuesPer)
                         End If
                     Catch ex As Exception
-
+                        MsgBox(ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                        Кабель_редактор.DataGridView1.Rows.Item(rowindex).Cells(18).Value = old_geometria_value
+                        Кабель_редактор.DataGridView1.Rows.Item(rowindex).Cells(24).Value = old_specif
+                        GoTo Finish
                     End Try
                     Try
                         ' Cell 17 is the "^"-separated geometry. Field 0 is the variant label, and
