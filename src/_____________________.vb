@@ -81,6 +81,8 @@ Partial Public Class Кабель_редактор1
 
 
                             Dim repA As String = Кабель_редактор.DataGridView1.Rows(Row).Cells(6).Value
+                            Dim oldGeom As String = Кабель_редактор.DataGridView1.Rows(Row).Cells(18).Value
+                            Dim oldSpec As String = Кабель_редактор.DataGridView1.Rows(Row).Cells(24).Value
                             c = 0
                             If RowTek = Row Then
                                 'Вставка
@@ -289,7 +291,8 @@ Partial Public Class Кабель_редактор1
                                     ' items are rewritten. The application name goes under code
                                     ' 1001, followed by seven strings under code 1000, and only
                                     ' item 4 changes. If the existing list has fewer items,
-                                    ' reading it throws and nothing is written.
+                                    ' reading it throws: the Catch reports it and puts the row's
+                                    ' old values back.
                                     If repA = "Кабельная полилиния" Or repA = "Кабельная мультилиния" Then
 
                                         Dim XDataTypesPolyline = Nothing
@@ -317,7 +320,10 @@ Partial Public Class Кабель_редактор1
 
                                     End If
                                 Catch ex As Exception
-
+                                    MsgBox(ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                                    Кабель_редактор.DataGridView1.Rows(Row).Cells(18).Value = oldGeom
+                                    Кабель_редактор.DataGridView1.Rows(Row).Cells(24).Value = oldSpec
+                                    GoTo Ne2
                                 End Try
 
                                 Try
