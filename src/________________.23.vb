@@ -239,7 +239,7 @@ Partial Public Class Редактор_траншеи
     End Sub
     Private Sub Button12m_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button12M.MouseHover
         Try
-            If DataGridView2D.Visible = True Then
+            If DataGridView2M.Visible = True Then
                 ToolTip1.SetToolTip(Button12M, "Развернуть изображение!")
             Else
                 ToolTip1.SetToolTip(Button12M, "Свернуть изображение!")
