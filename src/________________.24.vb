@@ -618,14 +618,14 @@ Partial Public Class Редактор_траншеи
     End Sub
 
     ''' <summary>
-    ''' colum comes from the last mouse press. When the press was on the pipe column, clearing the
-    ''' current cell ends the edit as soon as the cell is dirty. The chosen pipe is then committed
-    ''' and CellValueChanged fills the sizes immediately, without waiting for the user to leave the
-    ''' cell.
+    ''' colum comes from the last mouse press. When the press was on the pipe column and the edit is
+    ''' still in it (not moved on by keyboard), clearing the current cell ends the edit as soon as
+    ''' the cell is dirty. The chosen pipe is then committed and CellValueChanged fills the sizes
+    ''' immediately, without waiting for the user to leave the cell.
     ''' </summary>
     Private Sub DataGridView3g_CurrentCellDirtyStateChanged(sender As Object, e As EventArgs) Handles DataGridView3G.CurrentCellDirtyStateChanged
         Try
-            If colum = 1 Then
+            If colum = 1 AndAlso Me.DataGridView3G.CurrentCell IsNot Nothing AndAlso Me.DataGridView3G.CurrentCell.ColumnIndex = 1 Then
                 Me.DataGridView3G.ClearSelection()
                 Me.DataGridView3G.CurrentCell = Nothing
             End If
