@@ -360,8 +360,8 @@ Partial Public Class Редактор_траншеи
                 MsgBox("Такое название уже существует!!!", vbSystemModal + MsgBoxStyle.Critical, "Ошибка")
                 GoTo Vihod
             End If
-            ' The name is added to the list before saving. If saving fails, the error is swallowed
-            ' and the name stays in the list.
+            ' The name is added to the list before saving. If saving fails, the name and the row
+            ' are taken off again.
             ComboBox1D.Items.Add(NaimenD)
 
             Try
@@ -396,7 +396,13 @@ Partial Public Class Редактор_траншеи
                 Первоначальная.daТраншея.Update(Первоначальная.dsТраншея.Tables(0)) 'Сохраняем
                 ToolStripLabel1.Text = "Данные добавлены пользователем!"
                 SVOISTVA(св) = ToolStripLabel1.Text
-            Catch
+            Catch EX As Exception
+                For Each R As DataRow In Первоначальная.dsТраншея.Tables(0).Select("", "", DataViewRowState.Added)
+                    If R(1).ToString = NaimenD Then R.RejectChanges()
+                Next
+                ComboBox1D.Items.Remove(NaimenD)
+                MsgBox(EX.Message, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                GoTo Vihod
             End Try
 
             ' Selecting the new name raises SelectedIndexChanged, which reloads the form from the
