@@ -546,7 +546,12 @@ Partial Public Class Редактор_траншеи
                 ToolStripLabel1.Text = "Данные добавлены пользователем!"
                 SVOISTVA(0) = ToolStripLabel1.Text
             Catch ex As Exception
-
+                For Each R As DataRow In Первоначальная.dsТраншея.Tables(0).Select("", "", DataViewRowState.Added)
+                    If R(1).ToString = Naimen Then R.RejectChanges()
+                Next
+                ComboBox1.Items.Remove(Naimen)
+                MsgBox(ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                GoTo 10
             End Try
 
             ' The name is selected only after the row is in the table behind DataGridView8, so a
