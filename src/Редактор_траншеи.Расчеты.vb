@@ -53,6 +53,7 @@ Partial Public Class Редактор_траншеи
             If Первоначальная_База.DataGridView8.Item(1, st).Value = nm And Первоначальная_База.DataGridView8.Item(2, st).Value = typ Then
                 name.Text = nm
                 Try
+                    If pic.Image IsNot Nothing Then pic.Image.Dispose()
                     pic.Image = Image.FromFile(put + Первоначальная_База.DataGridView8.Item(4, st).Value)
                 Catch
                     pic.Image = Nothing
