@@ -392,6 +392,7 @@ Partial Public Class Совместная_работа_ZENTATIX
                                 ' throws here, and the outer handler leaves specif unchanged.
                                 Dim otv1 As String = otvet1(pr)
                                 If pr1.StartsWith(" ") Then pr1 = pr1.Remove(0, 1)
+                                If otv1.StartsWith(" ") Then otv1 = otv1.Remove(0, 1)
                                 ' The split applies when either wire of the pair is СИП-2.
                                 If (speclist(i * 3 + 2) = "5" Or speclist(i * 3 + 2) = "4") And (pr1.Contains("СИП-2") Or otv1.Contains("СИП-2")) Then
                                     Try
@@ -452,8 +453,10 @@ Partial Public Class Совместная_работа_ZENTATIX
                                                         If har(h) = "Сечение жил ответвления, мм2" Then sechOtv = znach(h)
                                                     Next
                                                     ' The single-core test looks at the main wire only.
+                                                    ' qq1 bit 1 marks the 3-piece line and bit 2 the 1-piece line, so each is
+                                                    ' taken once, from the first analog that fits it.
                                                     If sech <> "" Then
-                                                        If prov105 = sech Then
+                                                        If prov105 = sech And (qq1 And 1) = 0 Then
                                                             If oooo = "" Then
                                                                 oooo = oooo + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "3" + "*" + "шт."
                                                             Else
@@ -461,15 +464,15 @@ Partial Public Class Совместная_работа_ZENTATIX
                                                             End If
                                                             qq1 = qq1 + 1
                                                         End If
-                                                        If prov104.Replace(".", ",") = sech.Replace(".", ",") Then
+                                                        If prov104.Replace(".", ",") = sech.Replace(".", ",") And (qq1 And 2) = 0 Then
                                                             If oooo = "" Then
                                                                 oooo = oooo + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "1" + "*" + "шт."
                                                             Else
                                                                 oooo = oooo + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "1" + "*" + "шт."
                                                             End If
-                                                            qq1 = qq1 + 1
+                                                            qq1 = qq1 + 2
                                                         End If
-                                                        If qq1 = 2 Then zn = analogs.Length - 1
+                                                        If qq1 = 3 Then zn = analogs.Length - 1
                                                     End If
                                                     If sechMag <> "" And sechOtv <> "" Then
                                                         Dim mag() As String = sechMag.Split("-")
