@@ -362,9 +362,10 @@ obrabotka:
                             For c1 = 0 To otvet1.Length - 1
                                 Dim otv1 As String = otvet1(c1)
                                 ' otvet is paired with prov by position, so it needs at least as
-                                ' many ";" entries as prov. Only otv1 loses its leading space.
+                                ' many ";" entries as prov. Each loses one leading space.
                                 Dim otv2 As String = otvet2(c1)
                                 If otv1.StartsWith(" ") Then otv1 = otv1.Remove(0, 1)
+                                If otv2.StartsWith(" ") Then otv2 = otv2.Remove(0, 1)
                                 If (a(k * 3 + 2) = "5" Or a(k * 3 + 2) = "4") And (otv1.Contains("СИП-2") = True Or otv2.Contains("СИП-2") = True) Then
                                     Try
                                         Dim kolprov = 0
@@ -417,7 +418,9 @@ obrabotka:
                                                     If marsamm <> "" Then
                                                         ' On an exact match the counts are always 3 and 1,
                                                         ' whatever the item quantity.
-                                                        If ber1 = marsamm Then
+                                                        ' kolprov bit 1 marks the 3-piece entry and bit 2 the 1-piece entry, so each
+                                                        ' is taken once, from the first alternative that fits it.
+                                                        If ber1 = marsamm And (kolprov And 1) = 0 Then
                                                             If otv3 = "" Then
                                                                 otv3 = otv3 + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + ("3") + "*" + "шт."
                                                             Else
@@ -425,15 +428,15 @@ obrabotka:
                                                             End If
                                                             kolprov += 1
                                                         End If
-                                                        If ber11.Replace(".", ",") = marsamm.Replace(".", ",") Then
+                                                        If ber11.Replace(".", ",") = marsamm.Replace(".", ",") And (kolprov And 2) = 0 Then
                                                             If otv3 = "" Then
                                                                 otv3 = otv3 + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + ("1") + "*" + "шт."
                                                             Else
                                                                 otv3 = otv3 + "*" + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + ("1") + "*" + "шт."
                                                             End If
-                                                            kolprov += 1
+                                                            kolprov += 2
                                                         End If
-                                                        If kolprov = 2 Then zzz = promez.Length - 1
+                                                        If kolprov = 3 Then zzz = promez.Length - 1
                                                     End If
                                                     If marsamm1 <> "" And marsamm2 <> "" Then
                                                         Dim snach = marsamm1.Split("-")
