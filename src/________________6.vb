@@ -154,9 +154,10 @@ Partial Public Class Кабель_основная
         ' changed it. The dialog result itself is not used.
         KABMOZHNO = "0"
         Try
-            Dim f22 As New Журнал
-            If f22.ShowDialog = Windows.Forms.DialogResult.OK Then
-            End If
+            Using f22 As New Журнал
+                If f22.ShowDialog = Windows.Forms.DialogResult.OK Then
+                End If
+            End Using
             If KABMOZHNO = "0" Then
                 GoTo 10
             End If
