@@ -93,8 +93,7 @@ Partial Public Class Кабель_основная
         Try
 
             If varAttributesBl.item(0).TextString.ToString <> "" Then
-                ' Holds at most 101 entries. An overflow throws, and parsing ends with the entries
-                ' read so far.
+                ' Holds at most 101 entries. An entry past that throws and is dropped.
                 Dim spisok(100, 3)
                 Dim i = 0
                 Dim stroka = ""
@@ -102,13 +101,14 @@ Partial Public Class Кабель_основная
                 Try
                     If masstr.Length > 0 Then
                         For num = 0 To masstr.Length - 1
+                          Try
                             stroka = masstr(num)
                             ' Items are separated by "; ", so one leading space is dropped. An
-                            ' empty item, such as one after a trailing ";", throws here and ends
-                            ' parsing.
+                            ' empty item, such as one after a trailing ";", throws here and is
+                            ' skipped.
                             If stroka.Substring(0, 1) = " " Then stroka = stroka.Remove(0, 1)
                             ' "2х(name)" gives the name "name" and a count of 2. A prefix that is
-                            ' not an integer ends parsing.
+                            ' not an integer drops that entry.
                             If stroka.Contains("х(") Then
                                 Dim index1 = stroka.IndexOf("х(")
 
@@ -126,6 +126,8 @@ Partial Public Class Кабель_основная
 
                             End If
                             i = i + 1
+                          Catch
+                          End Try
                         Next
                     End If
                 Catch ex As Exception
@@ -195,8 +197,6 @@ Partial Public Class Кабель_основная
                                                         spisok(ii, 2) = spisok(ii, 1)
                                                     End If
                                                 End If
-                                                ' Only the first entry with this name is updated.
-                                                Exit For
                                             End If
                                         Next
                                     Catch ex As Exception
