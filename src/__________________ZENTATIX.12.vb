@@ -180,6 +180,7 @@ Partial Public Class Совместная_работа_ZENTATIX
             Try
                 For i = 0 To CheckedListBox1.Items.Count - 1
                     If CheckedListBox1.GetItemChecked(i) = True Then
+                      Try
 
                         Dim Slojnost As String = ""
                         Dim CAp As Integer = 0
@@ -340,6 +341,9 @@ Partial Public Class Совместная_работа_ZENTATIX
                             ISMON = 1
                         End If
 
+                      Catch ex As Exception
+                        MsgBox("Ошибка при обработке линии: " + CheckedListBox1.Items(i), MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                      End Try
                     End If
 
                     ' This runs for every list item. With more than one line checked, the table is
