@@ -212,7 +212,7 @@ Partial Public Class Экспресс_панель
                                 End If
                                 If numbers.Length <> 1 And numbers.Length <> 2 Then
                                     DataGridView2(2, DataGridView2.RowCount - 1).Value = "-//-"
-                                    DataGridView2(3, DataGridView2.Rows.Count - 1).Value = 900000000
+                                    DataGridView2(3, DataGridView2.Rows.Count - 1).Value = 900000000.0
                                 End If
                                 DataGridView2(4, DataGridView2.RowCount - 1).Value = Imaliniy
                                 DataGridView2(6, DataGridView2.RowCount - 1).Value = blockName
@@ -421,7 +421,7 @@ Partial Public Class Экспресс_панель
                                 End If
                                 If numbers.Length <> 1 And numbers.Length <> 2 Then
                                     DataGridView2(2, DataGridView2.RowCount - 1).Value = "-//-"
-                                    DataGridView2(3, DataGridView2.Rows.Count - 1).Value = 900000000
+                                    DataGridView2(3, DataGridView2.Rows.Count - 1).Value = 900000000.0
                                 End If
                                 DataGridView2(4, DataGridView2.RowCount - 1).Value = Imaliniy
                                 DataGridView2(4, DataGridView2.RowCount - 1).Tag = ""
@@ -735,7 +735,7 @@ Partial Public Class Экспресс_панель
                             End If
                             If numbers.Length <> 1 And numbers.Length <> 2 Then
                                 DataGridView2(2, DataGridView2.RowCount - 1).Value = "-//-"
-                                DataGridView2(3, DataGridView2.Rows.Count - 1).Value = 900000000
+                                DataGridView2(3, DataGridView2.Rows.Count - 1).Value = 900000000.0
                             End If
                             DataGridView2(6, DataGridView2.RowCount - 1).Value = "Кабельная полилиния"
                             ' Element 2 holds "k*b", and the length is k × polyline length +
@@ -966,7 +966,7 @@ Partial Public Class Экспресс_панель
                             End If
                             If numbers.Length <> 1 And numbers.Length <> 2 Then
                                 DataGridView2(2, DataGridView2.RowCount - 1).Value = "-//-"
-                                DataGridView2(3, DataGridView2.Rows.Count - 1).Value = 900000000
+                                DataGridView2(3, DataGridView2.Rows.Count - 1).Value = 900000000.0
                             End If
                             DataGridView2(6, DataGridView2.RowCount - 1).Value = "Кабельная мультилиния"
                             Dim pls As String() = itemXdat(2).ToString.Split("*"c)
