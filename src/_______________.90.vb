@@ -52,6 +52,7 @@ Partial Public Class Экспресс_панель
                     FD(0) = "insert"
                     FT(1) = 8
                     FD(1) = Imaliniy
+                    acSset.Delete()
                     acSset = Кабель_основная.Activdoc.SelectionSets.Add("Brirolio7")
                     acSset.Select(5, , , FT, FD)
                 End If
@@ -180,13 +181,13 @@ Partial Public Class Экспресс_панель
                                             ' sixth/10000000. For example, "12-3-4" gives 1203004.
                                             ' Order holds only while the second part stays below
                                             ' 100 and the third below 1000.
-                                            DataGridView10.Item(38, DataGridView10.Rows.Count - 1).Value = CInt(qq(0)) * 100000
+                                            DataGridView10.Item(38, DataGridView10.Rows.Count - 1).Value = CDbl(qq(0)) * 100000
                                         End If
                                         If qq.Length = 2 Then
-                                            DataGridView10.Item(38, DataGridView10.Rows.Count - 1).Value = CInt(qq(0)) * 100000 + CInt(qq(1))
+                                            DataGridView10.Item(38, DataGridView10.Rows.Count - 1).Value = CDbl(qq(0)) * 100000 + CInt(qq(1))
                                         End If
                                         If qq.Length = 3 Then
-                                            DataGridView10.Item(38, DataGridView10.Rows.Count - 1).Value = CInt(qq(0)) * 100000 + CInt(qq(1)) * 1000 + CInt(qq(2))
+                                            DataGridView10.Item(38, DataGridView10.Rows.Count - 1).Value = CDbl(qq(0)) * 100000 + CInt(qq(1)) * 1000 + CInt(qq(2))
                                         End If
                                         If qq.Length = 4 Then
                                             DataGridView10.Item(38, DataGridView10.Rows.Count - 1).Value = CInt(qq(0)) * 100000 + CInt(qq(1)) * 1000 + CInt(qq(2)) + CInt(qq(3)) / 1000
@@ -201,7 +202,7 @@ Partial Public Class Экспресс_панель
                                             ' A number with no digit runs, or with more than six,
                                             ' gets key 1. That puts it above every numbered pole.
                                             ' The other block type uses 900000000 instead.
-                                            DataGridView10.Item(38, DataGridView10.Rows.Count - 1).Value = 1
+                                            DataGridView10.Item(38, DataGridView10.Rows.Count - 1).Value = 1.0
                                         End If
                                     Catch ex As Exception
 
@@ -533,7 +534,7 @@ Partial Public Class Экспресс_панель
 
             End Try
             Try
-                ' The sort is ascending by key. If comparing the mixed Integer, Double and empty
+                ' The sort is ascending by key. If comparing the Double and empty
                 ' keys throws, the grid stays in selection-set order.
                 DataGridView10.Sort(DataGridView10.Columns(38), System.ComponentModel.ListSortDirection.Ascending)
             Catch ex As Exception
