@@ -48,8 +48,8 @@ Partial Public Class Экспресс_панель
         End If
 
         Dim otmetka As Integer = 0
-        Dim otmetkanachala As Integer = 0
-        Dim otmetkakonca As Integer = 0
+        Dim otmetkanachala As Double = 0
+        Dim otmetkakonca As Double = 0
 
         Dim dublity As String = ""
         Dim dublity1 As String = ""
@@ -73,9 +73,8 @@ Partial Public Class Экспресс_панель
                     Dim results As String() = matches.Cast(Of Match)().Select(Function(M) M.Groups(0).Value).ToArray()
 
                     If results.Length = 1 Then
-                        ' The result is stored in an Integer, so a first number above 214748
-                        ' overflows. The Catch then swallows it with otmetka already 1, and the
-                        ' filter runs with whatever bounds were set before that.
+                        ' The result is stored in a Double, so a large first number still gives
+                        ' a usable bound for the range check below.
                         otmetkanachala = CDbl(results(0)) * 10000
                     End If
 
@@ -266,11 +265,11 @@ Partial Public Class Экспресс_панель
                                     End If
 
                                     If extension = ToolStripTextBox2.Text Then
-                                        otmetkanachala = CInt(DataGridView2.Item(3, k).Value)
+                                        otmetkanachala = CDbl(DataGridView2.Item(3, k).Value)
                                         chekmuf = 1
                                     End If
                                     If extension = ToolStripTextBox3.Text Then
-                                        otmetkakonca = CInt(DataGridView2.Item(3, k).Value)
+                                        otmetkakonca = CDbl(DataGridView2.Item(3, k).Value)
                                         chekmuf1 = 1
                                     End If
 
