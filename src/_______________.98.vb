@@ -901,8 +901,12 @@ metkaLine2E:
                                     If entt.ObjectName = "AcDbBlockReference" Then
                                         If entt.EffectiveName = "Пикетаж" Then
                                             '---------------проверяем по наличию заданного типа блока (что нашли нужный блок)---
-                                            Blok1 = entt
-                                            Flag2 = 1
+                                            Dim koor3 As Object
+                                            koor3 = entt.Insertionpoint
+                                            If Math.Abs(koor3(0) - mas(0)) < 1.5 And Math.Abs(koor3(1) - mas(1)) < 1.5 Then
+                                                Blok1 = entt
+                                                Flag2 = 1
+                                            End If
                                         End If
                                     End If
                                 Next
