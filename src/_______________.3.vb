@@ -270,7 +270,7 @@ Partial Public Class Кабель_основная
                         End If
                     Else
                         ' For parallel segments there is no corner, so zn1 = 0 puts rq on Point
-                        ' itself.
+                        ' itself, and no arc is drawn.
                         zn1 = 0
                         zn = 0
 
@@ -288,6 +288,7 @@ Partial Public Class Кабель_основная
                     ' The first tangent point lies Rtang back from the corner toward pointtangcd1.
                     ' If rq coincides with pointtangcd1, v3y1 is zero and the coordinates become
                     ' NaN or infinite.
+                    If v2x1 <> 0 Then
                     v3y1 = Math.Sqrt((rq(0) - pointtangcd1(0)) * (rq(0) - pointtangcd1(0)) + (rq(1) - pointtangcd1(1)) * (rq(1) - pointtangcd1(1)))
                     pointtangbc2(0) = rq(0) - (Rtang * (rq(0) - pointtangcd1(0))) / v3y1
                     pointtangbc2(1) = rq(1) - (Rtang * (rq(1) - pointtangcd1(1))) / v3y1
@@ -358,6 +359,7 @@ Partial Public Class Кабель_основная
                     ' stays in the drawing.
                     ArcLine1.Delete()
                     ArcLine11.Delete()
+                    End If
 
                 End If
 
@@ -422,6 +424,7 @@ Partial Public Class Кабель_основная
                         vardynamicblockpropertiespr(9).value = Math.Sqrt(((B(0) - (rq(0) - T3(0))) * (B(0) - (rq(0) - T3(0))) + (B(1) - (rq(1) - T3(1))) * (B(1) - (rq(1) - T3(1))))) - Rtang
                     End If
 
+                    If v2x1 <> 0 Then
                     v3y1 = Math.Sqrt((rq(0) - pointtangcd1(0)) * (rq(0) - pointtangcd1(0)) + (rq(1) - pointtangcd1(1)) * (rq(1) - pointtangcd1(1)))
                     pointtangbc2(0) = rq(0) - (Rtang * (rq(0) - pointtangcd1(0))) / v3y1
                     pointtangbc2(1) = rq(1) - (Rtang * (rq(1) - pointtangcd1(1))) / v3y1
@@ -481,6 +484,7 @@ Partial Public Class Кабель_основная
 
                     ArcLine1.Delete()
                     ArcLine11.Delete()
+                    End If
 
                 End If
 
@@ -545,6 +549,7 @@ Partial Public Class Кабель_основная
                         vardynamicblockpropertiespr(16).value = Math.Sqrt(((B(0) - (rq(0) - T3(0))) * (B(0) - (rq(0) - T3(0))) + (B(1) - (rq(1) - T3(1))) * (B(1) - (rq(1) - T3(1))))) - Rtang
                     End If
 
+                    If v2x1 <> 0 Then
                     v3y1 = Math.Sqrt((rq(0) - pointtangcd1(0)) * (rq(0) - pointtangcd1(0)) + (rq(1) - pointtangcd1(1)) * (rq(1) - pointtangcd1(1)))
                     pointtangbc2(0) = rq(0) - (Rtang * (rq(0) - pointtangcd1(0))) / v3y1
                     pointtangbc2(1) = rq(1) - (Rtang * (rq(1) - pointtangcd1(1))) / v3y1
@@ -596,6 +601,7 @@ Partial Public Class Кабель_основная
 
                     ArcLine1.Delete()
                     ArcLine11.Delete()
+                    End If
 
                 End If
 
@@ -660,6 +666,7 @@ Partial Public Class Кабель_основная
                         vardynamicblockpropertiespr(20).value = Math.Sqrt(((B(0) - (rq(0) - T3(0))) * (B(0) - (rq(0) - T3(0))) + (B(1) - (rq(1) - T3(1))) * (B(1) - (rq(1) - T3(1))))) - Rtang
                     End If
 
+                    If v2x1 <> 0 Then
                     v3y1 = Math.Sqrt((rq(0) - pointtangcd1(0)) * (rq(0) - pointtangcd1(0)) + (rq(1) - pointtangcd1(1)) * (rq(1) - pointtangcd1(1)))
                     pointtangbc2(0) = rq(0) - (Rtang * (rq(0) - pointtangcd1(0))) / v3y1
                     pointtangbc2(1) = rq(1) - (Rtang * (rq(1) - pointtangcd1(1))) / v3y1
@@ -711,6 +718,7 @@ Partial Public Class Кабель_основная
 
                     ArcLine1.Delete()
                     ArcLine11.Delete()
+                    End If
 
                 End If
 
@@ -772,6 +780,7 @@ Partial Public Class Кабель_основная
                         vardynamicblockpropertiespr(28).value = Math.Sqrt(((B(0) - (rq(0) - T3(0))) * (B(0) - (rq(0) - T3(0))) + (B(1) - (rq(1) - T3(1))) * (B(1) - (rq(1) - T3(1))))) - Rtang
                     End If
 
+                    If v2x1 <> 0 Then
                     v3y1 = Math.Sqrt((rq(0) - pointtangcd1(0)) * (rq(0) - pointtangcd1(0)) + (rq(1) - pointtangcd1(1)) * (rq(1) - pointtangcd1(1)))
                     pointtangbc2(0) = rq(0) - (Rtang * (rq(0) - pointtangcd1(0))) / v3y1
                     pointtangbc2(1) = rq(1) - (Rtang * (rq(1) - pointtangcd1(1))) / v3y1
@@ -825,6 +834,7 @@ Partial Public Class Кабель_основная
 
                     ArcLine1.Delete()
                     ArcLine11.Delete()
+                    End If
 
                 End If
 
@@ -887,6 +897,7 @@ Partial Public Class Кабель_основная
                         vardynamicblockpropertiespr(34).value = Math.Sqrt(((B(0) - (rq(0) - T3(0))) * (B(0) - (rq(0) - T3(0))) + (B(1) - (rq(1) - T3(1))) * (B(1) - (rq(1) - T3(1))))) - Rtang
                     End If
 
+                    If v2x1 <> 0 Then
                     v3y1 = Math.Sqrt((rq(0) - pointtangcd1(0)) * (rq(0) - pointtangcd1(0)) + (rq(1) - pointtangcd1(1)) * (rq(1) - pointtangcd1(1)))
                     pointtangbc2(0) = rq(0) - (Rtang * (rq(0) - pointtangcd1(0))) / v3y1
                     pointtangbc2(1) = rq(1) - (Rtang * (rq(1) - pointtangcd1(1))) / v3y1
@@ -940,6 +951,7 @@ Partial Public Class Кабель_основная
 
                     ArcLine1.Delete()
                     ArcLine11.Delete()
+                    End If
 
                 End If
 
