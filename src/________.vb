@@ -178,6 +178,7 @@ Partial Public Class Привязка
                 End If
                 ' dop is zero when the corner falls on P2, and the same holds below for P102; the
                 ' division then gives NaN coordinates.
+                If Ua <> 0 Then
                 dop = Math.Sqrt((PP1(0) - P2(0)) * (PP1(0) - P2(0)) + (PP1(1) - P2(1)) * (PP1(1) - P2(1)))
                 ' P20 is the tangent point on this block's line, ost from the corner toward P2.
                 P20(0) = PP1(0) - ((ost * (PP1(0) - P2(0))) / dop)
@@ -237,6 +238,7 @@ Partial Public Class Привязка
                 End If
                 dddxz23.Delete()
                 dddxz24.Delete()
+                End If
             End If
 
 
@@ -286,6 +288,7 @@ Partial Public Class Привязка
                 End If
 
 
+                If Ua <> 0 Then
                 dop = Math.Sqrt((PP1(0) - P2(0)) * (PP1(0) - P2(0)) + (PP1(1) - P2(1)) * (PP1(1) - P2(1)))
                 P20(0) = PP1(0) - ((ost * (PP1(0) - P2(0))) / dop)
                 P20(1) = PP1(1) - ((ost * (PP1(1) - P2(1))) / dop)
@@ -340,6 +343,7 @@ Partial Public Class Привязка
                 End If
                 dddxz23.Delete()
                 dddxz24.Delete()
+                End If
             End If
 
 
@@ -390,6 +394,7 @@ Partial Public Class Привязка
                     vardynamicblockproperties(18).value = Math.Sqrt((P202(0) - (PP1(0) - T2(0))) * (P202(0) - (PP1(0) - T2(0))) + (P202(1) - (PP1(1) - T2(1))) * (P202(1) - (PP1(1) - T2(1)))) - ost
                     vardynamicblockpropertiespr(16).value = Math.Sqrt((P301(0) - (PP1(0) - T3(0))) * (P301(0) - (PP1(0) - T3(0))) + (P301(1) - (PP1(1) - T3(1))) * (P301(1) - (PP1(1) - T3(1)))) - ost
                 End If
+                If Ua <> 0 Then
                 dop = Math.Sqrt((PP1(0) - P2(0)) * (PP1(0) - P2(0)) + (PP1(1) - P2(1)) * (PP1(1) - P2(1)))
                 P20(0) = PP1(0) - ((ost * (PP1(0) - P2(0))) / dop)
                 P20(1) = PP1(1) - ((ost * (PP1(1) - P2(1))) / dop)
@@ -436,6 +441,7 @@ Partial Public Class Привязка
                 End If
                 dddxz23.Delete()
                 dddxz24.Delete()
+                End If
             End If
 
             ' Points 21/23 with radius l1, for types 3 to 14. It writes property 22 here and
@@ -486,6 +492,7 @@ Partial Public Class Привязка
                     vardynamicblockpropertiespr(20).value = Math.Sqrt((P301(0) - (PP1(0) - T3(0))) * (P301(0) - (PP1(0) - T3(0))) + (P301(1) - (PP1(1) - T3(1))) * (P301(1) - (PP1(1) - T3(1)))) - ost
                 End If
 
+                If Ua <> 0 Then
                 dop = Math.Sqrt((PP1(0) - P2(0)) * (PP1(0) - P2(0)) + (PP1(1) - P2(1)) * (PP1(1) - P2(1)))
                 P20(0) = PP1(0) - ((ost * (PP1(0) - P2(0))) / dop)
                 P20(1) = PP1(1) - ((ost * (PP1(1) - P2(1))) / dop)
@@ -532,6 +539,7 @@ Partial Public Class Привязка
                 End If
                 dddxz23.Delete()
                 dddxz24.Delete()
+                End If
 
             End If
 
@@ -582,6 +590,7 @@ Partial Public Class Привязка
                     vardynamicblockpropertiespr(28).value = Math.Sqrt((P301(0) - (PP1(0) - T3(0))) * (P301(0) - (PP1(0) - T3(0))) + (P301(1) - (PP1(1) - T3(1))) * (P301(1) - (PP1(1) - T3(1)))) - ost
                 End If
 
+                If Ua <> 0 Then
                 dop = Math.Sqrt((PP1(0) - P2(0)) * (PP1(0) - P2(0)) + (PP1(1) - P2(1)) * (PP1(1) - P2(1)))
                 P20(0) = PP1(0) - ((ost * (PP1(0) - P2(0))) / dop)
                 P20(1) = PP1(1) - ((ost * (PP1(1) - P2(1))) / dop)
@@ -630,6 +639,7 @@ Partial Public Class Привязка
                 End If
                 dddxz23.Delete()
                 dddxz24.Delete()
+                End If
 
             End If
 
@@ -680,6 +690,7 @@ Partial Public Class Привязка
                     vardynamicblockpropertiespr(34).value = Math.Sqrt((P301(0) - (PP1(0) - T3(0))) * (P301(0) - (PP1(0) - T3(0))) + (P301(1) - (PP1(1) - T3(1))) * (P301(1) - (PP1(1) - T3(1)))) - ost
                 End If
 
+                If Ua <> 0 Then
                 dop = Math.Sqrt((PP1(0) - P2(0)) * (PP1(0) - P2(0)) + (PP1(1) - P2(1)) * (PP1(1) - P2(1)))
                 P20(0) = PP1(0) - ((ost * (PP1(0) - P2(0))) / dop)
                 P20(1) = PP1(1) - ((ost * (PP1(1) - P2(1))) / dop)
@@ -728,6 +739,7 @@ Partial Public Class Привязка
                 End If
                 dddxz23.Delete()
                 dddxz24.Delete()
+                End If
 
             End If
 
