@@ -146,6 +146,7 @@ Partial Public Class Профиль_Редактирование
 
                         Dim iko_p_k1(2) As Double
                         Dim iko_p_k2(2) As Double
+                        Dim nachodka_zemli As Integer = 0
 
                         Try
                             Dim acadSel_iko_a As Object = acadApp.ModelSpace
@@ -172,6 +173,7 @@ Partial Public Class Профиль_Редактирование
                                             iko_p_k2(0) = iko_p2(0)
                                             iko_p_k2(1) = (line_k2(1) - line_k1(1)) * (iko_p2(0) - line_k1(0)) / (line_k2(0) - line_k1(0)) + line_k1(1)
                                             nachodka_krasn = 1
+                                            nachodka_zemli = 1
                                             Exit For
                                         End If
                                     End If
@@ -180,7 +182,7 @@ Partial Public Class Профиль_Редактирование
                             Next
                             ' Lines on "Профиль_Черные отметки" are tried only when no
                             ' "Профиль_Красные отметки" line spans the pipe. If neither does,
-                            ' iko_p_k1 and iko_p_k2 stay at 0.
+                            ' the command stops with a message.
                             If nachodka_krasn = 0 Then
                                 Dim inders1 As Object
                                 For inders1 = 0 To acadSel_iko_a.Count - 1
@@ -206,11 +208,12 @@ Partial Public Class Профиль_Редактирование
                                                 End If
                                             End If
 
-                                            If (iko_p1(0) > line_k1(0) And iko_p2(0) < line_k2(0)) Or (iko_p2(0) > line_k2(0) And iko_p1(0) < line_k1(0)) And Math.Abs(line_k1(0) - line_k2(0)) > 0.05 Then
+                                            If ((iko_p1(0) > line_k1(0) And iko_p2(0) < line_k2(0)) Or (iko_p1(0) > line_k2(0) And iko_p2(0) < line_k1(0))) And Math.Abs(line_k1(0) - line_k2(0)) > 0.05 Then
                                                 iko_p_k1(0) = iko_p1(0)
                                                 iko_p_k1(1) = (line_k2(1) - line_k1(1)) * (iko_p1(0) - line_k1(0)) / (line_k2(0) - line_k1(0)) + line_k1(1)
                                                 iko_p_k2(0) = iko_p2(0)
                                                 iko_p_k2(1) = (line_k2(1) - line_k1(1)) * (iko_p2(0) - line_k1(0)) / (line_k2(0) - line_k1(0)) + line_k1(1)
+                                                nachodka_zemli = 1
                                                 Exit For
                                             End If
                                         End If
@@ -221,6 +224,11 @@ Partial Public Class Профиль_Редактирование
 
                         Catch ex As Exception
                         End Try
+
+                        If nachodka_zemli = 0 Then
+                            MsgBox("Не найдена линия отметок над трубным переходом!!!", vbCritical + vbSystemModal, "Ошибка")
+                            Exit Sub
+                        End If
 
                         ' Holds up to 1001 ellipses and 1001 marker points. One more throws, and
                         ' the Catch ends the scan with whatever was gathered.
@@ -426,6 +434,7 @@ Partial Public Class Профиль_Редактирование
                                                         nachodka_kolod(kolichestvo_kolod, 1) = in_m(0)
                                                         nachodka_kolod(kolichestvo_kolod, 2) = oior1_3(1)
                                                         nachodka_kolod(kolichestvo_kolod, 3) = oior1_3(1) - dliinna_kust
+                                                        nachodka_kolod(kolichestvo_kolod, 5) = 1
                                                         kolichestvo_kolod = kolichestvo_kolod + 1
 
                                                     End If
@@ -491,8 +500,8 @@ Partial Public Class Профиль_Редактирование
                                         If (nachodka_kolod(iii, 3) - delta_kuda_idet_luch - iko_y) < veno_iko_glubv Then
                                             If (glr + delta_kuda_idet_luch > veno_iko_glubv + nachodka_kolod(iii, 2)) Then
                                                 If (nachodka_kolod(iii, 3) - delta_kuda_idet_luch - iko_y) > 0 Then
-                                                    If (glr + delta_kuda_idet_luch) - (veno_iko_glubv + nachodka_kolod(iii, 3) - iko_y) > glmin And (glr + delta_kuda_idet_luch) - (veno_iko_glubv + nachodka_kolod(iii, 3) - iko_y) <= glmax Then
-                                                        glubina_dobl = (glr + delta_kuda_idet_luch) - (veno_iko_glubv + nachodka_kolod(iii, 3) - iko_y)
+                                                    If (glr + delta_kuda_idet_luch) - (nachodka_kolod(iii, 3) - veno_iko_glubv - iko_y) > glmin And (glr + delta_kuda_idet_luch) - (nachodka_kolod(iii, 3) - veno_iko_glubv - iko_y) <= glmax Then
+                                                        glubina_dobl = (glr + delta_kuda_idet_luch) - (nachodka_kolod(iii, 3) - veno_iko_glubv - iko_y)
                                                     End If
                                                 Else
                                                     If (glr + delta_kuda_idet_luch) - (veno_iko_glubv + nachodka_kolod(iii, 2)) >= glmin And (glr + delta_kuda_idet_luch) - (veno_iko_glubv + nachodka_kolod(iii, 2)) <= glmax Then
@@ -529,6 +538,8 @@ Partial Public Class Профиль_Редактирование
                             Next
 
                         Catch ex As Exception
+                            MsgBox("Некорректное значение у пересекаемой коммуникации!!!", vbCritical + vbSystemModal, "Ошибка")
+                            Exit Sub
                         End Try
 
                         ' Fallback path. It runs when some utility allowed no depth inside [glmin,
@@ -659,7 +670,7 @@ Partial Public Class Профиль_Редактирование
                                                 test_if_v_z = 1
                                             Else
                                                 If (delta_kuda_idet_luch - glr) < nachodka_kolod(iii, 3) Then
-                                                    If (nachodka_kolod(iii, 3) + iko_y) - (delta_kuda_idet_luch - glr) < veno_iko_glubv Then
+                                                    If (nachodka_kolod(iii, 3) - iko_y) - (delta_kuda_idet_luch - glr) < veno_iko_glubv Then
                                                         test_if_v_z = 1
                                                     End If
                                                 End If
