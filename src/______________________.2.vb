@@ -116,8 +116,8 @@ Partial Public Class Профиль_Редактирование
                             ToolStripProgressBar2.Visible = True
                             ' Two passes over model space take 2 * Count steps, and PerformStep
                             ' stops at Maximum. With an empty model space the maximum is -2, which
-                            ' the progress bar rejects. The catch below then leaves the table
-                            ' empty and unsorted.
+                            ' the progress bar rejects. The catch below then reports the error
+                            ' and ends the command.
                             ToolStripProgressBar2.Maximum = 2 * kvlFT2.Count - 2
                             ToolStripProgressBar2.Step = 1
                             ' One row per pipe: (0) insertion point, (1) first end, (2) second
@@ -128,7 +128,7 @@ Partial Public Class Профиль_Редактирование
                             Dim ww(1, 5) As Object
                             Dim kof2 As Integer = 0
                             ' Holds up to 1001 core ellipses. One more throws out of range, and
-                            ' the outer catch abandons the whole scan, unsorted.
+                            ' the outer catch reports it and ends the command.
                             Dim MT2(1000, 2) As Object
                             Dim kof3 As Integer = 0
                             Try
@@ -553,6 +553,8 @@ Partial Public Class Профиль_Редактирование
                             Next
                             Профиль_Габарит.DataGridView1.Sort(Профиль_Габарит.DataGridView1.Columns(3), System.ComponentModel.ListSortDirection.Ascending)
                         Catch error1 As Exception
+                            MsgBox(error1.Message, MsgBoxStyle.Critical Or MsgBoxStyle.SystemModal, "Ошибка")
+                            GoTo Конец
                         End Try
 
                         Профиль.Activdoc37 = doc          ' Сохраняем активный рабочий чертеж
