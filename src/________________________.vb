@@ -4,9 +4,8 @@ Partial Public Class Первоначальная_настройки
     ''' <summary>
     ''' Merges DataGridView51, 11, 31, 21 and 41 of Первоначальная_База into DataGridView5, 1, 3, 2
     ''' and 4, in that order. A row with an equal key is updated, otherwise a new row is added; then
-    ''' the touched tables are saved and the user is told whether anything changed. The outer catch
-    ''' is empty, so a failure outside the per-table blocks, such as in a final Update, ends the
-    ''' method with no message.
+    ''' the touched tables are saved and the user is told whether anything changed. A failure
+    ''' outside the per-table blocks, such as in a final Update, ends the method with its message.
     ''' </summary>
     Public Sub BAZA(ByVal NameP As String)
         Try
@@ -91,9 +90,8 @@ Partial Public Class Первоначальная_настройки
                             Dim newrow As DataRow = bs.NewRow()
                             ' The new id is the id in the last grid row plus one, so 41 gives 42.
                             ' Ids stay unique only while the last row holds the largest id. On an
-                            ' empty grid the index is -1, which throws and ends the rest of this
-                            ' section through its catch.
-                            newrow.Item(0) = Первоначальная_База.DataGridView5.Item(0, Первоначальная_База.DataGridView5.Rows.Count - 1).Value + 1
+                            ' empty grid the first id is 1.
+                            If Первоначальная_База.DataGridView5.Rows.Count = 0 Then newrow.Item(0) = 1 Else newrow.Item(0) = Первоначальная_База.DataGridView5.Item(0, Первоначальная_База.DataGridView5.Rows.Count - 1).Value + 1
                             newrow.Item(1) = Первоначальная_База.DataGridView51.Item(1, l).Value
                             newrow.Item(2) = Первоначальная_База.DataGridView51.Item(2, l).Value
                             newrow.Item(3) = Первоначальная_База.DataGridView51.Item(3, l).Value
@@ -268,8 +266,8 @@ Partial Public Class Первоначальная_настройки
                             Dim bs As DataTable = Первоначальная.dsПроект.Tables(0)
                             Dim newrow As DataRow = bs.NewRow
                             ' This uses the same last-id-plus-one rule; an empty DataGridView1
-                            ' ends this section.
-                            newrow.Item(0) = Первоначальная_База.DataGridView1.Item(0, Первоначальная_База.DataGridView1.Rows.Count - 1).Value + 1
+                            ' starts at 1.
+                            If Первоначальная_База.DataGridView1.Rows.Count = 0 Then newrow.Item(0) = 1 Else newrow.Item(0) = Первоначальная_База.DataGridView1.Item(0, Первоначальная_База.DataGridView1.Rows.Count - 1).Value + 1
                             newrow.Item(1) = Первоначальная_База.DataGridView11.Item(1, iiy).Value
                             newrow.Item(2) = Первоначальная_База.DataGridView11.Item(2, iiy).Value
                             newrow.Item(3) = Первоначальная_База.DataGridView11.Item(3, iiy).Value
@@ -399,8 +397,8 @@ Partial Public Class Первоначальная_настройки
                                 Dim bs As DataTable = Первоначальная.dsОпора.Tables(0)
                                 Dim newrow As DataRow = bs.NewRow
                                 ' This uses the same last-id-plus-one rule; an empty DataGridView3
-                                ' ends this section.
-                                newrow.Item(0) = Первоначальная_База.DataGridView3.Item(0, Первоначальная_База.DataGridView3.Rows.Count - 1).Value + 1
+                                ' starts at 1.
+                                If Первоначальная_База.DataGridView3.Rows.Count = 0 Then newrow.Item(0) = 1 Else newrow.Item(0) = Первоначальная_База.DataGridView3.Item(0, Первоначальная_База.DataGridView3.Rows.Count - 1).Value + 1
                                 newrow.Item(1) = Первоначальная_База.DataGridView31.Item(1, cce).Value
                                 newrow.Item(2) = Первоначальная_База.DataGridView31.Item(2, cce).Value
                                 newrow.Item(3) = Первоначальная_База.DataGridView31.Item(3, cce).Value
@@ -531,8 +529,8 @@ Partial Public Class Первоначальная_настройки
                                         Dim bs As DataTable = Первоначальная.dsКаталог.Tables(0)
                                         Dim newrow As DataRow = bs.NewRow
                                         ' This uses the same last-id-plus-one rule; an empty
-                                        ' DataGridView2 ends this section.
-                                        newrow.Item(0) = Первоначальная_База.DataGridView2.Item(0, Первоначальная_База.DataGridView2.Rows.Count - 1).Value + 1
+                                        ' DataGridView2 starts at 1.
+                                        If Первоначальная_База.DataGridView2.Rows.Count = 0 Then newrow.Item(0) = 1 Else newrow.Item(0) = Первоначальная_База.DataGridView2.Item(0, Первоначальная_База.DataGridView2.Rows.Count - 1).Value + 1
                                         newrow.Item(1) = Первоначальная_База.DataGridView21.Item(1, iec).Value
                                         newrow.Item(2) = Первоначальная_База.DataGridView21.Item(2, iec).Value
                                         newrow.Item(3) = Первоначальная_База.DataGridView21.Item(3, iec).Value
@@ -660,8 +658,8 @@ Partial Public Class Первоначальная_настройки
                                 Dim bs As DataTable = Первоначальная.dsСтойка.Tables(0)
                                 Dim newrow As DataRow = bs.NewRow
                                 ' This uses the same last-id-plus-one rule; an empty DataGridView4
-                                ' ends this section.
-                                newrow.Item(0) = Первоначальная_База.DataGridView4.Item(0, Первоначальная_База.DataGridView4.Rows.Count - 1).Value + 1
+                                ' starts at 1.
+                                If Первоначальная_База.DataGridView4.Rows.Count = 0 Then newrow.Item(0) = 1 Else newrow.Item(0) = Первоначальная_База.DataGridView4.Item(0, Первоначальная_База.DataGridView4.Rows.Count - 1).Value + 1
                                 newrow.Item(1) = Первоначальная_База.DataGridView41.Item(1, ilo).Value
                                 newrow.Item(2) = Первоначальная_База.DataGridView41.Item(2, ilo).Value
                                 newrow.Item(3) = Первоначальная_База.DataGridView41.Item(3, ilo).Value
@@ -741,6 +739,7 @@ Partial Public Class Первоначальная_настройки
                 End If
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal)
         End Try
     End Sub
 End Class
