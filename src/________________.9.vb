@@ -75,8 +75,8 @@ Partial Public Class Редактор_траншеи
                 MsgBox("Выберите плиту из списка!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                 Exit Sub
             End If
-            ' Only empty text and the exact text "0" are rejected here.
-            If TextBox6.Text = "" Or TextBox6.Text = "0" Then
+            ' Empty text, the exact text "0" and a count that is not a number are rejected here.
+            If TextBox6.Text = "" Or TextBox6.Text = "0" Or Not IsNumeric(TextBox6.Text) Then
                 MsgBox("Укажите количество плит!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                 Exit Sub
             End If
