@@ -506,9 +506,9 @@ Partial Public Class Редактор_траншеи
 
     Private Sub DataGridView1_CurrentCellDirtyStateChanged(sender As Object, e As EventArgs) Handles DataGridView1.CurrentCellDirtyStateChanged
         Try
-            ' If the last click was on column 4, the current cell is dropped as soon as it becomes
-            ' dirty, which ends the edit.
-            If stroka11 = 4 Then
+            ' If the last click was on column 4 and the edit is still in it, the current cell is
+            ' dropped as soon as it becomes dirty, which ends the edit.
+            If stroka11 = 4 AndAlso DataGridView1.CurrentCell IsNot Nothing AndAlso DataGridView1.CurrentCell.ColumnIndex = 4 Then
                 DataGridView1.ClearSelection()
                 DataGridView1.CurrentCell = Nothing
             End If
