@@ -347,7 +347,7 @@ Partial Public Class Редактор_траншеи
                 Dim newRow As DataRow = dTable.NewRow()
                 ' The new id is the last grid row's column 0 plus one, so a last id of 41 gives
                 ' 42. This relies on the last row holding the highest id. With an empty grid the
-                ' lookup throws, and the catch below skips adding the row.
+                ' lookup throws, and the catch below shows it and the name is taken off again.
                 newRow(0) = Первоначальная_База.DataGridView8.Item(0, Первоначальная_База.DataGridView8.Rows.Count - 1).Value + 1
                 newRow(1) = NaimenU
                 ' New records are always of type "Муфта", so they appear in the lists rebuilt from
@@ -379,11 +379,16 @@ Partial Public Class Редактор_траншеи
                 ' adapter writes.
                 dTable.Rows.Add(newRow)
                 Первоначальная_База.DataGridView8.DataSource = dTable
+                Первоначальная.daТраншея.Update(Первоначальная.dsТраншея.Tables(0))
                 ToolStripLabel1.Text = "Данные добавлены пользователем!"
                 SVOISTVA(св) = ToolStripLabel1.Text
-                Первоначальная.daТраншея.Update(Первоначальная.dsТраншея.Tables(0))
             Catch ex As Exception
-
+                For Each R As DataRow In Первоначальная.dsТраншея.Tables(0).Select("", "", DataViewRowState.Added)
+                    If R(1).ToString = NaimenU Then R.RejectChanges()
+                Next
+                ComboBox1U.Items.Remove(NaimenU)
+                MsgBox(ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                Exit Sub
             End Try
             ' Selecting the new name switches the form to the record just added.
             ComboBox1U.SelectedItem = NaimenU
