@@ -376,13 +376,18 @@ Partial Public Class Редактор_траншеи
                     ' database together with the rebinding of DataGridView8.
                     .Rows.Add(NewRow)
                     Первоначальная_База.DataGridView8.DataSource = Первоначальная.dsТраншея.Tables(0)
-                    ToolStripLabel1.Text = "Данные добавлены пользователем!"
-                    SVOISTVA(св) = ToolStripLabel1.Text
 
                     Первоначальная.daТраншея.Update(Первоначальная.dsТраншея.Tables(0))
+                    ToolStripLabel1.Text = "Данные добавлены пользователем!"
+                    SVOISTVA(св) = ToolStripLabel1.Text
                 End With
             Catch ex As Exception
-
+                For Each R As DataRow In Первоначальная.dsТраншея.Tables(0).Select("", "", DataViewRowState.Added)
+                    If R(1).ToString = Naimen Then R.RejectChanges()
+                Next
+                ComboBox1.Items.Remove(Naimen)
+                MsgBox(ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                Exit Sub
             End Try
             ComboBox1.SelectedItem = Naimen
 
