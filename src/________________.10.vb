@@ -50,6 +50,10 @@ Partial Public Class Редактор_траншеи
     End Sub
     Private Sub ToolStripButton4_Click(sender As Object, e As EventArgs) Handles ToolStripButton4.Click
         Try
+            If ComboBox2.SelectedIndex = -1 Then
+                MsgBox("Выберите участок траншеи!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Critical, "Ошибка")
+                Exit Sub
+            End If
             Dim s1 As String = "Вы уверены, что хотите ОЧИСТИТЬ спецификацию выбранного участка???"
             Dim messageBoxTitle As String
             Dim buttons As MsgBoxStyle = MsgBoxStyle.YesNoCancel
