@@ -442,8 +442,8 @@ Partial Public Class Кабель_Расчет
                                 ' default at the same position.
                                 Dim str3 = DataGridView2.Item(24, i).Value.ToString.Split(";")
                                 Dim str4 = DataGridView2.Item(25, i).Value.ToString.Split(";")
-                                For j = 0 To str3.Length
-                                    If str4(j) <> "" Then
+                                For j = 0 To str3.Length - 1
+                                    If j < str4.Length AndAlso str4(j) <> "" Then
                                         sVV3 = sVV3 + str4(j)
                                     Else
                                         sVV3 = sVV3 + str3(j)
@@ -512,8 +512,8 @@ Partial Public Class Кабель_Расчет
                                 Try
                                     Dim str3 = DataGridView2.Item(24, i).Value.ToString.Split(";")
                                     Dim str4 = DataGridView2.Item(25, i).Value.ToString.Split(";")
-                                    For j = 0 To str3.Length
-                                        If str4(j) <> "" Then
+                                    For j = 0 To str3.Length - 1
+                                        If j < str4.Length AndAlso str4(j) <> "" Then
                                             sVV3 = sVV3 + str4(j)
                                         Else
                                             sVV3 = sVV3 + str3(j)
@@ -621,7 +621,7 @@ Partial Public Class Кабель_Расчет
                                                         If obj88(1) <> "" Then
                                                             sVV3 = sVV3 + CDbl(obj88(1))
                                                         Else
-                                                            If str4(j2) <> "" Then
+                                                            If j2 < str4.Length AndAlso str4(j2) <> "" Then
                                                                 sVV3 = sVV3 + CDbl(str4(j2))
                                                             Else
                                                                 sVV3 = sVV3 + CDbl(str3(j2))
