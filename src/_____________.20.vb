@@ -317,7 +317,7 @@ Partial Public Class Редактор_БАЗЫ
                                 ' 7, 5 give 8; an empty table gives 1. An exception partway keeps
                                 ' the largest value read so far.
                                 For i As Integer = 0 To Me.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
-                                    If Me.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(0) > code_number Then
+                                    If Me.Database1DataSet1.Провода_Ункомтех.Rows(i).RowState <> DataRowState.Deleted AndAlso Not IsDBNull(Me.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(0)) AndAlso Me.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(0) > code_number Then
                                         code_number = Me.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(0)
                                     End If
                                 Next
@@ -506,7 +506,12 @@ Partial Public Class Редактор_БАЗЫ
 
                         ' The table adapter writes the pending insert to the database.
                         DataGridView2.Update()
-                        Провода_УнкомтехTableAdapter.Update(Database1DataSet1.Провода_Ункомтех)
+                        Try
+                            Провода_УнкомтехTableAdapter.Update(Database1DataSet1.Провода_Ункомтех)
+                        Catch ex As Exception
+                            MsgBox(ex.Message, MsgBoxStyle.Critical + TopMostMsg, "Сообщение")
+                            Throw
+                        End Try
                         Me.Database1DataSet1.Провода_Ункомтех.AcceptChanges()
                         ' Renumbers column 0 from 1 and restores each row's status Tag, icon and
                         ' colours from the snapshot by matching the id in column 1.
