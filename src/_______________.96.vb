@@ -1283,7 +1283,8 @@ TTN:
                                     pp(0).Closed = True
                                     pp(0).Layer = "Кабель_Охранная зона"
                                 Catch ex As Exception
-
+                                    error_text = 1
+                                    error_text1 = 1
                                 End Try
 
                                 ppPolyLine.Delete()
