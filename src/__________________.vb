@@ -1041,7 +1041,6 @@ Met1:
                                     ' is recorded separately, and the closing warning appears only
                                     ' when both flags are set.
                                     Dim szx As Object = stranKZ1.Offset(-1)
-                                    stranKZ1.Delete()
                                     szx(0).Layer = "Кабель_Охранная зона"
                                 Catch ex As Exception
                                     idoff = 1
