@@ -851,14 +851,17 @@ Partial Public Class Совместная_работа_ZENTATIX
 
                             ss.Select(1, y, z, FilterType, FilterData)
 
-                            ' Here any Пикетаж reference inside the box is taken, with no distance
-                            ' check, and the last one enumerated is used.
+                            ' As at the start label, a Пикетаж reference is reused only within 1.5
+                            ' units on both axes, and the last one enumerated is used.
                             For Each obj In ss
                                 If obj.ObjectName = "AcDbBlockReference" Then
                                     If obj.EffectiveName = "Пикетаж" Then
 
-                                        outputObj = obj
-                                        LElo = 1
+                                        Dim PP = obj.Insertionpoint
+                                        If Math.Abs(PP(0) - koord3(0)) < 1.5 And Math.Abs(PP(1) - koord3(1)) < 1.5 Then
+                                            outputObj = obj
+                                            LElo = 1
+                                        End If
 
                                     End If
                                 End If
