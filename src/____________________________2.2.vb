@@ -43,10 +43,12 @@ Partial Public Class Кабельное_освещение_Выронять2
             ' The loop retries until POLY explodes. Each failure asks for a polyline and loops
             ' with the new pick, while a cancelled or wrong pick ends the handler.
             Do
+                Dim resexpSTYLE As Object = Nothing
+                kolel_MS = 0
                 Try
                     ' Explode returns new line and arc objects for the segments; they are only
                     ' read here and deleted again below.
-                    Dim resexpSTYLE = Кабельное_освещение.POLY.Explode
+                    resexpSTYLE = Кабельное_освещение.POLY.Explode
                     ' The piece index doubles as the vertex index for arcs, so piece i is taken to
                     ' run from vertex i to vertex i + 1.
                     For perexpSTYLE = 0 To resexpSTYLE.length - 1
@@ -89,6 +91,14 @@ Partial Public Class Кабельное_освещение_Выронять2
                     Next peresob_MS
                     Exit Do
                 Catch exPOLY_MS As Exception
+                    If resexpSTYLE IsNot Nothing Then
+                        For peresob_MS = resexpSTYLE.length - 1 To 0 Step -1
+                            Try
+                                resexpSTYLE(peresob_MS).Delete()
+                            Catch
+                            End Try
+                        Next peresob_MS
+                    End If
                     Dim masKO_MS(2) As Double
                     Dim obAcadSelSet_MS = New Object
                     Try
