@@ -397,11 +397,7 @@ Partial Public Class Редактор_траншеи
                 ToolStripLabel1.Text = "Данные добавлены пользователем!"
                 SVOISTVA(св) = ToolStripLabel1.Text
             Catch EX As Exception
-                For Each R As DataRow In Первоначальная.dsТраншея.Tables(0).Select("", "", DataViewRowState.Added)
-                    If R(1).ToString = NaimenD Then R.RejectChanges()
-                Next
-                ComboBox1D.Items.Remove(NaimenD)
-                MsgBox(EX.Message, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                ОтменитьДобавление(ComboBox1D, NaimenD, EX)
                 GoTo Vihod
             End Try
 

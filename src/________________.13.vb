@@ -383,11 +383,7 @@ Partial Public Class Редактор_траншеи
                 ToolStripLabel1.Text = "Данные добавлены пользователем!"
                 SVOISTVA(св) = ToolStripLabel1.Text
             Catch ex As Exception
-                For Each R As DataRow In Первоначальная.dsТраншея.Tables(0).Select("", "", DataViewRowState.Added)
-                    If R(1).ToString = NaimenU Then R.RejectChanges()
-                Next
-                ComboBox1U.Items.Remove(NaimenU)
-                MsgBox(ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                ОтменитьДобавление(ComboBox1U, NaimenU, ex)
                 Exit Sub
             End Try
             ' Selecting the new name switches the form to the record just added.

@@ -418,11 +418,7 @@ Partial Public Class Редактор_траншеи
                 ToolStripLabel1.Text = "Данные добавлены пользователем!"
                 SVOISTVA(4) = ToolStripLabel1.Text
             Catch EX As Exception
-                For Each R As DataRow In Первоначальная.dsТраншея.Tables(0).Select("", "", DataViewRowState.Added)
-                    If R(1).ToString = NaimenG Then R.RejectChanges()
-                Next
-                ComboBox1G.Items.Remove(NaimenG)
-                MsgBox(EX.Message, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                ОтменитьДобавление(ComboBox1G, NaimenG, EX)
                 GoTo 77
             End Try
 
@@ -434,6 +430,17 @@ Partial Public Class Редактор_траншеи
         End Try
 77:
         Me.Enabled = True
+    End Sub
+    ''' <summary>
+    ''' Takes back a record whose save failed: its added row and its name in the list, with the
+    ''' error shown.
+    ''' </summary>
+    Private Sub ОтменитьДобавление(ByVal список As ComboBox, ByVal имя As String, ByVal ex As Exception)
+        For Each R As DataRow In Первоначальная.dsТраншея.Tables(0).Select("", "", DataViewRowState.Added)
+            If R(1).ToString = имя Then R.RejectChanges()
+        Next
+        список.Items.Remove(имя)
+        MsgBox(ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
     End Sub
 
 

@@ -546,11 +546,7 @@ Partial Public Class Редактор_траншеи
                 ToolStripLabel1.Text = "Данные добавлены пользователем!"
                 SVOISTVA(0) = ToolStripLabel1.Text
             Catch ex As Exception
-                For Each R As DataRow In Первоначальная.dsТраншея.Tables(0).Select("", "", DataViewRowState.Added)
-                    If R(1).ToString = Naimen Then R.RejectChanges()
-                Next
-                ComboBox1.Items.Remove(Naimen)
-                MsgBox(ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                ОтменитьДобавление(ComboBox1, Naimen, ex)
                 GoTo 10
             End Try
 

@@ -382,11 +382,7 @@ Partial Public Class Редактор_траншеи
                     SVOISTVA(св) = ToolStripLabel1.Text
                 End With
             Catch ex As Exception
-                For Each R As DataRow In Первоначальная.dsТраншея.Tables(0).Select("", "", DataViewRowState.Added)
-                    If R(1).ToString = Naimen Then R.RejectChanges()
-                Next
-                ComboBox1.Items.Remove(Naimen)
-                MsgBox(ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                ОтменитьДобавление(ComboBox1, Naimen, ex)
                 Exit Sub
             End Try
             ComboBox1.SelectedItem = Naimen
