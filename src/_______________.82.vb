@@ -160,12 +160,7 @@ Partial Public Class Кабель_редактор
                             Catch
                                 ' If reading stops early, the remaining pieces are removed as
                                 ' well before the polyline is abandoned.
-                                For Each piece As Object In ss
-                                    Try
-                                        piece.Delete()
-                                    Catch
-                                    End Try
-                                Next
+                                DeletePieces(ss)
                                 Throw
                             End Try
                             ' vd2 is the piece index that column 23 Tag of a pipe row is compared

@@ -91,14 +91,7 @@ Partial Public Class Кабельное_освещение_Выронять2
                     Next peresob_MS
                     Exit Do
                 Catch exPOLY_MS As Exception
-                    If resexpSTYLE IsNot Nothing Then
-                        For peresob_MS = resexpSTYLE.length - 1 To 0 Step -1
-                            Try
-                                resexpSTYLE(peresob_MS).Delete()
-                            Catch
-                            End Try
-                        Next peresob_MS
-                    End If
+                    If resexpSTYLE IsNot Nothing Then DeletePieces(resexpSTYLE)
                     Dim masKO_MS(2) As Double
                     Dim obAcadSelSet_MS = New Object
                     Try

@@ -98,14 +98,7 @@ Partial Public Class Кабельное_освещение_Выронять2
                     Exit Do
                 Catch ex As Exception
                     Try
-                        If rpoly IsNot Nothing Then
-                            For I1 = rpoly.length - 1 To 0 Step -1
-                                Try
-                                    rpoly.item(I1).Delete()
-                                Catch
-                                End Try
-                            Next
-                        End If
+                        If rpoly IsNot Nothing Then DeletePieces(rpoly)
                     Catch
                     End Try
                     ' Also reached when no stored polyline can be exploded, or when it has more

@@ -202,14 +202,7 @@ Public Class Кабельное_освещение_Выровнять
 
                     Exit Do
                 Catch ex As Exception
-                    If explode IsNot Nothing Then
-                        For i = explode.length - 1 To 0 Step -1
-                            Try
-                                explode(i).Delete()
-                            Catch ex2 As Exception
-                            End Try
-                        Next
-                    End If
+                    If explode IsNot Nothing Then DeletePieces(explode)
                     Кабель_основная.FunActiv()
                     Dim objPolyline As New Object 'получаемый объект
                     Try

@@ -210,12 +210,7 @@ Partial Public Class Кабель_редактор11
                                     Catch
                                         ' If reading stops early, the remaining pieces are removed
                                         ' as well before the polyline is abandoned.
-                                        For Each piece As Object In Ex_Polyline
-                                            Try
-                                                piece.Delete()
-                                            Catch
-                                            End Try
-                                        Next
+                                        DeletePieces(Ex_Polyline)
                                         Throw
                                     End Try
 

@@ -2351,4 +2351,14 @@ Module Двойники
         Catch ex As Exception
         End Try
     End Sub
+
+    ' Deletes the pieces an Explode added to the drawing; a piece that can't be deleted is left.
+    Sub DeletePieces(pieces As Object)
+        For Each piece As Object In pieces
+            Try
+                piece.Delete()
+            Catch
+            End Try
+        Next
+    End Sub
 End Module
