@@ -170,6 +170,29 @@ Public Class КабельTests
         n.Close()
         f.Close()
     End Sub
+    ' Кабель_нумерация: two route lines picked one after the other are both numbered and linked line to line.
+    <Fact>
+    Public Sub НумерацияЛинийТрассы()
+        Dim f = Открыть("")
+        Dim h As New List(Of String)
+        For k = 0 To 1
+            Dim l = f.Activdoc.ModelSpace.AddLightWeightPolyline(New Double() {k * 100, 0, k * 100 + 100, 0})
+            l.SetXData(New Short() {1001, 1000, 1000, 1000, 1000, 1000, 1000, 1000}, New Object() {"KVL_proekt", "", "0", "0", "0", "0", "0^0", "0"})
+            h.Add(l.Handle)
+        Next
+        File.WriteAllText(Environment.GetEnvironmentVariable("ZENTATIX_CAD_PICKS"), h(0) & vbLf & h(1) & vbLf)
+        Dim n = ZENTATIX.My.MyProject.Forms.Кабель_нумерация
+        n.Show()
+        n.TextBox1.Text = "КЛ-" : n.TextBox2.Text = "7" : n.TextBox3.Text = "а"
+        n.Button5.PerformClick()
+        Dim x1 As Object = Nothing, x2 As Object = Nothing, t As Object = Nothing
+        f.Activdoc.HandleToObject(h(0)).GetXData("KVL_proekt", t, x1)
+        f.Activdoc.HandleToObject(h(1)).GetXData("KVL_proekt", t, x2)
+        Assert.Equal({"КЛ-6.1а", "КЛ-6.2а"}, {x1(1), x2(1)})
+        Assert.Equal("0^" & h(1), x1(6))
+        n.Close()
+        f.Close()
+    End Sub
     ' A 2024 segment's 27 fields go into its XData and come back; a block without them reads blank.
     <Fact>
     Public Sub ДанныеКЛ2024()
