@@ -1,4 +1,5 @@
 Imports ZENTATIX
+Imports System.Drawing
 
 Public Class РазрезТраншеиTests
 
@@ -45,4 +46,21 @@ Public Class РазрезТраншеиTests
         Assert.Equal("№2", r.DataGridView1K.Item(4, 0).Value)
         r.Hide()
     End Sub
+
+    ' A grid step of 0 typed in the step box while rows are marked: the cross-section is still painted, not looped for ever.
+    <Fact>
+    Public Sub СеткаСШагомНоль()
+        Dim r As New ZENTATIX.Редактор_траншеи_и_скважины()
+        r.PictureBox1.Dock = DockStyle.None : r.PictureBox1.Size = New Size(1000, 1000)
+        r.TextBox1.Text = "1000" : r.TextBox2.Text = "800" : r.TextBox3.Text = "800"
+        r.PAR = 1 : r.TextBox1R.Text = "0"
+        Dim m = GetType(ZENTATIX.Редактор_траншеи_и_скважины).GetMethod("PictureBox1_Paint", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Using b As New Bitmap(1000, 1000), g = Graphics.FromImage(b)
+            Dim t As New Threading.Thread(Sub() m.Invoke(r, {r.PictureBox1, New PaintEventArgs(g, New Rectangle(0, 0, 1000, 1000))})) With {.IsBackground = True}
+            t.Start()
+            Assert.True(t.Join(20000))
+        End Using
+        r.Dispose()
+    End Sub
+
 End Class
