@@ -63,4 +63,19 @@ Public Class РазрезТраншеиTests
         r.Dispose()
     End Sub
 
+    ' Mirror of a marked pipe lying in a marked case (column 8): the pipe's copy keeps its offset and lies in the case's copy.
+    <Fact>
+    Public Sub ЗеркалоТрубыВФутляре()
+        Dim r As New ZENTATIX.Редактор_траншеи_и_скважины()
+        Dim t = r.DataGridView1T
+        t.Rows.Add("1", "Труба d=50", "10", "100", "№1", "", "50", "", "2")
+        t.Rows.Add("2", "Футляр d=200", "300", "100", "№2", "", "200", "", "")
+        t.Item(1, 0).Tag = 1 : t.Item(1, 1).Tag = 1
+        Using New Отвечать()
+            Клик(r.Button5)
+        End Using
+        Assert.Equal({"-300", "10"}, {t.Item(2, 2).Value, t.Item(2, 3).Value})
+        Assert.Equal("3", t.Item(8, 3).Value)
+        r.Dispose()
+    End Sub
 End Class
