@@ -102,6 +102,25 @@ Public Class КабельЛинияTests
         ЗакрытьОкна()
     End Sub
 
+    ' Express panel item 74, «Заполнить» (pick blocks) while the CAD can't be reached: after the message the table is shown again.
+    <Fact>
+    Public Sub ПикетажДорогиБезCAD()
+        Dim f = КабельTests.Открыть("")
+        f.ToolStripButton10.PerformClick()
+        ZENTATIX.My.MyProject.Forms.Экспресс_панель.ToolStripMenuItem74.PerformClick()
+        Dim r = ZENTATIX.My.MyProject.Forms.Расстановка_размеров
+        Dim id = f.progIDstr
+        f.progIDstr = "ZENTATIX.НетCAD"
+        Try
+            Answer("Yes|OK", 2)
+            r.ToolStripButton1.PerformClick()
+            Assert.True(r.DataGridView1.Visible)
+        Finally
+            f.progIDstr = id
+            ЗакрытьОкна()
+        End Try
+    End Sub
+
     ' ToolStripMenuItem24: the closed-crossing profile drawing is saved from its template (kind «Профиль закрытого перехода»).
     <Fact>
     Public Sub ПрофильЗакрытогоПерехода()
