@@ -351,4 +351,27 @@ Public Class КабельРедакторTests
         f.Hide()
         Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", Nothing)
     End Sub
+
+    ' The joint layout of ticked rows "type|length|start x", each span along y = 0; Кабель_редактор11's column 4.
+    Private Shared Function Расстановка(ParamArray rows() As String) As String()
+        Dim f = Редактор()
+        f.DataGridView1.Rows.Clear()
+        For Each r In rows
+            Dim a = r.Split("|"c), i = f.DataGridView1.Rows.Add()
+            f.DataGridView1.Item(1, i).Value = True : f.DataGridView1.Item(3, i).Value = CStr(i + 1) : f.DataGridView1.Item(6, i).Value = a(0)
+            f.DataGridView1.Item(8, i).Value = a(1)
+            f.DataGridView1.Item(12, i).Value = a(2) & ";0" : f.DataGridView1.Item(13, i).Value = CDbl(a(2)) + CDbl(a(1)) & ";0"
+        Next
+        f.ToolStripButton15.PerformClick()
+        Dim m = ZENTATIX.My.MyProject.Forms.Кабель_редактор11
+        Dim c = (From x As DataGridViewRow In m.DataGridView1.Rows Select CStr(x.Cells(4).Value & "")).ToArray()
+        m.Hide() : f.Hide()
+        Return c
+    End Function
+
+    ' A 1 m span ending the route after a closed crossing is joint-free; the 100 m span before the crossing is not.
+    <Fact>
+    Public Sub ShortLastSpanAfterACrossingLeavesTheLongSpanFree()
+        Assert.Equal({"", "--//--", "--//--"}, Расстановка("Кабельная линия|100|0", "Закрытый переход|10|100", "Кабельная линия|1|110"))
+    End Sub
 End Class
