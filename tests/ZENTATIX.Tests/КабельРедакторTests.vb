@@ -374,4 +374,10 @@ Public Class КабельРедакторTests
     Public Sub ShortLastSpanAfterACrossingLeavesTheLongSpanFree()
         Assert.Equal({"", "--//--", "--//--"}, Расстановка("Кабельная линия|100|0", "Закрытый переход|10|100", "Кабельная линия|1|110"))
     End Sub
+
+    ' Two closed crossings in a row after a 100 m span leave that span open for joints.
+    <Fact>
+    Public Sub TwoCrossingsInARowLeaveTheLongSpanFree()
+        Assert.Equal({"", "--//--", "--//--", ""}, Расстановка("Кабельная линия|100|0", "Закрытый переход|10|100", "Закрытый переход|10|110", "Кабельная линия|100|120"))
+    End Sub
 End Class
