@@ -380,4 +380,20 @@ Public Class КабельРедакторTests
     Public Sub TwoCrossingsInARowLeaveTheLongSpanFree()
         Assert.Equal({"", "--//--", "--//--", ""}, Расстановка("Кабельная линия|100|0", "Закрытый переход|10|100", "Закрытый переход|10|110", "Кабельная линия|100|120"))
     End Sub
+
+    ' «Вниз» on the last row moves nothing and leaves the editor writing edits into the drawing.
+    <Fact>
+    Public Sub MoveDownAtTheEndKeepsEditsGoingToTheDrawing()
+        Dim h As New List(Of String)
+        Dim d = Трасса(h, "Кабельная линия")
+        Dim f = Редактор()
+        Answer("OK", 1)
+        f.ToolStripButton1.PerformClick()
+        f.DataGridView1.CurrentCell = f.DataGridView1.Item(3, 2)
+        f.ToolStripButton9.PerformClick()
+        f.DataGridView1.Item(2, 0).Value = "ПК"
+        Assert.Equal("ПК1", d.HandleToObject(h(0)).GetAttributes()(0).TextString)
+        f.Hide()
+        Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", Nothing)
+    End Sub
 End Class
