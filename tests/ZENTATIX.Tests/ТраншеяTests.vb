@@ -293,4 +293,22 @@ Public Class ТраншеяTests
         Assert.Null(Поле(nm2, "Металлоконструкции", 1))
         r.Hide()
     End Sub
+
+    ' Job: a slab's quantity edited from the keyboard (no click on the cell first) rescales its area.
+    <Fact>
+    Public Sub КоличествоПлитыСКлавиатуры()
+        Dim r = ОткрытьРедактор()
+        Назвать("П-" & IO.Path.GetRandomFileName()) : Клик(r.Button1)
+        Dim k = ZENTATIX.My.MyProject.Forms.Первоначальная_База.DataGridView6
+        Dim i = Enumerable.Range(0, k.RowCount).First(Function(x) CStr(k.Item(3, x).Value) = "Плита")
+        k.Item(7, i).Value = "500^300^1000"
+        r.ComboBox6.SelectedItem = "Плита ПЗК" : r.TextBox6.Text = "4" : Клик(r.Button9)
+        k.Item(7, i).Value = ""
+        Dim g = r.DataGridView1, n = g.RowCount - 1
+        Assert.Equal(0.6, CDbl(g(2, n).Value), 6)
+        g.CurrentCell = g(3, n) : g.BeginEdit(True)
+        g.EditingControl.Text = "6" : g.EndEdit()
+        Assert.Equal(0.9, CDbl(g(2, n).Value), 6)
+        r.Hide()
+    End Sub
 End Class
