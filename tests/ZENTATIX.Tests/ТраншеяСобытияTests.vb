@@ -100,4 +100,20 @@ Public Class ТраншеяСобытияTests
         Assert.Equal("М-вариант", r.TextBox30U.Text) : Assert.Equal("8", r.TextBox27U.Text)
         k.Close() : r.Hide() : row.Delete()
     End Sub
+
+    ' A click on the pipe column of the closed crossing's pipes, then typing in the count cell reached by keyboard:
+    ' the edit goes on past the first keystroke.
+    <Fact>
+    Public Sub ТрубыПереходаВводСКлавиатуры()
+        Dim r = Редактор()
+        Dim g = r.DataGridView3G
+        g.Rows.Clear() : r.ToolStripMenuItem7.PerformClick()
+        Вызвать(g, "OnCellMouseDown", New DataGridViewCellMouseEventArgs(1, 0, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)))
+        g.CurrentCell = g(0, 0) : g.BeginEdit(True)
+        g.EditingControl.Text = "3" : Вызвать(g, "OnCurrentCellDirtyStateChanged", EventArgs.Empty) ' as the first keystroke raises it (Mono's grid does not)
+        Assert.True(g.IsCurrentCellInEditMode)
+        g.EditingControl.Text = "32" : g.EndEdit()
+        Assert.Equal("32", g(0, 0).Value)
+        r.Hide()
+    End Sub
 End Class
