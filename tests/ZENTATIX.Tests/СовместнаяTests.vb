@@ -103,6 +103,23 @@ Public Class СовместнаяTests
         z.Hide()
     End Sub
 
+    ' Route totals of an overhead line whose two poles have no text under their number (label "1\P") count both poles.
+    <Fact>
+    Public Sub PolesWithEmptyGroupAreTotalled()
+        Dim l As New List(Of String)
+        For i = 1 To 2
+            l.Add(String.Join(vbTab, "ENT", "M", "AcDbBlockReference", "Name=Блок_Опора_Нилед", "EffectiveName=Блок_Опора_Нилед", "Layer=ВЛ-1", "InsertionPoint=[" & i * 50 & ",0,0]"))
+            For Each a In {"СИП-2 3х50", i & "\\P", "", "", "", "", "Магистральная линия", "", "", ""} : l.Add("ATT" & vbTab & "TextString=" & a) : Next
+            For k = 0 To 23 : l.Add("DYN" & vbTab & "P" & k & vbTab & If(k = 23, "1. Опора", If(k = 0, "#50", "#0"))) : Next
+        Next
+        Dim z = Drawing(l)
+        z.CheckedListBox2.SetItemChecked(0, True)
+        Answer()
+        z.ToolStripButton1.PerformClick()
+        Assert.Contains("Общее количество опор - 2 шт.", z.RichTextBox20.Text)
+        z.Hide()
+    End Sub
+
     <Runtime.InteropServices.DllImport("libX11")> Private Shared Function XOpenDisplay(d As IntPtr) As IntPtr
     End Function
     <Runtime.InteropServices.DllImport("libX11")> Private Shared Function XDefaultRootWindow(d As IntPtr) As IntPtr
