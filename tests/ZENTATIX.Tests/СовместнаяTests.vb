@@ -120,6 +120,33 @@ Public Class СовместнаяTests
         z.Hide()
     End Sub
 
+    ' 4 clamps of an item for paired main/branch СИП-2 wires, its analogs B1 and B2 fitting the main wire's phase
+    ' section (70) and B3 its neutral (54,6): 3 of B1 and 1 of B3.
+    <Fact>
+    Public Sub PairedWiresTakePhaseAndNeutralClamps()
+        Dim z = ZENTATIX.My.MyProject.Forms.Совместная_работа_ZENTATIX, ds = z.Database1DataSet1
+        ds.Каталог.Clear() : ds.Провода_Ункомтех.Clear()
+        For Each w In {({"3х70+1х54,6", "70"}), ({"3х50+1х54,6", "50"})}
+            Dim r = ds.Провода_Ункомтех.NewRow()
+            For j = 1 To ds.Провода_Ункомтех.Columns.Count - 1 : If ds.Провода_Ункомтех.Columns(j).DataType Is GetType(String) Then r(j) = ""
+            Next
+            r(0) = ds.Провода_Ункомтех.Rows.Count + 1 : r(1) = "СИП-2" : r(2) = w(0) : r(11) = w(1) : r(15) = "54,6"
+            ds.Провода_Ункомтех.Rows.Add(r)
+        Next
+        For Each c In {({"A", ""}), ({"B1", "70"}), ({"B2", "70"}), ({"B3", "54,6"})}
+            Dim r = ds.Каталог.NewRow()
+            For j = 1 To 22 : If j <> 7 Then r(j) = ""
+            Next
+            r(0) = ds.Каталог.Rows.Count + 1 : r(1) = "Зажим " & c(0) : r(10) = "Завод" : r(13) = "шт."
+            If c(0) = "A" Then r(14) = "Зажим B1 Завод^Зажим B2 Завод^Зажим B3 Завод" : r(16) = "СИП-2 3х70+1х54,6" : r(17) = "СИП-2 3х50+1х54,6" Else r(8) = "Сечение жилы, мм2" : r(9) = c(1)
+            ds.Каталог.Rows.Add(r)
+        Next
+        z.marcaOPOR = ""
+        Dim spec As Object = "x*Зажим A Завод*4*шт."
+        z.SPECdop(spec, "СИП-2 3х70+1х54,6", "СИП-2 3х50+1х54,6")
+        Assert.Equal("x*Зажим B1 Завод*3*шт.*Зажим B3 Завод*1*шт.", spec)
+    End Sub
+
     <Runtime.InteropServices.DllImport("libX11")> Private Shared Function XOpenDisplay(d As IntPtr) As IntPtr
     End Function
     <Runtime.InteropServices.DllImport("libX11")> Private Shared Function XDefaultRootWindow(d As IntPtr) As IntPtr
