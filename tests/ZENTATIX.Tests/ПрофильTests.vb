@@ -137,6 +137,32 @@ Public Class ПрофильTests
         f.Close()
     End Sub
 
+    ' The same pipe with no ground line over it: the command stops with a message and the pipe stays where it was.
+    <Fact>
+    Public Sub PipeWithoutGroundLineStaysPut()
+        Dim v = Enumerable.Repeat("#0", 30).ToArray()
+        v(0) = "#100" : v(1) = "#-5" : v(2) = "#200" : v(3) = "#-5" : v(8) = "5). С трубой" : v(20) = "#0.1"
+        Dim lines As New List(Of String) From {"INFO|Subject|Профиль трассы", "CUSTOM|Масштаб вертикальный|50", "CUSTOM|Масштаб горизонтальный|500", "CUSTOM|Точка отсчета|0", "BLOCK|Кабель"}
+        lines.AddRange(v.Select(Function(x, i) "DYNDEF|d" & i & "|#0")) : lines.Add("ENDBLOCK")
+        lines.Add("ENT|M|AcDbBlockReference|Handle=200|Name=Кабель|EffectiveName=Кабель|InsertionPoint=[0,0,0]")
+        lines.AddRange(v.Select(Function(x, i) "DYN|d" & i & "|" & x))
+        Dim d = Dwg(lines.ToArray())
+        Dim picks = Path.GetTempFileName()
+        File.WriteAllLines(picks, {"200"})
+        Environment.SetEnvironmentVariable("ZENTATIX_CAD_PICKS", picks)
+        Dim f = ZENTATIX.My.MyProject.Forms.Профиль_Редактирование
+        f.TextBox1.Text = "1" : f.TextBox2.Text = "3" : f.TextBoxS.Text = "2"
+        f.Show()
+        answered = 0
+        Dim t = AnswerYes()
+        f.ToolStripButton20.PerformClick()
+        t.Stop()
+        Dim p = d.HandleToObject("200").GetDynamicBlockProperties
+        Assert.Equal(-5.0, CDbl(p(1).Value))
+        Assert.Equal(1, answered)
+        f.Close()
+    End Sub
+
     ' Without the allowed depth range nothing is laid.
     <Fact>
     Public Sub NoDepthRangeNoChange()
