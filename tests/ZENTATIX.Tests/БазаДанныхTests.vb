@@ -270,6 +270,26 @@ Public Class БазаДанныхTests
         f.Hide()
     End Sub
 
+    ' A catalogue position new to the local base keeps the first two parts of its imported ДОП2; only its status becomes 2.
+    <Fact>
+    Public Sub НастройкиДобавляютПозициюКаталогаСоСвоимДОП2()
+        Dim f = ZENTATIX.My.MyProject.Forms.Первоначальная
+        f.MOZHNO10 = 1
+        f.Show()
+        Dim local = f.SQLite_DB.Substring("Data Source=".Length), other = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".db")
+        Выполнить(local, "DELETE FROM Каталог", "INSERT INTO Каталог (Номер, Позиция, Производитель, ДОП2) VALUES (1, 'СВОЁ', 'З', 'x^y^1')")
+        File.Copy(local, other)
+        Выполнить(other, "DELETE FROM Каталог", "INSERT INTO Каталог (Номер, Позиция, Производитель, ДОП2) VALUES (1, 'ЗАЖИМ', 'П', 'Трос^А-1^1')")
+        f.dsКаталог.Tables(0).Clear() : f.daКаталог.Fill(f.dsКаталог.Tables(0))
+        Dim t = Отвечать()
+        f.Button16.PerformClick()
+        ZENTATIX.My.MyProject.Forms.Первоначальная_настройки.Загрузить(other)
+        t.Stop()
+        ZENTATIX.My.MyProject.Forms.Первоначальная_настройки.Close()
+        Assert.Equal("Трос^А-1^2", Значение(local, "SELECT ДОП2 FROM Каталог WHERE Позиция = 'ЗАЖИМ'"))
+        f.Hide()
+    End Sub
+
     ' Two pasted lines mapped as Марка and Артикул fill two rows of BIG_DATA's table and show the Артикул column.
     <Fact>
     Public Sub БуферРаскладываетСтолбцы()
