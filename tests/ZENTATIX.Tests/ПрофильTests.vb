@@ -140,12 +140,34 @@ Public Class ПрофильTests
     ' The same pipe with no ground line over it: the command stops with a message and the pipe stays where it was.
     <Fact>
     Public Sub PipeWithoutGroundLineStaysPut()
+        Dim p = ПроложитьТрубу({}, {})
+        Assert.Equal(-5.0, CDbl(p(1).Value))
+        Assert.Equal(1, answered)
+    End Sub
+
+    ' The same pipe with a gas pipe just above its line (bottom 18.2, top 18.7, gap 0.5, pipe casing 0.1): the pipe
+    ' goes under it, 0.5 below its bottom (line at 18.2 - 0.5 - 0.1), not into it.
+    <Fact>
+    Public Sub PipeUnderAUtilityKeepsTheGap()
+        Dim defs As New List(Of String) From {"BLOCK|Коммуникация", "ATTDEF|a0|", "ATTDEF|a1|"}
+        defs.AddRange(Enumerable.Range(0, 9).Select(Function(i) "DYNDEF|k" & i & "|#0")) : defs.Add("ENDBLOCK")
+        Dim p = ПроложитьТрубу(defs.ToArray(), {"ENT|M|AcDbLine|Layer=Профиль_Красные отметки|StartPoint=[0,20,0]|EndPoint=[300,20,0]",
+            "ENT|M|AcDbBlockReference|Name=Коммуникация|EffectiveName=Коммуникация|InsertionPoint=[150,18.2,0]", "ATT|TagString=a0|TextString=Газ", "ATT|TagString=a1|TextString=0,5",
+            "DYN|k0|#18.2", "DYN|k1|#0", "DYN|k2|#0.5", "DYN|k3|#0", "DYN|k4|#0", "DYN|k5|#0", "DYN|k6|#0", "DYN|k7|#0", "DYN|k8|1) Труба"})
+        Assert.Equal(17.6, CDbl(p(1).Value), 6)
+    End Sub
+
+    ' Lays the pipe of PipeIsLaidAtTheRecommendedDepth, in a drawing with the further block definitions defs and, after
+    ' the pipe, the entities ents; gives the pipe's dynamic properties.
+    Private Function ПроложитьТрубу(defs As String(), ents As String()) As Object
         Dim v = Enumerable.Repeat("#0", 30).ToArray()
         v(0) = "#100" : v(1) = "#-5" : v(2) = "#200" : v(3) = "#-5" : v(8) = "5). С трубой" : v(20) = "#0.1"
         Dim lines As New List(Of String) From {"INFO|Subject|Профиль трассы", "CUSTOM|Масштаб вертикальный|50", "CUSTOM|Масштаб горизонтальный|500", "CUSTOM|Точка отсчета|0", "BLOCK|Кабель"}
         lines.AddRange(v.Select(Function(x, i) "DYNDEF|d" & i & "|#0")) : lines.Add("ENDBLOCK")
+        lines.AddRange(defs)
         lines.Add("ENT|M|AcDbBlockReference|Handle=200|Name=Кабель|EffectiveName=Кабель|InsertionPoint=[0,0,0]")
         lines.AddRange(v.Select(Function(x, i) "DYN|d" & i & "|" & x))
+        lines.AddRange(ents)
         Dim d = Dwg(lines.ToArray())
         Dim picks = Path.GetTempFileName()
         File.WriteAllLines(picks, {"200"})
@@ -157,11 +179,9 @@ Public Class ПрофильTests
         Dim t = AnswerYes()
         f.ToolStripButton20.PerformClick()
         t.Stop()
-        Dim p = d.HandleToObject("200").GetDynamicBlockProperties
-        Assert.Equal(-5.0, CDbl(p(1).Value))
-        Assert.Equal(1, answered)
         f.Close()
-    End Sub
+        Return d.HandleToObject("200").GetDynamicBlockProperties
+    End Function
 
     ' Without the allowed depth range nothing is laid.
     <Fact>
