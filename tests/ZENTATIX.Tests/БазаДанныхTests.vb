@@ -290,6 +290,26 @@ Public Class БазаДанныхTests
         f.Hide()
     End Sub
 
+    ' The first import into a base with no wires adds the other base's wire.
+    <Fact>
+    Public Sub НастройкиДобавляютПроводВПустуюБазу()
+        Dim f = ZENTATIX.My.MyProject.Forms.Первоначальная
+        f.MOZHNO10 = 1
+        f.Show()
+        Dim local = f.SQLite_DB.Substring("Data Source=".Length), other = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".db")
+        Выполнить(local, "DELETE FROM Провод")
+        File.Copy(local, other)
+        Выполнить(other, "INSERT INTO Провод (Номер, СИП, [Марка провода], Изготовитель, Проект, Доп3) VALUES (1, 'СИП-2', '3х50', 'З', '', '1')")
+        f.dsПровод.Tables(0).Clear() : f.daПровод.Fill(f.dsПровод.Tables(0))
+        Dim t = Отвечать()
+        f.Button16.PerformClick()
+        ZENTATIX.My.MyProject.Forms.Первоначальная_настройки.Загрузить(other)
+        t.Stop()
+        ZENTATIX.My.MyProject.Forms.Первоначальная_настройки.Close()
+        Assert.Equal("3х50", Значение(local, "SELECT [Марка провода] FROM Провод WHERE СИП = 'СИП-2'"))
+        f.Hide()
+    End Sub
+
     ' Two pasted lines mapped as Марка and Артикул fill two rows of BIG_DATA's table and show the Артикул column.
     <Fact>
     Public Sub БуферРаскладываетСтолбцы()
