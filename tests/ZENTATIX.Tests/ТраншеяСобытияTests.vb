@@ -108,12 +108,28 @@ Public Class ТраншеяСобытияTests
         Dim r = Редактор()
         Dim g = r.DataGridView3G
         g.Rows.Clear() : r.ToolStripMenuItem7.PerformClick()
-        Вызвать(g, "OnCellMouseDown", New DataGridViewCellMouseEventArgs(1, 0, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)))
-        g.CurrentCell = g(0, 0) : g.BeginEdit(True)
+        ВводСКлавиатуры(g, 1, 0)
+        r.Hide()
+    End Sub
+
+    ' A click on the unit column of the open trench's items, then typing in the quantity cell reached by keyboard:
+    ' the edit goes on past the first keystroke.
+    <Fact>
+    Public Sub КоличествоТраншеиВводСКлавиатуры()
+        Dim r = Редактор()
+        Dim g = r.DataGridView1
+        g.Rows.Clear() : g.Rows.Add()
+        ВводСКлавиатуры(g, 4, 3)
+        g.Rows.Clear() : r.Hide()
+    End Sub
+
+    ' A click on column c of row 0, then "32" typed into its column e reached by keyboard.
+    Private Sub ВводСКлавиатуры(g As DataGridView, c As Integer, e As Integer)
+        Вызвать(g, "OnCellMouseDown", New DataGridViewCellMouseEventArgs(c, 0, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)))
+        g.CurrentCell = g(e, 0) : g.BeginEdit(True)
         g.EditingControl.Text = "3" : Вызвать(g, "OnCurrentCellDirtyStateChanged", EventArgs.Empty) ' as the first keystroke raises it (Mono's grid does not)
         Assert.True(g.IsCurrentCellInEditMode)
         g.EditingControl.Text = "32" : g.EndEdit()
-        Assert.Equal("32", g(0, 0).Value)
-        r.Hide()
+        Assert.Equal("32", g(e, 0).Value)
     End Sub
 End Class
