@@ -483,6 +483,25 @@ Public Class КабельTests
         f.Close()
     End Sub
 
+    ' A join with a radius of two picked segments in a straight run has no corner: no bend arc is drawn.
+    <Fact>
+    Public Sub СопряжениеПрямогоУчастка()
+        Dim f = Открыть("0,0" & vbLf & "100,0" & vbLf & "200,0" & vbLf)
+        f.TextBox1.Text = "КЛ-21" : f.TextBox3.Text = "1" : f.ComboBox12.SelectedIndex = 0
+        f.ToolStripButton4.PerformClick()
+        Dim b As New List(Of Object)
+        For Each o In f.Activdoc.ModelSpace : b.Add(o) : Next
+        File.WriteAllText(Environment.GetEnvironmentVariable("ZENTATIX_CAD_PICKS"), b(0).Handle & vbLf & b(1).Handle & vbLf)
+        f.ComboBox1.SelectedIndex = 1 : f.TextBox9.Text = "10"
+        f.ToolStripButton13.PerformClick()
+        Dim r As New List(Of String)
+        For Each o In f.Activdoc.ModelSpace
+            If o.ObjectName = "AcDbArc" Then r.Add(o.Layer & " " & o.Center(0) & ";" & o.Center(1) & " " & o.Radius)
+        Next
+        Assert.Empty(r)
+        f.Close()
+    End Sub
+
     ' Issue 23.4: a segment picked in the drawing shows on the Кабель tab; «Применить» writes its edited fields into its block.
     <Fact>
     Public Sub КорректировкаСегмента()
