@@ -227,14 +227,6 @@ Partial Public Class База_данных
                                             End If
                                         Next
                                         Exit For
-                                    Else
-                                        If i = Form1.Database1DataSet1.Опора.Rows.Count - 1 And (yu(0) = 0 Or yu(3) = 0 Or yu(2) = 0) Then
-                                            For ii = 0 To ListBox1.Items.Count - 1
-                                                If ListBox1.Items(ii).ToString.Replace("!", "") = STARPROECT Then
-                                                    ListBox1.Items(ii) = TextBox9.Text & "!"
-                                                End If
-                                            Next
-                                        End If
                                     End If
                                 End If
                             Next
