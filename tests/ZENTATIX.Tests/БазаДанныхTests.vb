@@ -210,6 +210,15 @@ Public Class БазаДанныхTests
             AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
         End Try
     End Sub
+    ' "Общие настройки" (Button16) loads the base other into the local one, its messages answered.
+    Private Shared Sub Импортировать(f As ZENTATIX.Первоначальная, other As String)
+        Dim t = Отвечать()
+        f.Button16.PerformClick()
+        ZENTATIX.My.MyProject.Forms.Первоначальная_настройки.Загрузить(other)
+        t.Stop()
+        ZENTATIX.My.MyProject.Forms.Первоначальная_настройки.Close()
+    End Sub
+
     ' "Общие настройки" merges another DatabaseLEPPRO.db: its new project (status 1) is added to the local base with status 2.
     <Fact>
     Public Sub НастройкиДобавляютПроектИзДругойБазы()
@@ -230,11 +239,7 @@ Public Class БазаДанныхTests
             Call New SQLiteCommand("DELETE FROM Проект; INSERT INTO Проект (Номер, Шифр, Тип, Напряжение, Тяжение, Доп1, Доп2, Доп3, Поле8, Поле9, Поле10) VALUES (1, 'ИМП-1', 'Т', 'ВЛ 0,4кВ', '', '1', '', '', '', '', '')", cn).ExecuteNonQuery()
         End Using
         answered.Clear()
-        Dim t = Отвечать()
-        f.Button16.PerformClick()
-        ZENTATIX.My.MyProject.Forms.Первоначальная_настройки.Загрузить(other)
-        t.Stop()
-        ZENTATIX.My.MyProject.Forms.Первоначальная_настройки.Close()
+        Импортировать(f, other)
         Assert.Equal({"Команда выполнена УСПЕШНО!!!"}, answered.ToArray())
         Assert.Equal("2", Значение(local, "SELECT Доп1 FROM Проект WHERE Номер = 8 AND Шифр = 'ИМП-1'"))
         f.Hide()
@@ -259,11 +264,7 @@ Public Class БазаДанныхTests
         For Each x In {(f.dsПроект, f.daПроект), (f.dsОпора, f.daОпора), (f.dsПровод, f.daПровод)}
             x.Item1.Tables(0).Clear() : x.Item2.Fill(x.Item1.Tables(0))
         Next
-        Dim t = Отвечать()
-        f.Button16.PerformClick()
-        ZENTATIX.My.MyProject.Forms.Первоначальная_настройки.Загрузить(other)
-        t.Stop()
-        ZENTATIX.My.MyProject.Forms.Первоначальная_настройки.Close()
+        Импортировать(f, other)
         Assert.Equal("1^0^0", Значение(local, "SELECT Проект FROM Провод"))
         Assert.Equal("Новое", Значение(local, "SELECT Тип FROM Проект WHERE Шифр = 'СВОЙ-1'"))
         Assert.Equal(3L, Значение(local, "SELECT COUNT(*) FROM Опора"))
@@ -281,11 +282,7 @@ Public Class БазаДанныхTests
         File.Copy(local, other)
         Выполнить(other, "DELETE FROM Каталог", "INSERT INTO Каталог (Номер, Позиция, Производитель, ДОП2) VALUES (1, 'ЗАЖИМ', 'П', 'Трос^А-1^1')")
         f.dsКаталог.Tables(0).Clear() : f.daКаталог.Fill(f.dsКаталог.Tables(0))
-        Dim t = Отвечать()
-        f.Button16.PerformClick()
-        ZENTATIX.My.MyProject.Forms.Первоначальная_настройки.Загрузить(other)
-        t.Stop()
-        ZENTATIX.My.MyProject.Forms.Первоначальная_настройки.Close()
+        Импортировать(f, other)
         Assert.Equal("Трос^А-1^2", Значение(local, "SELECT ДОП2 FROM Каталог WHERE Позиция = 'ЗАЖИМ'"))
         f.Hide()
     End Sub
@@ -301,11 +298,7 @@ Public Class БазаДанныхTests
         File.Copy(local, other)
         Выполнить(other, "INSERT INTO Провод (Номер, СИП, [Марка провода], Изготовитель, Проект, Доп3) VALUES (1, 'СИП-2', '3х50', 'З', '', '1')")
         f.dsПровод.Tables(0).Clear() : f.daПровод.Fill(f.dsПровод.Tables(0))
-        Dim t = Отвечать()
-        f.Button16.PerformClick()
-        ZENTATIX.My.MyProject.Forms.Первоначальная_настройки.Загрузить(other)
-        t.Stop()
-        ZENTATIX.My.MyProject.Forms.Первоначальная_настройки.Close()
+        Импортировать(f, other)
         Assert.Equal("3х50", Значение(local, "SELECT [Марка провода] FROM Провод WHERE СИП = 'СИП-2'"))
         f.Hide()
     End Sub
