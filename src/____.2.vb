@@ -22,9 +22,7 @@ Partial Public Class Инфо
 
                 ' Image.FromFile keeps the file locked while the image is alive. The path and FOTO
                 ' are set only after the load succeeds.
-                Dim oldImage As Image = PictureBox1.Image
-                PictureBox1.Image = Image.FromFile(choof.FileNames(0))
-                If oldImage IsNot Nothing Then oldImage.Dispose()
+                ReplacePicture(PictureBox1, Image.FromFile(choof.FileNames(0)))
                 kartinka = choof.FileNames(0)
                 FOTO = 1
             End If
