@@ -81,7 +81,7 @@ Partial Public Class Form40
                     r.Cells("Приложение").ReadOnly = True
                 End If
                 ' An exception here skips the rest of this row's highlighting but not the other
-                ' rows. In this handler the Catch still sets the CHECK tick.
+                ' rows, nor the CHECK tick after it.
                 Try
 
                     If r.Cells("НомерЛиста").Value = massiv(r.Index, 3) Then
@@ -128,12 +128,12 @@ Partial Public Class Form40
                     Else
                         r.Cells("Шифр").Style.BackColor = Color.Yellow
                     End If
-                    ' Ticked last; a row whose comparison throws is ticked in the Catch below.
-                    r.Cells("CHECK").Value = True
 
                 Catch ex As Exception
-                    r.Cells("CHECK").Value = True
+
                 End Try
+                ' Ticked last, also on a row whose comparison throws.
+                r.Cells("CHECK").Value = True
 
             Next
 
