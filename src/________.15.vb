@@ -14,7 +14,6 @@ Partial Public Class Редактор
                 ' that the outer Catch swallows, so no dialog appears.
                 Dim partrasst(500) As String
                 Dim kolrasst As Integer = 0
-                Dim parstr As String = ""
                 Dim parlist As New List(Of String) From {""}
                 Редактор_спецификация.CheckedListBox1.Items.Clear()
                 Dim zz As Integer
@@ -51,7 +50,6 @@ Partial Public Class Редактор
                                     End If
 
                                 Next
-                                parstr += parznach
                                 parlist.Add(parznach)
                             End If
                         Catch ex As Exception
