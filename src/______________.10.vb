@@ -90,9 +90,8 @@ Partial Public Class Первоначальная
         'No tray overlap
         If (m.Msg = 70) And OKNO = 1 Then
             '70 - WM_WINDOWPOSCHANGING message
-            Dim TargetWindow = SystemInformation.WorkingArea
             Dim pos As Rectangle = CType(Marshal.PtrToStructure(New IntPtr(m.LParam.ToInt64() + IntPtr.Size * 2), GetType(Rectangle)), Rectangle)
-            TargetWindow = Screen.FromRectangle(pos).WorkingArea
+            Dim TargetWindow = Screen.FromRectangle(pos).WorkingArea
             If pos.X <= TargetWindow.Left + DISTANCE Then
                 Marshal.WriteInt32(m.LParam, IntPtr.Size * 2, TargetWindow.Left)
             End If
