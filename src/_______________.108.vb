@@ -919,35 +919,18 @@ Partial Public Class Экспресс_панель
                                                                     ' Example: a hole falling from (0,10) to (6,4) and a
                                                                     ' utility at X 3 with base 6 and top 7 give a
                                                                     ' crossing, shown as 0.00 in red.
-                                                                    If pointptas1(1) > pointptas2(1) Then
-                                                                        If verh1 >= pointptas2(1) - (pointptas2(1) - pointptas1(1)) * (pointptas2(0) - ptelip11(0)) / (pointptas2(0) - pointptas1(0)) And baba1 <= pointptas2(1) - (pointptas2(1) - pointptas1(1)) * (pointptas2(0) - ptelip11(0)) / (pointptas2(0) - pointptas1(0)) Then
-                                                                            Профиль_Габарит.DataGridView1.Item(1, Профиль_Габарит.DataGridView1.RowCount - 1).Value = Format(0, "0.00")
-                                                                            Профиль_Габарит.DataGridView1.Item(1, Профиль_Габарит.DataGridView1.RowCount - 1).Style.ForeColor = Color.Red
-                                                                            ReDim newptaa13(2)
-                                                                            ReDim newptaa14(2)
-                                                                            newptaa13(0) = ptelip11(0)
-                                                                            newptaa13(1) = baba1
-                                                                            newptaa14(0) = ptelip11(0)
-                                                                            newptaa14(1) = verh1
-                                                                            Профиль_Габарит.DataGridView1.Item(4, Профиль_Габарит.DataGridView1.RowCount - 1).Value = newptaa13
-                                                                            Профиль_Габарит.DataGridView1.Item(5, Профиль_Габарит.DataGridView1.RowCount - 1).Value = newptaa14
-                                                                            peresech = 1
-                                                                        End If
-                                                                    End If
-                                                                    If pointptas1(1) < pointptas2(1) Then
-                                                                        If verh1 >= pointptas2(1) - (pointptas2(1) - pointptas1(1)) * (pointptas2(0) - ptelip11(0)) / (pointptas2(0) - pointptas1(0)) And baba1 <= pointptas2(1) - (pointptas2(1) - pointptas1(1)) * (pointptas2(0) - ptelip11(0)) / (pointptas2(0) - pointptas1(0)) Then
-                                                                            Профиль_Габарит.DataGridView1.Item(1, Профиль_Габарит.DataGridView1.RowCount - 1).Value = Format(0, "0.00")
-                                                                            Профиль_Габарит.DataGridView1.Item(1, Профиль_Габарит.DataGridView1.RowCount - 1).Style.ForeColor = Color.Red
-                                                                            ReDim newptaa13(2)
-                                                                            ReDim newptaa14(2)
-                                                                            newptaa13(0) = ptelip11(0)
-                                                                            newptaa13(1) = baba1
-                                                                            newptaa14(0) = ptelip11(0)
-                                                                            newptaa14(1) = verh1
-                                                                            Профиль_Габарит.DataGridView1.Item(4, Профиль_Габарит.DataGridView1.RowCount - 1).Value = newptaa13
-                                                                            Профиль_Габарит.DataGridView1.Item(5, Профиль_Габарит.DataGridView1.RowCount - 1).Value = newptaa14
-                                                                            peresech = 1
-                                                                        End If
+                                                                    If verh1 >= pointptas2(1) - (pointptas2(1) - pointptas1(1)) * (pointptas2(0) - ptelip11(0)) / (pointptas2(0) - pointptas1(0)) And baba1 <= pointptas2(1) - (pointptas2(1) - pointptas1(1)) * (pointptas2(0) - ptelip11(0)) / (pointptas2(0) - pointptas1(0)) Then
+                                                                        Профиль_Габарит.DataGridView1.Item(1, Профиль_Габарит.DataGridView1.RowCount - 1).Value = Format(0, "0.00")
+                                                                        Профиль_Габарит.DataGridView1.Item(1, Профиль_Габарит.DataGridView1.RowCount - 1).Style.ForeColor = Color.Red
+                                                                        ReDim newptaa13(2)
+                                                                        ReDim newptaa14(2)
+                                                                        newptaa13(0) = ptelip11(0)
+                                                                        newptaa13(1) = baba1
+                                                                        newptaa14(0) = ptelip11(0)
+                                                                        newptaa14(1) = verh1
+                                                                        Профиль_Габарит.DataGridView1.Item(4, Профиль_Габарит.DataGridView1.RowCount - 1).Value = newptaa13
+                                                                        Профиль_Габарит.DataGridView1.Item(5, Профиль_Габарит.DataGridView1.RowCount - 1).Value = newptaa14
+                                                                        peresech = 1
                                                                     End If
                                                                 End If
                                                             End If
