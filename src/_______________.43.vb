@@ -241,10 +241,12 @@ Partial Public Class Кабель_основная
                                 ' (0,0) and (10,0) and n = 2: o1 = 6 and winx1 = (-2,0).
                                 Dim o1 As Double = (iprojN + rrr) / iprojN
                                 Dim winx1(2), winx2(2) As Double
-                                winx1(0) = If(rrr = 0, polopoit2000(0) - iprojN * (masPoint1(0) - masPoint2(0)) / razmRay1, (o1 * polopoit2000(0) - polopoit12000(0)) / (o1 - 1))
-                                winx1(1) = If(rrr = 0, polopoit2000(1) - iprojN * (masPoint1(1) - masPoint2(1)) / razmRay1, (o1 * polopoit2000(1) - polopoit12000(1)) / (o1 - 1))
+                                winx1(0) = (o1 * polopoit2000(0) - polopoit12000(0)) / (o1 - 1)
+                                winx1(1) = (o1 * polopoit2000(1) - polopoit12000(1)) / (o1 - 1)
                                 winx1(2) = 0
                                 If rrr = 0 Then
+                                    winx1(0) = polopoit2000(0) - iprojN * (masPoint1(0) - masPoint2(0)) / razmRay1
+                                    winx1(1) = polopoit2000(1) - iprojN * (masPoint1(1) - masPoint2(1)) / razmRay1
                                     polopoit12000(0) = polopoit2000(0) + iprojN * (masPoint1(0) - masPoint2(0)) / razmRay1
                                     polopoit12000(1) = polopoit2000(1) + iprojN * (masPoint1(1) - masPoint2(1)) / razmRay1
                                 Else
@@ -606,10 +608,12 @@ Partial Public Class Кабель_основная
                                 Dim rrr As Double = Math.Sqrt((polopoit2(0) - PolPerp1(0)) * (polopoit2(0) - PolPerp1(0)) + (polopoit2(1) - PolPerp1(1)) * (polopoit2(1) - PolPerp1(1)))
                                 Dim o1 As Double = (iprojN + rrr) / iprojN
                                 Dim winx1(2), winx2(2) As Double
-                                winx1(0) = If(rrr = 0, PolPerp1(0) - iprojN * (masPoint1(0) - masPoint2(0)) / razmRay1, (o1 * PolPerp1(0) - polopoit2(0)) / (o1 - 1))
-                                winx1(1) = If(rrr = 0, PolPerp1(1) - iprojN * (masPoint1(1) - masPoint2(1)) / razmRay1, (o1 * PolPerp1(1) - polopoit2(1)) / (o1 - 1))
+                                winx1(0) = (o1 * PolPerp1(0) - polopoit2(0)) / (o1 - 1)
+                                winx1(1) = (o1 * PolPerp1(1) - polopoit2(1)) / (o1 - 1)
                                 winx1(2) = 0
                                 If rrr = 0 Then
+                                    winx1(0) = PolPerp1(0) - iprojN * (masPoint1(0) - masPoint2(0)) / razmRay1
+                                    winx1(1) = PolPerp1(1) - iprojN * (masPoint1(1) - masPoint2(1)) / razmRay1
                                     polopoit2(0) = PolPerp1(0) + iprojN * (masPoint1(0) - masPoint2(0)) / razmRay1
                                     polopoit2(1) = PolPerp1(1) + iprojN * (masPoint1(1) - masPoint2(1)) / razmRay1
                                 Else
