@@ -466,7 +466,7 @@ Partial Public Class Кабель_основная
                                         ' throws, this row adds nothing to NumPIC.
                                         If DataGridView2.Item(9, ii).Value <> "" And DataGridView2.Item(9, ii).Value <> Nothing Then
                                             Try
-                                                NumPIC = NumPIC + Double.Parse(DataGridView2.Item(9, ii).Value.ToString.Replace(",", "."), System.Globalization.CultureInfo.InvariantCulture) : Rasstoyanie = Double.Parse(DataGridView2.Item(9, ii).Value.ToString.Replace(",", "."), System.Globalization.CultureInfo.InvariantCulture)
+                                                Rasstoyanie = Double.Parse(DataGridView2.Item(9, ii).Value.ToString.Replace(",", "."), System.Globalization.CultureInfo.InvariantCulture) : NumPIC = NumPIC + Rasstoyanie
                                             Catch ex As Exception
                                             End Try
                                         Else
@@ -476,7 +476,7 @@ Partial Public Class Кабель_основная
                                         If ComboBox3.SelectedIndex <= 0 Then
                                             If DataGridView2.Item(9, ii).Value <> "" And DataGridView2.Item(9, ii).Value <> Nothing Then
                                                 Try
-                                                    NumPIC = NumPIC + Double.Parse(DataGridView2.Item(9, ii).Value.ToString.Replace(",", "."), System.Globalization.CultureInfo.InvariantCulture) : Rasstoyanie = Double.Parse(DataGridView2.Item(9, ii).Value.ToString.Replace(",", "."), System.Globalization.CultureInfo.InvariantCulture)
+                                                    Rasstoyanie = Double.Parse(DataGridView2.Item(9, ii).Value.ToString.Replace(",", "."), System.Globalization.CultureInfo.InvariantCulture) : NumPIC = NumPIC + Rasstoyanie
                                                 Catch ex As Exception
                                                 End Try
                                             Else
@@ -490,7 +490,7 @@ Partial Public Class Кабель_основная
                                                     If MasIZ(1) = "" Then
                                                         If DataGridView2.Item(9, ii).Value <> "" And DataGridView2.Item(9, ii).Value <> Nothing Then
                                                             Try
-                                                                NumPIC = NumPIC + Double.Parse(DataGridView2.Item(9, ii).Value.ToString.Replace(",", "."), System.Globalization.CultureInfo.InvariantCulture) : Rasstoyanie = Double.Parse(DataGridView2.Item(9, ii).Value.ToString.Replace(",", "."), System.Globalization.CultureInfo.InvariantCulture)
+                                                                Rasstoyanie = Double.Parse(DataGridView2.Item(9, ii).Value.ToString.Replace(",", "."), System.Globalization.CultureInfo.InvariantCulture) : NumPIC = NumPIC + Rasstoyanie
                                                             Catch ex As Exception
                                                             End Try
                                                         Else
