@@ -101,12 +101,8 @@ Partial Public Class Кабель_редактор
                         ' 2 and "12А" in column 3. A label starting with a digit has an empty
                         ' prefix, so the whole label goes to column 3.
                         DataGridView1(2, i).Value = polil.Substring(0, polil.IndexOf(matches(0)))
-                        If DataGridView1(2, i).Value <> "" Then
-                            ' Only the leading prefix is cut off, and the rest of the text is kept.
-                            DataGridView1(3, i).Value = polil.Substring(CStr(DataGridView1(2, i).Value).Length)
-                        Else
-                            DataGridView1(3, i).Value = polil
-                        End If
+                        ' Only the leading prefix is cut off, and the rest of the text is kept.
+                        DataGridView1(3, i).Value = polil.Substring(polil.IndexOf(matches(0)))
                         DataGridView1(2, i).ToolTipText = "На трассе: " & DataGridView1(2, i).Value
                         DataGridView1(3, i).ToolTipText = "На трассе: " & DataGridView1(3, i).Value
                     Catch ex As Exception
@@ -586,11 +582,7 @@ Konec_bloka:
                     DataGridView1(0, i).Value = NewBlock_OBNOV.Handle
                     Try
                         DataGridView1(2, i).Value = polil.Substring(0, polil.IndexOf(matches(0)))
-                        If DataGridView1(2, i).Value <> "" Then
-                            DataGridView1(3, i).Value = polil.Substring(CStr(DataGridView1(2, i).Value).Length)
-                        Else
-                            DataGridView1(3, i).Value = polil
-                        End If
+                        DataGridView1(3, i).Value = polil.Substring(polil.IndexOf(matches(0)))
                         DataGridView1(2, i).ToolTipText = "На трассе: " & DataGridView1(2, i).Value
                         DataGridView1(3, i).ToolTipText = "На трассе: " & DataGridView1(3, i).Value
                     Catch ex As Exception

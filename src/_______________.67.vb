@@ -58,11 +58,7 @@ Partial Public Class Кабель_редактор
                         Me.DataGridView1.Item(2, i).Value = Строка.Substring(0, Строка.IndexOf(matches(0)))
                         ' When the prefix is empty the whole text goes to column 3. Otherwise
                         ' only the leading prefix is cut off, and the rest of the text is kept.
-                        If Me.DataGridView1.Item(2, i).Value <> "" Then
-                            Me.DataGridView1.Item(3, i).Value = Строка.Substring(CStr(Me.DataGridView1.Item(2, i).Value).Length)
-                        Else
-                            Me.DataGridView1.Item(3, i).Value = Строка
-                        End If
+                        Me.DataGridView1.Item(3, i).Value = Строка.Substring(Строка.IndexOf(matches(0)))
                         Me.DataGridView1.Item(2, i).ToolTipText = "На трассе: " + CStr(Me.DataGridView1.Item(2, i).Value)
                         Me.DataGridView1.Item(3, i).ToolTipText = "На трассе: " + CStr(Me.DataGridView1.Item(3, i).Value)
                     Catch ex As Exception

@@ -252,13 +252,9 @@ Partial Public Class Кабель_редактор
                                     ' with a digit leaves column 2 empty and puts the whole code
                                     ' in column 3.
                                     DataGridView1.Item(2, DataGridView1.RowCount - 1).Value = CODEKABEL.Substring(0, CODEKABEL.IndexOf(NAMEKABEL(0)))
-                                    If DataGridView1.Item(2, DataGridView1.RowCount - 1).Value <> "" Then
-                                        ' Only the leading prefix is cut off. Example: "AB12AB"
-                                        ' gives "12AB".
-                                        DataGridView1.Item(3, DataGridView1.RowCount - 1).Value = CODEKABEL.Substring(CStr(DataGridView1.Item(2, DataGridView1.RowCount - 1).Value).Length)
-                                    Else
-                                        DataGridView1.Item(3, DataGridView1.RowCount - 1).Value = CODEKABEL
-                                    End If
+                                    ' Only the leading prefix is cut off. Example: "AB12AB"
+                                    ' gives "12AB".
+                                    DataGridView1.Item(3, DataGridView1.RowCount - 1).Value = CODEKABEL.Substring(CODEKABEL.IndexOf(NAMEKABEL(0)))
                                     ' ILINE carries this cable's column 3 text to every object row
                                     ' matched to it. It is written there in white on the light
                                     ' cyan object rows.
