@@ -150,7 +150,6 @@ Partial Public Class Кабель_основная
                                 Кабель_информация.PictureBox1.Visible = False
                             End If
                         Catch ex As Exception
-                            Кабель_информация.PictureBox1.Image = Nothing
                             Кабель_информация.PictureBox1.Visible = False
                         End Try
                     End If
@@ -306,7 +305,6 @@ Partial Public Class Кабель_основная
                                 Кабель_информация.PictureBox1.Visible = False
                             End If
                         Catch ex As Exception
-                            Кабель_информация.PictureBox1.Image = Nothing
                             Кабель_информация.PictureBox1.Visible = False
                         End Try
 
