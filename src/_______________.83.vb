@@ -158,7 +158,7 @@ Partial Public Class Редактор_траншеи
                     Try
                         ' The picture path is put plus column 4. If loading fails, for example
                         ' because the file is missing, both remembered paths become empty.
-                        If PictureBox1D.Image IsNot Nothing Then PictureBox1D.Image.Dispose()
+                        ReplacePicture(PictureBox1D, Nothing)
                         PictureBox1D.Image = Drawing.Image.FromFile(put + Первоначальная_База.DataGridView8.Item(4, q).Value)
                         PamkartinkaD = put + Первоначальная_База.DataGridView8.Item(4, q).Value
                         PamkartinkaDOLD = put + Первоначальная_База.DataGridView8.Item(4, q).Value

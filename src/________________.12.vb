@@ -50,9 +50,7 @@ Partial Public Class Редактор_траншеи
             End If
 
             ' The previous path in PamkartinkaDOLD is left unchanged here.
-            Dim oldImage As Image = PictureBox1D.Image
-            PictureBox1D.Image = Nothing
-            If oldImage IsNot Nothing Then oldImage.Dispose()
+            ReplacePicture(PictureBox1D, Nothing)
             PamkartinkaD = ""
 
         Catch ex As Exception
@@ -76,9 +74,7 @@ Partial Public Class Редактор_траншеи
 
             If openFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
                 ' Image.FromFile keeps the file open for as long as the image is in use.
-                Dim oldImage As Image = PictureBox1D.Image
-                PictureBox1D.Image = Image.FromFile(openFileDialog1.FileNames(0))
-                If oldImage IsNot Nothing Then oldImage.Dispose()
+                ReplacePicture(PictureBox1D, Image.FromFile(openFileDialog1.FileNames(0)))
                 PamkartinkaD = openFileDialog1.FileNames(0)
                 ' PamkartinkaDOLD is cleared so that only the newly chosen path is kept.
                 PamkartinkaDOLD = ""

@@ -21,8 +21,7 @@ Partial Public Class Редактор_траншеи
             TabControl8.Dock = DockStyle.Top
             DataGridView2G.Visible = True
             DataGridView2G.Rows.Clear()
-            If PictureBox1G.Image IsNot Nothing Then PictureBox1G.Image.Dispose()
-            PictureBox1G.Image = Nothing
+            ReplacePicture(PictureBox1G, Nothing)
             PamkartinkaG = ""
             TextBox1G.Text = ""
             TextBox2G.Text = ""

@@ -162,9 +162,7 @@ Partial Public Class Редактор_траншеи
                         ' The picture path is put plus column 4. If the load fails, the image and
                         ' both remembered paths are cleared together, so they never point at a
                         ' file that didn't load.
-                        Dim oldImage As Image = PictureBox1.Image
-                        PictureBox1.Image = Nothing
-                        If oldImage IsNot Nothing Then oldImage.Dispose()
+                        ReplacePicture(PictureBox1, Nothing)
                         PictureBox1.Image = Image.FromFile(put + Первоначальная_База.DataGridView8.Item(4, st).Value)
                         Pamkartinka = put + Первоначальная_База.DataGridView8.Item(4, st).Value
                         ' The current path and the OLD path start equal for the record being
