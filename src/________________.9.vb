@@ -84,7 +84,6 @@ Partial Public Class Редактор_траншеи
                 MsgBox("Выберите плиту из списка!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                 Exit Sub
             End If
-            Dim plo As String = CStr(TextBox6.Text * TextBox7.Text)
             DataGridView1.Rows.Add()
             ' The number is the row count after adding, so the new row is numbered n.
             DataGridView1(0, DataGridView1.RowCount - 1).Value = CStr(DataGridView1.RowCount)
@@ -110,8 +109,8 @@ Partial Public Class Редактор_траншеи
 
             End Try
             ' Column 2 is the count times the area of one slab, for example 4 × 0.15 = 0.6. The
-            ' product is worked out before the row is added.
-            DataGridView1(2, DataGridView1.RowCount - 1).Value = plo
+            ' two values were checked to be numeric before the row was added.
+            DataGridView1(2, DataGridView1.RowCount - 1).Value = CStr(TextBox6.Text * TextBox7.Text)
             DataGridView1(3, DataGridView1.RowCount - 1).Value = TextBox6.Text
             DataGridView1(4, DataGridView1.RowCount - 1).Value = "шт."
             DataGridView1(6, DataGridView1.RowCount - 1).Style.Alignment = DataGridViewContentAlignment.MiddleLeft
