@@ -492,11 +492,7 @@ Partial Public Class Экспресс_панель
                                             Dim kl1 As Integer = 1
                                             For jj = 0 To razbit.length - 1
                                                 If razbit(jj).ObjectName = "AcDbAttributeDefinition" Then
-                                                    If razbit(jj).Invisible = True Or razbit(jj).visible = False Or razbit(jj).Layer <> "Кабель_КЛ" Then
-                                                        razbit(jj).Delete
-                                                    Else
-                                                        razbit(jj).Delete
-                                                    End If
+                                                    razbit(jj).Delete
                                                 Else
                                                     Try
 
