@@ -8,11 +8,10 @@ Partial Public Class Кабель_редактор1
         ' &H46 is WM_WINDOWPOSCHANGING. Edits to its WINDOWPOS must come before MyBase.WndProc to
         ' move the window.
         If m.Msg = &H46 And Первоначальная.OKNO = 1 Then
-            Dim bounds As Rectangle = SystemInformation.WorkingArea
             ' WINDOWPOS holds two handles before x, y, cx, cy, so the proposed bounds start at
             ' twice the pointer size (8 bytes on 32-bit, 16 on 64-bit).
             Dim rect As Rectangle = DirectCast(System.Runtime.InteropServices.Marshal.PtrToStructure(New IntPtr(m.LParam.ToInt64() + IntPtr.Size * 2), GetType(System.Drawing.Rectangle)), Rectangle)
-            bounds = Screen.FromRectangle(rect).WorkingArea
+            Dim bounds As Rectangle = Screen.FromRectangle(rect).WorkingArea
             If Not (rect.X > bounds.Left + DISTANCE) Then
                 ' Within DISTANCE of the left edge, e.g. x = 5, x becomes the work-area left.
                 System.Runtime.InteropServices.Marshal.WriteInt32(m.LParam, IntPtr.Size * 2, bounds.Left)
