@@ -541,13 +541,12 @@ Partial Public Class Первоначальная_настройки
                                         ' For a new catalogue row, the third part of column 21
                                         ' becomes "2" whatever the project status was. A project
                                         ' value already ending in "2" is copied unchanged.
+                                        ' daRow(21) first takes the project value, which is then
+                                        ' tested; with a DBNull or empty value the result is "^^2".
+                                        daRow(21) = Первоначальная_База.DataGridView21(21, I).Value
                                         If masstros(2) <> "2" Then
                                             Try
                                                 Dim flag As Integer = 0
-                                                ' daRow(21) first takes the project value, which is
-                                                ' then tested; with a DBNull or empty value the
-                                                ' result is "^^2".
-                                                daRow(21) = Первоначальная_База.DataGridView21(21, I).Value
                                                 If daRow(21) IsNot DBNull.Value Then
                                                     If daRow(21) <> "" Then 'А есть ли признак троса в базе
                                                         Dim masstros1() As String = daRow(21).Split("^")
@@ -565,9 +564,6 @@ Partial Public Class Первоначальная_настройки
                                                 If flag = 0 Then daRow(21) = "^^2"
                                             Catch ex As Exception
                                             End Try
-                                        Else
-                                            ' A project status of "2" is copied as is.
-                                            daRow(21) = Первоначальная_База.DataGridView21(21, I).Value
                                         End If
                                         ' Columns 22 to 29 are blanked on insert. An update keeps
                                         ' project column 22 and blanks only 23 to 29.

@@ -553,7 +553,8 @@ Partial Public Class Первоначальная_настройки
                                         newrow.Item(20) = Первоначальная_База.DataGridView21.Item(20, iec).Value
                                         ' Column 21 of newrow is first set from the import, so
                                         ' these checks read the imported value. Only the third part
-                                        ' is forced to "2".
+                                        ' is forced to "2"; a value whose third part is "2" stays
+                                        ' as imported.
                                         newrow.Item(21) = Первоначальная_База.DataGridView21.Item(21, iec).Value
                                         If farr(2) <> "2" Then
                                             Try
@@ -579,10 +580,6 @@ Partial Public Class Первоначальная_настройки
                                                 End If
                                             Catch ex As Exception
                                             End Try
-                                        Else
-                                            ' Imported values whose third part is "2" are stored
-                                            ' unchanged.
-                                            newrow.Item(21) = Первоначальная_База.DataGridView21.Item(21, iec).Value
                                         End If
                                         newrow.Item(22) = ""
                                         newrow.Item(23) = ""
