@@ -112,7 +112,7 @@ Public Class Кабельное_освещение_Выровнять
             End Try
 
             ' An empty box and any text that reads as zero are rejected here.
-            If Me.TextBox1.Text = "" Or Me.TextBox1.Text = "0" OrElse CDbl(Me.TextBox1.Text) = 0 Then
+            If Me.TextBox1.Text = "" OrElse CDbl(Me.TextBox1.Text) = 0 Then
                 MsgBox("Установите корректно расстояние между точками!!!", vbCritical + vbOKOnly + vbSystemModal, "Ошибка")
                 GoTo KONEC
             End If
