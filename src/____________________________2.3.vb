@@ -97,10 +97,7 @@ Partial Public Class Кабельное_освещение_Выронять2
                     ' the loop again with it.
                     Exit Do
                 Catch ex As Exception
-                    Try
-                        If rpoly IsNot Nothing Then DeletePieces(rpoly)
-                    Catch
-                    End Try
+                    If rpoly IsNot Nothing Then DeletePieces(rpoly)
                     ' Also reached when no stored polyline can be exploded, or when it has more
                     ' segments than mas holds.
                     Dim zerot(2) As Double
