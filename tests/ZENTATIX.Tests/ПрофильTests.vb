@@ -114,27 +114,9 @@ Public Class ПрофильTests
     ' depth of 2 (scale 1:50) both pipe ends are laid at 20 - 2.
     <Fact>
     Public Sub PipeIsLaidAtTheRecommendedDepth()
-        Dim v = Enumerable.Repeat("#0", 30).ToArray()
-        v(0) = "#100" : v(1) = "#-5" : v(2) = "#200" : v(3) = "#-5" : v(8) = "5). С трубой" : v(20) = "#0.1"
-        Dim lines As New List(Of String) From {"INFO|Subject|Профиль трассы", "CUSTOM|Масштаб вертикальный|50", "CUSTOM|Масштаб горизонтальный|500", "CUSTOM|Точка отсчета|0", "BLOCK|Кабель"}
-        lines.AddRange(v.Select(Function(x, i) "DYNDEF|d" & i & "|#0")) : lines.Add("ENDBLOCK")
-        lines.Add("ENT|M|AcDbLine|Layer=Профиль_Красные отметки|StartPoint=[0,20,0]|EndPoint=[300,20,0]")
-        lines.Add("ENT|M|AcDbBlockReference|Handle=200|Name=Кабель|EffectiveName=Кабель|InsertionPoint=[0,0,0]")
-        lines.AddRange(v.Select(Function(x, i) "DYN|d" & i & "|" & x))
-        Dim d = Dwg(lines.ToArray())
-        Dim picks = Path.GetTempFileName()
-        File.WriteAllLines(picks, {"200"})
-        Environment.SetEnvironmentVariable("ZENTATIX_CAD_PICKS", picks)
-        Dim f = ZENTATIX.My.MyProject.Forms.Профиль_Редактирование
-        f.TextBox1.Text = "1" : f.TextBox2.Text = "3" : f.TextBoxS.Text = "2"
-        f.Show()
-        Dim t = AnswerYes()
-        f.ToolStripButton20.PerformClick()
-        t.Stop()
-        Dim p = d.HandleToObject("200").GetDynamicBlockProperties
+        Dim p = ПроложитьТрубу({}, {"ENT|M|AcDbLine|Layer=Профиль_Красные отметки|StartPoint=[0,20,0]|EndPoint=[300,20,0]"})
         Assert.Equal(18.0, p(1).Value)
         Assert.Equal(18.0, p(3).Value)
-        f.Close()
     End Sub
 
     ' The same pipe with no ground line over it: the command stops with a message and the pipe stays where it was.
@@ -157,8 +139,8 @@ Public Class ПрофильTests
         Assert.Equal(17.6, CDbl(p(1).Value), 6)
     End Sub
 
-    ' Lays the pipe of PipeIsLaidAtTheRecommendedDepth, in a drawing with the further block definitions defs and, after
-    ' the pipe, the entities ents; gives the pipe's dynamic properties.
+    ' Lays a pipe from x 100 to 200 (its line at -5) at a recommended depth of 2 (scale 1:50), in a drawing with the further
+    ' block definitions defs and, after the pipe, the entities ents; gives the pipe's dynamic properties.
     Private Function ПроложитьТрубу(defs As String(), ents As String()) As Object
         Dim v = Enumerable.Repeat("#0", 30).ToArray()
         v(0) = "#100" : v(1) = "#-5" : v(2) = "#200" : v(3) = "#-5" : v(8) = "5). С трубой" : v(20) = "#0.1"
