@@ -36,9 +36,9 @@ Public Class КабельTests
         Application.DoEvents()
     End Sub
 
-    ' Three picked points, one cable line laid as blocks.
-    Friend Shared Function Проложить(имя As String) As ZENTATIX.Кабель_основная
-        Dim f = Открыть("0,0" & vbLf & "100,0" & vbLf & "100,50" & vbLf)
+    ' Three picked points (by default 0,0, 100,0 and 100,50), one cable line laid as blocks.
+    Friend Shared Function Проложить(имя As String, Optional picks As String = "0,0" & vbLf & "100,0" & vbLf & "100,50" & vbLf) As ZENTATIX.Кабель_основная
+        Dim f = Открыть(picks)
         f.TextBox1.Text = имя
         f.TextBox3.Text = "1"
         f.ComboBox12.SelectedIndex = 0
@@ -470,25 +470,20 @@ Public Class КабельTests
     <Fact>
     Public Sub СопряжениеРадиусом()
         Dim f = Проложить("КЛ-15")
-        Dim b As New List(Of Object)
-        For Each o In f.Activdoc.ModelSpace : b.Add(o) : Next
-        File.WriteAllText(Environment.GetEnvironmentVariable("ZENTATIX_CAD_PICKS"), b(0).Handle & vbLf & b(1).Handle & vbLf)
-        f.ComboBox1.SelectedIndex = 1 : f.TextBox9.Text = "10"
-        f.ToolStripButton13.PerformClick()
-        Dim r As New List(Of String)
-        For Each o In f.Activdoc.ModelSpace
-            If o.ObjectName = "AcDbArc" Then r.Add(o.Layer & " " & o.Center(0) & ";" & o.Center(1) & " " & o.Radius)
-        Next
-        Assert.Equal({"КЛ-15 90;10 10"}, r)
+        Assert.Equal({"КЛ-15 90;10 10"}, Сопрячь(f))
         f.Close()
     End Sub
 
     ' A join with a radius of two picked segments in a straight run has no corner: no bend arc is drawn.
     <Fact>
     Public Sub СопряжениеПрямогоУчастка()
-        Dim f = Открыть("0,0" & vbLf & "100,0" & vbLf & "200,0" & vbLf)
-        f.TextBox1.Text = "КЛ-21" : f.TextBox3.Text = "1" : f.ComboBox12.SelectedIndex = 0
-        f.ToolStripButton4.PerformClick()
+        Dim f = Проложить("КЛ-21", "0,0" & vbLf & "100,0" & vbLf & "200,0" & vbLf)
+        Assert.Empty(Сопрячь(f))
+        f.Close()
+    End Sub
+
+    ' Joins the first two segments, picked, with radius 10 (ToolStripButton13); gives the arcs drawn: layer, centre, radius.
+    Private Shared Function Сопрячь(f As ZENTATIX.Кабель_основная) As List(Of String)
         Dim b As New List(Of Object)
         For Each o In f.Activdoc.ModelSpace : b.Add(o) : Next
         File.WriteAllText(Environment.GetEnvironmentVariable("ZENTATIX_CAD_PICKS"), b(0).Handle & vbLf & b(1).Handle & vbLf)
@@ -498,9 +493,8 @@ Public Class КабельTests
         For Each o In f.Activdoc.ModelSpace
             If o.ObjectName = "AcDbArc" Then r.Add(o.Layer & " " & o.Center(0) & ";" & o.Center(1) & " " & o.Radius)
         Next
-        Assert.Empty(r)
-        f.Close()
-    End Sub
+        Return r
+    End Function
 
     ' Issue 23.4: a segment picked in the drawing shows on the Кабель tab; «Применить» writes its edited fields into its block.
     <Fact>
