@@ -1,5 +1,5 @@
 Public Class Form2СпецификацияTests
-    Private Shared Function Row(t As DataTable, ParamArray v() As String) As DataRow
+    Friend Shared Function Row(t As DataTable, ParamArray v() As String) As DataRow
         Dim r = t.NewRow()
         For j = 1 To t.Columns.Count - 1 : If t.Columns(j).DataType Is GetType(String) Then r(j) = ""
         Next

@@ -126,13 +126,8 @@ Public Class СовместнаяTests
     Public Sub PairedWiresTakePhaseAndNeutralClamps()
         Dim z = ZENTATIX.My.MyProject.Forms.Совместная_работа_ZENTATIX, ds = z.Database1DataSet1
         ds.Каталог.Clear() : ds.Провода_Ункомтех.Clear()
-        For Each w In {({"3х70+1х54,6", "70"}), ({"3х50+1х54,6", "50"})}
-            Dim r = ds.Провода_Ункомтех.NewRow()
-            For j = 1 To ds.Провода_Ункомтех.Columns.Count - 1 : If ds.Провода_Ункомтех.Columns(j).DataType Is GetType(String) Then r(j) = ""
-            Next
-            r(0) = ds.Провода_Ункомтех.Rows.Count + 1 : r(1) = "СИП-2" : r(2) = w(0) : r(11) = w(1) : r(15) = "54,6"
-            ds.Провода_Ункомтех.Rows.Add(r)
-        Next
+        Form2СпецификацияTests.Row(ds.Провода_Ункомтех, "1", "СИП-2", "2", "3х70+1х54,6", "11", "70", "15", "54,6")
+        Form2СпецификацияTests.Row(ds.Провода_Ункомтех, "1", "СИП-2", "2", "3х50+1х54,6", "11", "50", "15", "54,6")
         For Each c In {({"A", ""}), ({"B1", "70"}), ({"B2", "70"}), ({"B3", "54,6"})}
             Dim r = ds.Каталог.NewRow()
             For j = 1 To 22 : If j <> 7 Then r(j) = ""
@@ -606,13 +601,8 @@ Public Class СовместнаяTests
         ds.Проект.Clear() : ds.Провода_Ункомтех.Clear()
         ds.Проект.Rows.Add(1, "ТП-10", "Типовой проект", "ВЛИ 0,4кВ")
         ds.Проект.Rows.Add(2, "ТП-11", "Типовой проект", "ВЛИ 0,4кВ")
-        For Each w In {({"3х50", "1"}), ({"3х70", "0^1"})}
-            Dim r = ds.Провода_Ункомтех.NewRow()
-            For j = 1 To ds.Провода_Ункомтех.Columns.Count - 1 : If ds.Провода_Ункомтех.Columns(j).DataType Is GetType(String) Then r(j) = ""
-            Next
-            r(0) = ds.Провода_Ункомтех.Rows.Count + 1 : r(1) = "СИП-2" : r(2) = w(0) : r(10) = w(1)
-            ds.Провода_Ункомтех.Rows.Add(r)
-        Next
+        Form2СпецификацияTests.Row(ds.Провода_Ункомтех, "1", "СИП-2", "2", "3х50", "10", "1")
+        Form2СпецификацияTests.Row(ds.Провода_Ункомтех, "1", "СИП-2", "2", "3х70", "10", "0^1")
         f.ComboBox100.Items.Clear() : f.ComboBox100.Items.AddRange({"ТП-10", "ТП-11"})
         GetType(ToolStripDropDown).GetMethod("OnOpening", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.ContextMenuStrip50, {New ComponentModel.CancelEventArgs})
         Assert.Equal({"ТП-10", "ТП-11"}, f.ToolStripMenuItem390.DropDownItems.Cast(Of ToolStripItem).Select(Function(i) i.Text))
