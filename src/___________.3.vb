@@ -9,11 +9,10 @@ Partial Public Class Выбор_трубы
         ' Если сообщение связано с изменением положения окна (WM_WINDOWPOSCHANGING)
         ' и основное окно = Первоначальная
         If m.Msg = 70 And Первоначальная.OKNO = 1 Then
-            ' Получаем рабочий стол
-            Dim desktopRec As Rectangle = SystemInformation.WorkingArea
             ' Получаем область, которую займет окно (и меняем ее, если надо)
             Dim windowRec As Rectangle = DirectCast(Marshal.PtrToStructure(New IntPtr(m.LParam.ToInt64() + IntPtr.Size * 2), GetType(Rectangle)), Rectangle)
-            desktopRec = Screen.FromRectangle(windowRec).WorkingArea
+            ' Получаем рабочий стол
+            Dim desktopRec As Rectangle = Screen.FromRectangle(windowRec).WorkingArea
             ' Случай выхода за левую границу
             If windowRec.X <= desktopRec.Left + DISTANCE Then
                 ' Window edits go straight into the WINDOWPOS block that LParam points to, before

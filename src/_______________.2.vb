@@ -10,12 +10,11 @@ Partial Public Class Кабель_основная
     ''' </summary>
     Protected Overrides Sub WndProc(ByRef m As Message)
         If m.Msg = ALink_INTEGER And Первоначальная.OKNO = 1 Then
-            Dim s As Rectangle = SystemInformation.WorkingArea
             ' The rectangle is read two pointer widths into the block at LParam. X is written back
             ' at that offset and Y four bytes after it, matching Rectangle's Int32 layout of X, Y,
             ' Width, Height.
             Dim frm As Rectangle = CType(PtrToStructure(New IntPtr(m.LParam.ToInt64() + IntPtr.Size * 2), GetType(Rectangle)), Rectangle)
-            s = Screen.FromRectangle(frm).WorkingArea
+            Dim s As Rectangle = Screen.FromRectangle(frm).WorkingArea
             If Not frm.X > s.Left + DISTANCE Then WriteInt32(m.LParam, IntPtr.Size * 2, s.Left)
             ' This writes to the same field as the left check, so for a window wider than the
             ' working area the right edge wins.

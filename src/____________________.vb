@@ -40,12 +40,11 @@ Partial Public Class Расстановка_размеров
         ' Only message &H46 is changed, and only while Первоначальная.OKNO is 1; every other
         ' message goes straight to the base handler.
         If Not (m.Msg = &H46 And Первоначальная.OKNO = 1) Then GoTo 1
-        Dim scr As Rectangle = SystemInformation.WorkingArea 'определяем рамки монитора, отвечающие за рабочую область
         ' LParam points to a structure with two pointer-size fields, then X, Y, width and height
         ' as 32-bit integers. The Rectangle is read from that offset, which is 16 bytes in a
         ' 64-bit process.
         Dim wp As Rectangle = Marshal.PtrToStructure(New IntPtr(m.LParam.ToInt64() + 2 * IntPtr.Size), GetType(Rectangle))
-        scr = Screen.FromRectangle(wp).WorkingArea
+        Dim scr As Rectangle = Screen.FromRectangle(wp).WorkingArea 'определяем рамки монитора, отвечающие за рабочую область
         'при значении формы равном координате начала или конца рабочей области длча монитора формы и фигуры форм будут равны
         'и программное изменеие координат произведено не будет
         If Not wp.X > scr.Left + DISTANCE Then Marshal.WriteInt32(m.LParam, 2 * IntPtr.Size, scr.Left)

@@ -48,11 +48,10 @@ Partial Public Class Механика_редактор_профиля
     ''' </summary>
     Protected Overrides Sub WndProc(ByRef m As Message)
         If m.Msg = &H46 And Первоначальная.OKNO = 1 Then
-            Dim r = SystemInformation.WorkingArea
             ' LParam points to a WINDOWPOS, whose x, y, cx and cy follow two handle-sized fields,
             ' so they are read here as a Rectangle.
             Dim pos = CType(Marshal.PtrToStructure(New IntPtr(m.LParam.ToInt64() + IntPtr.Size * 2), GetType(Rectangle)), Rectangle)
-            r = Screen.FromRectangle(pos).WorkingArea
+            Dim r = Screen.FromRectangle(pos).WorkingArea
             ' A window within 10 pixels of an edge, or past it, is pinned to that edge. With the
             ' left edge at 0, X = 8 snaps to 0 and X = 11 stays.
             If (pos.X > r.Left + DISTANCE) Then

@@ -9,11 +9,10 @@ Public Class Кабель_спецификация_Линия
     Protected Overrides Sub WndProc(ByRef m As Message)
         If m.Msg = &H46 And Первоначальная.OKNO = 1 Then
             '// Жёсткая привязка положения к ближайшему углу рабочей области экрана
-            Dim area = SystemInformation.WorkingArea
             ' WM_WINDOWPOSCHANGING passes a WINDOWPOS; skipping its two handles reaches x, y, cx,
             ' cy, read here as X, Y, Width, Height.
             Dim apos = DirectCast(Marshal.PtrToStructure(m.LParam + IntPtr.Size * 2, GetType(Rectangle)), Rectangle)
-            area = Screen.FromRectangle(apos).WorkingArea
+            Dim area = Screen.FromRectangle(apos).WorkingArea
             ' // Координаты верхнего левого угла формы
             If apos.X <= area.Left + DISTANCE Then Marshal.WriteInt32(m.LParam, IntPtr.Size * 2, area.Left)
             ' Checked after the left edge, so the right edge wins when both apply. With Right 1920

@@ -11,7 +11,6 @@ Public Class Кабельное_освещение_Выровнять
         ' and Y fields are overwritten before the base handler runs.
         If m.Msg = 70 And Первоначальная.OKNO = 1 Then
             Dim RC As System.Drawing.Rectangle
-            RC = System.Windows.Forms.SystemInformation.WorkingArea
             Dim pos As System.Drawing.Rectangle = CType( _
             System.Runtime.InteropServices.Marshal.PtrToStructure( _
             New IntPtr(m.LParam.ToInt64() + IntPtr.Size * 2), _
