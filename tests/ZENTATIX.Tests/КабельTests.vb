@@ -111,7 +111,7 @@ Public Class КабельTests
         Assert.Equal("3 ПНД %%C160", b.GetAttributes()(3).TextString)
         f.Close()
     End Sub
-    ' Issue 41: «Применить» on the Труба tab drops every cable row without a name, also two blank rows in a row.
+    ' «Применить» on the Труба tab drops every cable row without a name, also two blank rows in a row.
     <Fact>
     Public Sub ТрубаБезПустыхСтрок()
         Dim f = Открыть("")
@@ -397,7 +397,7 @@ Public Class КабельTests
         Return t
     End Function
 
-    ' Issue 23.1: pickets every 50 m from the Пикет dialog, «ПК» and their numbers, along the chosen line.
+    ' Pickets every 50 m from the Пикет dialog, «ПК» and their numbers, along the chosen line.
     <Fact>
     Public Sub ПикетыИзДиалога()
         Dim f = Проложить("КЛ-12")
@@ -419,7 +419,7 @@ Public Class КабельTests
         f.Close()
     End Sub
 
-    ' Issue 23.1: the cable journal with the reserves of the Журнал dialog (2 %, 3 %) is saved as a drawing: 150 m + 2 %.
+    ' The cable journal with the reserves of the Журнал dialog (2 %, 3 %) is saved as a drawing: 150 m + 2 %.
     <Fact>
     Public Sub ЖурналИзДиалога()
         Dim f = Открыть("0,0" & vbLf & "100,0" & vbLf & "100,50" & vbLf)
@@ -449,7 +449,7 @@ Public Class КабельTests
         f.Close()
     End Sub
 
-    ' Issue 23.2: «Продолжить» (ToolStripButton5) on a picked segment lays the next one from its end.
+    ' «Продолжить» (ToolStripButton5) on a picked segment lays the next one from its end.
     <Fact>
     Public Sub ПродолжитьОтСегмента()
         Dim f = Проложить("КЛ-14")
@@ -466,7 +466,7 @@ Public Class КабельTests
         f.Close()
     End Sub
 
-    ' Issue 23.3: a join (ToolStripButton13) of two picked segments draws the bend arc of radius 10 on the line's layer.
+    ' A join (ToolStripButton13) of two picked segments draws the bend arc of radius 10 on the line's layer.
     <Fact>
     Public Sub СопряжениеРадиусом()
         Dim f = Проложить("КЛ-15")
@@ -496,7 +496,7 @@ Public Class КабельTests
         Return r
     End Function
 
-    ' Issue 23.4: a segment picked in the drawing shows on the Кабель tab; «Применить» writes its edited fields into its block.
+    ' A segment picked in the drawing shows on the Кабель tab; «Применить» writes its edited fields into its block.
     <Fact>
     Public Sub КорректировкаСегмента()
         Dim f = Проложить("КЛ-16")
@@ -516,7 +516,7 @@ Public Class КабельTests
         f.Close()
     End Sub
 
-    ' Issue 29.3: a two-line segment and the end point, picked, renumbered and applied, keep their types.
+    ' A two-line segment and the end point, picked, renumbered and applied, keep their types.
     <Fact>
     Public Sub КорректировкаСохраняетТип()
         Dim f = Открыть("0,0" & vbLf & "100,0" & vbLf)
@@ -536,7 +536,7 @@ Public Class КабельTests
         f.Close()
     End Sub
 
-    ' Issue 23.5: reading the line's elements one after another (picked in the drawing) changes no layer.
+    ' Reading the line's elements one after another (picked in the drawing) changes no layer.
     <Fact>
     Public Sub ЧтениеНеМеняетСлой()
         Dim f = Проложить("КЛ-17")
@@ -551,7 +551,7 @@ Public Class КабельTests
         f.Close()
     End Sub
 
-    ' Issue 29.1: «Продолжить» from the picked last segment drops the old end point: one end point, at the new end.
+    ' «Продолжить» from the picked last segment drops the old end point: one end point, at the new end.
     <Fact>
     Public Sub ПродолжитьОтПоследнегоСегмента()
         Dim f = Проложить("КЛ-18")
@@ -566,7 +566,7 @@ Public Class КабельTests
         Assert.Equal({"1 100 0;0", "2 50 100;0", "3 60 100;50", "4 0 160;50"}, r)
         f.Close()
     End Sub
-    ' Issue 41: a pipe picked from before the line's start (-10,0 to 30,0 on the segment from 0,0) starts at -10,0, 40 long.
+    ' A pipe picked from before the line's start (-10,0 to 30,0 on the segment from 0,0) starts at -10,0, 40 long.
     <Fact>
     Public Sub ТрубаДоНачалаКабеля()
         Dim f = Проложить("КЛ-19")
@@ -584,7 +584,7 @@ Public Class КабельTests
         Assert.Equal({"-10 40"}, r)
         f.Close()
     End Sub
-    ' Issue 41: continuing a joint (ToolStripButton3) from a three-line segment with its upper fibre only keeps that fibre.
+    ' Continuing a joint (ToolStripButton3) from a three-line segment with its upper fibre only keeps that fibre.
     <Fact>
     Public Sub МуфтаОтТрехЛинийСВерхнимВОЛС()
         Dim f = Открыть("0,0" & vbLf & "100,0" & vbLf)
@@ -601,7 +601,7 @@ Public Class КабельTests
         Assert.True(f.CheckBox5M.Checked)
         f.Close()
     End Sub
-    ' Issue 41: «Разбить трассы» (ToolStripMenuItem18) leaves an anonymous copy of another dynamic block (a Маркер) in the drawing.
+    ' «Разбить трассы» (ToolStripMenuItem18) leaves an anonymous copy of another dynamic block (a Маркер) in the drawing.
     <Fact>
     Public Sub РазбитьОставляетЧужойБлок()
         Dim f = Проложить("КЛ-19")
@@ -620,7 +620,7 @@ Public Class КабельTests
         f.Close()
     End Sub
 
-    ' Issue 41: the line's totals (ToolStripMenuItem10) for a chosen cable count its own length, typed with a point (12.5), for each segment.
+    ' The line's totals (ToolStripMenuItem10) for a chosen cable count its own length, typed with a point (12.5), for each segment.
     <Fact>
     Public Sub ИтогиДлинаКабеляСТочкой()
         Dim f = Проложить("КЛ-20")

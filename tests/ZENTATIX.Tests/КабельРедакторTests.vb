@@ -159,7 +159,7 @@ Public Class КабельРедакторTests
         Dim r = m.DataGridView1.Rows.Cast(Of DataGridViewRow).Single(Function(x) (x.Cells(4).Value & "").Contains("МУФТА"))
         Assert.Equal("МУФТА М-1", r.Cells(4).Value)
         Assert.True(m.ToolStripButton1.Visible)
-        Assert.True(m.ToolStripButton2.Visible) ' УДАЛИТЬ too (issue 29.4)
+        Assert.True(m.ToolStripButton2.Visible) ' УДАЛИТЬ too
         m.ToolStripTextBox1.Text = "4"
         Answer("Yes", 1)
         m.ToolStripButton1.PerformClick()
@@ -296,7 +296,7 @@ Public Class КабельРедакторTests
         Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", Nothing)
     End Sub
 
-    ' Issue 29.2: a joint from Кабель_меню «Муфта» right after a lay, then a span: the route has no 0 m row in its
+    ' A joint from Кабель_меню «Муфта» right after a lay, then a span: the route has no 0 m row in its
     ' middle, and РАССТАВИТЬ marks the joint at its insertion point, the end of span 2 (100;50).
     <Fact>
     Public Sub MenuJointAfterALayIsPlaced()
