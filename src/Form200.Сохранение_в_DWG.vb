@@ -29,7 +29,7 @@ Partial Public Class Form200
                 Dim acDoc As Object = Nothing
 
                 If DataGridView5.RowCount = 0 Then
-                    MsgBox("Заполните СПЕЦИЦИФИКАЦИЮ!!!", 16 + 4096, "Ошибка")
+                    MsgBox("Заполните СПЕЦИЦИФИКАЦИЮ!!!", MsgBoxStyle.Critical + TopMostMsg, "Ошибка")
                     GoTo 1
                 Else
                 End If
@@ -41,7 +41,7 @@ Partial Public Class Form200
                 style = MsgBoxStyle.YesNoCancel
                 title = "Сообщение"
                 Dim response1 As MsgBoxResult
-                response1 = MsgBox(msg, style + 32 + TopMostMsg, title)
+                response1 = MsgBox(msg, style + MsgBoxStyle.Question + TopMostMsg, title)
                 ' Only Yes continues; every other answer leaves through label 1.
                 If response1 = vbNo Or response1 = vbCancel Or response1 = vbAbort Or response1 = vbIgnore Then GoTo 1
 
@@ -53,7 +53,7 @@ Partial Public Class Form200
                         ' "Спецификация.dwg" are both checked as "Спецификация.dwg". The export
                         ' refuses to overwrite an existing drawing.
                         If System.IO.File.Exists(SaveFileDialog1.FileName.Replace(".dwg", "") & ".dwg") = True Then
-                            MsgBox("Файл с таким именем уже существует!!!", vbCritical + 4096, "Ошибка")
+                            MsgBox("Файл с таким именем уже существует!!!", vbCritical + TopMostMsg, "Ошибка")
                             GoTo 1
                         End If
 
@@ -83,7 +83,7 @@ Partial Public Class Form200
                                         acDoc = acapp.ActiveDocument
                                         Threading.Thread.Sleep(5000)
                                     Catch
-                                        MsgBox("Не получется запустить AutoCAD!!!!!!", vbCritical + 4096, "Ошибка")
+                                        MsgBox("Не получется запустить AutoCAD!!!!!!", vbCritical + TopMostMsg, "Ошибка")
                                         GoTo 1
                                     End Try
                                 End Try
@@ -98,7 +98,7 @@ Partial Public Class Form200
                                     Dim acadApplicationType As Type = CreateObject("NanoCAD.Application").GetType
                                     acapp = Activator.CreateInstance(acadApplicationType, True)
                                 Catch
-                                    MsgBox("Не получется запустить NanoCAD!!!!!!", vbCritical + 4096, "Ошибка")
+                                    MsgBox("Не получется запустить NanoCAD!!!!!!", vbCritical + TopMostMsg, "Ошибка")
                                     GoTo 1
                                 End Try
                             End Try
@@ -117,7 +117,7 @@ Partial Public Class Form200
                                     Threading.Thread.Sleep(5000)
                                     acapp.Visible = True
                                 Catch
-                                    MsgBox("Не получется запустить BricsCAD!!!!!!", vbCritical + 4096, "Ошибка")
+                                    MsgBox("Не получется запустить BricsCAD!!!!!!", vbCritical + TopMostMsg, "Ошибка")
                                     GoTo 1
                                 End Try
                             End Try
@@ -136,12 +136,12 @@ Partial Public Class Form200
                                     acDoc = acapp.Documents.Open(Application.StartupPath & "\Файлы\Спецификация.dwg", True)
                                     acapp.Visible = True
                                 Else
-                                    MsgBox("ШАБЛОН отсутствуют!!!", vbCritical + 4096, "Ошибка")
+                                    MsgBox("ШАБЛОН отсутствуют!!!", vbCritical + TopMostMsg, "Ошибка")
                                     GoTo 1
                                 End If
                             End If
                         Catch ex As Exception
-                            MsgBox("Программа не может ОТКРЫТЬ шаблон!!!", vbCritical + 4096, "Ошибка")
+                            MsgBox("Программа не может ОТКРЫТЬ шаблон!!!", vbCritical + TopMostMsg, "Ошибка")
                             GoTo 1
                         End Try
 
@@ -208,7 +208,7 @@ Partial Public Class Form200
 
                             End Try
                         Catch ex As Exception
-                            MsgBox("Не удалось заполнить таблицу: " & ex.Message, vbCritical + 4096, "Ошибка") : GoTo 1
+                            MsgBox("Не удалось заполнить таблицу: " & ex.Message, vbCritical + TopMostMsg, "Ошибка") : GoTo 1
                         End Try
 
                         ' A failure here shows a message and skips the success message; control
@@ -216,7 +216,7 @@ Partial Public Class Form200
                         Try
                             acDoc.SaveAs(SaveFileDialog1.FileName)
                         Catch ex As Exception
-                            MsgBox("Не удалось сохранить файл: " & ex.Message, vbCritical + 4096, "Ошибка") : GoTo 1
+                            MsgBox("Не удалось сохранить файл: " & ex.Message, vbCritical + TopMostMsg, "Ошибка") : GoTo 1
                         End Try
 
                         Try
@@ -228,7 +228,7 @@ Partial Public Class Form200
 
                         End Try
 
-                        MsgBox("Спецификация СФОРМИРОВАНА и открыта!!!", vbInformation + 4096, "Сообщение")
+                        MsgBox("Спецификация СФОРМИРОВАНА и открыта!!!", vbInformation + TopMostMsg, "Сообщение")
                     End If
                 Catch ex As Exception
 
@@ -238,7 +238,7 @@ Partial Public Class Form200
                 Dim acDoc As Object = Nothing
 
                 If DataGridView500.RowCount = 0 Then
-                    MsgBox("Заполните СПЕЦИЦИФИКАЦИЮ!!!", 16 + 4096, "Ошибка")
+                    MsgBox("Заполните СПЕЦИЦИФИКАЦИЮ!!!", MsgBoxStyle.Critical + TopMostMsg, "Ошибка")
                     GoTo 1
                 Else
                 End If
@@ -250,7 +250,7 @@ Partial Public Class Form200
                 style = MsgBoxStyle.YesNoCancel
                 title = "Сообщение"
                 Dim response1 As MsgBoxResult
-                response1 = MsgBox(msg, style + 32 + TopMostMsg, title)
+                response1 = MsgBox(msg, style + MsgBoxStyle.Question + TopMostMsg, title)
                 If response1 = vbNo Or response1 = vbCancel Or response1 = vbAbort Or response1 = vbIgnore Then GoTo 1
 
                 Try
@@ -260,7 +260,7 @@ Partial Public Class Form200
                     SaveFileDialog1.Filter = "(*.dwg)|*.dwg|All files (*.*)|*.*"
                     If SaveFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
                         If System.IO.File.Exists(SaveFileDialog1.FileName.Replace(".dwg", "") & ".dwg") = True Then
-                            MsgBox("Файл с таким именем уже существует!!!", vbCritical + 4096, "Ошибка")
+                            MsgBox("Файл с таким именем уже существует!!!", vbCritical + TopMostMsg, "Ошибка")
                             GoTo 1
                         End If
 
@@ -284,7 +284,7 @@ Partial Public Class Form200
                                         acDoc = acapp.ActiveDocument
                                         Threading.Thread.Sleep(5000)
                                     Catch
-                                        MsgBox("Не получется запустить AutoCAD!!!!!!", vbCritical + 4096, "Ошибка")
+                                        MsgBox("Не получется запустить AutoCAD!!!!!!", vbCritical + TopMostMsg, "Ошибка")
                                         GoTo 1
                                     End Try
                                 End Try
@@ -299,7 +299,7 @@ Partial Public Class Form200
                                     Dim acadApplicationType As Type = CreateObject("NanoCAD.Application").GetType
                                     acapp = Activator.CreateInstance(acadApplicationType, True)
                                 Catch
-                                    MsgBox("Не получется запустить NanoCAD!!!!!!", vbCritical + 4096, "Ошибка")
+                                    MsgBox("Не получется запустить NanoCAD!!!!!!", vbCritical + TopMostMsg, "Ошибка")
                                     GoTo 1
                                 End Try
                             End Try
@@ -316,7 +316,7 @@ Partial Public Class Form200
                                     Threading.Thread.Sleep(5000)
                                     acapp.Visible = True
                                 Catch
-                                    MsgBox("Не получется запустить BricsCAD!!!!!!", vbCritical + 4096, "Ошибка")
+                                    MsgBox("Не получется запустить BricsCAD!!!!!!", vbCritical + TopMostMsg, "Ошибка")
                                     GoTo 1
                                 End Try
                             End Try
@@ -331,12 +331,12 @@ Partial Public Class Form200
                                     acDoc = acapp.Documents.Open(Application.StartupPath & "\Файлы\Поопорная спецификация.dwg", True)
                                     acapp.Visible = True
                                 Else
-                                    MsgBox("ШАБЛОН отсутствуют!!!", vbCritical + 4096, "Ошибка")
+                                    MsgBox("ШАБЛОН отсутствуют!!!", vbCritical + TopMostMsg, "Ошибка")
                                     GoTo 1
                                 End If
                             End If
                         Catch ex As Exception
-                            MsgBox("Программа не может ОТКРЫТЬ шаблон!!!", vbCritical + 4096, "Ошибка")
+                            MsgBox("Программа не может ОТКРЫТЬ шаблон!!!", vbCritical + TopMostMsg, "Ошибка")
                             GoTo 1
                         End Try
 
@@ -421,13 +421,13 @@ Partial Public Class Form200
 
                             End Try
                         Catch ex As Exception
-                            MsgBox("Не удалось заполнить таблицу: " & ex.Message, vbCritical + 4096, "Ошибка") : GoTo 1
+                            MsgBox("Не удалось заполнить таблицу: " & ex.Message, vbCritical + TopMostMsg, "Ошибка") : GoTo 1
                         End Try
 
                         Try
                             acDoc.SaveAs(SaveFileDialog1.FileName)
                         Catch ex As Exception
-                            MsgBox("Не удалось сохранить файл: " & ex.Message, vbCritical + 4096, "Ошибка") : GoTo 1
+                            MsgBox("Не удалось сохранить файл: " & ex.Message, vbCritical + TopMostMsg, "Ошибка") : GoTo 1
                         End Try
 
                         Try
@@ -436,7 +436,7 @@ Partial Public Class Form200
 
                         End Try
 
-                        MsgBox("Спецификация СФОРМИРОВАНА и открыта!!!", vbInformation + 4096, "Сообщение")
+                        MsgBox("Спецификация СФОРМИРОВАНА и открыта!!!", vbInformation + TopMostMsg, "Сообщение")
                     End If
                 Catch ex As Exception
 

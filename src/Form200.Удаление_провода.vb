@@ -7,7 +7,7 @@ Partial Public Class Form200
             If ComboBox37.Visible = True Then
                 ' 0 + 64 + 4096 is OK button, information icon and system-modal. When
                 ' ComboBox37 is shown nothing is removed and no table is rebuilt.
-                MsgBox("Для ВЛН меняем количество проводов!!!", 0 + 64 + 4096, "Сообщение")
+                MsgBox("Для ВЛН меняем количество проводов!!!", MsgBoxStyle.OkOnly + MsgBoxStyle.Information + TopMostMsg, "Сообщение")
             Else
                 Try
                     Try
@@ -26,7 +26,7 @@ Partial Public Class Form200
                         ' With KV = 2, three wires may drop to two, but two may not drop to
                         ' one. Rows with a non-numeric Item(3) are left out of the scan.
                         If DataGridView3.Rows.Count <= KV Then
-                            MsgBox("Для данного типового проекта нельзя больше удалить провод!!!", 0 + 64 + 4096, "Сообщение")
+                            MsgBox("Для данного типового проекта нельзя больше удалить провод!!!", MsgBoxStyle.OkOnly + MsgBoxStyle.Information + TopMostMsg, "Сообщение")
                             ' Jumps past every rebuild step, so all tables keep their state
                             ' from before the click.
                             GoTo Konec
@@ -46,7 +46,7 @@ Partial Public Class Form200
                         ' Needs a current row. Without one a message is shown and nothing is
                         ' rebuilt.
                         If DataGridView3.CurrentRow Is Nothing Then
-                            MsgBox("Выберите провод для удаления!!!", 0 + 64 + 4096, "Сообщение")
+                            MsgBox("Выберите провод для удаления!!!", MsgBoxStyle.OkOnly + MsgBoxStyle.Information + TopMostMsg, "Сообщение")
                             GoTo Konec
                         End If
                         DataGridView3.Rows.RemoveAt(DataGridView3.CurrentRow.Index)

@@ -60,7 +60,7 @@ Partial Public Class Form200
             i3 = MsgBoxStyle.YesNoCancel
             i2 = "Сообщение"
             ' 32 adds the question icon to the Yes/No/Cancel buttons.
-            i4 = MsgBox(i1, i3 + 32 + TopMostMsg, i2)
+            i4 = MsgBox(i1, i3 + MsgBoxStyle.Question + TopMostMsg, i2)
             ' Only Yes goes on; closing the box counts as Cancel.
             If i4 = vbNo Or i4 = vbCancel Or i4 = vbAbort Or i4 = vbIgnore Then
                 Exit Sub
