@@ -1409,12 +1409,12 @@ Partial Public Class Экспресс_панель
                                     ' 16 + 4096 is MsgBoxStyle.Critical plus SystemModal. Without
                                     ' a template, the command ends at label 1 before Word is
                                     ' started.
-                                    MsgBox("ШАБЛОН отсутствуют!!!", 16 + 4096, "Ошибка")
+                                    MsgBox("ШАБЛОН отсутствуют!!!", MsgBoxStyle.Critical + TopMostMsg, "Ошибка")
                                     GoTo 1
                                 End If
                             End If
                         Catch ex As Exception
-                            MsgBox("Программа не может ОТКРЫТЬ WORD!!!", 16 + 4096, "Ошибка")
+                            MsgBox("Программа не может ОТКРЫТЬ WORD!!!", MsgBoxStyle.Critical + TopMostMsg, "Ошибка")
                             GoTo 1
                         End Try
 
@@ -1567,7 +1567,7 @@ Partial Public Class Экспресс_панель
                             Catch ex As Exception
 
                             End Try
-                            MsgBox("Ведомость пересечений СФОРМИРОВАНА и открыта!!!", 64 + 4096, "Сообщение")
+                            MsgBox("Ведомость пересечений СФОРМИРОВАНА и открыта!!!", MsgBoxStyle.Information + TopMostMsg, "Сообщение")
                         Else
                             ' The save dialog was cancelled before anything was written into the
                             ' table. The template is closed and Word is shown, or quit if it was
@@ -1590,11 +1590,11 @@ Partial Public Class Экспресс_панель
                         Catch ex1 As Exception
 
                         End Try
-                        MsgBox("Ошибка при формировании ведомости пересечений: " & ex.Message, 16 + 4096, "Ошибка")
+                        MsgBox("Ошибка при формировании ведомости пересечений: " & ex.Message, MsgBoxStyle.Critical + TopMostMsg, "Ошибка")
                     End Try
 
                 Else
-                    MsgBox("В данных профилях нет коммуникаций!!!", 64 + 4096, "Сообщение")
+                    MsgBox("В данных профилях нет коммуникаций!!!", MsgBoxStyle.Information + TopMostMsg, "Сообщение")
 
                 End If
             End If

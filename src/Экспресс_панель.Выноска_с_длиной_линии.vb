@@ -128,7 +128,7 @@ Partial Public Class Экспресс_панель
         inser = MsgBoxStyle.YesNoCancel
         zag0 = "Сообщение"
         ' 32 adds the question icon to the Yes/No/Cancel box. Only Yes goes on.
-        rez = MsgBox(otvet, inser + 32 + TopMostMsg, zag0)
+        rez = MsgBox(otvet, inser + MsgBoxStyle.Question + TopMostMsg, zag0)
         If rez = MsgBoxResult.No Or rez = MsgBoxResult.Cancel _
             Or rez = MsgBoxResult.Abort Or rez = MsgBoxResult.Ignore Then
             GoTo Met
@@ -218,7 +218,7 @@ Partial Public Class Экспресс_панель
                             NEodinNazvUslov = "На трассе: " + mas(ot) + "-одинаковые участки №:" + NEodinNazvUslov
                             otvet = NEodinNazvUslov + vbCr + "Продолжить???"
                             zag0 = "Сообщение"
-                            rez = MsgBox(otvet, inser + 32 + TopMostMsg, zag0)
+                            rez = MsgBox(otvet, inser + MsgBoxStyle.Question + TopMostMsg, zag0)
                             If rez = MsgBoxResult.No Or rez = MsgBoxResult.Cancel _
                         Or rez = MsgBoxResult.Abort Or rez = MsgBoxResult.Ignore Then
                                 ' Declining skips only this line. Other lines in the list are
@@ -940,7 +940,7 @@ Partial Public Class Экспресс_панель
                             NEodinNazvUslov5 = "На трассе: " + maswE(ote) + "-одинаковые опоры №:" + NEodinNazvUslov5
                             otvet = NEodinNazvUslov5 + vbCr + "Продолжить???"
                             zag0 = "Сообщение"
-                            rez = MsgBox(otvet, inser + 32 + TopMostMsg, zag0)
+                            rez = MsgBox(otvet, inser + MsgBoxStyle.Question + TopMostMsg, zag0)
                             If rez = MsgBoxResult.No Or rez = MsgBoxResult.Cancel _
                         Or rez = MsgBoxResult.Abort Or rez = MsgBoxResult.Ignore Then
                                 ' Declining skips this line's counting but still reaches Met1, so

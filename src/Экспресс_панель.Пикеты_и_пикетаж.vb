@@ -182,7 +182,7 @@ Partial Public Class Экспресс_панель
                             Dim otvet As MsgBoxResult
                             ' Adding 32 puts the question icon on the Yes/No/Cancel box. Any
                             ' answer but Yes skips this line.
-                            otvet = MsgBox(strok, but + 32 + TopMostMsg, name)
+                            otvet = MsgBox(strok, but + MsgBoxStyle.Question + TopMostMsg, name)
                             If otvet = MsgBoxResult.Ignore Or otvet = MsgBoxResult.No Or otvet = MsgBoxResult.Cancel Or otvet = MsgBoxResult.Abort Then
                                 GoTo metkaLine1E
                             End If
@@ -522,7 +522,7 @@ metkaLine1E:
                             strok = str3 + Chr(13) + "Продолжить???"
                             Dim name As String = "Сообщение"
                             Dim otvet As MsgBoxResult
-                            otvet = MsgBox(strok, but + 32 + TopMostMsg, name)
+                            otvet = MsgBox(strok, but + MsgBoxStyle.Question + TopMostMsg, name)
                             If otvet = MsgBoxResult.Ignore Or otvet = MsgBoxResult.No Or otvet = MsgBoxResult.Cancel Or otvet = MsgBoxResult.Abort Then
                                 GoTo metkaLine2E
                             End If

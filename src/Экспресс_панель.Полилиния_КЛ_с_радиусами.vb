@@ -95,7 +95,7 @@ Partial Public Class Экспресс_панель
             Dim style = MsgBoxStyle.YesNoCancel
             Dim title = "Сообщение"
             ' Adding 32 shows the question icon.
-            Dim response = MsgBox(stroka, style + 32 + TopMostMsg, title)
+            Dim response = MsgBox(stroka, style + MsgBoxStyle.Question + TopMostMsg, title)
             ' The dialog is Yes/No/Cancel, so only Yes goes on.
             If response = vbNo Or response = vbCancel Or response = vbAbort Or response = vbIgnore Then
                 GoTo web
@@ -175,7 +175,7 @@ Partial Public Class Экспресс_панель
                             Stroka7 = "На трассе: " + splitStrings4(i123) + "-одинаковые участки №:" + Stroka7
                             stroka = Stroka7 + vbCr + "Продолжить???"
                             title = "Сообщение"
-                            response = MsgBox(stroka, style + 32 + TopMostMsg, title)
+                            response = MsgBox(stroka, style + MsgBoxStyle.Question + TopMostMsg, title)
                             If response = vbNo Or response = vbCancel Or response = vbAbort Or response = vbIgnore Then
                                 ' Declining skips only this route; processing goes on with the
                                 ' next route name.
