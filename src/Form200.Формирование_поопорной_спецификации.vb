@@ -2,7 +2,7 @@ Partial Public Class Form200
     Inherits Form
 
     Private Sub ToolStripButton72_Click(sender As Object, e As EventArgs) Handles ToolStripButton72.Click
-        Dim иии1 As Integer = 1
+        Dim nomerRazdela As Integer = 1
         Dim i, k As String
         Dim l As MsgBoxStyle
         Dim m As MsgBoxResult
@@ -64,7 +64,7 @@ Partial Public Class Form200
 
         End Try
         Try
-            Dim иии4 As Integer = 1
+            Dim nomerPozicii As Integer = 1
             Try
                 DataGridView500.Rows.Add()
                 ' This is the section 1 header row; cable items follow it, numbered "1.n".
@@ -128,8 +128,8 @@ Partial Public Class Form200
                                     'данных по линии нет, создаем строку
                                     DataGridView500.Rows.Add()
                                     ' Item numbers continue within section 1 as "1.1", "1.2" and
-                                    ' so on, and иии4 grows only when a row is added.
-                                    DataGridView500.Item(0, DataGridView500.Rows.Count - 1).Value = иии1 & "." & иии4
+                                    ' so on, and nomerPozicii grows only when a row is added.
+                                    DataGridView500.Item(0, DataGridView500.Rows.Count - 1).Value = nomerRazdela & "." & nomerPozicii
                                     DataGridView500.Item(1, DataGridView500.Rows.Count - 1).Value = Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(i2).Item(5).ToString
                                     DataGridView500.Item(2, DataGridView500.Rows.Count - 1).Value = DataGridView3.Item(0, j).Value
                                     DataGridView500.Item(3, DataGridView500.Rows.Count - 1).Value = Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(i2).Item(7).ToString
@@ -157,13 +157,13 @@ Partial Public Class Form200
 
                                     DataGridView500.Item(7, DataGridView500.Rows.Count - 1).Value = Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(i2).Item(16).ToString
                                     DataGridView500.Item(11, DataGridView500.RowCount - 1).Value = System.DBNull.Value
-                                    иии4 = иии4 + 1
+                                    nomerPozicii = nomerPozicii + 1
                                 End If
                             Next
                             Exit For
                         ElseIf i2 = Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1 And Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(i2).Item(1).ToString & " " & Совместная_работа_ZENTATIX.Database1DataSet1.Провода_Ункомтех.Rows(i2).Item(2).ToString <> DataGridView3.Item(0, j).Value Then
                             DataGridView500.Rows.Add()
-                            DataGridView500.Item(0, DataGridView500.Rows.Count - 1).Value = иии1 & "." & иии4
+                            DataGridView500.Item(0, DataGridView500.Rows.Count - 1).Value = nomerRazdela & "." & nomerPozicii
                             DataGridView500.Item(2, DataGridView500.Rows.Count - 1).Value = DataGridView3.Item(0, j).Value
                             DataGridView500.Item(4, DataGridView500.Rows.Count - 1).Value = "м"
                             Try
@@ -174,7 +174,7 @@ Partial Public Class Form200
 
 
                             DataGridView500.Item(11, DataGridView500.RowCount - 1).Value = System.DBNull.Value
-                            иии4 = иии4 + 1
+                            nomerPozicii = nomerPozicii + 1
 
                         End If
                     Next
@@ -182,7 +182,7 @@ Partial Public Class Form200
                 End Try
             Next
 
-            иии1 = иии1 + 1
+            nomerRazdela = nomerRazdela + 1
         Catch ex As Exception
 
         End Try
@@ -594,7 +594,7 @@ Partial Public Class Form200
         End Try
         Try
             Try
-                PVIVOD100(иии1, mysl1, i11, mysl4, i14, mysl2, i12, mysl6, i16, mysl5, i15, mysl7, i17, mysl8, i18, mysl3, i13, mysl9, i19, mysl10, i20)
+                PVIVOD100(nomerRazdela, mysl1, i11, mysl4, i14, mysl2, i12, mysl6, i16, mysl5, i15, mysl7, i17, mysl8, i18, mysl3, i13, mysl9, i19, mysl10, i20)
             Catch ex As Exception
 
             End Try
@@ -708,21 +708,21 @@ Partial Public Class Form200
                                         Dim val1 As String = test(j8 * 3 + 1)
                                         Dim raz1 As String = ""
                                         If zapy.Length = test2 Then
-                                            Dim hhh As String() = PRAZDEL.Split("^")
-                                            Dim hhh1 As String() = PRAZDELgot.Split("^")
-                                            For j10 = 0 To hhh.Length - 1
-                                                If zapy(j8) = hhh(j10) Then
-                                                    raz1 = hhh1(j10)
+                                            Dim mass_pr As String() = PRAZDEL.Split("^")
+                                            Dim mass_prgotova As String() = PRAZDELgot.Split("^")
+                                            For j10 = 0 To mass_pr.Length - 1
+                                                If zapy(j8) = mass_pr(j10) Then
+                                                    raz1 = mass_prgotova(j10)
                                                     Exit For
                                                 End If
                                             Next
                                         Else
                                             If DataGridView2.Item(7, j6).Value = "" Then
-                                                Dim hhh As String() = PRAZDEL.Split("^")
-                                                Dim hhh1 As String() = PRAZDELgot.Split("^")
-                                                For j10 = 0 To hhh.Length - 1
-                                                    If hhh(j10) = "!Раздел отсутствует" Then
-                                                        raz1 = hhh1(j10)
+                                                Dim mass_pr As String() = PRAZDEL.Split("^")
+                                                Dim mass_prgotova As String() = PRAZDELgot.Split("^")
+                                                For j10 = 0 To mass_pr.Length - 1
+                                                    If mass_pr(j10) = "!Раздел отсутствует" Then
+                                                        raz1 = mass_prgotova(j10)
                                                         Exit For
                                                     End If
                                                 Next
