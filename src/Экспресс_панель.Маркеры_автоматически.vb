@@ -190,16 +190,16 @@ Partial Public Class Экспресс_панель
                         End If
                     Next
                     If stroka1 <> "" Then
-                        Dim MMMM As String = ""
+                        Dim vopros As String = ""
                         Dim buttonss As MsgBoxStyle = MsgBoxStyle.YesNoCancel
                         stroka1 = "На трассе: " + Namelinii + "-одинаковые участки №:" + stroka1
-                        MMMM = stroka1 + vbCr + "Продолжить???"
+                        vopros = stroka1 + vbCr + "Продолжить???"
                         Dim m1 As String = "Сообщение"
                         ' Only Yes continues. Any other answer jumps to label 100, which skips
                         ' point collection. The layers are still added, but no block is placed and
                         ' no zoom happens.
-                        Dim ccc As MsgBoxResult = MsgBox(MMMM, buttonss + MsgBoxStyle.Question + TopMostMsg, m1)
-                        If ccc = DialogResult.No Or ccc = DialogResult.Cancel Or ccc = DialogResult.Abort Or ccc = DialogResult.Ignore Then
+                        Dim otvet As MsgBoxResult = MsgBox(vopros, buttonss + MsgBoxStyle.Question + TopMostMsg, m1)
+                        If otvet = MsgBoxResult.No Or otvet = MsgBoxResult.Cancel Or otvet = MsgBoxResult.Abort Or otvet = MsgBoxResult.Ignore Then
                             GoTo 100
                         End If
 
