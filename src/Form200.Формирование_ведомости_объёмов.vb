@@ -21,9 +21,9 @@ Partial Public Class Form200
         Try
             ' ii1 is the top-level group number and becomes 2 once group 1 is done.
             Dim ii1 As Integer = 1
-            Dim i1, i2 As String
-            Dim i3 As MsgBoxStyle
-            Dim i4 As MsgBoxResult
+            Dim vopros, zagolovok As String
+            Dim knopki As MsgBoxStyle
+            Dim otvet As MsgBoxResult
 
             ' At least one of the two input grids must have rows.
             If DataGridView2.RowCount = 0 And DataGridView10K.RowCount = 0 Then
@@ -55,14 +55,14 @@ Partial Public Class Form200
             End Try
 
 
-            i1 = "Вы уверены, что хотите сформировать ведомость объёмов работ!!!"
+            vopros = "Вы уверены, что хотите сформировать ведомость объёмов работ!!!"
 
-            i3 = MsgBoxStyle.YesNoCancel
-            i2 = "Сообщение"
+            knopki = MsgBoxStyle.YesNoCancel
+            zagolovok = "Сообщение"
             ' 32 adds the question icon to the Yes/No/Cancel buttons.
-            i4 = MsgBox(i1, i3 + MsgBoxStyle.Question + TopMostMsg, i2)
+            otvet = MsgBox(vopros, knopki + MsgBoxStyle.Question + TopMostMsg, zagolovok)
             ' Only Yes goes on; closing the box counts as Cancel.
-            If i4 = vbNo Or i4 = vbCancel Or i4 = vbAbort Or i4 = vbIgnore Then
+            If otvet = vbNo Or otvet = vbCancel Or otvet = vbAbort Or otvet = vbIgnore Then
                 Exit Sub
             End If
             Try

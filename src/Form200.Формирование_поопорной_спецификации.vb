@@ -3,9 +3,9 @@ Partial Public Class Form200
 
     Private Sub ToolStripButton72_Click(sender As Object, e As EventArgs) Handles ToolStripButton72.Click
         Dim nomerRazdela As Integer = 1
-        Dim i, k As String
-        Dim l As MsgBoxStyle
-        Dim m As MsgBoxResult
+        Dim vopros, zagolovok As String
+        Dim knopki As MsgBoxStyle
+        Dim otvet As MsgBoxResult
         Try 'нужно для того, чтобы зачистить грид чтобы там не было данных из предыдущего раза
             PVidSPEC = 2
             ' The grids stay hidden while rows and columns are rebuilt and are shown again only at
@@ -24,13 +24,13 @@ Partial Public Class Form200
             MsgBox("Не заполнены исходные данные для ВЛ!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Critical, "Ошибка")
             Exit Sub
         End If
-        i = "Вы уверены, что хотите сформировать поопорную спецификацию?"
-        l = MsgBoxStyle.YesNoCancel
-        k = "Сообщение"
+        vopros = "Вы уверены, что хотите сформировать поопорную спецификацию?"
+        knopki = MsgBoxStyle.YesNoCancel
+        zagolovok = "Сообщение"
 
-        m = MsgBox(i, l + MsgBoxStyle.Question + TopMostMsg, k)
+        otvet = MsgBox(vopros, knopki + MsgBoxStyle.Question + TopMostMsg, zagolovok)
         ' Only Yes continues; any other answer leaves the grids hidden and empty.
-        If m = vbNo Or m = vbCancel Or m = vbAbort Or m = vbIgnore Then Exit Sub
+        If otvet = vbNo Or otvet = vbCancel Or otvet = vbAbort Or otvet = vbIgnore Then Exit Sub
         Try 'общие итоги
             DataGridView500.Rows.Add()
             DataGridView500.Item(1, DataGridView500.Rows.Count - 1).Value = "Количество опор:"
