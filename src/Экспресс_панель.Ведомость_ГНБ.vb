@@ -357,7 +357,7 @@ Partial Public Class Экспресс_панель
 
                                         di = 0
                                         ZASHIT1 = 1
-                                        Dim FFFRRR = 0
+                                        Dim naydenoVProfile = 0
                                         Dim namelineoneR As String
 
                                         ' Every selected crossing is written to BLOK, and KolLin
@@ -430,11 +430,11 @@ Partial Public Class Экспресс_панель
                                                             Else
                                                                 BLOK(KOLzapicey - 1, 4) = SimbolChisl0(1) + "^" + SimbolChisl0(4)
                                                             End If
-                                                            FFFRRR = 1
+                                                            naydenoVProfile = 1
                                                         End If
                                                     End If
                                                 End If
-                                                If FFFRRR = 0 Then
+                                                If naydenoVProfile = 0 Then
                                                     Try
                                                         If Кабель_основная.MASSIVPAM <> "" Then
                                                             ' This is the fallback when no profile drawing
