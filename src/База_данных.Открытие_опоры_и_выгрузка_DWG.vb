@@ -1281,9 +1281,8 @@ Partial Public Class База_данных
                         End If
                     End If
                 Catch ex As Exception
-                    ' The style 0 + 4096 + 16 means OK only, system modal, with the critical icon.
                     ' It is reached by errors in the prompt, the dialog or the download.
-                    MsgBox("Нет доступа к файлу (возможно нет интернета или...)!!!", 0 + 4096 + 16, "Ошибка")
+                    MsgBox("Нет доступа к файлу (возможно нет интернета или...)!!!", MsgBoxStyle.OkOnly + MsgBoxStyle.SystemModal + MsgBoxStyle.Critical, "Ошибка")
                 End Try
             End If
 

@@ -31,9 +31,7 @@ Partial Public Class База_данных
             Dim message As String = "Сохранить изменения в БАЗУ ДАННЫХ???"
             Dim buttons As MsgBoxStyle = MsgBoxStyle.YesNoCancel
             Dim title As String = "Сообщение"
-            ' 32 is the value of MsgBoxStyle.Question. It is added to the Yes/No/Cancel buttons
-            ' and to TopMostMsg.
-            Dim response2 As MsgBoxResult = MsgBox(message, buttons + 32 + TopMostMsg, title)
+            Dim response2 As MsgBoxResult = MsgBox(message, buttons + MsgBoxStyle.Question + TopMostMsg, title)
             ' The selection is captured before anything changes, so the No branch can select the
             ' same item again.
             Dim VYBOROPOR As Integer = ListBox1.SelectedIndex

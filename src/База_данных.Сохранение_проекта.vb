@@ -15,22 +15,20 @@ Partial Public Class База_данных
         Try
             ' Three tab pages means edit mode has not been entered, so there is nothing to save.
             If TabControl1.TabPages.Count = 3 Then
-                ' 4096 is the system-modal flag, so the message stays above other windows. 32
-                ' below adds the question icon.
-                MsgBox("Сохранить типовой проект можно только в режиме редактирования!!!", vbInformation + 4096, "Сообщение")
+                MsgBox("Сохранить типовой проект можно только в режиме редактирования!!!", vbInformation + MsgBoxStyle.SystemModal, "Сообщение")
                 ' Exit Sub skips the Visible = True at the end of this handler, so every early
                 ' exit sets it itself.
                 Me.Visible = True
                 Exit Sub
             End If
             If TextBox9.Text = "" Then
-                MsgBox("Введи номер/название типового проекта!!!", vbInformation + 4096, "Сообщение")
+                MsgBox("Введи номер/название типового проекта!!!", vbInformation + MsgBoxStyle.SystemModal, "Сообщение")
                 Me.Visible = True
                 Exit Sub
             End If
             ' The selected index is taken before anything is saved, so the same project can be
             ' selected again afterwards.
-            Dim otvet As MsgBoxResult = MsgBox("Сохранить изменения в БАЗУ ДАННЫХ???", MsgBoxStyle.YesNoCancel + 32 + TopMostMsg, "Сообщение")
+            Dim otvet As MsgBoxResult = MsgBox("Сохранить изменения в БАЗУ ДАННЫХ???", MsgBoxStyle.YesNoCancel + MsgBoxStyle.Question + TopMostMsg, "Сообщение")
             Dim cx As Integer = ListBox1.SelectedIndex
             ' Cancel keeps edit mode open. No and Yes both fall through to the code that leaves
             ' edit mode.
@@ -68,7 +66,7 @@ Partial Public Class База_данных
                             For i = 0 To Form1.Database1DataSet1.Проект.Rows.Count - 1
                                 ' The row with the project's own ID is skipped, so saving under an
                                 ' unchanged name is not reported as a duplicate.
-                                If Form1.Database1DataSet1.Проект.Rows(i).Item(1) = TextBox9.Text And ID <> Form1.Database1DataSet1.Проект.Rows(i).Item(0) Then MsgBox("Типовой проект с таким номером уже существует!!!", MsgBoxStyle.Critical + 4096, "Ошибка") : Me.Visible = True : Exit Sub
+                                If Form1.Database1DataSet1.Проект.Rows(i).Item(1) = TextBox9.Text And ID <> Form1.Database1DataSet1.Проект.Rows(i).Item(0) Then MsgBox("Типовой проект с таким номером уже существует!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка") : Me.Visible = True : Exit Sub
                             Next
                         Catch ex As Exception
                         End Try
@@ -112,7 +110,7 @@ Partial Public Class База_данных
                             ' Update does not send the same rows again.
                             Form1.Database1DataSet1.Провода_Ункомтех.AcceptChanges()
                         Catch ex As Exception
-                            MsgBox("Не удалось сохранить, обратитесь к автору!", MsgBoxStyle.Critical + 4096, "Ошибка")
+                            MsgBox("Не удалось сохранить, обратитесь к автору!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                             Me.Visible = True
                             Exit Sub
                         End Try
@@ -130,7 +128,7 @@ Partial Public Class База_данных
                                 Form1.ОпораTableAdapter1.Update(Form1.Database1DataSet1.Опора)
                                 Form1.Database1DataSet1.Опора.AcceptChanges()
                             Catch ex As Exception
-                                MsgBox("Не удалось сохранить, обратитесь к автору!", MsgBoxStyle.Critical + 4096, "Ошибка")
+                                MsgBox("Не удалось сохранить, обратитесь к автору!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                                 Me.Visible = True
                                 Exit Sub
                             End Try
@@ -192,7 +190,7 @@ Partial Public Class База_данных
                                 End If
                             Next
                         Catch ex As Exception
-                            MsgBox("Не удалось сохранить, обратитесь к автору!", MsgBoxStyle.Critical + 4096, "Ошибка")
+                            MsgBox("Не удалось сохранить, обратитесь к автору!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                             Me.Visible = True
                             Exit Sub
                         End Try
@@ -255,7 +253,7 @@ Partial Public Class База_данных
                                 If Form1.Database1DataSet1.Проект.Rows(i).Item(0) > ID Then ID = Form1.Database1DataSet1.Проект.Rows(i).Item(0)
                                 ' When adding, any row with the same name is a duplicate, since
                                 ' there is no own row to skip.
-                                If Form1.Database1DataSet1.Проект.Rows(i).Item(1) = TextBox9.Text Then MsgBox("Типовой проект с таким номером уже существует!!!", MsgBoxStyle.Critical + 4096, "Ошибка") : Me.Visible = True : Exit Sub
+                                If Form1.Database1DataSet1.Проект.Rows(i).Item(1) = TextBox9.Text Then MsgBox("Типовой проект с таким номером уже существует!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка") : Me.Visible = True : Exit Sub
                             Next
                         Catch ex As Exception
                         End Try
@@ -296,7 +294,7 @@ Partial Public Class База_данных
                             Form1.ПроектTableAdapter1.Update(Form1.Database1DataSet1.Проект)
                             Form1.Database1DataSet1.Проект.AcceptChanges()
                         Catch ex As Exception
-                            MsgBox("Не удалось сохранить, обратитесь к автору!", MsgBoxStyle.Critical + 4096, "Ошибка")
+                            MsgBox("Не удалось сохранить, обратитесь к автору!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                             Me.Visible = True
                             Exit Sub
                         End Try
@@ -319,7 +317,7 @@ Partial Public Class База_данных
                             Form1.Провода_УнкомтехTableAdapter.Update(Form1.Database1DataSet1.Провода_Ункомтех)
                             Form1.Database1DataSet1.Провода_Ункомтех.AcceptChanges()
                         Catch ex As Exception
-                            MsgBox("Не удалось сохранить, обратитесь к автору!", MsgBoxStyle.Critical + 4096, "Ошибка")
+                            MsgBox("Не удалось сохранить, обратитесь к автору!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                             Me.Visible = True
                             Exit Sub
                         End Try
@@ -388,7 +386,7 @@ Partial Public Class База_данных
                     End Try
                 Catch ex As Exception
                     ' Even after this error, the code goes on to leave edit mode.
-                    MsgBox("Изменения не сохранились, обратись к разработчику!!!", MsgBoxStyle.Critical + 4096, "Ошибка")
+                    MsgBox("Изменения не сохранились, обратись к разработчику!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                 End Try
             End If
             ' The form stays hidden while the layout is switched back to view mode and is shown
