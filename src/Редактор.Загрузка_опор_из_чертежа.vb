@@ -25,8 +25,7 @@ Partial Public Class Редактор
         Dim Otvet3 = "Вы уверены, что хотите заполнить ТАБЛИЦУ???"
         Dim Otvet2 = vbYesNoCancel
         Dim Otvet4 = "Сообщение"
-        ' 32 adds the question icon.
-        Dim Otvet1 = MsgBox(Otvet3, Otvet2 + 32 + TopMostMsg, Otvet4)
+        Dim Otvet1 = MsgBox(Otvet3, Otvet2 + MsgBoxStyle.Question + TopMostMsg, Otvet4)
         ' Only a Yes answer fills the table.
         If Otvet1 = vbNo Or Otvet1 = vbCancel Or Otvet1 = vbAbort Or Otvet1 = vbIgnore Then
         Else

@@ -104,8 +104,7 @@ Partial Public Class Редактор
         message = "Вы уверены, что хотите" & vbCr & "обновить опору??"
         style = MsgBoxStyle.YesNoCancel
         caption = "Сообщение"
-        ' 32 adds the question icon to the Yes/No/Cancel box.
-        result = MsgBox(message, style + 32 + TopMostMsg, caption)
+        result = MsgBox(message, style + MsgBoxStyle.Question + TopMostMsg, caption)
 
 
         ' Only Yes goes on to the refresh; any other answer skips straight to the end.

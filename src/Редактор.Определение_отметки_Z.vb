@@ -719,9 +719,7 @@ Partial Public Class Редактор
                 End Try
             End If
         Catch ex As Exception
-            ' 0 + 16 + 4096 gives an OK button, a critical icon and a system-modal box, the same
-            ' flags the other messages spell out by name.
-            MsgBox("Что-то пошло нетак!!!", 0 + 16 + 4096, "Ошибка")
+            MsgBox("Что-то пошло нетак!!!", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
             Try
                 If Кабель_редактор.VNssilka = "1" Then
                     Line_Link1.Close(SaveChanges:=False)
