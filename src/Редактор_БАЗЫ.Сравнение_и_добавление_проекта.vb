@@ -145,8 +145,7 @@ Partial Public Class Редактор_БАЗЫ
                     msgText = "Вы уверены, что хотите добавить типовой проект" + vbCr + DataGridView10(2, e.RowIndex).Value + " ???"
                     titl = "Сообщение"
                     dhis = MsgBoxStyle.YesNoCancel
-                    ' 32 is the question-icon style, added to Yes/No/Cancel and TopMostMsg.
-                    result = MsgBox(msgText, CInt(dhis) + 32 + TopMostMsg, titl)
+                    result = MsgBox(msgText, CInt(dhis) + MsgBoxStyle.Question + TopMostMsg, titl)
                     ' Anything but Yes ends the import. Exit Try still reaches the toolbar reset
                     ' after the outer Try.
                     If result = MsgBoxResult.No Or result = MsgBoxResult.Cancel Or result = MsgBoxResult.Abort Or result = MsgBoxResult.Ignore Then Exit Try
