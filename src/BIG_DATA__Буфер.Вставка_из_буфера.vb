@@ -11,7 +11,7 @@ Public Class BIG_DATA__Буфер
                 For qw = 0 To buf_stroki.Length - 1 'проходим по строкам
                     Dim buf_bukvi As String() = buf_stroki(qw).Split(Chr(9)) 'делим по буквам
                     For er = 0 To buf_bukvi.Length - 1 'проходим по ячейкам
-                        If buf_bukvi(er).ToString.Contains(vbLf) Then buf_bukvi(er) = buf_bukvi(er).ToString.Replace(vbLf, "")
+                        If buf_bukvi(er).Contains(vbLf) Then buf_bukvi(er) = buf_bukvi(er).Replace(vbLf, "")
                         ' There is one mapping row per tab-separated cell. Column 0 gets the row
                         ' count after the add, so numbering is 1-based.
                         DataGridView1.Rows.Add()
@@ -193,7 +193,7 @@ Public Class BIG_DATA__Буфер
                                 ' This removes the LF carried over from the CRLF, so the first
                                 ' cell of every line after the first does not start with a line
                                 ' feed.
-                                If buf_bukvi(er).ToString.Contains(vbLf) Then buf_bukvi(er) = buf_bukvi(er).ToString.Replace(vbLf, "")
+                                If buf_bukvi(er).Contains(vbLf) Then buf_bukvi(er) = buf_bukvi(er).Replace(vbLf, "")
                                 For zx = 0 To DataGridView1.RowCount - 1
                                     ' Mapping rows are found by the number stored in column 0, not
                                     ' by position, because deleted rows leave gaps. Load wrote
