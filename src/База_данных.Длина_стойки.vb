@@ -276,8 +276,8 @@ Partial Public Class База_данных
         If Char.IsDigit(e.KeyChar) Then Exit Sub
         ' Both separators are accepted, but CDbl reads text by the current culture. The other
         ' separator may fail to convert, and the handlers above catch that failure.
-        If e.KeyChar = CStr(",") Then e.Handled = False : Exit Sub
-        If e.KeyChar = CStr(".") Then e.Handled = False : Exit Sub
+        If e.KeyChar = "," Then e.Handled = False : Exit Sub
+        If e.KeyChar = "." Then e.Handled = False : Exit Sub
         ' Chr(Keys.Back) is character 8. Without this exception the user could not delete
         ' characters from the keyboard.
         If Not e.KeyChar = Chr(Keys.Back) Then e.Handled = True : Exit Sub

@@ -42,7 +42,7 @@ Partial Public Class База_данных
                         Dim stoika() As String = Form1.Database1DataSet1.Опора.Rows(i).Item(4).ToString.Split("^".ToCharArray)
                         Dim parts() As String
                         For t = 0 To stoika.Length - 1
-                            parts = stoika(t).ToString.Split("*".ToCharArray)
+                            parts = stoika(t).Split("*".ToCharArray)
                             ComboBox30.Items.Add(parts(0) & " " & parts(1))
                         Next
                     Catch ex As Exception

@@ -82,7 +82,7 @@ Partial Public Class База_данных
                                 Dim sps() As String = Form1.Database1DataSet1.Опора.Rows(i).Item(4).ToString.Split("^")
                                 Dim sps1() As String
                                 For j As Integer = 0 To sps.Length - 1
-                                    sps1 = sps(j).ToString.Split("*")
+                                    sps1 = sps(j).Split("*")
                                     ComboBox30.Items.Add(sps1(0) + " " + sps1(1))
                                 Next
                             Catch ex As Exception
