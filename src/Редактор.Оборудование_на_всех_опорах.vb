@@ -94,7 +94,7 @@ Partial Public Class Редактор
                                 massred = Form1.Database1DataSet1.Опора.Rows(i).Item(16).ToString.Split("^")
                                 For red = 0 To massred.Length - 1
                                     Dim massred1() As String
-                                    massred1 = massred(red).ToString.Split("*")
+                                    massred1 = massred(red).Split("*")
                                     Dim gh As DataGridViewComboBoxCell
                                     For jj = 0 To 9
                                         ' Each check pairs row offset jj with prefix "jj+1]" and

@@ -103,7 +103,7 @@ Partial Public Class Редактор
                             If Form1.Database1DataSet1.Опора.Rows(k)(1) = sp(i) Then
                                 Dim splt() = Form1.Database1DataSet1.Опора.Rows(k)(16).ToString.Split("^")
                                 For s = 0 To splt.Length - 1
-                                    Dim splt2() = splt(s).ToString.Split("*")
+                                    Dim splt2() = splt(s).Split("*")
                                     For j = 0 To 9
                                         ' Column stroka1 maps to row offset stroka1 - 30, so
                                         ' columns 30 to 39 correspond to offsets 0 to 9 in the

@@ -117,7 +117,7 @@ Partial Public Class Редактор
                                 ' offset it belongs to.
                                 Dim p() As String = opora.Split("^")
                                 For bk As Integer = 0 To p.Length - 1
-                                    Dim pp As String = p(bk).ToString
+                                    Dim pp As String = p(bk)
                                     Dim z() As String = pp.Split("*")
                                     For ik As Integer = 0 To 9
                                         Dim cmbBox As DataGridViewComboBoxCell

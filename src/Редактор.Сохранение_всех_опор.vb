@@ -419,7 +419,7 @@ Partial Public Class Редактор
                                 ' the rest of the step is skipped.
                                 Dim uu As String() = DataGridView1(19, i).Value.ToString.Split("^")
                                 For jj As Integer = 0 To uu.Length - 1
-                                    Dim uuu As String() = uu(jj).ToString.Split("*")
+                                    Dim uuu As String() = uu(jj).Split("*")
                                     If uuu(0) = "1ф" Or uuu(0) = "3ф" Or uuu(0) = "3м" Then
                                         If progIDstr = "AutoCAD.Application" Or progIDstr = "NanoCAD.Application" Then
 

@@ -107,7 +107,7 @@ Partial Public Class Редактор
             ' text under that key instead.
             Activdoc.SummaryInfo.GetCustomByKey("Масштаб_ЛЭП_ПРО", xVariable0)
             'Если есть то номер масштаба определен и заносим показываем его в окошко
-            Form1.ComboBox14.Text = CType(xVariable0, String)
+            Form1.ComboBox14.Text = xVariable0
 
             ' Index to scale: 0→10, 1→5, 2→2, 3→1, 4→0.5, 5→0.2. Text matching no item gives index
             ' -1 and leaves MASHTAB unchanged.
@@ -127,7 +127,7 @@ Partial Public Class Редактор
             Dim xVariable0 As String = ""
             Activdoc.SummaryInfo.GetCustomByKey("Коэффициент_ЛЭП_ПРО", xVariable0)
             'Если есть то коэффициент определен и показываем его в окошке
-            Form1.TextBox16.Text = CType(xVariable0, String).Replace(".", ",")
+            Form1.TextBox16.Text = xVariable0.Replace(".", ",")
 
         Catch ex As Exception
             Activdoc.SummaryInfo.AddCustomInfo("Коэффициент_ЛЭП_ПРО", Form1.TextBox16.Text.Replace(",", "."))
@@ -444,16 +444,16 @@ Partial Public Class Редактор
                             'корректируем значение коэффициентов для поиска в поисковой тряске.
                             Dim partssss() As String = DataGridView1(19, u).Value.ToString.Split("^")
                             For k As Integer = 0 To partssss.Length - 1
-                                Dim partsse() As String = partssss(k).ToString.Split("*")
+                                Dim partsse() As String = partssss(k).Split("*")
                                 If partsse(0) = "1ф" Or partsse(0) = "3ф" Or partsse(0) = "3м" Then
                                     If progIDstr = "AutoCAD.Application" Then
 
-                                        Bobjattr(10).TextString = CType(partsse(1), String)
-                                        Bobjattr(12).TextString = CType(partsse(2), String)
+                                        Bobjattr(10).TextString = partsse(1)
+                                        Bobjattr(12).TextString = partsse(2)
                                     End If
                                     If progIDstr = "NanoCAD.Application" Or progIDstr = "BricscadApp.AcadApplication" Then
-                                        Bobjattr(10).TextString = CType(partsse(1), String)
-                                        Bobjattr(12).TextString = CType(partsse(2), String)
+                                        Bobjattr(10).TextString = partsse(1)
+                                        Bobjattr(12).TextString = partsse(2)
                                     End If
 
                                     Exit For
