@@ -191,9 +191,9 @@ Partial Public Class Редактор
                     ' Random.Next(2000, 2000) always returns 2000.
                     If F2.Visible = False Then
                         Try
-                            Dim drt As New ToastForm(rng.Next(2000, 2000), "ОТМЕНЕНО!!!")
-                            drt.Height = rng.Next(100, 100)
-                            drt.Show()
+                            Dim toast As New ToastForm(rng.Next(2000, 2000), "ОТМЕНЕНО!!!")
+                            toast.Height = rng.Next(100, 100)
+                            toast.Show()
                         Catch ex As Exception
                         End Try
                         GoTo 111
@@ -577,9 +577,9 @@ Partial Public Class Редактор
             ' supports were removed.
             If z1 = 0 Then
                 Try
-                    Dim drt As New ToastForm(rng.Next(2000, 2000), "Команда выполнена успешно!!!")
-                    drt.Height = rng.Next(100, 100)
-                    drt.Show()
+                    Dim toast As New ToastForm(rng.Next(2000, 2000), "Команда выполнена успешно!!!")
+                    toast.Height = rng.Next(100, 100)
+                    toast.Show()
                 Catch ex As Exception
                 End Try
             Else

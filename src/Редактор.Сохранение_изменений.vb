@@ -185,10 +185,10 @@ Partial Public Class Редактор
                         Try
                             ' Random.Next with equal bounds always returns that bound, so the
                             ' toast gets 2000 and height 100.
-                            Dim TTTEST As New ToastForm(rng.Next(2000, 2000), "ОТМЕНЕНО!!!") With {
+                            Dim toast As New ToastForm(rng.Next(2000, 2000), "ОТМЕНЕНО!!!") With {
                             .Height = rng.Next(100, 100)
                         }
-                            TTTEST.Show()
+                            toast.Show()
                         Catch ex As Exception
                         End Try
                         GoTo ENDPROGM
@@ -529,10 +529,10 @@ Partial Public Class Редактор
             ' rows were dropped.
             If p = 0 Then
                 Try
-                    Dim TTTEST As New ToastForm(rng.Next(2000, 2000), "Команда выполнена успешно!!!") With {
+                    Dim toast As New ToastForm(rng.Next(2000, 2000), "Команда выполнена успешно!!!") With {
                         .Height = rng.Next(100, 100)
                     }
-                    TTTEST.Show()
+                    toast.Show()
                 Catch ex As Exception
                 End Try
             Else
