@@ -26,39 +26,39 @@ Partial Public Class Редактор
                 oInsPoint(0) = ss(0)
                 oInsPoint(1) = ss(1)
                 oInsPoint(2) = 0
-                Dim LLLEF(2) As Double
-                Dim LLLP(2) As Double
-                Dim LLLEF5(2) As Double
-                Dim LLLP5(2) As Double
+                Dim searchLowerLeft(2) As Double
+                Dim searchUpperRight(2) As Double
+                Dim zoomLowerLeft(2) As Double
+                Dim zoomUpperRight(2) As Double
                 ' A ±2 square around the point is where an existing marker counts as belonging to
                 ' this support. For x=100.5 the search spans 98.5 to 102.5.
-                LLLEF(0) = oInsPoint(0) - 2
-                LLLEF(1) = oInsPoint(1) - 2
-                LLLEF(2) = 0
-                LLLP(0) = oInsPoint(0) + 2
-                LLLP(1) = oInsPoint(1) + 2
-                LLLP(2) = 0
+                searchLowerLeft(0) = oInsPoint(0) - 2
+                searchLowerLeft(1) = oInsPoint(1) - 2
+                searchLowerLeft(2) = 0
+                searchUpperRight(0) = oInsPoint(0) + 2
+                searchUpperRight(1) = oInsPoint(1) + 2
+                searchUpperRight(2) = 0
                 ' A ±40 square is used only for zooming. For the example point it spans (60.5,
                 ' 160) to (140.5, 240).
-                LLLEF5(0) = oInsPoint(0) - 40
-                LLLEF5(1) = oInsPoint(1) - 40
-                LLLEF5(2) = 0
-                LLLP5(0) = oInsPoint(0) + 40
-                LLLP5(1) = oInsPoint(1) + 40
-                LLLP5(2) = 0
+                zoomLowerLeft(0) = oInsPoint(0) - 40
+                zoomLowerLeft(1) = oInsPoint(1) - 40
+                zoomLowerLeft(2) = 0
+                zoomUpperRight(0) = oInsPoint(0) + 40
+                zoomUpperRight(1) = oInsPoint(1) + 40
+                zoomUpperRight(2) = 0
 
                 Try
-                    Dim tttttt, ssl
+                    Dim selSet, ssl
                     ' AutoCAD crossing selection only finds objects that are on screen, so the
                     ' view is moved over the point before selecting.
-                    Activdoc.Application.ZoomWindow(LLLEF5, LLLP5)
+                    Activdoc.Application.ZoomWindow(zoomLowerLeft, zoomUpperRight)
 
                     ' SelectionSets.Add fails if a set with the same name already exists, so any
                     ' leftover "Lorvatix" set is deleted first.
                     ssl = Activdoc.SelectionSets
-                    For Each tttttt In ssl
-                        If tttttt.Name = "Lorvatix" Then
-                            tttttt.Delete()
+                    For Each selSet In ssl
+                        If selSet.Name = "Lorvatix" Then
+                            selSet.Delete()
                             Exit For
                         End If
                     Next
@@ -145,7 +145,7 @@ Partial Public Class Редактор
                     Else
                         ' This branch uses a crossing window (mode 1) over the ±2 square, so no
                         ' distance test follows.
-                        ss1.Select(1, LLLEF, LLLP, Filter, FilerData)
+                        ss1.Select(1, searchLowerLeft, searchUpperRight, Filter, FilerData)
                         For Each ent In ss1
                             If ent.ObjectName = "AcDbBlockReference" Then
                                 If ent.EffectiveName = "Блок_Дополнительно_Talrivio" Then

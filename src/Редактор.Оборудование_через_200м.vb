@@ -29,12 +29,12 @@ Partial Public Class Редактор
                     If DataGridView1.Rows(i).Visible = True And DataGridView1.Item(1, i).Value = True Then
                         Редактор_спецификация.kol += 1
                         Try
-                            Dim ftftf As Object = DataGridView1.Item(9, i).Value
+                            Dim wireMark As Object = DataGridView1.Item(9, i).Value
 
                             ' A row's column 9 text is listed only when it is not empty and no
                             ' earlier row had the same text.
-                            If Not speuz.Contains(ftftf) Then
-                                Dim p() As String = ftftf.Split(";")
+                            If Not speuz.Contains(wireMark) Then
+                                Dim p() As String = wireMark.Split(";")
                                 For ik As Integer = 0 To p.Length - 1
                                     Dim forfor3 As String = ""
                                     forfor3 = (p(ik))
@@ -59,7 +59,7 @@ Partial Public Class Редактор
 
                                     End If
                                 Next
-                                speuz.Add(ftftf)
+                                speuz.Add(wireMark)
                             End If
 
                         Catch ex As Exception

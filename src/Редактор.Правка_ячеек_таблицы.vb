@@ -375,12 +375,12 @@ Partial Public Class Редактор
 
                                         Dim KOLVIBROS = 0
                                         Try
-                                            Dim Zdfsgf() = NAZ.Split("*")
+                                            Dim nazFields() = NAZ.Split("*")
                                             ' KOLVIBROS is the *-field count divided by 3, rounded
                                             ' by CInt, which rounds halves to even. NAZ built
                                             ' above has 4 fields when its parts hold no "*", so 4
                                             ' / 3 = 1.33 gives 1. Seven fields give 2.
-                                            KOLVIBROS = CInt(Zdfsgf.Length / 3)
+                                            KOLVIBROS = CInt(nazFields.Length / 3)
                                         Catch ex As Exception
 
                                         End Try
@@ -747,8 +747,8 @@ Partial Public Class Редактор
                                         ' with the text before the first "х" in column 9. Example:
                                         ' "4х(…)" gives "4".
                                         If ZNA = 1 Then
-                                            Dim KOFKOF = DataGridView1(9, DataGridView1.CurrentCell.RowIndex).Value.ToString.Split("х")
-                                            If Form1.Database1DataSet1.Опора.Rows(i12)(3) <> KOFKOF(0) Then
+                                            Dim wireMarkParts = DataGridView1(9, DataGridView1.CurrentCell.RowIndex).Value.ToString.Split("х")
+                                            If Form1.Database1DataSet1.Опора.Rows(i12)(3) <> wireMarkParts(0) Then
                                                 DataGridView1(9, DataGridView1.CurrentCell.RowIndex).Style.BackColor = Color.DarkRed
                                                 DataGridView1(9, DataGridView1.CurrentCell.RowIndex).Style.ForeColor = Color.White
                                                 DataGridView1(10, DataGridView1.CurrentCell.RowIndex).Style.BackColor = Color.DarkRed
@@ -1013,8 +1013,8 @@ Partial Public Class Редактор
 
                                         Dim KOLVIBROS = 0
                                         Try
-                                            Dim Zdfsgf() = NAZ.Split("*")
-                                            KOLVIBROS = CInt(Zdfsgf.Length / 3)
+                                            Dim nazFields() = NAZ.Split("*")
+                                            KOLVIBROS = CInt(nazFields.Length / 3)
                                         Catch ex As Exception
 
                                         End Try
@@ -1085,9 +1085,9 @@ Partial Public Class Редактор
                                     ' rows do not run this handler for them.
                                     koff = 1
                                     Try
-                                        Dim FDSA() As String = DataGridView1(11, e.RowIndex).Value.ToString.Split(";")
-                                        Dim ZNACH1 As Double = CDbl(FDSA(0))
-                                        Dim ZNCAH2 As Double = CDbl(FDSA(1))
+                                        Dim rowXY() As String = DataGridView1(11, e.RowIndex).Value.ToString.Split(";")
+                                        Dim ZNACH1 As Double = CDbl(rowXY(0))
+                                        Dim ZNCAH2 As Double = CDbl(rowXY(1))
                                         For i1234 = 0 To DataGridView1.Rows.Count - 1
                                             ' A row is treated as a branch of the edited row when
                                             ' it is checked in column 1, visible, and marked "Отв.
@@ -1098,9 +1098,9 @@ Partial Public Class Редактор
                                             ' reads these numbers with the current culture's
                                             ' decimal separator.
                                             If DataGridView1(1, i1234).Value = True And DataGridView1.Rows(i1234).Visible = True And DataGridView1(2, i1234).Value = "Отв. №" Then
-                                                Dim FDSA1() As String = DataGridView1(11, i1234).Value.ToString.Split(";")
-                                                Dim ZNACH12 As Double = CDbl(FDSA1(0))
-                                                Dim ZNCAH22 As Double = CDbl(FDSA1(1))
+                                                Dim branchXY() As String = DataGridView1(11, i1234).Value.ToString.Split(";")
+                                                Dim ZNACH12 As Double = CDbl(branchXY(0))
+                                                Dim ZNCAH22 As Double = CDbl(branchXY(1))
                                                 ' The edited row itself passes this test whenever it
                                                 ' carries the same marks, since its own distances
                                                 ' are 0.
@@ -1292,10 +1292,10 @@ Partial Public Class Редактор
                     End If
                     If e.ColumnIndex = 3 Then
                         Try
-                            Dim UGDFJGF As String = DataGridView1(3, e.RowIndex).Value
+                            Dim nomerText As String = DataGridView1(3, e.RowIndex).Value
                             ' In practice every run of digits becomes one match. Example: "12-3"
                             ' gives "12" and "3".
-                            Dim SpStr() = (From M As Match In Regex.Matches(UGDFJGF, "[0-9]+(\[0-9]+)?") Select M.Groups(0).Value).ToArray()
+                            Dim SpStr() = (From M As Match In Regex.Matches(nomerText, "[0-9]+(\[0-9]+)?") Select M.Groups(0).Value).ToArray()
                             Dim NAZ As Integer = 0
                             ' NAZ is always the last number found: "7" gives 7, and "5-2" gives 2.
                             ' The earlier numbers are parsed only so that a value outside the
@@ -1323,19 +1323,19 @@ Partial Public Class Редактор
                             ' koff covers the renumbering of the branch rows below.
                             koff = 1
                             Try
-                                Dim FDSA() As String = DataGridView1(11, e.RowIndex).Value.ToString.Split(";")
-                                Dim ZNACH1 As Double = CDbl(FDSA(0))
-                                Dim ZNCAH2 As Double = CDbl(FDSA(1))
+                                Dim rowXY() As String = DataGridView1(11, e.RowIndex).Value.ToString.Split(";")
+                                Dim ZNACH1 As Double = CDbl(rowXY(0))
+                                Dim ZNCAH2 As Double = CDbl(rowXY(1))
                                 For i1234 = 0 To DataGridView1.Rows.Count - 1
                                     ' Branch rows are picked by the same checked, visible, "Отв.
                                     ' №" and 0.5 distance test as the pole-type sync.
                                     If DataGridView1(1, i1234).Value = True And DataGridView1.Rows(i1234).Visible = True And DataGridView1(2, i1234).Value = "Отв. №" Then
-                                        Dim FDSA1() As String = DataGridView1(11, i1234).Value.ToString.Split(";")
-                                        Dim ZNACH12 As Double = CDbl(FDSA1(0))
-                                        Dim ZNCAH22 As Double = CDbl(FDSA1(1))
+                                        Dim branchXY() As String = DataGridView1(11, i1234).Value.ToString.Split(";")
+                                        Dim ZNACH12 As Double = CDbl(branchXY(0))
+                                        Dim ZNCAH22 As Double = CDbl(branchXY(1))
                                         If (Math.Abs(ZNACH1 - ZNACH12) < 0.5 And Math.Abs(ZNCAH2 - ZNCAH22) < 0.5) Then
-                                            Dim UGDFJGF123 As String = DataGridView1(3, i1234).Value
-                                            Dim SpStr123() = (From M As Match In Regex.Matches(UGDFJGF123, "[0-9]+(\[0-9]+)?") Select M.Groups(0).Value).ToArray()
+                                            Dim branchNomerText As String = DataGridView1(3, i1234).Value
+                                            Dim SpStr123() = (From M As Match In Regex.Matches(branchNomerText, "[0-9]+(\[0-9]+)?") Select M.Groups(0).Value).ToArray()
                                             ' Only branch rows whose own number has exactly two
                                             ' parts are renumbered. They keep their second part
                                             ' and take this row's number as the first. Example:
@@ -1380,10 +1380,10 @@ Partial Public Class Редактор
                             Try
                                 ' Random.Next returns the lower bound when both bounds are equal,
                                 ' so this always passes 2000 and sets the height to 100.
-                                Dim TOASTER3 As New ToastForm(rng.Next(2000, 2000), "Данное оборудование удалить нельзя!!!") With {
+                                Dim toast As New ToastForm(rng.Next(2000, 2000), "Данное оборудование удалить нельзя!!!") With {
                                     .Height = rng.Next(100, 100)
                                 }
-                                TOASTER3.Show()
+                                toast.Show()
                             Catch ex As Exception
 
                             End Try
@@ -1397,10 +1397,10 @@ Partial Public Class Редактор
                             DataGridView1(31, e.RowIndex).Value = True
                             koff = 0
                             Try
-                                Dim TOASTER3 As New ToastForm(rng.Next(2000, 2000), "Данное оборудование удалить нельзя!!!") With {
+                                Dim toast As New ToastForm(rng.Next(2000, 2000), "Данное оборудование удалить нельзя!!!") With {
                                     .Height = rng.Next(100, 100)
                                 }
-                                TOASTER3.Show()
+                                toast.Show()
                             Catch ex As Exception
 
                             End Try
@@ -1414,10 +1414,10 @@ Partial Public Class Редактор
                             DataGridView1(32, e.RowIndex).Value = True
                             koff = 0
                             Try
-                                Dim TOASTER3 As New ToastForm(rng.Next(2000, 2000), "Данное оборудование удалить нельзя!!!") With {
+                                Dim toast As New ToastForm(rng.Next(2000, 2000), "Данное оборудование удалить нельзя!!!") With {
                                     .Height = rng.Next(100, 100)
                                 }
-                                TOASTER3.Show()
+                                toast.Show()
                             Catch ex As Exception
 
                             End Try
@@ -1432,10 +1432,10 @@ Partial Public Class Редактор
                             DataGridView1(33, e.RowIndex).Value = True
                             koff = 0
                             Try
-                                Dim TOASTER3 As New ToastForm(rng.Next(2000, 2000), "Данное оборудование удалить нельзя!!!") With {
+                                Dim toast As New ToastForm(rng.Next(2000, 2000), "Данное оборудование удалить нельзя!!!") With {
                                     .Height = rng.Next(100, 100)
                                 }
-                                TOASTER3.Show()
+                                toast.Show()
                             Catch ex As Exception
 
                             End Try
@@ -1450,10 +1450,10 @@ Partial Public Class Редактор
                             DataGridView1(34, e.RowIndex).Value = True
                             koff = 0
                             Try
-                                Dim TOASTER3 As New ToastForm(rng.Next(2000, 2000), "Данное оборудование удалить нельзя!!!") With {
+                                Dim toast As New ToastForm(rng.Next(2000, 2000), "Данное оборудование удалить нельзя!!!") With {
                                     .Height = rng.Next(100, 100)
                                 }
-                                TOASTER3.Show()
+                                toast.Show()
                             Catch ex As Exception
 
                             End Try
@@ -1467,10 +1467,10 @@ Partial Public Class Редактор
                             DataGridView1(35, e.RowIndex).Value = True
                             koff = 0
                             Try
-                                Dim TOASTER3 As New ToastForm(rng.Next(2000, 2000), "Данное оборудование удалить нельзя!!!") With {
+                                Dim toast As New ToastForm(rng.Next(2000, 2000), "Данное оборудование удалить нельзя!!!") With {
                                     .Height = rng.Next(100, 100)
                                 }
-                                TOASTER3.Show()
+                                toast.Show()
                             Catch ex As Exception
 
                             End Try
@@ -1489,10 +1489,10 @@ Partial Public Class Редактор
                             DataGridView1(37, e.RowIndex).Value = True
                             koff = 0
                             Try
-                                Dim TOASTER3 As New ToastForm(rng.Next(2000, 2000), "Данное оборудование удалить нельзя!!!") With {
+                                Dim toast As New ToastForm(rng.Next(2000, 2000), "Данное оборудование удалить нельзя!!!") With {
                                     .Height = rng.Next(100, 100)
                                 }
-                                TOASTER3.Show()
+                                toast.Show()
                             Catch ex As Exception
 
                             End Try

@@ -67,7 +67,7 @@ Partial Public Class Редактор
                             ' Matches unsigned integers and decimals with a dot. A minus sign
                             ' or a comma separator is not part of a match.
                             Dim pattern As String = "[0-9]+(\.[0-9]+)?"
-                            Dim wods() As String = (From M As Match In Regex.Matches(s, pattern) Select M.Groups(0).Value).ToArray
+                            Dim numbers() As String = (From M As Match In Regex.Matches(s, pattern) Select M.Groups(0).Value).ToArray
 
                             Try
                                 Actionname = ""
@@ -95,66 +95,66 @@ Partial Public Class Редактор
                             ' The deleted-block path never reaches here, so x is cleared only
                             ' for a block that was found.
                             x = 0
-                            If wods.Length = 1 Then
+                            If numbers.Length = 1 Then
                                 ' With exactly one number, the label is s with every copy of
                                 ' that number removed, so "A12" gives "A" and number 12.
-                                If DataGridView1.Item(2, i).Value <> s.Replace(wods(0), "") Then
+                                If DataGridView1.Item(2, i).Value <> s.Replace(numbers(0), "") Then
                                     x = 1
-                                    If DataGridView1.Item(2, i).ToolTipText <> ("На трассе: " & s.Replace(wods(0), "")) Then
-                                        DataGridView1.Item(2, i).ToolTipText = "На трассе: " & s.Replace(wods(0), "")
+                                    If DataGridView1.Item(2, i).ToolTipText <> ("На трассе: " & s.Replace(numbers(0), "")) Then
+                                        DataGridView1.Item(2, i).ToolTipText = "На трассе: " & s.Replace(numbers(0), "")
                                     End If
                                     ' On a label or number mismatch the code jumps straight to
                                     ' the colouring. The remaining fields are not checked and
                                     ' their tooltips are not refreshed.
                                     GoTo Окраска
                                 Else
-                                    If DataGridView1.Item(2, i).ToolTipText <> ("На трассе: " & s.Replace(wods(0), "")) Then
-                                        DataGridView1.Item(2, i).ToolTipText = "На трассе: " & s.Replace(wods(0), "")
+                                    If DataGridView1.Item(2, i).ToolTipText <> ("На трассе: " & s.Replace(numbers(0), "")) Then
+                                        DataGridView1.Item(2, i).ToolTipText = "На трассе: " & s.Replace(numbers(0), "")
                                     End If
                                 End If
                             Else
                                 ' With two or more numbers, the label is s minus as many
-                                ' trailing characters as wods(1) has, and the number is
-                                ' wods(1). "A1-15" gives wods {"1","15"}, label "A1-" and
+                                ' trailing characters as numbers(1) has, and the number is
+                                ' numbers(1). "A1-15" gives numbers {"1","15"}, label "A1-" and
                                 ' number 15. This is right only when the second number ends s.
-                                ' With no number at all, wods(1) throws and the outer Catch
+                                ' With no number at all, numbers(1) throws and the outer Catch
                                 ' ends the call.
-                                If DataGridView1.Item(2, i).Value <> s.Substring(0, s.Length - wods(1).Length) Then
+                                If DataGridView1.Item(2, i).Value <> s.Substring(0, s.Length - numbers(1).Length) Then
                                     x = 1
-                                    If DataGridView1.Item(2, i).ToolTipText <> ("На трассе: " & (s.Substring(0, s.Length - wods(1).Length))) Then
-                                        DataGridView1.Item(2, i).ToolTipText = "На трассе: " & (s.Substring(0, s.Length - wods(1).Length))
+                                    If DataGridView1.Item(2, i).ToolTipText <> ("На трассе: " & (s.Substring(0, s.Length - numbers(1).Length))) Then
+                                        DataGridView1.Item(2, i).ToolTipText = "На трассе: " & (s.Substring(0, s.Length - numbers(1).Length))
                                     End If
                                     GoTo Окраска
                                 Else
-                                    If DataGridView1.Item(2, i).ToolTipText <> ("На трассе: " & (s.Substring(0, s.Length - wods(1).Length))) Then
-                                        DataGridView1.Item(2, i).ToolTipText = "На трассе: " & (s.Substring(0, s.Length - wods(1).Length))
+                                    If DataGridView1.Item(2, i).ToolTipText <> ("На трассе: " & (s.Substring(0, s.Length - numbers(1).Length))) Then
+                                        DataGridView1.Item(2, i).ToolTipText = "На трассе: " & (s.Substring(0, s.Length - numbers(1).Length))
                                     End If
                                 End If
                             End If
-                            If wods.Length = 1 Then
+                            If numbers.Length = 1 Then
                                 ' The number cell is compared after CInt, so the table value
                                 ' must compare equal to an integer.
-                                If DataGridView1.Item(3, i).Value <> CInt(wods(0)) Then
+                                If DataGridView1.Item(3, i).Value <> CInt(numbers(0)) Then
                                     x = 1
-                                    If DataGridView1.Item(3, i).ToolTipText <> ("На трассе: " & wods(0)) Then
-                                        DataGridView1.Item(3, i).ToolTipText = "На трассе: " & wods(0)
+                                    If DataGridView1.Item(3, i).ToolTipText <> ("На трассе: " & numbers(0)) Then
+                                        DataGridView1.Item(3, i).ToolTipText = "На трассе: " & numbers(0)
                                     End If
                                     GoTo Окраска
                                 Else
-                                    If DataGridView1.Item(3, i).ToolTipText <> ("На трассе: " & wods(0)) Then
-                                        DataGridView1.Item(3, i).ToolTipText = "На трассе: " & wods(0)
+                                    If DataGridView1.Item(3, i).ToolTipText <> ("На трассе: " & numbers(0)) Then
+                                        DataGridView1.Item(3, i).ToolTipText = "На трассе: " & numbers(0)
                                     End If
                                 End If
                             Else
-                                If DataGridView1.Item(3, i).Value <> CInt(wods(1)) Then
+                                If DataGridView1.Item(3, i).Value <> CInt(numbers(1)) Then
                                     x = 1
-                                    If DataGridView1.Item(3, i).ToolTipText <> ("На трассе: " & wods(1)) Then
-                                        DataGridView1.Item(3, i).ToolTipText = "На трассе: " & wods(1)
+                                    If DataGridView1.Item(3, i).ToolTipText <> ("На трассе: " & numbers(1)) Then
+                                        DataGridView1.Item(3, i).ToolTipText = "На трассе: " & numbers(1)
                                     End If
                                     GoTo Окраска
                                 Else
-                                    If DataGridView1.Item(3, i).ToolTipText <> ("На трассе: " & wods(1)) Then
-                                        DataGridView1.Item(3, i).ToolTipText = "На трассе: " & wods(1)
+                                    If DataGridView1.Item(3, i).ToolTipText <> ("На трассе: " & numbers(1)) Then
+                                        DataGridView1.Item(3, i).ToolTipText = "На трассе: " & numbers(1)
                                     End If
                                 End If
                             End If

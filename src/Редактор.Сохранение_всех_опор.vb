@@ -277,10 +277,10 @@ Partial Public Class Редактор
                                             ' number such as "3-7" sets attribute 5 from "X=12" to
                                             ' "L7=12". If "=" is missing, Remove throws and
                                             ' attribute 5 is left as it was.
-                                            Dim Qqq() As String = CStr(DataGridView1(3, i).Value).Split("-")
-                                            If Qqq.Length = 2 Then
+                                            Dim nomerParts() As String = CStr(DataGridView1(3, i).Value).Split("-")
+                                            If nomerParts.Length = 2 Then
                                                 Dim spos22 As Integer = attributes(5).TextString.ToString.IndexOf("=")
-                                                attributes(5).TextString = "L" & Qqq(1) & attributes(5).TextString.ToString.Remove(0, spos22)
+                                                attributes(5).TextString = "L" & nomerParts(1) & attributes(5).TextString.ToString.Remove(0, spos22)
                                             End If
                                         End If
                                     End If
@@ -369,7 +369,7 @@ Partial Public Class Редактор
                                 ' Layer names use "." in place of ",". If Add fails, the block
                                 ' goes straight onto the column 5 name. If Add succeeds, the block
                                 ' is placed on the added layer.
-                                Dim Newajs = Activdoc.Layers.Add(DataGridView1(5, i).Value.ToString.Replace(",", "."))
+                                Dim newLayer = Activdoc.Layers.Add(DataGridView1(5, i).Value.ToString.Replace(",", "."))
 
                                 objectToEdit.Layer = DataGridView1(5, i).Value.ToString.Replace(",", ".")
                             Catch ex As Exception
