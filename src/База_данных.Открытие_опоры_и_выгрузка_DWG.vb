@@ -474,11 +474,11 @@ Partial Public Class База_данных
                                     TextBox26.Text = ""
 
                                 Else
-                                    Dim habarovsk() As String = Form1.Database1DataSet1.Опора.Rows(i).Item(15).ToString.Split("*")
-                                    If habarovsk.Length = 2 Then
+                                    Dim ottyazhka() As String = Form1.Database1DataSet1.Опора.Rows(i).Item(15).ToString.Split("*")
+                                    If ottyazhka.Length = 2 Then
                                         ComboBox6.SelectedIndex = 1
-                                        TextBox25.Text = habarovsk(0)
-                                        TextBox26.Text = habarovsk(1)
+                                        TextBox25.Text = ottyazhka(0)
+                                        TextBox26.Text = ottyazhka(1)
                                     End If
                                 End If
                             Catch ex As Exception
@@ -626,7 +626,7 @@ Partial Public Class База_данных
                                 ' to compare with the lengths. For example, "1,5" gives 1500. The
                                 ' text is parsed with the current culture, the same culture it was
                                 ' formatted with.
-                                Dim voxa As Double = TextBox28.Text * 1000
+                                Dim thresholdMm As Double = TextBox28.Text * 1000
                                 Dim vintype As String = Form1.Database1DataSet1.Опора.Rows(i).Item(5)
 
 
@@ -673,11 +673,11 @@ Partial Public Class База_данных
                                         Label40.Visible = False
                                         Label42.Visible = False
                                         TextBox34.Visible = False
-                                        ' A brace at least as long as voxa selects scheme 2 and
+                                        ' A brace at least as long as thresholdMm selects scheme 2 and
                                         ' shows the second-setting controls. A shorter one falls
-                                        ' back to scheme 1 and hides them. For example, with voxa
+                                        ' back to scheme 1 and hides them. For example, with thresholdMm
                                         ' 1500, a length of 1800 gives scheme 2.
-                                        If porvper >= voxa Then
+                                        If porvper >= thresholdMm Then
                                             Label44.Visible = True
                                             Label45.Visible = True
                                             ComboBox11.Visible = True
@@ -725,9 +725,9 @@ Partial Public Class База_данных
                                         Label40.Visible = True
                                         Label42.Visible = False
                                         TextBox34.Visible = False
-                                        ' Both lengths at least voxa gives scheme 3. Both shorter
+                                        ' Both lengths at least thresholdMm gives scheme 3. Both shorter
                                         ' gives scheme 1. One of each gives scheme 2.
-                                        If porvper >= voxa And porvdop >= voxa Then
+                                        If porvper >= thresholdMm And porvdop >= thresholdMm Then
                                             Label44.Visible = True
                                             Label45.Visible = True
                                             ComboBox11.Visible = True
@@ -747,7 +747,7 @@ Partial Public Class База_данных
                                             End If
                                         Else
 
-                                            If porvper < voxa And porvdop < voxa Then
+                                            If porvper < thresholdMm And porvdop < thresholdMm Then
                                                 Label44.Visible = False
                                                 Label45.Visible = False
                                                 ComboBox11.Visible = False
