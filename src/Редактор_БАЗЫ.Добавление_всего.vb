@@ -1506,8 +1506,8 @@ vra:
             Try
                 ' Random.Next with equal bounds returns that bound, so the toast always gets 2000
                 ' and a height of 100.
-                Dim msg_123 As New ToastForm(rng.Next(2000, 2000), "База данных ОБНОВЛЕНА!!!") With {.Height = rng.Next(100, 100)}
-                msg_123.Show()
+                Dim toast As New ToastForm(rng.Next(2000, 2000), "База данных ОБНОВЛЕНА!!!") With {.Height = rng.Next(100, 100)}
+                toast.Show()
             Catch ex As Exception
             End Try
             DataGridView1.ClearSelection()

@@ -696,23 +696,23 @@ Partial Public Class Редактор_БАЗЫ
 
 
                     'Проверка на наличие типового проекта
-                    Dim naliiurlrrr = 0
+                    Dim projectFound = 0
 
                     Try
 
-                        ' naliiurlrrr becomes 1 when the imported typical project (column 12) is
+                        ' projectFound becomes 1 when the imported typical project (column 12) is
                         ' already listed in column 2 of DataGridView1.
                         For kj = 0 To DataGridView1.RowCount - 1
 
                             If DataGridView1.Item(2, kj).Value = DataGridView30.Item(12, e.RowIndex).Value Then
-                                naliiurlrrr = 1
+                                projectFound = 1
                                 Exit For
                             End If
 
                         Next
 
                         'Проверка на наличии опоры в основной базе данных
-                        If naliiurlrrr = 0 Then
+                        If projectFound = 0 Then
                             ' When the project is missing locally, the new support is stored with
                             ' an empty project. If the local table already holds this mark with an
                             ' empty project, both rows would have the same mark-and-project key,
@@ -935,7 +935,7 @@ Partial Public Class Редактор_БАЗЫ
                         .Item(9) = DataGridView30.Item(10, A20).Value
 
                         'Текст Типовых проектов
-                        If naliiurlrrr = 0 Then
+                        If projectFound = 0 Then
                             ' When the project is not in the local base, the project field is
                             ' stored empty. The mark check made before the add relies on this.
                             .Item(11) = ""
@@ -1480,7 +1480,7 @@ Partial Public Class Редактор_БАЗЫ
 
                     ' The message says whether the typical project was found locally. When it was
                     ' not, the support was stored with an empty project.
-                    If naliiurlrrr = 1 Then
+                    If projectFound = 1 Then
                         Try
                             ' rng.Next with equal bounds always returns that bound, so these
                             ' values are fixed at 2000 and 100.
