@@ -552,27 +552,27 @@ Partial Public Class Совместная_работа_ZENTATIX
                                 Dim digitMatches As IEnumerable(Of Match) =
                    Regex.Matches([txt1], "[0-9]+(\[0-9]+)?").Cast(Of Match)()
 
-                                Dim temperaturesInFahrenheit As String() =
+                                Dim chisla_podpisi As String() =
                     digitMatches.Select(Function(M) M.Groups(0).Value).ToArray()
 
 
                                 DataGridView2.Rows.Add()
                                 DataGridView2.Item(0, DataGridView2.RowCount - 1).Value = Mline2.Handle
                                 DataGridView2.Item(2, DataGridView2.RowCount - 1).Value = oTexts
-                                If temperaturesInFahrenheit.Length = 1 Then
+                                If chisla_podpisi.Length = 1 Then
                                     ' One group n gives the key n·10000.
-                                    DataGridView2.Item(3, DataGridView2.RowCount - 1).Value = CDbl(temperaturesInFahrenheit(0)) * 10000
+                                    DataGridView2.Item(3, DataGridView2.RowCount - 1).Value = CDbl(chisla_podpisi(0)) * 10000
                                 End If
                                 ' Two groups a and b give a·10000 + b. A label with 12 and 3 gives
                                 ' 120003. The order follows a first, then b, while b stays below
                                 ' 10000.
-                                If temperaturesInFahrenheit.Length = 2 Then
-                                    DataGridView2.Item(3, DataGridView2.RowCount - 1).Value = CDbl(temperaturesInFahrenheit(0)) * 10000 + CDbl(temperaturesInFahrenheit(1))
+                                If chisla_podpisi.Length = 2 Then
+                                    DataGridView2.Item(3, DataGridView2.RowCount - 1).Value = CDbl(chisla_podpisi(0)) * 10000 + CDbl(chisla_podpisi(1))
                                 End If
                                 ' Any other number of groups marks the label "-//-" and sets key
                                 ' 900000000. Such rows then sort after the labelled ones, as long
                                 ' as those keys stay below it.
-                                If temperaturesInFahrenheit.Length <> 1 And temperaturesInFahrenheit.Length <> 2 Then
+                                If chisla_podpisi.Length <> 1 And chisla_podpisi.Length <> 2 Then
                                     DataGridView2.Item(2, DataGridView2.RowCount - 1).Value = "-//-"
                                     DataGridView2.Item(3, DataGridView2.Rows.Count - 1).Value = 900000000.0
                                 End If
