@@ -643,7 +643,7 @@ Partial Public Class Кабель_Расчет
             Me.DataGridView100.ClearSelection()
 
             'напряжение на экранах секций
-            Dim Voltmetr_izmer_scx_plus_generator As Double = 0
+            Dim U_ekr_sekc As Double = 0
             ' I2X_SCx is the phasor sum of the section voltages over the transposition groups.
             ' With three equal sections, 1 + a + a² is almost zero; the real part left by 0.866 is
             ' about 4e-5 per volt. A balanced line therefore gives a near-zero result.
@@ -651,7 +651,7 @@ Partial Public Class Кабель_Расчет
             Dim AO As ComplexNumber = New ComplexNumber(-0.5, 0.866)
             Dim Umax As Double = 0
             For ctrx = 0 To Me.DataGridView10.RowCount - 1 Step 1
-                Voltmetr_izmer_scx_plus_generator = (I_nom * (DataGridView10.Item(1, ctrx).Value * X_Fazn_A1 _
+                U_ekr_sekc = (I_nom * (DataGridView10.Item(1, ctrx).Value * X_Fazn_A1 _
                                                         + DataGridView10.Item(2, ctrx).Value * X_Fazn_A01 _
                                                            + DataGridView10.Item(3, ctrx).Value * X_Fazn_B1 _
                                                              + DataGridView10.Item(4, ctrx).Value * X_Fazn_B01 _
@@ -663,13 +663,13 @@ Partial Public Class Кабель_Расчет
                 'добавляем строку в таблицу и заполняем ее
                 Me.DataGridView101.Rows.Add()
                 Me.DataGridView101.Item(0, DataGridView101.RowCount - 1).Value = DataGridView10.Item(0, ctrx).Value
-                Me.DataGridView101.Item(1, DataGridView101.RowCount - 1).Value = Format(Voltmetr_izmer_scx_plus_generator, "0.000")
+                Me.DataGridView101.Item(1, DataGridView101.RowCount - 1).Value = Format(U_ekr_sekc, "0.000")
                 Me.DataGridView101.Item(2, DataGridView101.RowCount - 1).Value = "В"
 
-                If Voltmetr_izmer_scx_plus_generator > Umax Then Umax = Voltmetr_izmer_scx_plus_generator
+                If U_ekr_sekc > Umax Then Umax = U_ekr_sekc
 
                 'расчет i2x_scx
-                Dim I_temp As ComplexNumber = New ComplexNumber(0, Voltmetr_izmer_scx_plus_generator)
+                Dim I_temp As ComplexNumber = New ComplexNumber(0, U_ekr_sekc)
                 ' Sections are assigned to phases by row position. Rows 0, 3, 6… take factor 1,
                 ' rows 1, 4, 7… take a = −0.5 + j0.866 (120°), and rows 2, 5, 8… take a². Only
                 ' rows 0 to 41 are listed. From row 42 on, a section's voltage still appears in
@@ -1548,17 +1548,17 @@ Partial Public Class Кабель_Расчет
             ' Conductor temperature at I_nom, found by fixed-point iteration from 30 °C. The
             ' resistance is recalculated at each temperature until successive values differ by
             ' less than 0.001.
-            Dim semnadcat As Double = 30
-            Dim TEMP_PRIEM_CH_TEPL_UD As Double = R20_jily * (1 + alfa_jily * (semnadcat - 20)) * (1 + KP1B + yqcp3)
+            Dim T_jily_nom As Double = 30
+            Dim TEMP_PRIEM_CH_TEPL_UD As Double = R20_jily * (1 + alfa_jily * (T_jily_nom - 20)) * (1 + KP1B + yqcp3)
             Dim PRIEM_CH_IZOL_UD_BT0 As Double = T_nach + I_nom * I_nom * TEMP_PRIEM_CH_TEPL_UD * R_tepl_sum
 
-            Do While (Math.Abs(PRIEM_CH_IZOL_UD_BT0 - semnadcat) >= 0.001)
-                semnadcat = PRIEM_CH_IZOL_UD_BT0
-                TEMP_PRIEM_CH_TEPL_UD = R20_jily * (1 + alfa_jily * (semnadcat - 20)) * (1 + KP1B + yqcp3)
+            Do While (Math.Abs(PRIEM_CH_IZOL_UD_BT0 - T_jily_nom) >= 0.001)
+                T_jily_nom = PRIEM_CH_IZOL_UD_BT0
+                TEMP_PRIEM_CH_TEPL_UD = R20_jily * (1 + alfa_jily * (T_jily_nom - 20)) * (1 + KP1B + yqcp3)
                 PRIEM_CH_IZOL_UD_BT0 = T_nach + I_nom * I_nom * TEMP_PRIEM_CH_TEPL_UD * R_tepl_sum
             Loop
-            rezultat(138) = semnadcat
-            TEMP_PRIEM_CH_TEPL_UD = R20_jily * (1 + alfa_jily * (semnadcat - 20)) * (1 + KP1B + yqcp3)
+            rezultat(138) = T_jily_nom
+            TEMP_PRIEM_CH_TEPL_UD = R20_jily * (1 + alfa_jily * (T_jily_nom - 20)) * (1 + KP1B + yqcp3)
             rezultat(139) = TEMP_PRIEM_CH_TEPL_UD
             ' ALL_PERED_CH_UD later serves as the screen's starting temperature for its
             ' short-circuit limit.
@@ -1708,7 +1708,7 @@ Partial Public Class Кабель_Расчет
             ' temperature at I_nom found above. Example: copper, S = 500, θf = 250, θi = 90, t = 1
             ' gives ln(484.5/324.5) ≈ 0.401, so 226·500·0.633 ≈ 71 500. This is before the
             ' Term12st and non-adiabatic factors; Term11 is scaled by 0.001.
-            Dim Term13st As Double = Math.Sqrt((RTEP * RTEP * Sech_jily * Sech_jily * Math.Log((T_kon_jily + TK) / (semnadcat + TK))) / T_kz) * Term12st
+            Dim Term13st As Double = Math.Sqrt((RTEP * RTEP * Sech_jily * Sech_jily * Math.Log((T_kon_jily + TK) / (T_jily_nom + TK))) / T_kz) * Term12st
             rezultat(154) = Term13st
 
             Dim Term11 As Double = Term11st * Term13st * 0.001
@@ -1779,7 +1779,7 @@ Partial Public Class Кабель_Расчет
             Dim term15st As Double = KPROC_2 * TERM14st * 0.001
             rezultat(164) = term15st
 
-            TextBox102.Text = Format(semnadcat, "0.000")
+            TextBox102.Text = Format(T_jily_nom, "0.000")
             TextBox103.Text = Format(ALL_PERED_CH_UD, "0.000")
             TextBox104.Text = Format(Term11, "0.000")
             TextBox105.Text = Format((term15st), "0.000")
