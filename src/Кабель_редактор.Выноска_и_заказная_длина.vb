@@ -54,7 +54,7 @@ Partial Public Class Кабель_редактор
                     DataGridView3(0, 5).Value = "Lдоп. №2, м"
                 Catch ex As Exception
                 End Try
-                Dim ercan As Integer = 0
+                Dim pervaya_mufta_gotova As Integer = 0
                 ' Only rows ticked in column 1 and still visible are used. Button2_Click walks
                 ' DataGridView1 with the same filter and order, so both loops must agree on which
                 ' rows count as splices.
@@ -64,51 +64,51 @@ Partial Public Class Кабель_редактор
                             ' Column 23 holds 12 values separated by "^", and its tooltip holds 12
                             ' matching trace notes after the "На трассе: " prefix. Value k goes to
                             ' row k \ 2: even indexes go to the splice-name column and odd indexes
-                            ' to the direction column. For example, mkgdr(4) lands in row 2, name
+                            ' to the direction column. For example, znach_muft(4) lands in row 2, name
                             ' column.
-                            Dim mkgdr As String() = DataGridView1.Item(23, i).Value.ToString.Split("^")
+                            Dim znach_muft As String() = DataGridView1.Item(23, i).Value.ToString.Split("^")
                             Dim dds As String() = DataGridView1.Item(23, i).ToolTipText.Replace("На трассе: ", "").Split("^")
-                            Dim vsdfv As String() = DataGridView1.Item(12, i).Value.ToString.Split(";")
-                            Dim errwcsdc As String() = DataGridView1.Item(13, i).Value.ToString.Split(";")
+                            Dim nachaloXY As String() = DataGridView1.Item(12, i).Value.ToString.Split(";")
+                            Dim konecXY As String() = DataGridView1.Item(13, i).Value.ToString.Split(";")
                             ' The first splice fills the existing columns 2 and 3. Every later
                             ' splice appends three new columns.
-                            If ercan = 0 Then
+                            If pervaya_mufta_gotova = 0 Then
                                 DataGridView3.Columns(2).HeaderText = DataGridView1.Item(14, i).Value
                                 ' The arrow direction comes from comparing the first ";" parts of
                                 ' columns 13 and 12 as numbers. Text that CDbl cannot convert
                                 ' throws here, which ends the whole build.
-                                If CDbl(errwcsdc(0)) >= CDbl(vsdfv(0)) Then
+                                If CDbl(konecXY(0)) >= CDbl(nachaloXY(0)) Then
                                     DataGridView3.Columns(3).HeaderText = "(т. №" + DataGridView1.Item(3, i).Value + ")-->"
                                 Else
                                     DataGridView3.Columns(3).HeaderText = "<--(т. №" + DataGridView1.Item(3, i).Value + ")"
                                 End If
                                 DataGridView3(2, 0).ToolTipText = "На трассе: " + dds(0)
-                                DataGridView3(2, 0).Value = mkgdr(0)
+                                DataGridView3(2, 0).Value = znach_muft(0)
                                 DataGridView3(3, 0).ToolTipText = "На трассе: " + dds(1)
-                                DataGridView3(3, 0).Value = mkgdr(1)
+                                DataGridView3(3, 0).Value = znach_muft(1)
                                 DataGridView3(2, 1).ToolTipText = "На трассе: " + dds(2)
-                                DataGridView3(2, 1).Value = mkgdr(2)
+                                DataGridView3(2, 1).Value = znach_muft(2)
                                 DataGridView3(3, 1).ToolTipText = "На трассе: " + dds(3)
-                                DataGridView3(3, 1).Value = mkgdr(3)
+                                DataGridView3(3, 1).Value = znach_muft(3)
                                 DataGridView3(2, 2).ToolTipText = "На трассе: " + dds(4)
-                                DataGridView3(2, 2).Value = mkgdr(4)
+                                DataGridView3(2, 2).Value = znach_muft(4)
                                 DataGridView3(3, 2).ToolTipText = "На трассе: " + dds(5)
-                                DataGridView3(3, 2).Value = mkgdr(5)
+                                DataGridView3(3, 2).Value = znach_muft(5)
                                 DataGridView3(2, 3).ToolTipText = "На трассе: " + dds(6)
-                                DataGridView3(2, 3).Value = mkgdr(6)
+                                DataGridView3(2, 3).Value = znach_muft(6)
                                 DataGridView3(3, 3).ToolTipText = "На трассе: " + dds(7)
-                                DataGridView3(3, 3).Value = mkgdr(7)
+                                DataGridView3(3, 3).Value = znach_muft(7)
                                 DataGridView3(2, 4).ToolTipText = "На трассе: " + dds(8)
-                                DataGridView3(2, 4).Value = mkgdr(8)
+                                DataGridView3(2, 4).Value = znach_muft(8)
                                 DataGridView3(3, 4).ToolTipText = "На трассе: " + dds(9)
-                                DataGridView3(3, 4).Value = mkgdr(9)
+                                DataGridView3(3, 4).Value = znach_muft(9)
                                 DataGridView3(2, 5).ToolTipText = "На трассе: " + dds(10)
-                                DataGridView3(2, 5).Value = mkgdr(10)
+                                DataGridView3(2, 5).Value = znach_muft(10)
                                 DataGridView3(3, 5).ToolTipText = "На трассе: " + dds(11)
-                                DataGridView3(3, 5).Value = mkgdr(11)
+                                DataGridView3(3, 5).Value = znach_muft(11)
                                 ' A short array on the first splice throws before this point. The
                                 ' outer Catch then closes the editor and shows the error.
-                                ercan = 1
+                                pervaya_mufta_gotova = 1
                             Else
                                 ' Each later splice adds three columns in this order: name,
                                 ' direction, ПЛАН. Button2_Click writes planned lengths into
@@ -129,7 +129,7 @@ Partial Public Class Кабель_редактор
                                 DataGridView3.Columns.Add(cColumn1)
                                 Dim cColumn As New DataGridViewTextBoxColumn
                                 With cColumn
-                                    If CDbl(errwcsdc(0)) >= CDbl(vsdfv(0)) Then
+                                    If CDbl(konecXY(0)) >= CDbl(nachaloXY(0)) Then
                                         .HeaderText = "(т. №" + DataGridView1.Item(3, i).Value + ")-->"
                                     Else
                                         .HeaderText = "<--(т. №" + DataGridView1.Item(3, i).Value + ")"
@@ -148,29 +148,29 @@ Partial Public Class Кабель_редактор
                                 ' blank. The columns have already been added.
                                 Try
                                     DataGridView3(DataGridView3.ColumnCount - 2, 0).ToolTipText = "На трассе: " + dds(0)
-                                    DataGridView3(DataGridView3.ColumnCount - 2, 0).Value = mkgdr(0)
+                                    DataGridView3(DataGridView3.ColumnCount - 2, 0).Value = znach_muft(0)
                                     DataGridView3(DataGridView3.ColumnCount - 1, 0).ToolTipText = "На трассе: " + dds(1)
-                                    DataGridView3(DataGridView3.ColumnCount - 1, 0).Value = mkgdr(1)
+                                    DataGridView3(DataGridView3.ColumnCount - 1, 0).Value = znach_muft(1)
                                     DataGridView3(DataGridView3.ColumnCount - 2, 1).ToolTipText = "На трассе: " + dds(2)
-                                    DataGridView3(DataGridView3.ColumnCount - 2, 1).Value = mkgdr(2)
+                                    DataGridView3(DataGridView3.ColumnCount - 2, 1).Value = znach_muft(2)
                                     DataGridView3(DataGridView3.ColumnCount - 1, 1).ToolTipText = "На трассе: " + dds(3)
-                                    DataGridView3(DataGridView3.ColumnCount - 1, 1).Value = mkgdr(3)
+                                    DataGridView3(DataGridView3.ColumnCount - 1, 1).Value = znach_muft(3)
                                     DataGridView3(DataGridView3.ColumnCount - 2, 2).ToolTipText = "На трассе: " + dds(4)
-                                    DataGridView3(DataGridView3.ColumnCount - 2, 2).Value = mkgdr(4)
+                                    DataGridView3(DataGridView3.ColumnCount - 2, 2).Value = znach_muft(4)
                                     DataGridView3(DataGridView3.ColumnCount - 1, 2).ToolTipText = "На трассе: " + dds(5)
-                                    DataGridView3(DataGridView3.ColumnCount - 1, 2).Value = mkgdr(5)
+                                    DataGridView3(DataGridView3.ColumnCount - 1, 2).Value = znach_muft(5)
                                     DataGridView3(DataGridView3.ColumnCount - 2, 3).ToolTipText = "На трассе: " + dds(6)
-                                    DataGridView3(DataGridView3.ColumnCount - 2, 3).Value = mkgdr(6)
+                                    DataGridView3(DataGridView3.ColumnCount - 2, 3).Value = znach_muft(6)
                                     DataGridView3(DataGridView3.ColumnCount - 1, 3).ToolTipText = "На трассе: " + dds(7)
-                                    DataGridView3(DataGridView3.ColumnCount - 1, 3).Value = mkgdr(7)
+                                    DataGridView3(DataGridView3.ColumnCount - 1, 3).Value = znach_muft(7)
                                     DataGridView3(DataGridView3.ColumnCount - 2, 4).ToolTipText = "На трассе: " + dds(8)
-                                    DataGridView3(DataGridView3.ColumnCount - 2, 4).Value = mkgdr(8)
+                                    DataGridView3(DataGridView3.ColumnCount - 2, 4).Value = znach_muft(8)
                                     DataGridView3(DataGridView3.ColumnCount - 1, 4).ToolTipText = "На трассе: " + dds(9)
-                                    DataGridView3(DataGridView3.ColumnCount - 1, 4).Value = mkgdr(9)
+                                    DataGridView3(DataGridView3.ColumnCount - 1, 4).Value = znach_muft(9)
                                     DataGridView3(DataGridView3.ColumnCount - 2, 5).ToolTipText = "На трассе: " + dds(10)
-                                    DataGridView3(DataGridView3.ColumnCount - 2, 5).Value = mkgdr(10)
+                                    DataGridView3(DataGridView3.ColumnCount - 2, 5).Value = znach_muft(10)
                                     DataGridView3(DataGridView3.ColumnCount - 1, 5).ToolTipText = "На трассе: " + dds(11)
-                                    DataGridView3(DataGridView3.ColumnCount - 1, 5).Value = mkgdr(11)
+                                    DataGridView3(DataGridView3.ColumnCount - 1, 5).Value = znach_muft(11)
                                 Catch ex As Exception
                                 End Try
                                 Dim cColumn0 As New DataGridViewTextBoxColumn
@@ -317,13 +317,13 @@ route:
                             ' Column 18 lists "line*length" entries separated by "^". Only the
                             ' first entry matching ComboBox2 counts. An empty length falls back to
                             ' the row's column 9 or 8. Rows that do not list the line add nothing.
-                            Dim dfv As String() = DataGridView1.Item(18, i).Value.ToString.Split("^")
-                            For gt As Integer = 0 To dfv.Length - 1
-                                ' An entry without "*" makes tyjdr(1) throw, which stops the whole
+                            Dim linii_dliny As String() = DataGridView1.Item(18, i).Value.ToString.Split("^")
+                            For gt As Integer = 0 To linii_dliny.Length - 1
+                                ' An entry without "*" makes liniya_dlina(1) throw, which stops the whole
                                 ' computation.
-                                Dim tyjdr As String() = dfv(gt).Split("*")
-                                If tyjdr(0) = ComboBox2.Text Then
-                                    If tyjdr(1) = "" Then
+                                Dim liniya_dlina As String() = linii_dliny(gt).Split("*")
+                                If liniya_dlina(0) = ComboBox2.Text Then
+                                    If liniya_dlina(1) = "" Then
                                         If DataGridView1.Item(9, i).Value <> "" And DataGridView1.Item(9, i).Value <> Nothing Then
                                             Try
                                                 alldist += DataGridView1.Item(9, i).Value.ToString.Replace(".", ",")
@@ -336,7 +336,7 @@ route:
                                             End If
                                         End If
                                     Else
-                                        alldist += tyjdr(1)
+                                        alldist += liniya_dlina(1)
                                     End If
                                     Exit For
                                 End If
@@ -347,11 +347,11 @@ route:
                         If DataGridView1.Item(6, i).Value = "Муфта" Then
                             DataGridView3(kolvo, 0).Value = CStr(Math.Round(alldist))
                             alldist = 0
-                            Dim dfv As String() = DataGridView1.Item(18, i).Value.ToString.Split("^")
-                            For gt As Integer = 0 To dfv.Length - 1
-                                Dim tyjdr As String() = dfv(gt).Split("*")
-                                If tyjdr(0) = ComboBox2.Text Then
-                                    If tyjdr(1) = "" Then
+                            Dim linii_dliny As String() = DataGridView1.Item(18, i).Value.ToString.Split("^")
+                            For gt As Integer = 0 To linii_dliny.Length - 1
+                                Dim liniya_dlina As String() = linii_dliny(gt).Split("*")
+                                If liniya_dlina(0) = ComboBox2.Text Then
+                                    If liniya_dlina(1) = "" Then
                                         If DataGridView1.Item(9, i).Value <> "" And DataGridView1.Item(9, i).Value <> Nothing Then
                                             Try
                                                 alldist += DataGridView1.Item(9, i).Value.ToString.Replace(".", ",")
@@ -364,7 +364,7 @@ route:
                                             End If
                                         End If
                                     Else
-                                        alldist += tyjdr(1)
+                                        alldist += liniya_dlina(1)
                                     End If
                                     Exit For
                                 End If

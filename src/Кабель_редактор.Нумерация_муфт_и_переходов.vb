@@ -64,7 +64,7 @@ Partial Public Class Кабель_редактор
                         Dim num1 As Integer = 0
                         Dim num2 As Integer = 0
                         Dim num_lt As String = ""
-                        Dim mnogo_pamyat As Integer = 0
+                        Dim nomer_nayden As Integer = 0
                         Try
                             Dim текст As String = DataGridView1(14, i2).Value
                             Dim slovo As String = "0123456789"
@@ -75,24 +75,24 @@ Partial Public Class Кабель_редактор
                             For i = 0 To текст.Length - 1
                                 If slovo.Contains(текст(i)) And num1 = 0 Then 'поиск индекса первой цифры
                                     num1 = i
-                                    mnogo_pamyat = 1
+                                    nomer_nayden = 1
                                 End If
                                 If slovo.Contains(текст(i)) Then 'поиск индекса последней цифры
                                     num2 = i
-                                    mnogo_pamyat = 1
+                                    nomer_nayden = 1
                                 End If
                                 If текст(i) = "L" Or текст(i) = "=" Then 'конец поиска
                                     Exit For
                                 End If
                             Next
-                            ' Empty or null text throws here. The catch leaves mnogo_pamyat at 0,
+                            ' Empty or null text throws here. The catch leaves nomer_nayden at 0,
                             ' so the number is appended instead.
                             num_lt = текст.Substring(num1, num2 - num1 + 1)
                         Catch ex As Exception
 
                         End Try
 
-                        If mnogo_pamyat = 1 Then
+                        If nomer_nayden = 1 Then
                             DataGridView1(14, i2).Value = DataGridView1(14, i2).Value.ToString.Replace(num_lt, ntek)
                             ' ntek stays a string and goes up by one only for rows that got a
                             ' label, so the numbers have no gaps.
@@ -123,9 +123,9 @@ Partial Public Class Кабель_редактор
 
                             DataGridView1(14, i2).ToolTipText = "На трассе: " + DataGridView1(14, i2).Value
 
-                            Dim atrb16 As Double = 0
-                            Dim atrb14 As Double = 0
-                            Dim smmnsdfm As Double = 0
+                            Dim povorot_bloka As Double = 0
+                            Dim povorot_teksta As Double = 0
+                            Dim svoistvo16 As Double = 0
 
                             ' Saves property 16 and sets it to 0. Then it turns the block by minus
                             ' the text rotation so the text lies along X. The widths below are
@@ -134,12 +134,12 @@ Partial Public Class Кабель_редактор
                             Try
                                 If тип = "Муфта" Then Exit Try
 
-                                smmnsdfm = vardynamicblockpropertiesBlPAM(16).value
+                                svoistvo16 = vardynamicblockpropertiesBlPAM(16).value
                                 vardynamicblockpropertiesBlPAM(16).value = CShort(0)
-                                atrb16 = vardynamicblockpropertiesBlPAM(14).value 'запоминаем поворот
+                                povorot_bloka = vardynamicblockpropertiesBlPAM(14).value 'запоминаем поворот
                                 vardynamicblockpropertiesBlPAM(14).value = 0.0
-                                atrb14 = varAttributesBlPAM(5).Rotation 'текст
-                                vardynamicblockpropertiesBlPAM(14).value = 0 - atrb14
+                                povorot_teksta = varAttributesBlPAM(5).Rotation 'текст
+                                vardynamicblockpropertiesBlPAM(14).value = 0 - povorot_teksta
 
                             Catch ex As Exception
 
@@ -200,8 +200,8 @@ Partial Public Class Кабель_редактор
 
                                 ' Rotation is restored before property 16, the reverse of the
                                 ' order they were changed in.
-                                vardynamicblockpropertiesBlPAM(14).value = atrb16 'возвращаем поворот
-                                vardynamicblockpropertiesBlPAM(16).value = CShort(smmnsdfm)
+                                vardynamicblockpropertiesBlPAM(14).value = povorot_bloka 'возвращаем поворот
+                                vardynamicblockpropertiesBlPAM(16).value = CShort(svoistvo16)
 
                             Catch ex As Exception
 

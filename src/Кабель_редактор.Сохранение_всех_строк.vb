@@ -275,19 +275,19 @@ Partial Class Кабель_редактор
                 objAtts(3).TextString = DataGridView1.Rows(i).Cells(10).Value
                 objAtts(4).TextString = DataGridView1.Rows(i).Cells(11).Value
                 Try
-                    Dim zzzzz As String = ""
+                    Dim tekst_vynoski As String = ""
                     If objDynBlock(13).value <> "7) Кривое ГНБ" Then
 
                         objAtts(6).TextString = DataGridView1.Rows(i).Cells(14).Value
-                        zzzzz = DataGridView1.Rows(i).Cells(14).Value
+                        tekst_vynoski = DataGridView1.Rows(i).Cells(14).Value
                     Else
                         ' The curved variant writes the text to attribute 5 as a multiline value,
-                        ' with line breaks turned into "\P". zzzzz takes the first line with
+                        ' with line breaks turned into "\P". tekst_vynoski takes the first line with
                         ' "\W0.8000;" removed. With no "\P" present, IndexOf returns -1 and
                         ' Substring throws, which the surrounding Try absorbs.
                         objAtts(5).TextString = DataGridView1.Rows(i).Cells(14).Value.ToString.Replace(vbNewLine, "\P")
-                        zzzzz = objAtts(5).TextString.ToString.Replace("\W0.8000;", "")
-                        zzzzz = zzzzz.Substring(0, zzzzz.IndexOf("\P"))
+                        tekst_vynoski = objAtts(5).TextString.ToString.Replace("\W0.8000;", "")
+                        tekst_vynoski = tekst_vynoski.Substring(0, tekst_vynoski.IndexOf("\P"))
                     End If
                 Catch ex As Exception
                 End Try
