@@ -123,39 +123,39 @@ Partial Public Class Кабель_редактор
                     If DataGridView1.Item(6, m).Value = "Кабельная полилиния" Then
                         Try
                             ' Column 0 holds the drawing handle of the polyline.
-                            Dim Selllect = Activdoc.HandleToObject(DataGridView1.Item(0, m).Value)
+                            Dim polilin = Activdoc.HandleToObject(DataGridView1.Item(0, m).Value)
                             ' Per piece: 0 = kind (0 line, 1 arc), 1 = length, 2 = start, 3 = end,
                             ' 4 = arc centre, 5 = radius. The table holds at most 3001 pieces.
                             Dim Link(3000, 5)
                             Dim Lkk As Integer = 0
-                            Dim ss = Selllect.Explode()
-                            Dim Html
+                            Dim ss = polilin.Explode()
+                            Dim nom_kuska
                             Try
-                            For Html = 0 To ss.length - 1
+                            For nom_kuska = 0 To ss.length - 1
                                 ' Pieces of other kinds are not stored, so they do not shift the
                                 ' Lkk index.
-                                If ss(Html).ObjectName = "AcDbLine" Then
+                                If ss(nom_kuska).ObjectName = "AcDbLine" Then
                                     Link(Lkk, 0) = 0
-                                    Link(Lkk, 1) = ss(Html).Length
-                                    Link(Lkk, 2) = ss(Html).StartPoint
-                                    Link(Lkk, 3) = ss(Html).EndPoint
+                                    Link(Lkk, 1) = ss(nom_kuska).Length
+                                    Link(Lkk, 2) = ss(nom_kuska).StartPoint
+                                    Link(Lkk, 3) = ss(nom_kuska).EndPoint
                                     Lkk = Lkk + 1
                                 End If
-                                If ss(Html).ObjectName = "AcDbArc" Then
+                                If ss(nom_kuska).ObjectName = "AcDbArc" Then
                                     Link(Lkk, 0) = 1
-                                    Link(Lkk, 1) = ss(Html).ArcLength
-                                    ' Arc end points come from polyline vertices Html and Html+1
+                                    Link(Lkk, 1) = ss(nom_kuska).ArcLength
+                                    ' Arc end points come from polyline vertices nom_kuska and nom_kuska+1
                                     ' (vertex 0 for the closing piece of a closed polyline).
                                     ' This relies on the piece index equalling the vertex index.
-                                    Link(Lkk, 2) = Selllect.Coordinate(Html)
-                                    Link(Lkk, 3) = Selllect.Coordinate(If(Selllect.Closed, (Html + 1) Mod ss.length, Html + 1))
-                                    Link(Lkk, 4) = ss(Html).Center
-                                    Link(Lkk, 5) = ss(Html).Radius
+                                    Link(Lkk, 2) = polilin.Coordinate(nom_kuska)
+                                    Link(Lkk, 3) = polilin.Coordinate(If(polilin.Closed, (nom_kuska + 1) Mod ss.length, nom_kuska + 1))
+                                    Link(Lkk, 4) = ss(nom_kuska).Center
+                                    Link(Lkk, 5) = ss(nom_kuska).Radius
                                     Lkk = Lkk + 1
                                 End If
                                 ' Each exploded piece is deleted once read, so the pieces do not
                                 ' remain in the drawing.
-                                ss(Html).Delete()
+                                ss(nom_kuska).Delete()
                             Next
                             Catch
                                 ' If reading stops early, the remaining pieces are removed as
@@ -169,7 +169,7 @@ Partial Public Class Кабель_редактор
                                 If Link(vd2, 0) = 0 Then
                                     p = Link(vd2, 2)
                                     pz = Link(vd2, 3)
-                                    Dim Lsss As Double = Math.Sqrt(((p(0) - pz(0))) * ((p(0) - pz(0))) + ((p(1) - pz(1)) * (p(1) - pz(1))))
+                                    Dim L_kuska As Double = Math.Sqrt(((p(0) - pz(0))) * ((p(0) - pz(0))) + ((p(1) - pz(1)) * (p(1) - pz(1))))
                                     ' At m = 0 a new row is always added. Otherwise, a preceding
                                     ' cable-line row whose length shows zero is reused for this
                                     ' piece instead of adding a new one.
@@ -222,7 +222,7 @@ Partial Public Class Кабель_редактор
                                                     ' the previous matched pipe.
                                                     Dim La As Double = Math.Sqrt((p(0) - pd(0)) * (p(0) - pd(0)) + (p(1) - pd(1)) * (p(1) - pd(1)))
                                                     Кабель_редактор11.DataGridView1.Item(3, Кабель_редактор11.DataGridView1.RowCount - 1).Value = Format(La, "0.00")
-                                                    Lsss = Lsss - La
+                                                    L_kuska = L_kuska - La
                                                     Кабель_редактор11.DataGridView1.Rows.Add()
                                                     Кабель_редактор11.DataGridView1.Item(1, Кабель_редактор11.DataGridView1.RowCount - 1).Value = ""
                                                     Кабель_редактор11.DataGridView1.Item(2, Кабель_редактор11.DataGridView1.RowCount - 1).Value = DataGridView1.Item(6, k).Value
@@ -230,7 +230,7 @@ Partial Public Class Кабель_редактор
                                                     Кабель_редактор11.DataGridView1.Item(4, Кабель_редактор11.DataGridView1.RowCount - 1).Value = "--//--"
                                                     Кабель_редактор11.DataGridView1.Item(6, Кабель_редактор11.DataGridView1.RowCount - 1).Value = DataGridView1.Item(0, k).Value
                                                     Кабель_редактор11.DataGridView1.Item(10, Кабель_редактор11.DataGridView1.RowCount - 1).ToolTipText = "Показать на трассе!"
-                                                    Lsss = Lsss - Ds
+                                                    L_kuska = L_kuska - Ds
 
                                                     p(0) = ssskon(0)
                                                     p(1) = ssskon(1)
@@ -240,7 +240,7 @@ Partial Public Class Кабель_редактор
                                                     Кабель_редактор11.DataGridView1.Rows.Add()
                                                     Кабель_редактор11.DataGridView1.Item(1, Кабель_редактор11.DataGridView1.RowCount - 1).Value = ""
                                                     Кабель_редактор11.DataGridView1.Item(2, Кабель_редактор11.DataGridView1.RowCount - 1).Value = DataGridView1.Item(6, m).Value
-                                                    Кабель_редактор11.DataGridView1.Item(3, Кабель_редактор11.DataGridView1.RowCount - 1).Value = Format(Lsss, "0.00")
+                                                    Кабель_редактор11.DataGridView1.Item(3, Кабель_редактор11.DataGridView1.RowCount - 1).Value = Format(L_kuska, "0.00")
                                                     Кабель_редактор11.DataGridView1.Item(6, Кабель_редактор11.DataGridView1.RowCount - 1).Value = DataGridView1.Item(0, m).Value
                                                     Кабель_редактор11.DataGridView1.Item(10, Кабель_редактор11.DataGridView1.RowCount - 1).ToolTipText = "Показать на трассе!"
                                                 End If
@@ -254,7 +254,7 @@ Partial Public Class Кабель_редактор
                                     ' Moves on to the next piece without overwriting the remainder
                                     ' row.
                                     If FlagM = 1 Then Continue For
-                                    Кабель_редактор11.DataGridView1.Item(3, Кабель_редактор11.DataGridView1.RowCount - 1).Value = Format(Lsss, "0.00")
+                                    Кабель_редактор11.DataGridView1.Item(3, Кабель_редактор11.DataGridView1.RowCount - 1).Value = Format(L_kuska, "0.00")
                                 Else
                                     'Обработка дуговых объектов полилинии
                                     Dim pa(2) As Double
@@ -310,15 +310,15 @@ Partial Public Class Кабель_редактор
                                                         ' Chord from the arc start, or the end of the previous
                                                         ' matched pipe, to the pipe start.
                                                         Dim Linest As Double = Math.Sqrt(Math.Abs((p(0) - pd(0))) * Math.Abs((p(0) - pd(0))) + Math.Abs((p(1) - pd(1))) * Math.Abs((p(1) - pd(1))))
-                                                        Dim RRRR As Double = Link(vd2, 5)
+                                                        Dim R_dugi As Double = Link(vd2, 5)
                                                         ' Central angle in degrees for that chord: 2·asin(c
                                                         ' / 2R). Example: R = 10, chord 10 gives asin(0.5) =
                                                         ' 30°, so 60°.
-                                                        Dim AngleWw As Double = 360 * Math.Asin(Linest / (2 * RRRR)) / (Math.PI)
+                                                        Dim AngleWw As Double = 360 * Math.Asin(Linest / (2 * R_dugi)) / (Math.PI)
                                                         Dim L3 As Double = Math.Sqrt(Math.Abs((pza(0) - pa(0))) * Math.Abs((pza(0) - pa(0))) + Math.Abs((pza(1) - pa(1))) * Math.Abs((pza(1) - pa(1))))
                                                         ' Sagitta of the whole arc chord L3. Example: R =
                                                         ' 10, L3 = 12 gives 10 − 8 = 2.
-                                                        Dim LWw As Double = RRRR - Math.Sqrt(RRRR * RRRR - L3 * L3 / 4)
+                                                        Dim LWw As Double = R_dugi - Math.Sqrt(R_dugi * R_dugi - L3 * L3 / 4)
                                                         'Нашли окружность в которой проходит дуга...
                                                         Dim CC(2) As Double
                                                         CC = Link(vd2, 4)
@@ -350,7 +350,7 @@ Partial Public Class Кабель_редактор
                                                         If RightD >= pd(0) And LeftD <= pd(0) And TopD >= pd(1) And BottomD <= pd(1) Then
                                                             ' Arc length π·R·angle/180. Example: R = 10, 60°
                                                             ' gives about 10.47.
-                                                            Dizd = (Math.PI * RRRR * AngleWw) / 180
+                                                            Dizd = (Math.PI * R_dugi * AngleWw) / 180
                                                         Else
                                                             ' Pipe start outside the box: the whole arc length
                                                             ' is taken as the approach.
