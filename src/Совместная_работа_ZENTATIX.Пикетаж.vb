@@ -308,9 +308,9 @@ Partial Public Class Совместная_работа_ZENTATIX
                                         Dim PLINECOORD As Double() = objr.Coordinates
                                         ReDim FromM(2), ToM(2)
 
-                                        Dim XXX As Double = objr.Coordinates.Length
+                                        Dim kol_koord As Double = objr.Coordinates.Length
                                         Dim gh As Double = 0
-                                        Dim gh2 As Double = XXX - 6
+                                        Dim gh2 As Double = kol_koord - 6
                                         For gh = 0 To gh2 Step 3
                                             DataGridView1.Rows.Add()
                                             FromM(0) = PLINECOORD(gh)

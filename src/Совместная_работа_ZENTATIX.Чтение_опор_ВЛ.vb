@@ -170,17 +170,17 @@ Partial Public Class Совместная_работа_ZENTATIX
                                 End Try
                                 DataGridView10(8, DataGridView10.RowCount - 1).Value = (attributes(2).TextString)
 
-                                Dim TTrreeSym25 As String = ""
+                                Dim provoda_opory As String = ""
                                 Try
                                     ' An exception from OBRVIN is ignored and the row is still
                                     ' filled.
-                                    OBRVIN(attributes, attributes(2).TextString, TTrreeSym25)
+                                    OBRVIN(attributes, attributes(2).TextString, provoda_opory)
                                 Catch ex As Exception
                                 End Try
                                 ' The Tag keeps the raw text of attribute 0 next to the value
                                 ' produced by OBRVIN.
                                 DataGridView10(9, DataGridView10.RowCount - 1).Tag = attributes(0).TextString
-                                DataGridView10(9, DataGridView10.RowCount - 1).Value = (TTrreeSym25)
+                                DataGridView10(9, DataGridView10.RowCount - 1).Value = (provoda_opory)
 
                                 DataGridView10(DISTANCE, DataGridView10.RowCount - 1).Value = attributes(1).TextString.ToString.Remove(0, attributes(1).TextString.ToString.IndexOf("\P") + 2)
 
