@@ -14,8 +14,8 @@ Partial Public Class Кабель_Расчет
                 message01 = "Вы уверены, что хотите ВЫПОЛНИТЬ расчёт???"    ' Define message.
                 buttons01 = MsgBoxStyle.YesNoCancel    ' Define buttons.
                 caption01 = "Сообщение"     ' Define title.
-                ' 32 adds the question icon. Only "Yes" lets the calculation continue.
-                response01 = MsgBox(message01, buttons01 + 32 + TopMostMsg, caption01)    ' Display message.
+                ' Only "Yes" lets the calculation continue.
+                response01 = MsgBox(message01, buttons01 + MsgBoxStyle.Question + TopMostMsg, caption01)    ' Display message.
                 If response01 = vbNo Or response01 = vbCancel Or response01 = vbAbort Or response01 = vbIgnore Then
                     Exit Sub
                 End If
