@@ -53,8 +53,7 @@ Partial Public Class Кабель_редактор
             Dim title As String = "Сообщение"
             Dim style As MsgBoxStyle = MsgBoxStyle.YesNoCancel
             Dim response As MsgBoxResult
-            ' Adding 32 gives the message box the question icon.
-            response = MsgBox(prompt, style + 32 + TopMostMsg, title)
+            response = MsgBox(prompt, style + MsgBoxStyle.Question + TopMostMsg, title)
             ' Only Yes continues.
             If response = MsgBoxResult.No Or response = MsgBoxResult.Cancel Or response = MsgBoxResult.Abort Or response = MsgBoxResult.Ignore Then
                 GoTo Konec

@@ -36,8 +36,7 @@ Partial Public Class Кабель_редактор
                 Dim buttons As MsgBoxStyle = MsgBoxStyle.YesNoCancel    'Кнопки сообщения
                 Dim title As String = "Сообщение"     'Заголовок окна сообщения
                 Dim myRefParAc As Object
-                ' 32 is MsgBoxStyle.Question.
-                otvet = MsgBox(msgtext1, buttons + 32 + TopMostMsg, title)    'Вывод сообщений
+                otvet = MsgBox(msgtext1, buttons + MsgBoxStyle.Question + TopMostMsg, title)    'Вывод сообщений
                 ' Only Yes goes on. YesNoCancel never returns Abort or Ignore, so those two tests
                 ' never match.
                 If otvet = vbNo Or otvet = vbCancel Or otvet = vbAbort Or otvet = vbIgnore Then
@@ -975,7 +974,7 @@ Partial Public Class Кабель_редактор
                 Dim buttons As MsgBoxStyle = MsgBoxStyle.YesNoCancel    'Кнопки сообщения
                 Dim title As String = "Сообщение"     'Заголовок окна сообщения
                 Dim myRefParAc As Object
-                otvet = MsgBox(msgtext1, buttons + 32 + TopMostMsg, title)    'Вывод сообщений
+                otvet = MsgBox(msgtext1, buttons + MsgBoxStyle.Question + TopMostMsg, title)    'Вывод сообщений
                 If otvet = vbNo Or otvet = vbCancel Or otvet = vbAbort Or otvet = vbIgnore Then
 
                 Else
