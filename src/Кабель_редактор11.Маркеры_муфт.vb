@@ -32,7 +32,7 @@ Partial Public Class Кабель_редактор11
             Catch ex As Exception
                 ' The form caption holds the file name after this prefix; Activate throws once
                 ' that document is closed.
-                MsgBox("Файл: " + Text.Replace("Редактор трассы для файла: ", "") + " - ЗАКРЫТ!!!", 0 + 16 + 4096, "Ошибка")
+                MsgBox("Файл: " + Text.Replace("Редактор трассы для файла: ", "") + " - ЗАКРЫТ!!!", 0 + MsgBoxStyle.Critical + TopMostMsg, "Ошибка")
                 Exit Sub
             End Try
             Dim lay
@@ -124,7 +124,7 @@ Partial Public Class Кабель_редактор11
             End If
             Кабель_редактор.Activdoc.Application.ZoomWindow(PT1, PT2)
             If Pd = 0 Then
-                MsgBox("Муфты не расставлены!", 0 + 64 + 4096, "Сообщение")
+                MsgBox("Муфты не расставлены!", 0 + MsgBoxStyle.Information + TopMostMsg, "Сообщение")
             Else
                 Try
                     ' Next(2000, 2000) always returns 2000, and the height is always 100.
@@ -134,7 +134,7 @@ Partial Public Class Кабель_редактор11
                 End Try
             End If
         Catch ex As Exception
-            MsgBox(ex.Message, 0 + 16 + 4096, "Ошибка")
+            MsgBox(ex.Message, 0 + MsgBoxStyle.Critical + TopMostMsg, "Ошибка")
         End Try
     End Sub
 
@@ -159,7 +159,7 @@ Partial Public Class Кабель_редактор11
             Try
                 Кабель_редактор.Activdoc.Activate()
             Catch ex As Exception
-                MsgBox("Файл: " + Text.Replace("Редактор трассы для файла: ", "") + " - ЗАКРЫТ!!!", 0 + 16 + 4096, "Ошибка")
+                MsgBox("Файл: " + Text.Replace("Редактор трассы для файла: ", "") + " - ЗАКРЫТ!!!", 0 + MsgBoxStyle.Critical + TopMostMsg, "Ошибка")
                 Exit Sub
             End Try
             Dim SS As Object
@@ -185,7 +185,7 @@ Partial Public Class Кабель_редактор11
             ' Mode 5 selects across the whole drawing.
             SS.Select(5, , , FT, FD)
             If SS.Count = 0 Then
-                MsgBox("Муфты не найдены!!!", 0 + 16 + 4096, "Ошибка")
+                MsgBox("Муфты не найдены!!!", 0 + MsgBoxStyle.Critical + TopMostMsg, "Ошибка")
                 Exit Sub
             End If
             ' Grid column 6 keeps the handles of the circles deleted here.
