@@ -83,8 +83,8 @@ Partial Public Class Совместная_работа_ZENTATIX
         Dim Style As MsgBoxStyle, Response As MsgBoxResult
         Style = vbYesNoCancel
         sObj = "Сообщение"
-        ' Adding 32 shows the question icon. Only Yes continues, and every other answer exits.
-        Response = MsgBox(vr, Style + 32 + TopMostMsg, sObj)
+        ' Only Yes continues, and every other answer exits.
+        Response = MsgBox(vr, Style + MsgBoxStyle.Question + TopMostMsg, sObj)
         If Response = vbNo Or Response = vbCancel Or Response = vbAbort Or Response = vbIgnore Then GoTo 1068
 
 
