@@ -374,17 +374,17 @@ Partial Public Class Кабель_Расчет
                             ' accumulated so far, and only then adds its own length. A breaking
                             ' joint therefore closes the section at itself, and its own span
                             ' counts toward the next section.
-                            DataGridView10.Item(0, DataGridView10.RowCount - 1).Value = CStr(tStart + " - " + tEnd)
+                            DataGridView10.Item(0, DataGridView10.RowCount - 1).Value = tStart + " - " + tEnd
                             ' Column 1 is the plain cable length, meaning the total minus reserve
                             ' and drilled crossings: sVV1 = 250, sVV3 = 12 and sVV2 = 40 give
                             ' "198.0".
-                            DataGridView10.Item(1, DataGridView10.RowCount - 1).Value = CStr(Format(CDbl(sVV1 - (sVV3 + sVV2)), "0.0"))
+                            DataGridView10.Item(1, DataGridView10.RowCount - 1).Value = Format(sVV1 - (sVV3 + sVV2), "0.0")
                             DataGridView10.Item(2, DataGridView10.RowCount - 1).Value = "0"
-                            DataGridView10.Item(3, DataGridView10.RowCount - 1).Value = CStr(Format(CDbl(sVV3), "0.0"))
+                            DataGridView10.Item(3, DataGridView10.RowCount - 1).Value = Format(sVV3, "0.0")
                             DataGridView10.Item(4, DataGridView10.RowCount - 1).Value = "0"
                             DataGridView10.Item(5, DataGridView10.RowCount - 1).Value = "0"
                             DataGridView10.Item(6, DataGridView10.RowCount - 1).Value = "0"
-                            DataGridView10.Item(7, DataGridView10.RowCount - 1).Value = CStr(Format(CDbl(sVV2), "0.0"))
+                            DataGridView10.Item(7, DataGridView10.RowCount - 1).Value = Format(sVV2, "0.0")
                             DataGridView10.Item(8, DataGridView10.RowCount - 1).Value = "0"
                             ' A joint breaks the transposition section if column 14 contains the
                             ' TextBox3 or TextBox9 text, or if CheckBox1 is on and column 15 is
@@ -458,14 +458,14 @@ Partial Public Class Кабель_Расчет
 
                                 tEnd = CStr(DataGridView2.Item(2, i).Value)
 
-                                DataGridView10.Item(0, DataGridView10.RowCount - 1).Value = CStr(tStart + " - " + tEnd)
-                                DataGridView10.Item(1, DataGridView10.RowCount - 1).Value = CStr(Format(CDbl(sVV1 - (sVV3 + sVV2)), "0.0"))
+                                DataGridView10.Item(0, DataGridView10.RowCount - 1).Value = tStart + " - " + tEnd
+                                DataGridView10.Item(1, DataGridView10.RowCount - 1).Value = Format(sVV1 - (sVV3 + sVV2), "0.0")
                                 DataGridView10.Item(2, DataGridView10.RowCount - 1).Value = "0"
-                                DataGridView10.Item(3, DataGridView10.RowCount - 1).Value = CStr(Format(CDbl(sVV3), "0.0"))
+                                DataGridView10.Item(3, DataGridView10.RowCount - 1).Value = Format(sVV3, "0.0")
                                 DataGridView10.Item(4, DataGridView10.RowCount - 1).Value = "0"
                                 DataGridView10.Item(5, DataGridView10.RowCount - 1).Value = "0"
                                 DataGridView10.Item(6, DataGridView10.RowCount - 1).Value = "0"
-                                DataGridView10.Item(7, DataGridView10.RowCount - 1).Value = CStr(Format(CDbl(sVV2), "0.0"))
+                                DataGridView10.Item(7, DataGridView10.RowCount - 1).Value = Format(sVV2, "0.0")
                                 DataGridView10.Item(8, DataGridView10.RowCount - 1).Value = "0"
                                 If DataGridView2.Item(6, i).Value = "Муфта" Then
                                     Dim gg = 0
@@ -531,14 +531,14 @@ Partial Public Class Кабель_Расчет
 
                                         tEnd = CStr(DataGridView2.Item(2, i).Value)
 
-                                        DataGridView10.Item(0, DataGridView10.RowCount - 1).Value = CStr(tStart + " - " + tEnd)
-                                        DataGridView10.Item(1, DataGridView10.RowCount - 1).Value = CStr(Format(CDbl(sVV1 - (sVV3 + sVV2)), "0.0"))
+                                        DataGridView10.Item(0, DataGridView10.RowCount - 1).Value = tStart + " - " + tEnd
+                                        DataGridView10.Item(1, DataGridView10.RowCount - 1).Value = Format(sVV1 - (sVV3 + sVV2), "0.0")
                                         DataGridView10.Item(2, DataGridView10.RowCount - 1).Value = "0"
-                                        DataGridView10.Item(3, DataGridView10.RowCount - 1).Value = CStr(Format(CDbl(sVV3), "0.0"))
+                                        DataGridView10.Item(3, DataGridView10.RowCount - 1).Value = Format(sVV3, "0.0")
                                         DataGridView10.Item(4, DataGridView10.RowCount - 1).Value = "0"
                                         DataGridView10.Item(5, DataGridView10.RowCount - 1).Value = "0"
                                         DataGridView10.Item(6, DataGridView10.RowCount - 1).Value = "0"
-                                        DataGridView10.Item(7, DataGridView10.RowCount - 1).Value = CStr(Format(CDbl(sVV2), "0.0"))
+                                        DataGridView10.Item(7, DataGridView10.RowCount - 1).Value = Format(sVV2, "0.0")
                                         DataGridView10.Item(8, DataGridView10.RowCount - 1).Value = "0"
                                         If DataGridView2.Item(6, i).Value = "Муфта" Then
                                             Dim gg = 0
@@ -678,13 +678,13 @@ Partial Public Class Кабель_Расчет
                             DataGridView10.Item(0, DataGridView10.RowCount - 1).Value = CStr(tStart + " - " + Message11)
                         End If
 
-                        DataGridView10.Item(1, DataGridView10.RowCount - 1).Value = CStr(Format(CDbl(sVV1 - (sVV3 + sVV2)), "0.0"))
+                        DataGridView10.Item(1, DataGridView10.RowCount - 1).Value = Format(sVV1 - (sVV3 + sVV2), "0.0")
                         DataGridView10.Item(2, DataGridView10.RowCount - 1).Value = "0"
-                        DataGridView10.Item(3, DataGridView10.RowCount - 1).Value = CStr(Format(CDbl(sVV3), "0.0"))
+                        DataGridView10.Item(3, DataGridView10.RowCount - 1).Value = Format(sVV3, "0.0")
                         DataGridView10.Item(4, DataGridView10.RowCount - 1).Value = "0"
                         DataGridView10.Item(5, DataGridView10.RowCount - 1).Value = "0"
                         DataGridView10.Item(6, DataGridView10.RowCount - 1).Value = "0"
-                        DataGridView10.Item(7, DataGridView10.RowCount - 1).Value = CStr(Format(CDbl(sVV2), "0.0"))
+                        DataGridView10.Item(7, DataGridView10.RowCount - 1).Value = Format(sVV2, "0.0")
                         DataGridView10.Item(8, DataGridView10.RowCount - 1).Value = "0"
                     End If
 
