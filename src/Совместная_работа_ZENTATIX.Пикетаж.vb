@@ -547,9 +547,9 @@ Partial Public Class Совместная_работа_ZENTATIX
                         ' carry. That is why EffectiveName is checked below.
                         Dim FilterType(1) As Short
                         Dim FilterData(1) As Object
-                        FilterType(0) = CInt(0)
+                        FilterType(0) = 0
                         FilterData(0) = "insert"
-                        FilterType(1) = CInt(2)
+                        FilterType(1) = 2
                         FilterData(1) = "Пикетаж,`*U*"
                         ss = Activdoc.SelectionSets.Add("Brirolio74")
 
@@ -819,9 +819,9 @@ Partial Public Class Совместная_работа_ZENTATIX
                             Next
                             Dim FilterType(1) As Short
                             Dim FilterData(1) As Object
-                            FilterType(0) = CInt(0)
+                            FilterType(0) = 0
                             FilterData(0) = "insert"
-                            FilterType(1) = CInt(2)
+                            FilterType(1) = 2
                             FilterData(1) = "Пикетаж,`*U*"
                             ss = Activdoc.SelectionSets.Add("Brirolio74")
 

@@ -26,11 +26,11 @@ Partial Public Class Совместная_работа_ZENTATIX
             Next
             Dim SimArr(2) As Short
             Dim Val(2) As Object
-            SimArr(0) = CInt(0) 'Проверка на вхождение в или не в блок
+            SimArr(0) = 0 'Проверка на вхождение в или не в блок
             Val(0) = "insert"
-            SimArr(1) = CInt(8)  'Проверка в каком слое
+            SimArr(1) = 8  'Проверка в каком слое
             Val(1) = Imaliniy
-            SimArr(2) = CInt(2)
+            SimArr(2) = 2
             ' A comma separates the allowed names. The backquote makes the first asterisk literal,
             ' so anonymous block names beginning with "*U" also match.
             Val(2) = "Блок_Опора_Нилед,`*U*"
@@ -43,9 +43,9 @@ Partial Public Class Совместная_работа_ZENTATIX
                 If SSet.Count = 0 Then
                     SimArr = New Short(1) {}
                     Val = New Object(1) {}
-                    SimArr(0) = CInt(0) 'Проверка на вхождение в или не в блок
+                    SimArr(0) = 0 'Проверка на вхождение в или не в блок
                     Val(0) = "insert"
-                    SimArr(1) = CInt(8)  'Проверка в каком слое
+                    SimArr(1) = 8  'Проверка в каком слое
                     Val(1) = Imaliniy
                     SSet.Delete()
                     SSet = Activdoc.SelectionSets.Add("Sokol7")
