@@ -666,15 +666,15 @@ Partial Class Кабель_редактор
 
             Try
                 If e.ColumnIndex = 21 Then 'ОБНОВЛЕНИЕ
-                    Dim hjk = DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex)
+                    Dim tek_stroka = DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex)
                     If DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value = True Then 'проверка - линия активна
                         ' Refresh handles block segments only. Poly-, multi- and universal lines
                         ' get a message instead.
-                        If DataGridView1(6, hjk.Index).Value = "Кабельная полилиния" Or DataGridView1(6, hjk.Index).Value = "Кабельная мультилиния" Or DataGridView1(6, hjk.Index).Value = "Универсальная линия" Then
+                        If DataGridView1(6, tek_stroka.Index).Value = "Кабельная полилиния" Or DataGridView1(6, tek_stroka.Index).Value = "Кабельная мультилиния" Or DataGridView1(6, tek_stroka.Index).Value = "Универсальная линия" Then
                             MsgBox("пока только для блоков!!!", MsgBoxStyle.Information + MsgBoxStyle.SystemModal, "Сообщение")
 
                         Else 'проверка - тип линии (полилиния)
-                            Dim i = hjk.Index
+                            Dim i = tek_stroka.Index
                             ' OBNOVLENIE receives the current row's index, not e.RowIndex.
                             OBNOVLENIE(i)
                         End If
@@ -688,9 +688,9 @@ Partial Class Кабель_редактор
 
             Try
                 If e.ColumnIndex = 22 Then 'ПЕРЕТРАССИРОВКА одной линии
-                    Dim hjk = DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex)
+                    Dim tek_stroka = DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex)
                     If Me.DataGridView1.Rows(Me.DataGridView1.CurrentCell.RowIndex).Cells(1).Value = True Then 'проверка - линия активна
-                        Dim i = hjk.Index
+                        Dim i = tek_stroka.Index
 
                         ' Re-routing runs the click handler of ToolStripButton7.
                         ToolStripButton7.PerformClick()

@@ -501,12 +501,12 @@ Partial Public Class Кабель_редактор
                                 ' Column 19 is 0 unless the variant has two or three lines. Then
                                 ' it is half of property 19 or 21, e.g. 0.5 gives 0.25.
                                 Bazatruba(koltr, 19) = 0
-                                Dim lushakrutpliv As String = dinamicheskie(5).value
+                                Dim variant_liniy As String = dinamicheskie(5).value
                                 Try
-                                    If lushakrutpliv = "2) На 2 ЛИНИИ" Or lushakrutpliv = "7) Под дорогой 2 Линии" Then
+                                    If variant_liniy = "2) На 2 ЛИНИИ" Or variant_liniy = "7) Под дорогой 2 Линии" Then
                                         Bazatruba(koltr, 19) = CDbl(dinamicheskie(19).value) / 2
                                     End If
-                                    If lushakrutpliv = "3) На 3 ЛИНИИ" Or lushakrutpliv = "8) Под дорогой 3 Линии" Then
+                                    If variant_liniy = "3) На 3 ЛИНИИ" Or variant_liniy = "8) Под дорогой 3 Линии" Then
                                         Bazatruba(koltr, 19) = CDbl(dinamicheskie(21).value) / 2
                                     End If
                                 Catch ex As Exception
