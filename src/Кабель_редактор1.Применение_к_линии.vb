@@ -234,25 +234,25 @@ Partial Public Class Кабель_редактор1
                             End If
                         End If
                         If Кабель_редактор.DataGridView1.Rows.Item(rowindex).Cells(6).Value = "Закрытый переход" Then 'Специально
-                            Dim gecom As String() = Кабель_редактор.DataGridView1.Rows.Item(rowindex).Cells(17).Value.ToString.Split("^")
-                            Кабель_редактор.vardynamicblockpropertiesBlPAM(13).value = gecom(0) 'Число прокладки (длина штуки)
+                            Dim geometriya_sv As String() = Кабель_редактор.DataGridView1.Rows.Item(rowindex).Cells(17).Value.ToString.Split("^")
+                            Кабель_редактор.vardynamicblockpropertiesBlPAM(13).value = geometriya_sv(0) 'Число прокладки (длина штуки)
                             ' Fields divided by 1000 are converted from text. Example: "110" gives
                             ' 0.11.
-                            If gecom(0) = "1) ГНБ 1 прокол" Or gecom(0) = "4) ГШБ 1 прокол" Then
-                                Кабель_редактор.vardynamicblockpropertiesBlPAM(28).value = gecom(4) / 1000 'Диаметр закладной Длина Технического Запаса
+                            If geometriya_sv(0) = "1) ГНБ 1 прокол" Or geometriya_sv(0) = "4) ГШБ 1 прокол" Then
+                                Кабель_редактор.vardynamicblockpropertiesBlPAM(28).value = geometriya_sv(4) / 1000 'Диаметр закладной Длина Технического Запаса
                             End If
-                            If gecom(0) = "2) ГНБ 2 прокола" Or gecom(0) = "5) ГШБ 2 прокола" Then
-                                Кабель_редактор.vardynamicblockpropertiesBlPAM(32).value = CDbl(gecom(1))  'Расстояние от 0+00
-                                Кабель_редактор.vardynamicblockpropertiesBlPAM(34).value = CDbl(gecom(2))  'Сталь
-                                Кабель_редактор.vardynamicblockpropertiesBlPAM(26).value = gecom(3) / 1000  'Диаметр проклада 1
-                                Кабель_редактор.vardynamicblockpropertiesBlPAM(30).value = gecom(5) / 1000  'Диаметр проклада 1
+                            If geometriya_sv(0) = "2) ГНБ 2 прокола" Or geometriya_sv(0) = "5) ГШБ 2 прокола" Then
+                                Кабель_редактор.vardynamicblockpropertiesBlPAM(32).value = CDbl(geometriya_sv(1))  'Расстояние от 0+00
+                                Кабель_редактор.vardynamicblockpropertiesBlPAM(34).value = CDbl(geometriya_sv(2))  'Сталь
+                                Кабель_редактор.vardynamicblockpropertiesBlPAM(26).value = geometriya_sv(3) / 1000  'Диаметр проклада 1
+                                Кабель_редактор.vardynamicblockpropertiesBlPAM(30).value = geometriya_sv(5) / 1000  'Диаметр проклада 1
                             End If
-                            If gecom(0) = "3) ГНБ 3 прокола" Or gecom(0) = "6) ГШБ 3 прокола" Then
-                                Кабель_редактор.vardynamicblockpropertiesBlPAM(32).value = CDbl(gecom(1))  'Расстояние от 0+00
-                                Кабель_редактор.vardynamicblockpropertiesBlPAM(34).value = CDbl(gecom(2))  'Сталь
-                                Кабель_редактор.vardynamicblockpropertiesBlPAM(26).value = gecom(3) / 1000  'Диаметр проклада 1
-                                Кабель_редактор.vardynamicblockpropertiesBlPAM(28).value = gecom(4) / 1000  'Диаметр проклада 1
-                                Кабель_редактор.vardynamicblockpropertiesBlPAM(30).value = gecom(5) / 1000  'Диаметр проклада 1
+                            If geometriya_sv(0) = "3) ГНБ 3 прокола" Or geometriya_sv(0) = "6) ГШБ 3 прокола" Then
+                                Кабель_редактор.vardynamicblockpropertiesBlPAM(32).value = CDbl(geometriya_sv(1))  'Расстояние от 0+00
+                                Кабель_редактор.vardynamicblockpropertiesBlPAM(34).value = CDbl(geometriya_sv(2))  'Сталь
+                                Кабель_редактор.vardynamicblockpropertiesBlPAM(26).value = geometriya_sv(3) / 1000  'Диаметр проклада 1
+                                Кабель_редактор.vardynamicblockpropertiesBlPAM(28).value = geometriya_sv(4) / 1000  'Диаметр проклада 1
+                                Кабель_редактор.vardynamicblockpropertiesBlPAM(30).value = geometriya_sv(5) / 1000  'Диаметр проклада 1
                             End If
                         End If
                         If Кабель_редактор.DataGridView1.Rows.Item(rowindex).Cells(6).Value = "Трубный блок" Or Кабель_редактор.DataGridView1.Rows.Item(rowindex).Cells(6).Value = "Труба под дорогой" Or Кабель_редактор.DataGridView1.Rows.Item(rowindex).Cells(6).Value = "Труба с футляром" Then ' Необходимо только для этих позиций
@@ -463,8 +463,8 @@ Partial Public Class Кабель_редактор1
                 Try
                     ' Random.Next with equal bounds returns that bound, so the toast always gets
                     ' 2000 and a height of 100.
-                    Dim btyt As New ToastForm(rng.Next(2000, 2000), "Команда выполнена успешно!!!") With {.Height = rng.Next(100, 100)}
-                    btyt.Show()
+                    Dim toast_gotovo As New ToastForm(rng.Next(2000, 2000), "Команда выполнена успешно!!!") With {.Height = rng.Next(100, 100)}
+                    toast_gotovo.Show()
                 Catch ex As Exception
                 End Try
                 Кабель_редактор.koff = 0
