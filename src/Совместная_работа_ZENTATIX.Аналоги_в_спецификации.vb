@@ -91,11 +91,11 @@ Partial Public Class Совместная_работа_ZENTATIX
                         End If
 66:
                         '++++++++++++++++=Конец определения аналога по установленному-+++++++++++++++++++++++++++++++++++
-                        Dim oooo As String = ""
+                        Dim analogi_spec As String = ""
                         ' Three blocks follow and at most one of them runs. This one needs a
                         ' column-16 list and either no column-17 list or no otvet. The next needs
                         ' both lists and otvet. The third needs only a column-17 list and no
-                        ' otvet. With neither list, oooo stays empty and the item is left as it
+                        ' otvet. With neither list, analogi_spec stays empty and the item is left as it
                         ' is.
                         If Database1DataSet1.Каталог.Rows(s).Item(16) <> "" And Database1DataSet1.Каталог.Rows(s).Item(16) <> "0" And (Database1DataSet1.Каталог.Rows(s).Item(17) = "" Or Database1DataSet1.Каталог.Rows(s).Item(17) = "0" Or otvet = "") Then
                             Dim prov1() As String
@@ -120,7 +120,7 @@ Partial Public Class Совместная_работа_ZENTATIX
                                         Dim qq1 As Integer = 0
                                         Dim prov105 As String = ""
                                         Dim prov104 As String = ""
-                                        Dim ooooStart As String = oooo
+                                        Dim analogi_spec_nach As String = analogi_spec
                                         Try
                                             ' The first wire row keyed by columns 1 and 2 gives
                                             ' the two cross-sections in columns 11 and 15. An
@@ -176,18 +176,18 @@ Partial Public Class Совместная_работа_ZENTATIX
                                                                 Dim diap() As String = sech.Split("-")
                                                                 If diap.Length = 2 Then
                                                                     If CDbl(prov105) >= CDbl(diap(0)) And CDbl(prov105) <= CDbl(diap(1)) Then
-                                                                        If oooo = "" Then
-                                                                            oooo = oooo + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "3" + "*" + "шт."
+                                                                        If analogi_spec = "" Then
+                                                                            analogi_spec = analogi_spec + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "3" + "*" + "шт."
                                                                         Else
-                                                                            oooo = oooo + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "3" + "*" + "шт."
+                                                                            analogi_spec = analogi_spec + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "3" + "*" + "шт."
                                                                         End If
                                                                         qq1 = qq1 + 1
                                                                     End If
                                                                     If CDbl(prov104) >= CDbl(diap(0)) And CDbl(prov104) <= CDbl(diap(1)) Then
-                                                                        If oooo = "" Then
-                                                                            oooo = oooo + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "1" + "*" + "шт."
+                                                                        If analogi_spec = "" Then
+                                                                            analogi_spec = analogi_spec + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "1" + "*" + "шт."
                                                                         Else
-                                                                            oooo = oooo + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "1" + "*" + "шт."
+                                                                            analogi_spec = analogi_spec + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "1" + "*" + "шт."
                                                                         End If
                                                                         qq1 = qq1 + 1
                                                                     End If
@@ -197,31 +197,31 @@ Partial Public Class Совместная_работа_ZENTATIX
                                                                 ' equal the text exactly. Only the comparison below
                                                                 ' treats "2.5" and "2,5" alike.
                                                                 If prov105 = sech Then
-                                                                    If oooo = "" Then
-                                                                        oooo = oooo + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "3" + "*" + "шт."
+                                                                    If analogi_spec = "" Then
+                                                                        analogi_spec = analogi_spec + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "3" + "*" + "шт."
                                                                     Else
-                                                                        oooo = oooo + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "3" + "*" + "шт."
+                                                                        analogi_spec = analogi_spec + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "3" + "*" + "шт."
                                                                     End If
                                                                     qq1 = qq1 + 1
                                                                 End If
                                                                 If prov104.Replace(".", ",") = sech.Replace(".", ",") Then
-                                                                    If oooo = "" Then
-                                                                        oooo = oooo + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "1" + "*" + "шт."
+                                                                    If analogi_spec = "" Then
+                                                                        analogi_spec = analogi_spec + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "1" + "*" + "шт."
                                                                     Else
-                                                                        oooo = oooo + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "1" + "*" + "шт."
+                                                                        analogi_spec = analogi_spec + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "1" + "*" + "шт."
                                                                     End If
                                                                     qq1 = qq1 + 1
                                                                 End If
                                                             End If
                                                             ' For quantity 4 both parts must come from the same
                                                             ' analog. Setting zn to its last value ends the
-                                                            ' analog loop after this pass; otherwise oooo returns
+                                                            ' analog loop after this pass; otherwise analogi_spec returns
                                                             ' to what it held before this wire and the counter is
                                                             ' cleared before the next analog is tried.
                                                             If qq1 = 2 Then
                                                                 zn = analogs.Length - 1
                                                             Else
-                                                                oooo = ooooStart
+                                                                analogi_spec = analogi_spec_nach
                                                                 qq1 = 0
                                                             End If
                                                         End If
@@ -232,18 +232,18 @@ Partial Public Class Совместная_работа_ZENTATIX
                                                                 ' Each cross-section must fall inside both the
                                                                 ' magistral and the branch range of the same analog.
                                                                 If CDbl(prov105) >= CDbl(mag(0)) And CDbl(prov105) <= CDbl(mag(1)) And CDbl(prov105) >= CDbl(otvD(0)) And CDbl(prov105) <= CDbl(otvD(1)) Then
-                                                                    If oooo = "" Then
-                                                                        oooo = oooo + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "3" + "*" + "шт."
+                                                                    If analogi_spec = "" Then
+                                                                        analogi_spec = analogi_spec + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "3" + "*" + "шт."
                                                                     Else
-                                                                        oooo = oooo + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "3" + "*" + "шт."
+                                                                        analogi_spec = analogi_spec + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "3" + "*" + "шт."
                                                                     End If
                                                                     qq1 = qq1 + 1
                                                                 End If
                                                                 If CDbl(prov104) >= CDbl(mag(0)) And CDbl(prov104) <= CDbl(mag(1)) And CDbl(prov104) >= CDbl(otvD(0)) And CDbl(prov104) <= CDbl(otvD(1)) Then
-                                                                    If oooo = "" Then
-                                                                        oooo = oooo + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "1" + "*" + "шт."
+                                                                    If analogi_spec = "" Then
+                                                                        analogi_spec = analogi_spec + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "1" + "*" + "шт."
                                                                     Else
-                                                                        oooo = oooo + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "1" + "*" + "шт."
+                                                                        analogi_spec = analogi_spec + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "1" + "*" + "шт."
                                                                     End If
                                                                     qq1 = qq1 + 1
                                                                 End If
@@ -251,7 +251,7 @@ Partial Public Class Совместная_работа_ZENTATIX
                                                             If qq1 = 2 Then
                                                                 zn = analogs.Length - 1
                                                             Else
-                                                                oooo = ooooStart
+                                                                analogi_spec = analogi_spec_nach
                                                                 qq1 = 0
                                                             End If
                                                         End If
@@ -261,24 +261,24 @@ Partial Public Class Совместная_работа_ZENTATIX
                                                     If speclist(i * 3 + 2) = "5" Then
                                                         If sech <> "" Then
                                                             If prov105 = sech Then
-                                                                If oooo = "" Then
-                                                                    oooo = oooo + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "4" + "*" + "шт."
+                                                                If analogi_spec = "" Then
+                                                                    analogi_spec = analogi_spec + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "4" + "*" + "шт."
                                                                 Else
-                                                                    oooo = oooo + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "4" + "*" + "шт."
+                                                                    analogi_spec = analogi_spec + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "4" + "*" + "шт."
                                                                 End If
                                                                 qq1 = qq1 + 1
                                                             End If
                                                             If prov104.Replace(".", ",") = sech.Replace(".", ",") Then
-                                                                If oooo = "" Then
-                                                                    oooo = oooo + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "1" + "*" + "шт."
+                                                                If analogi_spec = "" Then
+                                                                    analogi_spec = analogi_spec + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "1" + "*" + "шт."
                                                                 Else
-                                                                    oooo = oooo + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "1" + "*" + "шт."
+                                                                    analogi_spec = analogi_spec + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "1" + "*" + "шт."
                                                                 End If
                                                                 qq1 = qq1 + 1
                                                             End If
                                                             ' Unlike quantity 4, hits are not cleared here. The
                                                             ' 4 and the 1 may come from different analogs, and a
-                                                            ' single hit stays in oooo.
+                                                            ' single hit stays in analogi_spec.
                                                             If qq1 = 2 Then zn = analogs.Length - 1
                                                         End If
                                                         If sechMag <> "" And sechOtv <> "" Then
@@ -286,18 +286,18 @@ Partial Public Class Совместная_работа_ZENTATIX
                                                             Dim otvD() As String = sechOtv.Split("-")
                                                             If mag.Length = 2 And otvD.Length = 2 Then
                                                                 If CDbl(prov105) >= CDbl(mag(0)) And CDbl(prov105) <= CDbl(mag(1)) And CDbl(prov105) >= CDbl(otvD(0)) And CDbl(prov105) <= CDbl(otvD(1)) Then
-                                                                    If oooo = "" Then
-                                                                        oooo = oooo + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "4" + "*" + "шт."
+                                                                    If analogi_spec = "" Then
+                                                                        analogi_spec = analogi_spec + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "4" + "*" + "шт."
                                                                     Else
-                                                                        oooo = oooo + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "4" + "*" + "шт."
+                                                                        analogi_spec = analogi_spec + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "4" + "*" + "шт."
                                                                     End If
                                                                     qq1 = qq1 + 1
                                                                 End If
                                                                 If CDbl(prov104) >= CDbl(mag(0)) And CDbl(prov104) <= CDbl(mag(1)) And CDbl(prov104) >= CDbl(otvD(0)) And CDbl(prov104) <= CDbl(otvD(1)) Then
-                                                                    If oooo = "" Then
-                                                                        oooo = oooo + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "1" + "*" + "шт."
+                                                                    If analogi_spec = "" Then
+                                                                        analogi_spec = analogi_spec + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "1" + "*" + "шт."
                                                                     Else
-                                                                        oooo = oooo + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "1" + "*" + "шт."
+                                                                        analogi_spec = analogi_spec + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "1" + "*" + "шт."
                                                                     End If
                                                                     qq1 = qq1 + 1
                                                                 End If
@@ -305,7 +305,7 @@ Partial Public Class Совместная_работа_ZENTATIX
                                                             If qq1 = 2 Then
                                                                 zn = analogs.Length - 1
                                                             Else
-                                                                oooo = ooooStart
+                                                                analogi_spec = analogi_spec_nach
                                                                 qq1 = 0
                                                             End If
                                                         End If
@@ -314,7 +314,7 @@ Partial Public Class Совместная_работа_ZENTATIX
                                                         ' An analog with none of the three cross-section
                                                         ' entries sends this wire to the name-list match at
                                                         ' 500. Later analogs are not looked at, and lines
-                                                        ' already in oooo stay.
+                                                        ' already in analogi_spec stay.
                                                         If sech = "" And sechMag = "" And sechOtv = "" Then GoTo 500
                                                     Catch ex As Exception
                                                     End Try
@@ -326,12 +326,12 @@ Partial Public Class Совместная_работа_ZENTATIX
                                             Next
                                         Next
                                     Catch ex As Exception
-                                        If oooo = "" Then
+                                        If analogi_spec = "" Then
                                             ' On any failure the item keeps its own name with an
                                             ' equal share per wire; 4 pieces over 2 wires gives 2.
-                                            oooo = oooo + speclist(i * 3 + 1) + "*" + CStr(CInt(speclist(i * 3 + 2)) / prov1.Length) + "*" + "шт."
+                                            analogi_spec = analogi_spec + speclist(i * 3 + 1) + "*" + CStr(CInt(speclist(i * 3 + 2)) / prov1.Length) + "*" + "шт."
                                         Else
-                                            oooo = oooo + "*" + speclist(i * 3 + 1) + "*" + CStr(CInt(speclist(i * 3 + 2)) / prov1.Length) + "*" + "шт."
+                                            analogi_spec = analogi_spec + "*" + speclist(i * 3 + 1) + "*" + CStr(CInt(speclist(i * 3 + 2)) / prov1.Length) + "*" + "шт."
                                         End If
                                     End Try
                                 Else
@@ -349,16 +349,16 @@ Partial Public Class Совместная_работа_ZENTATIX
                                                         If Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) = analogs(zn) Then
                                                             If Database1DataSet1.Каталог.Rows(j).Item(16).ToString.Contains(pr1) Then
 
-                                                                If oooo = "" Then
+                                                                If analogi_spec = "" Then
                                                                     ' The share is quantity divided by the number of
                                                                     ' wires, as a Double turned into text; 4 over 2
                                                                     ' gives "2".
-                                                                    oooo = oooo + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + CStr(CInt(speclist(i * 3 + 2)) / prov1.Length) + "*" + "шт."
+                                                                    analogi_spec = analogi_spec + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + CStr(CInt(speclist(i * 3 + 2)) / prov1.Length) + "*" + "шт."
                                                                 Else
-                                                                    oooo = oooo + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + CStr(CInt(speclist(i * 3 + 2)) / prov1.Length) + "*" + "шт."
+                                                                    analogi_spec = analogi_spec + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + CStr(CInt(speclist(i * 3 + 2)) / prov1.Length) + "*" + "шт."
                                                                 End If
                                                                 ' The first analog that lists the wire wins. With
-                                                                ' none, this wire adds nothing to oooo.
+                                                                ' none, this wire adds nothing to analogi_spec.
                                                                 zn = analogs.Length - 1
                                                             End If
                                                             Exit For
@@ -372,10 +372,10 @@ Partial Public Class Совместная_работа_ZENTATIX
                                     Else
                                         ' The item already suits this wire, so it keeps its name
                                         ' and takes this wire's share.
-                                        If oooo = "" Then
-                                            oooo = oooo + speclist(i * 3 + 1) + "*" + CStr(CInt(speclist(i * 3 + 2)) / prov1.Length) + "*" + "шт."
+                                        If analogi_spec = "" Then
+                                            analogi_spec = analogi_spec + speclist(i * 3 + 1) + "*" + CStr(CInt(speclist(i * 3 + 2)) / prov1.Length) + "*" + "шт."
                                         Else
-                                            oooo = oooo + "*" + speclist(i * 3 + 1) + "*" + CStr(CInt(speclist(i * 3 + 2)) / prov1.Length) + "*" + "шт."
+                                            analogi_spec = analogi_spec + "*" + speclist(i * 3 + 1) + "*" + CStr(CInt(speclist(i * 3 + 2)) / prov1.Length) + "*" + "шт."
                                         End If
                                     End If
                                 End If
@@ -457,18 +457,18 @@ Partial Public Class Совместная_работа_ZENTATIX
                                                     ' taken once, from the first analog that fits it.
                                                     If sech <> "" Then
                                                         If prov105 = sech And (qq1 And 1) = 0 Then
-                                                            If oooo = "" Then
-                                                                oooo = oooo + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "3" + "*" + "шт."
+                                                            If analogi_spec = "" Then
+                                                                analogi_spec = analogi_spec + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "3" + "*" + "шт."
                                                             Else
-                                                                oooo = oooo + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "3" + "*" + "шт."
+                                                                analogi_spec = analogi_spec + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "3" + "*" + "шт."
                                                             End If
                                                             qq1 = qq1 + 1
                                                         End If
                                                         If prov104.Replace(".", ",") = sech.Replace(".", ",") And (qq1 And 2) = 0 Then
-                                                            If oooo = "" Then
-                                                                oooo = oooo + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "1" + "*" + "шт."
+                                                            If analogi_spec = "" Then
+                                                                analogi_spec = analogi_spec + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "1" + "*" + "шт."
                                                             Else
-                                                                oooo = oooo + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "1" + "*" + "шт."
+                                                                analogi_spec = analogi_spec + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "1" + "*" + "шт."
                                                             End If
                                                             qq1 = qq1 + 2
                                                         End If
@@ -484,18 +484,18 @@ Partial Public Class Совместная_работа_ZENTATIX
                                                             ' line is in place. Hits are not cleared between
                                                             ' analogs here.
                                                             If CDbl(prov105) >= CDbl(mag(0)) And CDbl(prov105) <= CDbl(mag(1)) And CDbl(otot5) >= CDbl(otvD(0)) And CDbl(otot5) <= CDbl(otvD(1)) And qq1 = 0 Then
-                                                                If oooo = "" Then
-                                                                    oooo = oooo + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "3" + "*" + "шт."
+                                                                If analogi_spec = "" Then
+                                                                    analogi_spec = analogi_spec + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "3" + "*" + "шт."
                                                                 Else
-                                                                    oooo = oooo + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "3" + "*" + "шт."
+                                                                    analogi_spec = analogi_spec + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "3" + "*" + "шт."
                                                                 End If
                                                                 qq1 = qq1 + 1
                                                             End If
                                                             If CDbl(prov104) >= CDbl(mag(0)) And CDbl(prov104) <= CDbl(mag(1)) And CDbl(otot4) >= CDbl(otvD(0)) And CDbl(otot4) <= CDbl(otvD(1)) And qq1 = 1 Then
-                                                                If oooo = "" Then
-                                                                    oooo = oooo + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "1" + "*" + "шт."
+                                                                If analogi_spec = "" Then
+                                                                    analogi_spec = analogi_spec + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "1" + "*" + "шт."
                                                                 Else
-                                                                    oooo = oooo + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "1" + "*" + "шт."
+                                                                    analogi_spec = analogi_spec + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "1" + "*" + "шт."
                                                                 End If
                                                                 qq1 = qq1 + 1
                                                             End If
@@ -508,10 +508,10 @@ Partial Public Class Совместная_работа_ZENTATIX
                                             Next
                                         Next
                                     Catch ex As Exception
-                                        If oooo = "" Then
-                                            oooo = oooo + speclist(i * 3 + 1) + "*" + CStr(CInt(speclist(i * 3 + 2)) / prov1.Length) + "*" + "шт."
+                                        If analogi_spec = "" Then
+                                            analogi_spec = analogi_spec + speclist(i * 3 + 1) + "*" + CStr(CInt(speclist(i * 3 + 2)) / prov1.Length) + "*" + "шт."
                                         Else
-                                            oooo = oooo + "*" + speclist(i * 3 + 1) + "*" + CStr(CInt(speclist(i * 3 + 2)) / prov1.Length) + "*" + "шт."
+                                            analogi_spec = analogi_spec + "*" + speclist(i * 3 + 1) + "*" + CStr(CInt(speclist(i * 3 + 2)) / prov1.Length) + "*" + "шт."
                                         End If
                                     End Try
                                 Else
@@ -528,10 +528,10 @@ Partial Public Class Совместная_работа_ZENTATIX
                                                         If Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) = analogs(zn) Then
                                                             If Database1DataSet1.Каталог.Rows(j).Item(16).ToString.Contains(pr1) And Database1DataSet1.Каталог.Rows(j).Item(17).ToString.Contains(otv1) Then
 
-                                                                If oooo = "" Then
-                                                                    oooo = oooo + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + CStr(CInt(speclist(i * 3 + 2)) / prov1.Length) + "*" + "шт."
+                                                                If analogi_spec = "" Then
+                                                                    analogi_spec = analogi_spec + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + CStr(CInt(speclist(i * 3 + 2)) / prov1.Length) + "*" + "шт."
                                                                 Else
-                                                                    oooo = oooo + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + CStr(CInt(speclist(i * 3 + 2)) / prov1.Length) + "*" + "шт."
+                                                                    analogi_spec = analogi_spec + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + CStr(CInt(speclist(i * 3 + 2)) / prov1.Length) + "*" + "шт."
                                                                 End If
                                                                 zn = analogs.Length - 1
                                                             End If
@@ -546,10 +546,10 @@ Partial Public Class Совместная_работа_ZENTATIX
                                     Else
                                         ' The item already lists both wires, so it keeps its name
                                         ' with its share.
-                                        If oooo = "" Then
-                                            oooo = oooo + speclist(i * 3 + 1) + "*" + CStr(CInt(speclist(i * 3 + 2)) / prov1.Length) + "*" + "шт."
+                                        If analogi_spec = "" Then
+                                            analogi_spec = analogi_spec + speclist(i * 3 + 1) + "*" + CStr(CInt(speclist(i * 3 + 2)) / prov1.Length) + "*" + "шт."
                                         Else
-                                            oooo = oooo + "*" + speclist(i * 3 + 1) + "*" + CStr(CInt(speclist(i * 3 + 2)) / prov1.Length) + "*" + "шт."
+                                            analogi_spec = analogi_spec + "*" + speclist(i * 3 + 1) + "*" + CStr(CInt(speclist(i * 3 + 2)) / prov1.Length) + "*" + "шт."
                                         End If
                                     End If
                                 End If
@@ -572,10 +572,10 @@ Partial Public Class Совместная_работа_ZENTATIX
                                                     If Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) = analogs(zn) Then
                                                         If Database1DataSet1.Каталог.Rows(j).Item(17).ToString.Contains(pr1) Then
 
-                                                            If oooo = "" Then
-                                                                oooo = oooo + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + CStr(CInt(speclist(i * 3 + 2)) / prov1.Length) + "*" + "шт."
+                                                            If analogi_spec = "" Then
+                                                                analogi_spec = analogi_spec + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + CStr(CInt(speclist(i * 3 + 2)) / prov1.Length) + "*" + "шт."
                                                             Else
-                                                                oooo = oooo + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + CStr(CInt(speclist(i * 3 + 2)) / prov1.Length) + "*" + "шт."
+                                                                analogi_spec = analogi_spec + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + CStr(CInt(speclist(i * 3 + 2)) / prov1.Length) + "*" + "шт."
                                                             End If
                                                             zn = analogs.Length - 1
                                                         End If
@@ -588,60 +588,60 @@ Partial Public Class Совместная_работа_ZENTATIX
                                         End Try
                                     End If
                                 Else
-                                    If oooo = "" Then
-                                        oooo = oooo + speclist(i * 3 + 1) + "*" + CStr(CInt(speclist(i * 3 + 2)) / prov1.Length) + "*" + "шт."
+                                    If analogi_spec = "" Then
+                                        analogi_spec = analogi_spec + speclist(i * 3 + 1) + "*" + CStr(CInt(speclist(i * 3 + 2)) / prov1.Length) + "*" + "шт."
                                     Else
-                                        oooo = oooo + "*" + speclist(i * 3 + 1) + "*" + CStr(CInt(speclist(i * 3 + 2)) / prov1.Length) + "*" + "шт."
+                                        analogi_spec = analogi_spec + "*" + speclist(i * 3 + 1) + "*" + CStr(CInt(speclist(i * 3 + 2)) / prov1.Length) + "*" + "шт."
                                     End If
 
                                 End If
                             Next
                         End If
-                        If oooo <> "" Then
+                        If analogi_spec <> "" Then
                             Try
                                 ' Merges lines with the same name; "A*3*шт.*A*1*шт.*B*2*шт."
                                 ' becomes "A*4*шт.*B*2*шт.".
-                                Dim specList333() As String = oooo.Split("*")
-                                For t = 0 To specList333.Length / 3 - 1
-                                    For queue = 0 To specList333.Length / 3 - 1
+                                Dim analogi_spec_mas() As String = analogi_spec.Split("*")
+                                For t = 0 To analogi_spec_mas.Length / 3 - 1
+                                    For queue = 0 To analogi_spec_mas.Length / 3 - 1
                                         If t <> queue Then
                                             ' "-0" marks a triple already folded into an earlier
                                             ' one. Such a triple is skipped as a partner and
-                                            ' dropped when oooo is rebuilt.
-                                            If specList333(t * 3) = specList333(queue * 3) And specList333(queue * 3) <> "-0" Then
-                                                If specList333(t * 3 + 2) = "шт." Then
+                                            ' dropped when analogi_spec is rebuilt.
+                                            If analogi_spec_mas(t * 3) = analogi_spec_mas(queue * 3) And analogi_spec_mas(queue * 3) <> "-0" Then
+                                                If analogi_spec_mas(t * 3 + 2) = "шт." Then
                                                     ' Every line built above uses шт.; its shares are
                                                     ' added as they are, without rounding. Other units
                                                     ' would be summed as numbers with two decimals.
-                                                    specList333(t * 3 + 1) = CDbl(specList333(t * 3 + 1)) + CDbl(specList333(queue * 3 + 1))
+                                                    analogi_spec_mas(t * 3 + 1) = CDbl(analogi_spec_mas(t * 3 + 1)) + CDbl(analogi_spec_mas(queue * 3 + 1))
                                                 Else
-                                                    specList333(t * 3 + 1) = Format(CDbl(specList333(t * 3 + 1)) + CDbl(specList333(queue * 3 + 1)), "0.00")
+                                                    analogi_spec_mas(t * 3 + 1) = Format(CDbl(analogi_spec_mas(t * 3 + 1)) + CDbl(analogi_spec_mas(queue * 3 + 1)), "0.00")
 
                                                 End If
-                                                specList333(queue * 3) = "-0"
-                                                specList333(queue * 3 + 1) = "-0"
-                                                specList333(queue * 3 + 2) = "-0"
+                                                analogi_spec_mas(queue * 3) = "-0"
+                                                analogi_spec_mas(queue * 3 + 1) = "-0"
+                                                analogi_spec_mas(queue * 3 + 2) = "-0"
                                             End If
                                         End If
 
                                     Next
                                 Next
-                                oooo = ""
-                                For w = 0 To specList333.Length - 1
-                                    If specList333(w) <> "-0" Then
+                                analogi_spec = ""
+                                For w = 0 To analogi_spec_mas.Length - 1
+                                    If analogi_spec_mas(w) <> "-0" Then
 
-                                        oooo = oooo + specList333(w) + "*"
+                                        analogi_spec = analogi_spec + analogi_spec_mas(w) + "*"
                                     End If
                                 Next
-                                If oooo.EndsWith("*") Then oooo = oooo.Remove(oooo.Length - 1, 1)
+                                If analogi_spec.EndsWith("*") Then analogi_spec = analogi_spec.Remove(analogi_spec.Length - 1, 1)
                             Catch ex As Exception
 
                             End Try
                             ' The expanded list replaces the name in place. Quantity and unit
                             ' become "&" and are dropped in the rebuild, so "X*4*шт." turns into
-                            ' something like "A*3*шт.*B*1*шт." within specif. When oooo is empty
+                            ' something like "A*3*шт.*B*1*шт." within specif. When analogi_spec is empty
                             ' this is skipped and the triple stays, including any pole rename.
-                            speclist(i * 3 + 1) = oooo
+                            speclist(i * 3 + 1) = analogi_spec
                             speclist(i * 3 + 2) = "&"
                             speclist(i * 3 + 3) = "&"
                         End If

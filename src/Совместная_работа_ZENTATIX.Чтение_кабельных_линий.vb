@@ -714,11 +714,11 @@ Partial Public Class Совместная_работа_ZENTATIX
                                         strr3 = ""
                                     End If
                                     ' Attribute 20 must contain a '^' before its '#'. Otherwise
-                                    ' wren(1) throws, and the rest of this joint's row, including
+                                    ' chasti(1) throws, and the rest of this joint's row, including
                                     ' pipe matching, is skipped.
-                                    Dim wren() As String = strr3.Split("^")
-                                    strr3 = wren(0)
-                                    strr4 = wren(1)
+                                    Dim chasti() As String = strr3.Split("^")
+                                    strr3 = chasti(0)
+                                    strr4 = chasti(1)
 
                                     DataGridView2.Item(18, DataGridView2.RowCount - 1).Value = strr2
                                     DataGridView2.Item(24, DataGridView2.RowCount - 1).Tag = strr3
