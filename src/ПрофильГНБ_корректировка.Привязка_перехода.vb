@@ -31,7 +31,7 @@ Partial Public Class ПрофильГНБ_корректировка
             ID = "Вы уверены, что хотите ПРИВЯЗАТЬ закрытый переход для определения отметок земли???"
             Style = MsgBoxStyle.YesNoCancel
             Title = "Сообщение"
-            ST = MsgBox(ID, Style + 32 + TopMostMsg, Title)
+            ST = MsgBox(ID, Style + MsgBoxStyle.Question + TopMostMsg, Title)
             ' Only Yes continues. Every other answer returns to the form unchanged.
             If ST = MsgBoxResult.No Or ST = MsgBoxResult.Cancel Or ST = MsgBoxResult.Abort Or ST = MsgBoxResult.Ignore Then GoTo m7
             ' Cleared before picking, so any failure below leaves no handle and keeps Button3
