@@ -148,7 +148,7 @@ Partial Class Чужая_трасса
             MyButt = vbYesNoCancel
             MyTitle = "Сообщение"
             ' 32 adds the question icon. Any answer other than Yes ends the command.
-            response = MsgBox(Mystr1, MyButt + 32 + TopMostMsg, MyTitle)
+            response = MsgBox(Mystr1, MyButt + MsgBoxStyle.Question + TopMostMsg, MyTitle)
             If response = vbNo Or response = vbCancel Or response = vbAbort Or response = vbIgnore Then Exit Sub
 
             ' The span length limit must be off, which is index 0.
@@ -201,7 +201,7 @@ Partial Class Чужая_трасса
                 If Form1.DataGridView2.Item(0, p).Value = "" Then
 
                     Mystr1 = "Отсутствует марка кабеля, продолжить???"
-                    response = MsgBox(Mystr1, MyButt + 32 + TopMostMsg, MyTitle)
+                    response = MsgBox(Mystr1, MyButt + MsgBoxStyle.Question + TopMostMsg, MyTitle)
                     If response = vbYes Then
                     Else
                         Exit Sub
@@ -261,7 +261,7 @@ Partial Class Чужая_трасса
                 ' Asked once for all unmatched rows together.
                 If VRMAR = 1 Then
                     Mystr1 = "В таблице есть марки опор, не соответствующие проекту, продолжить???"
-                    response = MsgBox(Mystr1, MyButt + 32 + TopMostMsg, MyTitle)
+                    response = MsgBox(Mystr1, MyButt + MsgBoxStyle.Question + TopMostMsg, MyTitle)
                     If response = vbYes Then
                     Else
                         Exit Sub
