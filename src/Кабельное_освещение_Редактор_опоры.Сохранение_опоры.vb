@@ -426,14 +426,14 @@ Partial Class Кабельное_освещение_Редактор_опоры
 
                                         End If
 
-                                        Dim asd As String = Auto1.Handle
-                                        Кабельное_освещение.DataGridView100.Item(1, tr1).Value = asd
+                                        Dim blockHandle As String = Auto1.Handle
+                                        Кабельное_освещение.DataGridView100.Item(1, tr1).Value = blockHandle
 
 
                                         ' Previous and next sections come from the old block's XML
                                         ' so the links survive the replacement.
-                                        Dim tyti As String = Props.ElementAt(4).Attribute("Value").Value
-                                        Dim tyt As String = Props.ElementAt(5).Attribute("Value").Value
+                                        Dim previousSection As String = Props.ElementAt(4).Attribute("Value").Value
+                                        Dim nextSection As String = Props.ElementAt(5).Attribute("Value").Value
 
 
                                         Try
@@ -451,20 +451,20 @@ Partial Class Кабельное_освещение_Редактор_опоры
                                                     New With {.Name = "Номер опоры", .Value = DataGridView3.Item(1, i).Value, .MUnit = ""},
                                                     New With {.Name = "Марка опоры", .Value = DataGridView3.Item(2, i).Value, .MUnit = ""},
                                                     New With {.Name = "Пособие", .Value = DataGridView3.Item(2, i).ToolTipText, .MUnit = ""},
-                                                    New With {.Name = "Предыдущий участок", .Value = tyti, .MUnit = ""},
-                                                    New With {.Name = "Следующий участок", .Value = tyt, .MUnit = ""},
+                                                    New With {.Name = "Предыдущий участок", .Value = previousSection, .MUnit = ""},
+                                                    New With {.Name = "Следующий участок", .Value = nextSection, .MUnit = ""},
                                                     New With {.Name = "Спецификация", .Value = Dval, .MUnit = ""},
                                                     New With {.Name = "Электрика №1", .Value = provod, .MUnit = ""},
                                                     New With {.Name = "Электрика №2", .Value = "", .MUnit = ""},
                                                     New With {.Name = "Настройки блока", .Value = tuc, .MUnit = ""},
                                                     New With {.Name = "Дополнительное оборудование", .Value = Dop, .MUnit = ""}}}
 
-                                            Dim StrXXX As String = Кабельное_освещение.GetXmlStringToObject(DescrOp)
+                                            Dim descrXml As String = Кабельное_освещение.GetXmlStringToObject(DescrOp)
 
                                             Try
                                                 Dim extdict6 = Auto1.GetExtensionDictionary()
                                                 Dim xrecord6 = extdict6.AddXRecord("{90CE424B-0E50-454d-80D1-103A3D746B08}")
-                                                xrecord6.SetXRecordData(New Short() {1}, New Object() {StrXXX})
+                                                xrecord6.SetXRecordData(New Short() {1}, New Object() {descrXml})
                                             Catch ex As Exception
 
                                             End Try
