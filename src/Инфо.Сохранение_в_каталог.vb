@@ -405,12 +405,12 @@ Partial Public Class Инфо
                             ' rows are dropped.
                             Try
                                 Dim REQNUM As String = ""
-                                Dim ccc As Integer = 0
+                                Dim firstRowAdded As Integer = 0
                                 For jk As Integer = 0 To DataGridView3.Rows.Count - 1
                                     If DataGridView3.Rows(jk).Cells(0).Value <> "" And DataGridView3.Rows(jk).Cells(1).Value <> "" And DataGridView3.Rows(jk).Cells(2).Value <> "" Then
-                                        If ccc = 0 Then
+                                        If firstRowAdded = 0 Then
                                             REQNUM = DataGridView3.Rows(jk).Cells(0).Value + "*" + DataGridView3.Rows(jk).Cells(1).Value + "*" + DataGridView3.Rows(jk).Cells(2).Value
-                                            ccc = 1
+                                            firstRowAdded = 1
                                         Else
                                             REQNUM = REQNUM + "^" + DataGridView3.Rows(jk).Cells(0).Value + "*" + DataGridView3.Rows(jk).Cells(1).Value + "*" + DataGridView3.Rows(jk).Cells(2).Value
                                         End If
@@ -841,12 +841,12 @@ Partial Public Class Инфо
                             Form1.Database1DataSet1.Каталог.Rows(i)(20) = ""
                             Try
                                 Dim REQNUM1 As String = ""
-                                Dim ccc As Integer = 0
+                                Dim firstRowAdded As Integer = 0
                                 For jk As Integer = 0 To DataGridView3.Rows.Count - 1
                                     If DataGridView3.Rows(jk).Cells(0).Value <> "" And DataGridView3.Rows(jk).Cells(1).Value <> "" And DataGridView3.Rows(jk).Cells(2).Value <> "" Then
-                                        If ccc = 0 Then
+                                        If firstRowAdded = 0 Then
                                             REQNUM1 = DataGridView3.Rows(jk).Cells(0).Value + "*" + DataGridView3.Rows(jk).Cells(1).Value + "*" + DataGridView3.Rows(jk).Cells(2).Value
-                                            ccc = 1
+                                            firstRowAdded = 1
                                         Else
                                             REQNUM1 = REQNUM1 + "^" + DataGridView3.Rows(jk).Cells(0).Value + "*" + DataGridView3.Rows(jk).Cells(1).Value + "*" + DataGridView3.Rows(jk).Cells(2).Value
                                         End If
