@@ -304,8 +304,8 @@ Partial Public Class Первоначальная_настройки
                                     Try
                                         ' Example: "5^7" with no matching project wire becomes
                                         ' "5^7^0". An empty value becomes "^0".
-                                        Dim UUU As String = Первоначальная_База.DataGridView5(DISTANCE, M).Value + "^" + NOMERSROKI
-                                        Первоначальная_База.DataGridView5(DISTANCE, M).Value = UUU
+                                        Dim mergedValue As String = Первоначальная_База.DataGridView5(DISTANCE, M).Value + "^" + NOMERSROKI
+                                        Первоначальная_База.DataGridView5(DISTANCE, M).Value = mergedValue
                                         ' (none)
                                         A = 1
                                     Catch ex As Exception
