@@ -237,12 +237,12 @@ Partial Class Чужая_трасса
                     If Mystr1 <> "" Then
 
 
-                        Dim VRRV As Integer = 0
+                        Dim typeFound As Integer = 0
                         ' The search stops at the first empty name, so types listed after a gap
                         ' are never matched.
                         For r = 0 To 200
                             If Form1.MassivOpor(r, 0) = Mystr1 Then
-                                VRRV = 1
+                                typeFound = 1
                                 DataGridView1.Item(1, i).Tag = Mystr1
                                 DataGridView1.Item(0, i).Tag = Form1.MassivOpor(r, 5)
                                 Exit For
@@ -252,7 +252,7 @@ Partial Class Чужая_трасса
                             End If
                         Next
 
-                        If VRRV = 0 Then
+                        If typeFound = 0 Then
                             VRMAR = 1
                         End If
 
