@@ -111,8 +111,8 @@ Partial Public Class Механика_Редактор_опоры
             ' four. The DataGridView51 list follows after "^". For example, two rows give
             ' "a*b*c*1*d*e*f*2^...". N stays empty when no DataGridView81 row matches.
             Try
-                Dim ugt As String = ""
-                Dim slt1 As String = ""
+                Dim list50 As String = ""
+                Dim list51 As String = ""
                 For I As Integer = 0 To DataGridView50.RowCount - 1
                     Dim n As String = ""
                     For II As Integer = 0 To Механика.DataGridView81.RowCount - 1
@@ -122,9 +122,9 @@ Partial Public Class Механика_Редактор_опоры
                         End If
                     Next
                     If I = 0 Then
-                        ugt = DataGridView50(0, I).Value + "*" + DataGridView50(1, I).Value + "*" + DataGridView50(2, I).Value + "*" + n
+                        list50 = DataGridView50(0, I).Value + "*" + DataGridView50(1, I).Value + "*" + DataGridView50(2, I).Value + "*" + n
                     Else
-                        ugt = ugt + "*" + DataGridView50(0, I).Value + "*" + DataGridView50(1, I).Value + "*" + DataGridView50(2, I).Value + "*" + n
+                        list50 = list50 + "*" + DataGridView50(0, I).Value + "*" + DataGridView50(1, I).Value + "*" + DataGridView50(2, I).Value + "*" + n
                     End If
                 Next
                 ' DataGridView51 rows use columns 1 to 3, because column 0 holds the wire brand.
@@ -137,12 +137,12 @@ Partial Public Class Механика_Редактор_опоры
                         End If
                     Next
                     If I1 = 0 Then
-                        slt1 = DataGridView51(1, I1).Value + "*" + DataGridView51(2, I1).Value + "*" + DataGridView51(3, I1).Value + "*" + n
+                        list51 = DataGridView51(1, I1).Value + "*" + DataGridView51(2, I1).Value + "*" + DataGridView51(3, I1).Value + "*" + n
                     Else
-                        slt1 = slt1 + "*" + DataGridView51(1, I1).Value + "*" + DataGridView51(2, I1).Value + "*" + DataGridView51(3, I1).Value + "*" + n
+                        list51 = list51 + "*" + DataGridView51(1, I1).Value + "*" + DataGridView51(2, I1).Value + "*" + DataGridView51(3, I1).Value + "*" + n
                     End If
                 Next
-                Механика.DataGridView1P.Item(Механика.stolbec, 5).Tag = ugt + "^" + slt1
+                Механика.DataGridView1P.Item(Механика.stolbec, 5).Tag = list50 + "^" + list51
                 ' "-//-" means no wires on the support. "ДА" means every DataGridView81 wire is
                 ' placed. "ДА/НЕТ" means at least one is missing.
                 If DataGridView50.RowCount = 0 And DataGridView51.RowCount = 0 Then
