@@ -55,9 +55,9 @@ Partial Public Class ПрофильГНБ_корректировка
                 ' Each CAD returns the entity and the pick point through differently typed
                 ' arguments. A cancelled pick throws and ends in the catch below.
                 If Кабель_основная.progIDstr = "AutoCAD.Application" Then
-                    Dim gtr As Object = Nothing
-                    Activdoc0.Utility.GetEntity(ent, gtr, "Выберите закрытый переход или полилинию!")
-                    ptStart = gtr
+                    Dim pickPoint As Object = Nothing
+                    Activdoc0.Utility.GetEntity(ent, pickPoint, "Выберите закрытый переход или полилинию!")
+                    ptStart = pickPoint
                 End If
                 If Кабель_основная.progIDstr = "NanoCAD.Application" Then
                     Try

@@ -24,9 +24,9 @@ Partial Public Class ПрофильГНБ_корректировка
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         Try
             'Запуск CADAPP
-            Dim aaa As Integer = 0
-            Кабель_основная.FunCAD(aaa, AcadApp, Activdoc0)
-            If aaa = 1 Then
+            Dim cadFailed As Integer = 0
+            Кабель_основная.FunCAD(cadFailed, AcadApp, Activdoc0)
+            If cadFailed = 1 Then
                 Exit Try
             End If
 
