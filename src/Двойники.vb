@@ -424,7 +424,7 @@ Module Двойники
                 ' column 1 through it.
                 Nomerspec = e.RowIndex
                 Try
-                    Dim Cotait As String
+                    Dim Sostav As String
                     ' Without a laying variant the side panel is collapsed, and nothing in the
                     ' material grid is rebuilt.
                     If DataGridView10K(2, e.RowIndex).Value = "" Or DataGridView10K(2, e.RowIndex).Value = Nothing Then
@@ -439,7 +439,7 @@ Module Двойники
                         End Try
                         Exit Sub
                     End If
-                    Cotait = DataGridView10K(5, e.RowIndex).Value
+                    Sostav = DataGridView10K(5, e.RowIndex).Value
 
                     REM!!! СОСТАВ каждой ячейки
                     If (DataGridView10K(1, Nomerspec).Value = "Закрытый переход") Then
@@ -457,7 +457,7 @@ Module Двойники
                             ' Column 5 of the route row holds the composition. Records are
                             ' separated by "^" and fields by "*". An empty string still gives one
                             ' record with one field, which throws on mm(1).
-                            Dim ar() As String = Cotait.Split(New Char() {"^"c})
+                            Dim ar() As String = Sostav.Split(New Char() {"^"c})
                             Dim painu As String
 
                             For Each painu In ar
@@ -559,7 +559,7 @@ Module Двойники
                         DataGridView30.Columns(3).Visible = True
                         DataGridView30.Columns(6).Visible = True
                         DataGridView30.RowCount = 0
-                        Dim ar() As String = Cotait.Split(New Char() {"^"c})
+                        Dim ar() As String = Sostav.Split(New Char() {"^"c})
                         Dim painu As String
 
                         For Each painu In ar
