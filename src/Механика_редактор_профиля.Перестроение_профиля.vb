@@ -698,14 +698,14 @@ Partial Public Class Механика_редактор_профиля
                                                 ' and later rows only lower it, so it ends at the
                                                 ' lowest attachment.
                                                 If I33 = 0 Then
-                                                    dbxProps(3).value = CDbl(FF / MASHv)
-                                                    dbxProps2(3).value = CDbl(FF2 / MASHv)
+                                                    dbxProps(3).value = FF / MASHv
+                                                    dbxProps2(3).value = FF2 / MASHv
                                                 Else
                                                     If dbxProps(3).value > FF / MASHv Then
-                                                        dbxProps(3).value = CDbl(FF / MASHv)
+                                                        dbxProps(3).value = FF / MASHv
                                                     End If
                                                     If dbxProps2(3).value > FF2 / MASHv Then
-                                                        dbxProps2(3).value = CDbl(FF2 / MASHv)
+                                                        dbxProps2(3).value = FF2 / MASHv
                                                     End If
 
                                                 End If
