@@ -470,7 +470,7 @@ Partial Public Class ПрофильГНБ_корректировка
                                         ' Ratio of the vertical change to the horizontal change.
                                         ' Example: 1:100 to 1:200 vertically and unchanged
                                         ' horizontally gives 2 / 1 = 2.
-                                        TTT(II, 2) = CDbl(mashtabZanyaZ / mashtabZanya)
+                                        TTT(II, 2) = mashtabZanyaZ / mashtabZanya
                                         obj5 = Mdl_Space_0.Item(K)
                                         TTT(II, 3) = obj5.Layer
                                         II = II + 1
@@ -547,7 +547,7 @@ Dimens:
                                                     '--------------------------------
                                                     TTT(II, 0) = L_C
                                                     TTT(II, 1) = L_CN
-                                                    TTT(II, 2) = CDbl(mashtabZanyaZ / mashtabZanya)
+                                                    TTT(II, 2) = mashtabZanyaZ / mashtabZanya
                                                     TTT(II, 3) = "Профиль_Коммуникации"
 
                                                     II = II + 1
@@ -572,7 +572,7 @@ Dimens:
                                                     '--------------------------------
                                                     TTT(II, 0) = L_C
                                                     TTT(II, 1) = L_CN
-                                                    TTT(II, 2) = CDbl(mashtabZanyaZ / mashtabZanya)
+                                                    TTT(II, 2) = mashtabZanyaZ / mashtabZanya
                                                     TTT(II, 3) = "Профиль_Коммуникации"
                                                     II = II + 1
                                                 Catch ex As Exception
@@ -591,7 +591,7 @@ Dimens:
                                                     '--------------------------------
                                                     TTT(II, 0) = L_C
                                                     TTT(II, 1) = L_CN
-                                                    TTT(II, 2) = CDbl(mashtabZanyaZ / mashtabZanya)
+                                                    TTT(II, 2) = mashtabZanyaZ / mashtabZanya
                                                     TTT(II, 3) = "Профиль_Коммуникации"
 
                                                     II = II + 1
