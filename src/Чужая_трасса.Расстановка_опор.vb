@@ -585,7 +585,7 @@ Partial Class Чужая_трасса
                     PTConec(2) = 0.0#
                     ' The last pole always gets VIDOP2 = 5.
                     Form1.VIDOP1 = CInt(MasTN(i))
-                    Form1.VIDOP2 = CInt(5)
+                    Form1.VIDOP2 = 5
 
                 Else
 
