@@ -51,9 +51,9 @@ Partial Public Class Механика
     ' Anchored section from support column xx to yy: ruling span into row 9 of its spans, and per regime
     ' (ComboBox50P order) σ and γ of each wire into rows 19+2m / 20+2m of its supports ("^" by wire).
     ' The allowed stress holds at ice or, when that overstresses the wire at the minimum temperature, there;
-    ' xxx = 1 when a stress still exceeds it.
-    Sub RASCHETPROVOD1(xx As Integer, yy As Integer, ByRef xxx As Integer)
-        xxx = 0
+    ' overstressed = 1 when a stress still exceeds it.
+    Sub RASCHETPROVOD1(xx As Integer, yy As Integer, ByRef overstressed As Integer)
+        overstressed = 0
         Dim Lr As Double = PRIVPROLET(DataGridView2P, xx, yy)
         Dim t() As Double = {TextBox34.Text, TextBox1.Text, TextBox2.Text, 15, 70, TextBox3.Text}
         Dim r(11) As String
@@ -65,7 +65,7 @@ Partial Public Class Механика
             For m As Integer = 0 To 5
                 Dim g As Double = If(m = 0, g7, g1)
                 Dim s As Double = SOST(sd, g0, t0, g, t(m), E, a, Lr)
-                If s > sd * 1.0001 Then xxx = 1
+                If s > sd * 1.0001 Then overstressed = 1
                 r(2 * m) &= If(k = 0, "", "^") & Format(s, "0.000") : r(2 * m + 1) &= If(k = 0, "", "^") & Format(g, "0.000000")
             Next
         Next

@@ -99,7 +99,7 @@ Partial Public Class Механика_редактор_профиля
 
             Dim xx As Integer = 0
             Dim yy As Integer = 0
-            Dim xxx As Integer = 0
+            Dim overstressed As Integer = 0
             ' Maps the combo index to a support column. Example: index 3 → column 7.
             Dim zz As Integer = ToolStripComboBox1.SelectedIndex * 2 + 1
             Dim ll1 As String = ""
@@ -549,10 +549,10 @@ Partial Public Class Механика_редактор_профиля
                 Catch ex As Exception
 
                 End Try
-                Механика.RASCHETPROVOD1(xx, yy, xxx) ' корректировка линий
-                ' The call must set xxx. Stopping here happens before any old wire polyline is
+                Механика.RASCHETPROVOD1(xx, yy, overstressed) ' корректировка линий
+                ' The call must set overstressed. Stopping here happens before any old wire polyline is
                 ' deleted, though labels have already been moved.
-                If xxx = 1 Then
+                If overstressed = 1 Then
                     MsgBox("Напряжение в проводе превышает допустимое!!!", vbSystemModal + vbCritical, "Сообщение")
                     Exit Sub
                 End If
