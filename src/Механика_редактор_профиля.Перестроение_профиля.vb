@@ -522,9 +522,9 @@ Partial Public Class Механика_редактор_профиля
                         Dim mi0() As String = Механика.MASPROVODP(i5).Split("^")
                         ' ll1 holds one "*"-separated entry per row of DataGridView8P. Rows beyond
                         ' the entry count get "".
-                        Dim ztest As String() = (ll1).Split("*")
-                        If ztest.Length > i5 Then
-                            mi0(16) = ztest(i5)
+                        Dim entries As String() = (ll1).Split("*")
+                        If entries.Length > i5 Then
+                            mi0(16) = entries(i5)
                         Else
                             mi0(16) = ""
                         End If
@@ -536,15 +536,15 @@ Partial Public Class Механика_редактор_профиля
                             Механика.MOZHNO = 0
                         End If
                         ' Rebuilds the record joined by "^" with field 16 replaced.
-                        Dim aaa As String = 0
+                        Dim record As String = 0
                         For i777 As Integer = 0 To mi0.Length - 1
                             If i777 = 0 Then
-                                aaa = mi0(i777)
+                                record = mi0(i777)
                             Else
-                                aaa = aaa & "^" & mi0(i777)
+                                record = record & "^" & mi0(i777)
                             End If
                         Next
-                        Механика.MASPROVODP(i5) = aaa
+                        Механика.MASPROVODP(i5) = record
                     Next
                 Catch ex As Exception
 
