@@ -116,15 +116,15 @@ Public Class Кабельное_освещение_Выровнять
                 GoTo KONEC
             End If
 
-            Dim qq As Integer = 0
+            Dim lastLampTag As Integer = 0
             Dim ww As Integer = 0
             Dim a, b As Integer
             a = Me.ComboBox1.SelectedIndex
             b = Me.ComboBox2.SelectedIndex
 
-            ' qq carries the last-lamp tag of the start row onto the first row inserted in place
+            ' lastLampTag carries the last-lamp tag of the start row onto the first row inserted in place
             ' of it.
-            If Кабельное_освещение.DataGridView2.Item(0, a).Tag = 1 Then qq = 1
+            If Кабельное_освещение.DataGridView2.Item(0, a).Tag = 1 Then lastLampTag = 1
             '================================================================================================
             '+++ ВСТАВКА
             '================================================================================================
@@ -615,7 +615,7 @@ Public Class Кабельное_освещение_Выровнять
 Povtor1:
                 elemSchet = 0
                 Try
-                    Dim rrr As Double = 0 'Остаток последнего участка - лишние
+                    Dim remainder As Double = 0 'Остаток последнего участка - лишние
                     Dim Coordinate1(2) As Double
                     ' Declared outside the loop so that after it Coordinate2 still holds the end
                     ' of segment Q2, which is the end point appended below.
@@ -635,11 +635,11 @@ Povtor1:
                             Dim CoordinateEND(2) As Double 'координаты конца предыдущего элемента
                             CoordinateEND(0) = elem(elemSchet - 1, 0) 'координаты точки КОНЦА (начальной)
                             CoordinateEND(1) = elem(elemSchet - 1, 1) 'координаты точки КОНЦА (начальной)
-                            ' rrr holds the distance still owed from the last placed point. A
+                            ' remainder holds the distance still owed from the last placed point. A
                             ' non-zero value means the next point must be found as the circle of
                             ' radius R_ras around that point crossing this segment, not by
                             ' stepping from the segment start.
-                            If rrr <> 0 Then
+                            If remainder <> 0 Then
                                 Dim FlazNomYchastok As Integer = 0
                                 Try
                                     Dim x1, y1, x2, y2, x3, y3 As Double
@@ -678,14 +678,14 @@ Povtor1:
                                 If FlazNomYchastok = 1 Then
                                     Coordinate1(0) = elem(elemSchet - 1, 0)
                                     Coordinate1(1) = elem(elemSchet - 1, 1)
-                                    rrr = 0
+                                    remainder = 0
                                     L = Math.Sqrt((Coordinate2(0) - Coordinate1(0)) * (Coordinate2(0) - Coordinate1(0)) + (Coordinate2(1) - Coordinate1(1)) * (Coordinate2(1) - Coordinate1(1)))
-                                    rrr = L
-                                    Do While rrr > CDbl(R_ras) - 0.001
+                                    remainder = L
+                                    Do While remainder > CDbl(R_ras) - 0.001
 
-                                        rrr = rrr - R_ras
-                                        elem(elemSchet, 0) = Coordinate1(0) + (Coordinate2(0) - Coordinate1(0)) * (L - rrr) / L
-                                        elem(elemSchet, 1) = Coordinate1(1) + (Coordinate2(1) - Coordinate1(1)) * (L - rrr) / L
+                                        remainder = remainder - R_ras
+                                        elem(elemSchet, 0) = Coordinate1(0) + (Coordinate2(0) - Coordinate1(0)) * (L - remainder) / L
+                                        elem(elemSchet, 1) = Coordinate1(1) + (Coordinate2(1) - Coordinate1(1)) * (L - remainder) / L
                                         elemSchet = elemSchet + 1
 
                                     Loop
@@ -693,19 +693,19 @@ Povtor1:
                                     ' With no crossing on this segment, the leftover becomes the
                                     ' straight distance from the last point to the segment end and
                                     ' is tried on the next segment.
-                                    rrr = Math.Sqrt((Coordinate2(0) - CoordinateEND(0)) * (Coordinate2(0) - CoordinateEND(0)) + (Coordinate2(1) - CoordinateEND(1)) * (Coordinate2(1) - CoordinateEND(1)))
+                                    remainder = Math.Sqrt((Coordinate2(0) - CoordinateEND(0)) * (Coordinate2(0) - CoordinateEND(0)) + (Coordinate2(1) - CoordinateEND(1)) * (Coordinate2(1) - CoordinateEND(1)))
                                 End If
                             Else
                                 ' Если это первая линия или если на предыдущей линии вообще нет лампочки
-                                rrr = Math.Sqrt((Coordinate2(0) - CoordinateEND(0)) * (Coordinate2(0) - CoordinateEND(0)) + (Coordinate2(1) - CoordinateEND(1)) * (Coordinate2(1) - CoordinateEND(1)))
+                                remainder = Math.Sqrt((Coordinate2(0) - CoordinateEND(0)) * (Coordinate2(0) - CoordinateEND(0)) + (Coordinate2(1) - CoordinateEND(1)) * (Coordinate2(1) - CoordinateEND(1)))
                                 ' Steps of R_ras from the segment start until less than one step
                                 ' remains. The 0.001 slack lets a remainder equal to R_ras still
-                                ' produce a point at the segment end. Example: L 25, R_ras 10: rrr
+                                ' produce a point at the segment end. Example: L 25, R_ras 10: remainder
                                 ' goes 25, 15, 5, giving points at 10 and 20 with 5 carried over.
-                                Do While rrr > CDbl(R_ras) - 0.001
-                                    rrr = rrr - R_ras
-                                    elem(elemSchet, 0) = Coordinate1(0) + (Coordinate2(0) - Coordinate1(0)) * (L - rrr) / L
-                                    elem(elemSchet, 1) = Coordinate1(1) + (Coordinate2(1) - Coordinate1(1)) * (L - rrr) / L
+                                Do While remainder > CDbl(R_ras) - 0.001
+                                    remainder = remainder - R_ras
+                                    elem(elemSchet, 0) = Coordinate1(0) + (Coordinate2(0) - Coordinate1(0)) * (L - remainder) / L
+                                    elem(elemSchet, 1) = Coordinate1(1) + (Coordinate2(1) - Coordinate1(1)) * (L - remainder) / L
                                     elemSchet = elemSchet + 1
 
                                 Loop
@@ -781,21 +781,21 @@ Povtor:
 
                                     'Если точка найдена, то она становится началом отсчёта на дуге
                                     If FlazNomYchastok = 1 Then
-                                        rrr = Math.Sqrt((elem(elemSchet - 1, 0) - Coordinate2(0)) * (elem(elemSchet - 1, 0) - Coordinate2(0)) + (elem(elemSchet - 1, 1) - Coordinate2(1)) * (elem(elemSchet - 1, 1) - Coordinate2(1)))
+                                        remainder = Math.Sqrt((elem(elemSchet - 1, 0) - Coordinate2(0)) * (elem(elemSchet - 1, 0) - Coordinate2(0)) + (elem(elemSchet - 1, 1) - Coordinate2(1)) * (elem(elemSchet - 1, 1) - Coordinate2(1)))
                                         ' A point that landed on the arc end (within 0.01)
                                         ' finishes this arc without another step.
-                                        If rrr < 0.01 Then GoTo ESL
+                                        If remainder < 0.01 Then GoTo ESL
                                         Coordinate1(0) = elem(elemSchet - 1, 0)
                                         Coordinate1(1) = elem(elemSchet - 1, 1)
                                         ' While at least one more full step remains on the arc,
                                         ' the arc block is rerun from the new point. The chord
                                         ' length L and the intersection are recomputed from the
                                         ' shortened arc start.
-                                        If rrr >= R_ras Then GoTo Povtor
+                                        If remainder >= R_ras Then GoTo Povtor
                                     End If
                                 Else
                                     '2- Если не пересекает тогда измеряем расстояние от предыдущей точки до конца дуги
-                                    rrr = Math.Sqrt((CoordinateEND(0) - Coordinate2(0)) * (CoordinateEND(0) - Coordinate2(0)) + (CoordinateEND(1) - Coordinate2(1)) * (CoordinateEND(1) - Coordinate2(1)))
+                                    remainder = Math.Sqrt((CoordinateEND(0) - Coordinate2(0)) * (CoordinateEND(0) - Coordinate2(0)) + (CoordinateEND(1) - Coordinate2(1)) * (CoordinateEND(1) - Coordinate2(1)))
                                 End If
                             Catch ex As Exception
                             End Try
@@ -803,7 +803,7 @@ ESL:
                         End If
                     Next
                     'ДОСТАВЛЯЕМ ПОСЛЕДНЮЮ
-                    If rrr > 0 Then
+                    If remainder > 0 Then
                         elem(elemSchet, 0) = Coordinate2(0)
                         elem(elemSchet, 1) = Coordinate2(1)
                         elemSchet = elemSchet + 1
@@ -951,13 +951,13 @@ ESL:
                             ' deletions, so it keeps pointing at the interval's end row.
                             b = b + 1
                             'Если лампа перед выравниванием была последней
-                            If qq = 1 Then
+                            If lastLampTag = 1 Then
                                 Кабельное_освещение.DataGridView2.Item(0, NomTabl).Tag = 1 'задали последнюю 
                                 'подкрашиваем тусклым
                                 For j = 0 To Кабельное_освещение.DataGridView2.ColumnCount - 1
                                     Кабельное_освещение.DataGridView2.Item(j, NomTabl).Style.BackColor = Color.FromArgb(224, 224, 224)
                                 Next
-                                qq = 0
+                                lastLampTag = 0
                             Else
                                 ' Every inserted row except the chunk's final one is cleared of
                                 ' the last-lamp tag. The final row is decided by ww below.
@@ -992,10 +992,10 @@ ESL:
                                         Кабельное_освещение.DataGridView2.Item(j, NomTabl).Style.BackColor = Color.FromArgb(224, 224, 224)
                                     Next
                                     ww = 0
-                                    ' The end row is tagged last and qq is set, so the next pass,
+                                    ' The end row is tagged last and lastLampTag is set, so the next pass,
                                     ' which deletes and reinserts this same row as its first
                                     ' point, keeps the tag.
-                                    qq = 1
+                                    lastLampTag = 1
                                 Else 'Иначе просто не последняя
                                     Кабельное_освещение.DataGridView2.Item(0, NomTabl).Value = DBNull.Value
                                     Кабельное_освещение.DataGridView2.Item(0, NomTabl).Tag = 0
