@@ -175,8 +175,8 @@ Partial Public Class Кабельное_освещение_Выронять2
                     ' Column 1's Tag holds the fixture's drawing handle. A row past the end of the
                     ' grid makes Item throw, and the Catch around the whole pass stops the forward
                     ' pass at that row.
-                    Dim kkk__MS = Кабельное_освещение.Activdoc.HandleToObject(Кабельное_освещение.DataGridView2.Item(1, (ComboBox1.SelectedIndex) + (perBLOK_MS)).Tag)
-                    RastPoint = kkk__MS.Insertionpoint
+                    Dim fixture_MS = Кабельное_освещение.Activdoc.HandleToObject(Кабельное_освещение.DataGridView2.Item(1, (ComboBox1.SelectedIndex) + (perBLOK_MS)).Tag)
+                    RastPoint = fixture_MS.Insertionpoint
 
                     ' The last grid row is never moved, so it stays as a fixed end.
                     If (ComboBox1.SelectedIndex) + (perBLOK_MS) < Кабельное_освещение.DataGridView2.RowCount - 1 Then
@@ -290,7 +290,7 @@ Partial Public Class Кабельное_освещение_Выронять2
                                                             ' RastPoint to MasOB. MasOB(2) stays 0, so the
                                                             ' fixture also ends up at Z 0. A failed move is
                                                             ' ignored, and the fixture stays where it was.
-                                                            kkk__MS.Move(RastPoint, MasOB)
+                                                            fixture_MS.Move(RastPoint, MasOB)
                                                         Catch exmm_MS As Exception
                                                         End Try
                                                         ' The first point found ends the walk; later
@@ -369,7 +369,7 @@ Partial Public Class Кабельное_освещение_Выронять2
                                                     If CountOB = 1 Then
                                                         'Точка найдена 
                                                         Try
-                                                            kkk__MS.Move(RastPoint, MasOB)
+                                                            fixture_MS.Move(RastPoint, MasOB)
                                                         Catch exinsMVZ As Exception
                                                         End Try
                                                         Exit For
@@ -470,7 +470,7 @@ Partial Public Class Кабельное_освещение_Выронять2
                                                         If CountOB = 1 Then
                                                             'Точка найдена 
                                                             Try
-                                                                kkk__MS.Move(RastPoint, MasOB)
+                                                                fixture_MS.Move(RastPoint, MasOB)
                                                             Catch exmm_MS As Exception
                                                             End Try
                                                             Exit For
@@ -530,7 +530,7 @@ Partial Public Class Кабельное_освещение_Выронять2
                                                         If CountOB = 1 Then
                                                             'Точка найдена 
                                                             Try
-                                                                kkk__MS.Move(RastPoint, MasOB)
+                                                                fixture_MS.Move(RastPoint, MasOB)
                                                             Catch exinsMVZ As Exception
                                                             End Try
                                                             Exit For
@@ -619,8 +619,8 @@ Partial Public Class Кабельное_освещение_Выронять2
                 For perblokDobav_MS = 0 To N11_MS - 2
                     ' Row 0 is never moved, which matches the last-row rule of the forward pass.
                     If (ComboBox1.SelectedIndex) + (perblokDobav_MS) - N11_MS + 1 > 0 Then
-                        Dim kkk__MS = Кабельное_освещение.Activdoc.HandleToObject(Кабельное_освещение.DataGridView2.Item(1, (ComboBox1.SelectedIndex) + (perblokDobav_MS) - N11_MS + 1).Tag)
-                        RastPoint = kkk__MS.Insertionpoint
+                        Dim fixture_MS = Кабельное_освещение.Activdoc.HandleToObject(Кабельное_освещение.DataGridView2.Item(1, (ComboBox1.SelectedIndex) + (perblokDobav_MS) - N11_MS + 1).Tag)
+                        RastPoint = fixture_MS.Insertionpoint
                         Try
                             ' This is the same segment search as in the forward pass, now on the
                             ' rebuilt table.
@@ -701,7 +701,7 @@ Partial Public Class Кабельное_освещение_Выронять2
                                                     If CountOB = 1 Then
                                                         'Точка найдена 
                                                         Try
-                                                            kkk__MS.Move(RastPoint, MasOB)
+                                                            fixture_MS.Move(RastPoint, MasOB)
                                                         Catch exmm_MS As Exception
                                                         End Try
                                                         Exit For
@@ -761,7 +761,7 @@ Partial Public Class Кабельное_освещение_Выронять2
                                                     If CountOB = 1 Then
                                                         'Точка найдена 
                                                         Try
-                                                            kkk__MS.Move(RastPoint, MasOB)
+                                                            fixture_MS.Move(RastPoint, MasOB)
                                                         Catch exinsMVZ As Exception
                                                         End Try
                                                         Exit For
@@ -848,7 +848,7 @@ Partial Public Class Кабельное_освещение_Выронять2
                                                         If CountOB = 1 Then
                                                             'Точка найдена 
                                                             Try
-                                                                kkk__MS.Move(RastPoint, MasOB)
+                                                                fixture_MS.Move(RastPoint, MasOB)
                                                             Catch exmm_MS As Exception
                                                             End Try
                                                             Exit For
@@ -908,7 +908,7 @@ Partial Public Class Кабельное_освещение_Выронять2
                                                         If CountOB = 1 Then
                                                             'Точка найдена 
                                                             Try
-                                                                kkk__MS.Move(RastPoint, MasOB)
+                                                                fixture_MS.Move(RastPoint, MasOB)
                                                             Catch exinsMVZ As Exception
                                                             End Try
                                                             Exit For
