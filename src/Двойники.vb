@@ -1797,7 +1797,7 @@ Module Двойники
                             End If
 
                             ' Sub-item numbering restarts at 1 for each category.
-                            Dim jjj1 As Integer = 1
+                            Dim subNomer As Integer = 1
                             ' The sort reorders every row DataGridView23 holds at this point,
                             ' before the copy below.
                             If PSORT1 = "1" Then
@@ -1810,7 +1810,7 @@ Module Двойники
                                 If korreq = 1 Then
                                     For iii2 = 0 To DataGridView23.Rows.Count - 1
                                         DataGridView5.Rows.Add()
-                                        DataGridView5.Item(0, DataGridView5.Rows.Count - 1).Value = nomer & "." & jjj1
+                                        DataGridView5.Item(0, DataGridView5.Rows.Count - 1).Value = nomer & "." & subNomer
                                         DataGridView5.Item(1, DataGridView5.Rows.Count - 1).Value = DataGridView23.Item(1, iii2).Value
                                         DataGridView5.Item(1, DataGridView5.Rows.Count - 1).Tag = DataGridView23.Item(1, iii2).Tag
                                         DataGridView5.Item(2, DataGridView5.Rows.Count - 1).Value = DataGridView23.Item(2, iii2).Value
@@ -1831,7 +1831,7 @@ Module Двойники
                                         Else
                                             DataGridView5.Item(10, DataGridView5.Rows.Count - 1).Value = DataGridView23.Item(10, iii2).Value
                                         End If
-                                        jjj1 = jjj1 + 1
+                                        subNomer = subNomer + 1
                                     Next
                                     ' nomer only advances when the group actually received rows,
                                     ' so an empty result does not use up a number.
@@ -1867,7 +1867,7 @@ Module Двойники
                                     End If
                                     For iii2 = 0 To DataGridView23.Rows.Count - 1
                                         DataGridView5.Rows.Add()
-                                        DataGridView5.Item(0, DataGridView5.Rows.Count - 1).Value = nomer & "." & jjj1
+                                        DataGridView5.Item(0, DataGridView5.Rows.Count - 1).Value = nomer & "." & subNomer
                                         DataGridView5.Item(1, DataGridView5.Rows.Count - 1).Value = DataGridView23.Item(1, iii2).Value
                                         DataGridView5.Item(1, DataGridView5.Rows.Count - 1).Tag = DataGridView23.Item(1, iii2).Tag
 
@@ -1884,7 +1884,7 @@ Module Двойники
                                         Else
                                             DataGridView5.Item(10, DataGridView5.Rows.Count - 1).Value = DataGridView23.Item(10, iii2).Value
                                         End If
-                                        jjj1 = jjj1 + 1
+                                        subNomer = subNomer + 1
                                     Next
                                 End If
 
@@ -1987,7 +1987,7 @@ Module Двойники
                         End If
                     End If
 
-                    Dim jjj1 As Integer = 1
+                    Dim subNomer As Integer = 1
                     If PSORT1 = "1" Then
                         DataGridView23.Sort(DataGridView23.Columns(1), System.ComponentModel.ListSortDirection.Ascending)
                     End If
@@ -1996,7 +1996,7 @@ Module Двойники
                         If korreq = 1 Then
                             For iii2 = 0 To DataGridView23.Rows.Count - 1
                                 DataGridView5.Rows.Add()
-                                DataGridView5.Item(0, DataGridView5.Rows.Count - 1).Value = nomer & "." & jjj1
+                                DataGridView5.Item(0, DataGridView5.Rows.Count - 1).Value = nomer & "." & subNomer
                                 DataGridView5.Item(1, DataGridView5.Rows.Count - 1).Value = DataGridView23.Item(1, iii2).Value
                                 DataGridView5.Item(1, DataGridView5.Rows.Count - 1).Tag = DataGridView23.Item(1, iii2).Tag
                                 DataGridView5.Item(2, DataGridView5.Rows.Count - 1).Value = DataGridView23.Item(2, iii2).Value
@@ -2013,7 +2013,7 @@ Module Двойники
                                     DataGridView5.Item(10, DataGridView5.Rows.Count - 1).Value = DataGridView23.Item(10, iii2).Value
                                 End If
 
-                                jjj1 = jjj1 + 1
+                                subNomer = subNomer + 1
                             Next
                             ' Unlike the sectioned path, nomer advances whenever a category was
                             ' emitted, even if DataGridView23 ended up empty.
@@ -2042,7 +2042,7 @@ Module Двойники
                             End If
                             For iii2 = 0 To DataGridView23.Rows.Count - 1
                                 DataGridView5.Rows.Add()
-                                DataGridView5.Item(0, DataGridView5.Rows.Count - 1).Value = nomer & "." & jjj1
+                                DataGridView5.Item(0, DataGridView5.Rows.Count - 1).Value = nomer & "." & subNomer
                                 DataGridView5.Item(1, DataGridView5.Rows.Count - 1).Value = DataGridView23.Item(1, iii2).Value
                                 DataGridView5.Item(1, DataGridView5.Rows.Count - 1).Tag = DataGridView23.Item(1, iii2).Tag
 
@@ -2060,7 +2060,7 @@ Module Двойники
                                     DataGridView5.Item(10, DataGridView5.Rows.Count - 1).Value = DataGridView23.Item(10, iii2).Value
                                 End If
 
-                                jjj1 = jjj1 + 1
+                                subNomer = subNomer + 1
                             Next
 
                         End If
