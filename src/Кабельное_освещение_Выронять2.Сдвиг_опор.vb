@@ -100,7 +100,7 @@ Partial Public Class Кабельное_освещение_Выронять2
                     If rpoly IsNot Nothing Then DeletePieces(rpoly)
                     ' Also reached when no stored polyline can be exploded, or when it has more
                     ' segments than mas holds.
-                    Dim zerot(2) As Double
+                    Dim pickPoint(2) As Double
                     Dim obj As New Object
                     Try
                         ' If progIDstr matches none of the three hosts, obj stays a bare Object.
@@ -109,7 +109,7 @@ Partial Public Class Кабельное_освещение_Выронять2
                         If Кабель_основная.progIDstr = "AutoCAD.Application" Then
                             Dim obj1 As Object = Nothing
                             Кабельное_освещение.Activdoc.Utility.GetEntity(obj, obj1, "Выберите полилинию!")
-                            zerot = obj1
+                            pickPoint = obj1
                         End If
 
                         ' NanoCAD gets its selection cleared first, and a failure of that command
@@ -122,9 +122,9 @@ Partial Public Class Кабельное_освещение_Выронять2
 
                             End Try
                             Dim objj As Object = Nothing
-                            zerot = Nothing
+                            pickPoint = Nothing
 
-                            Кабельное_освещение.Activdoc.Utility.GetEntity(objj, zerot, "Выберите полилинию!")
+                            Кабельное_освещение.Activdoc.Utility.GetEntity(objj, pickPoint, "Выберите полилинию!")
                             obj = objj
 
                         End If
@@ -132,7 +132,7 @@ Partial Public Class Кабельное_освещение_Выронять2
                             Dim obj2 As Object = Nothing
                             Кабельное_освещение.Activdoc.Utility.GetEntity(obj, obj2, "Выберите полилинию!")
 
-                            zerot = obj2
+                            pickPoint = obj2
                         End If
 
 
