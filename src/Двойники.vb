@@ -458,13 +458,13 @@ Module Двойники
                             ' separated by "^" and fields by "*". An empty string still gives one
                             ' record with one field, which throws on mm(1).
                             Dim ar() As String = Sostav.Split(New Char() {"^"c})
-                            Dim painu As String
+                            Dim entry As String
 
-                            For Each painu In ar
+                            For Each entry In ar
 
                                 REM Форма: пустая, Материал, кол-во, Величина, единица измерения, название нагрузки, коэфф запаса, проверка фильтра, проверка грунта,код нагрузки
                                 DataGridView30.Rows.Add()
-                                Dim mm() As String = painu.Split(New Char() {"*"c})
+                                Dim mm() As String = entry.Split(New Char() {"*"c})
                                 ' After Rows.Add, RowCount is the 1-based number of the new row.
                                 ' For the third record this gives "3".
                                 DataGridView30.Item(0, DataGridView30.RowCount - 1).Value = DataGridView30.RowCount.ToString
@@ -560,13 +560,13 @@ Module Двойники
                         DataGridView30.Columns(6).Visible = True
                         DataGridView30.RowCount = 0
                         Dim ar() As String = Sostav.Split(New Char() {"^"c})
-                        Dim painu As String
+                        Dim entry As String
 
-                        For Each painu In ar
+                        For Each entry In ar
 
                             REM Форма: пустая, Материал, кол-во, Величина, единица измерения, название нагрузки, коэфф запаса, проверка фильтра, проверка грунта,код нагрузки
                             DataGridView30.Rows.Add()
-                            Dim mm() As String = painu.Split(New Char() {"*"c})
+                            Dim mm() As String = entry.Split(New Char() {"*"c})
                             DataGridView30.Item(0, DataGridView30.RowCount - 1).Value = DataGridView30.RowCount.ToString
                             DataGridView30.Item(1, DataGridView30.RowCount - 1).Value = mm(0)
                             DataGridView30.Item(1, DataGridView30.RowCount - 1).Style.Alignment = DataGridViewContentAlignment.MiddleLeft
