@@ -11,19 +11,19 @@ Partial Public Class Инфо
     Private Sub ToolStripMenuItem1_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem1.Click
         Try
 
-            Dim choof As New OpenFileDialog
-            With choof
+            Dim fileDialog As New OpenFileDialog
+            With fileDialog
                 .Multiselect = False
                 .Filter = "Файлы изображения|*.jpg;*.gif;*.png;*.bmp;"
             End With
 
-            If choof.ShowDialog = DialogResult.OK Then
+            If fileDialog.ShowDialog = DialogResult.OK Then
 
 
                 ' Image.FromFile keeps the file locked while the image is alive. The path and FOTO
                 ' are set only after the load succeeds.
-                ReplacePicture(PictureBox1, Image.FromFile(choof.FileNames(0)))
-                kartinka = choof.FileNames(0)
+                ReplacePicture(PictureBox1, Image.FromFile(fileDialog.FileNames(0)))
+                kartinka = fileDialog.FileNames(0)
                 FOTO = 1
             End If
 
