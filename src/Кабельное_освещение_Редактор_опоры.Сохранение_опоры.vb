@@ -127,15 +127,15 @@ Partial Class Кабельное_освещение_Редактор_опоры
             Catch ex As Exception
 
             End Try
-            Dim tuc As String = ""
+            Dim blockSettings As String = ""
 
-            ' When no row matches, tuc stays empty and words has one element. Reading words(1)
+            ' When no row matches, blockSettings stays empty and words has one element. Reading words(1)
             ' then throws, so each pole's table cells are written but its block is left unchanged.
             Try
                 For h As Integer = 0 To Кабельное_освещение.DataGridView1.RowCount - 1 Step 1
 
                     If Кабельное_освещение.DataGridView1.Item(2, h).Value = ComboBox2.Text And Кабельное_освещение.DataGridView1.Item(3, h).Value = ComboBox1.Text Then
-                        tuc = Кабельное_освещение.DataGridView1.Item(2, h).Tag
+                        blockSettings = Кабельное_освещение.DataGridView1.Item(2, h).Tag
                         Exit For
                     End If
                 Next
@@ -146,7 +146,7 @@ Partial Class Кабельное_освещение_Редактор_опоры
             ' dynamic property, 2 index of a dynamic property copied from the old block, 3
             ' attribute index for the pole number, 4 attribute index for the wire height, 5
             ' insertion scale, 6 a "*" list whose field 1 is an ARGB colour.
-            words = tuc.Split("^")
+            words = blockSettings.Split("^")
 
             Dim provod As String = ""
 
@@ -193,7 +193,7 @@ Partial Class Кабельное_освещение_Редактор_опоры
                             Кабельное_освещение.DataGridView100.Item(5, tr1).Value = ComboBox1.Text
                             Кабельное_освещение.DataGridView100.Item(8, tr1).Value = Dval
                             Кабельное_освещение.DataGridView100.Item(9, tr1).Value = provod
-                            Кабельное_освещение.DataGridView100.Item(11, tr1).Value = tuc
+                            Кабельное_освещение.DataGridView100.Item(11, tr1).Value = blockSettings
                             Кабельное_освещение.DataGridView100.Item(12, tr1).Value = Dop
                             Try
                                 ' Same block name: the block is edited in place. A different name:
@@ -285,7 +285,7 @@ Partial Class Кабельное_освещение_Редактор_опоры
                                                 Props.ElementAt(3).Attribute("Value").Value = ComboBox1.Text
                                                 Props.ElementAt(6).Attribute("Value").Value = Dval
                                                 Props.ElementAt(7).Attribute("Value").Value = provod
-                                                Props.ElementAt(9).Attribute("Value").Value = tuc
+                                                Props.ElementAt(9).Attribute("Value").Value = blockSettings
                                                 Props.ElementAt(DISTANCE).Attribute("Value").Value = Dop
 
                                                 Dim XDataStr As String = xmlDocument.ToString
@@ -456,7 +456,7 @@ Partial Class Кабельное_освещение_Редактор_опоры
                                                     New With {.Name = "Спецификация", .Value = Dval, .MUnit = ""},
                                                     New With {.Name = "Электрика №1", .Value = provod, .MUnit = ""},
                                                     New With {.Name = "Электрика №2", .Value = "", .MUnit = ""},
-                                                    New With {.Name = "Настройки блока", .Value = tuc, .MUnit = ""},
+                                                    New With {.Name = "Настройки блока", .Value = blockSettings, .MUnit = ""},
                                                     New With {.Name = "Дополнительное оборудование", .Value = Dop, .MUnit = ""}}}
 
                                             Dim descrXml As String = Кабельное_освещение.GetXmlStringToObject(DescrOp)
