@@ -172,15 +172,15 @@ Partial Public Class ПрофильГНБ_корректировка
                     ' Pereyx 2.5. A non-numeric TextBox5 makes CDbl throw, and the outer Try at
                     ' 102 then skips the whole rescale.
                     Pereyx = (CDbl(TextBox5.Text) / mashtabZanyaZ)
-                    Dim tto As Double = 0
+                    Dim referencePoint As Double = 0
                     If TextBox5.Text <> "0" And TextBox5.Text <> "" Then
                         Dim Stx As String = ""
                         Activdoc0.SummaryInfo.GetCustomByKey("Точка отсчета", Stx)
                         ' The stored value uses a dot. The dot is swapped for a comma before CDbl,
                         ' so parsing expects a culture whose decimal separator is a comma.
                         ' Example: "12.50" with Pereyx 2.5 is written back as "10.00".
-                        tto = CDbl(Stx.Replace(".", ",")) - Pereyx
-                        Activdoc0.SummaryInfo.SetCustomByKey("Точка отсчета", Format(tto, "0.00").Replace(",", "."))
+                        referencePoint = CDbl(Stx.Replace(".", ",")) - Pereyx
+                        Activdoc0.SummaryInfo.SetCustomByKey("Точка отсчета", Format(referencePoint, "0.00").Replace(",", "."))
                     End If
 
                     ' The pre-check runs only when the profile moves down (negative shift). It
