@@ -104,9 +104,9 @@ Partial Public Class Изменение_тома
                             ' check. Only paths containing .docx reach Word, so .doc files are
                             ' skipped.
                             If File_list_name(b).ToLower.Contains(".dwg") Then
-                                Dim ena = 0
-                                Кабель_основная.FunCADplus(ena, loc_app_cad, t_cad)
-                                If ena = 1 Then
+                                Dim cadFailed = 0
+                                Кабель_основная.FunCADplus(cadFailed, loc_app_cad, t_cad)
+                                If cadFailed = 1 Then
                                     GoTo Zavershenie
                                 End If
                                 Try
