@@ -262,7 +262,7 @@ Partial Public Class Form2
                     e.Cancel = True
                     Exit For
                 Else
-                    e.Result = ComputeFibonacci3(e.Argument, worker, e)
+                    e.Result = ScanLineNames(e.Argument, worker, e)
                 End If
             Next
         Catch ex As Exception
@@ -270,7 +270,7 @@ Partial Public Class Form2
     End Sub
 
 
-    Public Function ComputeFibonacci3(ByVal n As Integer, ByVal worker As BackgroundWorker, ByVal e As DoWorkEventArgs) As Long
+    Public Function ScanLineNames(ByVal n As Integer, ByVal worker As BackgroundWorker, ByVal e As DoWorkEventArgs) As Long
         Dim count As Long = 0
         Try
             If Form1.progIDstr = "AutoCAD.Application" Then
