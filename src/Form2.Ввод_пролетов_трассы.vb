@@ -83,7 +83,7 @@ Partial Public Class Form2
                 ' RasEl = 2 marks a table where electrical values are not calculated. Spans cannot
                 ' be added to it.
                 If RasEl = 2 Then
-                    MsgBox("Для существующей трассы добавить нельзя!!!", 16 + TopMostMsg, "Ошибка")
+                    MsgBox("Для существующей трассы добавить нельзя!!!", MsgBoxStyle.Critical + TopMostMsg, "Ошибка")
                     Exit Sub
                 End If
                 Пролет.nomer = DataGridView1.CurrentCell.RowIndex 'строка по выбиралась в Datagrid   'определяем номер выделенной строки
@@ -231,7 +231,7 @@ Partial Public Class Form2
 
                     End Try
                 Else
-                    MsgBox("Выделите ячейку строки!!!", 16 + TopMostMsg, "Ошибка")
+                    MsgBox("Выделите ячейку строки!!!", MsgBoxStyle.Critical + TopMostMsg, "Ошибка")
                     Exit Sub
 
                 End If

@@ -17,7 +17,7 @@ Partial Public Class Form2
             Title = "Сообщение"
             ' 32 adds the question icon. TopMostMsg adds the 4096 flag to the Yes/No/Cancel
             ' buttons.
-            response = MsgBox(msg, Style + 32 + TopMostMsg, Title)
+            response = MsgBox(msg, Style + MsgBoxStyle.Question + TopMostMsg, Title)
 
             Dim comanda As Object = e.ClickedItem.Text
             ' Only Yes goes on. No and Cancel both leave the row unchanged.

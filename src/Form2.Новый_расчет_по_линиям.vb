@@ -62,7 +62,7 @@ Partial Public Class Form2
                     AcadApp.Visible = True
                 Catch
 
-                    MsgBox("Не запущен AutoCAD!!!", 16 + TopMostMsg, "Ошибка")
+                    MsgBox("Не запущен AutoCAD!!!", MsgBoxStyle.Critical + TopMostMsg, "Ошибка")
                     GoTo 111
                 End Try
 
@@ -70,7 +70,7 @@ Partial Public Class Form2
                     ' An exception while querying the busy state is swallowed, so the calculation
                     ' goes on as if the application were idle.
                     If AcadApp.GetAcadState.IsQuiescent = False Then
-                        MsgBox("AutoCAD занят!!!", 16 + TopMostMsg, "Ошибка")
+                        MsgBox("AutoCAD занят!!!", MsgBoxStyle.Critical + TopMostMsg, "Ошибка")
                         GoTo 111
                     End If
                 Catch EX As System.Exception
@@ -86,7 +86,7 @@ Partial Public Class Form2
                     AcadApp = CreateObject(Form1.progIDstr)
 
                 Catch
-                    MsgBox("Не запущен NanoCAD!!!", 16 + TopMostMsg, "Ошибка")
+                    MsgBox("Не запущен NanoCAD!!!", MsgBoxStyle.Critical + TopMostMsg, "Ошибка")
                     GoTo 111
                 End Try
 
@@ -94,7 +94,7 @@ Partial Public Class Form2
                     ' NanoCAD's state is read through GetState, while the AutoCAD and BricsCAD
                     ' branches use GetAcadState.
                     If AcadApp.GetState.IsQuiescent = False Then
-                        MsgBox("NanoCAD занят!!!", 16 + TopMostMsg, "Ошибка")
+                        MsgBox("NanoCAD занят!!!", MsgBoxStyle.Critical + TopMostMsg, "Ошибка")
                         GoTo 111
                     End If
                 Catch EX As System.Exception
@@ -108,14 +108,14 @@ Partial Public Class Form2
                 Try
                     AcadApp = CreateObject(Form1.progIDstr)
                 Catch
-                    MsgBox("Не запущен BricsCAD!!!", 16 + TopMostMsg, "Ошибка")
+                    MsgBox("Не запущен BricsCAD!!!", MsgBoxStyle.Critical + TopMostMsg, "Ошибка")
                     GoTo 111
                 End Try
 
 
                 Try
                     If AcadApp.GetAcadState.IsQuiescent = False Then
-                        MsgBox("BricsCAD занят!!!", 16 + TopMostMsg, "Ошибка")
+                        MsgBox("BricsCAD занят!!!", MsgBoxStyle.Critical + TopMostMsg, "Ошибка")
                         GoTo 111
                     End If
                 Catch EX As System.Exception
@@ -128,7 +128,7 @@ Partial Public Class Form2
                 ' the message is taken from the form caption with its prefix removed.
                 Activdoc.Activate()
             Catch EX As System.Exception
-                MsgBox("Файл: " + Text.Replace("Расчеты для файла: ", "") + " - ЗАКРЫТ!!!", 16 + TopMostMsg, "Ошибка")
+                MsgBox("Файл: " + Text.Replace("Расчеты для файла: ", "") + " - ЗАКРЫТ!!!", MsgBoxStyle.Critical + TopMostMsg, "Ошибка")
                 GoTo 111
             End Try
 
@@ -188,7 +188,7 @@ Partial Public Class Form2
             If Button17.Text = "Выбрать несколько линий" Then
 
                 If ComboBox10.Text = "" Then
-                    MsgBox("Выбери ИМЯ линии!!!", 16 + TopMostMsg, "Ошибка")
+                    MsgBox("Выбери ИМЯ линии!!!", MsgBoxStyle.Critical + TopMostMsg, "Ошибка")
                     GoTo 111
                 End If
                 ' When CheckBox2 is checked, the start and end fields are not validated at all.
@@ -196,7 +196,7 @@ Partial Public Class Form2
                     Try
 
                         If TextBox100.Text = "" Or TextBox200.Text = "" Then
-                            MsgBox("Не выбран УЧАСТОК трассы!!!", 16 + TopMostMsg, "Ошибка")
+                            MsgBox("Не выбран УЧАСТОК трассы!!!", MsgBoxStyle.Critical + TopMostMsg, "Ошибка")
                             GoTo 111
                         End If
 
@@ -224,7 +224,7 @@ Partial Public Class Form2
 
                             End If
                             If result30н.Length > 2 Then
-                                MsgBox("Не выбран УЧАСТОК трассы!!!", 16 + TopMostMsg, "Ошибка")
+                                MsgBox("Не выбран УЧАСТОК трассы!!!", MsgBoxStyle.Critical + TopMostMsg, "Ошибка")
                                 GoTo 111
 
                             End If
@@ -244,14 +244,14 @@ Partial Public Class Form2
                             End If
 
                             If result30к.Length > 2 Then
-                                MsgBox("Не выбран УЧАСТОК трассы!!!", 16 + TopMostMsg, "Ошибка")
+                                MsgBox("Не выбран УЧАСТОК трассы!!!", MsgBoxStyle.Critical + TopMostMsg, "Ошибка")
                                 GoTo 111
 
                             End If
 
                             ' A start beyond the end is rejected. Equal start and end are allowed.
                             If Num30н > Num30к Then
-                                MsgBox("Не выбран УЧАСТОК трассы!!!", 16 + TopMostMsg, "Ошибка")
+                                MsgBox("Не выбран УЧАСТОК трассы!!!", MsgBoxStyle.Critical + TopMostMsg, "Ошибка")
                                 GoTo 111
 
                             End If
@@ -261,7 +261,7 @@ Partial Public Class Form2
                             Throw
                         End Try
                     Catch ex As System.Exception
-                        MsgBox("Не выбран УЧАСТОК трассы!!!", 16 + TopMostMsg, "Ошибка")
+                        MsgBox("Не выбран УЧАСТОК трассы!!!", MsgBoxStyle.Critical + TopMostMsg, "Ошибка")
                         GoTo 111
 
                     End Try
@@ -276,7 +276,7 @@ Partial Public Class Form2
                         Exit For
                     Else
                         If i1 = CheckedListBox1.Items.Count - 1 And CheckedListBox1.GetItemChecked(i1) = False Then
-                            MsgBox("Не выбрана линия!!!", 16 + TopMostMsg, "Ошибка")
+                            MsgBox("Не выбрана линия!!!", MsgBoxStyle.Critical + TopMostMsg, "Ошибка")
                             GoTo 111
                         End If
                     End If
@@ -383,9 +383,9 @@ Partial Public Class Form2
 
                         Next
                         If step20oshout = "" Then
-                            MsgBox("Команда выполнена УСПЕШНО!!!", 64 + TopMostMsg, "Сообщение")
+                            MsgBox("Команда выполнена УСПЕШНО!!!", MsgBoxStyle.Information + TopMostMsg, "Сообщение")
                         Else
-                            MsgBox(step20oshout, 64 + TopMostMsg, "Сообщение")
+                            MsgBox(step20oshout, MsgBoxStyle.Information + TopMostMsg, "Сообщение")
                             ' Any collected message also makes DataGridView10 visible, even though
                             ' some messages are only informational.
                             Me.DataGridView10.Visible = True
@@ -424,9 +424,9 @@ Partial Public Class Form2
                         End If
 
                         If step20oshout = "" Then
-                            MsgBox("Команда выполнена УСПЕШНО!!!", 64 + TopMostMsg, "Сообщение")
+                            MsgBox("Команда выполнена УСПЕШНО!!!", MsgBoxStyle.Information + TopMostMsg, "Сообщение")
                         Else
-                            MsgBox(step20oshout, 64 + TopMostMsg, "Сообщение")
+                            MsgBox(step20oshout, MsgBoxStyle.Information + TopMostMsg, "Сообщение")
                             Me.DataGridView10.Visible = True
                         End If
                         Try

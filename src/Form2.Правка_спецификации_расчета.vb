@@ -118,7 +118,7 @@ Partial Public Class Form2
                         Dim cApt_Style As MsgBoxStyle = MsgBoxStyle.YesNoCancel
                         cApt_Number = "Сообщение"
                         ' Only Yes goes on. No or Cancel leave the table unchanged.
-                        Dim MsgBoxResult As MsgBoxResult = MsgBox(cApt_Message, cApt_Style + 32 + TopMostMsg, cApt_Number)
+                        Dim MsgBoxResult As MsgBoxResult = MsgBox(cApt_Message, cApt_Style + MsgBoxStyle.Question + TopMostMsg, cApt_Number)
                         If MsgBoxResult = MsgBoxResult.No Or MsgBoxResult = MsgBoxResult.Cancel Or MsgBoxResult = MsgBoxResult.Abort Or MsgBoxResult = MsgBoxResult.Ignore Then
                             Exit Sub
                         Else
@@ -146,7 +146,7 @@ Partial Public Class Form2
                         cApt_Message = "Вы уверены, что хотите удалить весь раздел из ТАБЛИЦЫ???"
                         Dim cApt_Style As MsgBoxStyle = MsgBoxStyle.YesNoCancel
                         cApt_Number = "Сообщение"
-                        Dim MsgBoxResult As MsgBoxResult = MsgBox(cApt_Message, cApt_Style + 32 + TopMostMsg, cApt_Number)
+                        Dim MsgBoxResult As MsgBoxResult = MsgBox(cApt_Message, cApt_Style + MsgBoxStyle.Question + TopMostMsg, cApt_Number)
                         If MsgBoxResult = MsgBoxResult.No Or MsgBoxResult = MsgBoxResult.Cancel Or MsgBoxResult = MsgBoxResult.Abort Or MsgBoxResult = MsgBoxResult.Ignore Then
                             Exit Sub
                         Else
@@ -213,7 +213,7 @@ Partial Public Class Form2
                         cApt_Message = "Вы уверены, что хотите удалить всю категорию из ТАБЛИЦЫ???"
                         Dim cApt_Style As MsgBoxStyle = MsgBoxStyle.YesNoCancel
                         cApt_Number = "Сообщение"
-                        Dim MsgBoxResult As MsgBoxResult = MsgBox(cApt_Message, cApt_Style + 32 + TopMostMsg, cApt_Number)
+                        Dim MsgBoxResult As MsgBoxResult = MsgBox(cApt_Message, cApt_Style + MsgBoxStyle.Question + TopMostMsg, cApt_Number)
                         If MsgBoxResult = MsgBoxResult.No Or MsgBoxResult = MsgBoxResult.Cancel Or MsgBoxResult = MsgBoxResult.Abort Or MsgBoxResult = MsgBoxResult.Ignore Then
                             Exit Sub
                         Else
@@ -237,7 +237,7 @@ Partial Public Class Form2
                         cApt_Message = "Вы уверены, что хотите удалить весь раздел из ТАБЛИЦЫ???"
                         Dim cApt_Style As MsgBoxStyle = MsgBoxStyle.YesNoCancel
                         cApt_Number = "Сообщение"
-                        Dim MsgBoxResult As MsgBoxResult = MsgBox(cApt_Message, cApt_Style + 32 + TopMostMsg, cApt_Number)
+                        Dim MsgBoxResult As MsgBoxResult = MsgBox(cApt_Message, cApt_Style + MsgBoxStyle.Question + TopMostMsg, cApt_Number)
                         If MsgBoxResult = MsgBoxResult.No Or MsgBoxResult = MsgBoxResult.Cancel Or MsgBoxResult = MsgBoxResult.Abort Or MsgBoxResult = MsgBoxResult.Ignore Then
                             Exit Sub
                         Else
@@ -445,7 +445,7 @@ Partial Public Class Form2
                 cApt_Message = "Вы уверены, что хотите распечатать ТАБЛИЦУ???"
                 Dim cApt_Style As MsgBoxStyle = MsgBoxStyle.YesNoCancel
                 cApt_Number = "Сообщение"
-                Dim MsgBoxResult As MsgBoxResult = MsgBox(cApt_Message, cApt_Style + 32 + TopMostMsg, cApt_Number)
+                Dim MsgBoxResult As MsgBoxResult = MsgBox(cApt_Message, cApt_Style + MsgBoxStyle.Question + TopMostMsg, cApt_Number)
                 If MsgBoxResult = MsgBoxResult.No Or MsgBoxResult = MsgBoxResult.Cancel Or MsgBoxResult = MsgBoxResult.Abort Or MsgBoxResult = MsgBoxResult.Ignore Then
 
                 Else

@@ -160,7 +160,7 @@ Partial Public Class Form2
                         If DataGridView1.CurrentCell.Value.ToString <> "" Then
                             If DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value = "" Then
                                 DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(2).Value = ""
-                                MsgBox("Заполни сначало МОЩНОСТЬ!!!", 4096 + 64, "Сообщение")
+                                MsgBox("Заполни сначало МОЩНОСТЬ!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Information, "Сообщение")
                             End If
                         End If
                     End If

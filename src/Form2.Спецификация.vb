@@ -2,7 +2,7 @@
 Module Типовой_проект
     ' «Добавить цепь»: one more wire row, its count into ComboBox37; not for ВЛН, where ComboBox37 picks the count.
     Function ДобавитьЦепь(g As DataGridView, c As ComboBox) As Boolean
-        If c.Visible Then MsgBox("Для ВЛН меняем количество проводов!!!", 0 + 64 + 4096, "Сообщение") : Return False
+        If c.Visible Then MsgBox("Для ВЛН меняем количество проводов!!!", MsgBoxStyle.OkOnly + MsgBoxStyle.Information + MsgBoxStyle.SystemModal, "Сообщение") : Return False
         g.Rows.AddCopy(0) : g(0, g.Rows.Count - 1).Value = Nothing
         g.Columns(0).HeaderText = "Провод (" & g.Rows.Count & " шт.)"
         c.Items.Clear() : c.Items.Add(CStr(g.Rows.Count)) : c.SelectedIndex = 0

@@ -56,7 +56,7 @@ Partial Public Class Form2
             caption = "Сообщение"
             ' The value 32 adds the question icon to the Yes/No/Cancel buttons. Any answer other
             ' than Yes stops here.
-            response = MsgBox(mes, style + 32 + TopMostMsg, caption)
+            response = MsgBox(mes, style + MsgBoxStyle.Question + TopMostMsg, caption)
             If response = vbNo Or response = vbCancel Or response = vbAbort Or response = vbIgnore Then
                 Exit Sub
             Else
