@@ -84,8 +84,8 @@ Partial Public Class Form2
             Dim n As Integer = 0
             Dim sum2lp As Double = 0
             Dim sum2lk As Double = 0
-            Dim fff As Double = 0
-            Dim caaa As Double = 0
+            Dim maxPhaseDrop As Double = 0
+            Dim startIkz As Double = 0
             Dim sdtk As Double = 1
             ' Loads are multiplied by 1000 and divided by this nominal voltage to get amperes, so
             ' with loads in kW it is taken in volts. The period is replaced by a comma before each
@@ -117,8 +117,8 @@ Partial Public Class Form2
                         ' with an "Iн=" prefix, and it is multiplied by 1000 here. The computed
                         ' currents written to cell 12 are divided by 1000, so both are in the same
                         ' unit.
-                        caaa = DataGridView1.Rows(0).Cells(12).Value.ToString.Replace(".", ",").Replace("Iн=", "") * 1000
-                        If caaa = 0 Then
+                        startIkz = DataGridView1.Rows(0).Cells(12).Value.ToString.Replace(".", ",").Replace("Iн=", "") * 1000
+                        If startIkz = 0 Then
                             Dim msg As String = "Начальный Iкз=0, сопротивление системы принимаем =0 Ом, ПРОДОЛЖИТЬ???"
                             Dim title As String
                             Dim style As MsgBoxStyle = MsgBoxStyle.YesNoCancel
@@ -131,8 +131,8 @@ Partial Public Class Form2
                             End If
                         End If
                         ' This is the source impedance in ohms, U/(√3·Iкз). For example, 10000
-                        ' with 5 (so caaa = 5000) gives 10000/(1.732·5000) = 1.155 Ω.
-                        sdtk = ghdsf / (Math.Sqrt(3) * caaa)
+                        ' with 5 (so startIkz = 5000) gives 10000/(1.732·5000) = 1.155 Ω.
+                        sdtk = ghdsf / (Math.Sqrt(3) * startIkz)
                     Catch ex As Exception
                         Dim msg As String = "Начальный Iкз=0, сопротивление системы принимаем =0 Ом, ПРОДОЛЖИТЬ???"
                         Dim title As String
@@ -421,9 +421,9 @@ Partial Public Class Form2
                                 Catch ex As Exception
                                 End Try
 
-                                Dim aaa As Double = 1
-                                Dim bbb As Double = 1
-                                Dim ccc As Double = 1
+                                Dim factor1 As Double = 1
+                                Dim factor2 As Double = 1
+                                Dim factor3 As Double = 1
                                 ' With CheckBox5 on, each phase total is scaled by a factor from
                                 ' MASKO chosen by how many loads that phase has counted so far
                                 ' (ssh, ssh2, ssh3). The factor scales the running sum here, while
@@ -435,14 +435,14 @@ Partial Public Class Form2
                                             ' factor. The scan runs j up to 100, so MASKO is read
                                             ' up to index 101.
                                             If ssh <= MASKO(j, 0) Then
-                                                aaa = MASKO(j, 1)
+                                                factor1 = MASKO(j, 1)
                                                 Exit For
                                             End If
                                             ' The end of MASKO is found by an empty string in
                                             ' column 0 of the next row. A count beyond the last
                                             ' filled entry keeps the last factor.
                                             If ssh >= MASKO(j, 0) And MASKO(j + 1, 0) = "" Then
-                                                aaa = MASKO(j, 1)
+                                                factor1 = MASKO(j, 1)
                                                 Exit For
                                             End If
                                             If ssh > MASKO(j, 0) And ssh < MASKO(j + 1, 0) Then
@@ -450,7 +450,7 @@ Partial Public Class Form2
                                                 ' rows whose column 0 counts bracket the load count.
                                                 ' For example, rows (2, 0.9) and (5, 0.7) with ssh =
                                                 ' 3 give 0.9 + (0.7 − 0.9)·(3 − 2)/(5 − 2) = 0.833.
-                                                aaa = MASKO(j, 1) + ((MASKO(j + 1, 1) - MASKO(j, 1)) * (ssh - MASKO(j, 0)) / (MASKO(j + 1, 0) - MASKO(j, 0)))
+                                                factor1 = MASKO(j, 1) + ((MASKO(j + 1, 1) - MASKO(j, 1)) * (ssh - MASKO(j, 0)) / (MASKO(j + 1, 0) - MASKO(j, 0)))
                                                 Exit For
                                             End If
                                         Next
@@ -460,15 +460,15 @@ Partial Public Class Form2
                                     Try
                                         For j = 0 To 100
                                             If ssh2 <= MASKO(j, 0) Then
-                                                bbb = MASKO(j, 1)
+                                                factor2 = MASKO(j, 1)
                                                 Exit For
                                             End If
                                             If ssh2 >= MASKO(j, 0) And MASKO(j + 1, 0) = "" Then
-                                                bbb = MASKO(j, 1)
+                                                factor2 = MASKO(j, 1)
                                                 Exit For
                                             End If
                                             If ssh2 > MASKO(j, 0) And ssh2 < MASKO(j + 1, 0) Then
-                                                bbb = MASKO(j, 1) + ((MASKO(j + 1, 1) - MASKO(j, 1)) * (ssh2 - MASKO(j, 0)) / (MASKO(j + 1, 0) - MASKO(j, 0)))
+                                                factor2 = MASKO(j, 1) + ((MASKO(j + 1, 1) - MASKO(j, 1)) * (ssh2 - MASKO(j, 0)) / (MASKO(j + 1, 0) - MASKO(j, 0)))
                                                 Exit For
                                             End If
                                         Next
@@ -477,15 +477,15 @@ Partial Public Class Form2
                                     Try
                                         For j = 0 To 100
                                             If ssh3 <= MASKO(j, 0) Then
-                                                ccc = MASKO(j, 1)
+                                                factor3 = MASKO(j, 1)
                                                 Exit For
                                             End If
                                             If ssh3 >= MASKO(j, 0) And MASKO(j + 1, 0) = "" Then
-                                                ccc = MASKO(j, 1)
+                                                factor3 = MASKO(j, 1)
                                                 Exit For
                                             End If
                                             If ssh3 > MASKO(j, 0) And ssh3 < MASKO(j + 1, 0) Then
-                                                ccc = MASKO(j, 1) + ((MASKO(j + 1, 1) - MASKO(j, 1)) * (ssh3 - MASKO(j, 0)) / (MASKO(j + 1, 0) - MASKO(j, 0)))
+                                                factor3 = MASKO(j, 1) + ((MASKO(j + 1, 1) - MASKO(j, 1)) * (ssh3 - MASKO(j, 0)) / (MASKO(j + 1, 0) - MASKO(j, 0)))
                                                 Exit For
                                             End If
                                         Next
@@ -496,9 +496,9 @@ Partial Public Class Form2
                                     amp = 0
                                     ' The displayed current is the largest of the three scaled
                                     ' phase currents, starting from 0.
-                                    If amp1 * aaa > amp Then amp = amp1 * aaa
-                                    If amp2 * bbb > amp Then amp = amp2 * bbb
-                                    If amp3 * ccc > amp Then amp = amp3 * ccc
+                                    If amp1 * factor1 > amp Then amp = amp1 * factor1
+                                    If amp2 * factor2 > amp Then amp = amp2 * factor2
+                                    If amp3 * factor3 > amp Then amp = amp3 * factor3
 
                                     ' sum2lk is the current divided by the value read from
                                     ' plotnost for the ComboBox7 selection. For example, 45 A with
@@ -516,7 +516,7 @@ Partial Public Class Form2
                                                 DataGridView1.Rows(j).Cells(11).Value = Format(amp, "0.00").Replace(".", ",")
                                                 ' The current is written in the same "I1^I2^I3" form
                                                 ' the voltage-drop pass expects.
-                                                DataGridView1.Rows(j).Cells(17).Value = Format(amp1 * aaa, "0.00").Replace(".", ",") + "^" + Format(amp2 * bbb, "0.00").Replace(".", ",") + "^" + Format(amp3 * ccc, "0.00").Replace(".", ",")
+                                                DataGridView1.Rows(j).Cells(17).Value = Format(amp1 * factor1, "0.00").Replace(".", ",") + "^" + Format(amp2 * factor2, "0.00").Replace(".", ",") + "^" + Format(amp3 * factor3, "0.00").Replace(".", ",")
                                                 If amp > DataGridView1.Rows(j).Cells(7).Value.Replace(".", ",") Then
                                                     DataGridView1.Rows(j).Cells(11).Style.BackColor = Color.Red
                                                 End If
@@ -546,7 +546,7 @@ Partial Public Class Form2
                                                 Try
                                                     ' The tooltip lists each phase's current after
                                                     ' scaling.
-                                                    DataGridView1.Rows(j).Cells(11).ToolTipText = "Iдоп должно быть > Iрасч" & Chr(13) & "I1=" & Format(amp1 * aaa, "0.00").Replace(".", ",") & " А" & Chr(13) & "I2=" & Format(amp2 * bbb, "0.00").Replace(".", ",") & " А" & Chr(13) & "I3=" & Format(amp3 * ccc, "0.00").Replace(".", ",") & " А"
+                                                    DataGridView1.Rows(j).Cells(11).ToolTipText = "Iдоп должно быть > Iрасч" & Chr(13) & "I1=" & Format(amp1 * factor1, "0.00").Replace(".", ",") & " А" & Chr(13) & "I2=" & Format(amp2 * factor2, "0.00").Replace(".", ",") & " А" & Chr(13) & "I3=" & Format(amp3 * factor3, "0.00").Replace(".", ",") & " А"
                                                 Catch ex As Exception
                                                 End Try
                                                 Exit For
@@ -559,7 +559,7 @@ Partial Public Class Form2
                                         ' it back by splitting on "^", so the separator, the field
                                         ' order and the number of fields must stay as written
                                         ' here.
-                                        DataGridView1.Rows(i).Cells(17).Value = Format(amp1 * aaa, "0.00").Replace(".", ",") + "^" + Format(amp2 * bbb, "0.00").Replace(".", ",") + "^" + Format(amp3 * ccc, "0.00").Replace(".", ",")
+                                        DataGridView1.Rows(i).Cells(17).Value = Format(amp1 * factor1, "0.00").Replace(".", ",") + "^" + Format(amp2 * factor2, "0.00").Replace(".", ",") + "^" + Format(amp3 * factor3, "0.00").Replace(".", ",")
                                         If amp > DataGridView1.Rows(i).Cells(7).Value.Replace(".", ",") Then
                                             DataGridView1.Rows(i).Cells(11).Style.BackColor = Color.Red
                                         End If
@@ -575,7 +575,7 @@ Partial Public Class Form2
                                         Catch ex As Exception
                                         End Try
                                         Try
-                                            DataGridView1.Rows(i).Cells(11).ToolTipText = "Iдоп должно быть > Iрасч" & Chr(13) & "I1=" & Format(amp1 * aaa, "0.00").Replace(".", ",") & " А" & Chr(13) & "I2=" & Format(amp2 * bbb, "0.00").Replace(".", ",") & " А" & Chr(13) & "I3=" & Format(amp3 * ccc, "0.00").Replace(".", ",") & " А"
+                                            DataGridView1.Rows(i).Cells(11).ToolTipText = "Iдоп должно быть > Iрасч" & Chr(13) & "I1=" & Format(amp1 * factor1, "0.00").Replace(".", ",") & " А" & Chr(13) & "I2=" & Format(amp2 * factor2, "0.00").Replace(".", ",") & " А" & Chr(13) & "I3=" & Format(amp3 * factor3, "0.00").Replace(".", ",") & " А"
                                         Catch ex As Exception
                                         End Try
 
@@ -756,18 +756,18 @@ Partial Public Class Form2
                                 ' The next window of segments starts at this row.
                                 i111i = i
 
-                                ' The shown drop is the largest phase drop. Because fff starts at
+                                ' The shown drop is the largest phase drop. Because maxPhaseDrop starts at
                                 ' 0, a negative result shows as 0.
-                                fff = 0
+                                maxPhaseDrop = 0
                                 Try
-                                    If lxfn1 > fff Then
-                                        fff = lxfn1
+                                    If lxfn1 > maxPhaseDrop Then
+                                        maxPhaseDrop = lxfn1
                                     End If
-                                    If lxfn2 > fff Then
-                                        fff = lxfn2
+                                    If lxfn2 > maxPhaseDrop Then
+                                        maxPhaseDrop = lxfn2
                                     End If
-                                    If lxfn3 > fff Then
-                                        fff = lxfn3
+                                    If lxfn3 > maxPhaseDrop Then
+                                        maxPhaseDrop = lxfn3
                                     End If
 
                                     Dim volt As Double = 0
@@ -780,10 +780,10 @@ Partial Public Class Form2
                                     End Try
 
                                     ' The displayed value adds the starting drop, volt.
-                                    DataGridView1.Rows(i).Cells(14).Value = Format(fff / ghdsf * 100 + volt, "0.00")
+                                    DataGridView1.Rows(i).Cells(14).Value = Format(maxPhaseDrop / ghdsf * 100 + volt, "0.00")
                                     ' The red check compares only the drop along this line with
                                     ' TextBox57, without volt.
-                                    If fff / ghdsf * 100 >= TextBox57.Text Then
+                                    If maxPhaseDrop / ghdsf * 100 >= TextBox57.Text Then
                                         DataGridView1.Rows(i).Cells(14).Style.BackColor = Color.Red
                                     End If
                                     Try
@@ -1264,7 +1264,7 @@ Partial Public Class Form2
                     ' This is the same voltage-drop walk as for one circuit, repeated per block
                     ' with summp1 to summp3 and umign1 to umign3 reset and tip read again.
                     For d = 1 To ComboBox8.Items.Count - 1
-                        fff = 0
+                        maxPhaseDrop = 0
                         ' Each circuit's window starts at the first pole row of its block.
                         jjj = kol * (d - 1) + 1
                         summp1 = 0
@@ -1367,16 +1367,16 @@ Partial Public Class Form2
                                     End If
                                     jjj = o
 
-                                    fff = 0
+                                    maxPhaseDrop = 0
                                     Try
-                                        If lxf1 > fff Then
-                                            fff = lxf1
+                                        If lxf1 > maxPhaseDrop Then
+                                            maxPhaseDrop = lxf1
                                         End If
-                                        If lxf2 > fff Then
-                                            fff = lxf2
+                                        If lxf2 > maxPhaseDrop Then
+                                            maxPhaseDrop = lxf2
                                         End If
-                                        If lxf3 > fff Then
-                                            fff = lxf3
+                                        If lxf3 > maxPhaseDrop Then
+                                            maxPhaseDrop = lxf3
                                         End If
                                         Dim volt As Double = 0
                                         Try
@@ -1387,8 +1387,8 @@ Partial Public Class Form2
 
                                         End Try
 
-                                        DataGridView1.Rows(o + (kol * (d - 1))).Cells(14).Value = Format(fff / ghdsf * 100 + volt, "0.00")
-                                        If fff / ghdsf * 100 >= TextBox57.Text Then
+                                        DataGridView1.Rows(o + (kol * (d - 1))).Cells(14).Value = Format(maxPhaseDrop / ghdsf * 100 + volt, "0.00")
+                                        If maxPhaseDrop / ghdsf * 100 >= TextBox57.Text Then
                                             DataGridView1.Rows(o + (kol * (d - 1))).Cells(14).Style.BackColor = Color.Red
                                         End If
                                         Try
@@ -1416,8 +1416,8 @@ Partial Public Class Form2
                     For d = 1 To ComboBox8.Items.Count - 1
                         Try
                             Try
-                                caaa = DataGridView1.Rows(kol * (d - 1)).Cells(12).Value.ToString.Replace(".", ",").Replace("Iн=", "") * 1000
-                                If caaa = 0 Then
+                                startIkz = DataGridView1.Rows(kol * (d - 1)).Cells(12).Value.ToString.Replace(".", ",").Replace("Iн=", "") * 1000
+                                If startIkz = 0 Then
                                     Dim msg As String = "Начальный Iкз=0, сопротивление системы принимаем =0 Ом, ПРОДОЛЖИТЬ???"
                                     Dim title As String
                                     Dim style As MsgBoxStyle = MsgBoxStyle.YesNoCancel
@@ -1427,7 +1427,7 @@ Partial Public Class Form2
                                         GoTo 100
                                     End If
                                 End If
-                                sdtk = ghdsf / (Math.Sqrt(3) * caaa)
+                                sdtk = ghdsf / (Math.Sqrt(3) * startIkz)
                             Catch ex As Exception
                                 Dim msg As String = "Начальный Iкз=0, сопротивление системы принимаем =0 Ом, ПРОДОЛЖИТЬ???"
                                 Dim title As String
