@@ -336,7 +336,7 @@ Partial Public Class Form2
                             ' Scan the catalogue for the part named in this entry.
                             For n As Integer = 0 To Form1.Database1DataSet1.Каталог.Rows.Count - 1
                                 If masRazbiv2(0) = Form1.Database1DataSet1.Каталог.Rows(n).Item(1) + " " + Form1.Database1DataSet1.Каталог.Rows(n).Item(10) Then
-                                    Dim yyyu As Integer = -1
+                                    Dim targetRow As Integer = -1
                                     ' VidSPEC 1: sections are marked by pink in column 0. First
                                     ' move the current cell up to the nearest pink section row, or
                                     ' to row 0 if there is none.
@@ -376,8 +376,8 @@ Partial Public Class Form2
 
                                                     If DataGridView13.Item(2, iii).Value = nam1 And DataGridView13.Item(3, iii).Value = nam2 Then
                                                         ' Reuse the existing row.
-                                                        yyyu = iii
-                                                        DataGridView13.CurrentCell = DataGridView13.Item(1, yyyu)
+                                                        targetRow = iii
+                                                        DataGridView13.CurrentCell = DataGridView13.Item(1, targetRow)
                                                         founed = 1
                                                         GoTo promejytok
 
@@ -393,7 +393,7 @@ Partial Public Class Form2
                                                 ' after it.
                                                 If DataGridView13.Item(0, iii).Style.BackColor = Color.FromArgb(255, 192, 192) Then
                                                     ' Only when nothing has been placed yet.
-                                                    If yyyu = -1 Then
+                                                    If targetRow = -1 Then
                                                         ' inf marks the inserted header, or the part row
                                                         ' when there is no header.
                                                         Dim inf As Integer = iii
@@ -425,20 +425,20 @@ Partial Public Class Form2
                                                             End If
                                                             DataGridView13.Rows.Insert(inf + 1, New Object() {})
                                                             ' The part row follows the new header.
-                                                            yyyu = inf + 1
+                                                            targetRow = inf + 1
 
                                                         Else
 
                                                             DataGridView13.Rows.Insert(inf, New Object() {})
                                                             ' The part row takes the header's place in the
                                                             ' order.
-                                                            yyyu = inf
+                                                            targetRow = inf
 
 
                                                         End If
 
                                                         ' Move to the row that will receive the part.
-                                                        DataGridView13.CurrentCell = DataGridView13.Item(1, yyyu)
+                                                        DataGridView13.CurrentCell = DataGridView13.Item(1, targetRow)
                                                         GoTo promejytok
                                                     End If
                                                 End If
@@ -474,8 +474,8 @@ Partial Public Class Form2
                                                     End If
                                                     ' This is the row that receives the part.
                                                     DataGridView13.Rows.Add()
-                                                    yyyu = DataGridView13.RowCount - 1
-                                                    DataGridView13.CurrentCell = DataGridView13.Item(1, yyyu)
+                                                    targetRow = DataGridView13.RowCount - 1
+                                                    DataGridView13.CurrentCell = DataGridView13.Item(1, targetRow)
                                                 End If
                                                 ' Once a yellow header with this part's category
                                                 ' text is found, the search stays inside that
@@ -491,8 +491,8 @@ Partial Public Class Form2
 
                                                             If DataGridView13.Item(2, ik).Value = nam1 And DataGridView13.Item(3, ik).Value = nam2 Then
                                                                 ' Reuse the existing row.
-                                                                yyyu = ik
-                                                                DataGridView13.CurrentCell = DataGridView13.Item(1, yyyu)
+                                                                targetRow = ik
+                                                                DataGridView13.CurrentCell = DataGridView13.Item(1, targetRow)
                                                                 founed = 1
                                                                 GoTo promejytok
 
@@ -505,18 +505,18 @@ Partial Public Class Form2
 
                                                                 DataGridView13.Rows.Insert(ik, New Object() {})
                                                                 ' The new row sits before that header.
-                                                                yyyu = ik
-                                                                DataGridView13.CurrentCell = DataGridView13.Item(1, yyyu)
+                                                                targetRow = ik
+                                                                DataGridView13.CurrentCell = DataGridView13.Item(1, targetRow)
                                                                 Exit For
                                                             End If
                                                         End If
                                                     Next
                                                     ' No later header was found, so the category is the
                                                     ' last one and the part row is appended.
-                                                    If yyyu = -1 Then
+                                                    If targetRow = -1 Then
                                                         DataGridView13.Rows.Add()
-                                                        yyyu = DataGridView13.RowCount - 1
-                                                        DataGridView13.CurrentCell = DataGridView13.Item(1, yyyu)
+                                                        targetRow = DataGridView13.RowCount - 1
+                                                        DataGridView13.CurrentCell = DataGridView13.Item(1, targetRow)
                                                     End If
                                                     ' The category was handled, so the scan ends.
                                                     Exit For
@@ -539,7 +539,7 @@ Partial Public Class Form2
 
                                                 If DataGridView13.Item(0, iii).Style.BackColor = Color.Green Then
                                                     ' Only when nothing has been placed yet.
-                                                    If yyyu = -1 Then
+                                                    If targetRow = -1 Then
                                                         Dim infe As Integer = iii
                                                         ' A header is inserted before the next green
                                                         ' section, and the part row goes after it.
@@ -563,10 +563,10 @@ Partial Public Class Form2
                                                             End If
                                                         End If
                                                         DataGridView13.Rows.Insert(infe + 1, New Object() {})
-                                                        yyyu = infe + 1
+                                                        targetRow = infe + 1
 
 
-                                                        DataGridView13.CurrentCell = DataGridView13.Item(1, yyyu)
+                                                        DataGridView13.CurrentCell = DataGridView13.Item(1, targetRow)
                                                         GoTo promejytok
                                                     End If
                                                 End If
@@ -594,8 +594,8 @@ Partial Public Class Form2
                                                         End If
                                                     End If
                                                     DataGridView13.Rows.Add()
-                                                    yyyu = DataGridView13.RowCount - 1
-                                                    DataGridView13.CurrentCell = DataGridView13.Item(1, yyyu)
+                                                    targetRow = DataGridView13.RowCount - 1
+                                                    DataGridView13.CurrentCell = DataGridView13.Item(1, targetRow)
                                                 End If
                                                 ' Check whether this yellow header is the part's
                                                 ' category.
@@ -607,8 +607,8 @@ Partial Public Class Form2
                                                         ' category.
                                                         If DataGridView13.Item(1, ik1).Style.BackColor = Color.Yellow Or DataGridView13.Item(0, ik1).Style.BackColor = Color.Green Then
                                                             DataGridView13.Rows.Insert(ik1, New Object() {})
-                                                            yyyu = ik1
-                                                            DataGridView13.CurrentCell = DataGridView13.Item(1, yyyu)
+                                                            targetRow = ik1
+                                                            DataGridView13.CurrentCell = DataGridView13.Item(1, targetRow)
 
                                                             Exit For
                                                         End If
@@ -616,10 +616,10 @@ Partial Public Class Form2
                                                     Next
                                                     ' No later header exists, so the part row is
                                                     ' appended.
-                                                    If yyyu = -1 Then
+                                                    If targetRow = -1 Then
                                                         DataGridView13.Rows.Add()
-                                                        yyyu = DataGridView13.RowCount - 1
-                                                        DataGridView13.CurrentCell = DataGridView13.Item(1, yyyu)
+                                                        targetRow = DataGridView13.RowCount - 1
+                                                        DataGridView13.CurrentCell = DataGridView13.Item(1, targetRow)
                                                     End If
                                                     ' The category was handled, so the scan ends.
                                                     Exit For
@@ -628,55 +628,55 @@ Partial Public Class Form2
                                         Catch ex As Exception
                                         End Try
                                     End If
-' Every placement path arrives here with yyyu set to the row that will receive the catalogue data.
+' Every placement path arrives here with targetRow set to the row that will receive the catalogue data.
 promejytok:
                                     ' The placed row is selected so it is visible to the user.
-                                    DataGridView13.Rows.Item(yyyu).Selected = True
+                                    DataGridView13.Rows.Item(targetRow).Selected = True
 
 
                                     ' When Item(2) is empty, column 2 is left empty. The reuse
                                     ' search above compares column 2 with Item(1), so it does not
                                     ' find rows written this way unless Item(1) is also empty.
                                     If Form1.Database1DataSet1.Каталог.Rows(n).Item(2).ToString <> "" Then
-                                        DataGridView13.Item(1, yyyu).Value = Form1.Database1DataSet1.Каталог.Rows(n).Item(2)
-                                        DataGridView13.Item(2, yyyu).Value = Form1.Database1DataSet1.Каталог.Rows(n).Item(1)
+                                        DataGridView13.Item(1, targetRow).Value = Form1.Database1DataSet1.Каталог.Rows(n).Item(2)
+                                        DataGridView13.Item(2, targetRow).Value = Form1.Database1DataSet1.Каталог.Rows(n).Item(1)
                                     Else
-                                        DataGridView13.Item(1, yyyu).Value = Form1.Database1DataSet1.Каталог.Rows(n).Item(1)
-                                        DataGridView13.Item(2, yyyu).Value = ""
+                                        DataGridView13.Item(1, targetRow).Value = Form1.Database1DataSet1.Каталог.Rows(n).Item(1)
+                                        DataGridView13.Item(2, targetRow).Value = ""
                                     End If
                                     ' Column 3 gets catalogue Item(10).
-                                    DataGridView13.Item(3, yyyu).Value = Form1.Database1DataSet1.Каталог.Rows(n).Item(10)
+                                    DataGridView13.Item(3, targetRow).Value = Form1.Database1DataSet1.Каталог.Rows(n).Item(10)
                                     ' Unit text is rewritten with superscript ² and ³.
-                                    DataGridView13.Item(4, yyyu).Value = Form1.Database1DataSet1.Каталог.Rows(n).Item(13).ToString.Replace("м2", "м²").Replace("м3", "м³")
+                                    DataGridView13.Item(4, targetRow).Value = Form1.Database1DataSet1.Каталог.Rows(n).Item(13).ToString.Replace("м2", "м²").Replace("м3", "м³")
                                     If founed = 0 Then
                                         ' For a new row, the quantity is the assembly quantity
                                         ' times the part's multiplier. For example, obem 4 × 2
                                         ' gives "8".
-                                        DataGridView13.Item(5, yyyu).Value = CStr(obem * masRazbiv2chislo)
+                                        DataGridView13.Item(5, targetRow).Value = CStr(obem * masRazbiv2chislo)
                                     Else
                                         ' A row that already held this part keeps its quantity and
                                         ' the new amount is added to it. For example, 3 already in
                                         ' the row plus obem 2 × 1.5 gives 6.
-                                        DataGridView13.Item(5, yyyu).Value = CDbl(DataGridView13.Item(5, yyyu).Value) + CDbl(CStr(obem * masRazbiv2chislo))
+                                        DataGridView13.Item(5, targetRow).Value = CDbl(DataGridView13.Item(5, targetRow).Value) + CDbl(CStr(obem * masRazbiv2chislo))
                                     End If
                                     Try
                                         ' Catalogue Item(4) is divided by 1000 and shown with
                                         ' three decimals. A non-numeric value leaves column 6
                                         ' unchanged.
-                                        DataGridView13.Item(6, yyyu).Value = Format(CDbl(Form1.Database1DataSet1.Каталог.Rows(n).Item(4)) / 1000, "0.000")
+                                        DataGridView13.Item(6, targetRow).Value = Format(CDbl(Form1.Database1DataSet1.Каталог.Rows(n).Item(4)) / 1000, "0.000")
                                     Catch
 
                                     End Try
                                     ' Column 7 gets catalogue Item(12).
-                                    DataGridView13.Item(7, yyyu).Value = Form1.Database1DataSet1.Каталог.Rows(n).Item(12)
+                                    DataGridView13.Item(7, targetRow).Value = Form1.Database1DataSet1.Каталог.Rows(n).Item(12)
                                     ' Column 9 is cleared before it is refilled.
-                                    DataGridView13.Item(9, yyyu).Value = ""
+                                    DataGridView13.Item(9, targetRow).Value = ""
                                     ' Column 9 receives only the text before the first "^" of
                                     ' Item(21).
                                     If Form1.Database1DataSet1.Каталог.Rows(n).Item(21) IsNot DBNull.Value Then
                                         If Form1.Database1DataSet1.Каталог.Rows(n).Item(21) <> "" Then
                                             Dim mas As String() = Form1.Database1DataSet1.Каталог.Rows(n).Item(21).ToString.Split("^")
-                                            DataGridView13.Item(9, yyyu).Value = mas(0)
+                                            DataGridView13.Item(9, targetRow).Value = mas(0)
                                         End If
                                     End If
                                     ' The part's own split spec is copied into column 10, so the
@@ -684,15 +684,15 @@ promejytok:
                                     ' column 11.
                                     If Form1.Database1DataSet1.Каталог.Rows(n).Item(20) IsNot DBNull.Value Then
                                         If Form1.Database1DataSet1.Каталог.Rows(n).Item(20) = "" Then
-                                            DataGridView13.Item(10, yyyu).Value = ""
-                                            DataGridView13.Item(11, yyyu).Value = DBNull.Value
+                                            DataGridView13.Item(10, targetRow).Value = ""
+                                            DataGridView13.Item(11, targetRow).Value = DBNull.Value
                                         Else
-                                            DataGridView13.Item(10, yyyu).Value = Form1.Database1DataSet1.Каталог.Rows(n).Item(20)
+                                            DataGridView13.Item(10, targetRow).Value = Form1.Database1DataSet1.Каталог.Rows(n).Item(20)
                                         End If
                                     Else
                                         ' A null spec is treated the same as an empty one.
-                                        DataGridView13.Item(10, yyyu).Value = ""
-                                        DataGridView13.Item(11, yyyu).Value = DBNull.Value
+                                        DataGridView13.Item(10, targetRow).Value = ""
+                                        DataGridView13.Item(11, targetRow).Value = DBNull.Value
                                     End If
 
                                     Try
@@ -714,7 +714,7 @@ promejytok:
 
                                     Try
                                         Dim iys As String = ""
-                                        iys = DataGridView13.Item(6, yyyu).Value
+                                        iys = DataGridView13.Item(6, targetRow).Value
                                         ' An empty weight is left as it is.
                                         If iys = Nothing Or iys = "" Then
                                         Else
@@ -732,7 +732,7 @@ promejytok:
                                                     Exit For
                                                 End If
                                             Next
-                                            DataGridView13.Item(6, yyyu).Value = iys
+                                            DataGridView13.Item(6, targetRow).Value = iys
                                         End If
 
                                     Catch
