@@ -9,7 +9,7 @@ Partial Public Class Form2
         Try
             ' Set to 1 only when CreateObject had to start Excel. It decides whether Excel is quit
             ' when the save dialog is cancelled.
-            Dim ttt As Integer = 0
+            Dim excelStarted As Integer = 0
 
             ' Layouts 1 and 2 read DataGridView13, and layout 3 reads DataGridView130. An empty
             ' source grid stops the export before Excel is touched.
@@ -62,12 +62,12 @@ Partial Public Class Form2
                     If System.IO.File.Exists(put & "Спецификация.xlsx") Then
                         Try
                             ' GetObject attaches to an Excel that is already running. Only when
-                            ' none is running is a new one created, and ttt = 1 records that this
+                            ' none is running is a new one created, and excelStarted = 1 records that this
                             ' method started it.
                             oExcel = GetObject(, "Excel.Application")
                         Catch ex As Exception
                             oExcel = CreateObject("Excel.Application")
-                            ttt = 1
+                            excelStarted = 1
                         End Try
                         ' The template is opened read-only so it is never overwritten. The result
                         ' is written only through SaveAs to the path the user chose. A template
@@ -80,7 +80,7 @@ Partial Public Class Form2
                                 oExcel = GetObject(, "Excel.Application")
                             Catch ex As Exception
                                 oExcel = CreateObject("Excel.Application")
-                                ttt = 1
+                                excelStarted = 1
                             End Try
                             oBook = oExcel.Workbooks.Open(Application.StartupPath & "\Файлы\Спецификация.xlsx", ReadOnly:=1)
                         Else
@@ -92,7 +92,7 @@ Partial Public Class Form2
 
 
                 Catch ex As Exception
-                    If ttt = 1 Then
+                    If excelStarted = 1 Then
                         oExcel.Quit()
                     End If
                     MsgBox("Программа не может ОТКРЫТЬ EXCEL!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
@@ -175,12 +175,12 @@ Partial Public Class Form2
                         oExcel.Visible = True
                         ' Only an Excel started here is quit on cancel, so an instance the user
                         ' already had open stays running.
-                        If ttt = 1 Then
+                        If excelStarted = 1 Then
                             oExcel.Quit()
                         End If
                     End If
                 Catch ex As Exception
-                    SpecificationNotSaved(oBook, oExcel, ttt)
+                    SpecificationNotSaved(oBook, oExcel, excelStarted)
                 End Try
 
             End If
@@ -192,7 +192,7 @@ Partial Public Class Form2
                             oExcel = GetObject(, "Excel.Application")
                         Catch ex As Exception
                             oExcel = CreateObject("Excel.Application")
-                            ttt = 1
+                            excelStarted = 1
                         End Try
                         oBook = oExcel.Workbooks.Open(put & "Спецификация.xlsx", ReadOnly:=1)
                     Else
@@ -202,7 +202,7 @@ Partial Public Class Form2
                                 oExcel = GetObject(, "Excel.Application")
                             Catch ex As Exception
                                 oExcel = CreateObject("Excel.Application")
-                                ttt = 1
+                                excelStarted = 1
                             End Try
                             oBook = oExcel.Workbooks.Open(Application.StartupPath & "\Файлы\Спецификация.xlsx", ReadOnly:=1)
                         Else
@@ -214,7 +214,7 @@ Partial Public Class Form2
 
 
                 Catch ex As Exception
-                    If ttt = 1 Then
+                    If excelStarted = 1 Then
                         oExcel.Quit()
                     End If
                     MsgBox("Программа не может ОТКРЫТЬ EXCEL!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
@@ -285,12 +285,12 @@ Partial Public Class Form2
                     Else
                         oBook.Close()
                         oExcel.Visible = True
-                        If ttt = 1 Then
+                        If excelStarted = 1 Then
                             oExcel.Quit()
                         End If
                     End If
                 Catch ex As Exception
-                    SpecificationNotSaved(oBook, oExcel, ttt)
+                    SpecificationNotSaved(oBook, oExcel, excelStarted)
                 End Try
             End If
 
@@ -302,7 +302,7 @@ Partial Public Class Form2
                             oExcel = GetObject(, "Excel.Application")
                         Catch ex As Exception
                             oExcel = CreateObject("Excel.Application")
-                            ttt = 1
+                            excelStarted = 1
                         End Try
                         oBook = oExcel.Workbooks.Open(put & "Спецификация.xlsx", ReadOnly:=1)
                     Else
@@ -312,7 +312,7 @@ Partial Public Class Form2
                                 oExcel = GetObject(, "Excel.Application")
                             Catch ex As Exception
                                 oExcel = CreateObject("Excel.Application")
-                                ttt = 1
+                                excelStarted = 1
                             End Try
                             oBook = oExcel.Workbooks.Open(Application.StartupPath & "\Файлы\Спецификация.xlsx", ReadOnly:=1)
                         Else
@@ -324,7 +324,7 @@ Partial Public Class Form2
 
 
                 Catch ex As Exception
-                    If ttt = 1 Then
+                    If excelStarted = 1 Then
                         oExcel.Quit()
                     End If
                     MsgBox("Программа не может ОТКРЫТЬ EXCEL!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
@@ -408,12 +408,12 @@ Partial Public Class Form2
                     Else
                         oBook.Close()
                         oExcel.Visible = True
-                        If ttt = 1 Then
+                        If excelStarted = 1 Then
                             oExcel.Quit()
                         End If
                     End If
                 Catch ex As Exception
-                    SpecificationNotSaved(oBook, oExcel, ttt)
+                    SpecificationNotSaved(oBook, oExcel, excelStarted)
                 End Try
 
 
@@ -435,8 +435,8 @@ Partial Public Class Form2
     End Sub
 
     ' A failed save: the status thread stops, the workbook closes unsaved, Excel shows again and is
-    ' quit when this export started it (ttt = 1), and the user is told.
-    Private Sub SpecificationNotSaved(oBook As Object, oExcel As Object, ttt As Integer)
+    ' quit when this export started it (excelStarted = 1), and the user is told.
+    Private Sub SpecificationNotSaved(oBook As Object, oExcel As Object, excelStarted As Integer)
         Try
             thread1.Abort()
         Catch ex As Exception
@@ -444,7 +444,7 @@ Partial Public Class Form2
         End Try
         oBook.Close(False)
         oExcel.Visible = True
-        If ttt = 1 Then
+        If excelStarted = 1 Then
             oExcel.Quit()
         End If
         MsgBox("Программа не может СОХРАНИТЬ СПЕЦИФИКАЦИЮ!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
