@@ -16,35 +16,35 @@ Partial Public Class Form2
                 ' Plain rows are removed one at a time. Headers go to the category or section
                 ' branch below.
                 If DataGridView5.Item(1, DataGridView5.CurrentRow.Index).Style.BackColor <> Color.Yellow And DataGridView5.Item(1, DataGridView5.CurrentRow.Index).Style.BackColor <> Color.FromArgb(255, 192, 192) Then
-                    Dim qswe As Int32 = DataGridView5.CurrentRow.Index
+                    Dim removedRow As Int32 = DataGridView5.CurrentRow.Index
                     ' The removed row's number is captured before removal, so the rows that follow
                     ' take over its number. Removing "2.3" turns the next rows "2.4", "2.5" into
                     ' "2.3", "2.4". Only the last part is incremented, and only one-, two- and
                     ' three-part numbers are rewritten.
-                    Dim ssss As String() = DataGridView5.Item(0, qswe).Value.ToString().Split(".")
+                    Dim numberParts As String() = DataGridView5.Item(0, removedRow).Value.ToString().Split(".")
                     ' The row is removed before the loop starts at the same index, so the loop
                     ' first visits the row that moved up into its place.
                     DataGridView5.Rows.RemoveAt(DataGridView5.CurrentRow.Index)
-                    For d = qswe To DataGridView5.Rows.Count - 1
+                    For d = removedRow To DataGridView5.Rows.Count - 1
                         ' Renumbering stops at the next category or section header, so numbers in
                         ' other blocks keep their old values.
-                        If ssss(0) = "" Or DataGridView5.Item(1, d).Style.BackColor = Color.Yellow Or DataGridView5.Item(1, d).Style.BackColor = Color.FromArgb(255, 192, 192) Then
+                        If numberParts(0) = "" Or DataGridView5.Item(1, d).Style.BackColor = Color.Yellow Or DataGridView5.Item(1, d).Style.BackColor = Color.FromArgb(255, 192, 192) Then
                             Exit For
                         End If
                         If DataGridView5.Item(0, d).Style.BackColor = Color.Green Then Continue For
-                        If ssss.Length = 1 Then
-                            DataGridView5.Item(0, d).Value = ssss(0)
+                        If numberParts.Length = 1 Then
+                            DataGridView5.Item(0, d).Value = numberParts(0)
                             ' Assigning the Integer back into the String array converts it to
                             ' text, so the next pass concatenates it as a string.
-                            ssss(0) = CInt(ssss(0)) + 1
+                            numberParts(0) = CInt(numberParts(0)) + 1
                         End If
-                        If ssss.Length = 2 Then
-                            DataGridView5.Item(0, d).Value = ssss(0) + "." + ssss(1)
-                            ssss(1) = CInt(ssss(1)) + 1
+                        If numberParts.Length = 2 Then
+                            DataGridView5.Item(0, d).Value = numberParts(0) + "." + numberParts(1)
+                            numberParts(1) = CInt(numberParts(1)) + 1
                         End If
-                        If ssss.Length = 3 Then
-                            DataGridView5.Item(0, d).Value = ssss(0) + "." + ssss(1) + "." + ssss(2)
-                            ssss(2) = CInt(ssss(2)) + 1
+                        If numberParts.Length = 3 Then
+                            DataGridView5.Item(0, d).Value = numberParts(0) + "." + numberParts(1) + "." + numberParts(2)
+                            numberParts(2) = CInt(numberParts(2)) + 1
                         End If
                     Next
                     Try
@@ -697,17 +697,17 @@ Partial Public Class Form2
                                                         If DataGridView5.RowCount = 1 Then
                                                             DataGridView5.Item(0, DataGridView5.RowCount - 1).Value = "1"
                                                         Else
-                                                            Dim zzzz As String()
+                                                            Dim prevNumberParts As String()
                                                             Dim GGGG As String = ""
                                                             ' The header number comes from a two-part number in
                                                             ' the row above: "3.4" gives "4". Any other form
                                                             ' leaves it unnumbered, but the renumbering at 769
                                                             ' rewrites it anyway.
-                                                            zzzz = DataGridView5.Item(0, rowsNomer - 1).Value.ToString().Split(".")
-                                                            If zzzz.Length = 2 Then
-                                                                ' zzzz(0) + 1 mixes a String and an Integer, so VB
+                                                            prevNumberParts = DataGridView5.Item(0, rowsNomer - 1).Value.ToString().Split(".")
+                                                            If prevNumberParts.Length = 2 Then
+                                                                ' prevNumberParts(0) + 1 mixes a String and an Integer, so VB
                                                                 ' adds them as numbers: "3" + 1 is 4, not "31".
-                                                                DataGridView5.Item(0, rowsNomer).Value = CStr(CInt(zzzz(0) + 1))
+                                                                DataGridView5.Item(0, rowsNomer).Value = CStr(CInt(prevNumberParts(0) + 1))
                                                             End If
                                                         End If
 
@@ -742,11 +742,11 @@ Partial Public Class Form2
                                                     If DataGridView5.RowCount = 1 Then
                                                         DataGridView5.Item(0, DataGridView5.RowCount - 1).Value = "1"
                                                     Else
-                                                        Dim zzzz As String()
+                                                        Dim prevNumberParts As String()
                                                         Dim GGGG As String = ""
-                                                        zzzz = DataGridView5.Item(0, DataGridView5.RowCount - 2).Value.ToString().Split(".")
-                                                        If zzzz.Length = 2 Then
-                                                            DataGridView5.Item(0, DataGridView5.RowCount - 1).Value = CStr(CInt(zzzz(0) + 1))
+                                                        prevNumberParts = DataGridView5.Item(0, DataGridView5.RowCount - 2).Value.ToString().Split(".")
+                                                        If prevNumberParts.Length = 2 Then
+                                                            DataGridView5.Item(0, DataGridView5.RowCount - 1).Value = CStr(CInt(prevNumberParts(0) + 1))
                                                         End If
                                                     End If
 
