@@ -79,20 +79,20 @@ Partial Public Class Form2
             Dim normal As String = ""
             Dim proverka As String = ""
             Dim adp As String = ""
-            Dim ghdsf As Double = 0
+            Dim nominalVoltage As Double = 0
             Dim sum1lp As Double = 0
             Dim n As Integer = 0
             Dim sum2lp As Double = 0
             Dim sum2lk As Double = 0
             Dim maxPhaseDrop As Double = 0
             Dim startIkz As Double = 0
-            Dim sdtk As Double = 1
+            Dim sourceImpedance As Double = 1
             ' Loads are multiplied by 1000 and divided by this nominal voltage to get amperes, so
             ' with loads in kW it is taken in volts. The period is replaced by a comma before each
             ' conversion, here and throughout, so numbers convert under a culture whose decimal
             ' separator is a comma.
             Try
-                ghdsf = TextBox12.Text.Replace(".", ",")
+                nominalVoltage = TextBox12.Text.Replace(".", ",")
             Catch ex As Exception
                 MsgBox("Укажи номинальное напряжение!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                 GoTo 100
@@ -132,7 +132,7 @@ Partial Public Class Form2
                         End If
                         ' This is the source impedance in ohms, U/(√3·Iкз). For example, 10000
                         ' with 5 (so startIkz = 5000) gives 10000/(1.732·5000) = 1.155 Ω.
-                        sdtk = ghdsf / (Math.Sqrt(3) * startIkz)
+                        sourceImpedance = nominalVoltage / (Math.Sqrt(3) * startIkz)
                     Catch ex As Exception
                         Dim msg As String = "Начальный Iкз=0, сопротивление системы принимаем =0 Ом, ПРОДОЛЖИТЬ???"
                         Dim title As String
@@ -144,7 +144,7 @@ Partial Public Class Form2
                         End If
                         ' When cell 12 of row 0 cannot be converted and the user continues, the
                         ' source impedance is 0.
-                        sdtk = 0
+                        sourceImpedance = 0
                     End Try
                 Catch ex As Exception
                 End Try
@@ -211,18 +211,18 @@ Partial Public Class Form2
                                         ' P·1000/(U·cosφ), because all phase suffixes were
                                         ' stripped above. For example, 2 kW at 220 and cosφ 1
                                         ' gives 9.09 A.
-                                        amp1 = amp1 + (IIIk_help * 1000 / (ghdsf * sum1lp))
+                                        amp1 = amp1 + (IIIk_help * 1000 / (nominalVoltage * sum1lp))
                                         summ1 = summ1 + IIIk_help
                                         Try
                                             ' A branch row shows only its own load's current in
                                             ' cell 11, not the running total, and it is compared
                                             ' with the limit in cell 7.
                                             If DataGridView1.Rows(i).Cells(0).Value.ToString.Contains("-") And DataGridView1.Item(18, i).Value = "Ответвительная линия" Then
-                                                DataGridView1.Rows(i).Cells(11).Value = Format(IIIk_help * 1000 / (ghdsf * sum1lp), "0.00").Replace(".", ",")
-                                                If IIIk_help * 1000 / (ghdsf * sum1lp) > DataGridView1.Rows(i).Cells(7).Value.Replace(".", ",") Then
+                                                DataGridView1.Rows(i).Cells(11).Value = Format(IIIk_help * 1000 / (nominalVoltage * sum1lp), "0.00").Replace(".", ",")
+                                                If IIIk_help * 1000 / (nominalVoltage * sum1lp) > DataGridView1.Rows(i).Cells(7).Value.Replace(".", ",") Then
                                                     DataGridView1.Rows(i).Cells(11).Style.BackColor = Color.Red
                                                 End If
-                                                sum2lk = IIIk_help * 1000 * Math.Sqrt(3) / (ghdsf * sum1lp) / sum2lp
+                                                sum2lk = IIIk_help * 1000 * Math.Sqrt(3) / (nominalVoltage * sum1lp) / sum2lp
                                             End If
                                         Catch ex As Exception
                                         End Try
@@ -270,9 +270,9 @@ Partial Public Class Form2
                                             ' A three-phase load adds I = P·1000/(√3·U·cosφ) to
                                             ' every phase. For example, 10 kW at 380 and cosφ 0.9
                                             ' gives 10000/(1.732·380·0.9) = 16.88 A per phase.
-                                            amp1 = amp1 + (IIIk_help * 1000 / (Math.Sqrt(3) * ghdsf * sum1lp))
-                                            amp2 = amp2 + (IIIk_help * 1000 / (Math.Sqrt(3) * ghdsf * sum1lp))
-                                            amp3 = amp3 + (IIIk_help * 1000 / (Math.Sqrt(3) * ghdsf * sum1lp))
+                                            amp1 = amp1 + (IIIk_help * 1000 / (Math.Sqrt(3) * nominalVoltage * sum1lp))
+                                            amp2 = amp2 + (IIIk_help * 1000 / (Math.Sqrt(3) * nominalVoltage * sum1lp))
+                                            amp3 = amp3 + (IIIk_help * 1000 / (Math.Sqrt(3) * nominalVoltage * sum1lp))
                                             ' The asymmetry report lists kW per phase, so a
                                             ' three-phase load is split into equal thirds.
                                             summ1 = summ1 + (IIIk_help / 3)
@@ -280,11 +280,11 @@ Partial Public Class Form2
                                             summ3 = summ3 + (IIIk_help / 3)
                                             Try
                                                 If DataGridView1.Rows(i).Cells(0).Value.ToString.Contains("-") And DataGridView1.Item(18, i).Value = "Ответвительная линия" Then
-                                                    DataGridView1.Rows(i).Cells(11).Value = Format(IIIk_help * 1000 / (Math.Sqrt(3) * ghdsf * sum1lp), "0.00").Replace(".", ",")
-                                                    If IIIk_help * 1000 / (Math.Sqrt(3) * ghdsf * sum1lp) > DataGridView1.Rows(i).Cells(7).Value.Replace(".", ",") Then
+                                                    DataGridView1.Rows(i).Cells(11).Value = Format(IIIk_help * 1000 / (Math.Sqrt(3) * nominalVoltage * sum1lp), "0.00").Replace(".", ",")
+                                                    If IIIk_help * 1000 / (Math.Sqrt(3) * nominalVoltage * sum1lp) > DataGridView1.Rows(i).Cells(7).Value.Replace(".", ",") Then
                                                         DataGridView1.Rows(i).Cells(11).Style.BackColor = Color.Red
                                                     End If
-                                                    sum2lk = IIIk_help * 1000 / (Math.Sqrt(3) * ghdsf * sum1lp) / sum2lp
+                                                    sum2lk = IIIk_help * 1000 / (Math.Sqrt(3) * nominalVoltage * sum1lp) / sum2lp
                                                 End If
                                             Catch ex As Exception
                                             End Try
@@ -313,15 +313,15 @@ Partial Public Class Form2
                                             ' own phase only, which equals P over the phase
                                             ' voltage U/√3. For example, 2 kW at 380 and cosφ 1
                                             ' gives 2000·1.732/380 = 9.12 A.
-                                            amp1 = amp1 + (IIIk_help * 1000 * Math.Sqrt(3) / (ghdsf * sum1lp))
+                                            amp1 = amp1 + (IIIk_help * 1000 * Math.Sqrt(3) / (nominalVoltage * sum1lp))
                                             summ1 = summ1 + IIIk_help
                                             Try
                                                 If DataGridView1.Rows(i).Cells(0).Value.ToString.Contains("-") And DataGridView1.Item(18, i).Value = "Ответвительная линия" Then
-                                                    DataGridView1.Rows(i).Cells(11).Value = Format(IIIk_help * 1000 * Math.Sqrt(3) / (ghdsf * sum1lp), "0.00").Replace(".", ",")
-                                                    If IIIk_help * 1000 * Math.Sqrt(3) / (ghdsf * sum1lp) > DataGridView1.Rows(i).Cells(7).Value.Replace(".", ",") Then
+                                                    DataGridView1.Rows(i).Cells(11).Value = Format(IIIk_help * 1000 * Math.Sqrt(3) / (nominalVoltage * sum1lp), "0.00").Replace(".", ",")
+                                                    If IIIk_help * 1000 * Math.Sqrt(3) / (nominalVoltage * sum1lp) > DataGridView1.Rows(i).Cells(7).Value.Replace(".", ",") Then
                                                         DataGridView1.Rows(i).Cells(11).Style.BackColor = Color.Red
                                                     End If
-                                                    sum2lk = IIIk_help * 1000 * Math.Sqrt(3) / (ghdsf * sum1lp) / sum2lp
+                                                    sum2lk = IIIk_help * 1000 * Math.Sqrt(3) / (nominalVoltage * sum1lp) / sum2lp
                                                 End If
                                             Catch ex As Exception
                                             End Try
@@ -348,15 +348,15 @@ Partial Public Class Form2
                                         If DataGridView1.Rows(i).Cells(1).Value.ToString.Contains("(1ф.№2)") Then
                                             ssh2 = ssh2 + 1
                                             IIIk_help = DataGridView1.Rows(i).Cells(1).Value.ToString.Replace("(1ф.№2)", "").Replace(".", ",")
-                                            amp2 = amp2 + (IIIk_help * 1000 * Math.Sqrt(3) / (ghdsf * sum1lp))
+                                            amp2 = amp2 + (IIIk_help * 1000 * Math.Sqrt(3) / (nominalVoltage * sum1lp))
                                             summ2 = summ2 + IIIk_help
                                             Try
                                                 If DataGridView1.Rows(i).Cells(0).Value.ToString.Contains("-") And DataGridView1.Item(18, i).Value = "Ответвительная линия" Then
-                                                    DataGridView1.Rows(i).Cells(11).Value = Format(IIIk_help * 1000 * Math.Sqrt(3) / (ghdsf * sum1lp), "0.00").Replace(".", ",")
-                                                    If IIIk_help * 1000 * Math.Sqrt(3) / (ghdsf * sum1lp) > DataGridView1.Rows(i).Cells(7).Value.Replace(".", ",") Then
+                                                    DataGridView1.Rows(i).Cells(11).Value = Format(IIIk_help * 1000 * Math.Sqrt(3) / (nominalVoltage * sum1lp), "0.00").Replace(".", ",")
+                                                    If IIIk_help * 1000 * Math.Sqrt(3) / (nominalVoltage * sum1lp) > DataGridView1.Rows(i).Cells(7).Value.Replace(".", ",") Then
                                                         DataGridView1.Rows(i).Cells(11).Style.BackColor = Color.Red
                                                     End If
-                                                    sum2lk = IIIk_help * 1000 * Math.Sqrt(3) / (ghdsf * sum1lp) / sum2lp
+                                                    sum2lk = IIIk_help * 1000 * Math.Sqrt(3) / (nominalVoltage * sum1lp) / sum2lp
                                                 End If
                                             Catch ex As Exception
                                             End Try
@@ -385,15 +385,15 @@ Partial Public Class Form2
                                         If DataGridView1.Rows(i).Cells(1).Value.ToString.Contains("(1ф.№3)") Then
                                             ssh3 = ssh3 + 1
                                             IIIk_help = DataGridView1.Rows(i).Cells(1).Value.ToString.Replace("(1ф.№3)", "").Replace(".", ",")
-                                            amp3 = amp3 + (IIIk_help * 1000 * Math.Sqrt(3) / (ghdsf * sum1lp))
+                                            amp3 = amp3 + (IIIk_help * 1000 * Math.Sqrt(3) / (nominalVoltage * sum1lp))
                                             summ3 = summ3 + IIIk_help
                                             Try
                                                 If DataGridView1.Rows(i).Cells(0).Value.ToString.Contains("-") And DataGridView1.Item(18, i).Value = "Ответвительная линия" Then
-                                                    DataGridView1.Rows(i).Cells(11).Value = Format(IIIk_help * 1000 * Math.Sqrt(3) / (ghdsf * sum1lp), "0.00").Replace(".", ",")
-                                                    If IIIk_help * 1000 * Math.Sqrt(3) / (ghdsf * sum1lp) > DataGridView1.Rows(i).Cells(7).Value.Replace(".", ",") Then
+                                                    DataGridView1.Rows(i).Cells(11).Value = Format(IIIk_help * 1000 * Math.Sqrt(3) / (nominalVoltage * sum1lp), "0.00").Replace(".", ",")
+                                                    If IIIk_help * 1000 * Math.Sqrt(3) / (nominalVoltage * sum1lp) > DataGridView1.Rows(i).Cells(7).Value.Replace(".", ",") Then
                                                         DataGridView1.Rows(i).Cells(11).Style.BackColor = Color.Red
                                                     End If
-                                                    sum2lk = IIIk_help * 1000 * Math.Sqrt(3) / (ghdsf * sum1lp) / sum2lp
+                                                    sum2lk = IIIk_help * 1000 * Math.Sqrt(3) / (nominalVoltage * sum1lp) / sum2lp
                                                 End If
                                             Catch ex As Exception
                                             End Try
@@ -780,14 +780,14 @@ Partial Public Class Form2
                                     End Try
 
                                     ' The displayed value adds the starting drop, volt.
-                                    DataGridView1.Rows(i).Cells(14).Value = Format(maxPhaseDrop / ghdsf * 100 + volt, "0.00")
+                                    DataGridView1.Rows(i).Cells(14).Value = Format(maxPhaseDrop / nominalVoltage * 100 + volt, "0.00")
                                     ' The red check compares only the drop along this line with
                                     ' TextBox57, without volt.
-                                    If maxPhaseDrop / ghdsf * 100 >= TextBox57.Text Then
+                                    If maxPhaseDrop / nominalVoltage * 100 >= TextBox57.Text Then
                                         DataGridView1.Rows(i).Cells(14).Style.BackColor = Color.Red
                                     End If
                                     Try
-                                        DataGridView1.Rows(i).Cells(14).ToolTipText = "ΔU должно быть < " & TextBox57.Text & " %" & Chr(13) & "ΔU1=" & Format(lxfn1 / ghdsf * 100 + volt, "0.00").Replace(".", ",") & " %" & Chr(13) & "ΔU2=" & Format(lxfn2 / ghdsf * 100 + volt, "0.00").Replace(".", ",") & " %" & Chr(13) & "ΔU3=" & Format(lxfn3 / ghdsf * 100 + volt, "0.00").Replace(".", ",") & " %"
+                                        DataGridView1.Rows(i).Cells(14).ToolTipText = "ΔU должно быть < " & TextBox57.Text & " %" & Chr(13) & "ΔU1=" & Format(lxfn1 / nominalVoltage * 100 + volt, "0.00").Replace(".", ",") & " %" & Chr(13) & "ΔU2=" & Format(lxfn2 / nominalVoltage * 100 + volt, "0.00").Replace(".", ",") & " %" & Chr(13) & "ΔU3=" & Format(lxfn3 / nominalVoltage * 100 + volt, "0.00").Replace(".", ",") & " %"
                                     Catch ex As Exception
                                     End Try
                                 Catch ex As Exception
@@ -834,7 +834,7 @@ Partial Public Class Form2
                                         ' Iкз = U/(√3·(Zs + √(R² + X²))), divided by 1000. For
                                         ' example, 10000 with Zs 1.155, R 2 and X 1.5 gives
                                         ' 10000/(1.732·3.655) = 1579, written as 1.58.
-                                        IDO3 = ghdsf / (Math.Sqrt(3) * (sdtk + Math.Sqrt(IDO * IDO + IDO2 * IDO2))) / 1000
+                                        IDO3 = nominalVoltage / (Math.Sqrt(3) * (sourceImpedance + Math.Sqrt(IDO * IDO + IDO2 * IDO2))) / 1000
 
                                     End If
 
@@ -913,7 +913,7 @@ Partial Public Class Form2
 
                             End Try
                             If tip <> 2 Then
-                                proverka = "Потери напряжения:" & Chr(13) & "dU1=" & Format(Uetrr1 / ghdsf * 100 + volt_res, "0.00") & " %" & Chr(13) & "dU2=" & Format(Uetrr2 / ghdsf * 100 + volt_res, "0.00") & " %" & Chr(13) & "dU3=" & Format(Uetrr3 / ghdsf * 100 + volt_res, "0.00") & " %" & Chr(13)
+                                proverka = "Потери напряжения:" & Chr(13) & "dU1=" & Format(Uetrr1 / nominalVoltage * 100 + volt_res, "0.00") & " %" & Chr(13) & "dU2=" & Format(Uetrr2 / nominalVoltage * 100 + volt_res, "0.00") & " %" & Chr(13) & "dU3=" & Format(Uetrr3 / nominalVoltage * 100 + volt_res, "0.00") & " %" & Chr(13)
                             End If
                         End If
                         ' The summary joins the failing poles, missing wires, asymmetry, phase
@@ -991,15 +991,15 @@ Partial Public Class Form2
 
                                         If tip = 2 Then
                                             IIIk_help = DataGridView1.Rows(o + (kol * (d - 1))).Cells(1).Value.ToString.Replace("(3ф.)", "").Replace("(1ф.№1)", "").Replace("(1ф.№2)", "").Replace("(1ф.№3)", "").Replace(".", ",")
-                                            amp1 = amp1 + (IIIk_help * 1000 / (ghdsf * sum1lp))
+                                            amp1 = amp1 + (IIIk_help * 1000 / (nominalVoltage * sum1lp))
                                             summ1 = summ1 + IIIk_help
                                             Try
                                                 If DataGridView1.Rows(o + (kol * (d - 1))).Cells(0).Value.ToString.Contains("-") And DataGridView1.Item(18, o + (kol * (d - 1))).Value = "Ответвительная линия" Then
-                                                    DataGridView1.Rows(o + (kol * (d - 1))).Cells(11).Value = Format(IIIk_help * 1000 / (ghdsf * sum1lp), "0.00").Replace(".", ",")
-                                                    If IIIk_help * 1000 / (ghdsf * sum1lp) > DataGridView1.Rows(o + (kol * (d - 1))).Cells(7).Value.Replace(".", ",") Then
+                                                    DataGridView1.Rows(o + (kol * (d - 1))).Cells(11).Value = Format(IIIk_help * 1000 / (nominalVoltage * sum1lp), "0.00").Replace(".", ",")
+                                                    If IIIk_help * 1000 / (nominalVoltage * sum1lp) > DataGridView1.Rows(o + (kol * (d - 1))).Cells(7).Value.Replace(".", ",") Then
                                                         DataGridView1.Rows(o + (kol * (d - 1))).Cells(11).Style.BackColor = Color.Red
                                                     End If
-                                                    sum2lk = IIIk_help * 1000 * Math.Sqrt(3) / (ghdsf * sum1lp) / sum2lp
+                                                    sum2lk = IIIk_help * 1000 * Math.Sqrt(3) / (nominalVoltage * sum1lp) / sum2lp
                                                 End If
                                             Catch ex As Exception
                                             End Try
@@ -1029,19 +1029,19 @@ Partial Public Class Form2
                                             If DataGridView1.Rows(o + (kol * (d - 1))).Cells(1).Value.ToString.Contains(" (3ф.)") Or (Not DataGridView1.Rows(o + (kol * (d - 1))).Cells(1).Value.ToString.Contains(" (1ф.№1)") And Not DataGridView1.Rows(o + (kol * (d - 1))).Cells(1).Value.ToString.Contains(" (1ф.№2)") And Not DataGridView1.Rows(o + (kol * (d - 1))).Cells(1).Value.ToString.Contains(" (1ф.№3)")) Then
 
                                                 IIIk_help = DataGridView1.Rows(o + (kol * (d - 1))).Cells(1).Value.ToString.Replace(" (3ф.)", "").Replace(".", ",")
-                                                amp1 = amp1 + (IIIk_help * 1000 / (Math.Sqrt(3) * ghdsf * sum1lp))
-                                                amp2 = amp2 + (IIIk_help * 1000 / (Math.Sqrt(3) * ghdsf * sum1lp))
-                                                amp3 = amp3 + (IIIk_help * 1000 / (Math.Sqrt(3) * ghdsf * sum1lp))
+                                                amp1 = amp1 + (IIIk_help * 1000 / (Math.Sqrt(3) * nominalVoltage * sum1lp))
+                                                amp2 = amp2 + (IIIk_help * 1000 / (Math.Sqrt(3) * nominalVoltage * sum1lp))
+                                                amp3 = amp3 + (IIIk_help * 1000 / (Math.Sqrt(3) * nominalVoltage * sum1lp))
                                                 summ1 = summ1 + (IIIk_help / 3)
                                                 summ2 = summ2 + (IIIk_help / 3)
                                                 summ3 = summ3 + (IIIk_help / 3)
                                                 Try
                                                     If DataGridView1.Rows(o + (kol * (d - 1))).Cells(0).Value.ToString.Contains("-") And DataGridView1.Item(18, o + (kol * (d - 1))).Value = "Ответвительная линия" Then
-                                                        DataGridView1.Rows(o + (kol * (d - 1))).Cells(11).Value = Format(IIIk_help * 1000 / (Math.Sqrt(3) * ghdsf * sum1lp), "0.00").Replace(".", ",")
-                                                        If IIIk_help * 1000 / (Math.Sqrt(3) * ghdsf * sum1lp) > DataGridView1.Rows(o + (kol * (d - 1))).Cells(7).Value.Replace(".", ",") Then
+                                                        DataGridView1.Rows(o + (kol * (d - 1))).Cells(11).Value = Format(IIIk_help * 1000 / (Math.Sqrt(3) * nominalVoltage * sum1lp), "0.00").Replace(".", ",")
+                                                        If IIIk_help * 1000 / (Math.Sqrt(3) * nominalVoltage * sum1lp) > DataGridView1.Rows(o + (kol * (d - 1))).Cells(7).Value.Replace(".", ",") Then
                                                             DataGridView1.Rows(o + (kol * (d - 1))).Cells(11).Style.BackColor = Color.Red
                                                         End If
-                                                        sum2lk = IIIk_help * 1000 / (Math.Sqrt(3) * ghdsf * sum1lp) / sum2lp
+                                                        sum2lk = IIIk_help * 1000 / (Math.Sqrt(3) * nominalVoltage * sum1lp) / sum2lp
                                                     End If
                                                 Catch ex As Exception
                                                 End Try
@@ -1059,15 +1059,15 @@ Partial Public Class Form2
                                             End If
                                             If DataGridView1.Rows(o + (kol * (d - 1))).Cells(1).Value.ToString.Contains(" (1ф.№1)") Then
                                                 IIIk_help = DataGridView1.Rows(o + (kol * (d - 1))).Cells(1).Value.ToString.Replace(" (1ф.№1)", "").Replace(".", ",")
-                                                amp1 = amp1 + (IIIk_help * 1000 * Math.Sqrt(3) / (ghdsf * sum1lp))
+                                                amp1 = amp1 + (IIIk_help * 1000 * Math.Sqrt(3) / (nominalVoltage * sum1lp))
                                                 summ1 = summ1 + IIIk_help
                                                 Try
                                                     If DataGridView1.Rows(o + (kol * (d - 1))).Cells(0).Value.ToString.Contains("-") And DataGridView1.Item(18, o + (kol * (d - 1))).Value = "Ответвительная линия" Then
-                                                        DataGridView1.Rows(o + (kol * (d - 1))).Cells(11).Value = Format(IIIk_help * 1000 * Math.Sqrt(3) / (ghdsf * sum1lp), "0.00").Replace(".", ",")
-                                                        If IIIk_help * 1000 * Math.Sqrt(3) / (ghdsf * sum1lp) > DataGridView1.Rows(o + (kol * (d - 1))).Cells(7).Value.Replace(".", ",") Then
+                                                        DataGridView1.Rows(o + (kol * (d - 1))).Cells(11).Value = Format(IIIk_help * 1000 * Math.Sqrt(3) / (nominalVoltage * sum1lp), "0.00").Replace(".", ",")
+                                                        If IIIk_help * 1000 * Math.Sqrt(3) / (nominalVoltage * sum1lp) > DataGridView1.Rows(o + (kol * (d - 1))).Cells(7).Value.Replace(".", ",") Then
                                                             DataGridView1.Rows(o + (kol * (d - 1))).Cells(11).Style.BackColor = Color.Red
                                                         End If
-                                                        sum2lk = IIIk_help * 1000 * Math.Sqrt(3) / (ghdsf * sum1lp) / sum2lp
+                                                        sum2lk = IIIk_help * 1000 * Math.Sqrt(3) / (nominalVoltage * sum1lp) / sum2lp
                                                     End If
                                                 Catch ex As Exception
                                                 End Try
@@ -1093,15 +1093,15 @@ Partial Public Class Form2
                                             End If
                                             If DataGridView1.Rows(o + (kol * (d - 1))).Cells(1).Value.ToString.Contains(" (1ф.№2)") Then
                                                 IIIk_help = DataGridView1.Rows(o + (kol * (d - 1))).Cells(1).Value.ToString.Replace(" (1ф.№2)", "").Replace(".", ",")
-                                                amp2 = amp2 + (IIIk_help * 1000 * Math.Sqrt(3) / (ghdsf * sum1lp))
+                                                amp2 = amp2 + (IIIk_help * 1000 * Math.Sqrt(3) / (nominalVoltage * sum1lp))
                                                 summ2 = summ2 + IIIk_help
                                                 Try
                                                     If DataGridView1.Rows(o + (kol * (d - 1))).Cells(0).Value.ToString.Contains("-") And DataGridView1.Item(18, o + (kol * (d - 1))).Value = "Ответвительная линия" Then
-                                                        DataGridView1.Rows(o + (kol * (d - 1))).Cells(11).Value = Format(IIIk_help * 1000 * Math.Sqrt(3) / (ghdsf * sum1lp), "0.00").Replace(".", ",")
-                                                        If IIIk_help * 1000 * Math.Sqrt(3) / (ghdsf * sum1lp) > DataGridView1.Rows(o + (kol * (d - 1))).Cells(7).Value.Replace(".", ",") Then
+                                                        DataGridView1.Rows(o + (kol * (d - 1))).Cells(11).Value = Format(IIIk_help * 1000 * Math.Sqrt(3) / (nominalVoltage * sum1lp), "0.00").Replace(".", ",")
+                                                        If IIIk_help * 1000 * Math.Sqrt(3) / (nominalVoltage * sum1lp) > DataGridView1.Rows(o + (kol * (d - 1))).Cells(7).Value.Replace(".", ",") Then
                                                             DataGridView1.Rows(o + (kol * (d - 1))).Cells(11).Style.BackColor = Color.Red
                                                         End If
-                                                        sum2lk = IIIk_help * 1000 * Math.Sqrt(3) / (ghdsf * sum1lp) / sum2lp
+                                                        sum2lk = IIIk_help * 1000 * Math.Sqrt(3) / (nominalVoltage * sum1lp) / sum2lp
                                                     End If
                                                 Catch ex As Exception
                                                 End Try
@@ -1128,15 +1128,15 @@ Partial Public Class Form2
                                             End If
                                             If DataGridView1.Rows(o + (kol * (d - 1))).Cells(1).Value.ToString.Contains(" (1ф.№3)") Then
                                                 IIIk_help = DataGridView1.Rows(o + (kol * (d - 1))).Cells(1).Value.ToString.Replace(" (1ф.№3)", "").Replace(".", ",")
-                                                amp3 = amp3 + (IIIk_help * 1000 * Math.Sqrt(3) / (ghdsf * sum1lp))
+                                                amp3 = amp3 + (IIIk_help * 1000 * Math.Sqrt(3) / (nominalVoltage * sum1lp))
                                                 summ3 = summ3 + IIIk_help
                                                 Try
                                                     If DataGridView1.Rows(o + (kol * (d - 1))).Cells(0).Value.ToString.Contains("-") And DataGridView1.Item(18, o + (kol * (d - 1))).Value = "Ответвительная линия" Then
-                                                        DataGridView1.Rows(o + (kol * (d - 1))).Cells(11).Value = Format(IIIk_help * 1000 * Math.Sqrt(3) / (ghdsf * sum1lp), "0.00").Replace(".", ",")
-                                                        If IIIk_help * 1000 * Math.Sqrt(3) / (ghdsf * sum1lp) > DataGridView1.Rows(o + (kol * (d - 1))).Cells(7).Value.Replace(".", ",") Then
+                                                        DataGridView1.Rows(o + (kol * (d - 1))).Cells(11).Value = Format(IIIk_help * 1000 * Math.Sqrt(3) / (nominalVoltage * sum1lp), "0.00").Replace(".", ",")
+                                                        If IIIk_help * 1000 * Math.Sqrt(3) / (nominalVoltage * sum1lp) > DataGridView1.Rows(o + (kol * (d - 1))).Cells(7).Value.Replace(".", ",") Then
                                                             DataGridView1.Rows(o + (kol * (d - 1))).Cells(11).Style.BackColor = Color.Red
                                                         End If
-                                                        sum2lk = IIIk_help * 1000 * Math.Sqrt(3) / (ghdsf * sum1lp) / sum2lp
+                                                        sum2lk = IIIk_help * 1000 * Math.Sqrt(3) / (nominalVoltage * sum1lp) / sum2lp
                                                     End If
                                                 Catch ex As Exception
                                                 End Try
@@ -1387,12 +1387,12 @@ Partial Public Class Form2
 
                                         End Try
 
-                                        DataGridView1.Rows(o + (kol * (d - 1))).Cells(14).Value = Format(maxPhaseDrop / ghdsf * 100 + volt, "0.00")
-                                        If maxPhaseDrop / ghdsf * 100 >= TextBox57.Text Then
+                                        DataGridView1.Rows(o + (kol * (d - 1))).Cells(14).Value = Format(maxPhaseDrop / nominalVoltage * 100 + volt, "0.00")
+                                        If maxPhaseDrop / nominalVoltage * 100 >= TextBox57.Text Then
                                             DataGridView1.Rows(o + (kol * (d - 1))).Cells(14).Style.BackColor = Color.Red
                                         End If
                                         Try
-                                            DataGridView1.Rows(o + (kol * (d - 1))).Cells(14).ToolTipText = "ΔU должно быть < " & TextBox57.Text & " %" & Chr(13) & "ΔU1=" & Format(lxf1 / ghdsf * 100 + volt, "0.00").Replace(".", ",") & " %" & Chr(13) & "ΔU2=" & Format(lxf2 / ghdsf * 100 + volt, "0.00").Replace(".", ",") & " %" & Chr(13) & "ΔU3=" & Format(lxf3 / ghdsf * 100 + volt, "0.00").Replace(".", ",") & " %"
+                                            DataGridView1.Rows(o + (kol * (d - 1))).Cells(14).ToolTipText = "ΔU должно быть < " & TextBox57.Text & " %" & Chr(13) & "ΔU1=" & Format(lxf1 / nominalVoltage * 100 + volt, "0.00").Replace(".", ",") & " %" & Chr(13) & "ΔU2=" & Format(lxf2 / nominalVoltage * 100 + volt, "0.00").Replace(".", ",") & " %" & Chr(13) & "ΔU3=" & Format(lxf3 / nominalVoltage * 100 + volt, "0.00").Replace(".", ",") & " %"
                                         Catch ex As Exception
                                         End Try
                                     Catch ex As Exception
@@ -1427,7 +1427,7 @@ Partial Public Class Form2
                                         GoTo 100
                                     End If
                                 End If
-                                sdtk = ghdsf / (Math.Sqrt(3) * startIkz)
+                                sourceImpedance = nominalVoltage / (Math.Sqrt(3) * startIkz)
                             Catch ex As Exception
                                 Dim msg As String = "Начальный Iкз=0, сопротивление системы принимаем =0 Ом, ПРОДОЛЖИТЬ???"
                                 Dim title As String
@@ -1437,7 +1437,7 @@ Partial Public Class Form2
                                 If response = MsgBoxResult.No Or response = MsgBoxResult.Cancel Or response = MsgBoxResult.Abort Or response = MsgBoxResult.Ignore Then
                                     GoTo 100
                                 End If
-                                sdtk = 0
+                                sourceImpedance = 0
                             End Try
                         Catch ex As Exception
                         End Try
@@ -1473,7 +1473,7 @@ Partial Public Class Form2
                                                 End Try
                                                 ' Same formula as the single-circuit case, with this
                                                 ' circuit's source impedance.
-                                                end_Iz_pn = ghdsf / (Math.Sqrt(3) * (sdtk + Math.Sqrt(lp_pn * lp_pn + lsk_pn * lsk_pn))) / 1000
+                                                end_Iz_pn = nominalVoltage / (Math.Sqrt(3) * (sourceImpedance + Math.Sqrt(lp_pn * lp_pn + lsk_pn * lsk_pn))) / 1000
 
                                             End If
 
