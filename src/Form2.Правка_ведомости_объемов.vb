@@ -149,10 +149,10 @@ Partial Public Class Form2
     ''' </summary>
     Private Sub ToolStripButton67_Click(sender As Object, e As EventArgs) Handles ToolStripButton67.Click
         Try
-            Dim strrr = DataGridView330.CurrentRow.Index
+            Dim curRow = DataGridView330.CurrentRow.Index
             Dim masRaz() As String
-            masRaz = Convert.ToString(DataGridView330.Item(0, strrr).Value).Split(".")
-            If DataGridView330.Item(1, strrr).Style.BackColor <> Color.FromArgb(255, 192, 192) And DataGridView330.Item(1, strrr).Style.BackColor <> Color.Yellow Then
+            masRaz = Convert.ToString(DataGridView330.Item(0, curRow).Value).Split(".")
+            If DataGridView330.Item(1, curRow).Style.BackColor <> Color.FromArgb(255, 192, 192) And DataGridView330.Item(1, curRow).Style.BackColor <> Color.Yellow Then
                 Dim table_to_use As DataGridView = DataGridView330
                 Dim rowCount = table_to_use.Rows.Count
                 Dim currentCellRowIndex = table_to_use.SelectedCells(0).OwningRow.Index
@@ -175,13 +175,13 @@ Partial Public Class Form2
                 table_to_use.CurrentCell = table_to_use.Rows(currentCellRowIndex + 1).Cells(currentCellColumnIndex)
                 ' Numbers belong to positions, not rows, so swapping column 0 back keeps the
                 ' sequence. Moving 1.2 down under 1.3 leaves the moved row showing 1.3 and its
-                ' neighbour 1.2. This uses strrr, the current row, while the move used the
+                ' neighbour 1.2. This uses curRow, the current row, while the move used the
                 ' selected cell's row, so both must be the same row.
                 Try
                     Dim tem As String
-                    tem = DataGridView330.Item(0, strrr).Value
-                    DataGridView330.Item(0, strrr).Value = DataGridView330.Item(0, strrr + 1).Value
-                    DataGridView330.Item(0, strrr + 1).Value = tem
+                    tem = DataGridView330.Item(0, curRow).Value
+                    DataGridView330.Item(0, curRow).Value = DataGridView330.Item(0, curRow + 1).Value
+                    DataGridView330.Item(0, curRow + 1).Value = tem
                 Catch ex As Exception
                 End Try
             Else
@@ -197,10 +197,10 @@ Partial Public Class Form2
     ''' </summary>
     Private Sub ToolStripButton68_Click(sender As Object, e As EventArgs) Handles ToolStripButton68.Click
         Try
-            Dim strrr = DataGridView330.CurrentRow.Index
+            Dim curRow = DataGridView330.CurrentRow.Index
             Dim masRaz() As String
-            masRaz = Convert.ToString(DataGridView330.Item(0, strrr).Value).Split(".")
-            If DataGridView330.Item(1, strrr).Style.BackColor <> Color.FromArgb(255, 192, 192) And DataGridView330.Item(1, strrr).Style.BackColor <> Color.Yellow Then
+            masRaz = Convert.ToString(DataGridView330.Item(0, curRow).Value).Split(".")
+            If DataGridView330.Item(1, curRow).Style.BackColor <> Color.FromArgb(255, 192, 192) And DataGridView330.Item(1, curRow).Style.BackColor <> Color.Yellow Then
                 Dim table_to_use As DataGridView = DataGridView330
                 Dim rowCount = table_to_use.Rows.Count
                 Dim currentCellRowIndex = table_to_use.SelectedCells(0).OwningRow.Index
@@ -221,9 +221,9 @@ Partial Public Class Form2
 
                 Try
                     Dim tem As String
-                    tem = DataGridView330.Item(0, strrr).Value
-                    DataGridView330.Item(0, strrr).Value = DataGridView330.Item(0, strrr - 1).Value
-                    DataGridView330.Item(0, strrr - 1).Value = tem
+                    tem = DataGridView330.Item(0, curRow).Value
+                    DataGridView330.Item(0, curRow).Value = DataGridView330.Item(0, curRow - 1).Value
+                    DataGridView330.Item(0, curRow - 1).Value = tem
                 Catch ex As Exception
                 End Try
             Else
@@ -277,13 +277,13 @@ Partial Public Class Form2
             ' section, after confirmation.
             If DataGridView330.Item(1, DataGridView330.CurrentRow.Index).Style.BackColor <> Color.Yellow And DataGridView330.Item(1, DataGridView330.CurrentRow.Index).Style.BackColor <> Color.FromArgb(255, 192, 192) Then
 
-                Dim strrr = DataGridView330.CurrentRow.Index
+                Dim curRow = DataGridView330.CurrentRow.Index
                 Dim masRaz() As String
-                masRaz = Convert.ToString(DataGridView330.Item(0, strrr).Value).Split(New Char() {"."c}, StringSplitOptions.RemoveEmptyEntries)
+                masRaz = Convert.ToString(DataGridView330.Item(0, curRow).Value).Split(New Char() {"."c}, StringSplitOptions.RemoveEmptyEntries)
 
                 DataGridView330.Rows.RemoveAt(DataGridView330.CurrentRow.Index)
 
-                For i As Integer = strrr To DataGridView330.Rows.Count - 1
+                For i As Integer = curRow To DataGridView330.Rows.Count - 1
                     If DataGridView330.Item(1, i).Style.BackColor = Color.Yellow Or DataGridView330.Item(1, i).Style.BackColor = Color.FromArgb(255, 192, 192) Then
                         Exit For
                     End If
@@ -320,13 +320,13 @@ Partial Public Class Form2
                         Exit Sub
                     End If
 
-                    Dim strrr = DataGridView330.CurrentRow.Index
+                    Dim curRow = DataGridView330.CurrentRow.Index
 
-                    Dim uz As Integer = strrr
+                    Dim uz As Integer = curRow
 
                     ' A category ends at the next category or section header, or at the end of the
                     ' grid.
-                    For g As Integer = strrr + 1 To DataGridView330.Rows.Count - 1
+                    For g As Integer = curRow + 1 To DataGridView330.Rows.Count - 1
                         If DataGridView330.Item(1, g).Style.BackColor = Color.Yellow Or DataGridView330.Item(1, g).Style.BackColor = Color.FromArgb(255, 192, 192) Then
                             Exit For
                         Else
@@ -336,7 +336,7 @@ Partial Public Class Form2
                     ' Rows are removed from the bottom up, so earlier removals do not shift the
                     ' indices still to be removed. Numbers are not rebuilt here, hence the message
                     ' asking for renumbering.
-                    For i As Integer = uz To strrr Step -1
+                    For i As Integer = uz To curRow Step -1
                         DataGridView330.Rows.RemoveAt(i)
                     Next
 
@@ -356,20 +356,20 @@ Partial Public Class Form2
                         Exit Sub
                     End If
 
-                    Dim strrr = DataGridView330.CurrentRow.Index
+                    Dim curRow = DataGridView330.CurrentRow.Index
 
-                    Dim uz As Integer = strrr
+                    Dim uz As Integer = curRow
 
                     ' A section ends only at the next section header, so its categories and their
                     ' items go with it.
-                    For g As Integer = strrr + 1 To DataGridView330.Rows.Count - 1
+                    For g As Integer = curRow + 1 To DataGridView330.Rows.Count - 1
                         If DataGridView330.Item(1, g).Style.BackColor = Color.FromArgb(255, 192, 192) Then
                             Exit For
                         Else
                             uz = g
                         End If
                     Next
-                    For i As Integer = uz To strrr Step -1
+                    For i As Integer = uz To curRow Step -1
                         DataGridView330.Rows.RemoveAt(i)
                     Next
 
@@ -391,13 +391,13 @@ Partial Public Class Form2
 
                 If DataGridView330.Item(1, DataGridView330.CurrentRow.Index).Style.BackColor <> Color.Yellow And DataGridView330.Item(1, DataGridView330.CurrentRow.Index).Style.BackColor <> Color.FromArgb(255, 192, 192) Then
 
-                    Dim strrr = DataGridView330.CurrentRow.Index
+                    Dim curRow = DataGridView330.CurrentRow.Index
                     Dim masRaz() As String
-                    masRaz = Convert.ToString(DataGridView330.Item(0, strrr).Value).Split(New Char() {"."c}, StringSplitOptions.RemoveEmptyEntries)
+                    masRaz = Convert.ToString(DataGridView330.Item(0, curRow).Value).Split(New Char() {"."c}, StringSplitOptions.RemoveEmptyEntries)
 
                     DataGridView330.Rows.RemoveAt(DataGridView330.CurrentRow.Index)
 
-                    For i As Integer = strrr To DataGridView330.Rows.Count - 1
+                    For i As Integer = curRow To DataGridView330.Rows.Count - 1
                         If DataGridView330.Item(1, i).Style.BackColor = Color.Yellow Or DataGridView330.Item(1, i).Style.BackColor = Color.FromArgb(255, 192, 192) Then
                             Exit For
                         End If
@@ -432,18 +432,18 @@ Partial Public Class Form2
                             Exit Sub
                         End If
 
-                        Dim strrr = DataGridView330.CurrentRow.Index
+                        Dim curRow = DataGridView330.CurrentRow.Index
 
-                        Dim uz As Integer = strrr
+                        Dim uz As Integer = curRow
 
-                        For g As Integer = strrr + 1 To DataGridView330.Rows.Count - 1
+                        For g As Integer = curRow + 1 To DataGridView330.Rows.Count - 1
                             If DataGridView330.Item(1, g).Style.BackColor = Color.Yellow Or DataGridView330.Item(1, g).Style.BackColor = Color.FromArgb(255, 192, 192) Then
                                 Exit For
                             Else
                                 uz = g
                             End If
                         Next
-                        For i As Integer = uz To strrr Step -1
+                        For i As Integer = uz To curRow Step -1
                             DataGridView330.Rows.RemoveAt(i)
                         Next
 
@@ -464,18 +464,18 @@ Partial Public Class Form2
                             Exit Sub
                         End If
 
-                        Dim strrr = DataGridView330.CurrentRow.Index
+                        Dim curRow = DataGridView330.CurrentRow.Index
 
-                        Dim uz As Integer = strrr
+                        Dim uz As Integer = curRow
 
-                        For g As Integer = strrr + 1 To DataGridView330.Rows.Count - 1
+                        For g As Integer = curRow + 1 To DataGridView330.Rows.Count - 1
                             If DataGridView330.Item(1, g).Style.BackColor = Color.FromArgb(255, 192, 192) Then
                                 Exit For
                             Else
                                 uz = g
                             End If
                         Next
-                        For i As Integer = uz To strrr Step -1
+                        For i As Integer = uz To curRow Step -1
                             DataGridView330.Rows.RemoveAt(i)
                         Next
 
