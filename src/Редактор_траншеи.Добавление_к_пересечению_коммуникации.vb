@@ -464,7 +464,7 @@ Partial Public Class Редактор_траншеи
             SSSS = "Сообщение"
             ' 32 is MsgBoxStyle.Question, and TopMostMsg has the same value as
             ' MsgBoxStyle.SystemModal.
-            Result = MsgBox(ooo, uuuu + 32 + TopMostMsg, SSSS)
+            Result = MsgBox(ooo, uuuu + MsgBoxStyle.Question + TopMostMsg, SSSS)
             ' Only Yes goes on to clear.
             If Result = MsgBoxResult.No Or Result = MsgBoxResult.Cancel Or Result = MsgBoxResult.Abort Or Result = MsgBoxResult.Ignore Then Exit Sub
 

@@ -62,7 +62,7 @@ Partial Public Class Редактор_траншеи
 
             ' MsgBoxResult values: 7 is No, 2 is Cancel, 3 is Abort and 5 is Ignore. Only Yes (6)
             ' goes on to write the trench row at index bnomer.
-            If MsgResult = 7 Or MsgResult = 2 Or MsgResult = 3 Or MsgResult = 5 Then
+            If MsgResult = MsgBoxResult.No Or MsgResult = MsgBoxResult.Cancel Or MsgResult = MsgBoxResult.Abort Or MsgResult = MsgBoxResult.Ignore Then
                 Exit Sub
             End If
 
@@ -259,7 +259,7 @@ Partial Public Class Редактор_траншеи
             Dim msgs = "Вы уверены, что хотите СОХРАНИТЬ траншею КАК???"
             Dim MsgResult As MsgBoxResult = MsgBox(msgs, MsgBoxStyle.YesNoCancel + MsgBoxStyle.Question + TopMostMsg, "Сообщение")
 
-            If MsgResult = 7 Or MsgResult = 2 Or MsgResult = 3 Or MsgResult = 5 Then
+            If MsgResult = MsgBoxResult.No Or MsgResult = MsgBoxResult.Cancel Or MsgResult = MsgBoxResult.Abort Or MsgResult = MsgBoxResult.Ignore Then
                 Exit Sub
             End If
 
