@@ -455,16 +455,16 @@ Partial Public Class Редактор_траншеи
                 Exit Sub
             End If
 
-            Dim ooo As String
-            Dim SSSS As String
-            Dim uuuu As MsgBoxStyle
+            Dim Вопрос As String
+            Dim Заголовок As String
+            Dim Кнопки As MsgBoxStyle
             Dim Result As MsgBoxResult
-            ooo = "Вы уверены, что хотите ОЧИСТИТЬ спецификацию выбранного участка???"
-            uuuu = MsgBoxStyle.YesNoCancel
-            SSSS = "Сообщение"
+            Вопрос = "Вы уверены, что хотите ОЧИСТИТЬ спецификацию выбранного участка???"
+            Кнопки = MsgBoxStyle.YesNoCancel
+            Заголовок = "Сообщение"
             ' 32 is MsgBoxStyle.Question, and TopMostMsg has the same value as
             ' MsgBoxStyle.SystemModal.
-            Result = MsgBox(ooo, uuuu + MsgBoxStyle.Question + TopMostMsg, SSSS)
+            Result = MsgBox(Вопрос, Кнопки + MsgBoxStyle.Question + TopMostMsg, Заголовок)
             ' Only Yes goes on to clear.
             If Result = MsgBoxResult.No Or Result = MsgBoxResult.Cancel Or Result = MsgBoxResult.Abort Or Result = MsgBoxResult.Ignore Then Exit Sub
 

@@ -215,22 +215,22 @@ Partial Public Class Редактор_траншеи
         ' A record's own picture, read back from put, is not copied again.
         If Pamkartinka = put & FileIO.FileSystem.GetName(Pamkartinka) Then Return FileIO.FileSystem.GetName(Pamkartinka)
         ' put is joined to the file name with no separator, so it must end with one.
-        Dim gggg As String = FileIO.FileSystem.GetName(Pamkartinka)
-        If System.IO.File.Exists(put & gggg) Then
+        Dim ИмяФайла As String = FileIO.FileSystem.GetName(Pamkartinka)
+        If System.IO.File.Exists(put & ИмяФайла) Then
             Dim cc As Integer = 1
             ' If the name is taken, a counter is put in front until a free name is found. For
             ' example, if pic.png and 1pic.png exist, the file is copied as 2pic.png.
-            While System.IO.File.Exists(put & FileIO.FileSystem.GetName(gggg))
+            While System.IO.File.Exists(put & FileIO.FileSystem.GetName(ИмяФайла))
                 'добавлять к полуимени файла +1 
-                gggg = cc & FileIO.FileSystem.GetName(Pamkartinka)
+                ИмяФайла = cc & FileIO.FileSystem.GetName(Pamkartinka)
                 cc = cc + 1
             End While
-            System.IO.File.Copy(Pamkartinka, put & gggg)
+            System.IO.File.Copy(Pamkartinka, put & ИмяФайла)
         Else
-            System.IO.File.Copy(Pamkartinka, put & gggg, True)
+            System.IO.File.Copy(Pamkartinka, put & ИмяФайла, True)
         End If
-        Pamkartinka = put & gggg
-        Return gggg
+        Pamkartinka = put & ИмяФайла
+        Return ИмяФайла
     End Function
 
     ''' <summary>
@@ -306,12 +306,12 @@ Partial Public Class Редактор_траншеи
 
             End Try
 
-            Dim ttt As String = ""
+            Dim Участки As String = ""
             For iy As Integer = 0 To ComboBox2.Items.Count - 1
                 If iy = 0 Then
-                    ttt = Baza(iy, 0) + "^" + Baza(iy, 1) + "^" + Baza(iy, 2) + "^" + Baza(iy, 3) + "^" + Baza(iy, 4) + "^" + Baza(iy, 5) + "^" + Baza(iy, 6)
+                    Участки = Baza(iy, 0) + "^" + Baza(iy, 1) + "^" + Baza(iy, 2) + "^" + Baza(iy, 3) + "^" + Baza(iy, 4) + "^" + Baza(iy, 5) + "^" + Baza(iy, 6)
                 Else
-                    ttt = ttt + "#" + Baza(iy, 0) + "^" + Baza(iy, 1) + "^" + Baza(iy, 2) + "^" + Baza(iy, 3) + "^" + Baza(iy, 4) + "^" + Baza(iy, 5) + "^" + Baza(iy, 6)
+                    Участки = Участки + "#" + Baza(iy, 0) + "^" + Baza(iy, 1) + "^" + Baza(iy, 2) + "^" + Baza(iy, 3) + "^" + Baza(iy, 4) + "^" + Baza(iy, 5) + "^" + Baza(iy, 6)
                 End If
             Next
             Dim tt As String = Поле5
@@ -327,7 +327,7 @@ Partial Public Class Редактор_траншеи
                     NewRow.Item(0) = Первоначальная_База.DataGridView8.Item(0, Первоначальная_База.DataGridView8.Rows.Count - 1).Value + 1
                     NewRow.Item(1) = Naimen
                     NewRow.Item(2) = Вид
-                    NewRow.Item(3) = ttt
+                    NewRow.Item(3) = Участки
                     NewRow.Item(4) = nimkartinki
                     NewRow.Item(5) = tt
                     NewRow.Item(6) = ""
