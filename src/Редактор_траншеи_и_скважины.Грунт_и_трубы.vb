@@ -494,31 +494,31 @@ mb:
                     DataGridView1T.Item(1, e.RowIndex).Style.BackColor = Color.White
                 End If
 
-                ' kkk becomes 1 when any row in any of the four grids is marked; each loop stops
+                ' ЕстьОтметка becomes 1 when any row in any of the four grids is marked; each loop stops
                 ' at its first find.
-                Dim kkk = 0
+                Dim ЕстьОтметка = 0
                 Try
                     For i = 0 To DataGridView1P.RowCount - 1
                         If DataGridView1P.Item(1, i).Tag = 1 Then
-                            kkk = 1
+                            ЕстьОтметка = 1
                             Exit For
                         End If
                     Next
                     For i = 0 To DataGridView1K.RowCount - 1
                         If DataGridView1K.Item(1, i).Tag = 1 Then
-                            kkk = 1
+                            ЕстьОтметка = 1
                             Exit For
                         End If
                     Next
                     For i = 0 To DataGridView1T.RowCount - 1
                         If DataGridView1T.Item(1, i).Tag = 1 Then
-                            kkk = 1
+                            ЕстьОтметка = 1
                             Exit For
                         End If
                     Next
                     For i = 0 To DataGridView1L.RowCount - 1
                         If DataGridView1L.Item(1, i).Tag = 1 Then
-                            kkk = 1
+                            ЕстьОтметка = 1
                             Exit For
                         End If
                     Next
@@ -529,7 +529,7 @@ mb:
 
                 ' PAR and Panel1 follow the marks across all four grids, not only this one;
                 ' unmarking the last marked row anywhere hides the panel.
-                If kkk = 1 Then
+                If ЕстьОтметка = 1 Then
                     PAR = 1
                     Panel1.Visible = True
                     TextBox1R.Focus()

@@ -54,23 +54,23 @@ Partial Public Class Редактор_траншеи_и_скважины
                 End If
                 ' Scans all four grids, so the panel stays open as long as any mark remains
                 ' anywhere, not only in this grid.
-                Dim PPQ As Integer = 0
+                Dim ЕстьОтметка As Integer = 0
                 Try
                     For g = 0 To DataGridView1P.RowCount - 1
-                        If DataGridView1P.Item(1, g).Tag = 1 Then PPQ = 1 : Exit For
+                        If DataGridView1P.Item(1, g).Tag = 1 Then ЕстьОтметка = 1 : Exit For
                     Next
                     For g = 0 To DataGridView1K.RowCount - 1
-                        If DataGridView1K.Item(1, g).Tag = 1 Then PPQ = 1 : Exit For
+                        If DataGridView1K.Item(1, g).Tag = 1 Then ЕстьОтметка = 1 : Exit For
                     Next
                     For g = 0 To DataGridView1T.RowCount - 1
-                        If DataGridView1T.Item(1, g).Tag = 1 Then PPQ = 1 : Exit For
+                        If DataGridView1T.Item(1, g).Tag = 1 Then ЕстьОтметка = 1 : Exit For
                     Next
                     For g = 0 To DataGridView1L.RowCount - 1
-                        If DataGridView1L.Item(1, g).Tag = 1 Then PPQ = 1 : Exit For
+                        If DataGridView1L.Item(1, g).Tag = 1 Then ЕстьОтметка = 1 : Exit For
                     Next
                 Catch ex As Exception
                 End Try
-                If PPQ = 1 Then
+                If ЕстьОтметка = 1 Then
 
                     PAR = 1
                     Panel1.Visible = True

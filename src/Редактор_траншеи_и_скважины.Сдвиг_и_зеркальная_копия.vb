@@ -184,8 +184,8 @@ Partial Public Class Редактор_траншеи_и_скважины
                 ' the zero-based index of each recorded row's copy.
                 Dim def_uz_u(100) As Integer
                 Dim def_uz_c(100) As Integer
-                Dim kkkk As Integer
-                kkkk = 0
+                Dim ЧислоСкопированных As Integer
+                ЧислоСкопированных = 0
 
                 ' Rows are read from the last one down and copies are appended, so copies appear
                 ' in reverse order. The For bounds are fixed on entry, so appended rows are never
@@ -271,9 +271,9 @@ Partial Public Class Редактор_траншеи_и_скважины
                             ' "11".
                             DataGridView1K.Item(7, DataGridView1K.RowCount - 1).Value = CStr(DataGridView1T.RowCount)
 
-                            def_uz_u(kkkk) = uzel_u
-                            def_uz_c(kkkk) = DataGridView1T.RowCount - 1
-                            kkkk = kkkk + 1
+                            def_uz_u(ЧислоСкопированных) = uzel_u
+                            def_uz_c(ЧислоСкопированных) = DataGridView1T.RowCount - 1
+                            ЧислоСкопированных = ЧислоСкопированных + 1
 
                             ' inner_u keeps the first copy's index, because adding its partner
                             ' below moves RowCount - 1 onto the partner.
@@ -310,9 +310,9 @@ Partial Public Class Редактор_траншеи_и_скважины
 
                                 DataGridView1T.Item(8, inner_u).Value = CStr(DataGridView1T.RowCount)
 
-                                def_uz_u(kkkk) = uzel_ev
-                                def_uz_c(kkkk) = DataGridView1T.RowCount - 1
-                                kkkk = kkkk + 1
+                                def_uz_u(ЧислоСкопированных) = uzel_ev
+                                def_uz_c(ЧислоСкопированных) = DataGridView1T.RowCount - 1
+                                ЧислоСкопированных = ЧислоСкопированных + 1
 
                             End If
 
@@ -325,10 +325,10 @@ Partial Public Class Редактор_траншеи_и_скважины
 
 
                 For kk = kolkk To 0 Step -1
-                    Dim kof66 As Integer = 0
-                    For kk9 = 0 To kkkk - 1
+                    Dim Найдена As Integer = 0
+                    For kk9 = 0 To ЧислоСкопированных - 1
                         If def_uz_u(kk9) = kk Then
-                            kof66 = 1
+                            Найдена = 1
                             ' The jump only leaves the search once a match is found.
                             GoTo r665
                         End If
@@ -336,7 +336,7 @@ Partial Public Class Редактор_траншеи_и_скважины
 r665:
                     ' Rows already copied, whether through a K link or earlier in this loop, are
                     ' skipped, and unselected rows are not copied.
-                    If kof66 = 0 Then
+                    If Найдена = 0 Then
                         If DataGridView1T.Item(1, kk).Tag = 1 Then
                             DataGridView1T.Rows.Add()
                             DataGridView1T.Item(0, DataGridView1T.RowCount - 1).Value = CStr(DataGridView1T.RowCount)
@@ -356,9 +356,9 @@ r665:
                             DataGridView1T.Item(6, DataGridView1T.RowCount - 1).Value = DataGridView1T.Item(6, kk).Value
                             DataGridView1T.Item(7, DataGridView1T.RowCount - 1).Value = DataGridView1T.Item(7, kk).Value
 
-                            def_uz_u(kkkk) = kk
-                            def_uz_c(kkkk) = DataGridView1T.RowCount - 1
-                            kkkk = kkkk + 1
+                            def_uz_u(ЧислоСкопированных) = kk
+                            def_uz_c(ЧислоСкопированных) = DataGridView1T.RowCount - 1
+                            ЧислоСкопированных = ЧислоСкопированных + 1
 
                             Dim inner_u As Integer = DataGridView1T.RowCount - 1
 
@@ -368,15 +368,15 @@ r665:
                             Else
 
                                 Dim uzel_ev As Integer = CInt(DataGridView1T.Item(8, kk).Value) - 1
-                                kof66 = 0
-                                For kk9 = 0 To kkkk - 1
+                                Найдена = 0
+                                For kk9 = 0 To ЧислоСкопированных - 1
                                     If def_uz_u(kk9) = uzel_ev Then
                                         DataGridView1T.Item(8, inner_u).Value = CStr(def_uz_c(kk9) + 1)
-                                        kof66 = 1
+                                        Найдена = 1
                                         GoTo r875
                                     End If
                                 Next
-                                If kof66 = 0 Then
+                                If Найдена = 0 Then
 
                                     DataGridView1T.Rows.Add()
                                     DataGridView1T.Item(0, DataGridView1T.RowCount - 1).Value = CStr(DataGridView1T.RowCount)
@@ -399,9 +399,9 @@ r665:
 
                                     ' Recording the partner keeps this loop from copying it again
                                     ' when it reaches that row.
-                                    def_uz_u(kkkk) = uzel_ev
-                                    def_uz_c(kkkk) = DataGridView1T.RowCount - 1
-                                    kkkk = kkkk + 1
+                                    def_uz_u(ЧислоСкопированных) = uzel_ev
+                                    def_uz_c(ЧислоСкопированных) = DataGridView1T.RowCount - 1
+                                    ЧислоСкопированных = ЧислоСкопированных + 1
 
                                     DataGridView1T.Item(8, inner_u).Value = CStr(DataGridView1T.RowCount)
 r875:
