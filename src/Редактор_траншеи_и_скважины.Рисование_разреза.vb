@@ -194,25 +194,25 @@ Partial Public Class Редактор_траншеи_и_скважины
                 For i = DataGridView1.RowCount - 1 To 0 Step -1
                     If DataGridView1.Item(1, i).Value <> "" And DataGridView1.Item(2, i).Value <> "" Then
                         Dim visota As Single = DataGridView1.Item(2, i).Value
-                        Dim pppp As Single = 0
-                        Dim pppp1 As Single = 0
+                        Dim СдвигВерха As Single = 0
+                        Dim СдвигНиза As Single = 0
                         If w2 <> w1 Then
                             ' With sloped walls, the half-width grows by (w2 − w1)/2 over the full
                             ' depth vys. At height h above the bottom, each wall has therefore
-                            ' moved out by tt·(w2 − w1)·h/(2·vys) px. pppp is that offset at the
-                            ' layer's top (shir + visota), and pppp1 is the offset at its bottom
+                            ' moved out by tt·(w2 − w1)·h/(2·vys) px. СдвигВерха is that offset at the
+                            ' layer's top (shir + visota), and СдвигНиза is the offset at its bottom
                             ' (shir). Example: w1 = 600, w2 = 1000, vys = 500, tt = 0.8, bottom
-                            ' layer 100 high. Then pppp = 0.8·400·100/1000 = 32 px and pppp1 = 0,
+                            ' layer 100 high. Then СдвигВерха = 0.8·400·100/1000 = 32 px and СдвигНиза = 0,
                             ' so the top edge reaches 32 px past the bottom corners on each side.
                             ' With equal widths both offsets stay 0 and the layer is a rectangle.
-                            pppp = tt * (w2 - w1) * (visota + shir) / (2 * vys)
-                            pppp1 = tt * (w2 - w1) * (shir) / (2 * vys)
+                            СдвигВерха = tt * (w2 - w1) * (visota + shir) / (2 * vys)
+                            СдвигНиза = tt * (w2 - w1) * (shir) / (2 * vys)
                         End If
                         Dim pp(3) As Point
-                        pp(0) = New Point(x2tm - pppp, y2tn - shir * tt - visota * tt)
-                        pp(1) = New Point(x4tq + pppp, y2tn - shir * tt - visota * tt)
-                        pp(2) = New Point(x4tq + pppp1, y2tn - shir * tt)
-                        pp(3) = New Point(x2tm - pppp1, y2tn - shir * tt)
+                        pp(0) = New Point(x2tm - СдвигВерха, y2tn - shir * tt - visota * tt)
+                        pp(1) = New Point(x4tq + СдвигВерха, y2tn - shir * tt - visota * tt)
+                        pp(2) = New Point(x4tq + СдвигНиза, y2tn - shir * tt)
+                        pp(3) = New Point(x2tm - СдвигНиза, y2tn - shir * tt)
                         ' Default hatch when the layer name has no entry or the lookup throws.
                         Dim per As Integer = 7
                         Try
@@ -2471,19 +2471,19 @@ Partial Public Class Редактор_траншеи_и_скважины
                     For i = DataGridView1.RowCount - 1 To 0 Step -1
                         If DataGridView1.Item(1, i).Value <> "" And DataGridView1.Item(2, i).Value <> "" Then
                             Dim visota As Single = DataGridView1.Item(2, i).Value
-                            Dim pppp As Single = 0
-                            Dim pppp1 As Single = 0
+                            Dim СдвигВерха As Single = 0
+                            Dim СдвигНиза As Single = 0
                             If w2 <> w1 Then
-                                pppp = tt * (w2 - w1) * (visota + a1) / (2 * vys)
-                                pppp1 = tt * (w2 - w1) * (a1) / (2 * vys)
+                                СдвигВерха = tt * (w2 - w1) * (visota + a1) / (2 * vys)
+                                СдвигНиза = tt * (w2 - w1) * (a1) / (2 * vys)
                             End If
                             ' Extension lines stop at the sloped wall, x2tm minus the taper offset
                             ' at each edge.
                             Dim yy1 As Single = y2tn - a1 * tt - visota * tt
                             Dim yy2 As Single = y4tr - a1 * tt
                             e.Graphics.DrawLine(penDimLine, x1tk - 150 * tt, yy1, x1tk - 150 * tt, yy2)
-                            e.Graphics.DrawLine(krai2, x1tk - 170 * tt, yy1, x2tm - pppp, yy1)
-                            e.Graphics.DrawLine(krai2, x1tk - 170 * tt, yy2, x2tm - pppp1, yy2)
+                            e.Graphics.DrawLine(krai2, x1tk - 170 * tt, yy1, x2tm - СдвигВерха, yy1)
+                            e.Graphics.DrawLine(krai2, x1tk - 170 * tt, yy2, x2tm - СдвигНиза, yy2)
                             Dim gsL As Drawing2D.GraphicsState = e.Graphics.Save()
                             e.Graphics.TranslateTransform(x1tk - 150 * tt, yy1 + (yy2 - yy1) / 2)
                             e.Graphics.RotateTransform(180)
