@@ -161,9 +161,9 @@ Partial Public Class Редактор_траншеи
             Try
                 ' Next with equal bounds always returns that bound, so the value is always 2000
                 ' and the height always 100.
-                Dim ff As ToastForm = New ToastForm(rng.Next(2000, 2000), "Плита добавлена!!!")
-                ff.Height = rng.Next(100, 100)
-                ff.Show()
+                Dim toast As ToastForm = New ToastForm(rng.Next(2000, 2000), "Плита добавлена!!!")
+                toast.Height = rng.Next(100, 100)
+                toast.Show()
             Catch ex As Exception
             End Try
         Catch ex As Exception
@@ -256,9 +256,9 @@ Partial Public Class Редактор_траншеи
             DataGridView1.CurrentCell = Nothing
             DataGridView1.ClearSelection()
             Try
-                Dim ff As ToastForm = New ToastForm(rng.Next(2000, 2000), "Труба добавлена!!!")
-                ff.Height = rng.Next(100, 100)
-                ff.Show()
+                Dim toast As ToastForm = New ToastForm(rng.Next(2000, 2000), "Труба добавлена!!!")
+                toast.Height = rng.Next(100, 100)
+                toast.Show()
             Catch ex As Exception
             End Try
         Catch ex As Exception
@@ -342,9 +342,9 @@ Partial Public Class Редактор_траншеи
             DataGridView1.CurrentCell = Nothing
             DataGridView1.ClearSelection()
             Try
-                Dim ff As ToastForm = New ToastForm(rng.Next(2000, 2000), "Слой добавлен!!!")
-                ff.Height = rng.Next(100, 100)
-                ff.Show()
+                Dim toast As ToastForm = New ToastForm(rng.Next(2000, 2000), "Слой добавлен!!!")
+                toast.Height = rng.Next(100, 100)
+                toast.Show()
             Catch ex As Exception
             End Try
         Catch ex As Exception
@@ -437,9 +437,9 @@ Partial Public Class Редактор_траншеи
                 End If
                 DataGridView1.Rows.RemoveAt(e.RowIndex)
                 Try
-                    Dim ff As ToastForm = New ToastForm(rng.Next(2000, 2000), "Позиция удалена!!!")
-                    ff.Height = rng.Next(100, 100)
-                    ff.Show()
+                    Dim toast As ToastForm = New ToastForm(rng.Next(2000, 2000), "Позиция удалена!!!")
+                    toast.Height = rng.Next(100, 100)
+                    toast.Show()
                 Catch ex As Exception
                 End Try
                 Try

@@ -40,9 +40,9 @@ Partial Public Class Редактор_траншеи
                         If ComboBox8T.Text = Первоначальная_База.DataGridView6.Item(1, u).Value + " " + Первоначальная_База.DataGridView6.Item(9, u).Value Then
                             ' Column 12 is split on '^'. The first part goes to column 6 and the
                             ' whole string to column 9.
-                            Dim asd() As String = Первоначальная_База.DataGridView6.Item(12, u).Value.ToString.Split("^"c)
-                            If asd.Length > 0 Then
-                                DataGridView1T.Item(6, DataGridView1T.RowCount - 1).Value = asd(0)
+                            Dim masstring() As String = Первоначальная_База.DataGridView6.Item(12, u).Value.ToString.Split("^"c)
+                            If masstring.Length > 0 Then
+                                DataGridView1T.Item(6, DataGridView1T.RowCount - 1).Value = masstring(0)
                             End If
                             DataGridView1T.Item(9, DataGridView1T.RowCount - 1).Value = Первоначальная_База.DataGridView6.Item(12, u).Value
                             Exit For
@@ -107,9 +107,9 @@ Partial Public Class Редактор_траншеи
                         Try
                             For k = 0 To Первоначальная_База.DataGridView6.Rows.Count - 1
                                 If ComboBox8T.Text = Первоначальная_База.DataGridView6.Item(1, k).Value + " " + Первоначальная_База.DataGridView6.Item(9, k).Value Then
-                                    Dim asd() As String = Первоначальная_База.DataGridView6.Item(12, k).Value.ToString.Split("^"c)
-                                    If asd.Length > 0 Then
-                                        DataGridView1T.Item(6, ii).Value = asd(0)
+                                    Dim masstring() As String = Первоначальная_База.DataGridView6.Item(12, k).Value.ToString.Split("^"c)
+                                    If masstring.Length > 0 Then
+                                        DataGridView1T.Item(6, ii).Value = masstring(0)
                                     End If
                                     DataGridView1T.Item(9, ii).Value = Первоначальная_База.DataGridView6.Item(12, k).Value
                                     Exit For
@@ -134,9 +134,9 @@ Partial Public Class Редактор_траншеи
                         Try
                             For k = 0 To Первоначальная_База.DataGridView6.Rows.Count - 1
                                 If ComboBox8T.Text = Первоначальная_База.DataGridView6.Item(1, k).Value + " " + Первоначальная_База.DataGridView6.Item(9, k).Value Then
-                                    Dim asd() As String = Первоначальная_База.DataGridView6.Item(12, k).Value.ToString.Split("^"c)
-                                    If asd.Length > 0 Then
-                                        DataGridView1T.Item(6, DataGridView1T.RowCount - 1).Value = asd(0)
+                                    Dim masstring() As String = Первоначальная_База.DataGridView6.Item(12, k).Value.ToString.Split("^"c)
+                                    If masstring.Length > 0 Then
+                                        DataGridView1T.Item(6, DataGridView1T.RowCount - 1).Value = masstring(0)
                                     End If
                                     DataGridView1T.Item(9, DataGridView1T.RowCount - 1).Value = Первоначальная_База.DataGridView6.Item(12, k).Value
                                     Exit For
