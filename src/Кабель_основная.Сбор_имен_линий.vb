@@ -15,7 +15,7 @@ Partial Public Class Кабель_основная
     ''' Fills VSEIMALINII with each distinct pair of layer and cable name from the active drawing.
     ''' All errors are swallowed, so a failure leaves whatever pairs were found up to that point.
     ''' </summary>
-    Function ComputeFibonacci3(ByVal n As Integer, _
+    Function ScanLineNames(ByVal n As Integer, _
                             ByVal worker As BackgroundWorker, _
                             ByVal e As DoWorkEventArgs) As Long
 

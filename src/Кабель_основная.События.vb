@@ -76,7 +76,7 @@ Partial Public Class Кабель_основная
     Private Sub BackgroundWorker2_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker2.DoWork
         ' A pass that finds the CAD busy is repeated; each pass ends by cancelling, and so does a new refresh.
         Do
-            e.Result = ComputeFibonacci3(e.Argument, sender, e)
+            e.Result = ScanLineNames(e.Argument, sender, e)
             If Not BackgroundWorker2.CancellationPending Then Threading.Thread.Sleep(500)
         Loop Until BackgroundWorker2.CancellationPending
     End Sub
