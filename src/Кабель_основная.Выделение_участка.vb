@@ -121,7 +121,7 @@ Partial Public Class Кабель_основная
         Dim style1 = MsgBoxStyle.YesNoCancel
         Dim title = "Сообщение"
         ' 32 adds the question icon.
-        Dim responce = MsgBox(mesn, style1 + 32 + TopMostMsg, title)
+        Dim responce = MsgBox(mesn, style1 + MsgBoxStyle.Question + TopMostMsg, title)
         ' Only Yes continues.
         If responce = MsgBoxResult.No Or responce = MsgBoxResult.Cancel Or responce = MsgBoxResult.Abort Or responce = MsgBoxResult.Ignore Then GoTo Выход
 
@@ -228,7 +228,7 @@ Partial Public Class Кабель_основная
                             kom = "На трассе: " + mas(ij) + "-одинаковые участки №:" + kom
                             mesn = kom + Chr(13) + "Продолжить???"
                             title = "Сообщение"
-                            responce = MsgBox(mesn, style1 + 32 + TopMostMsg, title)
+                            responce = MsgBox(mesn, style1 + MsgBoxStyle.Question + TopMostMsg, title)
                             ' Declining skips only this line. Later names in Namelinii are still
                             ' processed.
                             If responce = MsgBoxResult.No Or responce = MsgBoxResult.Cancel Or responce = MsgBoxResult.Abort Or responce = MsgBoxResult.Ignore Then GoTo Далее

@@ -544,7 +544,7 @@ Partial Public Class Кабель_основная
             ' never equal field 0 of a record.
             If TextBox1G.Text.Contains("^") Or TextBox1G.Text.Contains("""") Or TextBox1G.Text.Contains("^") Or TextBox1G.Text.Contains("{") Or TextBox1G.Text.Contains("}") Or TextBox1G.Text.Contains(",") Or TextBox1G.Text.Contains("<") Or TextBox1G.Text.Contains(">") Or TextBox1G.Text.Contains("/") Or TextBox1G.Text.Contains("\") Or TextBox1G.Text.Contains(":") Or TextBox1G.Text.Contains(";") Or TextBox1G.Text.Contains("?") Or TextBox1G.Text.Contains("|") Or TextBox1G.Text.Contains("*") Or TextBox1G.Text.Contains("=") Or TextBox1G.Text.Contains("`") Or TextBox1G.Text.Contains("#") Then
                 Dim start1 As Integer = TextBox1G.SelectionStart
-                MsgBox("Не допускается употребление следующих символов: # " & Chr(34) & " , < > / " & "\ : ; ? | * = ` ^ { }", vbCritical + 4096, "Ошибка")
+                MsgBox("Не допускается употребление следующих символов: # " & Chr(34) & " , < > / " & "\ : ; ? | * = ` ^ { }", vbCritical + vbSystemModal, "Ошибка")
 
 
                 ' Removing the characters raises TextChanged again. That pass sees clean text, so

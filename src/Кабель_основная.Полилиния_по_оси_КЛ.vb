@@ -82,7 +82,7 @@ Partial Public Class Кабель_основная
         Dim N As MsgBoxResult  'N - это число, определяет какая кнопка была нажата 
 
         ' 32 adds the question icon. Only Yes lets the command go on.
-        N = MsgBox(A, B + 32 + TopMostMsg, C)    'Отображаем окно сообщения, результат нажатия помещаем в переменную N
+        N = MsgBox(A, B + MsgBoxStyle.Question + TopMostMsg, C)    'Отображаем окно сообщения, результат нажатия помещаем в переменную N
         If N = MsgBoxResult.No Or N = MsgBoxResult.Cancel Or N = MsgBoxResult.Abort Or N = MsgBoxResult.Ignore Then
             GoTo vix
         End If
@@ -284,7 +284,7 @@ Partial Public Class Кабель_основная
                             Mes0 = "На трассе: " + strmass(cikll) + "-одинаковые участки №:" + Mes0
                             A = Mes0 + Chr(13) + "Продолжить???"  'Вставляем текст сообщения
                             C = "Сообщение"  'Вставляем заголовок сообщения
-                            N = MsgBox(A, B + 32 + TopMostMsg, C)    'Отображаем окно сообщения, результат нажатия помещаем в переменную N
+                            N = MsgBox(A, B + MsgBoxStyle.Question + TopMostMsg, C)    'Отображаем окно сообщения, результат нажатия помещаем в переменную N
                             If N = MsgBoxResult.No Or N = MsgBoxResult.Cancel Or N = MsgBoxResult.Abort Or N = MsgBoxResult.Ignore Then
                                 ' Declining skips drawing only this route. Control still goes
                                 ' through the reset at continuee0 and on to the next route.

@@ -32,7 +32,7 @@ Partial Public Class Кабель_основная
         End If
         If TextBox1.Text = "" Then
             ' 0 + 16 + 4096 gives an OK-only, critical-icon, system-modal box.
-            MsgBox("Заполните ИМЯ линии/трассы!!!", 0 + 16 + 4096, "Ошибка")
+            MsgBox("Заполните ИМЯ линии/трассы!!!", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
             Exit Sub
         End If
         ' The spacing, length and radius checks apply only to mode 0; modes 1 and 2 go straight to
@@ -40,30 +40,30 @@ Partial Public Class Кабель_основная
         If ComboBox12.SelectedIndex = 0 Then
             Try
                 If CheckBox1.Checked = True And (TextBox4.Text = "" Or TextBox4.Text = "0") Then
-                    MsgBox("Заполните расстояние между линиями!!!", 0 + 16 + 4096, "Ошибка")
+                    MsgBox("Заполните расстояние между линиями!!!", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                     Exit Sub
                 End If
                 If CheckBox3.Checked = True And (TextBox5.Text = "" Or TextBox5.Text = "0") Then
-                    MsgBox("Заполните расстояние между линиями!!!", 0 + 16 + 4096, "Ошибка")
+                    MsgBox("Заполните расстояние между линиями!!!", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                     Exit Sub
                 End If
                 If CheckBox4.Checked = True And (TextBox7.Text = "" Or TextBox7.Text = "0") Then
-                    MsgBox("Заполните расстояние между КЛ и ВОЛС!!!", 0 + 16 + 4096, "Ошибка")
+                    MsgBox("Заполните расстояние между КЛ и ВОЛС!!!", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                     Exit Sub
                 End If
                 If CheckBox5.Checked = True And (TextBox6.Text = "" Or TextBox6.Text = "0") Then
-                    MsgBox("Заполните расстояние между КЛ и ВОЛС!!!", 0 + 16 + 4096, "Ошибка")
+                    MsgBox("Заполните расстояние между КЛ и ВОЛС!!!", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                     Exit Sub
                 End If
                 If CheckBox6.Checked = True And (TextBox8.Text = "" Or TextBox8.Text = "0") Then
-                    MsgBox("Заполни расстояние между КЛ и ВОЛС!!!", 0 + 16 + 4096, "Ошибка")
+                    MsgBox("Заполни расстояние между КЛ и ВОЛС!!!", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                     Exit Sub
                 End If
             Catch ex As Exception
             End Try
             Try
                 If CheckBox7.Checked = True And (TextBox11.Text = "" Or TextBox11.Text = "0") Then
-                    MsgBox("Установите максимальную длину участка КЛ!!!", 0 + 16 + 4096, "Ошибка")
+                    MsgBox("Установите максимальную длину участка КЛ!!!", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                     Exit Sub
                 End If
 
@@ -72,7 +72,7 @@ Partial Public Class Кабель_основная
             Try
                 ' A radius is required whenever ComboBox1 is on anything but its first entry.
                 If ComboBox1.SelectedIndex <> 0 And (TextBox9.Text = "" Or TextBox9.Text = "0") Then
-                    MsgBox("Установите радиус КЛ!!!", 0 + 16 + 4096, "Ошибка")
+                    MsgBox("Установите радиус КЛ!!!", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                     Exit Sub
                 End If
             Catch ex As Exception

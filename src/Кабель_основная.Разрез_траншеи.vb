@@ -28,7 +28,7 @@ Partial Public Class Кабель_основная
         Knopki = MsgBoxStyle.YesNoCancel
         Zagolovok = "Сообщение"
         ' 32 is MsgBoxStyle.Question and adds the question icon.
-        Otvet = MsgBox(Zapros, Knopki + 32 + TopMostMsg, Zagolovok)   '+32 из-за картинки Вопроса
+        Otvet = MsgBox(Zapros, Knopki + MsgBoxStyle.Question + TopMostMsg, Zagolovok)   '+32 из-за картинки Вопроса
         ' Only Yes continues the command.
         If Otvet = MsgBoxResult.No Or Otvet = MsgBoxResult.Cancel Or Otvet = MsgBoxResult.Abort Or Otvet = MsgBoxResult.Ignore Then
             Exit Sub

@@ -14,7 +14,7 @@ Partial Public Class Кабель_основная
             Dim bools As Boolean = TextBox10.Text.Contains(Chr(&H22)) Or TextBox10.Text.Contains(Chr(&H2C)) Or TextBox10.Text.Contains(Chr(&H3C)) Or TextBox10.Text.Contains(Chr(&H3E)) Or TextBox10.Text.Contains(Chr(&H2F)) Or TextBox10.Text.Contains(Chr(&H5C)) Or TextBox10.Text.Contains(Chr(&H3A)) Or TextBox10.Text.Contains(Chr(&H3B)) Or TextBox10.Text.Contains(Chr(&H3F)) Or TextBox10.Text.Contains(Chr(&H7C)) Or TextBox10.Text.Contains(Chr(&H2A)) Or TextBox10.Text.Contains(Chr(&H3D)) Or TextBox10.Text.Contains(Chr(&H60)) Or TextBox10.Text.Contains(Chr(&H23))
             If bools = True Then
                 Dim selectPosition As Integer = TextBox10.SelectionStart
-                MsgBox("Не допускается употребление следующих символов: # "" , < > / \ : ; ? | * = `", 16 + 4096, "Ошибка")
+                MsgBox("Не допускается употребление следующих символов: # "" , < > / \ : ; ? | * = `", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                 ' Assigning Text re-enters this handler, so the cleaned name passes through the
                 ' checks below and then this outer call continues with the same text. The rest of
                 ' the handler runs twice for one edit.
