@@ -101,7 +101,7 @@ Partial Public Class Кабель_основная
 
     ' Properties of a drawing file: items(10) the kind of drawing (Subject, e.g. "Профиль закрытого перехода"),
     ' items(6) the closed crossing's variant of a profile ("Вариант скважины").
-    Public Sub GetPropertiesTest(ByVal path As String, ByRef items() As String)
+    Public Sub ReadDrawingProperties(ByVal path As String, ByRef items() As String)
         Dim f = 0
         If AcadApp Is Nothing Then FunCADminus(f, AcadApp)
         Dim d = AcadApp.Documents.Open(path, True), v As Object = ""
@@ -119,7 +119,7 @@ Partial Public Class Кабель_основная
         Try
             For Each f In IO.Directory.GetFiles(folder, "*.dwg")
                 Dim p(100) As String
-                Try : GetPropertiesTest(f, p) : Catch : End Try
+                Try : ReadDrawingProperties(f, p) : Catch : End Try
                 If p(10) = kind Then ViborSh = f : Exit For
             Next
         Catch

@@ -410,7 +410,7 @@ Partial Public Class Кабель_основная
                         Пункты(n23) = ""
                     Next
                     Try
-                        GetPropertiesTest(OpenFilePath, Пункты)
+                        ReadDrawingProperties(OpenFilePath, Пункты)
                     Catch ex As Exception
                     End Try
                     ' The file's summary property at index DISTANCE must read "Профиль

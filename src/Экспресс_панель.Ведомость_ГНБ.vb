@@ -383,12 +383,12 @@ Partial Public Class Экспресс_панель
                                                     Dim MasF() As String = DataGridView2.Item(29, i1).Tag.Split("^")
                                                     If System.IO.File.Exists(MasF(0)) = True Then
                                                         ' All 101 slots start as "", so any slot
-                                                        ' GetPropertiesTest does not fill compares as empty.
+                                                        ' ReadDrawingProperties does not fill compares as empty.
                                                         Dim SimbolChisl0(100) As String
                                                         For k1 As Integer = 0 To 100
                                                             SimbolChisl0(k1) = ""
                                                         Next
-                                                        Кабель_основная.GetPropertiesTest(MasF(0), SimbolChisl0)
+                                                        Кабель_основная.ReadDrawingProperties(MasF(0), SimbolChisl0)
                                                         If SimbolChisl0(DISTANCE) = "Профиль закрытого перехода" Then
                                                             Dim NameClose As String = SimbolChisl0(6)
                                                             BLOK(KOLzapicey - 1, 6) = NameClose

@@ -100,7 +100,7 @@ Partial Public Class Экспресс_панель
                     Next
 
                     Try
-                        Кабель_основная.GetPropertiesTest(file2(kkor), str)
+                        Кабель_основная.ReadDrawingProperties(file2(kkor), str)
                     Catch ex As Exception
 
                     End Try

@@ -562,7 +562,7 @@ Partial Public Class Экспресс_панель
                                 PP(Me0) = ""
                             Next
                             Try
-                                Кабель_основная.GetPropertiesTest(FILENAzv, PP)
+                                Кабель_основная.ReadDrawingProperties(FILENAzv, PP)
 
                             Catch ex As Exception
 

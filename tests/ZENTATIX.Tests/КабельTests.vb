@@ -305,7 +305,7 @@ Public Class КабельTests
         f.VIBORshablon(dir & "/", "Профиль закрытого перехода")
         Assert.Equal(Path.Combine(dir, "b.dwg"), f.ViborSh)
         Dim p(100) As String
-        f.GetPropertiesTest(f.ViborSh, p)
+        f.ReadDrawingProperties(f.ViborSh, p)
         Assert.Equal("ГНБ-1", p(6))
         f.Activdoc.SummaryInfo.AddCustomInfo("НОМЕР", "Ш-1")
         f.SHTAMPZapoln(f.Activdoc, 0)
