@@ -67,17 +67,17 @@ Partial Public Class Кабель_основная
                 svprkabtx = svoistva(14)
                 If svprkabtx <> "" Then
                     DataGridView100.Columns(2).Visible = True
-                    Dim primes() As String = svprkabtx.Split("^"c)
+                    Dim rows() As String = svprkabtx.Split("^"c)
 
-                    For temp_str As Integer = 0 To primes.Length - 1 Step 1
+                    For row As Integer = 0 To rows.Length - 1 Step 1
 
                         DataGridView100.Rows.Add()
-                        Dim primes2() As String = primes(temp_str).Split("*"c)
-                        If primes2.Length = 1 Then
-                            DataGridView100.Item(1, temp_str).Value = primes2(0)
+                        Dim cells() As String = rows(row).Split("*"c)
+                        If cells.Length = 1 Then
+                            DataGridView100.Item(1, row).Value = cells(0)
                         Else
-                            DataGridView100.Item(1, temp_str).Value = primes2(0)
-                            DataGridView100.Item(2, temp_str).Value = primes2(1)
+                            DataGridView100.Item(1, row).Value = cells(0)
+                            DataGridView100.Item(2, row).Value = cells(1)
                         End If
                     Next
                     DataGridView100.CurrentCell = Nothing
@@ -100,20 +100,20 @@ Partial Public Class Кабель_основная
                 svprkabtx = svoistva(14)
                 If svprkabtx <> "" Then
                     DataGridView100.Columns(2).Visible = True
-                    Dim primes() As String = svprkabtx.Split("^"c)      'Here i am splitting my string at "^" 
+                    Dim rows() As String = svprkabtx.Split("^"c)      'Here i am splitting my string at "^" 
 
-                    For temp_str As Integer = 0 To primes.Length - 1 Step 1
+                    For row As Integer = 0 To rows.Length - 1 Step 1
 
                         DataGridView100.Rows.Add()
-                        Dim primes2() As String = primes(temp_str).Split("*"c)      'Here i am splitting my string at "*" 
-                        If primes2.Length = 1 Then
-                            DataGridView100.Item(1, temp_str).Value = primes2(0)
+                        Dim cells() As String = rows(row).Split("*"c)      'Here i am splitting my string at "*" 
+                        If cells.Length = 1 Then
+                            DataGridView100.Item(1, row).Value = cells(0)
                         Else
-                            DataGridView100.Item(1, temp_str).Value = primes2(0)
-                            DataGridView100.Item(2, temp_str).Value = primes2(1)
-                            If primes2.Length = 3 Then
-                                If primes2(2) <> "" Then
-                                    DataGridView100.Item(3, temp_str).Value = primes2(2)
+                            DataGridView100.Item(1, row).Value = cells(0)
+                            DataGridView100.Item(2, row).Value = cells(1)
+                            If cells.Length = 3 Then
+                                If cells(2) <> "" Then
+                                    DataGridView100.Item(3, row).Value = cells(2)
                                 End If
                             End If
                         End If
