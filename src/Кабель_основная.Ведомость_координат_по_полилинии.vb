@@ -196,7 +196,7 @@ Partial Public Class Кабель_основная
                                     Dim i11111 As Double = Math.Round(((i111 * 60) - i1111) * 60)
                                     If i11111 >= 60 Then i11111 = 0 : i1111 = i1111 + 1
                                     If i1111 >= 60 Then i1111 = 0 : i11 = i11 + 1
-                                    AllMas(kol1, 2) = CStr(i11 & "° " & i1111 & "' " & i11111 & "ʺ")
+                                    AllMas(kol1, 2) = i11 & "° " & i1111 & "' " & i11111 & "ʺ"
                                 End If
                                 ' This is the straight-line distance in drawing units with two
                                 ' decimals, not rounded by OKRUGLENIE. For example, (0,0) to (3,4)
@@ -231,7 +231,7 @@ Partial Public Class Кабель_основная
                                     Dim i11111 As Double = Math.Round(((i111 * 60) - i1111) * 60)
                                     If i11111 >= 60 Then i11111 = 0 : i1111 = i1111 + 1
                                     If i1111 >= 60 Then i1111 = 0 : i11 = i11 + 1
-                                    AllMas(kol1, 2) = CStr(i11 & "° " & i1111 & "' " & i11111 & "ʺ")
+                                    AllMas(kol1, 2) = i11 & "° " & i1111 & "' " & i11111 & "ʺ"
                                 End If
                                 AllMas(kol1, 3) = Format(Math.Sqrt(((XX1 - XX2) * (XX1 - XX2)) + ((YY1 - YY2) * (YY1 - YY2))), "0.00")
 
@@ -352,7 +352,7 @@ Partial Public Class Кабель_основная
                                     Dim i11111 As Double = Math.Round(((i111 * 60) - i1111) * 60)
                                     If i11111 >= 60 Then i11111 = 0 : i1111 = i1111 + 1
                                     If i1111 >= 60 Then i1111 = 0 : i11 = i11 + 1
-                                    AllMas(kol1, 2) = CStr(i11 & "° " & i1111 & "' " & i11111 & "ʺ")
+                                    AllMas(kol1, 2) = i11 & "° " & i1111 & "' " & i11111 & "ʺ"
                                 End If
                                 AllMas(kol1, 3) = Format(Math.Sqrt(((XX1 - XX2) * (XX1 - XX2)) + ((YY1 - YY2) * (YY1 - YY2))), "0.00")
                             Else
@@ -382,7 +382,7 @@ Partial Public Class Кабель_основная
                                     Dim i11111 As Double = Math.Round(((i111 * 60) - i1111) * 60)
                                     If i11111 >= 60 Then i11111 = 0 : i1111 = i1111 + 1
                                     If i1111 >= 60 Then i1111 = 0 : i11 = i11 + 1
-                                    AllMas(kol1, 2) = CStr(i11 & "° " & i1111 & "' " & i11111 & "ʺ")
+                                    AllMas(kol1, 2) = i11 & "° " & i1111 & "' " & i11111 & "ʺ"
                                 End If
                                 AllMas(kol1, 3) = Format(Math.Sqrt(((XX1 - XX2) * (XX1 - XX2)) + ((YY1 - YY2) * (YY1 - YY2))), "0.00")
 

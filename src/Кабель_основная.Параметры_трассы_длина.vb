@@ -410,7 +410,7 @@ Partial Public Class Кабель_основная
                             If porog = 1 Then
                                 Dim chet
                                 chet = Nothing
-                                chet = CType(DataGridView2(12, m).Value, Object)
+                                chet = DataGridView2(12, m).Value
                                 ' Column 12 holds the point as an array: index 0 feeds min_x and
                                 ' max_y, and index 1 feeds min_y and max_y_do.
                                 If chet(0) > max_y Then max_y = chet(0)
@@ -593,8 +593,8 @@ Partial Public Class Кабель_основная
                                 Dim vxew1(), vxew2() As Double
                                 vxew1 = New Double(2) {}
                                 vxew2 = New Double(2) {}
-                                vxew1 = CType(DataGridView22(12, m).Value, Object)
-                                vxew2 = CType(DataGridView22(13, m).Value, Object)
+                                vxew1 = DataGridView22(12, m).Value
+                                vxew2 = DataGridView22(13, m).Value
 
                                 ' Distributors have two ends, in columns 12 and 13. Both ends
                                 ' widen the box.

@@ -74,7 +74,7 @@ Partial Public Class Кабель_основная
                     ' through valkz. The AutoCAD branch takes the point as an Object and casts
                     ' it.
                     Activdoc.Utility.GetEntity(valkz, TNk, "Выберите кабельную линию!")
-                    somEnt = CType(valkz, Object)
+                    somEnt = valkz
                 End If
 
             Catch ex As Exception
