@@ -743,7 +743,7 @@ Partial Public Class Кабель_основная
                             End If
                         Next
                     End If
-                    Dim dfgds67 As Object = 0
+                    Dim lastOriginalHandle As Object = 0
                     ' A name with no pieces gets a message, and nothing is drawn for it.
                     If kosl = 0 Then
                         MsgBox("НЕ обнаружена линия: " & obu(ofn), vbOKOnly + vbSystemModal + vbInformation, "Сообщение")
@@ -784,7 +784,7 @@ Partial Public Class Кабель_основная
                                         stranKZ1 = Activdoc.ModelSpace.AddLightweightPolyline(mastoch)
                                         obg.Delete()
                                         massiv8(o, 1) = ""
-                                        dfgds67 = massiv8(o, 2)
+                                        lastOriginalHandle = massiv8(o, 2)
                                     ElseIf obg.ObjectName = "AcDbPolyline" Then
                                         Dim tochkaa(2) As Double
                                         For dhdt = 0 To obg.Coordinates.Length / 2 - 1
@@ -799,7 +799,7 @@ Partial Public Class Кабель_основная
                                         stranKZ1 = Activdoc.ModelSpace.AddLightweightPolyline(mastoch)
                                         obg.Delete()
                                         massiv8(o, 1) = ""
-                                        dfgds67 = massiv8(o, 2)
+                                        lastOriginalHandle = massiv8(o, 2)
                                     End If
                                 Else
 ' Each pass either joins one touching piece or adds one bridging vertex, then restarts here. Once
@@ -832,7 +832,7 @@ Met1:
                                                     stranKZ1.Coordinates = mastoch
                                                     obg2.Delete()
                                                     massiv8(pi, 1) = ""
-                                                    dfgds67 = massiv8(pi, 2)
+                                                    lastOriginalHandle = massiv8(pi, 2)
                                                     tochka34 = tochka223
                                                     poo = 1
                                                     Exit For
@@ -846,7 +846,7 @@ Met1:
                                                     stranKZ1.Coordinates = mastoch
                                                     obg2.Delete()
                                                     massiv8(pi, 1) = ""
-                                                    dfgds67 = massiv8(pi, 2)
+                                                    lastOriginalHandle = massiv8(pi, 2)
                                                     tochka34 = tochka112
                                                     poo = 1
                                                     Exit For
@@ -856,11 +856,11 @@ Met1:
                                                 ' piece's, it is the newest row, or its handle is
                                                 ' empty. This keeps the gap search from jumping back
                                                 ' into the block the chain just left.
-                                                If Math.Sqrt((tochka223(0) - tochka34(0)) * (tochka223(0) - tochka34(0)) + (tochka223(1) - tochka34(1)) * (tochka223(1) - tochka34(1))) < minmin And (dfgds67 <> massiv8(pi, 2) Or massiv8(pi, 3) = "1" Or massiv8(pi, 2) = "") Then
+                                                If Math.Sqrt((tochka223(0) - tochka34(0)) * (tochka223(0) - tochka34(0)) + (tochka223(1) - tochka34(1)) * (tochka223(1) - tochka34(1))) < minmin And (lastOriginalHandle <> massiv8(pi, 2) Or massiv8(pi, 3) = "1" Or massiv8(pi, 2) = "") Then
                                                     minmin = Math.Sqrt((tochka223(0) - tochka34(0)) * (tochka223(0) - tochka34(0)) + (tochka223(1) - tochka34(1)) * (tochka223(1) - tochka34(1)))
                                                     mintoch = tochka223
                                                 End If
-                                                If Math.Sqrt((tochka112(0) - tochka34(0)) * (tochka112(0) - tochka34(0)) + (tochka112(1) - tochka34(1)) * (tochka112(1) - tochka34(1))) < minmin And (dfgds67 <> massiv8(pi, 2) Or massiv8(pi, 3) = "1" Or massiv8(pi, 2) = "") Then
+                                                If Math.Sqrt((tochka112(0) - tochka34(0)) * (tochka112(0) - tochka34(0)) + (tochka112(1) - tochka34(1)) * (tochka112(1) - tochka34(1))) < minmin And (lastOriginalHandle <> massiv8(pi, 2) Or massiv8(pi, 3) = "1" Or massiv8(pi, 2) = "") Then
                                                     minmin = Math.Sqrt((tochka112(0) - tochka34(0)) * (tochka112(0) - tochka34(0)) + (tochka112(1) - tochka34(1)) * (tochka112(1) - tochka34(1)))
                                                     mintoch = tochka112
                                                 End If
@@ -899,7 +899,7 @@ Met1:
                                                     ' own. Clearing column 1 keeps the final cleanup
                                                     ' from deleting it.
                                                     massiv8(pi, 1) = ""
-                                                    dfgds67 = massiv8(pi, 2)
+                                                    lastOriginalHandle = massiv8(pi, 2)
                                                     tochka34 = tochka223
                                                     poo = 1
                                                     Exit For
@@ -921,16 +921,16 @@ Met1:
                                                     Activdoc.SendCommand("_JOIN" & Chr(13) & jjop213 & Chr(13))
                                                     stranKZ1.Update()
                                                     massiv8(pi, 1) = ""
-                                                    dfgds67 = massiv8(pi, 2)
+                                                    lastOriginalHandle = massiv8(pi, 2)
                                                     tochka34 = tochka112
                                                     poo = 1
                                                     Exit For
                                                 End If
-                                                If Math.Sqrt((tochka223(0) - tochka34(0)) * (tochka223(0) - tochka34(0)) + (tochka223(1) - tochka34(1)) * (tochka223(1) - tochka34(1))) < minmin And (dfgds67 <> massiv8(pi, 2) Or massiv8(pi, 3) = "1" Or massiv8(pi, 2) = "") Then
+                                                If Math.Sqrt((tochka223(0) - tochka34(0)) * (tochka223(0) - tochka34(0)) + (tochka223(1) - tochka34(1)) * (tochka223(1) - tochka34(1))) < minmin And (lastOriginalHandle <> massiv8(pi, 2) Or massiv8(pi, 3) = "1" Or massiv8(pi, 2) = "") Then
                                                     minmin = Math.Sqrt((tochka223(0) - tochka34(0)) * (tochka223(0) - tochka34(0)) + (tochka223(1) - tochka34(1)) * (tochka223(1) - tochka34(1)))
                                                     mintoch = tochka223
                                                 End If
-                                                If Math.Sqrt((tochka112(0) - tochka34(0)) * (tochka112(0) - tochka34(0)) + (tochka112(1) - tochka34(1)) * (tochka112(1) - tochka34(1))) < minmin And (dfgds67 <> massiv8(pi, 2) Or massiv8(pi, 3) = "1" Or massiv8(pi, 2) = "") Then
+                                                If Math.Sqrt((tochka112(0) - tochka34(0)) * (tochka112(0) - tochka34(0)) + (tochka112(1) - tochka34(1)) * (tochka112(1) - tochka34(1))) < minmin And (lastOriginalHandle <> massiv8(pi, 2) Or massiv8(pi, 3) = "1" Or massiv8(pi, 2) = "") Then
                                                     minmin = Math.Sqrt((tochka112(0) - tochka34(0)) * (tochka112(0) - tochka34(0)) + (tochka112(1) - tochka34(1)) * (tochka112(1) - tochka34(1)))
                                                     mintoch = tochka112
                                                 End If
@@ -966,7 +966,7 @@ Met1:
                                                     Activdoc.SendCommand("_JOIN" & Chr(13) & jjop213 & Chr(13))
                                                     stranKZ1.Update()
                                                     massiv8(pi, 1) = ""
-                                                    dfgds67 = massiv8(pi, 2)
+                                                    lastOriginalHandle = massiv8(pi, 2)
                                                     tochka34 = tochka22
                                                     poo = 1
                                                     Exit For
@@ -997,16 +997,16 @@ Met1:
                                                     Activdoc.SendCommand("_JOIN" & Chr(13) & jjop213 & Chr(13))
                                                     stranKZ1.Update()
                                                     massiv8(pi, 1) = ""
-                                                    dfgds67 = massiv8(pi, 2)
+                                                    lastOriginalHandle = massiv8(pi, 2)
                                                     tochka34 = tochka11
                                                     poo = 1
                                                     Exit For
                                                 End If
-                                                If Math.Sqrt((tochka22(0) - tochka34(0)) * (tochka22(0) - tochka34(0)) + (tochka22(1) - tochka34(1)) * (tochka22(1) - tochka34(1))) < minmin And (dfgds67 <> massiv8(pi, 2) Or massiv8(pi, 3) = "1" Or massiv8(pi, 2) = "") Then
+                                                If Math.Sqrt((tochka22(0) - tochka34(0)) * (tochka22(0) - tochka34(0)) + (tochka22(1) - tochka34(1)) * (tochka22(1) - tochka34(1))) < minmin And (lastOriginalHandle <> massiv8(pi, 2) Or massiv8(pi, 3) = "1" Or massiv8(pi, 2) = "") Then
                                                     minmin = Math.Sqrt((tochka22(0) - tochka34(0)) * (tochka22(0) - tochka34(0)) + (tochka22(1) - tochka34(1)) * (tochka22(1) - tochka34(1)))
                                                     mintoch = tochka22
                                                 End If
-                                                If Math.Sqrt((tochka11(0) - tochka34(0)) * (tochka11(0) - tochka34(0)) + (tochka11(1) - tochka34(1)) * (tochka11(1) - tochka34(1))) < minmin And (dfgds67 <> massiv8(pi, 2) Or massiv8(pi, 3) = "1" Or massiv8(pi, 2) = "") Then
+                                                If Math.Sqrt((tochka11(0) - tochka34(0)) * (tochka11(0) - tochka34(0)) + (tochka11(1) - tochka34(1)) * (tochka11(1) - tochka34(1))) < minmin And (lastOriginalHandle <> massiv8(pi, 2) Or massiv8(pi, 3) = "1" Or massiv8(pi, 2) = "") Then
                                                     minmin = Math.Sqrt((tochka11(0) - tochka34(0)) * (tochka11(0) - tochka34(0)) + (tochka11(1) - tochka34(1)) * (tochka11(1) - tochka34(1)))
                                                     mintoch = tochka11
                                                 End If

@@ -355,7 +355,7 @@ Partial Public Class Кабель_основная
                     If DataGridView2.RowCount <> 0 Then
                         For ss As Integer = 0 To DataGridView2.RowCount - 1
                             ToolStripProgressBar1.PerformStep()
-                            Dim tttemp2 As Integer = 0
+                            Dim takeRow As Integer = 0
 
                             If pik = 1 Then
                                 ' "-//-" rows are skipped only in range modes. A whole-route draw
@@ -365,16 +365,16 @@ Partial Public Class Кабель_основная
                                     ' inclusive at both ends.
                                     If nomer1 <= DataGridView2.Item(3, ss).Value And nomer2 >= DataGridView2.Item(3, ss).Value Then   'костыль №7 для любой операции с диапазоном
                                         If ComboBox3.Items.Count = 0 Then
-                                            tttemp2 = 1
+                                            takeRow = 1
                                         Else
                                             If ComboBox3.SelectedIndex <= 0 Then
-                                                tttemp2 = 1
+                                                takeRow = 1
                                             Else
                                                 Dim arr() As String = DataGridView2.Item(18, ss).Value.ToString.Split(New Char() {"^"c})
                                                 For i As Integer = 0 To arr.Length - 1
                                                     Dim arr2() As String = arr(i).Split(New Char() {"*"c})
                                                     If arr2(0) = ComboBox3.Text Then
-                                                        tttemp2 = 1
+                                                        takeRow = 1
                                                         Exit For
                                                     End If
                                                 Next
@@ -384,23 +384,23 @@ Partial Public Class Кабель_основная
                                 End If
                             Else
                                 If ComboBox3.Items.Count = 0 Then
-                                    tttemp2 = 1
+                                    takeRow = 1
                                 Else
                                     If ComboBox3.SelectedIndex <= 0 Then
-                                        tttemp2 = 1
+                                        takeRow = 1
                                     Else
                                         Dim arr() As String = DataGridView2.Item(18, ss).Value.ToString.Split(New Char() {"^"c})
                                         For i As Integer = 0 To arr.Length - 1
                                             Dim arr2() As String = arr(i).Split(New Char() {"*"c})
                                             If arr2(0) = ComboBox3.Text Then
-                                                tttemp2 = 1
+                                                takeRow = 1
                                                 Exit For
                                             End If
                                         Next
                                     End If
                                 End If
                             End If
-                            If tttemp2 = 1 Then
+                            If takeRow = 1 Then
                                 Dim bb As Object = Nothing
                                 ' Column 12 holds a point, with X at index 0 and Y at index 1.
                                 bb = DataGridView2.Item(12, ss).Value
