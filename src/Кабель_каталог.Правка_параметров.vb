@@ -215,9 +215,9 @@ Partial Public Class Кабель_каталог
             Try
                 ' Next(2000, 2000) always returns 2000, because equal bounds return the lower
                 ' bound. Likewise the height is always 100.
-                Dim softwareAlarmClock As New ToastForm(rng.Next(2000, 2000), "Вариант добавлен!!!")
-                softwareAlarmClock.Height = rng.Next(100, 100)
-                softwareAlarmClock.Show()
+                Dim toast As New ToastForm(rng.Next(2000, 2000), "Вариант добавлен!!!")
+                toast.Height = rng.Next(100, 100)
+                toast.Show()
             Catch ex As Exception
             End Try
         Catch ex As Exception
@@ -233,9 +233,9 @@ Partial Public Class Кабель_каталог
             ' SelectedIndexChanged.
             If ComboBox5.Items.Count = 0 Then ComboBox5.Text = "" Else ComboBox5.SelectedIndex = 0
             Try
-                Dim softwareAlarmClock As New ToastForm(rng.Next(2000, 2000), "Вариант удален!!!")
-                softwareAlarmClock.Height = rng.Next(100, 100)
-                softwareAlarmClock.Show()
+                Dim toast As New ToastForm(rng.Next(2000, 2000), "Вариант удален!!!")
+                toast.Height = rng.Next(100, 100)
+                toast.Show()
             Catch ex As Exception
             End Try
         Catch ex As Exception
@@ -248,9 +248,9 @@ Partial Public Class Кабель_каталог
             ' silently and shows no toast.
             ComboBox5.Items(ind) = ComboBox5.Text
             Try
-                Dim softwareAlarmClock As New ToastForm(rng.Next(2000, 2000), "Вариант сохранен!!!")
-                softwareAlarmClock.Height = rng.Next(100, 100)
-                softwareAlarmClock.Show()
+                Dim toast As New ToastForm(rng.Next(2000, 2000), "Вариант сохранен!!!")
+                toast.Height = rng.Next(100, 100)
+                toast.Show()
             Catch ex As Exception
             End Try
         Catch ex As Exception
