@@ -191,7 +191,7 @@ Partial Public Class Кабель_основная
                 Dim [Handles] As String = ""
                 ' MEASURE puts its points on the current layer, so the point filters use this
                 ' layer.
-                Dim Sloi_Test As String = Activdoc.ActiveLayer.Name
+                Dim TekSloi As String = Activdoc.ActiveLayer.Name
 
                 Try
                     ' Deletes a leftover set with this name, because SelectionSets.Add fails
@@ -206,7 +206,7 @@ Partial Public Class Кабель_основная
                     Dim items1(0 To 1) As Short
                     Dim i1(0 To 1) As Object
                     ' DXF filter: group 0 = entity type "point", group 8 = layer.
-                    items1(0) = 0 : i1(0) = "point" : items1(1) = 8 : i1(1) = Sloi_Test
+                    items1(0) = 0 : i1(0) = "point" : items1(1) = 8 : i1(1) = TekSloi
 
                     Dim SS As Object = Activdoc.SelectionSets.Add("Brirolio")
                     ' Mode 5 selects from the whole drawing.
@@ -245,7 +245,7 @@ Partial Public Class Кабель_основная
 
                     Dim items1(0 To 1) As Short
                     Dim i1(0 To 1) As Object
-                    items1(0) = 0 : i1(0) = "point" : items1(1) = 8 : i1(1) = Sloi_Test
+                    items1(0) = 0 : i1(0) = "point" : items1(1) = 8 : i1(1) = TekSloi
 
                     Dim SS As Object = Activdoc.SelectionSets.Add("Brirolio")
                     SS.Select(5, , , items1, i1)

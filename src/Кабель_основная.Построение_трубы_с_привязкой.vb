@@ -7,11 +7,11 @@ Partial Public Class Кабель_основная
         Dim atts, block, ATTS1, block1 As Object
         Dim ATTSref As Object
         Dim masPoint1(2), masPoint2(2) As Double
-        Dim testtt As Integer = 0
-        ' When FunCAD leaves testtt at 1, the command exits before label 100, so the form-show
+        Dim noCad As Integer = 0
+        ' When FunCAD leaves noCad at 1, the command exits before label 100, so the form-show
         ' step below is skipped.
-        FunCAD(testtt, AcadApp, Activdoc)
-        If testtt = 1 Then
+        FunCAD(noCad, AcadApp, Activdoc)
+        If noCad = 1 Then
             Exit Sub
         End If
 
