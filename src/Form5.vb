@@ -1,5 +1,5 @@
 ''' <summary>
-''' The cancel window (F2) that Task_A runs on its own thread during a long CAD run; closing it
+''' The cancel window (F2) that ShowCancelWindow runs on its own thread during a long CAD run; closing it
 ''' (Button1 or the close box) makes F2.Visible False, which the run reads as "cancel".
 ''' </summary>
 Public Class Form5

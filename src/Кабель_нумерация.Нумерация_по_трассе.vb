@@ -49,7 +49,7 @@ Partial Public Class Кабель_нумерация
                 F2 = Nothing
                 ' Apartment state can only be set before Start. The thread is background, so it
                 ' never keeps the process alive. Every stop path calls Abort on it.
-                trd = New Thread(AddressOf Task_A) With {.IsBackground = True}
+                trd = New Thread(AddressOf ShowCancelWindow) With {.IsBackground = True}
                 trd.SetApartmentState(ApartmentState.STA)
                 trd.Start()
                 nachSh = 1

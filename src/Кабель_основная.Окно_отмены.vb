@@ -3,7 +3,7 @@ Imports System.Data.SQLite
 Partial Public Class Кабель_основная
     Inherits Form
 
-    Sub Task_A()
+    Sub ShowCancelWindow()
         Try
             F2 = Form5
             ' Blocks this thread with its own message loop until the form closes.

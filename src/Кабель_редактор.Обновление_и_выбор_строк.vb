@@ -85,7 +85,7 @@ Partial Public Class Кабель_редактор
             ' Cleared before the thread starts, so the wait loop below cannot end on a form left
             ' over from an earlier run.
             F2 = Nothing
-            trd = New Threading.Thread(AddressOf Task_A)
+            trd = New Threading.Thread(AddressOf ShowCancelWindow)
             trd.IsBackground = True
             ' STA is the apartment a thread needs to create Windows Forms windows. IsBackground
             ' means this thread does not keep the process alive.

@@ -15,7 +15,7 @@ Partial Public Class Кабель_редактор
     Friend WithEvents CheckBox3 As System.Windows.Forms.CheckBox
     Friend WithEvents CheckBox2 As System.Windows.Forms.CheckBox
 
-    Public Sub Task_A()
+    Public Sub ShowCancelWindow()
         Try
             ' Application.Run starts a message loop on the calling thread and returns only after
             ' F2 closes. On a thread that already runs a loop it throws, and the Catch swallows

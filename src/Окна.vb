@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Shared state of the long CAD runs that can be cancelled (Редактор, Чужая_трасса, Кабель_нумерация):
-''' Task_A shows the cancel window F2 (Form5) on the thread trd; closing it cancels the run.
+''' ShowCancelWindow shows the cancel window F2 (Form5) on the thread trd; closing it cancels the run.
 ''' </summary>
 Module Окна
     Public F2 As Object
@@ -8,7 +8,7 @@ Module Окна
 
     ' The window is pumped inside a Finally, which an abort does not break into: the run's closing
     ' trd.Abort lands in the sleep, never inside the windowing driver (under Mono that loses its events).
-    Sub Task_A()
+    Sub ShowCancelWindow()
         Dim f As Form = Nothing
         Try
             Try

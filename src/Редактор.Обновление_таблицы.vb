@@ -147,12 +147,12 @@ Partial Public Class Редактор
         ToolStripProgressBar1.Maximum = q
         ToolStripProgressBar1.Value = 0
         ToolStripProgressBar1.Step = 1
-        ' F2 is cleared so that the wait below only ends once Task_A has shown a new F2.
+        ' F2 is cleared so that the wait below only ends once ShowCancelWindow has shown a new F2.
         F2 = Nothing
 
         ' The progress window runs on its own STA thread. IsBackground keeps that thread from
         ' holding the process open.
-        trd = New Thread(New ThreadStart(AddressOf Task_A))
+        trd = New Thread(New ThreadStart(AddressOf ShowCancelWindow))
         trd.IsBackground = True
 
         trd.SetApartmentState(ApartmentState.STA)

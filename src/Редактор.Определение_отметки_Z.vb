@@ -243,14 +243,14 @@ Partial Public Class Редактор
             Form4.ProgressBar1.Value = 0
             Form4.ProgressBar1.Step = 1
 
-            ' F2 is cleared before Task_A starts, so the wait below cannot react to one left over
+            ' F2 is cleared before ShowCancelWindow starts, so the wait below cannot react to one left over
             ' from an earlier run. Until F2 is set, reading Visible throws and the error is
             ' swallowed. The counter caps the wait at 10,000,000 passes.
             F2 = Nothing
-            trd = New Threading.Thread(AddressOf Task_A) With {
+            trd = New Threading.Thread(AddressOf ShowCancelWindow) With {
              .IsBackground = True
             }
-            ' Task_A runs on its own background STA thread, which does not keep the process alive
+            ' ShowCancelWindow runs on its own background STA thread, which does not keep the process alive
             ' and is aborted at Exit14.
             trd.SetApartmentState(Threading.ApartmentState.STA)
             trd.Start()

@@ -149,7 +149,7 @@ Partial Public Class Редактор
             ToolStripProgressBar1.Step = 1
             F2 = Nothing
             ' Create a Thread object.  
-            trd = New Thread(New ThreadStart(AddressOf Task_A))
+            trd = New Thread(New ThreadStart(AddressOf ShowCancelWindow))
 
             ' Run this method as a background thread.
             trd.IsBackground = True

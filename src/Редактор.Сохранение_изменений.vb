@@ -155,14 +155,14 @@ Partial Public Class Редактор
         ' F2 is cleared so the wait below does not see a window from an earlier run.
         F2 = Nothing
 
-        trd = New System.Threading.Thread(AddressOf Task_A)
+        trd = New System.Threading.Thread(AddressOf ShowCancelWindow)
         trd.IsBackground = True
         ' The apartment state must be set before Start; it cannot be changed once the thread runs.
         trd.SetApartmentState(Threading.ApartmentState.STA)
         trd.Start()
 
         Try
-            ' Busy-wait, up to 10,000,001 passes, until Task_A's window is visible. Errors while
+            ' Busy-wait, up to 10,000,001 passes, until ShowCancelWindow's window is visible. Errors while
             ' F2 is still Nothing are ignored. If F2 never appears, the check at 169 throws, is
             ' ignored, and the save runs with no cancel.
             For i As Integer = 0 To 10000000

@@ -503,7 +503,7 @@ Partial Class Чужая_трасса
             ' F2 is cleared so that a form from an earlier run cannot end the wait below.
             F2 = Nothing
 
-            trd = New Threading.Thread(AddressOf Task_A)
+            trd = New Threading.Thread(AddressOf ShowCancelWindow)
             trd.IsBackground = True
             ' The apartment state can only be set before Start. IsBackground keeps the thread from
             ' holding the process open.
