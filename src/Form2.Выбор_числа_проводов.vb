@@ -228,61 +228,61 @@ Partial Public Class Form2
                                 ' segment n is paired with ToolStripComboBox2 item n.
                                 ' ToolStripComboBox2 needs at least as many items, or Items(n)
                                 ' throws and the catch stops work on the remaining rows.
-                                Dim sss() As String = DataGridView2(6, kk).Value.ToString.Split("#")
-                                Dim rrr As String = ""
-                                For n As Integer = 0 To sss.Length - 1 Step 1
-                                    Dim ggg As String = ""
-                                    Dim ddi() As String = sss(n).Split("^")
-                                    For l As Integer = 0 To ddi.Length - 1 Step 1
-                                        Dim ddff As String = ""
+                                Dim lineSegments() As String = DataGridView2(6, kk).Value.ToString.Split("#")
+                                Dim rebuiltText As String = ""
+                                For n As Integer = 0 To lineSegments.Length - 1 Step 1
+                                    Dim rebuiltSegment As String = ""
+                                    Dim segmentEntries() As String = lineSegments(n).Split("^")
+                                    For l As Integer = 0 To segmentEntries.Length - 1 Step 1
+                                        Dim entryData As String = ""
 
-                                        If ddi(l) <> "" Then
-                                            Dim ddffd() As String = ddi(l).Split("*")
+                                        If segmentEntries(l) <> "" Then
+                                            Dim entryFields() As String = segmentEntries(l).Split("*")
 
 
-                                            If ddffd(1) = "Абонентское ответвление (1-фазное)" Then
-                                                ddff = ddi(l).Remove(0, ddi(l).IndexOf("*") + 1)
+                                            If entryFields(1) = "Абонентское ответвление (1-фазное)" Then
+                                                entryData = segmentEntries(l).Remove(0, segmentEntries(l).IndexOf("*") + 1)
                                                 Form1.marcaOPOR = DataGridView2(9, kk).ToolTipText
-                                                Form1.SPECotv(ddff, ToolStripComboBox2.Items(n), "СИП-4 2х25")
+                                                Form1.SPECotv(entryData, ToolStripComboBox2.Items(n), "СИП-4 2х25")
                                             End If
-                                            If ddffd(1) = "Абонентское ответвление (3-фазное)" Then
-                                                ddff = ddi(l).Remove(0, ddi(l).IndexOf("*") + 1)
+                                            If entryFields(1) = "Абонентское ответвление (3-фазное)" Then
+                                                entryData = segmentEntries(l).Remove(0, segmentEntries(l).IndexOf("*") + 1)
                                                 Form1.marcaOPOR = DataGridView2(9, kk).ToolTipText
-                                                Form1.SPECotv(ddff, ToolStripComboBox2.Items(n), "СИП-4 4х25")
+                                                Form1.SPECotv(entryData, ToolStripComboBox2.Items(n), "СИП-4 4х25")
                                             End If
-                                            If ddffd(1) = "Магистральное ответвление" Then
-                                                ddff = ddi(l).Remove(0, ddi(l).IndexOf("*") + 1)
+                                            If entryFields(1) = "Магистральное ответвление" Then
+                                                entryData = segmentEntries(l).Remove(0, segmentEntries(l).IndexOf("*") + 1)
                                                 Form1.marcaOPOR = DataGridView2(9, kk).ToolTipText
-                                                Form1.SPECmag(ddff, ToolStripComboBox2.Items(n), ToolStripComboBox2.Items(n))
+                                                Form1.SPECmag(entryData, ToolStripComboBox2.Items(n), ToolStripComboBox2.Items(n))
                                             End If
 
-                                            ' ddff is still empty only for entries whose label
+                                            ' entryData is still empty only for entries whose label
                                             ' matched none of the three branch kinds, and those
                                             ' entries go to SPECdop.
-                                            If ddff = "" Then
-                                                ddff = ddi(l).Remove(0, ddi(l).IndexOf("*") + 1)
+                                            If entryData = "" Then
+                                                entryData = segmentEntries(l).Remove(0, segmentEntries(l).IndexOf("*") + 1)
                                                 Form1.marcaOPOR = DataGridView2(9, kk).ToolTipText
-                                                Form1.SPECdop(ddff, ToolStripComboBox2.Items(n), "")
+                                                Form1.SPECdop(entryData, ToolStripComboBox2.Items(n), "")
                                             End If
                                             ' The entry is rebuilt from its leading field and
-                                            ' ddff, so column 6 keeps whatever ddff holds after
+                                            ' entryData, so column 6 keeps whatever entryData holds after
                                             ' the call.
-                                            ddi(l) = ddffd(0) + "*" + ddff
+                                            segmentEntries(l) = entryFields(0) + "*" + entryData
                                             If l = 0 Then
-                                                ggg = ddi(l)
+                                                rebuiltSegment = segmentEntries(l)
                                             Else
-                                                ggg = ggg + "^" + ddi(l)
+                                                rebuiltSegment = rebuiltSegment + "^" + segmentEntries(l)
                                             End If
                                         End If
                                     Next
 
                                     If n = 0 Then
-                                        rrr = ggg
+                                        rebuiltText = rebuiltSegment
                                     Else
-                                        rrr = rrr + "#" + ggg
+                                        rebuiltText = rebuiltText + "#" + rebuiltSegment
                                     End If
                                 Next
-                                DataGridView2(6, kk).Value = rrr
+                                DataGridView2(6, kk).Value = rebuiltText
 
                             End If
                         Next
