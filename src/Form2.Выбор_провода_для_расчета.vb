@@ -245,18 +245,18 @@ Partial Public Class Form2
                                                     Dim vstavka_tiaj As String = ""
 
                                                     For c As Integer = 0 To duu.Length - 1
-                                                        Dim xxx As String() = duu(c).Split("*")
+                                                        Dim zapis_tiaj As String() = duu(c).Split("*")
 
                                                         ' The count is compared as text with the number of
                                                         ' wire rows, and the first matching entry wins. With
                                                         ' no match maketo stays 0 and the stresses are
                                                         ' computed further down.
-                                                        If CStr(DataGridView8.RowCount) = xxx(0) Then
+                                                        If CStr(DataGridView8.RowCount) = zapis_tiaj(0) Then
                                                             DataGridView9(0, 10).Value = "Максимальное тяжение провода, Н"
                                                             DataGridView9(0, 11).Value = "---//---"
-                                                            DataGridView9(1, 10).Value = xxx(1)
+                                                            DataGridView9(1, 10).Value = zapis_tiaj(1)
                                                             DataGridView9(1, 11).Value = ""
-                                                            vstavka_tiaj = xxx(1)
+                                                            vstavka_tiaj = zapis_tiaj(1)
                                                             maketo = 1
                                                             Exit For
                                                         End If
