@@ -240,15 +240,15 @@ Partial Public Class Form2
                             For k = 0 To strall.Length - 1
                                 stre = strall(k).Split("^")
                                 For n = 0 To stre.Length - 1
-                                    Dim sss As String() = stre(n).Split("*")
-                                    If sss.Length > 1 Then
-                                        If sss(0) <> "0" And sss(0) <> "" Then
+                                    Dim polya As String() = stre(n).Split("*")
+                                    If polya.Length > 1 Then
+                                        If polya(0) <> "0" And polya(0) <> "" Then
                                             ' Here + binds tighter than &, so k + 1 is summed
                                             ' before joining. Example: "1*Опора^0*X#1*Опора" gives
                                             ' "Опора - линия №1" and "Опора - линия №2", and "0*X"
                                             ' is skipped. The same name on two lines gives two
                                             ' sections.
-                                            ptext = sss(1) & " - линия №" & k + 1
+                                            ptext = polya(1) & " - линия №" & k + 1
                                             Dim su As Integer = 0
                                             For et = 0 To Form2_Настройки.DataGridView1.RowCount - 1
                                                 If Form2_Настройки.DataGridView1.Item(1, et).Value = ptext Then
