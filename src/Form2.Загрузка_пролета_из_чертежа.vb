@@ -303,16 +303,16 @@ Partial Public Class Form2
                                 Try
                                     If attributes(0).TextString.ToString <> "" Then
                                         Dim KK() As String
-                                        Dim zzz As String = ""
+                                        Dim spisokProvodov As String = ""
                                         Try
                                             ' The call is expected to put a ';'-separated wire
-                                            ' list into zzz. If it fails, zzz stays empty and KK
+                                            ' list into spisokProvodov. If it fails, spisokProvodov stays empty and KK
                                             ' gets a single empty element.
-                                            Form1.OBRVIN(attributes, attributes(2).TextString, zzz) 'Обрыв линий в ВИН
+                                            Form1.OBRVIN(attributes, attributes(2).TextString, spisokProvodov) 'Обрыв линий в ВИН
                                         Catch xx As Exception
 
                                         End Try
-                                        KK = zzz.Split(";")
+                                        KK = spisokProvodov.Split(";")
                                         Try
                                             DataGridView8.Rows.Clear()
                                             DataGridView8.RowCount = 1
@@ -337,13 +337,13 @@ Partial Public Class Form2
                                                             ' A "1" at position ifor offers the wire in that
                                                             ' project, so the flag order must follow the Проект
                                                             ' row order.
-                                                            Dim ooo = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i8).Item(10).ToString.Split("^")
+                                                            Dim projectFlags = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i8).Item(10).ToString.Split("^")
 
-                                                            For col5 = 0 To ooo.Length - 1
+                                                            For col5 = 0 To projectFlags.Length - 1
                                                                 ' The test depends only on ifor, so on a hit the
                                                                 ' wire is added to the column-0 combo of the first
                                                                 ' row and the loop exits.
-                                                                If ooo(ifor) = "1" Then
+                                                                If projectFlags(ifor) = "1" Then
                                                                     Dim combo = DataGridView8.Item(col5, 0), combx As DataGridViewComboBoxCell = combo
                                                                     combx.Items.Add(Form1.Database1DataSet1.Провода_Ункомтех.Rows(i8).Item(1).ToString & " " & Form1.Database1DataSet1.Провода_Ункомтех.Rows(i8).Item(2).ToString)
                                                                     Exit For
@@ -512,17 +512,17 @@ Partial Public Class Form2
                                                                                         End If
                                                                                     Else
                                                                                         Try
-                                                                                            Dim ooo = Form1.Database1DataSet1.Проект.Rows(nnn).Item(4).ToString.Split("^")
-                                                                                            For nn = 0 To ooo.Length - 1
-                                                                                                Dim ooo2 = ooo(nn).Split("*")
+                                                                                            Dim tensionEntries = Form1.Database1DataSet1.Проект.Rows(nnn).Item(4).ToString.Split("^")
+                                                                                            For nn = 0 To tensionEntries.Length - 1
+                                                                                                Dim tensionPair = tensionEntries(nn).Split("*")
                                                                                                 ' The pair whose count equals the number of wire
                                                                                                 ' rows replaces rows 10 and 11 with a maximum
                                                                                                 ' pulling force in N. k5 records that a pair was
                                                                                                 ' found.
-                                                                                                If CStr(DataGridView8.RowCount) = ooo2(0) Then
+                                                                                                If CStr(DataGridView8.RowCount) = tensionPair(0) Then
                                                                                                     DataGridView9.Item(0, 10).Value = "Максимальное тяжение провода, Н"
                                                                                                     DataGridView9.Item(0, 11).Value = "---//---"
-                                                                                                    DataGridView9.Item(1, 10).Value = ooo2(1)
+                                                                                                    DataGridView9.Item(1, 10).Value = tensionPair(1)
                                                                                                     DataGridView9.Item(1, 11).Value = ""
                                                                                                     k5 = 1
                                                                                                     Exit For
@@ -658,10 +658,10 @@ Partial Public Class Form2
                                                     For i8 As Integer = 0 To Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
                                                         Try
 
-                                                            Dim ooo = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i8).Item(10).ToString.Split("^")
+                                                            Dim projectFlags = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i8).Item(10).ToString.Split("^")
 
-                                                            For col5 = 0 To ooo.Length - 1
-                                                                If ooo(ifor) = "1" Then
+                                                            For col5 = 0 To projectFlags.Length - 1
+                                                                If projectFlags(ifor) = "1" Then
                                                                     Dim combo = DataGridView8.Item(col5, 0), combx As DataGridViewComboBoxCell = combo
                                                                     combx.Items.Add(Form1.Database1DataSet1.Провода_Ункомтех.Rows(i8).Item(1).ToString & " " & Form1.Database1DataSet1.Провода_Ункомтех.Rows(i8).Item(2).ToString)
                                                                     Exit For
@@ -789,62 +789,62 @@ Partial Public Class Form2
                                     ' Attribute 14 holds crossings as '^'-separated entries of
                                     ' '*'-separated fields. "0" or empty means there are none.
                                     If attributes(14).TextString <> "0" And attributes(14).TextString <> "" Then 'Заполняем переходы
-                                        Dim ooo = attributes(14).TextString.ToString.Split("^")
+                                        Dim crossings = attributes(14).TextString.ToString.Split("^")
                                         Dim kk1 As Integer = 0
                                         Dim kk2 As Integer = 0
-                                        For nn = 0 To ooo.Length - 1
-                                            Dim oo213 = ooo(nn).Split("*")
+                                        For nn = 0 To crossings.Length - 1
+                                            Dim crossingFields = crossings(nn).Split("*")
                                             ' Field 0 is written for every entry, so the last
                                             ' crossing's value remains.
-                                            TextBox45.Text = oo213(0)
+                                            TextBox45.Text = crossingFields(0)
                                             ' Only the first road or water crossing is used,
                                             ' flagged by kk1. Such an entry needs at least 7
                                             ' fields, or the index error stops the remaining
                                             ' crossings.
-                                            If oo213(1) = "Автодорога" And kk1 = 0 Then
+                                            If crossingFields(1) = "Автодорога" And kk1 = 0 Then
                                                 ComboBox28.Text = "Автодорога"
-                                                TextBox47.Text = oo213(2)
-                                                TextBox48.Text = oo213(3)
-                                                TextBox52.Text = oo213(4)
-                                                TextBox53.Text = oo213(5)
-                                                TextBox54.Text = oo213(6)
+                                                TextBox47.Text = crossingFields(2)
+                                                TextBox48.Text = crossingFields(3)
+                                                TextBox52.Text = crossingFields(4)
+                                                TextBox53.Text = crossingFields(5)
+                                                TextBox54.Text = crossingFields(6)
                                                 kk1 = 1
                                             End If
-                                            If oo213(1) = "Водное препятствие" And kk1 = 0 Then
+                                            If crossingFields(1) = "Водное препятствие" And kk1 = 0 Then
                                                 ComboBox28.Text = "Водное препятствие"
-                                                TextBox47.Text = oo213(2)
-                                                TextBox48.Text = oo213(3)
-                                                TextBox52.Text = oo213(4)
-                                                TextBox53.Text = oo213(5)
-                                                TextBox54.Text = oo213(6)
+                                                TextBox47.Text = crossingFields(2)
+                                                TextBox48.Text = crossingFields(3)
+                                                TextBox52.Text = crossingFields(4)
+                                                TextBox53.Text = crossingFields(5)
+                                                TextBox54.Text = crossingFields(6)
                                                 kk1 = 1
                                             End If
 
                                             ' Only the first power-line crossing is used, flagged
                                             ' by kk2. Field 4 is not read for this kind of
                                             ' crossing.
-                                            If oo213(1) = "ВЛ 0,4кВ" And kk2 = 0 Then
+                                            If crossingFields(1) = "ВЛ 0,4кВ" And kk2 = 0 Then
                                                 ComboBox32.Text = "ВЛ 0,4кВ"
-                                                TextBox55.Text = oo213(2)
-                                                TextBox56.Text = oo213(3)
-                                                TextBox50.Text = oo213(5)
-                                                TextBox49.Text = oo213(6)
+                                                TextBox55.Text = crossingFields(2)
+                                                TextBox56.Text = crossingFields(3)
+                                                TextBox50.Text = crossingFields(5)
+                                                TextBox49.Text = crossingFields(6)
                                                 kk2 = 1
                                             End If
-                                            If oo213(1) = "ВЛ 6-20кВ" And kk2 = 0 Then
+                                            If crossingFields(1) = "ВЛ 6-20кВ" And kk2 = 0 Then
                                                 ComboBox32.Text = "ВЛ 6-20кВ"
-                                                TextBox55.Text = oo213(2)
-                                                TextBox56.Text = oo213(3)
-                                                TextBox50.Text = oo213(5)
-                                                TextBox49.Text = oo213(6)
+                                                TextBox55.Text = crossingFields(2)
+                                                TextBox56.Text = crossingFields(3)
+                                                TextBox50.Text = crossingFields(5)
+                                                TextBox49.Text = crossingFields(6)
                                                 kk2 = 1
                                             End If
-                                            If oo213(1) = "ВЛ более 20кВ" And kk2 = 0 Then
+                                            If crossingFields(1) = "ВЛ более 20кВ" And kk2 = 0 Then
                                                 ComboBox32.Text = "ВЛ более 20кВ"
-                                                TextBox55.Text = oo213(2)
-                                                TextBox56.Text = oo213(3)
-                                                TextBox50.Text = oo213(5)
-                                                TextBox49.Text = oo213(6)
+                                                TextBox55.Text = crossingFields(2)
+                                                TextBox56.Text = crossingFields(3)
+                                                TextBox50.Text = crossingFields(5)
+                                                TextBox49.Text = crossingFields(6)
                                                 kk2 = 1
                                             End If
                                         Next
