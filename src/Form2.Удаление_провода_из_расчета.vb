@@ -127,10 +127,10 @@ Partial Public Class Form2
                                         DataGridView9.Item(0, 10).Value = "Максимальное тяжение провода, Н"
                                         DataGridView9.Item(0, 11).Value = "---//---"
                                         Try
-                                            Dim jjj As String = ""
+                                            Dim tensionValue As String = ""
                                             For hh = 0 To Form1.Database1DataSet1.Проект.Rows.Count - 1
                                                 If Form1.Database1DataSet1.Проект.Rows.Item(hh).Item(1) = ComboBox11.SelectedItem Then
-                                                    ' An empty Item(4) leaves jjj empty, so the stored
+                                                    ' An empty Item(4) leaves tensionValue empty, so the stored
                                                     ' records and the tension cell stay untouched.
                                                     If Form1.Database1DataSet1.Проект.Rows.Item(hh).Item(4) = "" Then
                                                     Else
@@ -139,13 +139,13 @@ Partial Public Class Form2
                                                             ' RowCount - 1 is the number of wires left after
                                                             ' this removal, because the row is only removed
                                                             ' further down. For example, "2*500^3*700" with 4
-                                                            ' rows before removal picks key "3", so jjj becomes
+                                                            ' rows before removal picks key "3", so tensionValue becomes
                                                             ' "700".
                                                             Dim H As String() = Form1.Database1DataSet1.Проект.Rows.Item(hh).Item(4).ToString.Split("^")                'Замена
                                                             For f = 0 To H.Length - 1
-                                                                Dim hhhh As String() = H(f).Split("*")
-                                                                If CStr(DataGridView8.RowCount - 1) = hhhh(0) Then
-                                                                    jjj = hhhh(1)
+                                                                Dim tensionPair As String() = H(f).Split("*")
+                                                                If CStr(DataGridView8.RowCount - 1) = tensionPair(0) Then
+                                                                    tensionValue = tensionPair(1)
                                                                     Exit For
                                                                 End If
                                                             Next
@@ -158,7 +158,7 @@ Partial Public Class Form2
                                                     Exit For
                                                 End If
                                             Next
-                                            If jjj <> "" Then
+                                            If tensionValue <> "" Then
                                                 ' Field 10 of every record in range is overwritten
                                                 ' with the tension for the new wire count. A record
                                                 ' with fewer than 16 fields, including an emptied
@@ -167,12 +167,12 @@ Partial Public Class Form2
 
                                                     Try
                                                         Dim asd As String() = MASPROVOD(p).Split("^")
-                                                        MASPROVOD(p) = asd(0) & "^" & asd(1) & "^" & asd(2) & "^" & asd(3) & "^" & asd(4) & "^" & asd(5) & "^" & asd(6) & "^" & asd(7) & "^" & asd(8) & "^" & asd(9) & "^" & jjj & "^" & asd(11) & "^" & asd(12) & "^" & asd(13) & "^" & asd(14) & "^" & asd(15)
+                                                        MASPROVOD(p) = asd(0) & "^" & asd(1) & "^" & asd(2) & "^" & asd(3) & "^" & asd(4) & "^" & asd(5) & "^" & asd(6) & "^" & asd(7) & "^" & asd(8) & "^" & asd(9) & "^" & tensionValue & "^" & asd(11) & "^" & asd(12) & "^" & asd(13) & "^" & asd(14) & "^" & asd(15)
                                                     Catch
                                                     End Try
 
                                                 Next
-                                                DataGridView9.Item(1, 10).Value = jjj
+                                                DataGridView9.Item(1, 10).Value = tensionValue
                                             End If
                                         Catch
                                         End Try
@@ -379,7 +379,7 @@ Partial Public Class Form2
                 DataGridView51.Item(0, t).Value = ""
             Next
             For t = 0 To DataGridView8.RowCount - 1
-                Dim NNN As String = ""
+                Dim pickedIndex As String = ""
                 Dim Y As Double = 0
 
                 ' Each record needs at least 16 "^" fields, because fields 14 and 15 are read. A
@@ -391,20 +391,20 @@ Partial Public Class Form2
                 If H(14) <> "1" Then
                     For f = 0 To DataGridView8.RowCount - 1
                         If MASPROVOD(f) <> "" And MASPROVOD(f) <> Nothing Then
-                            Dim hhhh As String() = MASPROVOD(f).Split("^")
+                            Dim candidateFields As String() = MASPROVOD(f).Split("^")
                             ' NN collects the indices already picked as text, each wrapped in "^",
                             ' so picking 2 and then 0 gives "^2^^0^". Because the test is ">=", a
                             ' later index wins a tie in field 0.
-                            If hhhh(0) >= Y And (NN.Contains("^" & f & "^") = False Or NN = "") And hhhh(14) <> "1" Then
-                                Y = hhhh(0)
-                                NNN = f
-                                H = hhhh
+                            If candidateFields(0) >= Y And (NN.Contains("^" & f & "^") = False Or NN = "") And candidateFields(14) <> "1" Then
+                                Y = candidateFields(0)
+                                pickedIndex = f
+                                H = candidateFields
                             End If
                         End If
                     Next
-                    NN = NN & "^" & NNN & "^"
+                    NN = NN & "^" & pickedIndex & "^"
                 Else
-                    NNN = t
+                    pickedIndex = t
                 End If
                 ' tok starts above any expected value, so the first matching free row always wins.
                 ' F2 = 10000 means no DataGridView51 row was chosen.
@@ -424,12 +424,12 @@ Partial Public Class Form2
                     Else
                         For gh = 0 To DataGridView50.RowCount - 1
                             If H(15) = DataGridView50.Item(0, gh).Value Then
-                                DataGridView50.Item(3, gh).Value = CStr(CDbl(NNN) + 1)
+                                DataGridView50.Item(3, gh).Value = CStr(CDbl(pickedIndex) + 1)
                             End If
                         Next
                         For hb = 0 To DataGridView51.RowCount - 1
                             If H(15) = DataGridView51.Item(1, hb).Value Then
-                                DataGridView51.Item(0, hb).Value = CStr(CDbl(NNN) + 1)
+                                DataGridView51.Item(0, hb).Value = CStr(CDbl(pickedIndex) + 1)
                             End If
                         Next
 
@@ -457,9 +457,9 @@ Partial Public Class Form2
                     ' If neither grid had a free row matching field 15, D is still -1, and no
                     ' row receives the number.
                     If F2 <> 10000 Then
-                        DataGridView51.Item(0, F2).Value = CStr(CDbl(NNN) + 1)
+                        DataGridView51.Item(0, F2).Value = CStr(CDbl(pickedIndex) + 1)
                     ElseIf D <> -1 Then
-                        DataGridView50.Item(3, D).Value = CStr(CDbl(NNN) + 1)
+                        DataGridView50.Item(3, D).Value = CStr(CDbl(pickedIndex) + 1)
                     End If
                 End If
             Next
