@@ -102,21 +102,21 @@ Partial Public Class Form2
 
 
                         If DataGridView100.Item(5, i).Value <> "" And DataGridView100.Item(5, i).Value <> "0" Then
-                            Dim ggg As String = ""
+                            Dim imyaRazdela As String = ""
                             Dim kk As String() = DataGridView100.Item(5, i).Value.ToString.Split("*")
 
-                            ' An unknown code leaves ggg empty, with only the line suffix added
+                            ' An unknown code leaves imyaRazdela empty, with only the line suffix added
                             ' below.
-                            If kk(0) = "1ф" Then ggg = "Абонентское ответвление (1-фазное)"
-                            If kk(0) = "3ф" Then ggg = "Абонентское ответвление (3-фазное)"
+                            If kk(0) = "1ф" Then imyaRazdela = "Абонентское ответвление (1-фазное)"
+                            If kk(0) = "3ф" Then imyaRazdela = "Абонентское ответвление (3-фазное)"
 
-                            If kk(0) = "3м" Then ggg = "Магистральное ответвление"
+                            If kk(0) = "3м" Then imyaRazdela = "Магистральное ответвление"
 
                             ' Expects "code*x;N". For "3ф*x;5" this gives "Абонентское ответвление
                             ' (3-фазное) - линия №5". With no such field, the suffix is skipped.
                             Try
                                 Dim Array2() As String = kk(1).Split(";")
-                                ggg = ggg + " - линия №" + Array2(1)
+                                imyaRazdela = imyaRazdela + " - линия №" + Array2(1)
                             Catch ex As Exception
 
                             End Try
@@ -124,7 +124,7 @@ Partial Public Class Form2
                             Dim z = 0
 
                             For r = 0 To Form2_Настройки.DataGridView1.RowCount - 1
-                                If Form2_Настройки.DataGridView1.Item(1, r).Value = ggg Then
+                                If Form2_Настройки.DataGridView1.Item(1, r).Value = imyaRazdela Then
                                     z = 1
                                     Exit For
                                 End If
@@ -133,10 +133,10 @@ Partial Public Class Form2
                             If z = 0 Then
                                 Form2_Настройки.DataGridView1.Rows.Add()
                                 Form2_Настройки.DataGridView1.Item(0, Form2_Настройки.DataGridView1.RowCount - 1).Value = CStr(Form2_Настройки.DataGridView1.RowCount)
-                                Form2_Настройки.DataGridView1.Item(1, Form2_Настройки.DataGridView1.RowCount - 1).Value = ggg
-                                Form2_Настройки.DataGridView1.Item(2, Form2_Настройки.DataGridView1.RowCount - 1).Value = ggg
-                                RAZDEL = RAZDEL + "^" + ggg
-                                RAZDELgot = RAZDELgot + "^" + ggg
+                                Form2_Настройки.DataGridView1.Item(1, Form2_Настройки.DataGridView1.RowCount - 1).Value = imyaRazdela
+                                Form2_Настройки.DataGridView1.Item(2, Form2_Настройки.DataGridView1.RowCount - 1).Value = imyaRazdela
+                                RAZDEL = RAZDEL + "^" + imyaRazdela
+                                RAZDELgot = RAZDELgot + "^" + imyaRazdela
                             End If
 
                         End If
