@@ -904,23 +904,23 @@ lll:
                                     ' supplies. Without one, integer zeros would be cut too ("10"
                                     ' would become "1").
                                     Try
-                                        Dim ttt11 As String = DataGridView5.Item(6, rowNomer).Value
-                                        If ttt11 <> Nothing Or ttt11 <> "" Then
-                                            For a = ttt11.Length - 1 To 0 Step -1
-                                                If ttt11(a) = "0" Then
-                                                    ttt11 = ttt11.Substring(0, ttt11.Length - 1)
+                                        Dim chisloText As String = DataGridView5.Item(6, rowNomer).Value
+                                        If chisloText <> Nothing Or chisloText <> "" Then
+                                            For a = chisloText.Length - 1 To 0 Step -1
+                                                If chisloText(a) = "0" Then
+                                                    chisloText = chisloText.Substring(0, chisloText.Length - 1)
                                                     ' Setting a to the new length makes Next step it
                                                     ' back to the new last character.
-                                                    a = ttt11.Length
+                                                    a = chisloText.Length
                                                 Else
-                                                    If ttt11(a) = "," Or ttt11(a) = "." Then
-                                                        ttt11 = ttt11.Substring(0, ttt11.Length - 1)
+                                                    If chisloText(a) = "," Or chisloText(a) = "." Then
+                                                        chisloText = chisloText.Substring(0, chisloText.Length - 1)
                                                     End If
                                                     Exit For
                                                 End If
                                             Next
 
-                                            DataGridView5.Item(6, rowNomer).Value = ttt11
+                                            DataGridView5.Item(6, rowNomer).Value = chisloText
                                         End If
                                     Catch ex As Exception
 
