@@ -205,8 +205,8 @@ Partial Public Class Form2
                                 ' too, so later top-level numbers start from 1.
                                 If DataGridView10K.Item(1, c4).Value = "Закрытый переход" Then
                                     For hj As Integer = 0 To form10k.Length - 1
-                                        Dim forel As String() = form10k(hj).Split("*")
-                                        If forel(7) = "Кабель" And forel(1) = "1" Then
+                                        Dim polya As String() = form10k(hj).Split("*")
+                                        If polya(7) = "Кабель" And polya(1) = "1" Then
                                             For c6 As Integer = 0 To Form1.Database1DataSet1.Кабель.Rows.Count - 1
                                                 ' The catalog key is the name (column 1) plus " "
                                                 ' plus column 4, but the list row is keyed on the
@@ -215,7 +215,7 @@ Partial Public Class Form2
                                                 ' name from DataGridView3 is also added to that
                                                 ' wire's row. Only the first matching catalog row is
                                                 ' used.
-                                                If forel(0) = Form1.Database1DataSet1.Кабель.Rows(c6).Item(1) + " " + Form1.Database1DataSet1.Кабель.Rows(c6).Item(4) Then
+                                                If polya(0) = Form1.Database1DataSet1.Кабель.Rows(c6).Item(1) + " " + Form1.Database1DataSet1.Кабель.Rows(c6).Item(4) Then
                                                     Dim nj As Integer = 0
                                                     For j3 As Integer = 0 To DataGridView330.RowCount - 1
                                                         If DataGridView330.Item(1, j3).Value = Form1.Database1DataSet1.Кабель.Rows(c6).Item(1) Then
@@ -227,10 +227,10 @@ Partial Public Class Form2
                                                                 ' existing row keeps two decimals while a new row
                                                                 ' rounds to whole units; the trim at the end evens
                                                                 ' out the display.
-                                                                If forel(3) = "шт." Then
-                                                                    DataGridView330.Item(2, j3).Value = Strings.Format(CDbl(DataGridView10K.Item(4, c4).Value) * (1 + ((CDbl(TextBox106.Text) / 100))) * CDbl(forel(2)) + CDbl(DataGridView330.Item(2, j3).Value), "0.00")
+                                                                If polya(3) = "шт." Then
+                                                                    DataGridView330.Item(2, j3).Value = Strings.Format(CDbl(DataGridView10K.Item(4, c4).Value) * (1 + ((CDbl(TextBox106.Text) / 100))) * CDbl(polya(2)) + CDbl(DataGridView330.Item(2, j3).Value), "0.00")
                                                                 Else
-                                                                    DataGridView330.Item(2, j3).Value = Strings.Format((1 + ((CDbl(TextBox106.Text) / 100))) * CDbl(forel(2)) + CDbl(DataGridView330.Item(2, j3).Value), "0.00")
+                                                                    DataGridView330.Item(2, j3).Value = Strings.Format((1 + ((CDbl(TextBox106.Text) / 100))) * CDbl(polya(2)) + CDbl(DataGridView330.Item(2, j3).Value), "0.00")
                                                                 End If
                                                             Catch ex As Exception
 
@@ -247,10 +247,10 @@ Partial Public Class Form2
                                                         DataGridView330.Item(1, DataGridView330.RowCount - 1).Value = Form1.Database1DataSet1.Кабель.Rows(c6).Item(1)
                                                         DataGridView330.Item(3, DataGridView330.RowCount - 1).Value = "м"
                                                         DataGridView330.Item(4, DataGridView330.RowCount - 1).Value = ""
-                                                        If forel(3) = "шт." Then
-                                                            DataGridView330.Item(2, DataGridView330.RowCount - 1).Value = Strings.Format(CDbl(DataGridView10K.Item(4, c4).Value) * (1 + ((CDbl(TextBox106.Text) / 100))) * CDbl(forel(2)), "0")
+                                                        If polya(3) = "шт." Then
+                                                            DataGridView330.Item(2, DataGridView330.RowCount - 1).Value = Strings.Format(CDbl(DataGridView10K.Item(4, c4).Value) * (1 + ((CDbl(TextBox106.Text) / 100))) * CDbl(polya(2)), "0")
                                                         Else
-                                                            DataGridView330.Item(2, DataGridView330.RowCount - 1).Value = Strings.Format((1 + ((CDbl(TextBox106.Text) / 100))) * CDbl(forel(2)), "0")
+                                                            DataGridView330.Item(2, DataGridView330.RowCount - 1).Value = Strings.Format((1 + ((CDbl(TextBox106.Text) / 100))) * CDbl(polya(2)), "0")
                                                         End If
                                                         nachstolb = nachstolb + 1
                                                     End If
@@ -261,18 +261,18 @@ Partial Public Class Form2
                                     Next
                                 Else
                                     For hj As Integer = 0 To form10k.Length - 1
-                                        Dim forel As String() = form10k(hj).Split("*")
-                                        If forel(8) = "Кабель" And forel(1) = "1" Then
+                                        Dim polya As String() = form10k(hj).Split("*")
+                                        If polya(8) = "Кабель" And polya(1) = "1" Then
                                             For c6 As Integer = 0 To Form1.Database1DataSet1.Кабель.Rows.Count - 1
-                                                If forel(0) = Form1.Database1DataSet1.Кабель.Rows(c6).Item(1) + " " + Form1.Database1DataSet1.Кабель.Rows(c6).Item(4) Then
+                                                If polya(0) = Form1.Database1DataSet1.Кабель.Rows(c6).Item(1) + " " + Form1.Database1DataSet1.Кабель.Rows(c6).Item(4) Then
                                                     Dim nj As Integer = 0
                                                     For j3 As Integer = 0 To DataGridView330.RowCount - 1
                                                         If DataGridView330.Item(1, j3).Value = Form1.Database1DataSet1.Кабель.Rows(c6).Item(1) Then
                                                             Try
-                                                                If forel(4) = "шт." Then
-                                                                    DataGridView330.Item(2, j3).Value = Strings.Format(CDbl(DataGridView10K.Item(4, c4).Value) * (1 + ((CDbl(TextBox106.Text) / 100))) * CDbl(forel(3)) + CDbl(DataGridView330.Item(2, j3).Value), "0.00")
+                                                                If polya(4) = "шт." Then
+                                                                    DataGridView330.Item(2, j3).Value = Strings.Format(CDbl(DataGridView10K.Item(4, c4).Value) * (1 + ((CDbl(TextBox106.Text) / 100))) * CDbl(polya(3)) + CDbl(DataGridView330.Item(2, j3).Value), "0.00")
                                                                 Else
-                                                                    DataGridView330.Item(2, j3).Value = Strings.Format((1 + ((CDbl(TextBox106.Text) / 100))) * CDbl(forel(3)) + CDbl(DataGridView330.Item(2, j3).Value), "0.00")
+                                                                    DataGridView330.Item(2, j3).Value = Strings.Format((1 + ((CDbl(TextBox106.Text) / 100))) * CDbl(polya(3)) + CDbl(DataGridView330.Item(2, j3).Value), "0.00")
                                                                 End If
                                                             Catch ex As Exception
 
@@ -287,10 +287,10 @@ Partial Public Class Form2
                                                         DataGridView330.Item(1, DataGridView330.RowCount - 1).Value = Form1.Database1DataSet1.Кабель.Rows(c6).Item(1)
                                                         DataGridView330.Item(3, DataGridView330.RowCount - 1).Value = "м"
                                                         DataGridView330.Item(4, DataGridView330.RowCount - 1).Value = ""
-                                                        If forel(4) = "шт." Then
-                                                            DataGridView330.Item(2, DataGridView330.RowCount - 1).Value = Strings.Format(CDbl(DataGridView10K.Item(4, c4).Value) * (1 + ((CDbl(TextBox106.Text) / 100))) * CDbl(forel(3)), "0")
+                                                        If polya(4) = "шт." Then
+                                                            DataGridView330.Item(2, DataGridView330.RowCount - 1).Value = Strings.Format(CDbl(DataGridView10K.Item(4, c4).Value) * (1 + ((CDbl(TextBox106.Text) / 100))) * CDbl(polya(3)), "0")
                                                         Else
-                                                            DataGridView330.Item(2, DataGridView330.RowCount - 1).Value = Strings.Format((1 + ((CDbl(TextBox106.Text) / 100))) * CDbl(forel(3)), "0")
+                                                            DataGridView330.Item(2, DataGridView330.RowCount - 1).Value = Strings.Format((1 + ((CDbl(TextBox106.Text) / 100))) * CDbl(polya(3)), "0")
                                                         End If
                                                         nachstolb = nachstolb + 1
                                                     End If
@@ -322,29 +322,29 @@ Partial Public Class Form2
                         For j1 As Integer = 0 To DataGridView2.Rows.Count - 1
                             If DataGridView2.Item(2, j1).Value <> "0" And DataGridView2.Item(2, j1).Value <> "" Then
                                 If DataGridView2.Item(8, j1).Value <> "" And DataGridView2.Item(8, j1).Value <> "0" Then
-                                    Dim forel As String() = DataGridView2.Item(8, j1).Value.ToString.Split("*")
+                                    Dim polya As String() = DataGridView2.Item(8, j1).Value.ToString.Split("*")
                                     ' DataGridView2 column 8 is a flat "*" list in groups of four
                                     ' fields: name, amount per unit, unit and section key. The
                                     ' loop bound uses floating division, so a trailing group with
                                     ' fewer than four fields is never visited. For example, 10
                                     ' fields give a bound of 1.5, so only groups 0 and 1 are read.
-                                    For k1 As Double = 0 To (forel.Length / 4) - 1
+                                    For k1 As Double = 0 To (polya.Length / 4) - 1
                                         Dim DOP As Integer = 0
                                         For r2 As Integer = 0 To DataGridView23.RowCount - 1
-                                            If DataGridView23.Item(1, r2).Value = forel(k1 * 4) Then
+                                            If DataGridView23.Item(1, r2).Value = polya(k1 * 4) Then
                                                 ' The amount per unit is multiplied by the row count
                                                 ' in column 2 and summed per name. For example, 2
                                                 ' per unit on a row with 15 adds 30.
-                                                DataGridView23.Item(2, r2).Value = CStr(CDbl(DataGridView23.Item(2, r2).Value) + CDbl(forel(k1 * 4 + 1)) * CDbl(DataGridView2.Item(2, j1).Value))
+                                                DataGridView23.Item(2, r2).Value = CStr(CDbl(DataGridView23.Item(2, r2).Value) + CDbl(polya(k1 * 4 + 1)) * CDbl(DataGridView2.Item(2, j1).Value))
                                                 DOP = 1
                                                 Exit For
                                             End If
                                         Next
                                         If DOP = 0 Then
                                             DataGridView23.Rows.Add()
-                                            DataGridView23.Item(1, DataGridView23.RowCount - 1).Value = forel(k1 * 4)
-                                            DataGridView23.Item(2, DataGridView23.RowCount - 1).Value = CStr(CDbl(forel(k1 * 4 + 1)) * CDbl(DataGridView2.Item(2, j1).Value))
-                                            DataGridView23.Item(3, DataGridView23.RowCount - 1).Value = forel(k1 * 4 + 2)
+                                            DataGridView23.Item(1, DataGridView23.RowCount - 1).Value = polya(k1 * 4)
+                                            DataGridView23.Item(2, DataGridView23.RowCount - 1).Value = CStr(CDbl(polya(k1 * 4 + 1)) * CDbl(DataGridView2.Item(2, j1).Value))
+                                            DataGridView23.Item(3, DataGridView23.RowCount - 1).Value = polya(k1 * 4 + 2)
                                         End If
                                     Next
                                 End If
@@ -391,28 +391,28 @@ Partial Public Class Form2
                                         ' "count*name…". The line number t + 1 is appended to the
                                         ' name, so the same assembly on different lines stays as
                                         ' separate rows.
-                                        Dim ggg As String() = DataGridView2.Item(6, j1).Value.ToString.Split("#")
-                                        For t As Integer = 0 To ggg.Length - 1
-                                            Dim gg3 As String() = ggg(t).Split("^")
-                                            For r As Integer = 0 To gg3.Length - 1
-                                                Dim forel As String() = gg3(r).Split("*")
-                                                ' forel.Length > 1 ensures the name field exists
+                                        Dim linii As String() = DataGridView2.Item(6, j1).Value.ToString.Split("#")
+                                        For t As Integer = 0 To linii.Length - 1
+                                            Dim elementyLinii As String() = linii(t).Split("^")
+                                            For r As Integer = 0 To elementyLinii.Length - 1
+                                                Dim polya As String() = elementyLinii(r).Split("*")
+                                                ' polya.Length > 1 ensures the name field exists
                                                 ' before it is read. Items with a zero or blank
                                                 ' count are skipped.
-                                                If forel.Length > 1 And forel(0) <> "0" And forel(0) <> "" Then
+                                                If polya.Length > 1 And polya(0) <> "0" And polya(0) <> "" Then
                                                     ' The three branch types go to the "Монтаж
                                                     ' абонентского ответвления" block. The next pass
                                                     ' takes every other item with the same layout for
                                                     ' "Монтаж дополнительного оборудования".
-                                                    If forel(1) = "Абонентское ответвление (1-фазное)" Or forel(1) = "Абонентское ответвление (3-фазное)" Or forel(1) = "Магистральное ответвление" Then
+                                                    If polya(1) = "Абонентское ответвление (1-фазное)" Or polya(1) = "Абонентское ответвление (3-фазное)" Or polya(1) = "Магистральное ответвление" Then
                                                         Dim cc As Integer = 0
-                                                        Dim naimm As String = forel(1) + " - линия №" + CStr(t + 1)
+                                                        Dim naimm As String = polya(1) + " - линия №" + CStr(t + 1)
                                                         For j As Integer = 0 To DataGridView23.RowCount - 1
                                                             If DataGridView23.Item(1, j).Value = naimm Then
                                                                 ' The count per assembly is multiplied by the row
                                                                 ' count in column 2. For example, 2 per row on a row
                                                                 ' with 15 adds 30 компл.
-                                                                DataGridView23.Item(2, j).Value = CStr(CDbl(DataGridView23.Item(2, j).Value) + CDbl(forel(0)) * CDbl(DataGridView2.Item(2, j1).Value))
+                                                                DataGridView23.Item(2, j).Value = CStr(CDbl(DataGridView23.Item(2, j).Value) + CDbl(polya(0)) * CDbl(DataGridView2.Item(2, j1).Value))
                                                                 cc = 1
                                                                 Exit For
                                                             End If
@@ -420,7 +420,7 @@ Partial Public Class Form2
                                                         If cc = 0 Then
                                                             DataGridView23.Rows.Add()
                                                             DataGridView23.Item(1, DataGridView23.RowCount - 1).Value = naimm
-                                                            DataGridView23.Item(2, DataGridView23.RowCount - 1).Value = CStr(CDbl(forel(0)) * CDbl(DataGridView2.Item(2, j1).Value))
+                                                            DataGridView23.Item(2, DataGridView23.RowCount - 1).Value = CStr(CDbl(polya(0)) * CDbl(DataGridView2.Item(2, j1).Value))
                                                             DataGridView23.Item(3, DataGridView23.RowCount - 1).Value = "компл."
                                                         End If
                                                     End If
@@ -464,18 +464,18 @@ Partial Public Class Form2
                             For j1 As Integer = 0 To DataGridView2.Rows.Count - 1
                                 If DataGridView2.Item(2, j1).Value <> "0" And DataGridView2.Item(2, j1).Value <> "" Then
                                     If DataGridView2.Item(6, j1).Value <> "" And DataGridView2.Item(6, j1).Value <> "0" Then
-                                        Dim ggg As String() = DataGridView2.Item(6, j1).Value.ToString.Split("#")
-                                        For t As Integer = 0 To ggg.Length - 1
-                                            Dim gg3 As String() = ggg(t).Split("^")
-                                            For r As Integer = 0 To gg3.Length - 1
-                                                Dim forel As String() = gg3(r).Split("*")
-                                                If forel.Length > 1 And forel(0) <> "0" And forel(0) <> "" Then
-                                                    If forel(1) <> "Абонентское ответвление (1-фазное)" And forel(1) <> "Абонентское ответвление (3-фазное)" And forel(1) <> "Магистральное ответвление" Then
+                                        Dim linii As String() = DataGridView2.Item(6, j1).Value.ToString.Split("#")
+                                        For t As Integer = 0 To linii.Length - 1
+                                            Dim elementyLinii As String() = linii(t).Split("^")
+                                            For r As Integer = 0 To elementyLinii.Length - 1
+                                                Dim polya As String() = elementyLinii(r).Split("*")
+                                                If polya.Length > 1 And polya(0) <> "0" And polya(0) <> "" Then
+                                                    If polya(1) <> "Абонентское ответвление (1-фазное)" And polya(1) <> "Абонентское ответвление (3-фазное)" And polya(1) <> "Магистральное ответвление" Then
                                                         Dim cc As Integer = 0
-                                                        Dim naimm As String = forel(1) + " - линия №" + CStr(t + 1)
+                                                        Dim naimm As String = polya(1) + " - линия №" + CStr(t + 1)
                                                         For j As Integer = 0 To DataGridView23.RowCount - 1
                                                             If DataGridView23.Item(1, j).Value = naimm Then
-                                                                DataGridView23.Item(2, j).Value = CStr(CDbl(DataGridView23.Item(2, j).Value) + CDbl(forel(0)) * CDbl(DataGridView2.Item(2, j1).Value))
+                                                                DataGridView23.Item(2, j).Value = CStr(CDbl(DataGridView23.Item(2, j).Value) + CDbl(polya(0)) * CDbl(DataGridView2.Item(2, j1).Value))
                                                                 cc = 1
                                                                 Exit For
                                                             End If
@@ -483,7 +483,7 @@ Partial Public Class Form2
                                                         If cc = 0 Then
                                                             DataGridView23.Rows.Add()
                                                             DataGridView23.Item(1, DataGridView23.RowCount - 1).Value = naimm
-                                                            DataGridView23.Item(2, DataGridView23.RowCount - 1).Value = CStr(CDbl(forel(0)) * CDbl(DataGridView2.Item(2, j1).Value))
+                                                            DataGridView23.Item(2, DataGridView23.RowCount - 1).Value = CStr(CDbl(polya(0)) * CDbl(DataGridView2.Item(2, j1).Value))
                                                             DataGridView23.Item(3, DataGridView23.RowCount - 1).Value = "компл."
                                                         End If
                                                     End If
@@ -531,17 +531,17 @@ Partial Public Class Form2
                                         If DataGridView10K.Item(1, c4).Value = "Закрытый переход" Then
                                             Dim form10k As String() = DataGridView10K.Item(5, c4).Value.ToString.Split("^")
                                             For hj As Integer = 0 To form10k.Length - 1
-                                                Dim forel As String() = form10k(hj).Split("*")
+                                                Dim polya As String() = form10k(hj).Split("*")
                                                 ' For "Закрытый переход", an item counts when field
                                                 ' 5 is "1" and field 7 is not "Кабель". Its name is
                                                 ' field 4, and its amount is field 2 times the row
                                                 ' quantity, with no reserve percentage.
-                                                If forel(5) = "1" And forel(7) <> "Кабель" Then
-                                                    Dim naim As String = forel(4)
+                                                If polya(5) = "1" And polya(7) <> "Кабель" Then
+                                                    Dim naim As String = polya(4)
                                                     Dim nj As Integer = 0
                                                     For j3 As Integer = 0 To DataGridView23.RowCount - 1
                                                         If DataGridView23.Item(1, j3).Value = naim Then
-                                                            DataGridView23.Item(2, j3).Value = CStr(CDbl(DataGridView23.Item(2, j3).Value) + CDbl(forel(2)) * CDbl(DataGridView10K.Item(4, c4).Value))
+                                                            DataGridView23.Item(2, j3).Value = CStr(CDbl(DataGridView23.Item(2, j3).Value) + CDbl(polya(2)) * CDbl(DataGridView10K.Item(4, c4).Value))
                                                             nj = 1
                                                             Exit For
                                                         End If
@@ -549,7 +549,7 @@ Partial Public Class Form2
                                                     If nj = 0 Then
                                                         DataGridView23.Rows.Add()
                                                         DataGridView23.Item(1, DataGridView23.RowCount - 1).Value = naim
-                                                        DataGridView23.Item(2, DataGridView23.RowCount - 1).Value = CStr(CDbl(forel(2)) * CDbl(DataGridView10K.Item(4, c4).Value))
+                                                        DataGridView23.Item(2, DataGridView23.RowCount - 1).Value = CStr(CDbl(polya(2)) * CDbl(DataGridView10K.Item(4, c4).Value))
                                                         Try
                                                             For g As Integer = 0 To Form1.Database1DataSet1.Каталог_для_КЛ.Rows.Count - 1
                                                                 ' The unit lookup matches catalog column 1 plus " "
@@ -558,7 +558,7 @@ Partial Public Class Form2
                                                                 ' "м³". It runs only when a name is first added, so
                                                                 ' the first item of a name decides the unit. If
                                                                 ' nothing matches, the unit cell stays empty.
-                                                                If Form1.Database1DataSet1.Каталог_для_КЛ.Rows(g).Item(1) + " " + Form1.Database1DataSet1.Каталог_для_КЛ.Rows(g).Item(9) = forel(0) Then
+                                                                If Form1.Database1DataSet1.Каталог_для_КЛ.Rows(g).Item(1) + " " + Form1.Database1DataSet1.Каталог_для_КЛ.Rows(g).Item(9) = polya(0) Then
                                                                     DataGridView23.Item(3, DataGridView23.RowCount - 1).Value = Form1.Database1DataSet1.Каталог_для_КЛ.Rows(g).Item(8).ToString.Replace("м2", "м²").Replace("м3", "м³")
                                                                     Exit For
                                                                 End If
@@ -572,7 +572,7 @@ Partial Public Class Form2
                                         Else
                                             Dim form10k As String() = DataGridView10K.Item(5, c4).Value.ToString.Split("^")
                                             For hj As Integer = 0 To form10k.Length - 1
-                                                Dim forel As String() = form10k(hj).Split("*")
+                                                Dim polya As String() = form10k(hj).Split("*")
 
                                                 ' For rows other than "Закрытый переход", the fields
                                                 ' are: 7 = "1" includes the item, 8 is the type, 6
@@ -580,24 +580,24 @@ Partial Public Class Form2
                                                 ' optional divisor. A blank divisor counts as 1. The
                                                 ' amount is multiplied by the row quantity in column
                                                 ' 4, with no reserve percentage.
-                                                If forel(7) = "1" And forel(8) <> "Кабель" Then
+                                                If polya(7) = "1" And polya(8) <> "Кабель" Then
                                                     Dim naim As String = "0"
                                                     Dim kol As Double = CDbl(DataGridView10K.Item(4, c4).Value)
                                                     Dim del As Double = 1
-                                                    If forel(5) <> "" Then
-                                                        del = CDbl(forel(5))
+                                                    If polya(5) <> "" Then
+                                                        del = CDbl(polya(5))
                                                     End If
                                                     ' Pieces are always rounded up to a whole number.
                                                     ' For example, quantity 50, amount 3 and divisor 4
                                                     ' give 37.5, which becomes 38. Quantity 50, amount 2
                                                     ' and divisor 4 give exactly 25, which stays 25.
-                                                    If forel(4) = "шт." Then
-                                                        Dim adver As Double = kol * CDbl(forel(3)) / del
-                                                        Dim adver1 As Double = System.Math.Truncate(kol * CDbl(forel(3)) / del)
-                                                        If adver = adver1 Then
-                                                            naim = CStr(adver1)
+                                                    If polya(4) = "шт." Then
+                                                        Dim kolShtuk As Double = kol * CDbl(polya(3)) / del
+                                                        Dim kolShtukTsel As Double = System.Math.Truncate(kol * CDbl(polya(3)) / del)
+                                                        If kolShtuk = kolShtukTsel Then
+                                                            naim = CStr(kolShtukTsel)
                                                         Else
-                                                            naim = CStr(adver1 + 1)
+                                                            naim = CStr(kolShtukTsel + 1)
                                                         End If
                                                     Else
                                                         ' Units other than "шт." keep two decimals. If field
@@ -607,16 +607,16 @@ Partial Public Class Form2
                                                         ' in the "шт." branch is not caught here and ends
                                                         ' the whole cable-line pass.
                                                         Try
-                                                            If forel(3) <> "" Then
-                                                                naim = Strings.Format(kol * CDbl(forel(3)) / del, "0.00")
+                                                            If polya(3) <> "" Then
+                                                                naim = Strings.Format(kol * CDbl(polya(3)) / del, "0.00")
                                                             Else
-                                                                naim = Strings.Format(kol * CDbl(forel(2)) / del, "0.00")
+                                                                naim = Strings.Format(kol * CDbl(polya(2)) / del, "0.00")
                                                             End If
                                                         Catch ex As Exception
 
                                                         End Try
                                                     End If
-                                                    Dim naimm As String = forel(6)
+                                                    Dim naimm As String = polya(6)
                                                     Dim nj As Integer = 0
                                                     For j3 As Integer = 0 To DataGridView23.RowCount - 1
                                                         If DataGridView23.Item(1, j3).Value = naimm Then
@@ -631,7 +631,7 @@ Partial Public Class Form2
                                                         DataGridView23.Item(2, DataGridView23.RowCount - 1).Value = CStr(naim)
                                                         Try
                                                             For g As Integer = 0 To Form1.Database1DataSet1.Каталог_для_КЛ.Rows.Count - 1
-                                                                If Form1.Database1DataSet1.Каталог_для_КЛ.Rows(g).Item(1) + " " + Form1.Database1DataSet1.Каталог_для_КЛ.Rows(g).Item(9) = forel(0) Then
+                                                                If Form1.Database1DataSet1.Каталог_для_КЛ.Rows(g).Item(1) + " " + Form1.Database1DataSet1.Каталог_для_КЛ.Rows(g).Item(9) = polya(0) Then
                                                                     DataGridView23.Item(3, DataGridView23.RowCount - 1).Value = Form1.Database1DataSet1.Каталог_для_КЛ.Rows(g).Item(8).ToString.Replace("м2", "м²").Replace("м3", "м³")
                                                                     Exit For
                                                                 End If
@@ -695,24 +695,24 @@ Partial Public Class Form2
                             For ji As Integer = 0 To DataGridView2.Rows.Count - 1
                                 If DataGridView2(2, ji).Value <> "0" And DataGridView2(2, ji).Value <> "" Then
                                     If DataGridView2.Item(8, ji).Value <> "" And DataGridView2.Item(8, ji).Value <> "0" Then
-                                        Dim forel As String() = DataGridView2.Item(8, ji).Value.ToString.Split("*")
+                                        Dim polya As String() = DataGridView2.Item(8, ji).Value.ToString.Split("*")
                                         ' Here nj is a Double loop counter, unrelated to the nj
                                         ' found-flags in the cable loops.
-                                        For nj As Double = 0 To (forel.Length / 4) - 1
-                                            If forel((nj * 4) + 3) = qq Then
+                                        For nj As Double = 0 To (polya.Length / 4) - 1
+                                            If polya((nj * 4) + 3) = qq Then
                                                 Dim DOP As Integer = 0
                                                 For r2 As Integer = 0 To DataGridView23.RowCount - 1
-                                                    If DataGridView23.Item(1, r2).Value = forel(nj * 4) Then
-                                                        DataGridView23.Item(2, r2).Value = CStr(CDbl(DataGridView23.Item(2, r2).Value) + CDbl(forel(nj * 4 + 1)) * CDbl(DataGridView2.Item(2, ji).Value))
+                                                    If DataGridView23.Item(1, r2).Value = polya(nj * 4) Then
+                                                        DataGridView23.Item(2, r2).Value = CStr(CDbl(DataGridView23.Item(2, r2).Value) + CDbl(polya(nj * 4 + 1)) * CDbl(DataGridView2.Item(2, ji).Value))
                                                         DOP = 1
                                                         Exit For
                                                     End If
                                                 Next
                                                 If DOP = 0 Then
                                                     DataGridView23.Rows.Add()
-                                                    DataGridView23.Item(1, DataGridView23.RowCount - 1).Value = forel(nj * 4)
-                                                    DataGridView23.Item(2, DataGridView23.RowCount - 1).Value = CStr(CDbl(forel(nj * 4 + 1)) * CDbl(DataGridView2.Item(2, ji).Value))
-                                                    DataGridView23.Item(3, DataGridView23.RowCount - 1).Value = forel(nj * 4 + 2)
+                                                    DataGridView23.Item(1, DataGridView23.RowCount - 1).Value = polya(nj * 4)
+                                                    DataGridView23.Item(2, DataGridView23.RowCount - 1).Value = CStr(CDbl(polya(nj * 4 + 1)) * CDbl(DataGridView2.Item(2, ji).Value))
+                                                    DataGridView23.Item(3, DataGridView23.RowCount - 1).Value = polya(nj * 4 + 2)
                                                 End If
                                             End If
                                         Next
@@ -727,13 +727,13 @@ Partial Public Class Form2
                                             If DataGridView10K.Item(1, jj).Value = "Закрытый переход" Then
                                                 Dim form10k As String() = DataGridView10K.Item(5, jj).Value.ToString.Split("^")
                                                 For hj As Integer = 0 To form10k.Length - 1
-                                                    Dim forel As String() = form10k(hj).Split("*")
-                                                    If forel(5) = "1" And forel(7) <> "Кабель" And forel(6) = qq Then
-                                                        Dim naim As String = forel(4)
+                                                    Dim polya As String() = form10k(hj).Split("*")
+                                                    If polya(5) = "1" And polya(7) <> "Кабель" And polya(6) = qq Then
+                                                        Dim naim As String = polya(4)
                                                         Dim nj As Integer = 0
                                                         For j3 As Integer = 0 To DataGridView23.RowCount - 1
                                                             If DataGridView23.Item(1, j3).Value = naim Then
-                                                                DataGridView23.Item(2, j3).Value = CStr(CDbl(DataGridView23.Item(2, j3).Value) + CDbl(forel(2)) * CDbl(DataGridView10K.Item(4, jj).Value))
+                                                                DataGridView23.Item(2, j3).Value = CStr(CDbl(DataGridView23.Item(2, j3).Value) + CDbl(polya(2)) * CDbl(DataGridView10K.Item(4, jj).Value))
                                                                 nj = 1
                                                                 Exit For
                                                             End If
@@ -741,10 +741,10 @@ Partial Public Class Form2
                                                         If nj = 0 Then
                                                             DataGridView23.Rows.Add()
                                                             DataGridView23.Item(1, DataGridView23.RowCount - 1).Value = naim
-                                                            DataGridView23.Item(2, DataGridView23.RowCount - 1).Value = CStr(CDbl(forel(2)) * CDbl(DataGridView10K.Item(4, jj).Value))
+                                                            DataGridView23.Item(2, DataGridView23.RowCount - 1).Value = CStr(CDbl(polya(2)) * CDbl(DataGridView10K.Item(4, jj).Value))
                                                             Try
                                                                 For g As Integer = 0 To Form1.Database1DataSet1.Каталог_для_КЛ.Rows.Count - 1
-                                                                    If Form1.Database1DataSet1.Каталог_для_КЛ.Rows(g).Item(1) + " " + Form1.Database1DataSet1.Каталог_для_КЛ.Rows(g).Item(9) = forel(0) Then
+                                                                    If Form1.Database1DataSet1.Каталог_для_КЛ.Rows(g).Item(1) + " " + Form1.Database1DataSet1.Каталог_для_КЛ.Rows(g).Item(9) = polya(0) Then
                                                                         DataGridView23.Item(3, DataGridView23.RowCount - 1).Value = Form1.Database1DataSet1.Каталог_для_КЛ.Rows(g).Item(8).ToString.Replace("м2", "м²").Replace("м3", "м³")
                                                                         Exit For
                                                                     End If
@@ -758,34 +758,34 @@ Partial Public Class Form2
                                             Else
                                                 Dim form10k As String() = DataGridView10K.Item(5, jj).Value.ToString.Split("^")
                                                 For hj As Integer = 0 To form10k.Length - 1
-                                                    Dim forel As String() = form10k(hj).Split("*")
-                                                    If forel(7) = "1" And forel(8) <> "Кабель" And forel(9) = qq Then
+                                                    Dim polya As String() = form10k(hj).Split("*")
+                                                    If polya(7) = "1" And polya(8) <> "Кабель" And polya(9) = qq Then
                                                         Dim naim As String = "0"
                                                         Dim kol As Double = CDbl(DataGridView10K.Item(4, jj).Value)
                                                         Dim del As Double = 1
-                                                        If forel(5) <> "" Then
-                                                            del = CDbl(forel(5))
+                                                        If polya(5) <> "" Then
+                                                            del = CDbl(polya(5))
                                                         End If
-                                                        If forel(4) = "шт." Then
-                                                            Dim adver As Double = kol * CDbl(forel(3)) / del
-                                                            Dim adver1 As Double = System.Math.Truncate(kol * CDbl(forel(3)) / del)
-                                                            If adver = adver1 Then
-                                                                naim = CStr(adver1)
+                                                        If polya(4) = "шт." Then
+                                                            Dim kolShtuk As Double = kol * CDbl(polya(3)) / del
+                                                            Dim kolShtukTsel As Double = System.Math.Truncate(kol * CDbl(polya(3)) / del)
+                                                            If kolShtuk = kolShtukTsel Then
+                                                                naim = CStr(kolShtukTsel)
                                                             Else
-                                                                naim = CStr(adver1 + 1)
+                                                                naim = CStr(kolShtukTsel + 1)
                                                             End If
                                                         Else
                                                             Try
-                                                                If forel(3) <> "" Then
-                                                                    naim = Strings.Format(kol * CDbl(forel(3)) / del, "0.00")
+                                                                If polya(3) <> "" Then
+                                                                    naim = Strings.Format(kol * CDbl(polya(3)) / del, "0.00")
                                                                 Else
-                                                                    naim = Strings.Format(kol * CDbl(forel(2)) / del, "0.00")
+                                                                    naim = Strings.Format(kol * CDbl(polya(2)) / del, "0.00")
                                                                 End If
                                                             Catch ex As Exception
 
                                                             End Try
                                                         End If
-                                                        Dim naimm As String = forel(6)
+                                                        Dim naimm As String = polya(6)
                                                         Dim nj As Integer = 0
                                                         For j3 As Integer = 0 To DataGridView23.RowCount - 1
                                                             If DataGridView23.Item(1, j3).Value = naimm Then
@@ -800,7 +800,7 @@ Partial Public Class Form2
                                                             DataGridView23.Item(2, DataGridView23.RowCount - 1).Value = CStr(naim)
                                                             Try
                                                                 For g As Integer = 0 To Form1.Database1DataSet1.Каталог_для_КЛ.Rows.Count - 1
-                                                                    If Form1.Database1DataSet1.Каталог_для_КЛ.Rows(g).Item(1) + " " + Form1.Database1DataSet1.Каталог_для_КЛ.Rows(g).Item(9) = forel(0) Then
+                                                                    If Form1.Database1DataSet1.Каталог_для_КЛ.Rows(g).Item(1) + " " + Form1.Database1DataSet1.Каталог_для_КЛ.Rows(g).Item(9) = polya(0) Then
                                                                         DataGridView23.Item(3, DataGridView23.RowCount - 1).Value = Form1.Database1DataSet1.Каталог_для_КЛ.Rows(g).Item(8).ToString.Replace("м2", "м²").Replace("м3", "м³")
                                                                         Exit For
                                                                     End If
@@ -861,18 +861,18 @@ Partial Public Class Form2
                             For ik As Integer = 0 To DataGridView2.Rows.Count - 1
                                 If DataGridView2.Item(2, ik).Value <> "0" And DataGridView2.Item(2, ik).Value <> "" Then
                                     If DataGridView2.Item(6, ik).Value <> "" And DataGridView2.Item(6, ik).Value <> "0" Then
-                                        Dim ggg As String() = DataGridView2.Item(6, ik).Value.ToString.Split("#")
-                                        For t As Integer = 0 To ggg.Length - 1
-                                            Dim gg3 As String() = ggg(t).Split("^")
-                                            For r As Integer = 0 To gg3.Length - 1
-                                                Dim forel As String() = gg3(r).Split("*")
-                                                If forel.Length > 1 And forel(0) <> "0" And forel(0) <> "" Then
-                                                    If forel(1) = "Абонентское ответвление (1-фазное)" Or forel(1) = "Абонентское ответвление (3-фазное)" Or forel(1) = "Магистральное ответвление" Then
+                                        Dim linii As String() = DataGridView2.Item(6, ik).Value.ToString.Split("#")
+                                        For t As Integer = 0 To linii.Length - 1
+                                            Dim elementyLinii As String() = linii(t).Split("^")
+                                            For r As Integer = 0 To elementyLinii.Length - 1
+                                                Dim polya As String() = elementyLinii(r).Split("*")
+                                                If polya.Length > 1 And polya(0) <> "0" And polya(0) <> "" Then
+                                                    If polya(1) = "Абонентское ответвление (1-фазное)" Or polya(1) = "Абонентское ответвление (3-фазное)" Or polya(1) = "Магистральное ответвление" Then
                                                         Dim cc As Integer = 0
-                                                        Dim naimm As String = forel(1) + " - линия №" + CStr(t + 1)
+                                                        Dim naimm As String = polya(1) + " - линия №" + CStr(t + 1)
                                                         For j As Integer = 0 To DataGridView23.RowCount - 1
                                                             If DataGridView23.Item(1, j).Value = naimm Then
-                                                                DataGridView23.Item(2, j).Value = CStr(CDbl(DataGridView23.Item(2, j).Value) + CDbl(forel(0)) * CDbl(DataGridView2.Item(2, ik).Value))
+                                                                DataGridView23.Item(2, j).Value = CStr(CDbl(DataGridView23.Item(2, j).Value) + CDbl(polya(0)) * CDbl(DataGridView2.Item(2, ik).Value))
                                                                 cc = 1
                                                                 Exit For
                                                             End If
@@ -880,7 +880,7 @@ Partial Public Class Form2
                                                         If cc = 0 Then
                                                             DataGridView23.Rows.Add()
                                                             DataGridView23.Item(1, DataGridView23.RowCount - 1).Value = naimm
-                                                            DataGridView23.Item(2, DataGridView23.RowCount - 1).Value = CStr(CDbl(forel(0)) * CDbl(DataGridView2.Item(2, ik).Value))
+                                                            DataGridView23.Item(2, DataGridView23.RowCount - 1).Value = CStr(CDbl(polya(0)) * CDbl(DataGridView2.Item(2, ik).Value))
                                                             DataGridView23.Item(3, DataGridView23.RowCount - 1).Value = "компл."
                                                         End If
                                                     End If
@@ -924,18 +924,18 @@ Partial Public Class Form2
                             For ik As Integer = 0 To DataGridView2.Rows.Count - 1
                                 If DataGridView2.Item(2, ik).Value <> "0" And DataGridView2.Item(2, ik).Value <> "" Then
                                     If DataGridView2.Item(6, ik).Value <> "" And DataGridView2.Item(6, ik).Value <> "0" Then
-                                        Dim ggg As String() = DataGridView2.Item(6, ik).Value.ToString.Split("#")
-                                        For t As Integer = 0 To ggg.Length - 1
-                                            Dim gg3 As String() = ggg(t).Split("^")
-                                            For r As Integer = 0 To gg3.Length - 1
-                                                Dim forel As String() = gg3(r).Split("*")
-                                                If forel.Length > 1 And forel(0) <> "0" And forel(0) <> "" Then
-                                                    If forel(1) <> "Абонентское ответвление (1-фазное)" And forel(1) <> "Абонентское ответвление (3-фазное)" And forel(1) <> "Магистральное ответвление" Then
+                                        Dim linii As String() = DataGridView2.Item(6, ik).Value.ToString.Split("#")
+                                        For t As Integer = 0 To linii.Length - 1
+                                            Dim elementyLinii As String() = linii(t).Split("^")
+                                            For r As Integer = 0 To elementyLinii.Length - 1
+                                                Dim polya As String() = elementyLinii(r).Split("*")
+                                                If polya.Length > 1 And polya(0) <> "0" And polya(0) <> "" Then
+                                                    If polya(1) <> "Абонентское ответвление (1-фазное)" And polya(1) <> "Абонентское ответвление (3-фазное)" And polya(1) <> "Магистральное ответвление" Then
                                                         Dim cc As Integer = 0
-                                                        Dim naimm As String = forel(1) + " - линия №" + CStr(t + 1)
+                                                        Dim naimm As String = polya(1) + " - линия №" + CStr(t + 1)
                                                         For j As Integer = 0 To DataGridView23.RowCount - 1
                                                             If DataGridView23.Item(1, j).Value = naimm Then
-                                                                DataGridView23.Item(2, j).Value = CStr(CDbl(DataGridView23.Item(2, j).Value) + CDbl(forel(0)) * CDbl(DataGridView2.Item(2, ik).Value))
+                                                                DataGridView23.Item(2, j).Value = CStr(CDbl(DataGridView23.Item(2, j).Value) + CDbl(polya(0)) * CDbl(DataGridView2.Item(2, ik).Value))
                                                                 cc = 1
                                                                 Exit For
                                                             End If
@@ -943,7 +943,7 @@ Partial Public Class Form2
                                                         If cc = 0 Then
                                                             DataGridView23.Rows.Add()
                                                             DataGridView23.Item(1, DataGridView23.RowCount - 1).Value = naimm
-                                                            DataGridView23.Item(2, DataGridView23.RowCount - 1).Value = CStr(CDbl(forel(0)) * CDbl(DataGridView2.Item(2, ik).Value))
+                                                            DataGridView23.Item(2, DataGridView23.RowCount - 1).Value = CStr(CDbl(polya(0)) * CDbl(DataGridView2.Item(2, ik).Value))
                                                             DataGridView23.Item(3, DataGridView23.RowCount - 1).Value = "компл."
                                                         End If
                                                     End If
