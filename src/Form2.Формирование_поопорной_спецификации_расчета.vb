@@ -758,44 +758,44 @@ And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToSt
 
             Try
                 For i = 0 To DataGridView130.Rows.Count - 1
-                    Dim zntmp As String = DataGridView130(5, i).Value
-                    If zntmp <> Nothing Or zntmp <> "" Then
-                        If zntmp.Contains(",") Or zntmp.Contains(".") Then
+                    Dim chisloText As String = DataGridView130(5, i).Value
+                    If chisloText <> Nothing Or chisloText <> "" Then
+                        If chisloText.Contains(",") Or chisloText.Contains(".") Then
                             ' Trims trailing zeros and then a trailing separator: "12.500" becomes
                             ' "12.5", and "3,000" becomes "3". Setting j to the new length makes
                             ' the Next step land on the new last character.
-                            For j = zntmp.Length - 1 To 0 Step -1
-                                If zntmp(j) = "0" Then
-                                    zntmp = zntmp.Substring(0, zntmp.Length - 1)
-                                    j = zntmp.Length
+                            For j = chisloText.Length - 1 To 0 Step -1
+                                If chisloText(j) = "0" Then
+                                    chisloText = chisloText.Substring(0, chisloText.Length - 1)
+                                    j = chisloText.Length
                                 Else
-                                    If zntmp(j) = "," Or zntmp(j) = "." Then
-                                        zntmp = zntmp.Substring(0, zntmp.Length - 1)
+                                    If chisloText(j) = "," Or chisloText(j) = "." Then
+                                        chisloText = chisloText.Substring(0, chisloText.Length - 1)
                                     End If
                                     Exit For
                                 End If
                             Next
-                            DataGridView130(5, i).Value = zntmp
+                            DataGridView130(5, i).Value = chisloText
                         End If
 
                     End If
 
-                    zntmp = DataGridView130(6, i).Value
-                    If zntmp <> Nothing Or zntmp <> "" Then
-                        If zntmp.Contains(",") Or zntmp.Contains(".") Then
-                            For j = zntmp.Length - 1 To 0 Step -1
-                                If zntmp(j) = "0" Then
-                                    zntmp = zntmp.Substring(0, zntmp.Length - 1)
-                                    j = zntmp.Length
+                    chisloText = DataGridView130(6, i).Value
+                    If chisloText <> Nothing Or chisloText <> "" Then
+                        If chisloText.Contains(",") Or chisloText.Contains(".") Then
+                            For j = chisloText.Length - 1 To 0 Step -1
+                                If chisloText(j) = "0" Then
+                                    chisloText = chisloText.Substring(0, chisloText.Length - 1)
+                                    j = chisloText.Length
                                 Else
-                                    If zntmp(j) = "," Or zntmp(j) = "." Then
-                                        zntmp = zntmp.Substring(0, zntmp.Length - 1)
+                                    If chisloText(j) = "," Or chisloText(j) = "." Then
+                                        chisloText = chisloText.Substring(0, chisloText.Length - 1)
                                     End If
                                     Exit For
                                 End If
 
                             Next
-                            DataGridView130(6, i).Value = zntmp
+                            DataGridView130(6, i).Value = chisloText
                         End If
                     End If
                 Next
