@@ -529,10 +529,10 @@ Partial Public Class Form2
 
                                     If Form1.Database1DataSet1.Каталог.Rows(x).Item(21) Is DBNull.Value = False Then
                                         If Form1.Database1DataSet1.Каталог.Rows(x).Item(21) <> "" Then
-                                            Dim msef As String()
-                                            msef = Form1.Database1DataSet1.Каталог.Rows(x).Item(21).ToString.Split("^")
+                                            Dim markaPolya As String()
+                                            markaPolya = Form1.Database1DataSet1.Каталог.Rows(x).Item(21).ToString.Split("^")
 
-                                            MATER(MATERKol, 8) = msef(0) 'Марка
+                                            MATER(MATERKol, 8) = markaPolya(0) 'Марка
                                         End If
                                     End If
                                     If Form1.Database1DataSet1.Каталог.Rows(x).Item(20) Is DBNull.Value = False Then
@@ -566,10 +566,10 @@ Partial Public Class Form2
 
                             If Form1.Database1DataSet1.Каталог.Rows(x).Item(21) Is DBNull.Value = False Then
                                 If Form1.Database1DataSet1.Каталог.Rows(x).Item(21) <> "" Then
-                                    Dim msef As String()
-                                    msef = Form1.Database1DataSet1.Каталог.Rows(x).Item(21).ToString.Split("^")
+                                    Dim markaPolya As String()
+                                    markaPolya = Form1.Database1DataSet1.Каталог.Rows(x).Item(21).ToString.Split("^")
 
-                                    STANDART(STANDARTKol, 8) = msef(0) 'Марка
+                                    STANDART(STANDARTKol, 8) = markaPolya(0) 'Марка
                                 End If
                             End If
 
@@ -615,10 +615,10 @@ Partial Public Class Form2
 
                                     If Form1.Database1DataSet1.Каталог.Rows(x).Item(21) Is DBNull.Value = False Then
                                         If Form1.Database1DataSet1.Каталог.Rows(x).Item(21) <> "" Then
-                                            Dim msef As String()
-                                            msef = Form1.Database1DataSet1.Каталог.Rows(x).Item(21).ToString.Split("^")
+                                            Dim markaPolya As String()
+                                            markaPolya = Form1.Database1DataSet1.Каталог.Rows(x).Item(21).ToString.Split("^")
 
-                                            STANDART(STANDARTKol, 8) = msef(0) 'Марка
+                                            STANDART(STANDARTKol, 8) = markaPolya(0) 'Марка
                                         End If
                                     End If
                                     If Form1.Database1DataSet1.Каталог.Rows(x).Item(20) Is DBNull.Value = False Then
