@@ -451,10 +451,10 @@ Partial Public Class Form2
                 Try
                     ' Random.Next with equal bounds returns that bound, so the toast always gets
                     ' 2000 and a height of 100.
-                    Dim yesss As New ToastForm(rng.Next(2000, 2000), "Команда выполнена успешно!!!") With {
+                    Dim toast As New ToastForm(rng.Next(2000, 2000), "Команда выполнена успешно!!!") With {
                         .Height = rng.Next(100, 100)
                     }
-                    yesss.Show()
+                    toast.Show()
                 Catch ex As Exception
 
                 End Try
