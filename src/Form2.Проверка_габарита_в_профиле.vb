@@ -271,7 +271,7 @@ Partial Public Class Form2
                 If modSPace.Item(i1).ObjectName = "AcDbBlockReference" Then
 
                     If modSPace.Item(i1).EffectiveName = "Пересечение №1" Then
-                        Dim atred = modSPace.Item(i1).GetAttributes
+                        Dim blockAttrs = modSPace.Item(i1).GetAttributes
                         Dim bloki = modSPace.Item(i1).GetDynamicBlockProperties
                         ' A crossing is a horizontal span at the insertion height, running
                         ' rightwards from the insertion X by the width in the first dynamic
@@ -359,11 +359,11 @@ Partial Public Class Form2
                         End If
                     End If
                     If modSPace.Item(i1).EffectiveName = "Коммуникация" Then
-                        Dim atred = modSPace.Item(i1).GetAttributes
+                        Dim blockAttrs = modSPace.Item(i1).GetAttributes
                         Dim bloki = modSPace.Item(i1).GetDynamicBlockProperties
                         C1 = modSPace.Item(i1).InsertionPoint
                         If C1(0) >= 0 Then
-                            proverka(nomer, 4) = atred(0).TextString
+                            proverka(nomer, 4) = blockAttrs(0).TextString
                             ' A utility crossing is a single point at the insertion X, at the
                             ' insertion Y raised by the first dynamic property. Its label comes
                             ' from the first attribute.
