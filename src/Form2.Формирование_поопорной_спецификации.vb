@@ -241,14 +241,14 @@ Partial Public Class Form2
 
                     Try
 
-                        Dim zamd As String = DataGridView2.Item(5, f).Value
+                        Dim specOpory As String = DataGridView2.Item(5, f).Value
                         ' Only the first "*" is turned into a space, so the pole code and its
                         ' variant form one name that can match catalog Item(1) & " " & Item(11).
                         ' The rest splits into triples of name, per-pole quantity and a third
                         ' field that is never read. Example: "A*B*2*x" becomes "A B*2*x", which
                         ' splits to {"A B", "2", "x"}, so b = 1. A value with no "*" makes IndexOf
                         ' return -1, Substring throws, and the Catch skips the whole pole row.
-                        Dim zamddre As String = zamd.Substring(0, zamd.IndexOf("*")) & " " & zamd.Substring(zamd.IndexOf("*") + 1, zamd.Length - zamd.IndexOf("*") - 1)
+                        Dim zamddre As String = specOpory.Substring(0, specOpory.IndexOf("*")) & " " & specOpory.Substring(specOpory.IndexOf("*") + 1, specOpory.Length - specOpory.IndexOf("*") - 1)
                         Dim masZam() As String = zamddre.Split("*")
                         ' CInt rounds, so 4 fields give 1 entry and 5 fields give 2. A missing
                         ' third field in the last entry does no harm because index y * 3 + 2 is
