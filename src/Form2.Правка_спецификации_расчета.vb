@@ -296,11 +296,11 @@ Partial Public Class Form2
                             Exit Sub
                         Else
                             Dim col As Integer = .SelectedCells(0).OwningColumn.Index
-                            Dim rtr As DataGridViewRow = .Rows(r)
+                            Dim movedRow As DataGridViewRow = .Rows(r)
                             ' Removing the row and then inserting it at r + 1 places it after its
                             ' former successor, which had shifted up to r.
-                            .Rows.Remove(rtr)
-                            .Rows.Insert(r + 1, rtr)
+                            .Rows.Remove(movedRow)
+                            .Rows.Insert(r + 1, movedRow)
                             .ClearSelection()
                             .Rows(r + 1).Cells(col).Selected = True
                             ' Setting CurrentCell keeps the moved row current, so repeated clicks
@@ -330,9 +330,9 @@ Partial Public Class Form2
                             Exit Sub
                         Else
                             Dim col As Integer = .SelectedCells(0).OwningColumn.Index
-                            Dim rtr As DataGridViewRow = .Rows(r)
-                            .Rows.Remove(rtr)
-                            .Rows.Insert(r + 1, rtr)
+                            Dim movedRow As DataGridViewRow = .Rows(r)
+                            .Rows.Remove(movedRow)
+                            .Rows.Insert(r + 1, movedRow)
                             .ClearSelection()
                             .Rows(r + 1).Cells(col).Selected = True
                             .CurrentCell = .Rows(r + 1).Cells(col)
@@ -376,9 +376,9 @@ Partial Public Class Form2
                             Exit Sub
                         Else
                             Dim col As Integer = .SelectedCells(0).OwningColumn.Index
-                            Dim rtr As DataGridViewRow = .Rows(r)
-                            .Rows.Remove(rtr)
-                            .Rows.Insert(r - 1, rtr)
+                            Dim movedRow As DataGridViewRow = .Rows(r)
+                            .Rows.Remove(movedRow)
+                            .Rows.Insert(r - 1, movedRow)
                             .ClearSelection()
                             .Rows(r - 1).Cells(col).Selected = True
                             .CurrentCell = .Rows(r - 1).Cells(col)
@@ -407,9 +407,9 @@ Partial Public Class Form2
                             Exit Sub
                         Else
                             Dim col As Integer = .SelectedCells(0).OwningColumn.Index
-                            Dim rtr As DataGridViewRow = .Rows(r)
-                            .Rows.Remove(rtr)
-                            .Rows.Insert(r - 1, rtr)
+                            Dim movedRow As DataGridViewRow = .Rows(r)
+                            .Rows.Remove(movedRow)
+                            .Rows.Insert(r - 1, movedRow)
                             .ClearSelection()
                             .Rows(r - 1).Cells(col).Selected = True
                             .CurrentCell = .Rows(r - 1).Cells(col)
