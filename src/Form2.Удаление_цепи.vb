@@ -230,7 +230,7 @@ Partial Public Class Form2
                             Dim bb As String = ""
                             ' Segment i2 is paired with item i2 of ToolStripComboBox2 by position.
                             For i2 = 0 To b.Length - 1
-                                Dim bbbb As String = ""
+                                Dim rebuiltSegment As String = ""
                                 Dim b0() As String = b(i2).Split("^")
                                 For i3 = 0 To b0.Length - 1
                                     Dim c As String = ""
@@ -264,17 +264,17 @@ Partial Public Class Form2
                                         ' wire order in column 6.
                                         b0(i3) = c0(0) & "*" & c
                                         If i3 = 0 Then
-                                            bbbb = b0(i3)
+                                            rebuiltSegment = b0(i3)
                                         Else
-                                            bbbb = bbbb & "^" & b0(i3)
+                                            rebuiltSegment = rebuiltSegment & "^" & b0(i3)
                                         End If
                                     End If
 
                                 Next
                                 If i2 = 0 Then
-                                    bb = bbbb
+                                    bb = rebuiltSegment
                                 Else
-                                    bb = bb & "#" & bbbb
+                                    bb = bb & "#" & rebuiltSegment
                                 End If
                             Next
                             DataGridView2.Item(6, i).Value = bb
