@@ -605,7 +605,7 @@ Partial Public Class Form2
                         If tip = 4 Then
                             If amp1 <> amp2 Or amp2 <> amp3 Or amp1 <> amp3 Then
                                 Try
-                                    Dim kkkkkk As Double = 0
+                                    Dim tokNulevogo As Double = 0
                                     Dim x_0_0 As Double
                                     Dim x_0 As Double
                                     Dim y_0 As Double
@@ -631,10 +631,10 @@ Partial Public Class Form2
                                     ' For example, phase currents of 10, 10 and 0 A give x = 8.66
                                     ' and y = 10 − 5 = 5, so √(75 + 25) = 10 A. Three equal
                                     ' currents give 0.
-                                    kkkkkk = Math.Sqrt(x_sum * x_sum + y_sum * y_sum)
+                                    tokNulevogo = Math.Sqrt(x_sum * x_sum + y_sum * y_sum)
 
                                     ' The neutral current is reported only when it is not zero.
-                                    If kkkkkk <> 0 Then adp = "Ток в нулевом проводе:" & Chr(13) & "Iн=" & Format(kkkkkk, "0.00") & " A" & Chr(13)
+                                    If tokNulevogo <> 0 Then adp = "Ток в нулевом проводе:" & Chr(13) & "Iн=" & Format(tokNulevogo, "0.00") & " A" & Chr(13)
                                 Catch ex As Exception
                                 End Try
 
@@ -1497,7 +1497,7 @@ Partial Public Class Form2
                     Button1.Text = "РАСЧЕТ ВЫПОЛНЕН"
                     Button1.BackColor = Color.Green
                     Try
-                        Dim ghhh As String = ""
+                        Dim itogi As String = ""
                         ' One summary section is built per circuit. The pole lists are cleared
                         ' after each section so they do not carry into the next circuit.
                         For l = 1 To ComboBox8.Items.Count - 1
@@ -1523,14 +1523,14 @@ Partial Public Class Form2
                             End If
                             ' predupr is never filled in this mode, so no asymmetry warning
                             ' appears here.
-                            ghhh = ghhh + "Расчет цепи №" & CStr(l) & " ВЫПОЛНЕН" & Chr(13) & otvetv & proverka_nagr & predupr
+                            itogi = itogi + "Расчет цепи №" & CStr(l) & " ВЫПОЛНЕН" & Chr(13) & otvetv & proverka_nagr & predupr
                             otvetv = ""
                             proverka_nagr = ""
                             predupr = ""
                         Next
 
                         ' All circuits are reported in one message.
-                        MsgBox(ghhh, MsgBoxStyle.Information + MsgBoxStyle.SystemModal, "Сообщение")
+                        MsgBox(itogi, MsgBoxStyle.Information + MsgBoxStyle.SystemModal, "Сообщение")
 
                     Catch ex As Exception
                     End Try
