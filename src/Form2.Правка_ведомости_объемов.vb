@@ -507,41 +507,41 @@ Partial Public Class Form2
                 Exit Sub
             End If
 
-            Dim strrrr As Integer = 0
-            Dim strrrrr As Integer = 0
+            Dim firstRow As Integer = 0
+            Dim spanRows As Integer = 0
 
             For i As Integer = 0 To DataGridView330.RowCount - 1
                 If DataGridView330.Item(1, i).Style.BackColor = Color.FromArgb(255, 192, 192) Then
-                    strrrr = i + 1
-                    strrrrr = DataGridView330.RowCount - strrrr
+                    firstRow = i + 1
+                    spanRows = DataGridView330.RowCount - firstRow
                     ' The span ends at the next section header. Categories are not boundaries, so
                     ' category headers and items are sorted together.
-                    For ii As Integer = strrrr To DataGridView330.RowCount - 1
+                    For ii As Integer = firstRow To DataGridView330.RowCount - 1
                         If DataGridView330.Item(1, ii).Style.BackColor = Color.FromArgb(255, 192, 192) Then
-                            strrrrr = ii - strrrr
+                            spanRows = ii - firstRow
                             Exit For
                         End If
                     Next
                     ' Runs only when the counted span holds at least two rows. Only columns 1 to 4
                     ' are copied and written back. Column 0 numbers and all cell colours stay with
                     ' the position, not with the moved text.
-                    If strrrrr > 1 Then
+                    If spanRows > 1 Then
                         DataGridView23.Rows.Clear()
-                        For v As Integer = 0 To strrrrr - 1
+                        For v As Integer = 0 To spanRows - 1
                             DataGridView23.Rows.Add()
-                            DataGridView23.Item(1, v).Value = DataGridView330.Item(1, strrrr + v).Value
-                            DataGridView23.Item(2, v).Value = DataGridView330.Item(2, strrrr + v).Value
-                            DataGridView23.Item(3, v).Value = DataGridView330.Item(3, strrrr + v).Value
-                            DataGridView23.Item(4, v).Value = DataGridView330.Item(4, strrrr + v).Value
+                            DataGridView23.Item(1, v).Value = DataGridView330.Item(1, firstRow + v).Value
+                            DataGridView23.Item(2, v).Value = DataGridView330.Item(2, firstRow + v).Value
+                            DataGridView23.Item(3, v).Value = DataGridView330.Item(3, firstRow + v).Value
+                            DataGridView23.Item(4, v).Value = DataGridView330.Item(4, firstRow + v).Value
                         Next
 
                         DataGridView23.Sort(DataGridView23.Columns(1), System.ComponentModel.ListSortDirection.Ascending)
 
-                        For v As Integer = 0 To strrrrr - 1
-                            DataGridView330.Item(1, strrrr + v).Value = DataGridView23.Item(1, v).Value
-                            DataGridView330.Item(2, strrrr + v).Value = DataGridView23.Item(2, v).Value
-                            DataGridView330.Item(3, strrrr + v).Value = DataGridView23.Item(3, v).Value
-                            DataGridView330.Item(4, strrrr + v).Value = DataGridView23.Item(4, v).Value
+                        For v As Integer = 0 To spanRows - 1
+                            DataGridView330.Item(1, firstRow + v).Value = DataGridView23.Item(1, v).Value
+                            DataGridView330.Item(2, firstRow + v).Value = DataGridView23.Item(2, v).Value
+                            DataGridView330.Item(3, firstRow + v).Value = DataGridView23.Item(3, v).Value
+                            DataGridView330.Item(4, firstRow + v).Value = DataGridView23.Item(4, v).Value
                         Next
 
                         DataGridView23.Rows.Clear()
