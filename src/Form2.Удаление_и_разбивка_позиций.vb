@@ -22,18 +22,18 @@ Partial Public Class Form2
                     'если удялем строку не по узлу
                     If Me.DataGridView13.Item(1, Me.DataGridView13.CurrentRow.Index).Style.BackColor <> Color.Yellow And Me.DataGridView13.Item(1, Me.DataGridView13.CurrentRow.Index).Style.BackColor <> Color.FromArgb(255, 192, 192) Then
                         ' Index of the row being deleted.
-                        Dim yyy As Integer = Me.DataGridView13.CurrentRow.Index
+                        Dim deletedRow As Integer = Me.DataGridView13.CurrentRow.Index
 
                         ' The deleted row's number is kept as the first number to hand on. Each
                         ' following row takes it and the last part is then increased. For example,
                         ' deleting 2.3 turns 2.4 and 2.5 into 2.3 and 2.4. Numbers with one, two
                         ' or three parts are handled.
-                        i = Me.DataGridView13.Item(0, yyy).Value.ToString.Split(".")
+                        i = Me.DataGridView13.Item(0, deletedRow).Value.ToString.Split(".")
                         Me.DataGridView13.Rows.RemoveAt(Me.DataGridView13.CurrentRow.Index)
 
                         ' Renumbering stops at the next yellow category header or pink section
                         ' header.
-                        For indi As Integer = yyy To Me.DataGridView13.Rows.Count - 1
+                        For indi As Integer = deletedRow To Me.DataGridView13.Rows.Count - 1
                             If Me.DataGridView13.Item(1, indi).Style.BackColor = Color.Yellow Or Me.DataGridView13.Item(1, indi).Style.BackColor = Color.FromArgb(255, 192, 192) Then
                                 Exit For
                             Else
