@@ -295,21 +295,21 @@ ShowResult:
 
                 End Try
 
-                Dim rggg As Double = 0
+                Dim rGoriz As Double = 0
                 If ComboBox350.SelectedIndex = 0 Then
                     ' A strip uses 2L²/(t·b) and a round conductor uses L²/(t·d). ComboBox350
                     ' selects between them.
-                    rggg = (0.366 * koef2f * roef * Math.Log10((2 * leng * leng) / (tGlub * dshir))) / (leng * arrayg0v)
+                    rGoriz = (0.366 * koef2f * roef * Math.Log10((2 * leng * leng) / (tGlub * dshir))) / (leng * arrayg0v)
                 Else
-                    rggg = (0.366 * koef2f * roef * Math.Log10((leng * leng) / (tGlub * dshir))) / (leng * arrayg0v)
+                    rGoriz = (0.366 * koef2f * roef * Math.Log10((leng * leng) / (tGlub * dshir))) / (leng * arrayg0v)
                 End If
-                Label242.Text = Format(rggg, "0.00") & " Ом"
+                Label242.Text = Format(rGoriz, "0.00") & " Ом"
                 Label242.Visible = True
                 Dim robraz As Double = 0
                 ' Solves the parallel rule Rн = Rг·Rв/(Rг + Rв) for the rod side: Rв = Rг·Rн/(Rг −
                 ' Rн). Rг = 10 and Rн = 4 give 40/6 = 6.67 Ом. With Rг equal to Rн the Double
                 ' division gives infinity, and with Rг below Rн the result is negative.
-                robraz = rggg * rNorm / (rggg - rNorm) 'требуемое сопротивление одиночного вертикального электрода
+                robraz = rGoriz * rNorm / (rGoriz - rNorm) 'требуемое сопротивление одиночного вертикального электрода
                 Label247.Text = Format(robraz, "0.00") & " Ом"
                 Label247.Visible = True
 
