@@ -286,9 +286,9 @@ Partial Public Class Form2
             aa = "Вы уверены, что хотите выполнить РАСЧЕТ???"
             Dim msgButtony As MsgBoxStyle = MsgBoxStyle.YesNoCancel
             Dim msgTitle As String = "Сообщение"
-            Dim rety As Integer = MsgBox(aa, msgButtony + vbQuestion + TopMostMsg, msgTitle)
+            Dim otvet As Integer = MsgBox(aa, msgButtony + vbQuestion + TopMostMsg, msgTitle)
             ' Only Yes continues. Every other answer goes straight to the reset at 111.
-            If rety = vbNo Or rety = MsgBoxResult.Cancel Or rety = MsgBoxResult.Abort Or rety = MsgBoxResult.Ignore Then
+            If otvet = vbNo Or otvet = MsgBoxResult.Cancel Or otvet = MsgBoxResult.Abort Or otvet = MsgBoxResult.Ignore Then
 
             Else
 
