@@ -648,7 +648,7 @@ Partial Public Class Form2
                 Dim umaxp2 As Double = 0
                 Dim umaxp3 As Double = 0
                 Try
-                    Dim i111i As Integer = 1
+                    Dim windowStart As Integer = 1
                     Dim IiK As Double = 0
                     Dim IiK2 As Double = 0
                     Dim IiK3 As Double = 0
@@ -678,7 +678,7 @@ Partial Public Class Form2
                                 ' The segments between the previous result row and this one carry
                                 ' this row's current, which already includes every load further
                                 ' out.
-                                For j = i111i To i - 1
+                                For j = windowStart To i - 1
                                     If DataGridView1.Item(18, j).Value <> "Ответвительная линия" Then
                                         Try
                                             IiK = DataGridView1.Rows(j).Cells(5).Value.ToString.Replace(".", ",") * DataGridView1.Rows(j).Cells(3).Value.ToString.Replace(".", ",") / 1000
@@ -754,7 +754,7 @@ Partial Public Class Form2
                                     lxfn3 = summp3
                                 End If
                                 ' The next window of segments starts at this row.
-                                i111i = i
+                                windowStart = i
 
                                 ' The shown drop is the largest phase drop. Because maxPhaseDrop starts at
                                 ' 0, a negative result shows as 0.
@@ -893,17 +893,17 @@ Partial Public Class Form2
                         ' At this point summp1 to summp3 hold the totals at the last result row,
                         ' so the reported drops are those at the far end of the line.
                         If summp1 <> summp2 Or summp2 <> summp3 Or summp1 <> summp3 Then
-                            Dim Uetrr1 As Double = 0
-                            Dim Uetrr2 As Double = 0
-                            Dim Uetrr3 As Double = 0
+                            Dim dU1 As Double = 0
+                            Dim dU2 As Double = 0
+                            Dim dU3 As Double = 0
                             If tip = 4 Then
-                                Uetrr1 = summp1 + umaxp1 - (0.5 * (umaxp2 + umaxp3))
-                                Uetrr2 = summp2 + umaxp2 - (0.5 * (umaxp1 + umaxp3))
-                                Uetrr3 = summp3 + umaxp3 - (0.5 * (umaxp1 + umaxp2))
+                                dU1 = summp1 + umaxp1 - (0.5 * (umaxp2 + umaxp3))
+                                dU2 = summp2 + umaxp2 - (0.5 * (umaxp1 + umaxp3))
+                                dU3 = summp3 + umaxp3 - (0.5 * (umaxp1 + umaxp2))
                             Else
-                                Uetrr1 = summp1
-                                Uetrr2 = summp2
-                                Uetrr3 = summp3
+                                dU1 = summp1
+                                dU2 = summp2
+                                dU3 = summp3
 
                             End If
                             Dim volt_res As Double = 0
@@ -913,7 +913,7 @@ Partial Public Class Form2
 
                             End Try
                             If tip <> 2 Then
-                                proverka = "Потери напряжения:" & Chr(13) & "dU1=" & Format(Uetrr1 / nominalVoltage * 100 + volt_res, "0.00") & " %" & Chr(13) & "dU2=" & Format(Uetrr2 / nominalVoltage * 100 + volt_res, "0.00") & " %" & Chr(13) & "dU3=" & Format(Uetrr3 / nominalVoltage * 100 + volt_res, "0.00") & " %" & Chr(13)
+                                proverka = "Потери напряжения:" & Chr(13) & "dU1=" & Format(dU1 / nominalVoltage * 100 + volt_res, "0.00") & " %" & Chr(13) & "dU2=" & Format(dU2 / nominalVoltage * 100 + volt_res, "0.00") & " %" & Chr(13) & "dU3=" & Format(dU3 / nominalVoltage * 100 + volt_res, "0.00") & " %" & Chr(13)
                             End If
                         End If
                         ' The summary joins the failing poles, missing wires, asymmetry, phase
@@ -1258,7 +1258,7 @@ Partial Public Class Form2
                 Dim ls As Double = 0.0
                 Dim lptt As Double = 0.0
                 Try
-                    Dim jjj As Integer = 1
+                    Dim windowStart As Integer = 1
                     Dim lsp As Double = 0.0
                     Dim lsk As Double = 0.0
                     ' This is the same voltage-drop walk as for one circuit, repeated per block
@@ -1266,7 +1266,7 @@ Partial Public Class Form2
                     For d = 1 To ComboBox8.Items.Count - 1
                         maxPhaseDrop = 0
                         ' Each circuit's window starts at the first pole row of its block.
-                        jjj = kol * (d - 1) + 1
+                        windowStart = kol * (d - 1) + 1
                         summp1 = 0
                         summp2 = 0
                         summp3 = 0
@@ -1304,7 +1304,7 @@ Partial Public Class Form2
                                     Dim lxf1 As Double
                                     Dim lxf2 As Double
                                     Dim lxf3 As Double
-                                    For h = jjj To o + (kol * (d - 1)) - 1
+                                    For h = windowStart To o + (kol * (d - 1)) - 1
                                         If DataGridView1.Item(18, h).Value <> "Ответвительная линия" Then
                                             Try
                                                 lsp = DataGridView1.Rows(h).Cells(5).Value.ToString.Replace(".", ",") * DataGridView1.Rows(h).Cells(3).Value.ToString.Replace(".", ",") / 1000
@@ -1365,7 +1365,7 @@ Partial Public Class Form2
                                         lxf2 = summp2
                                         lxf3 = summp3
                                     End If
-                                    jjj = o
+                                    windowStart = o
 
                                     maxPhaseDrop = 0
                                     Try
@@ -1399,9 +1399,9 @@ Partial Public Class Form2
 
                                     End Try
 
-                                    ' jjj holds an absolute row index, so the next window starts
+                                    ' windowStart holds an absolute row index, so the next window starts
                                     ' after this row within the block.
-                                    jjj = o + (kol * (d - 1))
+                                    windowStart = o + (kol * (d - 1))
                                 End If
                             End If
                         Next
@@ -1443,7 +1443,7 @@ Partial Public Class Form2
                         End Try
 
                         Try
-                            Dim jjj As Integer = kol * (d - 1) + 1
+                            Dim windowStart As Integer = kol * (d - 1) + 1
                             Dim lp_pn As Double = 0.0
                             Dim lsk_pn As Double = 0.0
                             Dim end_Iz_pn As Double = 0.0
@@ -1454,7 +1454,7 @@ Partial Public Class Form2
                                 If DataGridView1.Rows(o + (kol * (d - 1))).Cells(17).Value <> Nothing Then
                                     If DataGridView1.Rows(o + (kol * (d - 1))).Cells(17).Value <> "" And DataGridView1.Item(18, o + (kol * (d - 1))).Value <> "Ответвительная линия" Then
 
-                                        For h = jjj To o + (kol * (d - 1)) - 1
+                                        For h = windowStart To o + (kol * (d - 1)) - 1
 
                                             If DataGridView1.Item(18, h).Value <> "Ответвительная линия" Then
                                                 ' This cumulative length from the circuit's head row
@@ -1478,7 +1478,7 @@ Partial Public Class Form2
                                             End If
 
                                         Next
-                                        jjj = o + (kol * (d - 1))
+                                        windowStart = o + (kol * (d - 1))
                                         DataGridView1.Rows(o + (kol * (d - 1))).Cells(12).Value = Format(end_Iz_pn, "0.00")
 
                                     End If
