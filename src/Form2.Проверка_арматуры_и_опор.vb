@@ -9,9 +9,9 @@ Partial Public Class Form2
 Private Sub ToolStripButton8_Click(sender As Object, e As EventArgs) Handles ToolStripButton8.Click
 'проверка арматуры и опоры на ветровые нагрузки
         'Проверка арматуры на ветровые нагрузки
-        Dim errt1 As Double = 0
-        Dim errt2 As Double = 0
-        Dim errt3 As Double = 0
+        Dim armaturaOk As Double = 0
+        Dim stoikaOkGololed As Double = 0
+        Dim stoikaOkBezGololeda As Double = 0
         Try
             If TextBox24.Text = "" Then
                 MsgBox("Выбери поддерживающую арматуру!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
@@ -58,12 +58,12 @@ Private Sub ToolStripButton8_Click(sender As Object, e As EventArgs) Handles Too
                 PictureBox9.Visible = True
             End If
 
-            ' errt1 becomes 1 only when all four loads pass. A parse failure anywhere in this
-            ' block jumps to the Catch and leaves errt1 at 0.
+            ' armaturaOk becomes 1 only when all four loads pass. A parse failure anywhere in this
+            ' block jumps to the Catch and leaves armaturaOk at 0.
             If CDbl(Label64.Text.Replace(" Н", "").Replace(" = ", "")) <= CDbl(TextBox24.Text) And CDbl(Label65.Text.Replace(" Н", "").Replace(" = ", "")) <= CDbl(TextBox24.Text) And CDbl(Label67.Text.Replace(" Н", "").Replace(" = ", "")) <= CDbl(TextBox33.Text) And CDbl(Label66.Text.Replace(" Н", "").Replace(" = ", "")) <= CDbl(TextBox33.Text) Then
                 Label63.Text = "УСЛОВИЯ ВЫПОЛНЯЮТСЯ!!!"
                 Label63.ForeColor = Color.Green
-                errt1 = 1
+                armaturaOk = 1
             Else
                 Label63.Text = "УСЛОВИЯ НЕ ВЫПОЛНЯЮТСЯ!!!"
                 Label63.ForeColor = Color.Red
@@ -775,7 +775,7 @@ Private Sub ToolStripButton8_Click(sender As Object, e As EventArgs) Handles Too
                     Label137.ForeColor = Color.Green
                     PictureBox39.Visible = True
                     PictureBox38.Visible = False
-                    errt2 = 1
+                    stoikaOkGololed = 1
                 Else
                     Label137.Text = " = " & Format(rt28, "0.00") & " > " & Format(rt38 * 1000, "0.00") & " - УСЛОВИЕ НЕ ВЫПОЛНЯЕТСЯ!!!"
                     Label137.ForeColor = Color.Red
@@ -982,7 +982,7 @@ Private Sub ToolStripButton8_Click(sender As Object, e As EventArgs) Handles Too
                     Label171.ForeColor = Color.Green
                     PictureBox51.Visible = True
                     PictureBox50.Visible = False
-                    errt3 = 1
+                    stoikaOkBezGololeda = 1
                 Else
                     Label171.Text = " = " & Format(rt28, "0.00") & " > " & Format(rt38 * 1000, "0.00") & " - УСЛОВИЕ НЕ ВЫПОЛНЯЕТСЯ!!!"
                     Label171.ForeColor = Color.Red
@@ -1002,17 +1002,17 @@ Private Sub ToolStripButton8_Click(sender As Object, e As EventArgs) Handles Too
         'Формируем сообщение об окончании проверки варианта
         Try
             ' The four branches cover every flag combination exactly once. The pole passes only
-            ' when errt2 and errt3 are both 1.
-            If errt1 = 1 And errt2 = 1 And errt3 = 1 Then
+            ' when stoikaOkGololed and stoikaOkBezGololeda are both 1.
+            If armaturaOk = 1 And stoikaOkGololed = 1 And stoikaOkBezGololeda = 1 Then
                 MsgBox("Проверка окончена!!!" & Chr(13) & "Выбранная арматура и стойка соответствуют!!!", MsgBoxStyle.Information + MsgBoxStyle.SystemModal, "Сообщение")
             End If
-            If errt1 = 0 And (errt2 = 0 Or errt3 = 0) Then
+            If armaturaOk = 0 And (stoikaOkGololed = 0 Or stoikaOkBezGololeda = 0) Then
                 MsgBox("Проверка окончена!!!" & Chr(13) & "Выбранная арматура и стойка не соответствуют!!!" & Chr(13) & "Уменьши пролёт или замени арматуру и стойку!", MsgBoxStyle.Information + MsgBoxStyle.SystemModal, "Сообщение")
             End If
-            If errt1 = 1 And (errt2 = 0 Or errt3 = 0) Then
+            If armaturaOk = 1 And (stoikaOkGololed = 0 Or stoikaOkBezGololeda = 0) Then
                 MsgBox("Проверка окончена!!!" & Chr(13) & "Выбранная арматура соответствуют, а стойка нет!!!" & Chr(13) & "Уменьши пролёт или замени стойку!", MsgBoxStyle.Information + MsgBoxStyle.SystemModal, "Сообщение")
             End If
-            If errt1 = 0 And errt2 = 1 And errt3 = 1 Then
+            If armaturaOk = 0 And stoikaOkGololed = 1 And stoikaOkBezGololeda = 1 Then
                 MsgBox("Проверка окончена!!!" & Chr(13) & "Выбранная стойка соответствуют, а арматура нет!!!" & Chr(13) & "Уменьши пролёт или замени арматуру!", MsgBoxStyle.Information + MsgBoxStyle.SystemModal, "Сообщение")
             End If
         Catch ex As Exception
