@@ -726,12 +726,12 @@ Partial Public Class Form2
                                         ComboBox21.Items.Clear()
                                         For iик = 0 To Form1.Database1DataSet1.Опора.Rows.Count - 1
                                             If Form1.Database1DataSet1.Опора.Rows(iик).Item(1) = ComboBox30.Text Then
-                                                Dim Ssss102 As String = ""
+                                                Dim specOpory As String = ""
                                                 If Form1.progIDstr = "AutoCAD.Application" Then
-                                                    Ssss102 = attributes(7).TextString
+                                                    specOpory = attributes(7).TextString
                                                 End If
                                                 If Form1.progIDstr = "NanoCAD.Application" Or Form1.progIDstr = "BricscadApp.AcadApplication" Then
-                                                    Ssss102 = attributes(7).TextString
+                                                    specOpory = attributes(7).TextString
                                                 End If
 
                                                 ' Only the first '*' of attribute 7 becomes a space,
@@ -739,7 +739,7 @@ Partial Public Class Form2
                                                 ' example, "A*B*C" gives "A B". Attribute 7 without
                                                 ' a '*' makes Substring throw, and the catch below
                                                 ' skips the rest of the pole step.
-                                                Dim v1075 As String = Ssss102.Substring(0, Ssss102.IndexOf("*")) & " " & Ssss102.Substring(Ssss102.IndexOf("*") + 1, Ssss102.Length - Ssss102.IndexOf("*") - 1)
+                                                Dim v1075 As String = specOpory.Substring(0, specOpory.IndexOf("*")) & " " & specOpory.Substring(specOpory.IndexOf("*") + 1, specOpory.Length - specOpory.IndexOf("*") - 1)
                                                 Dim oo943 As String() = v1075.Split("*")
 
 
@@ -930,15 +930,15 @@ Partial Public Class Form2
                                             ComboBox22.Items.Clear()
                                             For iик = 0 To Form1.Database1DataSet1.Опора.Rows.Count - 1
                                                 If Form1.Database1DataSet1.Опора.Rows(iик).Item(1) = ComboBox31.Text Then
-                                                    Dim Ssss104 As String = ""
+                                                    Dim specOpory As String = ""
                                                     If Form1.progIDstr = "AutoCAD.Application" Then
-                                                        Ssss104 = attributes(7).TextString
+                                                        specOpory = attributes(7).TextString
                                                     End If
                                                     If Form1.progIDstr = "NanoCAD.Application" Or Form1.progIDstr = "BricscadApp.AcadApplication" Then
-                                                        Ssss104 = attributes(7).TextString
+                                                        specOpory = attributes(7).TextString
                                                     End If
 
-                                                    Dim v1075 As String = Ssss104.Substring(0, Ssss104.IndexOf("*")) & " " & Ssss104.Substring(Ssss104.IndexOf("*") + 1, Ssss104.Length - Ssss104.IndexOf("*") - 1)
+                                                    Dim v1075 As String = specOpory.Substring(0, specOpory.IndexOf("*")) & " " & specOpory.Substring(specOpory.IndexOf("*") + 1, specOpory.Length - specOpory.IndexOf("*") - 1)
                                                     Dim oo943 As String() = v1075.Split("*")
 
                                                     Dim oo7 As String() = Form1.Database1DataSet1.Опора.Rows(iик).Item(4).ToString.Split("^")
