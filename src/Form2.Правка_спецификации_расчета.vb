@@ -307,9 +307,9 @@ Partial Public Class Form2
                             ' keep moving the same row.
                             .CurrentCell = .Rows(r + 1).Cells(col)
                             Try
-                                Dim ghj As String = DataGridView130.Item(0, o).Value
+                                Dim savedNumber As String = DataGridView130.Item(0, o).Value
                                 DataGridView130.Item(0, o).Value = DataGridView130.Item(0, o + 1).Value
-                                DataGridView130.Item(0, o + 1).Value = ghj
+                                DataGridView130.Item(0, o + 1).Value = savedNumber
 
                             Catch ex As Exception
 
@@ -337,9 +337,9 @@ Partial Public Class Form2
                             .Rows(r + 1).Cells(col).Selected = True
                             .CurrentCell = .Rows(r + 1).Cells(col)
                             Try
-                                Dim ghj As String = DataGridView13.Item(0, o).Value
+                                Dim savedNumber As String = DataGridView13.Item(0, o).Value
                                 DataGridView13.Item(0, o).Value = DataGridView13.Item(0, o + 1).Value
-                                DataGridView13.Item(0, o + 1).Value = ghj
+                                DataGridView13.Item(0, o + 1).Value = savedNumber
 
                             Catch ex As Exception
 
@@ -383,9 +383,9 @@ Partial Public Class Form2
                             .Rows(r - 1).Cells(col).Selected = True
                             .CurrentCell = .Rows(r - 1).Cells(col)
                             Try
-                                Dim ghj As String = DataGridView130.Item(0, o).Value
+                                Dim savedNumber As String = DataGridView130.Item(0, o).Value
                                 DataGridView130.Item(0, o).Value = DataGridView130.Item(0, o - 1).Value
-                                DataGridView130.Item(0, o - 1).Value = ghj
+                                DataGridView130.Item(0, o - 1).Value = savedNumber
 
                             Catch ex As Exception
 
@@ -414,9 +414,9 @@ Partial Public Class Form2
                             .Rows(r - 1).Cells(col).Selected = True
                             .CurrentCell = .Rows(r - 1).Cells(col)
                             Try
-                                Dim ghj As String = DataGridView13.Item(0, o).Value
+                                Dim savedNumber As String = DataGridView13.Item(0, o).Value
                                 DataGridView13.Item(0, o).Value = DataGridView13.Item(0, o - 1).Value
-                                DataGridView13.Item(0, o - 1).Value = ghj
+                                DataGridView13.Item(0, o - 1).Value = savedNumber
 
                             Catch ex As Exception
 
