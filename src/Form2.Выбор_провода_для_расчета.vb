@@ -326,7 +326,7 @@ Partial Public Class Form2
                                     DataGridView9.CurrentCell = Nothing
 
                                     Try
-                                        Dim ghj4 As String = ""
+                                        Dim pickedIndices As String = ""
                                         Dim chislo As String
 
                                         ' Phase numbers are rebuilt from scratch. Column 3 of
@@ -360,9 +360,9 @@ Partial Public Class Form2
                                                         vyvod = MASPROVOD(g).Split("^")
 
                                                         ' The >= lets the last of equal masses win. Indices
-                                                        ' already placed are kept as text in ghj4 and tested
+                                                        ' already placed are kept as text in pickedIndices and tested
                                                         ' by substring.
-                                                        If vyvod(0) >= most109 And (Not ghj4.Contains("|" & g & "|") Or ghj4 = "") And vyvod(14) <> "1" Then
+                                                        If vyvod(0) >= most109 And (Not pickedIndices.Contains("|" & g & "|") Or pickedIndices = "") And vyvod(14) <> "1" Then
                                                             most109 = vyvod(0)
                                                             chislo = g
                                                             optim = vyvod
@@ -370,7 +370,7 @@ Partial Public Class Form2
                                                     End If
                                                 Next
 
-                                                ghj4 = ghj4 & "|" & chislo & "|"
+                                                pickedIndices = pickedIndices & "|" & chislo & "|"
 
                                             Else
                                                 chislo = z
