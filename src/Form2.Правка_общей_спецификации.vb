@@ -611,7 +611,7 @@ Partial Public Class Form2
                         ' Every component search restarts from the row above the removed assembly,
                         ' not from where the previous component was placed.
                         DataGridView5.CurrentCell = DataGridView5.Item(0, rowa)
-                        Dim eee As Integer = 0
+                        Dim rowFound As Integer = 0
                         Try
                             For e11111 = 0 To Form1.Database1DataSet1.Каталог.Rows.Count - 1
 
@@ -645,7 +645,7 @@ Partial Public Class Form2
 
                                         ' Searches from the row after the section start. An
                                         ' existing row with the same column 2 and 3 is reused, and
-                                        ' its quantity is added to (eee = 1). Reaching the next
+                                        ' its quantity is added to (rowFound = 1). Reaching the next
                                         ' section header with no match inserts a new row before
                                         ' it. Reaching the last row appends a row. Reaching the
                                         ' component's own category header switches to a search
@@ -662,7 +662,7 @@ Partial Public Class Form2
                                                 If DataGridView5.Item(2, i).Value = gg And DataGridView5.Item(3, i).Value = gg1 Then
                                                     rowNomer = i
                                                     DataGridView5.CurrentCell = DataGridView5.Item(1, rowNomer)
-                                                    eee = 1
+                                                    rowFound = 1
                                                     GoTo lll
                                                 End If
                                             Catch ex As Exception
@@ -772,13 +772,13 @@ Partial Public Class Form2
                                                         If DataGridView5.Item(2, ggg).Value = gg And DataGridView5.Item(3, ggg).Value = gg1 Then
                                                             rowNomer = ggg
                                                             DataGridView5.CurrentCell = DataGridView5.Item(1, rowNomer)
-                                                            eee = 1
+                                                            rowFound = 1
                                                             GoTo lll
                                                         End If
                                                     Catch ex As Exception
 
                                                     End Try
-                                                    If eee = 0 Then
+                                                    If rowFound = 0 Then
                                                         If DataGridView5.Item(1, ggg).Style.BackColor = Color.Yellow Or DataGridView5.Item(0, ggg).Style.BackColor = Color.FromArgb(255, 192, 192) Then
                                                             ' Inserting before the next category or section
                                                             ' header puts the component at the bottom of its
@@ -843,7 +843,7 @@ lll:
                                     ' Writes superscript units: "м2" becomes "м²" and "м3" becomes
                                     ' "м³".
                                     DataGridView5.Item(4, rowNomer).Value = Form1.Database1DataSet1.Каталог.Rows(e11111)(13).ToString().Replace("м2", "м²").Replace("м3", "м³")
-                                    If eee = 0 Then
+                                    If rowFound = 0 Then
                                         ' A new row gets quantity = assembly quantity × per-item
                                         ' factor. Assembly 3 with factor 2 gives 6.
                                         DataGridView5.Item(5, rowNomer).Value = CStr(countA * countF)
