@@ -102,27 +102,27 @@ Partial Public Class Form2
                                     ' MASPROVOD(rr) is a "^"-separated record. Fields 0 to 9 fill
                                     ' rows 0 to 9, and fields 10 and 11 hold the permissible
                                     ' stresses.
-                                    Dim hsd As String() = MASPROVOD(rr).Split("^")
+                                    Dim wireFields As String() = MASPROVOD(rr).Split("^")
                                     DataGridView9.Item(0, 0).Value = "Масса, кг/км"
-                                    DataGridView9.Item(1, 0).Value = hsd(0)
+                                    DataGridView9.Item(1, 0).Value = wireFields(0)
                                     DataGridView9.Item(0, 1).Value = "Наружный диаметр, мм"
-                                    DataGridView9.Item(1, 1).Value = hsd(1)
+                                    DataGridView9.Item(1, 1).Value = wireFields(1)
                                     DataGridView9.Item(0, 2).Value = "Сечение токопроводящей жилы, мм²"
-                                    DataGridView9.Item(1, 2).Value = hsd(2)
+                                    DataGridView9.Item(1, 2).Value = wireFields(2)
                                     DataGridView9.Item(0, 3).Value = "Сечение нулевой несущей жилы жилы, мм²"
-                                    DataGridView9.Item(1, 3).Value = hsd(3)
+                                    DataGridView9.Item(1, 3).Value = wireFields(3)
                                     DataGridView9.Item(0, 4).Value = "Минимальная температура эксплуатации, гр.С"
-                                    DataGridView9.Item(1, 4).Value = hsd(4)
+                                    DataGridView9.Item(1, 4).Value = wireFields(4)
                                     DataGridView9.Item(0, 5).Value = "Максимальная температура эксплуатации, гр.С"
-                                    DataGridView9.Item(1, 5).Value = hsd(5)
+                                    DataGridView9.Item(1, 5).Value = wireFields(5)
                                     DataGridView9.Item(0, 6).Value = "Минимально допустимая температура монтажа, гр.С"
-                                    DataGridView9.Item(1, 6).Value = hsd(6)
+                                    DataGridView9.Item(1, 6).Value = wireFields(6)
                                     DataGridView9.Item(0, 7).Value = "Модуль упругости, Н/мм² (ПУЭ т.2.5.8)"
-                                    DataGridView9.Item(1, 7).Value = hsd(7)
+                                    DataGridView9.Item(1, 7).Value = wireFields(7)
                                     DataGridView9.Item(0, 8).Value = "Температурный коэффициент линейного удлинения, гр.-1 (ПУЭ т.2.5.8)"
-                                    DataGridView9.Item(1, 8).Value = hsd(8)
+                                    DataGridView9.Item(1, 8).Value = wireFields(8)
                                     DataGridView9.Item(0, 9).Value = "Прочность при растяжении провода, кН"
-                                    DataGridView9.Item(1, 9).Value = hsd(9)
+                                    DataGridView9.Item(1, 9).Value = wireFields(9)
                                     If g = 1 Then
                                         DataGridView9.Item(0, 10).Value = "Максимальное тяжение провода, Н"
                                         DataGridView9.Item(0, 11).Value = "---//---"
@@ -166,8 +166,8 @@ Partial Public Class Form2
                                                 For p = 0 To DataGridView8.RowCount - 1
 
                                                     Try
-                                                        Dim asd As String() = MASPROVOD(p).Split("^")
-                                                        MASPROVOD(p) = asd(0) & "^" & asd(1) & "^" & asd(2) & "^" & asd(3) & "^" & asd(4) & "^" & asd(5) & "^" & asd(6) & "^" & asd(7) & "^" & asd(8) & "^" & asd(9) & "^" & tensionValue & "^" & asd(11) & "^" & asd(12) & "^" & asd(13) & "^" & asd(14) & "^" & asd(15)
+                                                        Dim recordFields As String() = MASPROVOD(p).Split("^")
+                                                        MASPROVOD(p) = recordFields(0) & "^" & recordFields(1) & "^" & recordFields(2) & "^" & recordFields(3) & "^" & recordFields(4) & "^" & recordFields(5) & "^" & recordFields(6) & "^" & recordFields(7) & "^" & recordFields(8) & "^" & recordFields(9) & "^" & tensionValue & "^" & recordFields(11) & "^" & recordFields(12) & "^" & recordFields(13) & "^" & recordFields(14) & "^" & recordFields(15)
                                                     Catch
                                                     End Try
 
@@ -179,8 +179,8 @@ Partial Public Class Form2
                                     Else
                                         DataGridView9.Item(0, 10).Value = "Допустимое напряжение Gmax и Gtmin, МПа (ПУЭ т.2.5.7)"
                                         DataGridView9.Item(0, 11).Value = "Допустимое напряжение G при среднегодовой t, МПа"
-                                        DataGridView9.Item(1, 10).Value = hsd(10)
-                                        DataGridView9.Item(1, 11).Value = hsd(11)
+                                        DataGridView9.Item(1, 10).Value = wireFields(10)
+                                        DataGridView9.Item(1, 11).Value = wireFields(11)
                                     End If
 
                                     Dim br As Double = 0
@@ -463,22 +463,22 @@ Partial Public Class Form2
                     End If
                 End If
             Next
-            Dim ettt As Integer = 0
+            Dim hasEmptyCell As Integer = 0
             For t = 0 To DataGridView50.RowCount - 1
                 If DataGridView50.Item(3, t).Value = "" Then
-                    ettt = 1
+                    hasEmptyCell = 1
                     Exit For
                 End If
             Next
             For f = 0 To DataGridView51.RowCount - 1
                 If DataGridView51.Item(0, f).Value = "" Then
-                    ettt = 1
+                    hasEmptyCell = 1
                     Exit For
                 End If
             Next
             ' Numbering is all or nothing: if any phase cell is still empty, every number from
             ' this pass is cleared.
-            If ettt = 1 Then
+            If hasEmptyCell = 1 Then
                 For t = 0 To DataGridView50.RowCount - 1
                     DataGridView50.Item(3, t).Value = ""
                 Next
