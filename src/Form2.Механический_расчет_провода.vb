@@ -126,7 +126,7 @@ Partial Public Class Form2
                     Dim MARKAR As String = ""
                     MARKAR = DataGridView8.Item(3, ir).Value
 
-                    Dim flfl As Integer = 0
+                    Dim naiden As Integer = 0
 
                     For ist = 0 To DataGridView50.Rows.Count - 1
 
@@ -138,7 +138,7 @@ Partial Public Class Form2
                                 GoTo 1
                             End If
 
-                            flfl = 1
+                            naiden = 1
                             Exit For
 
 
@@ -156,13 +156,13 @@ Partial Public Class Form2
                                 GoTo 1
                             End If
 
-                            flfl = 1
+                            naiden = 1
                             Exit For
 
                         End If
                     Next
 
-                    If flfl = 0 Then
+                    If naiden = 0 Then
 
                         MsgBox("Не заполнена геометрия расположения провода относительно опоры!!!", MsgBoxStyle.Critical + vbSystemModal, "Ошибка")
                         GoTo 1
