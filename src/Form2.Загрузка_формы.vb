@@ -82,12 +82,12 @@ Partial Public Class Form2
         Catch ex As Exception
         End Try
         Try
-            Dim tekss As String = ""
+            Dim dannye As String = ""
             Try
                 ' The property holds twelve fields joined by "^". If the key cannot be read, the
                 ' catch leaves every field unchanged.
-                Activdoc.SummaryInfo.GetCustomByKey("Данные_НИЛЕД", tekss)
-                Dim Words() As String = tekss.Split("^")
+                Activdoc.SummaryInfo.GetCustomByKey("Данные_НИЛЕД", dannye)
+                Dim Words() As String = dannye.Split("^")
                 ' A record with any other field count is ignored as a whole, so no field is filled
                 ' from a partial record. Exit Try leaves only the inner Try.
                 If Words.Length <> 12 Then Exit Try
