@@ -241,11 +241,11 @@ Partial Public Class Form2
                                                     ' count*tension. For example, with "1*5000^3*8000"
                                                     ' and three wire rows, row 10 shows 8000 and the
                                                     ' labels switch to tension in N.
-                                                    Dim duu As String() = Form1.Database1DataSet1.Проект.Rows(ff).Item(4).ToString.Split("^")
+                                                    Dim tensionEntries As String() = Form1.Database1DataSet1.Проект.Rows(ff).Item(4).ToString.Split("^")
                                                     Dim vstavka_tiaj As String = ""
 
-                                                    For c As Integer = 0 To duu.Length - 1
-                                                        Dim zapis_tiaj As String() = duu(c).Split("*")
+                                                    For c As Integer = 0 To tensionEntries.Length - 1
+                                                        Dim zapis_tiaj As String() = tensionEntries(c).Split("*")
 
                                                         ' The count is compared as text with the number of
                                                         ' wire rows, and the first matching entry wins. With
