@@ -30,7 +30,7 @@ Partial Public Class Form2
             DataGridView104.Rows.Clear()
             ' Stays 0 if no specif or dopol entry was loaded, or if loading threw. Then dopliniy
             ' is searched by name.
-            Dim yt As Integer = 0
+            Dim zagruzheno As Integer = 0
             Try
                 If specif <> "0" And specif <> "" Then
                     Dim mas() As String = specif.ToString.Split("^")
@@ -49,7 +49,7 @@ Partial Public Class Form2
                             DataGridView104(2, DataGridView104.Rows.Count - 1).Value = mas1(i * 3 + 2).Replace("м2", "м²").Replace("м3", "м³")
                             DataGridView104(3, DataGridView104.Rows.Count - 1).Value = ComboBox12.Text
                         Next
-                        yt = 1
+                        zagruzheno = 1
                     Else
                         If dopol <> "0" And dopol <> "" Then
                             Dim masrez() As String = dopol.ToString.Split("^")
@@ -66,7 +66,7 @@ Partial Public Class Form2
                                 DataGridView104(2, DataGridView104.Rows.Count - 1).Value = masrez1(p * 3 + 3).Replace("м2", "м²").Replace("м3", "м³")
                                 DataGridView104(3, DataGridView104.Rows.Count - 1).Value = ComboBox12.Text
                             Next
-                            yt = 1
+                            zagruzheno = 1
                         End If
                     End If
 
@@ -84,7 +84,7 @@ Partial Public Class Form2
                             DataGridView104(2, DataGridView104.Rows.Count - 1).Value = masrez1(p * 3 + 3).Replace("м2", "м²").Replace("м3", "м³")
                             DataGridView104(3, DataGridView104.Rows.Count - 1).Value = ComboBox12.Text
                         Next
-                        yt = 1
+                        zagruzheno = 1
                     End If
                 End If
 
@@ -93,7 +93,7 @@ Partial Public Class Form2
 
             End Try
 
-            If yt = 0 Then
+            If zagruzheno = 0 Then
                 If dopliniy <> "0" And dopliniy <> "" Then
                     Dim masrez() As String = dopliniy.ToString.Split("^")
                     For j = 0 To masrez.Length - 1
