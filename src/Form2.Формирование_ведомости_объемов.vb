@@ -33,14 +33,14 @@ Partial Public Class Form2
             Try
                 If DataGridView2.RowCount = 0 Then
                     Try
-                        Dim vsp As Integer = 0
+                        Dim kolZapolneno As Integer = 0
                         ' A single filled quantity is enough; the remaining rows are not checked.
                         For i As Integer = 0 To DataGridView10K.Rows.Count - 1
                             If DataGridView10K.Item(4, i).Value <> "" And DataGridView10K.Item(4, i).Value <> "0" Then
-                                vsp = 1
+                                kolZapolneno = 1
                             End If
                         Next
-                        If vsp = 0 Then
+                        If kolZapolneno = 0 Then
                             MsgBox("Не заполнены исходные данные для ZENTATIX!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                             Exit Sub
                         End If
