@@ -85,7 +85,7 @@ Partial Public Class Form2
                     ' follow renumbers them "2.3" and "2.4". Only the last part is incremented,
                     ' for numbers of up to three parts. With four or more parts no row is
                     ' renumbered. An empty number cell throws here, before anything is removed.
-                    Dim eer As String() = DataGridView130.Item(0, R).Value.ToString.Split(".")
+                    Dim chastiNomera As String() = DataGridView130.Item(0, R).Value.ToString.Split(".")
                     ' Removal comes before renumbering. If CInt fails on a non-numeric part, the
                     ' row is already gone and the remaining rows keep their old numbers.
                     DataGridView130.Rows.RemoveAt(DataGridView130.CurrentRow.Index)
@@ -97,17 +97,17 @@ Partial Public Class Form2
                         If DataGridView130.Item(1, i).Style.BackColor = Color.Yellow Or DataGridView130.Item(1, i).Style.BackColor = Color.FromArgb(255, 192, 192) Then
                             Exit For
                         End If
-                        If eer.Length = 1 Then
-                            DataGridView130.Item(0, i).Value = eer(0)
-                            eer(0) = CInt(eer(0)) + 1
+                        If chastiNomera.Length = 1 Then
+                            DataGridView130.Item(0, i).Value = chastiNomera(0)
+                            chastiNomera(0) = CInt(chastiNomera(0)) + 1
                         End If
-                        If eer.Length = 2 Then
-                            DataGridView130.Item(0, i).Value = eer(0) & "." & eer(1)
-                            eer(1) = CInt(eer(1)) + 1
+                        If chastiNomera.Length = 2 Then
+                            DataGridView130.Item(0, i).Value = chastiNomera(0) & "." & chastiNomera(1)
+                            chastiNomera(1) = CInt(chastiNomera(1)) + 1
                         End If
-                        If eer.Length = 3 Then
-                            DataGridView130.Item(0, i).Value = eer(0) & "." & eer(1) & "." & eer(2)
-                            eer(2) = CInt(eer(2)) + 1
+                        If chastiNomera.Length = 3 Then
+                            DataGridView130.Item(0, i).Value = chastiNomera(0) & "." & chastiNomera(1) & "." & chastiNomera(2)
+                            chastiNomera(2) = CInt(chastiNomera(2)) + 1
                         End If
                     Next
                 Else
@@ -186,24 +186,24 @@ Partial Public Class Form2
                 If DataGridView13.Item(1, DataGridView13.CurrentRow.Index).Style.BackColor <> Color.Yellow And DataGridView13.Item(1, DataGridView13.CurrentRow.Index).Style.BackColor <> Color.FromArgb(255, 192, 192) Then
                     Dim R As Integer = DataGridView13.CurrentRow.Index
 
-                    Dim eer As String() = DataGridView13.Item(0, R).Value.ToString.Split(".")
+                    Dim chastiNomera As String() = DataGridView13.Item(0, R).Value.ToString.Split(".")
                     DataGridView13.Rows.RemoveAt(DataGridView13.CurrentRow.Index)
 
                     For i As Integer = R To DataGridView13.Rows.Count - 1
                         If DataGridView13.Item(1, i).Style.BackColor = Color.Yellow Or DataGridView13.Item(1, i).Style.BackColor = Color.FromArgb(255, 192, 192) Then
                             Exit For
                         End If
-                        If eer.Length = 1 Then
-                            DataGridView13.Item(0, i).Value = eer(0)
-                            eer(0) = CInt(eer(0)) + 1
+                        If chastiNomera.Length = 1 Then
+                            DataGridView13.Item(0, i).Value = chastiNomera(0)
+                            chastiNomera(0) = CInt(chastiNomera(0)) + 1
                         End If
-                        If eer.Length = 2 Then
-                            DataGridView13.Item(0, i).Value = eer(0) & "." & eer(1)
-                            eer(1) = CInt(eer(1)) + 1
+                        If chastiNomera.Length = 2 Then
+                            DataGridView13.Item(0, i).Value = chastiNomera(0) & "." & chastiNomera(1)
+                            chastiNomera(1) = CInt(chastiNomera(1)) + 1
                         End If
-                        If eer.Length = 3 Then
-                            DataGridView13.Item(0, i).Value = eer(0) & "." & eer(1) & "." & eer(2)
-                            eer(2) = CInt(eer(2)) + 1
+                        If chastiNomera.Length = 3 Then
+                            DataGridView13.Item(0, i).Value = chastiNomera(0) & "." & chastiNomera(1) & "." & chastiNomera(2)
+                            chastiNomera(2) = CInt(chastiNomera(2)) + 1
                         End If
                     Next
                 Else
