@@ -608,9 +608,9 @@ Partial Public Class Form2
                     For z As Integer = 0 To doski.Length - 1
                         Dim AccorrdinDonSupp() As String = doski(z).Split("^") 'определяем количество доборных и опорных досок
                         For b As Integer = 0 To AccorrdinDonSupp.Length - 1
-                            Dim DevoX() As String = AccorrdinDonSupp(b).Split("*")
+                            Dim elementPolya() As String = AccorrdinDonSupp(b).Split("*")
                             'Поиск строки
-                            If DevoX(0) <> "0" And DevoX(0) <> "" Then
+                            If elementPolya(0) <> "0" And elementPolya(0) <> "" Then
                                 Try
                                     Dim AccorrdinooIzmenenie As String = AccorrdinDonSupp(b).Remove(0, AccorrdinDonSupp(b).IndexOf("*") + 1)
                                     Dim AccorrdinooIzmenenieMass() As String = AccorrdinooIzmenenie.Split("*")
@@ -623,11 +623,11 @@ Partial Public Class Form2
                                     For st As Integer = 0 To masstolb - 1
 
                                         Dim zamdrevo As String = AccorrdinooIzmenenieMass(st * 3 + 1)
-                                        Dim zamdrevokol As String = CDbl(AccorrdinooIzmenenieMass(st * 3 + 2)) * CDbl(DataGridView2.Item(2, k).Value) * CDbl(DevoX(0)) ' Получили количество доборной доcки без учета длины
+                                        Dim zamdrevokol As String = CDbl(AccorrdinooIzmenenieMass(st * 3 + 2)) * CDbl(DataGridView2.Item(2, k).Value) * CDbl(elementPolya(0)) ' Получили количество доборной доcки без учета длины
                                         ' The line number is the 1-based position of the "#"
                                         ' group. If PRAZDEL has no such name, the raw text "prefix
                                         ' - линия №n" stays as the section.
-                                        Dim gotreto As String = DevoX(1) & " - линия №" & z + 1
+                                        Dim gotreto As String = elementPolya(1) & " - линия №" & z + 1
 
                                         Dim masrazdel() As String = PRAZDEL.Split("^")
                                         Dim masrazdelgot() As String = PRAZDELgot.Split("^")
