@@ -18,8 +18,8 @@ Partial Public Class Form2
         Dim base(2) As Double
         Dim baseВЛ(2) As Double
         Dim docObj As Object = Nothing
-        Dim fg
-        Dim fg1
+        Dim modelSpaceObj
+        Dim otmetkaLine
         Dim i
         Dim messageText As String
         messageText = "Вы уверены, что хотите построить коммуникацию в профиле ВЛ???"
@@ -248,20 +248,20 @@ Partial Public Class Form2
                 base(0) = oldnumberGP + CDbl(TextBox56.Text) / scalevert
                 base(2) = 0
                 Try
-                    fg = Nothing
-                    fg1 = Nothing
+                    modelSpaceObj = Nothing
+                    otmetkaLine = Nothing
                     Dim VertexPoint0(2) As Double
                     Dim VertexPoint1(2) As Double
-                    fg = docObj.ModelSpace
+                    modelSpaceObj = docObj.ModelSpace
                     Dim cx As Integer = 0
                     ' The first line on the ground-mark layer whose X span covers base(0) sets the
                     ' ground Y. Later segments are not checked.
-                    For i = 0 To fg.Count - 1
-                        If fg.Item(i).ObjectName = "AcDbLine" Then
-                            If fg.Item(i).Layer = "Профиль ВЛ_Черные отметки" Then
-                                fg1 = fg.Item(i)
-                                VertexPoint0 = fg1.StartPoint
-                                VertexPoint1 = fg1.EndPoint
+                    For i = 0 To modelSpaceObj.Count - 1
+                        If modelSpaceObj.Item(i).ObjectName = "AcDbLine" Then
+                            If modelSpaceObj.Item(i).Layer = "Профиль ВЛ_Черные отметки" Then
+                                otmetkaLine = modelSpaceObj.Item(i)
+                                VertexPoint0 = otmetkaLine.StartPoint
+                                VertexPoint1 = otmetkaLine.EndPoint
                                 If VertexPoint0(0) < VertexPoint1(0) Then
                                     If VertexPoint0(0) <= base(0) And VertexPoint1(0) >= base(0) Then
                                         ' This is linear interpolation. Example: segment
