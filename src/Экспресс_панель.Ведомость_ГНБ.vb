@@ -191,8 +191,8 @@ Partial Public Class Экспресс_панель
                                     'определяем принадлежность выбранной трассы
                                     Dim MASSIV_ogran() As String = DataGridView2.Item(18, j20).Value.ToString.Split("^")
                                     For jogran As Integer = 0 To MASSIV_ogran.Length - 1
-                                        Dim MMM As String() = MASSIV_ogran(jogran).Split("*")
-                                        If MMM(0) = ToolStripComboBox4.Text Then
+                                        Dim polyaOgran As String() = MASSIV_ogran(jogran).Split("*")
+                                        If polyaOgran(0) = ToolStripComboBox4.Text Then
                                             If Not Формируем_предложение_строки.Contains(" " + DataGridView2.Item(2, j20).Value + " ") Then
                                                 For j5 As Integer = j20 + 1 To DataGridView2.RowCount - 1
                                                     If DataGridView2.Item(3, j20).Value = DataGridView2.Item(3, j5).Value Then
@@ -312,8 +312,8 @@ Partial Public Class Экспресс_панель
                                                 Else
                                                     Dim MASSIV_ogran() As String = DataGridView2.Item(18, i1).Value.ToString.Split("^")
                                                     For jogran As Integer = 0 To MASSIV_ogran.Length - 1
-                                                        Dim MMM As String() = MASSIV_ogran(jogran).Split("*")
-                                                        If MMM(0) = ToolStripComboBox4.Text Then
+                                                        Dim polyaOgran As String() = MASSIV_ogran(jogran).Split("*")
+                                                        If polyaOgran(0) = ToolStripComboBox4.Text Then
                                                             flagviborki = 1
                                                             Exit For
                                                         End If
@@ -332,8 +332,8 @@ Partial Public Class Экспресс_панель
                                         Else
                                             Dim MASSIV_ogran() As String = DataGridView2.Item(18, i1).Value.ToString.Split("^")
                                             For jogran As Integer = 0 To MASSIV_ogran.Length - 1
-                                                Dim MMM As String() = MASSIV_ogran(jogran).Split("*")
-                                                If MMM(0) = ToolStripComboBox4.Text Then
+                                                Dim polyaOgran As String() = MASSIV_ogran(jogran).Split("*")
+                                                If polyaOgran(0) = ToolStripComboBox4.Text Then
                                                     flagviborki = 1
                                                     Exit For
                                                 End If
@@ -446,8 +446,8 @@ Partial Public Class Экспресс_панель
                                                             For ik1 As Integer = 0 To MASSIVPAM.Length - 1
                                                                 Dim ITEMS1() As String = MASSIVPAM(ik1).Split("^")
                                                                 If ITEMS1(0) = MASSIVLIN(p3) Then
-                                                                    Dim ggrr() As String
-                                                                    ggrr = ITEMS1(1).Split("*")
+                                                                    Dim polyaProekta() As String
+                                                                    polyaProekta = ITEMS1(1).Split("*")
                                                                     Dim pr4 As Integer = 0
                                                                     ' The ПРОЕКТ fields are read in groups of six: field
                                                                     ' k*6 holds the line number compared with Nameline1,
@@ -455,9 +455,9 @@ Partial Public Class Экспресс_панель
                                                                     ' incomplete trailing group is never read. With 14
                                                                     ' fields the Double limit is 14 / 6 - 1, about 1.33,
                                                                     ' so only i22 = 0 and 1 run.
-                                                                    For i22 As Double = 0 To ggrr.Length / 6 - 1
-                                                                        If ggrr(i22 * 6) = Nameline1 Then
-                                                                            Dim NameClose As String = ggrr(i22 * 6 + 5)
+                                                                    For i22 As Double = 0 To polyaProekta.Length / 6 - 1
+                                                                        If polyaProekta(i22 * 6) = Nameline1 Then
+                                                                            Dim NameClose As String = polyaProekta(i22 * 6 + 5)
                                                                             BLOK(KOLzapicey - 1, 6) = NameClose
                                                                             If NameClose <> "" Then
                                                                                 For f1 As Integer = 0 To Первоначальная_База.DataGridView8.Rows.Count - 1
