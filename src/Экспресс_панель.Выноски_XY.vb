@@ -96,12 +96,12 @@ Partial Public Class Экспресс_панель
                             Dim layerObj As Object = Кабель_основная.Activdoc.Layers.Add("Кабель_Координаты")
                         Catch ex As Exception
                         End Try
-                        For Each inmn As Object In osop ' цикл по выборке элементов c одинаковым именем EName
+                        For Each sosObj As Object In osop ' цикл по выборке элементов c одинаковым именем EName
                             Form4.ProgressBar1.PerformStep()
-                            If inmn.ObjectName = "AcDbBlockReference" Then 'проверка/является ли объект блоком
-                                If inmn.EffectiveName = EName Then 'проверка - имя блока = EName
+                            If sosObj.ObjectName = "AcDbBlockReference" Then 'проверка/является ли объект блоком
+                                If sosObj.EffectiveName = EName Then 'проверка - имя блока = EName
 
-                                    Dim Insertionsos As Object = inmn.Insertionpoint 'вставка блока
+                                    Dim Insertionsos As Object = sosObj.Insertionpoint 'вставка блока
 
                                     ' A label is skipped only when its text equals the label
                                     ' written just before it, so only back-to-back duplicates are
