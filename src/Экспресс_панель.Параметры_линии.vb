@@ -79,7 +79,7 @@ Partial Public Class Экспресс_панель
     Dim sumzaniatieINN As Double = 0
     Dim sumINN As Double = 0
     Dim sumFACT As Double = 0
-    Dim ggg As Double = 0
+    Dim dlinaTrub As Double = 0
     Dim Gnoy As Double = 0
     Dim GnoyLOk As Double = 0
     Dim GnoySumm As Double = 0
@@ -267,10 +267,10 @@ Partial Public Class Экспресс_панель
                   For gf As Integer = 0 To Dru 'Проходим по длинам труб для каждого ПИКЕТа участка
                     Dim zapx As Double = 0
                     If Drlif(gf) <> "" Then 'Проверяем наличик фактической длины в ментах
-                      ggg = ggg + Drlif(gf)
+                      dlinaTrub = dlinaTrub + Drlif(gf)
                       zapx = Drlif(gf)
                     Else
-                      ggg = ggg + Drlinn(gf)
+                      dlinaTrub = dlinaTrub + Drlinn(gf)
                       zapx = Drlinn(gf)
                     End If
                     Try
@@ -444,10 +444,10 @@ Partial Public Class Экспресс_панель
                   For gf As Integer = 0 To Dru 'Проходим по длинам труб для каждого ПИКЕТа участка
                     Dim zapx As Double = 0
                     If Drlif(gf) <> "" Then 'Проверяем наличик фактической длины в ментах
-                      ggg = ggg + Drlif(gf)
+                      dlinaTrub = dlinaTrub + Drlif(gf)
                       zapx = Drlif(gf)
                     Else
-                      ggg = ggg + Drlinn(gf)
+                      dlinaTrub = dlinaTrub + Drlinn(gf)
                       zapx = Drlinn(gf)
                     End If
                     Try
@@ -508,7 +508,7 @@ Partial Public Class Экспресс_панель
             ' Any conversion failure ends the fallback loop. Totals keep whatever was added before
             ' the failure.
             For gf As Integer = 0 To nert
-              ggg = ggg + trDLINA1(gf)
+              dlinaTrub = dlinaTrub + trDLINA1(gf)
               Try
                 GnoyShka = GnoyShka + trDORO(gf) 'Проверяем наличик дорожного покрытия
               Catch ex As Exception
@@ -630,7 +630,7 @@ Partial Public Class Экспресс_панель
 
       Параметры_линии.DataGridView1.Rows.Add()
       Параметры_линии.DataGridView1.Item(0, Параметры_линии.DataGridView1.RowCount - 1).Value = "6. Длина трубных переходов (установленная):"
-      Параметры_линии.DataGridView1.Item(1, Параметры_линии.DataGridView1.RowCount - 1).Value = Format(ggg, Первоначальная.OKRUGLENIE)
+      Параметры_линии.DataGridView1.Item(1, Параметры_линии.DataGridView1.RowCount - 1).Value = Format(dlinaTrub, Первоначальная.OKRUGLENIE)
       Параметры_линии.DataGridView1.Item(2, Параметры_линии.DataGridView1.RowCount - 1).Value = "м"
 
       ' Items 7 and 8, including the road surface total, are shown only when at least one pipe
