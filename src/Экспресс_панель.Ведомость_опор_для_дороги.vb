@@ -98,34 +98,34 @@ Partial Public Class Экспресс_панель
                 ' More than 3001 pieces overflow the array, and the outer handler ends the
                 ' command with a message.
                 Dim massDOR(0 To 3000, 0 To 5) As Object
-                Dim mmm As Integer = 0
+                Dim kolDOR As Integer = 0
                 Dim RES As Object = osDor.Explode
                 For i = 0 To RES.length - 1
                     If RES(i).ObjectName = "AcDbLine" Then
 
 
-                        massDOR(mmm, 0) = 0
-                        massDOR(mmm, 1) = RES(i).Length
-                        massDOR(mmm, 2) = RES(i).StartPoint
-                        massDOR(mmm, 3) = RES(i).EndPoint
-                        mmm = mmm + 1
+                        massDOR(kolDOR, 0) = 0
+                        massDOR(kolDOR, 1) = RES(i).Length
+                        massDOR(kolDOR, 2) = RES(i).StartPoint
+                        massDOR(kolDOR, 3) = RES(i).EndPoint
+                        kolDOR = kolDOR + 1
 
                     End If
 
                     If RES(i).ObjectName = "AcDbArc" Then
 
 
-                        massDOR(mmm, 0) = 1
-                        massDOR(mmm, 1) = RES(i).ArcLength
+                        massDOR(kolDOR, 0) = 1
+                        massDOR(kolDOR, 1) = RES(i).ArcLength
                         ' Arc ends come from polyline vertices i and i+1. This relies on Explode
                         ' returning pieces in vertex order, so piece i is segment i.
-                        massDOR(mmm, 2) = osDor.Coordinate(i)
-                        massDOR(mmm, 3) = osDor.Coordinate((i + 1) Mod ((UBound(osDor.Coordinates) + 1) \ 2))
-                        massDOR(mmm, 4) = RES(i).Center
+                        massDOR(kolDOR, 2) = osDor.Coordinate(i)
+                        massDOR(kolDOR, 3) = osDor.Coordinate((i + 1) Mod ((UBound(osDor.Coordinates) + 1) \ 2))
+                        massDOR(kolDOR, 4) = RES(i).Center
 
-                        massDOR(mmm, 5) = RES(i).Radius
+                        massDOR(kolDOR, 5) = RES(i).Radius
 
-                        mmm = mmm + 1
+                        kolDOR = kolDOR + 1
 
                     End If
 
@@ -135,8 +135,8 @@ Partial Public Class Экспресс_панель
 
                 Next
 
-                ' mmm stays 0 when the polyline has no line or arc pieces.
-                If mmm > 0 Then
+                ' kolDOR stays 0 when the polyline has no line or arc pieces.
+                If kolDOR > 0 Then
 
 
                     Call Кабель_основная.FunActiv()
@@ -231,7 +231,7 @@ Partial Public Class Экспресс_панель
                                             Dim PlastTekKab As Double = Кабель_основная.NACH
                                             Dim PlastNom2 As Double = 0
                                             Dim PlastOst2 As Double = 0
-                                            For j = 0 To mmm - 1
+                                            For j = 0 To kolDOR - 1
 
                                                 If massDOR(j, 0) = 0 Then
 
