@@ -74,18 +74,18 @@ Partial Public Class Экспресс_панель
             If ToolStripComboBox6.SelectedIndex = 1 Then
 
                 NZ1 = 1
-                Dim TTT As String = ""
+                Dim granicaText As String = ""
 
                 If ToolStripTextBox2.Text = "" Then
                     NZer = 0
                 Else
-                    TTT = ToolStripTextBox2.Text
+                    granicaText = ToolStripTextBox2.Text
                     Dim intArrayAsText As String()
                     ' Each run of digits is a separate match. "12-5" gives "12" and "5", which
                     ' encode as 12 * 10000 + 5 = 120005. A single number such as "12" gives
                     ' 120000. Text with no digits, or with more than two digit groups, leaves NZer
                     ' unchanged.
-                    intArrayAsText = (From M As Match In Regex.Matches(TTT, "[0-9]+(\[0-9]+)?") Select M.Groups(0).Value).ToArray
+                    intArrayAsText = (From M As Match In Regex.Matches(granicaText, "[0-9]+(\[0-9]+)?") Select M.Groups(0).Value).ToArray
                     If intArrayAsText.Length = 1 Then NZer = CDbl(intArrayAsText(0)) * 10000
                     If intArrayAsText.Length = 2 Then NZer = (CDbl(intArrayAsText(0)) * 10000) + CDbl(intArrayAsText(1))
                 End If
@@ -95,9 +95,9 @@ Partial Public Class Экспресс_панель
                     ' 9999 * 10000 + 9999 = 99999999, which is below 100000000.
                     MassDI = 100000000
                 Else
-                    TTT = ToolStripTextBox3.Text
+                    granicaText = ToolStripTextBox3.Text
                     Dim intArrayAsText As String()
-                    intArrayAsText = (From M As Match In Regex.Matches(TTT, "[0-9]+(\[0-9]+)?") Select M.Groups(0).Value).ToArray
+                    intArrayAsText = (From M As Match In Regex.Matches(granicaText, "[0-9]+(\[0-9]+)?") Select M.Groups(0).Value).ToArray
                     If intArrayAsText.Length = 1 Then MassDI = CDbl(intArrayAsText(0)) * 10000
                     If intArrayAsText.Length = 2 Then MassDI = (CDbl(intArrayAsText(0)) * 10000) + CDbl(intArrayAsText(1))
                 End If
@@ -234,20 +234,20 @@ Partial Public Class Экспресс_панель
 
                             For N1 = 0 To DataGridView2.RowCount - 1
                                 If DataGridView2.Item(6, N1).Value = "Муфта" Then
-                                    Dim TTT As String = ""
+                                    Dim nomerMufty As String = ""
                                     Dim MTek As String() = (From M As Match In Regex.Matches(CStr(DataGridView2.Item(14, N1).Value), "[0-9]+(\[0-9]+)?") Select M.Groups(0).Value).ToArray()
-                                    ' TTT is the label in column 14 from its first digit onward,
+                                    ' nomerMufty is the label in column 14 from its first digit onward,
                                     ' so a letter prefix is dropped: "М12" becomes "12". A label
-                                    ' with no digits leaves TTT empty, and that matches an empty
+                                    ' with no digits leaves nomerMufty empty, and that matches an empty
                                     ' text box.
-                                    If MTek.Length <> 0 Then TTT = DataGridView2.Item(14, N1).Value.ToString.Remove(0, DataGridView2.Item(14, N1).Value.ToString.IndexOf(MTek(0)))
-                                    If TTT = ToolStripTextBox2.Text Then
+                                    If MTek.Length <> 0 Then nomerMufty = DataGridView2.Item(14, N1).Value.ToString.Remove(0, DataGridView2.Item(14, N1).Value.ToString.IndexOf(MTek(0)))
+                                    If nomerMufty = ToolStripTextBox2.Text Then
                                         ' The joint's own column 3 value becomes the bound, in the
                                         ' same numbering that is compared at 244.
                                         NZer = DataGridView2.Item(3, N1).Value
                                         LN1 = 1
                                     End If
-                                    If TTT = ToolStripTextBox3.Text Then
+                                    If nomerMufty = ToolStripTextBox3.Text Then
                                         MassDI = DataGridView2.Item(3, N1).Value
                                         LN2 = 1
                                     End If
