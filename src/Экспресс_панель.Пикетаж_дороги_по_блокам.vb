@@ -102,29 +102,29 @@ Partial Public Class Экспресс_панель
             ' One row per line or arc segment. Column 0 is the type (0 line, 1 arc), 1 is
             ' length, 2 and 3 are start and end, and 4 and 5 are centre and radius for arcs.
             ' Rows run 0..3000, and a longer polyline throws, which ends the command.
-            Dim baz(3000, 5)
+            Dim roadSegments(3000, 5)
             Dim ln As Integer = 0
             Dim expl As Object = ss.Explode
             Dim i As Object
             For i = 0 To expl.length - 1
                 If expl(i).ObjectName = "AcDbLine" Then
-                    baz(ln, 0) = 0
-                    baz(ln, 1) = expl(i).Length
-                    baz(ln, 2) = expl(i).StartPoint
-                    baz(ln, 3) = expl(i).EndPoint
+                    roadSegments(ln, 0) = 0
+                    roadSegments(ln, 1) = expl(i).Length
+                    roadSegments(ln, 2) = expl(i).StartPoint
+                    roadSegments(ln, 3) = expl(i).EndPoint
                     ln = ln + 1
                 End If
                 If expl(i).ObjectName = "AcDbArc" Then
-                    baz(ln, 0) = 1
-                    baz(ln, 1) = expl(i).ArcLength
+                    roadSegments(ln, 0) = 1
+                    roadSegments(ln, 1) = expl(i).ArcLength
                     ' Arc ends come from the polyline's own vertices. This assumes the
                     ' exploded pieces come back in vertex order, so piece i runs from vertex i
                     ' to vertex i+1. An arc entity's start and end always run
                     ' counterclockwise, which can be opposite to the polyline's direction.
-                    baz(ln, 2) = ss.Coordinate(i)
-                    baz(ln, 3) = ss.Coordinate((i + 1) Mod ((UBound(ss.Coordinates) + 1) \ 2))
-                    baz(ln, 4) = expl(i).Center
-                    baz(ln, 5) = expl(i).Radius
+                    roadSegments(ln, 2) = ss.Coordinate(i)
+                    roadSegments(ln, 3) = ss.Coordinate((i + 1) Mod ((UBound(ss.Coordinates) + 1) \ 2))
+                    roadSegments(ln, 4) = expl(i).Center
+                    roadSegments(ln, 5) = expl(i).Radius
                     ln = ln + 1
                 End If
                 ' Explode leaves the original polyline and adds separate pieces. They are
@@ -141,14 +141,14 @@ Partial Public Class Экспресс_панель
                 Catch ex As Exception
 
                 End Try
-                Dim aaa
+                Dim pickSet
                 Try
                     Dim adks As Object = Кабель_основная.Activdoc.SelectionSets
-                    For Each aaa In adks
+                    For Each pickSet In adks
                         ' A named selection set must be removed first, because adding one
                         ' under an existing name fails.
-                        If aaa.Name = "Brirolio72" Then
-                            aaa.Delete()
+                        If pickSet.Name = "Brirolio72" Then
+                            pickSet.Delete()
                             Exit For
                         End If
                     Next
@@ -158,12 +158,12 @@ Partial Public Class Экспресс_панель
                     aFilterType3(0) = 0
                     aFilterData3(0) = "insert"
 
-                    aaa = Кабель_основная.Activdoc.SelectionSets.Add("Brirolio72")
+                    pickSet = Кабель_основная.Activdoc.SelectionSets.Add("Brirolio72")
 
-                    aaa.SelectOnScreen(aFilterType3, aFilterData3)
+                    pickSet.SelectOnScreen(aFilterType3, aFilterData3)
 
                     ' An empty pick ends the command.
-                    If aaa.Count = 0 Then
+                    If pickSet.Count = 0 Then
                         MsgBox("Ничего не выбрано!!!", vbInformation + vbSystemModal, "Сообщение")
 
                         GoTo Выход
@@ -182,49 +182,49 @@ Partial Public Class Экспресс_панель
 
                 Catch ex As Exception
                 End Try
-                Dim dsd
-                For Each dsd In aaa
-                    If dsd.ObjectName = "AcDbBlockReference" Then
+                Dim pickObj
+                For Each pickObj In pickSet
+                    If pickObj.ObjectName = "AcDbBlockReference" Then
                         ' q becomes 1 after the first block is handled, so further blocks in
                         ' the user's pick are not processed again.
                         If q = 0 Then
                             ' The first block in the pick defines which blocks are labelled.
                             ' EffectiveName lets dynamic blocks with anonymous names still
                             ' match their definition.
-                            Dim ps As String = dsd.EffectiveName
+                            Dim ps As String = pickObj.EffectiveName
 
                             Dim aFilterType2(0) As Int16
                             Dim aFilterData2(0) As Object
                             aFilterType2(0) = 0
                             aFilterData2(0) = "insert"
 
-                            Dim sss = Кабель_основная.Activdoc.SelectionSets
-                            For Each aaaa In sss
-                                If aaaa.Name = "Brirolio7" Then
-                                    aaaa.Delete()
+                            Dim selSets = Кабель_основная.Activdoc.SelectionSets
+                            For Each oldSet In selSets
+                                If oldSet.Name = "Brirolio7" Then
+                                    oldSet.Delete()
                                     Exit For
                                 End If
                             Next
-                            Dim aaaa2 = Кабель_основная.Activdoc.SelectionSets.Add("Brirolio7")
+                            Dim allInserts = Кабель_основная.Activdoc.SelectionSets.Add("Brirolio7")
                             ' Mode 5 selects every insert in the drawing, not only those on
                             ' screen.
-                            aaaa2.Select(5,,, aFilterType2, aFilterData2)
+                            allInserts.Select(5,,, aFilterType2, aFilterData2)
                             Form4.Show()
                             Form4.ProgressBar1.Minimum = 0
                             Form4.ProgressBar1.Value = 0
                             Form4.ProgressBar1.Step = 1
-                            Form4.ProgressBar1.Maximum = aaaa2.Count
+                            Form4.ProgressBar1.Maximum = allInserts.Count
                             Dim dd1 As Double = Кабель_основная.NACH
                             Dim dd2 As Integer = Int(dd1 / Кабель_основная.PICKETL)
                             Dim dd3 As Double = Кабель_основная.PICKETL + (dd2 * Кабель_основная.PICKETL)
 
-                            Dim dsd4
-                            For Each dsd4 In aaaa2
+                            Dim insertObj
+                            For Each insertObj In allInserts
                                 Form4.ProgressBar1.PerformStep()
-                                If dsd4.ObjectName = "AcDbBlockReference" Then
+                                If insertObj.ObjectName = "AcDbBlockReference" Then
 
-                                    If dsd4.EffectiveName = ps Then
-                                        Dim config As Object = dsd4.Insertionpoint
+                                    If insertObj.EffectiveName = ps Then
+                                        Dim config As Object = insertObj.Insertionpoint
 
                                         Try
                                             ' For this block the measured point is the midpoint
@@ -235,7 +235,7 @@ Partial Public Class Экспресс_панель
                                             ' be read, the insertion point is used.
                                             If ps = "Труба для 007" Then
 
-                                                Dim d19 As Object = dsd4.GetDynamicBlockProperties
+                                                Dim d19 As Object = insertObj.GetDynamicBlockProperties
 
                                                 Dim PointTrans2 As Double() = New Double(2) {}
 
@@ -255,7 +255,7 @@ Partial Public Class Экспресс_панель
                                             ' point (5,0).
                                             If ps = "Труба" Then
 
-                                                Dim d19 As Object = dsd4.GetDynamicBlockProperties
+                                                Dim d19 As Object = insertObj.GetDynamicBlockProperties
 
                                                 Dim PointTrans2 As Double() = New Double(2) {}
 
@@ -284,9 +284,9 @@ Partial Public Class Экспресс_панель
                                         ' two segments near a bend is therefore measured on
                                         ' the earlier one.
                                         For i7 = 0 To ln - 1
-                                            If baz(i7, 0) = 0 Then
-                                                p1 = baz(i7, 2)
-                                                p2 = baz(i7, 3)
+                                            If roadSegments(i7, 0) = 0 Then
+                                                p1 = roadSegments(i7, 2)
+                                                p2 = roadSegments(i7, 3)
                                                 ' Positive when the block's projection falls outside
                                                 ' the segment, and zero at either end point. A
                                                 ' negative product of the two dot products means the
@@ -319,9 +319,9 @@ Partial Public Class Экспресс_панель
                                                             Dim p01(2) As Double
                                                             Dim p02(2) As Double
                                                             Dim sss5 = Кабель_основная.Activdoc.SelectionSets
-                                                            For Each aaaaq In sss5
-                                                                If aaaaq.Name = "Brirolio74" Then
-                                                                    aaaaq.Delete()
+                                                            For Each oldSet In sss5
+                                                                If oldSet.Name = "Brirolio74" Then
+                                                                    oldSet.Delete()
                                                                     Exit For
                                                                 End If
                                                             Next
@@ -333,8 +333,8 @@ Partial Public Class Экспресс_панель
                                                             aFilterType21(1) = 2
                                                             aFilterData21(1) = "Пикетаж_дорога,`*U*"
 
-                                                            Dim aaaaq12 As Object
-                                                            aaaaq12 = Кабель_основная.Activdoc.SelectionSets.Add("Brirolio74")
+                                                            Dim labelSet As Object
+                                                            labelSet = Кабель_основная.Activdoc.SelectionSets.Add("Brirolio74")
                                                             ' The search window is a 3 by 3 box centred on the
                                                             ' block's point. It is wide enough to contain any
                                                             ' label that passes the 0.5 match below.
@@ -361,13 +361,13 @@ Partial Public Class Экспресс_панель
                                                             ' Crossing selection keeps only inserts. Labels are
                                                             ' then told apart from other blocks by
                                                             ' EffectiveName.
-                                                            aaaaq12.Select(1, p10, p122, aFilterType2, aFilterData2)
+                                                            labelSet.Select(1, p10, p122, aFilterType2, aFilterData2)
 
-                                                            Dim ddq
-                                                            For Each ddq In aaaaq12
-                                                                If ddq.ObjectName = "AcDbBlockReference" Then
-                                                                    If ddq.EffectiveName = "Пикетаж_дорога" Then
-                                                                        Dim config2 As Object = ddq.Insertionpoint
+                                                            Dim labelObj
+                                                            For Each labelObj In labelSet
+                                                                If labelObj.ObjectName = "AcDbBlockReference" Then
+                                                                    If labelObj.EffectiveName = "Пикетаж_дорога" Then
+                                                                        Dim config2 As Object = labelObj.Insertionpoint
 
                                                                         ' A label counts as already present when its
                                                                         ' insertion point is within 0.5 of the block in both
@@ -375,7 +375,7 @@ Partial Public Class Экспресс_панель
                                                                         ' config, so a repeat run updates text instead of
                                                                         ' stacking duplicates.
                                                                         If Math.Abs(config(0) - config2(0)) < 0.5 And Math.Abs(config(1) - config2(1)) < 0.5 Then
-                                                                            ds1 = ddq
+                                                                            ds1 = labelObj
                                                                             rd7 = 1
                                                                             Exit For
 
@@ -466,10 +466,10 @@ Partial Public Class Экспресс_панель
                                                 ' length, including one whose projection fit but
                                                 ' whose offset was too large. This keeps pp1 equal
                                                 ' to the chainage at the next segment's start.
-                                                pp1 = pp1 + baz(i7, 1)
+                                                pp1 = pp1 + roadSegments(i7, 1)
                                             Else
-                                                p1 = baz(i7, 2)
-                                                p2 = baz(i7, 3)
+                                                p1 = roadSegments(i7, 2)
+                                                p2 = roadSegments(i7, 3)
                                                 ' For an arc the same test runs against the chord
                                                 ' between the polyline vertices, not the curve. A
                                                 ' block is considered only if its projection falls
@@ -477,8 +477,8 @@ Partial Public Class Экспресс_панель
                                                 If ((config(0) - p1(0)) * (p2(0) - p1(0)) + (config(1) - p1(1)) * (p2(1) - p1(1))) * ((config(0) - p2(0)) * (p2(0) - p1(0)) + (config(1) - p2(1)) * (p2(1) - p1(1))) < 0 Then
                                                     Dim ds2 = Nothing
                                                     Dim p5(2) As Double
-                                                    p5 = baz(i7, 4)
-                                                    Dim r1 As Double = baz(i7, 5)
+                                                    p5 = roadSegments(i7, 4)
+                                                    Dim r1 As Double = roadSegments(i7, 5)
                                                     Dim r2 As Double
                                                     ' p0 is where the ray from the centre through the
                                                     ' block meets the arc's circle, found by scaling
@@ -498,9 +498,9 @@ Partial Public Class Экспресс_панель
                                                             Dim p01(2) As Double
                                                             Dim p02(2) As Double
                                                             Dim sss5 = Кабель_основная.Activdoc.SelectionSets
-                                                            For Each aaaaq In sss5
-                                                                If aaaaq.Name = "Brirolio74" Then
-                                                                    aaaaq.Delete()
+                                                            For Each oldSet In sss5
+                                                                If oldSet.Name = "Brirolio74" Then
+                                                                    oldSet.Delete()
                                                                     Exit For
                                                                 End If
                                                             Next
@@ -512,8 +512,8 @@ Partial Public Class Экспресс_панель
                                                             aFilterType21(1) = 2
                                                             aFilterData21(1) = "Пикетаж_дорога,`*U*"
 
-                                                            Dim aaaaq12 As Object
-                                                            aaaaq12 = Кабель_основная.Activdoc.SelectionSets.Add("Brirolio74")
+                                                            Dim labelSet As Object
+                                                            labelSet = Кабель_основная.Activdoc.SelectionSets.Add("Brirolio74")
                                                             p10(0) = config(0) - 1.5
                                                             p10(1) = config(1) - 1.5
                                                             p10(2) = 0
@@ -530,16 +530,16 @@ Partial Public Class Экспресс_панель
                                                                 Кабель_основная.Activdoc.Application.ZoomWindow(p01, p02)
                                                             Catch ex As Exception
                                                             End Try
-                                                            aaaaq12.Select(1, p10, p122, aFilterType2, aFilterData2)
+                                                            labelSet.Select(1, p10, p122, aFilterType2, aFilterData2)
 
-                                                            Dim ddq
-                                                            For Each ddq In aaaaq12
-                                                                If ddq.ObjectName = "AcDbBlockReference" Then
-                                                                    If ddq.EffectiveName = "Пикетаж_дорога" Then
-                                                                        Dim config2 As Object = ddq.Insertionpoint
+                                                            Dim labelObj
+                                                            For Each labelObj In labelSet
+                                                                If labelObj.ObjectName = "AcDbBlockReference" Then
+                                                                    If labelObj.EffectiveName = "Пикетаж_дорога" Then
+                                                                        Dim config2 As Object = labelObj.Insertionpoint
 
                                                                         If Math.Abs(config(0) - config2(0)) < 0.5 And Math.Abs(config(1) - config2(1)) < 0.5 Then
-                                                                            ds2 = ddq
+                                                                            ds2 = labelObj
                                                                             rd7 = 1
                                                                             Exit For
 
@@ -620,7 +620,7 @@ Partial Public Class Экспресс_панель
                                                     End If
 
                                                 End If
-                                                pp1 = pp1 + baz(i7, 1)
+                                                pp1 = pp1 + roadSegments(i7, 1)
                                             End If
                                         Next
 
