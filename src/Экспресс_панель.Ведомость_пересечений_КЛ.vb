@@ -46,7 +46,7 @@ Partial Public Class Экспресс_панель
             Dim array3(,) As Object
             Dim ii As Integer
             Dim iii As Integer
-            Dim nnn As Integer
+            Dim kolArray1 As Integer
             Dim desagon22 As Object
             Dim выбПФP As Integer
             Dim attributesDC11, attributesDC111 As Object
@@ -142,10 +142,10 @@ Partial Public Class Экспресс_панель
                             ' array1 holds one cable per row. Column 0 is the insertion point and
                             ' columns 1 and 2 are the next two points. Columns 3 and 4 hold the
                             ' values subtracted from gaps on the first and second segment, and
-                            ' column 5 holds the '5). С трубой' flag. nnn, ii and iii count the
+                            ' column 5 holds the '5). С трубой' flag. kolArray1, ii and iii count the
                             ' filled rows of array1, array2 and array3.
                             ReDim array1(1000, 5)
-                            nnn = 0
+                            kolArray1 = 0
                             ReDim array2(1000, 2)
                             ii = 0
                             ReDim array3(1000, 2)
@@ -189,26 +189,26 @@ Partial Public Class Экспресс_панель
                                                     ptelip13(0) = ptelip11(0) + CDbl(attributesDC11(2).value)
                                                     ptelip13(1) = ptelip11(1) + CDbl(attributesDC11(3).value)
 
-                                                    array1(nnn, 5) = 1
-                                                    array1(nnn, 0) = ptelip11
-                                                    array1(nnn, 1) = ptelip12
-                                                    array1(nnn, 2) = ptelip13
-                                                    array1(nnn, 3) = CDbl(attributesDC11(16).value)
-                                                    array1(nnn, 4) = CDbl(attributesDC11(20).value)
+                                                    array1(kolArray1, 5) = 1
+                                                    array1(kolArray1, 0) = ptelip11
+                                                    array1(kolArray1, 1) = ptelip12
+                                                    array1(kolArray1, 2) = ptelip13
+                                                    array1(kolArray1, 3) = CDbl(attributesDC11(16).value)
+                                                    array1(kolArray1, 4) = CDbl(attributesDC11(20).value)
                                                 Else
-                                                    array1(nnn, 5) = 0
+                                                    array1(kolArray1, 5) = 0
                                                     ptelip12(0) = ptelip11(0) + CDbl(attributesDC11(0).value)
                                                     ptelip12(1) = ptelip11(1) + CDbl(attributesDC11(1).value)
                                                     ptelip13(0) = ptelip11(0) + CDbl(attributesDC11(2).value)
                                                     ptelip13(1) = ptelip11(1) + CDbl(attributesDC11(3).value)
 
-                                                    array1(nnn, 0) = ptelip11
-                                                    array1(nnn, 1) = ptelip12
-                                                    array1(nnn, 2) = ptelip13
-                                                    array1(nnn, 3) = CDbl(attributesDC11(16).value)
-                                                    array1(nnn, 4) = CDbl(attributesDC11(20).value)
+                                                    array1(kolArray1, 0) = ptelip11
+                                                    array1(kolArray1, 1) = ptelip12
+                                                    array1(kolArray1, 2) = ptelip13
+                                                    array1(kolArray1, 3) = CDbl(attributesDC11(16).value)
+                                                    array1(kolArray1, 4) = CDbl(attributesDC11(20).value)
                                                 End If
-                                                nnn = nnn + 1
+                                                kolArray1 = kolArray1 + 1
                                             End If
                                         End If
                                     End If
@@ -347,7 +347,7 @@ Partial Public Class Экспресс_панель
                                                     ' more are never shown and the clearance cell stays
                                                     ' empty.
                                                     diff1 = 1000
-                                                    For j222 = 0 To nnn - 1
+                                                    For j222 = 0 To kolArray1 - 1
                                                         ReDim pointptas1(2)
                                                         ReDim pointptas2(2)
                                                         ReDim pointptas3(2)
@@ -669,7 +669,7 @@ Partial Public Class Экспресс_панель
                             '----------------------------------------------считываем габариты
                             desagon22 = Activdoc.ModelSpace
                             ReDim array1(1000, 5)
-                            nnn = 0
+                            kolArray1 = 0
                             ReDim array2(1000, 2)
                             ii = 0
                             ReDim array3(1000, 2)
@@ -704,12 +704,12 @@ Partial Public Class Экспресс_панель
                                                 ' Columns: 0 and 1 are the hole ends, 2 is the
                                                 ' angle, and 3 is the hole diameter from property
                                                 ' 15, used as dkab.
-                                                array1(nnn, 0) = ptelip11
-                                                array1(nnn, 1) = ptelip12
-                                                array1(nnn, 2) = attributesDC11(3).value
-                                                array1(nnn, 3) = CDbl(attributesDC11(15).value)
+                                                array1(kolArray1, 0) = ptelip11
+                                                array1(kolArray1, 1) = ptelip12
+                                                array1(kolArray1, 2) = attributesDC11(3).value
+                                                array1(kolArray1, 3) = CDbl(attributesDC11(15).value)
 
-                                                nnn = nnn + 1
+                                                kolArray1 = kolArray1 + 1
                                             End If
                                         End If
                                     End If
@@ -850,7 +850,7 @@ Partial Public Class Экспресс_панель
                                                     ' holes.
                                                     tipkom = attributesDC11(8).value
                                                     baba1 = attributesDC11(0).value
-                                                    For j222 = 0 To nnn - 1
+                                                    For j222 = 0 To kolArray1 - 1
                                                         ReDim pointptas1(2)
                                                         ReDim pointptas2(2)
 
