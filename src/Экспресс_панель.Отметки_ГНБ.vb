@@ -43,9 +43,9 @@ Partial Public Class Экспресс_панель
                     ' station 0, and is then reused for profile block positions.
                     If Кабель_основная.progIDstr = "AutoCAD.Application" Then
 
-                        Dim nnn = Nothing
-                        Кабель_основная.Activdoc.Utility.GetEntity(EntityEx, nnn, "Выберите закрытый переход или полилинию!")
-                        p1 = nnn
+                        Dim tochkaVybora = Nothing
+                        Кабель_основная.Activdoc.Utility.GetEntity(EntityEx, tochkaVybora, "Выберите закрытый переход или полилинию!")
+                        p1 = tochkaVybora
 
                     End If
 
@@ -69,9 +69,9 @@ Partial Public Class Экспресс_панель
 
                     If Кабель_основная.progIDstr = "BricscadApp.AcadApplication" Then
 
-                        Dim aaa = Nothing
-                        Кабель_основная.Activdoc.Utility.GetEntity(EntityEx, aaa, "Выберите закрытый переход или полилинию!")
-                        p1 = aaa
+                        Dim tochkaVybora = Nothing
+                        Кабель_основная.Activdoc.Utility.GetEntity(EntityEx, tochkaVybora, "Выберите закрытый переход или полилинию!")
+                        p1 = tochkaVybora
                     End If
 
                 Catch ex As Exception
@@ -746,7 +746,7 @@ Partial Public Class Экспресс_панель
                         Dim object1 As Object = Nothing
 
                         Dim shu(2), E4(2), tmpT(2) As Double
-                        Dim kkk As Integer = 0
+                        Dim pervyUdalen As Integer = 0
 
                         Try
                             ' With c13 = 0, stepping starts at yMIN, so plan station k sits at
@@ -795,7 +795,7 @@ Partial Public Class Экспресс_панель
                                     BX(2) = 0
 
                                     ' A "точка ГНБ" block is inserted at each station to carry
-                                    ' the computed values. Only the first one (kkk guard) and
+                                    ' the computed values. Only the first one (pervyUdalen guard) and
                                     ' the last one (after the loop) are deleted; the ones
                                     ' between stay in the profile drawing.
                                     object1 = Hobj.ModelSpace.InsertBlock(BX, "точка ГНБ", 1, 1, 1, 0)
@@ -979,9 +979,9 @@ Partial Public Class Экспресс_панель
 
                                     Try
 
-                                        If kkk = 0 Then
+                                        If pervyUdalen = 0 Then
                                             object1.Delete()
-                                            kkk = 1
+                                            pervyUdalen = 1
                                         End If
                                     Catch ex As Exception
 
@@ -1200,9 +1200,9 @@ Partial Public Class Экспресс_панель
                                     shetosh = shetosh + 1
 
                                     Try
-                                        If kkk = 0 Then
+                                        If pervyUdalen = 0 Then
                                             object1.Delete()
-                                            kkk = 1
+                                            pervyUdalen = 1
                                         End If
                                     Catch ex As Exception
 
