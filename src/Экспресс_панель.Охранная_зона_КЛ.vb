@@ -346,13 +346,13 @@ Partial Public Class Экспресс_панель
                     ' in column 12, which widens the zoom box.
                     If oldKL = 1 Then
                         If (DataGridView2.Item(6, j).Value <> "Кабельная полилиния" And DataGridView2.Item(6, j).Value <> "Кабельная мультилиния") Then
-                            Dim kjjj As Object = Nothing
-                            kjjj = DataGridView2.Item(12, j).Value
-                            If kjjj(0) > outPointmax Then outPointmax = kjjj(0)
-                            If kjjj(0) < outPoint Then outPoint = kjjj(0)
+                            Dim tochkaPrivyazki As Object = Nothing
+                            tochkaPrivyazki = DataGridView2.Item(12, j).Value
+                            If tochkaPrivyazki(0) > outPointmax Then outPointmax = tochkaPrivyazki(0)
+                            If tochkaPrivyazki(0) < outPoint Then outPoint = tochkaPrivyazki(0)
 
-                            If kjjj(1) > outPointymax Then outPointymax = kjjj(1)
-                            If kjjj(1) < outPointy Then outPointy = kjjj(1)
+                            If tochkaPrivyazki(1) > outPointymax Then outPointymax = tochkaPrivyazki(1)
+                            If tochkaPrivyazki(1) < outPointy Then outPointy = tochkaPrivyazki(1)
 
                             ' If the first row is a cable line whose layout (column 29 item 8) is
                             ' "1) 1 Линия", the path is treated as open. The outline is then built
@@ -426,9 +426,9 @@ Partial Public Class Экспресс_панель
 
                                         ' The search square has side 2 × DISTANCE and is centred
                                         ' on the element's anchor point from column 12.
-                                        BotLeft(0) = kjjj(0) - DISTANCE : BotLeft(1) = kjjj(1) - DISTANCE
-                                        BotLeft(2) = 0 : TopRight(0) = kjjj(0) + DISTANCE
-                                        TopRight(1) = kjjj(1) + DISTANCE : TopRight(2) = 0
+                                        BotLeft(0) = tochkaPrivyazki(0) - DISTANCE : BotLeft(1) = tochkaPrivyazki(1) - DISTANCE
+                                        BotLeft(2) = 0 : TopRight(0) = tochkaPrivyazki(0) + DISTANCE
+                                        TopRight(1) = tochkaPrivyazki(1) + DISTANCE : TopRight(2) = 0
 
                                         ' Window and crossing selections only see what is on
                                         ' screen, hence the zoom to the search square first. Mode
@@ -677,9 +677,9 @@ Partial Public Class Экспресс_панель
 
                                         Dim BotLeft(2) As Double, TopRight(2) As Double
 
-                                        BotLeft(0) = kjjj(0) - DISTANCE : BotLeft(1) = kjjj(1) - DISTANCE
-                                        BotLeft(2) = 0 : TopRight(0) = kjjj(0) + DISTANCE
-                                        TopRight(1) = kjjj(1) + DISTANCE : TopRight(2) = 0
+                                        BotLeft(0) = tochkaPrivyazki(0) - DISTANCE : BotLeft(1) = tochkaPrivyazki(1) - DISTANCE
+                                        BotLeft(2) = 0 : TopRight(0) = tochkaPrivyazki(0) + DISTANCE
+                                        TopRight(1) = tochkaPrivyazki(1) + DISTANCE : TopRight(2) = 0
 
                                         Call Кабель_основная.Activdoc.Application.ZoomWindow(BotLeft, TopRight)
                                         ActiveSelection.Select(1, BotLeft, TopRight, sCoor1, vData1)
