@@ -117,8 +117,8 @@ Partial Public Class Экспресс_панель
             'проверка меток
             Try
                 ' The dialog result is ignored. Only MOZHNO = "0" cancels the command.
-                Dim tttyy As New Маркеры_автоматически
-                If tttyy.ShowDialog = Windows.Forms.DialogResult.OK Then
+                Dim formaMarkerov As New Маркеры_автоматически
+                If formaMarkerov.ShowDialog = Windows.Forms.DialogResult.OK Then
                 End If
                 If Кабель_основная.MOZHNO = "0" Then
                     GoTo 101
@@ -135,10 +135,10 @@ Partial Public Class Экспресс_панель
             ' Columns: 0 x, 1 y, 2 keep flag (1 = place a block), 3 element type, 4 segment data.
             ' There are 5001 rows. An index past that throws into the handler before label 100,
             ' and later stages use what was collected so far.
-            Dim MAS1(5000, 4) As Object, MMM As Integer
+            Dim MAS1(5000, 4) As Object, kolMAS1 As Integer
             Dim INFO$
             ps = 0
-            MMM = 0
+            kolMAS1 = 0
             INFO = ""
 
             Try
@@ -276,7 +276,7 @@ Partial Public Class Экспресс_панель
                     For jj As Integer = 0 To DataGridView2.RowCount - 1
 
                         Form4.ProgressBar1.PerformStep()
-                        Dim rty1 As Integer = 0
+                        Dim strokaVybrana As Integer = 0
                         If kol = 1 Then
                             ' In range mode, rows whose section reads "-//-" are skipped.
                             If DataGridView2.Item(2, jj).Value <> "-//-" Then
@@ -287,16 +287,16 @@ Partial Public Class Экспресс_панель
                                     ' every row is taken.
                                     If ToolStripComboBox4.Items.Count = 0 Then 'для несуществующей линии !!!
 
-                                        rty1 = 1
+                                        strokaVybrana = 1
                                     Else
                                         If Not ToolStripComboBox4.SelectedIndex > 0 Then
-                                            rty1 = 1
+                                            strokaVybrana = 1
                                         Else
                                             Dim stt() As String = DataGridView2.Item(18, jj).Value.ToString.Split("^")
                                             For ww As Integer = 0 To stt.Length - 1
                                                 Dim zz() As String = stt(ww).Split("*")
                                                 If zz(0) = ToolStripComboBox4.Text Then
-                                                    rty1 = 1
+                                                    strokaVybrana = 1
                                                     Exit For
                                                 End If
                                             Next
@@ -307,16 +307,16 @@ Partial Public Class Экспресс_панель
                             End If
                         Else
                             If ToolStripComboBox4.Items.Count = 0 Then 'для несуществующей линии !!!
-                                rty1 = 1
+                                strokaVybrana = 1
                             Else
                                 If Not ToolStripComboBox4.SelectedIndex > 0 Then
-                                    rty1 = 1
+                                    strokaVybrana = 1
                                 Else
                                     Dim stt() As String = DataGridView2.Item(18, jj).Value.ToString.Split("^")
                                     For ww As Integer = 0 To stt.Length - 1
                                         Dim zz() As String = stt(ww).Split("*")
                                         If zz(0) = ToolStripComboBox4.Text Then
-                                            rty1 = 1
+                                            strokaVybrana = 1
                                             Exit For
                                         End If
                                     Next
@@ -325,7 +325,7 @@ Partial Public Class Экспресс_панель
                         End If
 
 
-                        If rty1 = 1 Then
+                        If strokaVybrana = 1 Then
                             ' Point rows add one position from column 12. Polyline and multiline
                             ' rows contribute their end points to the box and their vertices
                             ' below.
@@ -339,25 +339,25 @@ Partial Public Class Экспресс_панель
 
                                 ln(0) = MM(0)
                                 ln(1) = MM(1)
-                                If MMM = 0 Then
-                                    MAS1(MMM, 0) = MM(0)
-                                    MAS1(MMM, 1) = MM(1)
-                                    MAS1(MMM, 2) = 1
+                                If kolMAS1 = 0 Then
+                                    MAS1(kolMAS1, 0) = MM(0)
+                                    MAS1(kolMAS1, 1) = MM(1)
+                                    MAS1(kolMAS1, 2) = 1
 
-                                    MMM = MMM + 1
+                                    kolMAS1 = kolMAS1 + 1
                                 Else
-                                    Dim rty As Integer = 0
+                                    Dim sovpadaet As Integer = 0
                                     Try
                                         ' Points closer than 0.1 drawing units to the previous
                                         ' stored point are merged into it rather than stored
                                         ' again.
-                                        If Abs(MAS1(MMM - 1, 0) - MM(0)) < 0.1 And Abs(MAS1(MMM - 1, 1) - MM(1)) < 0.1 Then
-                                            rty = 1
+                                        If Abs(MAS1(kolMAS1 - 1, 0) - MM(0)) < 0.1 And Abs(MAS1(kolMAS1 - 1, 1) - MM(1)) < 0.1 Then
+                                            sovpadaet = 1
                                         End If
 
                                     Catch ex As Exception
                                     End Try
-                                    If rty = 0 Then
+                                    If sovpadaet = 0 Then
                                         ' Wpt holds the previous point-row position, so CableAng2
                                         ' is the heading of the leg arriving at this point.
                                         CableAng2 = Кабель_основная.Activdoc.Utility.AngleFromXAxis(Wpt, ln)
@@ -380,9 +380,9 @@ Partial Public Class Экспресс_панель
                                                     Or (CableAng3 / PI * 180 > 180 And CableAng2 / PI * 180 < 90) And Abs(CableAng3 / PI * 180 - CableAng2 / PI * 180) < 180 Or (CableAng3 / PI * 180 < 180 And CableAng2 / PI * 180 > 270) And Abs(CableAng3 / PI * 180 - CableAng2 / PI * 180) < 180 _
                                                     Then
                                                     If Abs(CableAng2 - CableAng3) / PI * 180 >= marcerU Then
-                                                        MAS1(MMM - 1, 2) = 1
+                                                        MAS1(kolMAS1 - 1, 2) = 1
                                                     Else
-                                                        MAS1(MMM - 1, 2) = 0
+                                                        MAS1(kolMAS1 - 1, 2) = 0
                                                     End If
                                                 End If
                                                 'ПЕРЕХОД С 360 А РАНЬШЕ ЧЕРЕЗ 0
@@ -390,9 +390,9 @@ Partial Public Class Экспресс_панель
                                                 Or (CableAng3 / PI * 180 > 270 And CableAng2 / PI * 180 >= 90 And CableAng2 / PI * 180 < 180 And Abs(CableAng3 / PI * 180 - CableAng2 / PI * 180) > 180) _
                                                     Then
                                                     If Abs(2 * PI + CableAng2 - CableAng3) / PI * 180 >= marcerU Then
-                                                        MAS1(MMM - 1, 2) = 1
+                                                        MAS1(kolMAS1 - 1, 2) = 1
                                                     Else
-                                                        MAS1(MMM - 1, 2) = 0
+                                                        MAS1(kolMAS1 - 1, 2) = 0
                                                     End If
                                                 End If
                                                 'ПЕРЕХОД С 2я ПРЕ ЧЕРЕЗ 0
@@ -400,9 +400,9 @@ Partial Public Class Экспресс_панель
                                                 Or (CableAng3 / PI * 180 <= 90 And CableAng2 / PI * 180 <= 270 And CableAng2 / PI * 180 > 180 And Abs(CableAng3 / PI * 180 - CableAng2 / PI * 180) > 180) _
                                                     Then
                                                     If Abs(2 * PI - CableAng2 + CableAng3) / PI * 180 >= marcerU Then
-                                                        MAS1(MMM - 1, 2) = 1
+                                                        MAS1(kolMAS1 - 1, 2) = 1
                                                     Else
-                                                        MAS1(MMM - 1, 2) = 0
+                                                        MAS1(kolMAS1 - 1, 2) = 0
                                                     End If
                                                 End If
                                             End If
@@ -412,24 +412,24 @@ Partial Public Class Экспресс_панель
                                         ' earlier heading yet.
                                         CableAng3 = CableAng2
 
-                                        MAS1(MMM, 0) = MM(0)
-                                        MAS1(MMM, 1) = MM(1)
+                                        MAS1(kolMAS1, 0) = MM(0)
+                                        MAS1(kolMAS1, 1) = MM(1)
 
                                         ' A newly stored point starts kept. Its flag is only
                                         ' revised when the next point is known.
-                                        MAS1(MMM, 2) = 1
-                                        MMM = MMM + 1
+                                        MAS1(kolMAS1, 2) = 1
+                                        kolMAS1 = kolMAS1 + 1
                                     Else
-                                        If MAS1(MMM - 1, 3) = "Кабельная полилиния" Or MAS1(MMM - 1, 3) = "Кабельная мультилиния" Then
-                                            MAS1(MMM - 1, 3) = DataGridView2.Item(6, jj).Value
+                                        If MAS1(kolMAS1 - 1, 3) = "Кабельная полилиния" Or MAS1(kolMAS1 - 1, 3) = "Кабельная мультилиния" Then
+                                            MAS1(kolMAS1 - 1, 3) = DataGridView2.Item(6, jj).Value
                                         End If
 
                                     End If
                                 End If
                                 ' Type and extra data are written for the new point, or for the
                                 ' one it was merged into.
-                                MAS1(MMM - 1, 3) = DataGridView2.Item(6, jj).Value
-                                MAS1(MMM - 1, 4) = DataGridView2.Item(27, jj).ToolTipText
+                                MAS1(kolMAS1 - 1, 3) = DataGridView2.Item(6, jj).Value
+                                MAS1(kolMAS1 - 1, 4) = DataGridView2.Item(27, jj).ToolTipText
                                 Wpt(0) = ln(0)
                                 Wpt(1) = ln(1)
                                 kolLin = 1
@@ -447,24 +447,24 @@ Partial Public Class Экспресс_панель
                                 If Wpt11(1) > coord4 Then coord4 = Wpt11(1)
                                 If Wpt11(1) < coord3 Then coord3 = Wpt11(1)
                                 If DataGridView2.Item(6, jj).Value = "Кабельная мультилиния" Then
-                                    Dim ZZZZZ() As Double = DataGridView2.Item(11, jj).Value
-                                    Dim ZZZ3 As Double = DataGridView2.Item(11, jj).Tag
+                                    Dim vershiny() As Double = DataGridView2.Item(11, jj).Value
+                                    Dim kolKoordinat As Double = DataGridView2.Item(11, jj).Tag
                                     Dim dywer() As String = DataGridView2.Item(27, jj).ToolTipText.Split(";")
                                     Try
 
                                     Catch ex As Exception
                                     End Try
-                                    ' ZZZ3 is the count of doubles, three per vertex. Segments run
-                                    ' 0 to vertices minus 2. Example: ZZZ3 = 12 is 4 vertices and
+                                    ' kolKoordinat is the count of doubles, three per vertex. Segments run
+                                    ' 0 to vertices minus 2. Example: kolKoordinat = 12 is 4 vertices and
                                     ' segments 0..2.
-                                    For jjj As Double = 0 To ZZZ3 / 3 - 2
+                                    For jjj As Double = 0 To kolKoordinat / 3 - 2
                                         Dim Wp21(2) As Double, Wpt22(2) As Double
-                                        Wp21(0) = ZZZZZ(jjj * 3)
-                                        Wp21(1) = ZZZZZ(jjj * 3 + 1)
-                                        Wp21(2) = ZZZZZ(jjj * 3 + 2)
-                                        Wpt22(0) = ZZZZZ(jjj * 3 + 3)
-                                        Wpt22(1) = ZZZZZ(jjj * 3 + 4)
-                                        Wpt22(2) = ZZZZZ(jjj * 3 + 5)
+                                        Wp21(0) = vershiny(jjj * 3)
+                                        Wp21(1) = vershiny(jjj * 3 + 1)
+                                        Wp21(2) = vershiny(jjj * 3 + 2)
+                                        Wpt22(0) = vershiny(jjj * 3 + 3)
+                                        Wpt22(1) = vershiny(jjj * 3 + 4)
+                                        Wpt22(2) = vershiny(jjj * 3 + 5)
                                         CableAng2 = Кабель_основная.Activdoc.Utility.AngleFromXAxis(Wp21, Wpt22)
                                         Dim timetimetime As String = ""
                                         Try
@@ -488,10 +488,10 @@ Partial Public Class Экспресс_панель
                                         Catch ex As Exception
                                         End Try
 
-                                        Dim rty As Integer = 0
+                                        Dim sovpadaet As Integer = 0
                                         Try
-                                            If Abs(MAS1(MMM - 1, 0) - Wp21(0)) < 0.1 And Abs(MAS1(MMM - 1, 1) - Wp21(1)) < 0.1 Then
-                                                rty = 1
+                                            If Abs(MAS1(kolMAS1 - 1, 0) - Wp21(0)) < 0.1 And Abs(MAS1(kolMAS1 - 1, 1) - Wp21(1)) < 0.1 Then
+                                                sovpadaet = 1
                                             End If
                                         Catch ex As Exception
                                         End Try
@@ -499,16 +499,16 @@ Partial Public Class Экспресс_панель
                                         ' when it coincides with the last stored point. It then
                                         ' takes over that slot, coordinates, type and segment data
                                         ' included, instead of adding a row.
-                                        If rty = 0 Or jjj = 0 Then
+                                        If sovpadaet = 0 Or jjj = 0 Then
                                             'ПРОВЕРКА УГЛОВ И УДАЛЕНИЕ !!!
                                             If CableAng3 <> 1000 Then
-                                                ' rrrr is the row of the vertex being turned at. For
+                                                ' strokaPovorota is the row of the vertex being turned at. For
                                                 ' jjj = 0 that is the slot just overwritten.
                                                 ' Otherwise it is the row about to be appended at
-                                                ' MMM.
-                                                Dim rrrr As Double = MMM
+                                                ' kolMAS1.
+                                                Dim strokaPovorota As Double = kolMAS1
                                                 If jjj = 0 Then
-                                                    rrrr = MMM - 1
+                                                    strokaPovorota = kolMAS1 - 1
                                                 End If
 
                                                 If (CableAng3 / PI * 180 >= 90 And CableAng2 / PI * 180 > 180) And CableAng2 / PI * 180 <= 270 Or CableAng3 / PI * 180 <= 270 And CableAng2 / PI * 180 <= 180 And CableAng2 / PI * 180 >= 90 _
@@ -516,9 +516,9 @@ Partial Public Class Экспресс_панель
                                                     Or (CableAng3 / PI * 180 > 180 And CableAng2 / PI * 180 < 90) And Abs(CableAng3 / PI * 180 - CableAng2 / PI * 180) < 180 Or (CableAng3 / PI * 180 < 180 And CableAng2 / PI * 180 > 270) And Abs(CableAng3 / PI * 180 - CableAng2 / PI * 180) < 180 _
                                                     Then
                                                     If Abs(CableAng2 - CableAng3) / PI * 180 >= marcerU Then
-                                                        MAS1(rrrr, 2) = 1
+                                                        MAS1(strokaPovorota, 2) = 1
                                                     Else
-                                                        MAS1(rrrr, 2) = 0
+                                                        MAS1(strokaPovorota, 2) = 0
                                                     End If
                                                 End If
                                                 'ПЕРЕХОД С 360 А РАНЬШЕ ЧЕРЕЗ 0
@@ -526,9 +526,9 @@ Partial Public Class Экспресс_панель
                                                 Or (CableAng3 / PI * 180 > 270 And CableAng2 / PI * 180 >= 90 And CableAng2 / PI * 180 < 180 And Abs(CableAng3 / PI * 180 - CableAng2 / PI * 180) > 180) _
                                                     Then
                                                     If Abs(2 * PI + CableAng2 - CableAng3) / PI * 180 >= marcerU Then
-                                                        MAS1(rrrr, 2) = 1
+                                                        MAS1(strokaPovorota, 2) = 1
                                                     Else
-                                                        MAS1(rrrr, 2) = 0
+                                                        MAS1(strokaPovorota, 2) = 0
                                                     End If
                                                 End If
                                                 'ПЕРЕХОД С 2я ПРЕ ЧЕРЕЗ 0
@@ -536,46 +536,46 @@ Partial Public Class Экспресс_панель
                                                 Or (CableAng3 / PI * 180 <= 90 And CableAng2 / PI * 180 <= 270 And CableAng2 / PI * 180 > 180 And Abs(CableAng3 / PI * 180 - CableAng2 / PI * 180) > 180) _
                                                     Then
                                                     If Abs(2 * PI - CableAng2 + CableAng3) / PI * 180 >= marcerU Then
-                                                        MAS1(rrrr, 2) = 1
+                                                        MAS1(strokaPovorota, 2) = 1
                                                     Else
-                                                        MAS1(rrrr, 2) = 0
+                                                        MAS1(strokaPovorota, 2) = 0
                                                     End If
                                                 End If
 
                                             End If
 
                                             CableAng3 = CableAng2
-                                            If jjj = 0 And MMM > 0 Then
-                                                MAS1(MMM - 1, 0) = Wp21(0)
-                                                MAS1(MMM - 1, 1) = Wp21(1)
-                                                MAS1(MMM - 1, 3) = DataGridView2.Item(6, jj).Value
-                                                MAS1(MMM - 1, 4) = timetimetime
+                                            If jjj = 0 And kolMAS1 > 0 Then
+                                                MAS1(kolMAS1 - 1, 0) = Wp21(0)
+                                                MAS1(kolMAS1 - 1, 1) = Wp21(1)
+                                                MAS1(kolMAS1 - 1, 3) = DataGridView2.Item(6, jj).Value
+                                                MAS1(kolMAS1 - 1, 4) = timetimetime
                                             Else
-                                                MAS1(MMM, 0) = Wp21(0)
-                                                MAS1(MMM, 1) = Wp21(1)
-                                                MAS1(MMM, 3) = DataGridView2.Item(6, jj).Value
-                                                MAS1(MMM, 4) = timetimetime
-                                                MMM = MMM + 1
+                                                MAS1(kolMAS1, 0) = Wp21(0)
+                                                MAS1(kolMAS1, 1) = Wp21(1)
+                                                MAS1(kolMAS1, 3) = DataGridView2.Item(6, jj).Value
+                                                MAS1(kolMAS1, 4) = timetimetime
+                                                kolMAS1 = kolMAS1 + 1
                                             End If
                                         End If
                                         ' After the last segment the end vertex is appended and
                                         ' always kept (flag 1), unless it lies within 0.1 of the
                                         ' point just stored.
-                                        If jjj = ZZZ3 / 3 - 2 Then
-                                            rty = 0
+                                        If jjj = kolKoordinat / 3 - 2 Then
+                                            sovpadaet = 0
                                             Try
-                                                If Abs(MAS1(MMM - 1, 0) - Wpt22(0)) < 0.1 And Abs(MAS1(MMM - 1, 1) - Wpt22(1)) < 0.1 Then
-                                                    rty = 1
+                                                If Abs(MAS1(kolMAS1 - 1, 0) - Wpt22(0)) < 0.1 And Abs(MAS1(kolMAS1 - 1, 1) - Wpt22(1)) < 0.1 Then
+                                                    sovpadaet = 1
                                                 End If
                                             Catch ex As Exception
                                             End Try
-                                            If rty = 0 Then
-                                                MAS1(MMM, 0) = Wpt22(0)
-                                                MAS1(MMM, 1) = Wpt22(1)
-                                                MAS1(MMM, 2) = 1
-                                                MAS1(MMM, 3) = DataGridView2.Item(6, jj).Value
-                                                MAS1(MMM, 4) = ""
-                                                MMM = MMM + 1
+                                            If sovpadaet = 0 Then
+                                                MAS1(kolMAS1, 0) = Wpt22(0)
+                                                MAS1(kolMAS1, 1) = Wpt22(1)
+                                                MAS1(kolMAS1, 2) = 1
+                                                MAS1(kolMAS1, 3) = DataGridView2.Item(6, jj).Value
+                                                MAS1(kolMAS1, 4) = ""
+                                                kolMAS1 = kolMAS1 + 1
 
                                             End If
                                         End If
@@ -583,24 +583,24 @@ Partial Public Class Экспресс_панель
                                     Next
                                 End If
                                 If DataGridView2.Item(6, jj).Value = "Кабельная полилиния" Then
-                                    Dim ZZZZZ() As Double = DataGridView2.Item(11, jj).Value
-                                    Dim ZZZ3 As Double = DataGridView2.Item(11, jj).Tag
+                                    Dim vershiny() As Double = DataGridView2.Item(11, jj).Value
+                                    Dim kolKoordinat As Double = DataGridView2.Item(11, jj).Tag
                                     Dim dywer() As String = DataGridView2.Item(27, jj).ToolTipText.Split(";")
                                     Try
 
                                     Catch ex As Exception
                                     End Try
-                                    ' Two doubles per vertex here. Example: ZZZ3 = 8 is 4 vertices
+                                    ' Two doubles per vertex here. Example: kolKoordinat = 8 is 4 vertices
                                     ' and segments 0..2.
-                                    For jjj As Double = 0 To ZZZ3 / 2 - 2
+                                    For jjj As Double = 0 To kolKoordinat / 2 - 2
                                         Dim Wp21(2) As Double, Wpt22(2) As Double
-                                        Wp21(0) = ZZZZZ(jjj * 2)
-                                        Wp21(1) = ZZZZZ(jjj * 2 + 1)
+                                        Wp21(0) = vershiny(jjj * 2)
+                                        Wp21(1) = vershiny(jjj * 2 + 1)
                                         ' Z is set to 0 so the heading is measured in plan, as for
                                         ' the multiline.
                                         Wp21(2) = 0
-                                        Wpt22(0) = ZZZZZ(jjj * 2 + 2)
-                                        Wpt22(1) = ZZZZZ(jjj * 2 + 3)
+                                        Wpt22(0) = vershiny(jjj * 2 + 2)
+                                        Wpt22(1) = vershiny(jjj * 2 + 3)
                                         Wpt22(2) = 0
                                         CableAng2 = Кабель_основная.Activdoc.Utility.AngleFromXAxis(Wp21, Wpt22)
 
@@ -621,19 +621,19 @@ Partial Public Class Экспресс_панель
                                         Catch ex As Exception
                                         End Try
 
-                                        Dim rty As Integer = 0
+                                        Dim sovpadaet As Integer = 0
                                         Try
-                                            If Abs(MAS1(MMM - 1, 0) - Wp21(0)) < 0.1 And Abs(MAS1(MMM - 1, 1) - Wp21(1)) < 0.1 Then
-                                                rty = 1
+                                            If Abs(MAS1(kolMAS1 - 1, 0) - Wp21(0)) < 0.1 And Abs(MAS1(kolMAS1 - 1, 1) - Wp21(1)) < 0.1 Then
+                                                sovpadaet = 1
                                             End If
                                         Catch ex As Exception
                                         End Try
-                                        If rty = 0 Or jjj = 0 Then
+                                        If sovpadaet = 0 Or jjj = 0 Then
                                             'ПРОВЕРКА УГЛОВ И УДАЛЕНИЕ !!!
                                             If CableAng3 <> 1000 Then
-                                                Dim rrrr As Double = MMM
+                                                Dim strokaPovorota As Double = kolMAS1
                                                 If jjj = 0 Then
-                                                    rrrr = MMM - 1
+                                                    strokaPovorota = kolMAS1 - 1
                                                 End If
 
                                                 If (CableAng3 / PI * 180 >= 90 And CableAng2 / PI * 180 > 180) And CableAng2 / PI * 180 <= 270 Or CableAng3 / PI * 180 <= 270 And CableAng2 / PI * 180 <= 180 And CableAng2 / PI * 180 >= 90 _
@@ -641,9 +641,9 @@ Partial Public Class Экспресс_панель
                                                     Or (CableAng3 / PI * 180 > 180 And CableAng2 / PI * 180 < 90) And Abs(CableAng3 / PI * 180 - CableAng2 / PI * 180) < 180 Or (CableAng3 / PI * 180 < 180 And CableAng2 / PI * 180 > 270) And Abs(CableAng3 / PI * 180 - CableAng2 / PI * 180) < 180 _
                                                     Then
                                                     If Abs(CableAng2 - CableAng3) / PI * 180 >= marcerU Then
-                                                        MAS1(rrrr, 2) = 1
+                                                        MAS1(strokaPovorota, 2) = 1
                                                     Else
-                                                        MAS1(rrrr, 2) = 0
+                                                        MAS1(strokaPovorota, 2) = 0
                                                     End If
                                                 End If
                                                 'ПЕРЕХОД С 360 А РАНЬШЕ ЧЕРЕЗ 0
@@ -651,9 +651,9 @@ Partial Public Class Экспресс_панель
                                                 Or (CableAng3 / PI * 180 > 270 And CableAng2 / PI * 180 >= 90 And CableAng2 / PI * 180 < 180 And Abs(CableAng3 / PI * 180 - CableAng2 / PI * 180) > 180) _
                                                     Then
                                                     If Abs(2 * PI + CableAng2 - CableAng3) / PI * 180 >= marcerU Then
-                                                        MAS1(rrrr, 2) = 1
+                                                        MAS1(strokaPovorota, 2) = 1
                                                     Else
-                                                        MAS1(rrrr, 2) = 0
+                                                        MAS1(strokaPovorota, 2) = 0
                                                     End If
                                                 End If
                                                 'ПЕРЕХОД С 2я ПРЕ ЧЕРЕЗ 0
@@ -661,9 +661,9 @@ Partial Public Class Экспресс_панель
                                                 Or (CableAng3 / PI * 180 <= 90 And CableAng2 / PI * 180 <= 270 And CableAng2 / PI * 180 > 180 And Abs(CableAng3 / PI * 180 - CableAng2 / PI * 180) > 180) _
                                                     Then
                                                     If Abs(2 * PI - CableAng2 + CableAng3) / PI * 180 >= marcerU Then
-                                                        MAS1(rrrr, 2) = 1
+                                                        MAS1(strokaPovorota, 2) = 1
                                                     Else
-                                                        MAS1(rrrr, 2) = 0
+                                                        MAS1(strokaPovorota, 2) = 0
                                                     End If
                                                 End If
 
@@ -671,37 +671,37 @@ Partial Public Class Экспресс_панель
 
                                             CableAng3 = CableAng2
 
-                                            If jjj = 0 And MMM > 0 Then
-                                                MAS1(MMM - 1, 0) = Wp21(0)
-                                                MAS1(MMM - 1, 1) = Wp21(1)
-                                                MAS1(MMM - 1, 3) = DataGridView2.Item(6, jj).Value
-                                                MAS1(MMM - 1, 4) = timetimetime
+                                            If jjj = 0 And kolMAS1 > 0 Then
+                                                MAS1(kolMAS1 - 1, 0) = Wp21(0)
+                                                MAS1(kolMAS1 - 1, 1) = Wp21(1)
+                                                MAS1(kolMAS1 - 1, 3) = DataGridView2.Item(6, jj).Value
+                                                MAS1(kolMAS1 - 1, 4) = timetimetime
                                             Else
-                                                MAS1(MMM, 0) = Wp21(0)
-                                                MAS1(MMM, 1) = Wp21(1)
-                                                MAS1(MMM, 3) = DataGridView2.Item(6, jj).Value
-                                                MAS1(MMM, 4) = timetimetime
-                                                MMM = MMM + 1
+                                                MAS1(kolMAS1, 0) = Wp21(0)
+                                                MAS1(kolMAS1, 1) = Wp21(1)
+                                                MAS1(kolMAS1, 3) = DataGridView2.Item(6, jj).Value
+                                                MAS1(kolMAS1, 4) = timetimetime
+                                                kolMAS1 = kolMAS1 + 1
                                             End If
                                         End If
 
-                                        If jjj = ZZZ3 / 2 - 2 Then
-                                            rty = 0
+                                        If jjj = kolKoordinat / 2 - 2 Then
+                                            sovpadaet = 0
                                             Try
-                                                If Abs(MAS1(MMM - 1, 0) - Wpt22(0)) < 0.1 And Abs(MAS1(MMM - 1, 1) - Wpt22(1)) < 0.1 Then
-                                                    rty = 1
+                                                If Abs(MAS1(kolMAS1 - 1, 0) - Wpt22(0)) < 0.1 And Abs(MAS1(kolMAS1 - 1, 1) - Wpt22(1)) < 0.1 Then
+                                                    sovpadaet = 1
                                                 End If
                                             Catch ex As Exception
                                             End Try
-                                            If rty = 0 Then
+                                            If sovpadaet = 0 Then
 
 
-                                                MAS1(MMM, 0) = Wpt22(0)
-                                                MAS1(MMM, 1) = Wpt22(1)
-                                                MAS1(MMM, 2) = 1
-                                                MAS1(MMM, 3) = DataGridView2.Item(6, jj).Value
-                                                MAS1(MMM, 4) = ""
-                                                MMM = MMM + 1
+                                                MAS1(kolMAS1, 0) = Wpt22(0)
+                                                MAS1(kolMAS1, 1) = Wpt22(1)
+                                                MAS1(kolMAS1, 2) = 1
+                                                MAS1(kolMAS1, 3) = DataGridView2.Item(6, jj).Value
+                                                MAS1(kolMAS1, 4) = ""
+                                                kolMAS1 = kolMAS1 + 1
 
                                             End If
                                         End If
@@ -753,12 +753,12 @@ Partial Public Class Экспресс_панель
             Try
                 'НОВЫЙ МАССИВ с учетом ГНБ!
                 Dim MAS2(5000, 3) As Object
-                Dim tttt As Integer
+                Dim posledStroka As Integer
                 Dim pt1(2), pt2(2) As Double
                 Dim z1 As Integer = 0
-                tttt = MMM - 1
-                ' When no points were collected tttt is -1, so nothing is merged or placed.
-                For sss As Integer = 0 To tttt
+                posledStroka = kolMAS1 - 1
+                ' When no points were collected posledStroka is -1, so nothing is merged or placed.
+                For sss As Integer = 0 To posledStroka
                     'если !!! ГНБ или Муфта, то присваиваем угол №1
                     If marcerG = 1 Then
                         If MAS1(sss, 3) = "ГНБ" Then
@@ -795,25 +795,25 @@ Partial Public Class Экспресс_панель
                                         ' smallest remaining "offset^length" entry and blanks it.
                                         ' Example: "40^5;10^3" becomes "10^3;40^5". This keeps the
                                         ' inserted pipe points in order along the segment.
-                                        Dim sdsd() As String = MAS1(sss, 4).Split(";")
-                                        For cv As Integer = 0 To sdsd.Length - 1
-                                            Dim dsds As Double = 10000
+                                        Dim zapisi() As String = MAS1(sss, 4).Split(";")
+                                        For cv As Integer = 0 To zapisi.Length - 1
+                                            Dim minSmeshenie As Double = 10000
                                             Dim dsko As Integer = 0
-                                            For cv1 As Integer = 0 To sdsd.Length - 1
-                                                If sdsd(cv1) <> "" Then
-                                                    Dim dsds1() As String = sdsd(cv1).Split("^")
-                                                    If CDbl(dsds1(0)) < dsds Then
-                                                        dsds = dsds1(0)
+                                            For cv1 As Integer = 0 To zapisi.Length - 1
+                                                If zapisi(cv1) <> "" Then
+                                                    Dim polyaZapisi() As String = zapisi(cv1).Split("^")
+                                                    If CDbl(polyaZapisi(0)) < minSmeshenie Then
+                                                        minSmeshenie = polyaZapisi(0)
                                                         dsko = cv1
                                                     End If
                                                 End If
                                             Next
                                             If MASREF = "" Then
-                                                MASREF = sdsd(dsko)
+                                                MASREF = zapisi(dsko)
                                             Else
-                                                MASREF = MASREF + ";" + sdsd(dsko)
+                                                MASREF = MASREF + ";" + zapisi(dsko)
                                             End If
-                                            sdsd(dsko) = ""
+                                            zapisi(dsko) = ""
                                         Next
                                     Else
                                         MASREF = MAS1(sss, 4)
@@ -868,14 +868,14 @@ Partial Public Class Экспресс_панель
                 'если расстояние < max, то добавляем след. точку
                 'удаляем не нужные точки, согласно углу
                 Dim MAS3(5000, 3)
-                Dim vvvv As Integer
+                Dim konecObhoda As Integer
                 Dim pt11(2), pt33(2) As Double
                 Dim z2 As Integer = 0
                 ' The last point has no following gap, so the walk stops one point short of it.
-                vvvv = z1 - 2
+                konecObhoda = z1 - 2
                 Dim jjp0 As Integer = 0
                 Dim jjp As Integer = 0
-                For minp As Integer = 0 To vvvv ' минус конечная точка - 1
+                For minp As Integer = 0 To konecObhoda ' минус конечная точка - 1
                     Dim dist As Double = 0
                     pt11(0) = MAS2(minp, 0)
                     pt11(1) = MAS2(minp, 1)
