@@ -701,13 +701,13 @@ Partial Public Class Экспресс_панель
                                                                                     ' with (B, "").
                                                                                     For ul = 0 To plan_factPAMold.Length - 1
                                                                                         If new1old0 = 0 Then
-                                                                                            Dim asd() As String = plan_factPAMold(ul).Split("*")
-                                                                                            If asd.Length = 1 Then
-                                                                                                massplan1(schetchiki1, 1) = asd(0)
+                                                                                            Dim planChasti() As String = plan_factPAMold(ul).Split("*")
+                                                                                            If planChasti.Length = 1 Then
+                                                                                                massplan1(schetchiki1, 1) = planChasti(0)
                                                                                                 massplan1(schetchiki1, 2) = "" ' кол-во
                                                                                             Else
-                                                                                                massplan1(schetchiki1, 1) = asd(0)
-                                                                                                massplan1(schetchiki1, 2) = asd(1) 'кол-во
+                                                                                                massplan1(schetchiki1, 1) = planChasti(0)
+                                                                                                massplan1(schetchiki1, 2) = planChasti(1) 'кол-во
                                                                                             End If
 
                                                                                             new1old0 = 1
