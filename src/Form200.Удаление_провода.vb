@@ -218,12 +218,12 @@ Partial Public Class Form200
 
                     For w = 0 To DataGridView2.Rows.Count - 1
                         If DataGridView2.Item(5, w).Value <> "" Then
-                            Dim bbb As String = ""
+                            Dim razdelStroki As String = ""
                             ' Reassigned before every call, so each call starts with this
                             ' row's mark.
                             My.Forms.Совместная_работа_ZENTATIX.marcaOPOR = DataGridView2.Item(9, w).ToolTipText
 
-                            My.Forms.Совместная_работа_ZENTATIX.SPEC(DataGridView2.Item(5, w).Value, DLINA15, DLINA15000, bbb)
+                            My.Forms.Совместная_работа_ZENTATIX.SPEC(DataGridView2.Item(5, w).Value, DLINA15, DLINA15000, razdelStroki)
                         End If
 
                     Next

@@ -402,13 +402,13 @@ Partial Public Class Form200
                                     ' shorter, the catch ends the loop early.
                                     If Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows(i).Item(14) <> "" Then
                                         Try
-                                            Dim rrrr() As String = Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows(i).Item(14).ToString.Split("^")
-                                            Dim gggg() As String = Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows(i).Item(15).ToString.Split("^")
-                                            For rty = 0 To rrrr.Length - 1
+                                            Dim zagolovki() As String = Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows(i).Item(14).ToString.Split("^")
+                                            Dim znacheniya() As String = Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows(i).Item(15).ToString.Split("^")
+                                            For rty = 0 To zagolovki.Length - 1
 
                                                 Кабель_информация.DataGridView1.Rows.Add()
-                                                Кабель_информация.DataGridView1.Item(0, 11 + rty).Value = rrrr(rty)
-                                                Кабель_информация.DataGridView1.Item(1, 11 + rty).Value = gggg(rty)
+                                                Кабель_информация.DataGridView1.Item(0, 11 + rty).Value = zagolovki(rty)
+                                                Кабель_информация.DataGridView1.Item(1, 11 + rty).Value = znacheniya(rty)
                                             Next
 
                                         Catch ex As Exception

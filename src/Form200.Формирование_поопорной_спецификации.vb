@@ -485,8 +485,8 @@ Partial Public Class Form200
                                 ' Groups after the first go to PZapolnenie1 with the section
                                 ' label, the name and the total quantity, in the same argument
                                 ' order as the node pass below.
-                                Dim ble As String = test2(j1 * 3 + 0)
-                                Dim bla As String = CDbl(test2(j1 * 3 + 1)) * CDbl(DataGridView2.Item(2, j).Value)
+                                Dim naimenovanie As String = test2(j1 * 3 + 0)
+                                Dim kolText As String = CDbl(test2(j1 * 3 + 1)) * CDbl(DataGridView2.Item(2, j).Value)
                                 Dim metka As String = ""
                                 If prove.Length = test3 Then
                                     Dim раздел As String() = PRAZDEL.Split("^")
@@ -516,11 +516,11 @@ Partial Public Class Form200
                                 End If
 
 
-                                ' bla is the quantity converted to text, so a zero product arrives
+                                ' kolText is the quantity converted to text, so a zero product arrives
                                 ' as "0" and is skipped.
-                                If bla <> "0" Then
+                                If kolText <> "0" Then
                                     'ДОБАВЛЯЕМ ДАННЫЕ
-                                    PZapolnenie1(metka, ble, bla, mysl1, i11, mysl4, i14, mysl2, i12, mysl6, i16, mysl5, i15, mysl7, i17, mysl8, i18, mysl3, i13, mysl9, i19, mysl10, i20)
+                                    PZapolnenie1(metka, naimenovanie, kolText, mysl1, i11, mysl4, i14, mysl2, i12, mysl6, i16, mysl5, i15, mysl7, i17, mysl8, i18, mysl3, i13, mysl9, i19, mysl10, i20)
                                 End If
 
 
@@ -562,24 +562,24 @@ Partial Public Class Form200
                                         ' The quantity is the per-node quantity × the number of
                                         ' supports × the wire's multiplier from field 0. For 3, 10
                                         ' supports and 2 this gives 60.
-                                        Dim bla As String = CDbl(test2(j5 * 3 + 2)) * CDbl(DataGridView2.Item(2, j).Value) * CDbl(оборудование(0))
+                                        Dim kolText As String = CDbl(test2(j5 * 3 + 2)) * CDbl(DataGridView2.Item(2, j).Value) * CDbl(оборудование(0))
                                         ' & binds looser than +, so j2 + 1 is added first and the
                                         ' second node gives "W - линия №2". If the label appears
                                         ' in PRAZDEL it is replaced by its PRAZDELgot counterpart;
                                         ' otherwise it is kept as is.
-                                        Dim ble As String = оборудование(1) & " - линия №" & j2 + 1
+                                        Dim razdelLinii As String = оборудование(1) & " - линия №" & j2 + 1
                                         Dim projec As String() = PRAZDEL.Split("^")
                                         Dim projec2 As String() = PRAZDELgot.Split("^")
                                         For p1 = 0 To projec.Length - 1
-                                            If ble = projec(p1) Then
-                                                ble = projec2(p1)
+                                            If razdelLinii = projec(p1) Then
+                                                razdelLinii = projec2(p1)
                                                 Exit For
                                             End If
                                         Next
                                         ' Here the section label is the first argument and the
                                         ' item name the second, the same order as the call for
                                         ' column 5 groups.
-                                        PZapolnenie1(ble, metka2, bla, mysl1, i11, mysl4, i14, mysl2, i12, mysl6, i16, mysl5, i15, mysl7, i17, mysl8, i18, mysl3, i13, mysl9, i19, mysl10, i20)
+                                        PZapolnenie1(razdelLinii, metka2, kolText, mysl1, i11, mysl4, i14, mysl2, i12, mysl6, i16, mysl5, i15, mysl7, i17, mysl8, i18, mysl3, i13, mysl9, i19, mysl10, i20)
                                     Next
                                 Catch ex As Exception
 
