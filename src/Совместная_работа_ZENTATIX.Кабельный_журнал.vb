@@ -1053,15 +1053,15 @@ Partial Public Class Совместная_работа_ZENTATIX
                                                         Next itr
 
                                                         If prtrans <> "" Then
-                                                            Dim ggg() As String = prtrans.Split(CType("^", Char))
-                                                            For y9 As Integer = 0 To ggg.Length - 1
-                                                                Dim ggg2() As String = ggg(y9).Split(CType("*", Char))
+                                                            Dim zapisiTrans() As String = prtrans.Split(CType("^", Char))
+                                                            For y9 As Integer = 0 To zapisiTrans.Length - 1
+                                                                Dim polyaTrans() As String = zapisiTrans(y9).Split(CType("*", Char))
                                                                 ' The last item with field 8 "Кабель" and field 1
                                                                 ' "1" wins: field 0 gives the cable name and field 3
                                                                 ' gives the count.
-                                                                If ggg2(8) = "Кабель" And ggg2(1) = "1" Then
-                                                                    kabz = ggg2(0)
-                                                                    ikabb = ggg2(3)
+                                                                If polyaTrans(8) = "Кабель" And polyaTrans(1) = "1" Then
+                                                                    kabz = polyaTrans(0)
+                                                                    ikabb = polyaTrans(3)
                                                                 End If
                                                             Next y9
                                                         End If

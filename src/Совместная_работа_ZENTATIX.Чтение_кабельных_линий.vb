@@ -328,7 +328,7 @@ Partial Public Class Совместная_работа_ZENTATIX
 
                     End If
                     ' Multiline rows are built like polyline rows. The differences are 3D
-                    ' coordinate triples, the summed length ddd, and the pipe test, which takes
+                    ' coordinate triples, the summed length dlinaSum, and the pipe test, which takes
                     ' the spacing of multi-line pipes into account.
                     If Mlineobject.ObjectName = "AcDbMline" Then
                         Try
@@ -374,7 +374,7 @@ Partial Public Class Совместная_работа_ZENTATIX
                             Dim cxem3 As String = ""
                             Dim cxem4 As String = ""
                             Dim laz As Integer = 0
-                            Dim ddd As Double = 0
+                            Dim dlinaSum As Double = 0
                             Try
 
                                 ' A multiline's Coordinates holds X,Y,Z triples, so start and end
@@ -407,7 +407,7 @@ Partial Public Class Совместная_работа_ZENTATIX
                                     ' The length is summed by hand from the XY segment lengths.
                                     ' The Z coordinates are ignored, just as they are for the
                                     ' segment length above.
-                                    ddd += dlinastoroni
+                                    dlinaSum += dlinastoroni
                                     Dim dlinastoroni4 As Double = 0
                                     For c As Integer = 0 To iss - 1 Step 1
                                         If mas(c, 20) = "1" Then
@@ -461,14 +461,14 @@ Partial Public Class Совместная_работа_ZENTATIX
                                                 ' Segment 10 and pipe at (5,0.3): both side
                                                 ' distances are 5.00899, and the height comes out at
                                                 ' 0.3.
-                                                Dim HHH As Double = 2 * Sqrt(Max(0.0, dlinastoronip * (dlinastoronip - dlinastoroni) * (dlinastoronip - dlinastoroni1) * (dlinastoronip - dlinastoroni2))) / dlinastoroni
+                                                Dim vysotaTreug As Double = 2 * Sqrt(Max(0.0, dlinastoronip * (dlinastoronip - dlinastoroni) * (dlinastoronip - dlinastoroni1) * (dlinastoronip - dlinastoroni2))) / dlinastoroni
                                                 ' The pipe matches when its height, less 0.001, is
                                                 ' no more than the half-spacing stored in mas(c,
                                                 ' 19). Both pipe-to-end distances must also be
                                                 ' shorter than the segment, which keeps points that
                                                 ' lie well past either end from matching. Height 0.3
                                                 ' against half-spacing 0.5 matches.
-                                                If Math.Round(HHH - 0.001, 3, MidpointRounding.AwayFromZero) <= Math.Round(dlinastoroni4, 3, MidpointRounding.AwayFromZero) And dlinastoroni > dlinastoroni1 And dlinastoroni > dlinastoroni2 Then
+                                                If Math.Round(vysotaTreug - 0.001, 3, MidpointRounding.AwayFromZero) <= Math.Round(dlinastoroni4, 3, MidpointRounding.AwayFromZero) And dlinastoroni > dlinastoroni1 And dlinastoroni > dlinastoroni2 Then
                                                     If laz = 0 Then
                                                         cxem = mas(c, 5)
                                                     Else
@@ -509,15 +509,15 @@ Partial Public Class Совместная_работа_ZENTATIX
                             Catch ex As Exception
 
                             End Try
-                            ' Length and quantity are set only after the vertex loop, because ddd
-                            ' is the sum of the segment lengths. If that loop threw part way, ddd
+                            ' Length and quantity are set only after the vertex loop, because dlinaSum
+                            ' is the sum of the segment lengths. If that loop threw part way, dlinaSum
                             ' holds only the segments read before the failure. The formula is the
                             ' same "a*b" rule as for polylines.
-                            DataGridView22.Item(8, DataGridView22.RowCount - 1).Value = Format(txt2(0) * ddd + txt2(1), "0.00").Replace(".", ",")
+                            DataGridView22.Item(8, DataGridView22.RowCount - 1).Value = Format(txt2(0) * dlinaSum + txt2(1), "0.00").Replace(".", ",")
                             If aData(3) <> "" And aData(3) <> "0" Then
                                 DataGridView22.Item(9, DataGridView22.RowCount - 1).Value = aData(3)
                             Else
-                                DataGridView22.Item(9, DataGridView22.RowCount - 1).Value = Format(txt2(0) * ddd + txt2(1), "0.00").Replace(".", ",")
+                                DataGridView22.Item(9, DataGridView22.RowCount - 1).Value = Format(txt2(0) * dlinaSum + txt2(1), "0.00").Replace(".", ",")
                             End If
                         Catch ex As Exception
 
@@ -808,7 +808,7 @@ Partial Public Class Совместная_работа_ZENTATIX
                                         Dim dlinastoroni1 As Double
                                         Dim dlinastoroni2 As Double
                                         Dim dlinastoronip As Double
-                                        Dim HHH As Double
+                                        Dim vysotaTreug As Double
 
 
                                         Dim laz As Integer = 0
@@ -860,11 +860,11 @@ Partial Public Class Совместная_работа_ZENTATIX
                                                     dlinastoroni1 = Sqrt((mas(c, 1) - MPt2(0)) * (mas(c, 1) - MPt2(0)) + (mas(c, 2) - MPt2(1)) * (mas(c, 2) - MPt2(1)))
                                                     dlinastoroni2 = Sqrt((Mpt(0) - mas(c, 1)) * (Mpt(0) - mas(c, 1)) + (Mpt(1) - mas(c, 2)) * (Mpt(1) - mas(c, 2)))
                                                     dlinastoronip = (dlinastoroni + dlinastoroni1 + dlinastoroni2) / 2
-                                                    HHH = 2 * Sqrt(Max(0.0, dlinastoronip * (dlinastoronip - dlinastoroni) * (dlinastoronip - dlinastoroni1) * (dlinastoronip - dlinastoroni2))) / dlinastoroni
+                                                    vysotaTreug = 2 * Sqrt(Max(0.0, dlinastoronip * (dlinastoronip - dlinastoroni) * (dlinastoronip - dlinastoroni1) * (dlinastoronip - dlinastoroni2))) / dlinastoroni
                                                     ' Same rule as for multilines: the height less 0.001
                                                     ' must be within dyn(24), and both pipe-to-end
                                                     ' distances must be shorter than the segment.
-                                                    If Math.Round(HHH - 0.001, 3, MidpointRounding.AwayFromZero) <= Math.Round(CDbl(Dynamicprop(24).value), 3, MidpointRounding.AwayFromZero) And dlinastoroni > dlinastoroni1 And dlinastoroni > dlinastoroni2 Then
+                                                    If Math.Round(vysotaTreug - 0.001, 3, MidpointRounding.AwayFromZero) <= Math.Round(CDbl(Dynamicprop(24).value), 3, MidpointRounding.AwayFromZero) And dlinastoroni > dlinastoroni1 And dlinastoroni > dlinastoroni2 Then
                                                         If laz = 0 Then
                                                             cxem = mas(c, 5)
                                                         Else
