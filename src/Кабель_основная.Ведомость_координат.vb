@@ -228,10 +228,10 @@ Partial Public Class Кабель_основная
                                         ' Column 18 holds "^"-separated entries, each beginning
                                         ' with a name before "*"; only rows whose entry matches
                                         ' ComboBox3 are checked.
-                                        Dim aaa() As String = DataGridView2.Item(18, i).Value.ToString.Split("^")
-                                        For y As Integer = 0 To aaa.Length - 1
-                                            Dim bbb() As String = aaa(y).Split("*")
-                                            If bbb(0) = ComboBox3.Text Then
+                                        Dim zapisiImen() As String = DataGridView2.Item(18, i).Value.ToString.Split("^")
+                                        For y As Integer = 0 To zapisiImen.Length - 1
+                                            Dim polyaZapisi() As String = zapisiImen(y).Split("*")
+                                            If polyaZapisi(0) = ComboBox3.Text Then
                                                 If peresech.Contains(" " + DataGridView2.Item(2, i).Value + " ") = False Then
                                                     For ii As Integer = i + 1 To DataGridView2.RowCount - 1
                                                         If DataGridView2.Item(3, i).Value = DataGridView2.Item(3, ii).Value Then
@@ -333,10 +333,10 @@ Partial Public Class Кабель_основная
                                                     If ComboBox3.SelectedIndex <= 0 Then
                                                         uslov1 = 1
                                                     Else
-                                                        Dim aaa() As String = DataGridView2.Item(18, r).Value.ToString.Split("^")
-                                                        For y As Integer = 0 To aaa.Length - 1
-                                                            Dim bbb() As String = aaa(y).Split("*")
-                                                            If bbb(0) = ComboBox3.Text Then
+                                                        Dim zapisiImen() As String = DataGridView2.Item(18, r).Value.ToString.Split("^")
+                                                        For y As Integer = 0 To zapisiImen.Length - 1
+                                                            Dim polyaZapisi() As String = zapisiImen(y).Split("*")
+                                                            If polyaZapisi(0) = ComboBox3.Text Then
                                                                 uslov1 = 1
                                                                 Exit For
                                                             End If
@@ -352,10 +352,10 @@ Partial Public Class Кабель_основная
                                             If ComboBox3.SelectedIndex <= 0 Then
                                                 uslov1 = 1
                                             Else
-                                                Dim aaa() As String = DataGridView2.Item(18, r).Value.ToString.Split("^")
-                                                For y As Integer = 0 To aaa.Length - 1
-                                                    Dim bbb() As String = aaa(y).Split("*")
-                                                    If bbb(0) = ComboBox3.Text Then
+                                                Dim zapisiImen() As String = DataGridView2.Item(18, r).Value.ToString.Split("^")
+                                                For y As Integer = 0 To zapisiImen.Length - 1
+                                                    Dim polyaZapisi() As String = zapisiImen(y).Split("*")
+                                                    If polyaZapisi(0) = ComboBox3.Text Then
                                                         uslov1 = 1
                                                         Exit For
                                                     End If
@@ -470,17 +470,17 @@ skipzap1:
                                 End Try
                                 ' Row 1 is the header, so data starts at row 2 and rows are added
                                 ' once the template table runs out.
-                                Dim iii As Integer = 2
+                                Dim strokaTabl As Integer = 2
                                 Bookmark1 = wBook1.Tables(1)
                                 Bookmark1.Cell(1, 1).Range.Text = "№ точки"
                                 Dim shetsm As Integer = 0
                                 Dim shettochek As Integer = 0
                                 For i As Integer = 0 To demi - 1
-                                    If iii > Bookmark1.Rows.Count Then Bookmark1.Rows.Add
-                                    Bookmark1.Cell(iii, 1).Range.Text = perevse(i, 1)
-                                    Bookmark1.Cell(iii, 2).Range.Text = perevse(i, 2)
-                                    Bookmark1.Cell(iii, 3).Range.Text = perevse(i, 3)
-                                    iii = iii + 1
+                                    If strokaTabl > Bookmark1.Rows.Count Then Bookmark1.Rows.Add
+                                    Bookmark1.Cell(strokaTabl, 1).Range.Text = perevse(i, 1)
+                                    Bookmark1.Cell(strokaTabl, 2).Range.Text = perevse(i, 2)
+                                    Bookmark1.Cell(strokaTabl, 3).Range.Text = perevse(i, 3)
+                                    strokaTabl = strokaTabl + 1
                                 Next i
                                 Try
                                     SHTAMPZapoln(wBook1, 1)

@@ -18,20 +18,20 @@ Partial Public Class Кабель_основная
                     End If
                 Catch ex As Exception
                 End Try
-                Dim vartoch, ddd, vartochlen As Double
+                Dim vartoch, povorot, vartochlen As Double
                 vartoch = 0
-                ddd = 0
+                povorot = 0
                 vartochlen = 0
                 Try
                     vartochlen = vardynamicblockpropertiesBlPAM(16).value
                     vardynamicblockpropertiesBlPAM(16).value = 0S
                     vartoch = vardynamicblockpropertiesBlPAM(14).value
                     vardynamicblockpropertiesBlPAM(14).value = 0.0
-                    ddd = varAttributesBlPAM(5).Rotation
+                    povorot = varAttributesBlPAM(5).Rotation
                     ' Turning the block by minus the rotation of attribute 5 lines the labels up
                     ' with the X axis, so the X-only measurements below give their widths. This
                     ' must happen before measuring.
-                    vardynamicblockpropertiesBlPAM(14).value = 0 - ddd
+                    vardynamicblockpropertiesBlPAM(14).value = 0 - povorot
                 Catch ex As Exception
                 End Try
                 Try

@@ -146,10 +146,10 @@ Partial Public Class Кабель_основная
             Catch
             End Try
             Try
-                Dim AAA = Activdoc.SelectionSets
+                Dim nabory = Activdoc.SelectionSets
                 ' A selection set named "Sokol72" left from an earlier run is deleted first,
                 ' because SelectionSets.Add fails on a name that already exists.
-                For Each OKZ In AAA
+                For Each OKZ In nabory
                     If OKZ.Name = "Sokol72" Then
                         OKZ.Delete()
                         Exit For

@@ -9,12 +9,12 @@ Partial Public Class Кабель_основная
         If gh = 1 Then
             Exit Sub
         End If
-        Dim ggg As String = "Вы уверены, что хотите ПОМЕСТИТЬ трассу на передний план???"
+        Dim messagee As String = "Вы уверены, что хотите ПОМЕСТИТЬ трассу на передний план???"
         Dim titlee As String
         Dim defaultt As MsgBoxStyle = MsgBoxStyle.YesNoCancel      ' Define settings.
         titlee = "Сообщение"
         ' Display message.
-        Dim responsee As MsgBoxResult = MsgBox(ggg, defaultt + MsgBoxStyle.Question + TopMostMsg, titlee)
+        Dim responsee As MsgBoxResult = MsgBox(messagee, defaultt + MsgBoxStyle.Question + TopMostMsg, titlee)
         ' Only Yes reaches the Else branch. YesNoCancel never returns Abort or Ignore.
         If responsee = MsgBoxResult.No Then    ' User chose No.
         ElseIf responsee = MsgBoxResult.Cancel Then

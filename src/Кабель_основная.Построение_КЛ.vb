@@ -152,14 +152,14 @@ Partial Public Class Кабель_основная
                 ' cancel does.
                 Dim Vertices(0 To 50000) As Double
                 Dim pline = Nothing
-                Dim nnn As Integer = 0
+                Dim kolKoord As Integer = 0
                 Dim TNN(0 To 2) As Double
                 Dim TNN1(0 To 2) As Double
                 TNN = Activdoc.Utility.GetPoint(, "Укажите начальную точку КЛ")
                 TNN(2) = 0.0
                 Vertices(0) = TNN(0)
                 Vertices(1) = TNN(1)
-                nnn = nnn + 2
+                kolKoord = kolKoord + 2
                 Try
                     ' The loop has no exit condition. It ends only when a call inside throws, as
                     ' when the user cancels point input.
@@ -169,15 +169,15 @@ Partial Public Class Кабель_основная
                         TNN1(2) = 0.0
                         ' The polyline is created once two points exist. Every later point
                         ' replaces its whole coordinate array.
-                        If nnn = 2 Then
+                        If kolKoord = 2 Then
                             Vertices(2) = TNN1(0)
                             Vertices(3) = TNN1(1)
-                            nnn = nnn + 2
+                            kolKoord = kolKoord + 2
                             ' ReDim Preserve allocates a new array, so Vertices keeps its full
                             ' size and only the copy is trimmed. After two points the copy holds 4
                             ' doubles: x0, y0, x1, y1.
                             Dim RR1 = Vertices
-                            ReDim Preserve RR1(0 To nnn - 1)
+                            ReDim Preserve RR1(0 To kolKoord - 1)
                             pline = Activdoc.ModelSpace.AddLightweightPolyline(RR1)
                             Try
                                 ' Assigning a layer that does not exist throws. The layer is then
@@ -219,11 +219,11 @@ Partial Public Class Кабель_основная
 
 
                         Else
-                            Vertices(nnn) = TNN1(0)
-                            Vertices(nnn + 1) = TNN1(1)
-                            nnn = nnn + 2
+                            Vertices(kolKoord) = TNN1(0)
+                            Vertices(kolKoord + 1) = TNN1(1)
+                            kolKoord = kolKoord + 2
                             Dim Vertices_2 = Vertices
-                            ReDim Preserve Vertices_2(0 To nnn - 1)
+                            ReDim Preserve Vertices_2(0 To kolKoord - 1)
 
                             pline.Coordinates = Vertices_2
 
@@ -235,8 +235,8 @@ Partial Public Class Кабель_основная
                 Catch ex As Exception
 
                 End Try
-                ' nnn reaches 4 only after a second point, which is also when pline was created.
-                If nnn >= 4 Then
+                ' kolKoord reaches 4 only after a second point, which is also when pline was created.
+                If kolKoord >= 4 Then
                     Try
 
                         ' The first entry, group code 1001, names the application "KVL_proekt".
@@ -373,7 +373,7 @@ Partial Public Class Кабель_основная
                 a = 1
                 Dim Vertices(0 To 50000) As Double
                 Dim pline = Nothing
-                Dim nnn As Integer = 0
+                Dim kolKoord As Integer = 0
                 Dim TNN(0 To 2) As Double
                 Dim TNN1(0 To 2) As Double
                 TNN = Activdoc.Utility.GetPoint(, "Укажите начальную точку КЛ")
@@ -383,19 +383,19 @@ Partial Public Class Кабель_основная
                 Vertices(2) = 0.0
                 ' Multiline vertices take three doubles each, with Z always 0, so the 50001 slots
                 ' hold 16667 vertices.
-                nnn = nnn + 3
+                kolKoord = kolKoord + 3
                 Try
                     Do While (True)
 
                         TNN1 = Activdoc.Utility.GetPoint(TNN, "Укажите следующую точку")
                         TNN1(2) = 0.0
-                        If nnn = 3 Then
+                        If kolKoord = 3 Then
                             Vertices(3) = TNN1(0)
                             Vertices(4) = TNN1(1)
                             Vertices(5) = TNN1(2)
-                            nnn = nnn + 3
+                            kolKoord = kolKoord + 3
                             Dim RR1 = Vertices
-                            ReDim Preserve RR1(0 To nnn - 1)
+                            ReDim Preserve RR1(0 To kolKoord - 1)
                             pline = Activdoc.ModelSpace.AddMLine(RR1)
                             Try
                                 pline.Layer = TextBox1.Text
@@ -433,12 +433,12 @@ Partial Public Class Кабель_основная
 
 
                         Else
-                            Vertices(nnn) = TNN1(0)
-                            Vertices(nnn + 1) = TNN1(1)
-                            Vertices(nnn + 2) = TNN1(2)
-                            nnn = nnn + 3
+                            Vertices(kolKoord) = TNN1(0)
+                            Vertices(kolKoord + 1) = TNN1(1)
+                            Vertices(kolKoord + 2) = TNN1(2)
+                            kolKoord = kolKoord + 3
                             Dim Vertices_2 = Vertices
-                            ReDim Preserve Vertices_2(0 To nnn - 1)
+                            ReDim Preserve Vertices_2(0 To kolKoord - 1)
                             pline.Coordinates = Vertices_2
                             pline.Update()
                         End If
@@ -449,9 +449,9 @@ Partial Public Class Кабель_основная
                 Catch ex As Exception
 
                 End Try
-                ' With a stride of 3, nnn goes 3 and then 6, so this holds once the multiline
+                ' With a stride of 3, kolKoord goes 3 and then 6, so this holds once the multiline
                 ' exists.
-                If nnn >= 4 Then
+                If kolKoord >= 4 Then
                     Try
 
                         Dim xdb(0 To 7) As Short

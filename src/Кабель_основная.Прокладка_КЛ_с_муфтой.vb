@@ -242,26 +242,26 @@ TEO:
             ' The 0.0001 taken off keeps an exact multiple of the limit from adding a section. A
             ' picked length of 200 with a limit of 100 gives 199.9999 / 100 = 1.99, truncated to
             ' 1, plus 1 = 2 sections, not 3.
-            Dim ddd As Double = Math.Sqrt(Math.Abs(Coordinates31(0) - T2(0)) * Math.Abs(Coordinates31(0) - T2(0)) + Math.Abs(Coordinates31(1) - T2(1)) * Math.Abs(Coordinates31(1) - T2(1))) - 0.0001
+            Dim ostatokDl As Double = Math.Sqrt(Math.Abs(Coordinates31(0) - T2(0)) * Math.Abs(Coordinates31(0) - T2(0)) + Math.Abs(Coordinates31(1) - T2(1)) * Math.Abs(Coordinates31(1) - T2(1))) - 0.0001
             Try
                 If CheckBox7.Checked = True Then
-                    ddd = Math.Sqrt(Math.Abs(Coordinates31(0) - T2(0)) * Math.Abs(Coordinates31(0) - T2(0)) + Math.Abs(Coordinates31(1) - T2(1)) * Math.Abs(Coordinates31(1) - T2(1))) - 0.0001
+                    ostatokDl = Math.Sqrt(Math.Abs(Coordinates31(0) - T2(0)) * Math.Abs(Coordinates31(0) - T2(0)) + Math.Abs(Coordinates31(1) - T2(1)) * Math.Abs(Coordinates31(1) - T2(1))) - 0.0001
                     ' The text is converted to Double for this comparison. Non-numeric text throws
                     ' here and the span is drawn as one section.
-                    If TextBox11.Text < ddd Then
+                    If TextBox11.Text < ostatokDl Then
                         ' Worked: 250 with a limit of 100 gives Truncate(2.5) + 1 = 3 sections of
                         ' 83.33. A limit of 0 makes the division infinite and the Integer
                         ' conversion throw, so the Catch leaves Nastr at 1, as it does for
                         ' non-numeric text.
-                        Nastr = Math.Truncate(ddd / CDbl(TextBox11.Text)) + 1
+                        Nastr = Math.Truncate(ostatokDl / CDbl(TextBox11.Text)) + 1
                     End If
                 End If
             Catch ex As Exception
             End Try
 
-            ' vinovR is the fixed section length. ddd is the remaining length and shrinks on each
+            ' vinovR is the fixed section length. ostatokDl is the remaining length and shrinks on each
             ' pass.
-            Dim vinov As Double = ddd / Nastr
+            Dim vinov As Double = ostatokDl / Nastr
             Dim vinovR As Double = vinov
 
             'Координаты опор
@@ -275,10 +275,10 @@ TEO:
                 Coordinates33(2) = T2(2)
 
                 'Координаты опор
-                Coordinates31(0) = Coordinates33(0) + ((Coordinates32(0) - Coordinates33(0)) * vinovR / ddd)
-                Coordinates31(1) = Coordinates33(1) + ((Coordinates32(1) - Coordinates33(1)) * vinovR / ddd)
+                Coordinates31(0) = Coordinates33(0) + ((Coordinates32(0) - Coordinates33(0)) * vinovR / ostatokDl)
+                Coordinates31(1) = Coordinates33(1) + ((Coordinates32(1) - Coordinates33(1)) * vinovR / ostatokDl)
                 Coordinates31(2) = 0
-                ddd = ddd - vinovR
+                ostatokDl = ostatokDl - vinovR
                 Try
                     Dim TP, ObjXDataType As Double
 

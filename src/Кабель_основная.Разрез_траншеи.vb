@@ -66,10 +66,10 @@ Partial Public Class Кабель_основная
                 Try
                     ' Next with equal bounds always returns that bound, so the toast always gets
                     ' 2000.
-                    Dim fff As ToastForm = New ToastForm(rng.Next(2000, 2000), "Выберите элемент кабельной линии!")
+                    Dim toast As ToastForm = New ToastForm(rng.Next(2000, 2000), "Выберите элемент кабельной линии!")
                     ' Same rule: the height is always 100.
-                    fff.Height = rng.Next(100, 100)
-                    fff.Show()
+                    toast.Height = rng.Next(100, 100)
+                    toast.Show()
                 Catch ex1 As Exception
 
                 End Try
@@ -117,7 +117,7 @@ Partial Public Class Кабель_основная
                                                 MsgBox("Для данного варианта не выбрана спецификация!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Information, "Сообщение")
                                                 Exit Sub
                                             End If
-                                            Dim FFF As Integer = 0
+                                            Dim naidenaSpec As Integer = 0
                                             For ppp As Integer = 0 To Первоначальная_База.DataGridView8.Rows.Count - 1
                                                 ' In DataGridView8, column 1 is the specification
                                                 ' name, column 2 is the kind and column 4 is the
@@ -125,13 +125,13 @@ Partial Public Class Кабель_основная
                                                 ' name and kind wins.
                                                 If Первоначальная_База.DataGridView8.Item(1, ppp).Value = specc And Первоначальная_База.DataGridView8.Item(2, ppp).Value = "Открытая траншея" Then
                                                     vari = Первоначальная_База.DataGridView8.Item(4, ppp).Value
-                                                    FFF = 1
+                                                    naidenaSpec = 1
                                                     Exit For
                                                 End If
                                             Next
-                                            ' FFF is 1 only when a matching row was found;
+                                            ' naidenaSpec is 1 only when a matching row was found;
                                             ' otherwise the command stops with a message.
-                                            If FFF = 1 Then
+                                            If naidenaSpec = 1 Then
                                             Else
                                                 MsgBox("Такого варианта нет в базе данных!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Information, "Сообщение")
                                                 Exit Sub
@@ -168,15 +168,15 @@ Partial Public Class Кабель_основная
                                                 MsgBox("Для данного варианта не выбрана спецификация!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Information, "Сообщение")
                                                 Exit Sub
                                             End If
-                                            Dim FFF As Integer = 0
+                                            Dim naidenaSpec As Integer = 0
                                             For ppp As Integer = 0 To Первоначальная_База.DataGridView8.Rows.Count - 1
                                                 If Первоначальная_База.DataGridView8.Item(1, ppp).Value = specc And Первоначальная_База.DataGridView8.Item(2, ppp).Value = "Открытая траншея" Then
                                                     vari = Первоначальная_База.DataGridView8.Item(4, ppp).Value
-                                                    FFF = 1
+                                                    naidenaSpec = 1
                                                     Exit For
                                                 End If
                                             Next
-                                            If FFF = 1 Then
+                                            If naidenaSpec = 1 Then
                                             Else
                                                 MsgBox("Такого варианта нет в базе данных!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Information, "Сообщение")
                                                 Exit Sub
@@ -212,15 +212,15 @@ Partial Public Class Кабель_основная
                                                 MsgBox("Для данного варианта не выбрана спецификация!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Information, "Сообщение")
                                                 Exit Sub
                                             End If
-                                            Dim FFF As Integer = 0
+                                            Dim naidenaSpec As Integer = 0
                                             For ppp As Integer = 0 To Первоначальная_База.DataGridView8.Rows.Count - 1
                                                 If Первоначальная_База.DataGridView8.Item(1, ppp).Value = specc And Первоначальная_База.DataGridView8.Item(2, ppp).Value = "Закрытый переход" Then
                                                     vari = Первоначальная_База.DataGridView8.Item(4, ppp).Value
-                                                    FFF = 1
+                                                    naidenaSpec = 1
                                                     Exit For
                                                 End If
                                             Next
-                                            If FFF = 1 Then
+                                            If naidenaSpec = 1 Then
                                             Else
                                                 MsgBox("Такого варианта нет в базе данных!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Information, "Сообщение")
                                                 Exit Sub
@@ -257,17 +257,17 @@ Partial Public Class Кабель_основная
                                                         MsgBox("Для данного варианта не выбрана спецификация!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Information, "Сообщение")
                                                         Exit Sub
                                                     End If
-                                                    Dim FFF As Integer = 0
+                                                    Dim naidenaSpec As Integer = 0
                                                     For ppp As Integer = 0 To Первоначальная_База.DataGridView8.Rows.Count - 1
                                                         ' Pipe lines and casing d710 both match kind
                                                         ' "Коммуникация" but read different slots, 2 and 3.
                                                         If Первоначальная_База.DataGridView8.Item(1, ppp).Value = specc And Первоначальная_База.DataGridView8.Item(2, ppp).Value = "Коммуникация" Then
                                                             vari = Первоначальная_База.DataGridView8.Item(4, ppp).Value
-                                                            FFF = 1
+                                                            naidenaSpec = 1
                                                             Exit For
                                                         End If
                                                     Next
-                                                    If FFF = 1 Then
+                                                    If naidenaSpec = 1 Then
                                                     Else
                                                         MsgBox("Такого варианта нет в базе данных!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Information, "Сообщение")
                                                         Exit Sub
@@ -296,15 +296,15 @@ Partial Public Class Кабель_основная
                                                         MsgBox("Для данного варианта не выбрана спецификация!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Information, "Сообщение")
                                                         Exit Sub
                                                     End If
-                                                    Dim FFF As Integer = 0
+                                                    Dim naidenaSpec As Integer = 0
                                                     For ppp As Integer = 0 To Первоначальная_База.DataGridView8.Rows.Count - 1
                                                         If Первоначальная_База.DataGridView8.Item(1, ppp).Value = specc And Первоначальная_База.DataGridView8.Item(2, ppp).Value = "Дорога" Then
                                                             vari = Первоначальная_База.DataGridView8.Item(4, ppp).Value
-                                                            FFF = 1
+                                                            naidenaSpec = 1
                                                             Exit For
                                                         End If
                                                     Next
-                                                    If FFF = 1 Then
+                                                    If naidenaSpec = 1 Then
                                                     Else
                                                         MsgBox("Такого варианта нет в базе данных!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Information, "Сообщение")
                                                         Exit Sub
@@ -333,15 +333,15 @@ Partial Public Class Кабель_основная
                                                         MsgBox("Для данного варианта не выбрана спецификация!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Information, "Сообщение")
                                                         Exit Sub
                                                     End If
-                                                    Dim FFF As Integer = 0
+                                                    Dim naidenaSpec As Integer = 0
                                                     For ppp As Integer = 0 To Первоначальная_База.DataGridView8.Rows.Count - 1
                                                         If Первоначальная_База.DataGridView8.Item(1, ppp).Value = specc And Первоначальная_База.DataGridView8.Item(2, ppp).Value = "Коммуникация" Then
                                                             vari = Первоначальная_База.DataGridView8.Item(4, ppp).Value
-                                                            FFF = 1
+                                                            naidenaSpec = 1
                                                             Exit For
                                                         End If
                                                     Next
-                                                    If FFF = 1 Then
+                                                    If naidenaSpec = 1 Then
                                                     Else
                                                         MsgBox("Такого варианта нет в базе данных!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Information, "Сообщение")
                                                         Exit Sub
@@ -400,9 +400,9 @@ Partial Public Class Кабель_основная
                             End Try
 
                             Try
-                                Dim fff As ToastForm = New ToastForm(rng.Next(2000, 2000), "Команда выполнена УСПЕШНО!!!")
-                                fff.Height = rng.Next(100, 100)
-                                fff.Show()
+                                Dim toast As ToastForm = New ToastForm(rng.Next(2000, 2000), "Команда выполнена УСПЕШНО!!!")
+                                toast.Height = rng.Next(100, 100)
+                                toast.Show()
                             Catch ex As Exception
 
                             End Try
@@ -419,9 +419,9 @@ Partial Public Class Кабель_основная
                 Else
                     ' Reached for block references with any other effective name.
                     Try
-                        Dim fff As ToastForm = New ToastForm(rng.Next(2000, 2000), "Выберите кабельную линию!!!")
-                        fff.Height = rng.Next(100, 100)
-                        fff.Show()
+                        Dim toast As ToastForm = New ToastForm(rng.Next(2000, 2000), "Выберите кабельную линию!!!")
+                        toast.Height = rng.Next(100, 100)
+                        toast.Show()
                     Catch ex As Exception
 
                     End Try
@@ -460,15 +460,15 @@ Partial Public Class Кабель_основная
                                                 MsgBox("Для данного варианта не выбрана спецификация!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Information, "Сообщение")
                                                 Exit Sub
                                             End If
-                                            Dim FFF As Integer = 0
+                                            Dim naidenaSpec As Integer = 0
                                             For ppp As Integer = 0 To Первоначальная_База.DataGridView8.Rows.Count - 1
                                                 If Первоначальная_База.DataGridView8.Item(1, ppp).Value = specc And Первоначальная_База.DataGridView8.Item(2, ppp).Value = "Открытая траншея" Then
                                                     vari = Первоначальная_База.DataGridView8.Item(4, ppp).Value
-                                                    FFF = 1
+                                                    naidenaSpec = 1
                                                     Exit For
                                                 End If
                                             Next
-                                            If FFF = 1 Then
+                                            If naidenaSpec = 1 Then
                                             Else
                                                 MsgBox("Такого варианта нет в базе данных!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Information, "Сообщение")
                                                 Exit Sub
@@ -511,9 +511,9 @@ Partial Public Class Кабель_основная
                                 End Try
 
                                 Try
-                                    Dim fff As ToastForm = New ToastForm(rng.Next(2000, 2000), "Команда выполнена УСПЕШНО!!!")
-                                    fff.Height = rng.Next(100, 100)
-                                    fff.Show()
+                                    Dim toast As ToastForm = New ToastForm(rng.Next(2000, 2000), "Команда выполнена УСПЕШНО!!!")
+                                    toast.Height = rng.Next(100, 100)
+                                    toast.Show()
                                 Catch ex As Exception
 
                                 End Try
@@ -528,9 +528,9 @@ Partial Public Class Кабель_основная
 
                     Catch ex As Exception
                         Try
-                            Dim fff As ToastForm = New ToastForm(rng.Next(2000, 2000), "Выберите кабельную линию!!!")
-                            fff.Height = rng.Next(100, 100)
-                            fff.Show()
+                            Dim toast As ToastForm = New ToastForm(rng.Next(2000, 2000), "Выберите кабельную линию!!!")
+                            toast.Height = rng.Next(100, 100)
+                            toast.Show()
                         Catch ex1 As Exception
 
                         End Try
@@ -539,9 +539,9 @@ Partial Public Class Кабель_основная
                     End Try
                 Else
                     Try
-                        Dim fff As ToastForm = New ToastForm(rng.Next(2000, 2000), "Выберите кабельную линию!!!")
-                        fff.Height = rng.Next(100, 100)
-                        fff.Show()
+                        Dim toast As ToastForm = New ToastForm(rng.Next(2000, 2000), "Выберите кабельную линию!!!")
+                        toast.Height = rng.Next(100, 100)
+                        toast.Show()
                     Catch ex As Exception
 
                     End Try
