@@ -69,7 +69,7 @@ Partial Public Class Кабель_меню
                             Try
 
                                 If Кабель_основная.DataGridView1.RowCount > 0 Then
-                                    Dim proba = ""
+                                    Dim imenaLiniy = ""
                                     Dim i As Integer
 
                                     For i = 0 To Кабель_основная.DataGridView1.RowCount - 1
@@ -78,15 +78,15 @@ Partial Public Class Кабель_меню
                                             ' value followed by "*", with items joined by "^". For
                                             ' example, values A and B give "X#A*^B*". With an
                                             ' empty grid, the attribute is left unchanged.
-                                            proba = CStr(Кабель_основная.DataGridView1.Item(1, i).Value) + "*"
+                                            imenaLiniy = CStr(Кабель_основная.DataGridView1.Item(1, i).Value) + "*"
                                         Else
-                                            proba = proba + "^" + CStr(Кабель_основная.DataGridView1.Item(1, i).Value) + "*"
+                                            imenaLiniy = imenaLiniy + "^" + CStr(Кабель_основная.DataGridView1.Item(1, i).Value) + "*"
                                         End If
 
 
                                     Next
 
-                                    k(5).TextString = Кабель_основная.ComboBox4.Text + "#" + proba
+                                    k(5).TextString = Кабель_основная.ComboBox4.Text + "#" + imenaLiniy
                                 End If
 
                             Catch ex As Exception
@@ -178,20 +178,20 @@ Partial Public Class Кабель_меню
                         Try
 
                             If Кабель_основная.DataGridView1.RowCount > 0 Then
-                                Dim proba = ""
+                                Dim imenaLiniy = ""
                                 Dim i As Integer
 
                                 For i = 0 To Кабель_основная.DataGridView1.RowCount - 1
                                     If i = 0 Then
-                                        proba = CStr(Кабель_основная.DataGridView1.Item(1, i).Value) + "*"
+                                        imenaLiniy = CStr(Кабель_основная.DataGridView1.Item(1, i).Value) + "*"
                                     Else
-                                        proba = proba + "^" + CStr(Кабель_основная.DataGridView1.Item(1, i).Value) + "*"
+                                        imenaLiniy = imenaLiniy + "^" + CStr(Кабель_основная.DataGridView1.Item(1, i).Value) + "*"
                                     End If
 
 
                                 Next
 
-                                k(5).TextString = Кабель_основная.ComboBox4.Text + "#" + proba
+                                k(5).TextString = Кабель_основная.ComboBox4.Text + "#" + imenaLiniy
                             End If
 
                         Catch ex As Exception
@@ -249,20 +249,20 @@ Partial Public Class Кабель_меню
 
                         Try
                             If Кабель_основная.DataGridView1.RowCount > 0 Then
-                                Dim proba = ""
+                                Dim imenaLiniy = ""
                                 Dim i As Integer
 
                                 For i = 0 To Кабель_основная.DataGridView1.RowCount - 1
 
                                     If i = 0 Then
-                                        proba = CStr(Кабель_основная.DataGridView1.Item(1, i).Value) + "*"
+                                        imenaLiniy = CStr(Кабель_основная.DataGridView1.Item(1, i).Value) + "*"
                                     Else
-                                        proba = proba + "^" + CStr(Кабель_основная.DataGridView1.Item(1, i).Value) + "*"
+                                        imenaLiniy = imenaLiniy + "^" + CStr(Кабель_основная.DataGridView1.Item(1, i).Value) + "*"
                                     End If
 
 
                                 Next
-                                postr = Кабель_основная.ComboBox4.Text + "#" + proba
+                                postr = Кабель_основная.ComboBox4.Text + "#" + imenaLiniy
 
                             Else
                                 ' With no grid rows, postr still carries the "#" separator, so

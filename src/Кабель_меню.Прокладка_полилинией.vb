@@ -418,10 +418,10 @@ Partial Public Class Кабель_меню
                         Dim r(50000) As Double
                         ' Copies the existing vertices so that new clicks are appended after them.
                         For i = 0 To (Кабель_основная.starBlock.Coordinates.Length / 2 - 1) Step 1
-                            Dim ppp() As Double = Кабель_основная.starBlock.Coordinate(i)
-                            r(count0) = ppp(0)
+                            Dim vershina() As Double = Кабель_основная.starBlock.Coordinate(i)
+                            r(count0) = vershina(0)
                             count0 = count0 + 1
-                            r(count0) = ppp(1)
+                            r(count0) = vershina(1)
                             count0 = count0 + 1
                         Next
 
