@@ -135,9 +135,9 @@ Partial Public Class Кабель_нумерация
                                         If ent2.ObjectName = "AcDbPolyline" Then
                                             pE2 = EHand.Coordinate(0)
                                         Else
-                                            Dim TTT2() As Double = EHand.Coordinates
-                                            pE2(0) = TTT2(0)
-                                            pE2(1) = TTT2(1)
+                                            Dim koordObj() As Double = EHand.Coordinates
+                                            pE2(0) = koordObj(0)
+                                            pE2(1) = koordObj(1)
                                         End If
                                     End If
                                     ' And binds tighter than Or, so this reads as: the stored
@@ -613,9 +613,9 @@ Partial Public Class Кабель_нумерация
                                     If BHand.ObjectName = "AcDbPolyline" Then
                                         pEb = BHand.Coordinate(0)
                                     Else
-                                        Dim TTT2() As Double = BHand.Coordinates
-                                        pEb(0) = TTT2(0)
-                                        pEb(1) = TTT2(1)
+                                        Dim koordObj() As Double = BHand.Coordinates
+                                        pEb(0) = koordObj(0)
+                                        pEb(1) = koordObj(1)
                                     End If
                                 End If
                                 ' The stored neighbour of a line is accepted within 1 unit of the
