@@ -280,8 +280,8 @@ Partial Public Class Кабель_Расчет
             Dim SUM_Y12 As Double = 0
             Dim SUM_Y18 As Double = 0
             Dim SUMY As Double
-            Dim trrr As Integer = Me.DataGridView10.RowCount - 1
-            For ctr As Integer = 0 To trrr Step 1
+            Dim lastRow As Integer = Me.DataGridView10.RowCount - 1
+            For ctr As Integer = 0 To lastRow Step 1
                 SUM_Y17 = SUM_Y17 + DataGridView10.Item(1, ctr).Value
                 SUM_Y13 = SUM_Y13 + DataGridView10.Item(2, ctr).Value
                 SUM_Y15 = SUM_Y15 + DataGridView10.Item(3, ctr).Value
