@@ -382,10 +382,10 @@ Partial Public Class Кабель_основная
                                         ' Index 1 of the column 12 value is written to the second
                                         ' table column and index 0 to the third, each with four
                                         ' decimals, so 1234.5 becomes "1234.5000".
-                                        Dim rrr = DataGridView2.Item(12, r).Value
+                                        Dim tochkaXY = DataGridView2.Item(12, r).Value
                                         perevse(demi, 1) = DataGridView2.Item(2, r).Value
-                                        perevse(demi, 2) = Format(rrr(1), "0.0000")
-                                        perevse(demi, 3) = Format(rrr(0), "0.0000")
+                                        perevse(demi, 2) = Format(tochkaXY(1), "0.0000")
+                                        perevse(demi, 3) = Format(tochkaXY(0), "0.0000")
                                         demi = demi + 1
                                         uslov2 = 1
 

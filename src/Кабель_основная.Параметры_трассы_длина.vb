@@ -148,8 +148,8 @@ Partial Public Class Кабель_основная
             Dim aa = Nothing
 
             Try
-                Dim Visssds = Activdoc.SelectionSets
-                For Each oSSet_KVL In Visssds
+                Dim nabory = Activdoc.SelectionSets
+                For Each oSSet_KVL In nabory
                     ' SelectionSets.Add raises an error if the name already exists. Any set left
                     ' over from an earlier run is deleted first.
                     If oSSet_KVL.Name = "Brirolio72" Then

@@ -38,15 +38,15 @@ Partial Public Class Кабель_основная
                                 ' whole tokens.
                                 If Первоначальная_База.DataGridView2(22, i).Value IsNot DBNull.Value Then
                                     If Первоначальная_База.DataGridView2(22, i).Value <> "" Then
-                                        Dim flaggg As Integer = 0
+                                        Dim naidenaOpora As Integer = 0
                                         Dim opr() As String = Первоначальная_База.DataGridView2(22, i).Value.ToString.Split("^")
                                         For zzz = 0 To opr.Length - 1
                                             If opr(zzz) = marcaOPOR Then
-                                                flaggg = 1
+                                                naidenaOpora = 1
                                                 Exit For
                                             End If
                                         Next
-                                        If flaggg = 0 Then
+                                        If naidenaOpora = 0 Then
                                             ' Column 14 is a '^'-separated list of alternative
                                             ' item names.
                                             If Первоначальная_База.DataGridView2(14, i).Value <> "" And Первоначальная_База.DataGridView2(14, i).Value <> Nothing Then

@@ -186,10 +186,10 @@ Partial Public Class Кабель_основная
                             ' and the pipe vector then points along the line direction.
                             If (MM2(0) - masPoint2(0)) * (masPoint1(0) - masPoint2(0)) + (MM2(1) - masPoint2(1)) * (masPoint1(1) - masPoint2(1)) < _
                                 (MM1(0) - masPoint2(0)) * (masPoint1(0) - masPoint2(0)) + (MM1(1) - masPoint2(1)) * (masPoint1(1) - masPoint2(1)) Then
-                                Dim masXXXXX(2) As Double
-                                masXXXXX = MM2
+                                Dim masObmen(2) As Double
+                                masObmen = MM2
                                 MM2 = MM1
-                                MM1 = masXXXXX
+                                MM1 = masObmen
                             End If
 
                             ' AA2000, bb2000 and cc2000 are the coefficients of the cable line
@@ -233,18 +233,18 @@ Partial Public Class Кабель_основная
                                 ' throws, and the Catch below ends the command with the
                                 ' placement toast.
                                 Dim iprojN As Double = TextBox32.Text.Replace(".", ",")
-                                Dim rrr As Double = Math.Sqrt((polopoit12000(0) - polopoit2000(0)) * (polopoit12000(0) - polopoit2000(0)) + (polopoit12000(1) - polopoit2000(1)) * (polopoit12000(1) - polopoit2000(1)))
+                                Dim rasstPoloj As Double = Math.Sqrt((polopoit12000(0) - polopoit2000(0)) * (polopoit12000(0) - polopoit2000(0)) + (polopoit12000(1) - polopoit2000(1)) * (polopoit12000(1) - polopoit2000(1)))
                                 ' This extends each end of the pipe by iprojN along its own
-                                ' direction. With n = iprojN and r = rrr, o1 = (n + r) / n, so
+                                ' direction. With n = iprojN and r = rasstPoloj, o1 = (n + r) / n, so
                                 ' o1 - 1 = r / n and winx1 works out to polopoit2000 - n *
                                 ' (polopoit12000 - polopoit2000) / r. For example, with ends
                                 ' (0,0) and (10,0) and n = 2: o1 = 6 and winx1 = (-2,0).
-                                Dim o1 As Double = (iprojN + rrr) / iprojN
+                                Dim o1 As Double = (iprojN + rasstPoloj) / iprojN
                                 Dim winx1(2), winx2(2) As Double
                                 winx1(0) = (o1 * polopoit2000(0) - polopoit12000(0)) / (o1 - 1)
                                 winx1(1) = (o1 * polopoit2000(1) - polopoit12000(1)) / (o1 - 1)
                                 winx1(2) = 0
-                                If rrr = 0 Then
+                                If rasstPoloj = 0 Then
                                     winx1(0) = polopoit2000(0) - iprojN * (masPoint1(0) - masPoint2(0)) / razmRay1
                                     winx1(1) = polopoit2000(1) - iprojN * (masPoint1(1) - masPoint2(1)) / razmRay1
                                     polopoit12000(0) = polopoit2000(0) + iprojN * (masPoint1(0) - masPoint2(0)) / razmRay1
@@ -253,7 +253,7 @@ Partial Public Class Кабель_основная
                                     ' o1 is recomputed as (n + r) / r, so winx2 lands n beyond
                                     ' the far end. In the example, o1 = 1.2 and winx2 =
                                     ' (12,0), which makes the pipe 14 long.
-                                    o1 = (iprojN + rrr) / rrr
+                                    o1 = (iprojN + rasstPoloj) / rasstPoloj
                                 End If
                                 winx2(0) = o1 * (polopoit12000(0) - polopoit2000(0)) + polopoit2000(0)
                                 winx2(1) = o1 * (polopoit12000(1) - polopoit2000(1)) + polopoit2000(1)
@@ -308,19 +308,19 @@ Partial Public Class Кабель_основная
                             ' Empty items are skipped, and an item without "*" is kept whole
                             ' with "*" appended.
                             Dim mas00() As String = masKABEL2024(1001, 6).Split("^")
-                            Dim addfffff As String = ""
+                            Dim imenaLiniy As String = ""
                             For ij = 0 To mas00.Length - 1
                                 If mas00(ij) = "" Then
                                 Else
                                     Dim mas_1() As String = mas00(ij).Split("*")
                                     If ij = 0 Then
-                                        addfffff = mas_1(0) & "*"
+                                        imenaLiniy = mas_1(0) & "*"
                                     Else
-                                        addfffff = addfffff & "^" & mas_1(0) & "*"
+                                        imenaLiniy = imenaLiniy & "^" & mas_1(0) & "*"
                                     End If
                                 End If
                             Next
-                            ATTS1(6).TextString = addfffff
+                            ATTS1(6).TextString = imenaLiniy
                         Catch ex As Exception
 
                         End Try
@@ -572,10 +572,10 @@ Partial Public Class Кабель_основная
 
                             If (MM2(0) - masPoint2(0)) * (masPoint1(0) - masPoint2(0)) + (MM2(1) - masPoint2(1)) * (masPoint1(1) - masPoint2(1)) < _
                                 (MM1(0) - masPoint2(0)) * (masPoint1(0) - masPoint2(0)) + (MM1(1) - masPoint2(1)) * (masPoint1(1) - masPoint2(1)) Then
-                                Dim masXXXXX(2) As Double
-                                masXXXXX = MM2
+                                Dim masObmen(2) As Double
+                                masObmen = MM2
                                 MM2 = MM1
-                                MM1 = masXXXXX
+                                MM1 = masObmen
                             End If
 
                             AA = masPoint2(1) - masPoint1(1)
@@ -605,19 +605,19 @@ Partial Public Class Кабель_основная
                             ' by the TextBox32 value.
                             If CheckBox20.Checked = True And TextBox32.Text <> "" And TextBox32.Text <> "0" Then
                                 Dim iprojN As Double = TextBox32.Text.Replace(".", ",")
-                                Dim rrr As Double = Math.Sqrt((polopoit2(0) - PolPerp1(0)) * (polopoit2(0) - PolPerp1(0)) + (polopoit2(1) - PolPerp1(1)) * (polopoit2(1) - PolPerp1(1)))
-                                Dim o1 As Double = (iprojN + rrr) / iprojN
+                                Dim rasstPoloj As Double = Math.Sqrt((polopoit2(0) - PolPerp1(0)) * (polopoit2(0) - PolPerp1(0)) + (polopoit2(1) - PolPerp1(1)) * (polopoit2(1) - PolPerp1(1)))
+                                Dim o1 As Double = (iprojN + rasstPoloj) / iprojN
                                 Dim winx1(2), winx2(2) As Double
                                 winx1(0) = (o1 * PolPerp1(0) - polopoit2(0)) / (o1 - 1)
                                 winx1(1) = (o1 * PolPerp1(1) - polopoit2(1)) / (o1 - 1)
                                 winx1(2) = 0
-                                If rrr = 0 Then
+                                If rasstPoloj = 0 Then
                                     winx1(0) = PolPerp1(0) - iprojN * (masPoint1(0) - masPoint2(0)) / razmRay1
                                     winx1(1) = PolPerp1(1) - iprojN * (masPoint1(1) - masPoint2(1)) / razmRay1
                                     polopoit2(0) = PolPerp1(0) + iprojN * (masPoint1(0) - masPoint2(0)) / razmRay1
                                     polopoit2(1) = PolPerp1(1) + iprojN * (masPoint1(1) - masPoint2(1)) / razmRay1
                                 Else
-                                    o1 = (iprojN + rrr) / rrr
+                                    o1 = (iprojN + rasstPoloj) / rasstPoloj
                                 End If
                                 winx2(0) = o1 * (polopoit2(0) - PolPerp1(0)) + PolPerp1(0)
                                 winx2(1) = o1 * (polopoit2(1) - PolPerp1(1)) + PolPerp1(1)
@@ -664,34 +664,34 @@ Partial Public Class Кабель_основная
                             ' reaching here ("Муфта") supplies attribute 20.
                             If ent.EffectiveName = "Кабельная линия" Then
                                 Dim mas00000() As String = atts(5).TextString.ToString.Split("^")
-                                Dim addfffff As String = ""
+                                Dim imenaLiniy As String = ""
                                 For ij = 0 To mas00000.Length - 1
                                     If mas00000(ij) = "" Then
                                     Else
                                         Dim mas_1() As String = mas00000(ij).Split("*")
                                         If ij = 0 Then
-                                            addfffff = mas_1(0) & "*"
+                                            imenaLiniy = mas_1(0) & "*"
                                         Else
-                                            addfffff = addfffff & "^" & mas_1(0) & "*"
+                                            imenaLiniy = imenaLiniy & "^" & mas_1(0) & "*"
                                         End If
                                     End If
                                 Next
-                                ATTS1(6).TextString = addfffff
+                                ATTS1(6).TextString = imenaLiniy
                             Else
                                 Dim mas00000() As String = atts(20).TextString.ToString.Split("^")
-                                Dim addfffff As String = ""
+                                Dim imenaLiniy As String = ""
                                 For ij = 0 To mas00000.Length - 1
                                     If mas00000(ij) = "" Then
                                     Else
                                         Dim mas_1() As String = mas00000(ij).Split("*")
                                         If ij = 0 Then
-                                            addfffff = mas_1(0) & "*"
+                                            imenaLiniy = mas_1(0) & "*"
                                         Else
-                                            addfffff = addfffff & "^" & mas_1(0) & "*"
+                                            imenaLiniy = imenaLiniy & "^" & mas_1(0) & "*"
                                         End If
                                     End If
                                 Next
-                                ATTS1(6).TextString = addfffff
+                                ATTS1(6).TextString = imenaLiniy
 
                             End If
                         Catch ex As Exception

@@ -124,9 +124,9 @@ Partial Public Class Кабель_основная
 
                     ' The direction from insertion to end is measured from the X axis in
                     ' radians, so a property angle of -π/2 comes back as 3π/2.
-                    Dim uguuuu As Double = Activdoc.Utility.AngleFromXAxis(PS, TNk)
+                    Dim ugolOtX As Double = Activdoc.Utility.AngleFromXAxis(PS, TNk)
 
-                    UGOL = uguuuu
+                    UGOL = ugolOtX
 
                     TN = TNk
 

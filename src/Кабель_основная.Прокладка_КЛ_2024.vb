@@ -374,14 +374,14 @@ Partial Public Class Кабель_основная
                             ' Задаём последовательность обращений к нашему элементу
                             Dim appearances As IEnumerable(Of XElement) = rootElement.Elements("Dimensions")
                             Dim properties As IEnumerable(Of XElement) = appearances.Elements("Property")
-                            Dim zzz As String = newblock.Handle
-                            properties.ElementAt(4).Attribute("Value").Value = zzz
+                            Dim handleBloka As String = newblock.Handle
+                            properties.ElementAt(4).Attribute("Value").Value = handleBloka
                             masKABEL2024(0, 3) = properties.ElementAt(5).Attribute("Value").Value
                             ' Row 0 is not rebuilt for copies. Columns other than 0, 3, 5 and 12
                             ' keep what the earlier segment left there, so row 0 must already
                             ' describe starBlock.
                             masKABEL2024(0, 0) = TextBox3.Text
-                            masKABEL2024(0, 5) = zzz
+                            masKABEL2024(0, 5) = handleBloka
                             Dim sadsadsa As String = doc.ToString
                             Try
                                 myDictObj.SetXRecordData(New Short() {1}, New Object() {sadsadsa})

@@ -290,19 +290,19 @@ DALSHE:
                                     Catch ex As Exception
 
                                     End Try
-                                    Dim sSTexTTT As String = ""
+                                    Dim sSTexLinii As String = ""
                                     Dim sSTexP As String = ""
-                                    sSTexTTT = atr(5).TextString
+                                    sSTexLinii = atr(5).TextString
                                     ' The text after the first '#' goes to column 18 and the text
                                     ' before it to the tag of column 24. With no '#', column 18
                                     ' gets the whole text and the tag is empty.
-                                    sSTexTTT = sSTexTTT.Remove(0, sSTexTTT.IndexOf("#") + 1)
+                                    sSTexLinii = sSTexLinii.Remove(0, sSTexLinii.IndexOf("#") + 1)
                                     If atr(5).TextString.ToString.Contains("#") Then
                                         sSTexP = atr(5).TextString.Substring(0, atr(5).TextString.IndexOf("#"))
                                     Else
                                         sSTexP = ""
                                     End If
-                                    DataGridView2.Item(18, DataGridView2.RowCount - 1).Value = sSTexTTT
+                                    DataGridView2.Item(18, DataGridView2.RowCount - 1).Value = sSTexLinii
                                     DataGridView2.Item(24, DataGridView2.RowCount - 1).Tag = sSTexP
                                 End If
                                 If H55 = "Муфта" Then
@@ -342,12 +342,12 @@ DALSHE:
                                         DataGridView2.Item(17, DataGridView2.RowCount - 1).Value = sSTex
                                     Catch ex As Exception
                                     End Try
-                                    Dim sSTexTTT As String = ""
+                                    Dim sSTexLinii As String = ""
                                     Dim sSTexP As String = ""
                                     Dim sSTexP2 As String = ""
                                     Dim strArr As String()
-                                    sSTexTTT = atr(20).TextString
-                                    sSTexTTT = sSTexTTT.Remove(0, sSTexTTT.IndexOf("#") + 1)
+                                    sSTexLinii = atr(20).TextString
+                                    sSTexLinii = sSTexLinii.Remove(0, sSTexLinii.IndexOf("#") + 1)
                                     If atr(20).TextString.ToString.Contains("#") Then
                                         sSTexP = atr(20).TextString.Substring(0, atr(20).TextString.IndexOf("#"))
                                     Else
@@ -359,7 +359,7 @@ DALSHE:
                                     strArr = sSTexP.Split(New Char() {"^"c})
                                     sSTexP = strArr(0)
                                     sSTexP2 = strArr(1)
-                                    DataGridView2.Item(18, DataGridView2.RowCount - 1).Value = sSTexTTT
+                                    DataGridView2.Item(18, DataGridView2.RowCount - 1).Value = sSTexLinii
                                     DataGridView2.Item(24, DataGridView2.RowCount - 1).Tag = sSTexP
                                     DataGridView2.Item(25, DataGridView2.RowCount - 1).Tag = sSTexP2
                                     ' Twelve attribute texts joined by '^' in fixed order. An
@@ -394,17 +394,17 @@ DALSHE:
                                     Catch ex As Exception
                                     End Try
 
-                                    Dim sSTexTTT As String = ""
+                                    Dim sSTexLinii As String = ""
                                     Dim sSTexP As String = ""
 
-                                    sSTexTTT = atr(7).TextString
-                                    sSTexTTT = sSTexTTT.Remove(0, sSTexTTT.IndexOf("#") + 1)
+                                    sSTexLinii = atr(7).TextString
+                                    sSTexLinii = sSTexLinii.Remove(0, sSTexLinii.IndexOf("#") + 1)
                                     If atr(7).TextString.ToString.Contains("#") Then
                                         sSTexP = atr(7).TextString.Substring(0, atr(7).TextString.IndexOf("#"))
                                     Else
                                         sSTexP = ""
                                     End If
-                                    DataGridView2.Item(18, DataGridView2.RowCount - 1).Value = sSTexTTT
+                                    DataGridView2.Item(18, DataGridView2.RowCount - 1).Value = sSTexLinii
                                     DataGridView2.Item(24, DataGridView2.RowCount - 1).Tag = sSTexP
 
                                     If T_BLOK(13).value = "7) Кривое ГНБ" Then
