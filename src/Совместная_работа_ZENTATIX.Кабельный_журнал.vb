@@ -967,8 +967,8 @@ Partial Public Class Совместная_работа_ZENTATIX
                                                     ' is the wire count of that piece, and a piece
                                                     ' without "х(" counts as one. A non-numeric count
                                                     ' throws, and that piece adds nothing.
-                                                    Dim itgh() As String = ITOGADDlength(grg0).Split(CType("х", Char))
-                                                    obhc = obhc + itgh(0)
+                                                    Dim chastiDliny() As String = ITOGADDlength(grg0).Split(CType("х", Char))
+                                                    obhc = obhc + chastiDliny(0)
                                                 Else
                                                     obhc = obhc + 1
                                                 End If
