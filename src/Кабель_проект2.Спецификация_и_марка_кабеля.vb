@@ -10,13 +10,13 @@ Partial Public Class Кабель_проект2
             ' Column 1 of the current row holds the specification name. If no cell is current,
             ' this throws and the outer Catch ends the whole handler with an error message and
             ' no toast.
-            Dim Texttt As String = DataGridView4.Item(1, DataGridView4.CurrentCell.RowIndex).Value
+            Dim imyaSpec As String = DataGridView4.Item(1, DataGridView4.CurrentCell.RowIndex).Value
             Dim opened As Boolean = False
             ' The row index picks the category. Row 0 is "Открытая траншея", rows 1 and 2 are both
             ' "Коммуникация", row 3 is "Дорога", row 4 is "Закрытый переход" and row 5 is
             ' "Металлоконструкции". Any other row opens nothing.
             If DataGridView4.CurrentCell.RowIndex = 0 Then
-                If Texttt = "" Then
+                If imyaSpec = "" Then
                     MsgBox("Для данного варианта не выбрана спецификация!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Information, "Сообщение")
                 Else
                     Dim a1 As Integer = 0
@@ -25,7 +25,7 @@ Partial Public Class Кабель_проект2
                     ' the "not in database" message. The loop does not stop at the first match;
                     ' one match is enough to set the flag.
                     For lk = 0 To Первоначальная_База.DataGridView8.Rows.Count - 1
-                        If Первоначальная_База.DataGridView8.Item(1, lk).Value = Texttt And Первоначальная_База.DataGridView8.Item(2, lk).Value = "Открытая траншея" Then
+                        If Первоначальная_База.DataGridView8.Item(1, lk).Value = imyaSpec And Первоначальная_База.DataGridView8.Item(2, lk).Value = "Открытая траншея" Then
                             a1 = 1
                         End If
                     Next
@@ -41,7 +41,7 @@ Partial Public Class Кабель_проект2
                             Редактор_траншеи.WindowState = FormWindowState.Maximized
                             Редактор_траншеи.TabControl100.SelectedIndex = 0
                             Редактор_траншеи.TabControl101.SelectedIndex = 0
-                            Редактор_траншеи.ComboBox1.Text = Texttt
+                            Редактор_траншеи.ComboBox1.Text = imyaSpec
                             opened = True
                         Catch ex As Exception
 
@@ -54,12 +54,12 @@ Partial Public Class Кабель_проект2
 
             ' Rows 1 and 2 run identical code, so an edit to one must be repeated in the other.
             If DataGridView4.CurrentCell.RowIndex = 1 Then
-                If Texttt = "" Then
+                If imyaSpec = "" Then
                     MsgBox("Для данного варианта не выбрана спецификация!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Information, "Сообщение")
                 Else
                     Dim a1 As Integer = 0
                     For lk = 0 To Первоначальная_База.DataGridView8.Rows.Count - 1
-                        If Первоначальная_База.DataGridView8.Item(1, lk).Value = Texttt And Первоначальная_База.DataGridView8.Item(2, lk).Value = "Коммуникация" Then
+                        If Первоначальная_База.DataGridView8.Item(1, lk).Value = imyaSpec And Первоначальная_База.DataGridView8.Item(2, lk).Value = "Коммуникация" Then
                             a1 = 1
                         End If
                     Next
@@ -68,7 +68,7 @@ Partial Public Class Кабель_проект2
                         Try
                             Редактор_траншеи.Show()
                             Редактор_траншеи.WindowState = FormWindowState.Maximized
-                            Редактор_траншеи.ComboBox1T.Text = Texttt
+                            Редактор_траншеи.ComboBox1T.Text = imyaSpec
                             Редактор_траншеи.TabControl100.SelectedIndex = 0
                             Редактор_траншеи.TabControl101.SelectedIndex = 1
                             opened = True
@@ -81,12 +81,12 @@ Partial Public Class Кабель_проект2
                 End If
             End If
             If DataGridView4.CurrentCell.RowIndex = 2 Then
-                If Texttt = "" Then
+                If imyaSpec = "" Then
                     MsgBox("Для данного варианта не выбрана спецификация!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Information, "Сообщение")
                 Else
                     Dim a1 As Integer = 0
                     For lk = 0 To Первоначальная_База.DataGridView8.Rows.Count - 1
-                        If Первоначальная_База.DataGridView8.Item(1, lk).Value = Texttt And Первоначальная_База.DataGridView8.Item(2, lk).Value = "Коммуникация" Then
+                        If Первоначальная_База.DataGridView8.Item(1, lk).Value = imyaSpec And Первоначальная_База.DataGridView8.Item(2, lk).Value = "Коммуникация" Then
                             a1 = 1
                         End If
                     Next
@@ -95,7 +95,7 @@ Partial Public Class Кабель_проект2
                         Try
                             Редактор_траншеи.Show()
                             Редактор_траншеи.WindowState = FormWindowState.Maximized
-                            Редактор_траншеи.ComboBox1T.Text = Texttt
+                            Редактор_траншеи.ComboBox1T.Text = imyaSpec
                             Редактор_траншеи.TabControl100.SelectedIndex = 0
                             Редактор_траншеи.TabControl101.SelectedIndex = 1
                             opened = True
@@ -108,12 +108,12 @@ Partial Public Class Кабель_проект2
                 End If
             End If
             If DataGridView4.CurrentCell.RowIndex = 3 Then
-                If Texttt = "" Then
+                If imyaSpec = "" Then
                     MsgBox("Для данного варианта не выбрана спецификация!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Information, "Сообщение")
                 Else
                     Dim a1 As Integer = 0
                     For lk = 0 To Первоначальная_База.DataGridView8.Rows.Count - 1
-                        If Первоначальная_База.DataGridView8.Item(1, lk).Value = Texttt And Первоначальная_База.DataGridView8.Item(2, lk).Value = "Дорога" Then
+                        If Первоначальная_База.DataGridView8.Item(1, lk).Value = imyaSpec And Первоначальная_База.DataGridView8.Item(2, lk).Value = "Дорога" Then
                             a1 = 1
                         End If
                     Next
@@ -122,7 +122,7 @@ Partial Public Class Кабель_проект2
                         Try
                             Редактор_траншеи.Show()
                             Редактор_траншеи.WindowState = FormWindowState.Maximized
-                            Редактор_траншеи.ComboBox1D.Text = Texttt
+                            Редактор_траншеи.ComboBox1D.Text = imyaSpec
                             Редактор_траншеи.TabControl100.SelectedIndex = 0
                             Редактор_траншеи.TabControl101.SelectedIndex = 2
                             opened = True
@@ -135,12 +135,12 @@ Partial Public Class Кабель_проект2
                 End If
             End If
             If DataGridView4.CurrentCell.RowIndex = 4 Then
-                If Texttt = "" Then
+                If imyaSpec = "" Then
                     MsgBox("Для данного варианта не выбрана спецификация!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Information, "Сообщение")
                 Else
                     Dim a2 As Integer = 0
                     For lk = 0 To Первоначальная_База.DataGridView8.Rows.Count - 1
-                        If Первоначальная_База.DataGridView8.Item(1, lk).Value = Texttt And Первоначальная_База.DataGridView8.Item(2, lk).Value = "Закрытый переход" Then
+                        If Первоначальная_База.DataGridView8.Item(1, lk).Value = imyaSpec And Первоначальная_База.DataGridView8.Item(2, lk).Value = "Закрытый переход" Then
                             a2 = 1
                         End If
                     Next
@@ -149,7 +149,7 @@ Partial Public Class Кабель_проект2
                         Try
                             Редактор_траншеи.Show()
                             Редактор_траншеи.WindowState = FormWindowState.Maximized
-                            Редактор_траншеи.ComboBox1G.Text = Texttt
+                            Редактор_траншеи.ComboBox1G.Text = imyaSpec
                             Редактор_траншеи.TabControl100.SelectedIndex = 0
                             Редактор_траншеи.TabControl101.SelectedIndex = 3
                             opened = True
@@ -162,12 +162,12 @@ Partial Public Class Кабель_проект2
                 End If
             End If
             If DataGridView4.CurrentCell.RowIndex = 5 Then
-                If Texttt = "" Then
+                If imyaSpec = "" Then
                     MsgBox("Для данного варианта не выбрана спецификация!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Information, "Сообщение")
                 Else
                     Dim a3 As Integer = 0
                     For lk = 0 To Первоначальная_База.DataGridView8.Rows.Count - 1
-                        If Первоначальная_База.DataGridView8.Item(1, lk).Value = Texttt And Первоначальная_База.DataGridView8.Item(2, lk).Value = "Металлоконструкции" Then
+                        If Первоначальная_База.DataGridView8.Item(1, lk).Value = imyaSpec And Первоначальная_База.DataGridView8.Item(2, lk).Value = "Металлоконструкции" Then
                             a3 = 1
                         End If
                     Next
@@ -176,7 +176,7 @@ Partial Public Class Кабель_проект2
                         Try
                             Редактор_траншеи.Show()
                             Редактор_траншеи.WindowState = FormWindowState.Maximized
-                            Редактор_траншеи.ComboBox1M.Text = Texttt
+                            Редактор_траншеи.ComboBox1M.Text = imyaSpec
                             Редактор_траншеи.TabControl100.SelectedIndex = 0
                             Редактор_траншеи.TabControl101.SelectedIndex = 4
                             opened = True
