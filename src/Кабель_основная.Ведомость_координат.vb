@@ -66,11 +66,11 @@ Partial Public Class Кабель_основная
             If RadioButton3.Checked = True And TextBox49.Text = "" And TextBox50.Text = "" Then
                 MsgBox("Введите НОМЕРА муфт (хотя бы одной)!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Critical, "Ошибка")
             Else
-                Dim goodd As String = "Вы уверены, что хотите получить Ведомость координат КЛ в Word???"
+                Dim messaged As String = "Вы уверены, что хотите получить Ведомость координат КЛ в Word???"
                 Dim styled As MsgBoxStyle = MsgBoxStyle.YesNoCancel
                 Dim titled As String = "Сообщение"
                 Dim responsed As MsgBoxResult
-                responsed = MsgBox(goodd, styled + MsgBoxStyle.Question + TopMostMsg, titled)
+                responsed = MsgBox(messaged, styled + MsgBoxStyle.Question + TopMostMsg, titled)
                 ' Only Yes continues; every other answer leaves without reading anything.
                 If responsed = MsgBoxResult.No Or responsed = MsgBoxResult.Cancel Or responsed = MsgBoxResult.Abort Or responsed = MsgBoxResult.Ignore Then
                     GoTo konec
@@ -249,9 +249,9 @@ Partial Public Class Кабель_основная
                                 Next
                                 If peresech <> "" Then
                                     peresech = "На трассе: " & qq(t) & "-одинаковые участки №:" & peresech
-                                    goodd = peresech & vbCr & "Продолжить???"
+                                    messaged = peresech & vbCr & "Продолжить???"
                                     titled = "Сообщение"
-                                    responsed = MsgBox(goodd, styled + MsgBoxStyle.Question + TopMostMsg, titled)
+                                    responsed = MsgBox(messaged, styled + MsgBoxStyle.Question + TopMostMsg, titled)
                                     If responsed = MsgBoxResult.No Or responsed = MsgBoxResult.Cancel Or responsed = MsgBoxResult.Abort Or responsed = MsgBoxResult.Ignore Then
                                         ' Declining skips the rows of this line only; the grid
                                         ' reset after the label still runs.

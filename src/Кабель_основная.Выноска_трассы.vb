@@ -718,7 +718,7 @@ Partial Public Class Кабель_основная
                         Catch
                         End Try
                         Try
-                            Dim rxfg As Object = Nothing
+                            Dim vynoska As Object = Nothing
                             ' DD is two 3D points laid end to end: the arrow tip at the picked
                             ' point, then the landing at +10 in X and +20 in Y.
                             Dim DD(5) As Double
@@ -728,9 +728,9 @@ Partial Public Class Кабель_основная
                             DD(3) = MYPOINTZ(0) + 10
                             DD(4) = MYPOINTZ(1) + 20
                             DD(5) = 0
-                            rxfg = Activdoc.ModelSpace.AddMLeader(DD, 0)
-                            rxfg.Layer = "Кабель_Выноска трассы"
-                            rxfg.TextString = SMS1
+                            vynoska = Activdoc.ModelSpace.AddMLeader(DD, 0)
+                            vynoska.Layer = "Кабель_Выноска трассы"
+                            vynoska.TextString = SMS1
                             AcadApp.Update()
                         Catch
                         End Try

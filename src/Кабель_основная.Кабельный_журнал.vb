@@ -447,14 +447,14 @@ Partial Public Class Кабель_основная
                     End If
 
                     If DENLISHKO = 1 Then
-                        Dim dgj As Object = Nothing
+                        Dim tochkaXY As Object = Nothing
                         ' Column 12 holds a point whose elements 0 and 1 are X and Y; they widen
                         ' the bounding box.
-                        dgj = DataGridView2(12, i).Value
-                        If dgj(0) > maxx1 Then maxx1 = dgj(0)
-                        If dgj(0) < minx1 Then minx1 = dgj(0)
-                        If dgj(1) > maxy1 Then maxy1 = dgj(1)
-                        If dgj(1) < miny1 Then miny1 = dgj(1)
+                        tochkaXY = DataGridView2(12, i).Value
+                        If tochkaXY(0) > maxx1 Then maxx1 = tochkaXY(0)
+                        If tochkaXY(0) < minx1 Then minx1 = tochkaXY(0)
+                        If tochkaXY(1) > maxy1 Then maxy1 = tochkaXY(1)
+                        If tochkaXY(1) < miny1 Then miny1 = tochkaXY(1)
                         ' In the branch below, SUMDline is reassigned, so from there it holds this
                         ' row's length only: column 9 when filled, otherwise column 8.
                         SUMDline = SUMDline + CDbl(DataGridView2(8, i).Value)

@@ -613,10 +613,10 @@ Partial Public Class Кабель_основная
                                                 Next
                                             End If
                                             If namsel1.Count = 3 Then
-                                                Dim yty As Integer = 0
+                                                Dim pervyiPropushen As Integer = 0
                                                 For Each pr In namsel1
-                                                    If yty = 0 Then
-                                                        yty = 1
+                                                    If pervyiPropushen = 0 Then
+                                                        pervyiPropushen = 1
                                                     Else
                                                         Dim ddtr As Object = pr.Copy
                                                         ddtr.color = "255"

@@ -346,24 +346,24 @@ www:
                         ' are summed into the first one, and the later ones are marked "-0".
                         If zametka <> "" Then
                             Try
-                                Dim rtyu() = zametka.Split("*")
-                                For oip = 0 To rtyu.Length / 3 - 1
-                                    For yui = 0 To rtyu.Length / 3 - 1
+                                Dim polyaZametki() = zametka.Split("*")
+                                For oip = 0 To polyaZametki.Length / 3 - 1
+                                    For yui = 0 To polyaZametki.Length / 3 - 1
                                         If oip <> yui Then
                                             ' "-0" marks a triplet already merged, so it is never
                                             ' counted twice.
-                                            If rtyu(oip * 3) = rtyu(yui * 3) And rtyu(yui * 3) <> "-0" Then
-                                                If rtyu(oip * 3 + 2) = "шт." Then
+                                            If polyaZametki(oip * 3) = polyaZametki(yui * 3) And polyaZametki(yui * 3) <> "-0" Then
+                                                If polyaZametki(oip * 3 + 2) = "шт." Then
                                                     ' Pieces ("шт.") are summed as they are, without
                                                     ' rounding. Other units are summed as decimals with
                                                     ' two places, for example 1.5 + 2.25 gives "3.75".
-                                                    rtyu(oip * 3 + 1) = CDbl(rtyu(oip * 3 + 1)) + CDbl(rtyu(yui * 3 + 1))
+                                                    polyaZametki(oip * 3 + 1) = CDbl(polyaZametki(oip * 3 + 1)) + CDbl(polyaZametki(yui * 3 + 1))
                                                 Else
-                                                    rtyu(oip * 3 + 1) = Strings.Format(CDbl(rtyu(oip * 3 + 1)) + CDbl(rtyu(yui * 3 + 1)), "0.00")
+                                                    polyaZametki(oip * 3 + 1) = Strings.Format(CDbl(polyaZametki(oip * 3 + 1)) + CDbl(polyaZametki(yui * 3 + 1)), "0.00")
                                                 End If
-                                                rtyu(yui * 3) = "-0"
-                                                rtyu(yui * 3 + 1) = "-0"
-                                                rtyu(yui * 3 + 2) = "-0"
+                                                polyaZametki(yui * 3) = "-0"
+                                                polyaZametki(yui * 3 + 1) = "-0"
+                                                polyaZametki(yui * 3 + 2) = "-0"
                                             End If
                                         End If
                                     Next
@@ -371,9 +371,9 @@ www:
                                 ' Rebuild the list without the merged triplets. A trailing "*" is
                                 ' cut off.
                                 zametka = ""
-                                For kk = 0 To rtyu.Length - 1
-                                    If rtyu(kk) <> "-0" Then
-                                        zametka = zametka + rtyu(kk) + "*"
+                                For kk = 0 To polyaZametki.Length - 1
+                                    If polyaZametki(kk) <> "-0" Then
+                                        zametka = zametka + polyaZametki(kk) + "*"
                                     End If
                                 Next
                                 If zametka.EndsWith("*") Then

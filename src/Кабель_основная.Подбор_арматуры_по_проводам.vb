@@ -557,39 +557,39 @@ obrabotka:
                         End If
                         If otv3 <> "" Then
                             Try
-                                Dim wer As String() = otv3.Split("*")
-                                ' A wer of 9 elements gives dl = 2, so x runs 0 to 2.
-                                Dim dl As Double = ((wer.Length) / 3) - 1
+                                Dim polyaOtv3 As String() = otv3.Split("*")
+                                ' A polyaOtv3 of 9 elements gives dl = 2, so x runs 0 to 2.
+                                Dim dl As Double = ((polyaOtv3.Length) / 3) - 1
                                 For x = 0 To dl
 
-                                    Dim dl1 As Double = ((wer.Length) / 3) - 1
+                                    Dim dl1 As Double = ((polyaOtv3.Length) / 3) - 1
                                     For x1 = 0 To dl1
                                         If x <> x1 Then
                                             ' "-0" marks a merged-away entry, so a real name or
                                             ' quantity of "-0" would be dropped in the rebuild.
-                                            ' Checking wer(x1*3) stops an already merged entry
+                                            ' Checking polyaOtv3(x1*3) stops an already merged entry
                                             ' from being added twice.
-                                            If wer(x * 3) = wer(x1 * 3) And wer(x1 * 3) <> "-0" Then
-                                                If wer(x * 3 + 2) = "шт." Then
+                                            If polyaOtv3(x * 3) = polyaOtv3(x1 * 3) And polyaOtv3(x1 * 3) <> "-0" Then
+                                                If polyaOtv3(x * 3 + 2) = "шт." Then
                                                     ' Quantities are summed into the first occurrence.
                                                     ' Example: "A*3*шт.*B*1*шт.*A*1*шт." becomes
                                                     ' "A*4*шт.*B*1*шт.". Fractional shares are added
                                                     ' as they are, without rounding.
-                                                    wer(x * 3 + 1) = CStr(CDbl(wer(x * 3 + 1)) + CDbl(wer(x1 * 3 + 1)))
+                                                    polyaOtv3(x * 3 + 1) = CStr(CDbl(polyaOtv3(x * 3 + 1)) + CDbl(polyaOtv3(x1 * 3 + 1)))
                                                 Else
-                                                    wer(x * 3 + 1) = Format(CDbl(wer(x * 3 + 1)) + CDbl(wer(x1 * 3 + 1)), "0.00")
+                                                    polyaOtv3(x * 3 + 1) = Format(CDbl(polyaOtv3(x * 3 + 1)) + CDbl(polyaOtv3(x1 * 3 + 1)), "0.00")
                                                 End If
-                                                wer(x1 * 3) = ("-0")
-                                                wer(x1 * 3 + 1) = "-0"
-                                                wer(x1 * 3 + 2) = "-0"
+                                                polyaOtv3(x1 * 3) = ("-0")
+                                                polyaOtv3(x1 * 3 + 1) = "-0"
+                                                polyaOtv3(x1 * 3 + 2) = "-0"
                                             End If
                                         End If
                                     Next
                                 Next
                                 otv3 = ""
-                                For xx = 0 To wer.Length - 1
-                                    If wer(xx) <> "-0" Then
-                                        otv3 += wer(xx) + "*"
+                                For xx = 0 To polyaOtv3.Length - 1
+                                    If polyaOtv3(xx) <> "-0" Then
+                                        otv3 += polyaOtv3(xx) + "*"
                                     End If
                                 Next
                                 ' This removes the separator left after the last kept element.

@@ -351,16 +351,16 @@ Partial Public Class Кабель_основная
                         End If
                         '#############################################
                         Try
-                            Dim fdfd, oo
+                            Dim xTypes, oo
                             oo = Nothing
-                            fdfd = Nothing
+                            xTypes = Nothing
                             ' The XML is read from starBlock's record and written back to it.
                             ' Property element 4 receives the new handle, and element 5 is copied
                             ' into this block's column 3. The XML needs at least six Property
                             ' elements under Instance/Dimensions.
                             Dim xDictObj = starBlock.GetExtensionDictionary()
                             Dim myDictObj = xDictObj.GetObject(MyPropertyKey)
-                            myDictObj.GetXRecordData(fdfd, oo)
+                            myDictObj.GetXRecordData(xTypes, oo)
 
                             Dim oc() As Object = TryCast(oo, Object())
 
