@@ -488,18 +488,18 @@ Partial Public Class Кабель_основная
                                         ' Explode leaves the block reference in place and returns
                                         ' new entities. Everything not on "Кабель_КЛ" is deleted
                                         ' at once.
-                                        Dim eee1 As Object = objj1.Explode
-                                        For qq = 0 To eee1.length - 1
-                                            If eee1(qq).ObjectName = "AcDbAttributeDefinition" Then
-                                                If eee1(qq).Invisible = True Or eee1(qq).visible = False Or eee1(qq).Layer <> "Кабель_КЛ" Then eee1(qq).Delete()
+                                        Dim chastiBloka As Object = objj1.Explode
+                                        For qq = 0 To chastiBloka.length - 1
+                                            If chastiBloka(qq).ObjectName = "AcDbAttributeDefinition" Then
+                                                If chastiBloka(qq).Invisible = True Or chastiBloka(qq).visible = False Or chastiBloka(qq).Layer <> "Кабель_КЛ" Then chastiBloka(qq).Delete()
                                             Else
                                                 Try
-                                                    If eee1(qq).Layer <> "Кабель_КЛ" Then
-                                                        eee1(qq).Delete()
+                                                    If chastiBloka(qq).Layer <> "Кабель_КЛ" Then
+                                                        chastiBloka(qq).Delete()
                                                     Else
-                                                        eee1(qq).color = "255"
+                                                        chastiBloka(qq).color = "255"
                                                         rr8 = rr8 + 1
-                                                        massiv8(rr8, 0) = eee1(qq)
+                                                        massiv8(rr8, 0) = chastiBloka(qq)
                                                         massiv8(rr8, 1) = "1"
                                                         massiv8(rr8, 2) = objj1.Handle
                                                         ' Column 3 "1" moves to the newest row so the
@@ -521,14 +521,14 @@ Partial Public Class Кабель_основная
                                         ' gives segment 0, and later ones give segment 2.
                                         If a1workdoc(13).value <> "7) Кривое ГНБ" Then
                                             Dim objj1 As Object = Activdoc.HandleToObject(DataGridView2.Item(0, i).Value)
-                                            Dim eee1 As Object = objj1.Explode
+                                            Dim chastiBloka As Object = objj1.Explode
                                             Dim flaggnb As Integer = 0
-                                            For qq = 0 To eee1.length - 1
-                                                If eee1(qq).Layer <> "Кабель_ГНБ" Then
-                                                    eee1(qq).Delete()
+                                            For qq = 0 To chastiBloka.length - 1
+                                                If chastiBloka(qq).Layer <> "Кабель_ГНБ" Then
+                                                    chastiBloka(qq).Delete()
                                                 Else
-                                                    If eee1(qq).ObjectName = "AcDbPolyline" Then
-                                                        Dim ele As Object = eee1(qq).Explode
+                                                    If chastiBloka(qq).ObjectName = "AcDbPolyline" Then
+                                                        Dim ele As Object = chastiBloka(qq).Explode
                                                         For dd = 0 To ele.length - 1
                                                             If flaggnb = 0 And dd = 0 Then
                                                                 ele(dd).color = "255"
@@ -559,9 +559,9 @@ Partial Public Class Кабель_основная
                                                             ' segment 0.
                                                             If dd = 3 Then flaggnb = 1
                                                         Next
-                                                        eee1(qq).Delete()
+                                                        chastiBloka(qq).Delete()
                                                     Else
-                                                        eee1(qq).Delete()
+                                                        chastiBloka(qq).Delete()
                                                     End If
                                                 End If
                                             Next
@@ -636,19 +636,19 @@ Partial Public Class Кабель_основная
                                     If DataGridView2.Item(6, i).Value = "Муфта" Then
                                         Try
                                             Dim objj1 As Object = Activdoc.HandleToObject(DataGridView2.Item(0, i).Value)
-                                            Dim eee1 As Object = objj1.Explode
-                                            For qq = 0 To eee1.length - 1
+                                            Dim chastiBloka As Object = objj1.Explode
+                                            For qq = 0 To chastiBloka.length - 1
                                                 ' Joints keep pieces on "Кабель_КЛ" and segments 0
                                                 ' and 2 of exploded polylines on "Кабель_Муфта".
                                                 ' Their column 2 is "", so the bridging test always
                                                 ' lets them through.
-                                                If eee1(qq).Layer <> "Кабель_Муфта" And eee1(qq).Layer <> "Кабель_КЛ" Then
-                                                    eee1(qq).Delete()
+                                                If chastiBloka(qq).Layer <> "Кабель_Муфта" And chastiBloka(qq).Layer <> "Кабель_КЛ" Then
+                                                    chastiBloka(qq).Delete()
                                                 Else
-                                                    If eee1(qq).Layer = "Кабель_КЛ" Then
-                                                        eee1(qq).color = "255"
+                                                    If chastiBloka(qq).Layer = "Кабель_КЛ" Then
+                                                        chastiBloka(qq).color = "255"
                                                         rr8 = rr8 + 1
-                                                        massiv8(rr8, 0) = eee1(qq)
+                                                        massiv8(rr8, 0) = chastiBloka(qq)
                                                         massiv8(rr8, 1) = "1"
                                                         massiv8(rr8, 2) = ""
                                                         If rr8 >= 1 Then
@@ -656,9 +656,9 @@ Partial Public Class Кабель_основная
                                                             massiv8(rr8, 3) = "1"
                                                         End If
                                                     End If
-                                                    If eee1(qq).Layer = "Кабель_Муфта" Then
-                                                        If eee1(qq).ObjectName = "AcDbPolyline" Then
-                                                            Dim ele As Object = eee1(qq).Explode
+                                                    If chastiBloka(qq).Layer = "Кабель_Муфта" Then
+                                                        If chastiBloka(qq).ObjectName = "AcDbPolyline" Then
+                                                            Dim ele As Object = chastiBloka(qq).Explode
                                                             For dd = 0 To ele.length - 1
                                                                 If dd = 0 Or dd = 2 Then
                                                                     ele(dd).color = "255"
@@ -674,9 +674,9 @@ Partial Public Class Кабель_основная
                                                                     ele(dd).Delete()
                                                                 End If
                                                             Next
-                                                            eee1(qq).Delete()
+                                                            chastiBloka(qq).Delete()
                                                         Else
-                                                            eee1(qq).Delete()
+                                                            chastiBloka(qq).Delete()
                                                         End If
                                                     End If
                                                 End If
