@@ -98,14 +98,14 @@ Partial Public Class Редактор_БАЗЫ
             Dim pr_3_proverka As Integer = 0
             Dim pr_1_proverka As Integer = 0
             Dim pr_5_proverka As Integer = 0
-            ' Each qwe_ variable holds the last id handed out for its table. They are shared by
+            ' Each id variable below holds the last id handed out for its table. They are shared by
             ' all passes, so a table that receives rows from several places, such as Каталог from
             ' supports and then on its own, keeps counting upward without repeats.
-            Dim qwe_4 As Integer = 0
-            Dim qwe_2 As Integer = 0
-            Dim qwe_3 As Integer = 0
-            Dim qwe_1 As Integer = 0
-            Dim qwe_5 As Integer = 0
+            Dim idProekta As Integer = 0
+            Dim idProvoda As Integer = 0
+            Dim idOpory As Integer = 0
+            Dim idStoiki As Integer = 0
+            Dim idKataloga As Integer = 0
             ' Snapshot of the local project rows, taken before any project is added.
             For w5 = 0 To DataGridView1.RowCount - 1
                 pr_4(w5, 0) = DataGridView1.Item(9, w5).Tag
@@ -145,8 +145,8 @@ Partial Public Class Редактор_БАЗЫ
                             ' An exception during the scan is swallowed, and the id is built from
                             ' whatever maximum had been reached.
                             For p4 = 0 To Me.Database1DataSet1.Проект.Rows.Count - 1
-                                If Me.Database1DataSet1.Проект.Rows(p4).Item(0) > qwe_4 Then
-                                    qwe_4 = Me.Database1DataSet1.Проект.Rows(p4).Item(0)
+                                If Me.Database1DataSet1.Проект.Rows(p4).Item(0) > idProekta Then
+                                    idProekta = Me.Database1DataSet1.Проект.Rows(p4).Item(0)
                                 End If
                             Next
                         Catch ex As Exception
@@ -154,15 +154,15 @@ Partial Public Class Редактор_БАЗЫ
                         ' Later rows just add one to the last id handed out. This holds because
                         ' every row added in this run carries a higher id than anything found by
                         ' the scan.
-                        qwe_4 += 1
+                        idProekta += 1
                         pr_4_proverka = 1
                     Else
-                        qwe_4 += 1
+                        idProekta += 1
                     End If
                     ' Table columns 1 to 7 take source grid columns 2 to 8.
                     Dim row4 As DataRow = Me.Database1DataSet1.Проект.NewRow
                     With row4
-                        .Item(0) = qwe_4
+                        .Item(0) = idProekta
                         .Item(1) = DataGridView10.Item(2, w10).Value
                         .Item(2) = DataGridView10.Item(3, w10).Value
                         .Item(3) = DataGridView10.Item(4, w10).Value
@@ -179,7 +179,7 @@ Partial Public Class Редактор_БАЗЫ
                     pr_4(pr_4_Count3, 0) = "1"
                     pr_4(pr_4_Count3, 1) = DataGridView10.Item(0, w10).Tag
                     pr_4(pr_4_Count3, 2) = DataGridView10.Item(1, w10).Tag
-                    pr_4(pr_4_Count3, 3) = qwe_4
+                    pr_4(pr_4_Count3, 3) = idProekta
                     ' The source row now shows as matching, and its column 11 is cleared.
                     DataGridView10.Item(9, w10).Tag = "1"
                     DataGridView10.Item(9, w10).Value = My.Resources.Resources.равно
@@ -236,22 +236,22 @@ Partial Public Class Редактор_БАЗЫ
                                     If pr_2_proverka = 0 Then
                                         Try
                                             For p4 = 0 To Me.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
-                                                If Me.Database1DataSet1.Провода_Ункомтех.Rows(p4).Item(0) > qwe_2 Then
-                                                    qwe_2 = Me.Database1DataSet1.Провода_Ункомтех.Rows(p4).Item(0)
+                                                If Me.Database1DataSet1.Провода_Ункомтех.Rows(p4).Item(0) > idProvoda Then
+                                                    idProvoda = Me.Database1DataSet1.Провода_Ункомтех.Rows(p4).Item(0)
                                                 End If
                                             Next
                                         Catch ex As Exception
                                         End Try
-                                        qwe_2 += 1
+                                        idProvoda += 1
                                         pr_2_proverka = 1
                                     Else
-                                        qwe_2 += 1
+                                        idProvoda += 1
                                     End If
                                     ' Table columns 6 and 9 are not set here and keep whatever the
                                     ' new row starts with.
                                     Dim row2 As DataRow = Me.Database1DataSet1.Провода_Ункомтех.NewRow
                                     With row2
-                                        .Item(0) = qwe_2
+                                        .Item(0) = idProvoda
                                         .Item(1) = DataGridView20.Item(2, pr_2_0).Value
                                         .Item(2) = DataGridView20.Item(3, pr_2_0).Value
                                         .Item(3) = DataGridView20.Item(4, pr_2_0).Value
@@ -431,20 +431,20 @@ Partial Public Class Редактор_БАЗЫ
                                 If pr_3_proverka = 0 Then
                                     Try
                                         For p4 = 0 To Me.Database1DataSet1.Опора.Rows.Count - 1
-                                            If Me.Database1DataSet1.Опора.Rows(p4).Item(0) > qwe_3 Then
-                                                qwe_3 = Me.Database1DataSet1.Опора.Rows(p4).Item(0)
+                                            If Me.Database1DataSet1.Опора.Rows(p4).Item(0) > idOpory Then
+                                                idOpory = Me.Database1DataSet1.Опора.Rows(p4).Item(0)
                                             End If
                                         Next
                                     Catch ex As Exception
                                     End Try
-                                    qwe_3 += 1
+                                    idOpory += 1
                                     pr_3_proverka = 1
                                 Else
-                                    qwe_3 += 1
+                                    idOpory += 1
                                 End If
                                 Dim row3 As DataRow = Me.Database1DataSet1.Опора.NewRow
                                 With row3
-                                    .Item(0) = qwe_3
+                                    .Item(0) = idOpory
                                     .Item(1) = DataGridView30.Item(2, pr_3_0).Value
                                     .Item(2) = DataGridView30.Item(3, pr_3_0).Value
                                     .Item(3) = DataGridView30.Item(4, pr_3_0).Value
@@ -469,20 +469,20 @@ Partial Public Class Редактор_БАЗЫ
                                                     If pr_1_proverka = 0 Then
                                                         Try
                                                             For p4 = 0 To Me.Database1DataSet1._Стойка_ж_б.Rows.Count - 1
-                                                                If Me.Database1DataSet1._Стойка_ж_б.Rows(p4).Item(0) > qwe_1 Then
-                                                                    qwe_1 = Me.Database1DataSet1._Стойка_ж_б.Rows(p4).Item(0)
+                                                                If Me.Database1DataSet1._Стойка_ж_б.Rows(p4).Item(0) > idStoiki Then
+                                                                    idStoiki = Me.Database1DataSet1._Стойка_ж_б.Rows(p4).Item(0)
                                                                 End If
                                                             Next
                                                         Catch ex As Exception
                                                         End Try
-                                                        qwe_1 += 1
+                                                        idStoiki += 1
                                                         pr_1_proverka = 1
                                                     Else
-                                                        qwe_1 += 1
+                                                        idStoiki += 1
                                                     End If
                                                     Dim row1 As DataRow = Me.Database1DataSet1._Стойка_ж_б.NewRow
                                                     With row1
-                                                        .Item(0) = qwe_1
+                                                        .Item(0) = idStoiki
                                                         .Item(1) = DataGridView40.Item(2, pr_1_0).Value
                                                         .Item(2) = DataGridView40.Item(3, pr_1_0).Value
                                                         .Item(3) = DataGridView40.Item(4, pr_1_0).Value
@@ -544,20 +544,20 @@ Partial Public Class Редактор_БАЗЫ
                                                         If pr_5_proverka = 0 Then
                                                             Try
                                                                 For p4 = 0 To Me.Database1DataSet1.Каталог.Rows.Count - 1
-                                                                    If Me.Database1DataSet1.Каталог.Rows(p4).Item(0) > qwe_5 Then
-                                                                        qwe_5 = Me.Database1DataSet1.Каталог.Rows(p4).Item(0)
+                                                                    If Me.Database1DataSet1.Каталог.Rows(p4).Item(0) > idKataloga Then
+                                                                        idKataloga = Me.Database1DataSet1.Каталог.Rows(p4).Item(0)
                                                                     End If
                                                                 Next
                                                             Catch ex As Exception
                                                             End Try
-                                                            qwe_5 += 1
+                                                            idKataloga += 1
                                                             pr_5_proverka = 1
                                                         Else
-                                                            qwe_5 += 1
+                                                            idKataloga += 1
                                                         End If
                                                         Dim row5 As DataRow = Me.Database1DataSet1.Каталог.NewRow
                                                         With row5
-                                                            .Item(0) = qwe_5
+                                                            .Item(0) = idKataloga
                                                             .Item(1) = DataGridView50.Item(2, pr_5_0).Value
                                                             .Item(2) = DataGridView50.Item(3, pr_5_0).Value
                                                             .Item(3) = DataGridView50.Item(4, pr_5_0).Value
@@ -627,20 +627,20 @@ Partial Public Class Редактор_БАЗЫ
                                                         If pr_5_proverka = 0 Then
                                                             Try
                                                                 For p4 = 0 To Me.Database1DataSet1.Каталог.Rows.Count - 1
-                                                                    If Me.Database1DataSet1.Каталог.Rows(p4).Item(0) > qwe_5 Then
-                                                                        qwe_5 = Me.Database1DataSet1.Каталог.Rows(p4).Item(0)
+                                                                    If Me.Database1DataSet1.Каталог.Rows(p4).Item(0) > idKataloga Then
+                                                                        idKataloga = Me.Database1DataSet1.Каталог.Rows(p4).Item(0)
                                                                     End If
                                                                 Next
                                                             Catch ex As Exception
                                                             End Try
-                                                            qwe_5 += 1
+                                                            idKataloga += 1
                                                             pr_5_proverka = 1
                                                         Else
-                                                            qwe_5 += 1
+                                                            idKataloga += 1
                                                         End If
                                                         Dim row5 As DataRow = Me.Database1DataSet1.Каталог.NewRow
                                                         With row5
-                                                            .Item(0) = qwe_5
+                                                            .Item(0) = idKataloga
                                                             .Item(1) = DataGridView50.Item(2, pr_5_0).Value
                                                             .Item(2) = DataGridView50.Item(3, pr_5_0).Value
                                                             .Item(3) = DataGridView50.Item(4, pr_5_0).Value
@@ -712,27 +712,27 @@ Partial Public Class Редактор_БАЗЫ
                 End If
             Next
             ' Wires still marked "2" were not reached through any new project. They are added here
-            ' with the same flag remap, and their ids continue from qwe_2.
+            ' with the same flag remap, and their ids continue from idProvoda.
             For w20 = 0 To DataGridView20.RowCount - 1
                 If DataGridView20.Item(29, w20).Tag = "2" Then
                     Dim row2 As DataRow
                     If pr_2_proverka = 0 Then
                         Try
                             For p4 = 0 To Me.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
-                                If Me.Database1DataSet1.Провода_Ункомтех.Rows(p4).Item(0) > qwe_2 Then
-                                    qwe_2 = Me.Database1DataSet1.Провода_Ункомтех.Rows(p4).Item(0)
+                                If Me.Database1DataSet1.Провода_Ункомтех.Rows(p4).Item(0) > idProvoda Then
+                                    idProvoda = Me.Database1DataSet1.Провода_Ункомтех.Rows(p4).Item(0)
                                 End If
                             Next
                         Catch ex As Exception
                         End Try
-                        qwe_2 += 1
+                        idProvoda += 1
                         pr_2_proverka = 1
                     Else
-                        qwe_2 += 1
+                        idProvoda += 1
                     End If
                     row2 = Me.Database1DataSet1.Провода_Ункомтех.NewRow
                     With row2
-                        .Item(0) = qwe_2
+                        .Item(0) = idProvoda
                         .Item(1) = DataGridView20.Item(2, w20).Value
                         .Item(2) = DataGridView20.Item(3, w20).Value
                         .Item(3) = DataGridView20.Item(4, w20).Value
@@ -880,20 +880,20 @@ Partial Public Class Редактор_БАЗЫ
                     If pr_3_proverka = 0 Then
                         Try
                             For pr_3_0 = 0 To Me.Database1DataSet1.Опора.Rows.Count - 1
-                                If Me.Database1DataSet1.Опора.Rows(pr_3_0).Item(0) > qwe_3 Then
-                                    qwe_3 = Me.Database1DataSet1.Опора.Rows(pr_3_0).Item(0)
+                                If Me.Database1DataSet1.Опора.Rows(pr_3_0).Item(0) > idOpory Then
+                                    idOpory = Me.Database1DataSet1.Опора.Rows(pr_3_0).Item(0)
                                 End If
                             Next
                         Catch ex As Exception
                         End Try
-                        qwe_3 += 1
+                        idOpory += 1
                         pr_3_proverka = 1
                     Else
-                        qwe_3 += 1
+                        idOpory += 1
                     End If
                     Dim row3 As DataRow = Me.Database1DataSet1.Опора.NewRow
                     With row3
-                        .Item(0) = qwe_3
+                        .Item(0) = idOpory
                         .Item(1) = DataGridView30.Item(2, w30).Value
                         .Item(2) = DataGridView30.Item(3, w30).Value
                         .Item(3) = DataGridView30.Item(4, w30).Value
@@ -913,20 +913,20 @@ Partial Public Class Редактор_БАЗЫ
                                         If pr_1_proverka = 0 Then
                                             Try
                                                 For p4 = 0 To Me.Database1DataSet1._Стойка_ж_б.Rows.Count - 1
-                                                    If Me.Database1DataSet1._Стойка_ж_б.Rows(p4).Item(0) > qwe_1 Then
-                                                        qwe_1 = Me.Database1DataSet1._Стойка_ж_б.Rows(p4).Item(0)
+                                                    If Me.Database1DataSet1._Стойка_ж_б.Rows(p4).Item(0) > idStoiki Then
+                                                        idStoiki = Me.Database1DataSet1._Стойка_ж_б.Rows(p4).Item(0)
                                                     End If
                                                 Next
                                             Catch ex As Exception
                                             End Try
-                                            qwe_1 += 1
+                                            idStoiki += 1
                                             pr_1_proverka = 1
                                         Else
-                                            qwe_1 += 1
+                                            idStoiki += 1
                                         End If
                                         Dim row1 As DataRow = Me.Database1DataSet1._Стойка_ж_б.NewRow
                                         With row1
-                                            .Item(0) = qwe_1
+                                            .Item(0) = idStoiki
                                             .Item(1) = DataGridView40.Item(2, pr_1_0).Value
                                             .Item(2) = DataGridView40.Item(3, pr_1_0).Value
                                             .Item(3) = DataGridView40.Item(4, pr_1_0).Value
@@ -984,20 +984,20 @@ Partial Public Class Редактор_БАЗЫ
                                             If pr_5_proverka = 0 Then
                                                 Try
                                                     For p4 = 0 To Me.Database1DataSet1.Каталог.Rows.Count - 1
-                                                        If Me.Database1DataSet1.Каталог.Rows(p4).Item(0) > qwe_5 Then
-                                                            qwe_5 = Me.Database1DataSet1.Каталог.Rows(p4).Item(0)
+                                                        If Me.Database1DataSet1.Каталог.Rows(p4).Item(0) > idKataloga Then
+                                                            idKataloga = Me.Database1DataSet1.Каталог.Rows(p4).Item(0)
                                                         End If
                                                     Next
                                                 Catch ex As Exception
                                                 End Try
-                                                qwe_5 += 1
+                                                idKataloga += 1
                                                 pr_5_proverka = 1
                                             Else
-                                                qwe_5 += 1
+                                                idKataloga += 1
                                             End If
                                             Dim row5 As DataRow = Me.Database1DataSet1.Каталог.NewRow
                                             With row5
-                                                .Item(0) = qwe_5
+                                                .Item(0) = idKataloga
                                                 .Item(1) = DataGridView50.Item(2, pr_5_0).Value
                                                 .Item(2) = DataGridView50.Item(3, pr_5_0).Value
                                                 .Item(3) = DataGridView50.Item(4, pr_5_0).Value
@@ -1058,20 +1058,20 @@ Partial Public Class Редактор_БАЗЫ
                                             If pr_5_proverka = 0 Then
                                                 Try
                                                     For p4 = 0 To Me.Database1DataSet1.Каталог.Rows.Count - 1
-                                                        If Me.Database1DataSet1.Каталог.Rows(p4).Item(0) > qwe_5 Then
-                                                            qwe_5 = Me.Database1DataSet1.Каталог.Rows(p4).Item(0)
+                                                        If Me.Database1DataSet1.Каталог.Rows(p4).Item(0) > idKataloga Then
+                                                            idKataloga = Me.Database1DataSet1.Каталог.Rows(p4).Item(0)
                                                         End If
                                                     Next
                                                 Catch ex As Exception
                                                 End Try
-                                                qwe_5 += 1
+                                                idKataloga += 1
                                                 pr_5_proverka = 1
                                             Else
-                                                qwe_5 += 1
+                                                idKataloga += 1
                                             End If
                                             Dim row5 As DataRow = Me.Database1DataSet1.Каталог.NewRow
                                             With row5
-                                                .Item(0) = qwe_5
+                                                .Item(0) = idKataloga
                                                 .Item(1) = DataGridView50.Item(2, pr_5_0).Value
                                                 .Item(2) = DataGridView50.Item(3, pr_5_0).Value
                                                 .Item(3) = DataGridView50.Item(4, pr_5_0).Value
@@ -1137,26 +1137,26 @@ Partial Public Class Редактор_БАЗЫ
 vra:
             Next
             ' Posts still marked "2" after all supports have been handled are added on their own,
-            ' continuing from qwe_1.
+            ' continuing from idStoiki.
             For w40 = 0 To DataGridView40.RowCount - 1
                 If DataGridView40.Item(14, w40).Tag = "2" Then
                     If pr_1_proverka = 0 Then
                         Try
                             For p4 = 0 To Me.Database1DataSet1._Стойка_ж_б.Rows.Count - 1
-                                If Me.Database1DataSet1._Стойка_ж_б.Rows(p4).Item(0) > qwe_1 Then
-                                    qwe_1 = Me.Database1DataSet1._Стойка_ж_б.Rows(p4).Item(0)
+                                If Me.Database1DataSet1._Стойка_ж_б.Rows(p4).Item(0) > idStoiki Then
+                                    idStoiki = Me.Database1DataSet1._Стойка_ж_б.Rows(p4).Item(0)
                                 End If
                             Next
                         Catch ex As Exception
                         End Try
-                        qwe_1 += 1
+                        idStoiki += 1
                         pr_1_proverka = 1
                     Else
-                        qwe_1 += 1
+                        idStoiki += 1
                     End If
                     Dim row1 As DataRow = Me.Database1DataSet1._Стойка_ж_б.NewRow
                     With row1
-                        .Item(0) = qwe_1
+                        .Item(0) = idStoiki
                         .Item(1) = DataGridView40.Item(2, w40).Value
                         .Item(2) = DataGridView40.Item(3, w40).Value
                         .Item(3) = DataGridView40.Item(4, w40).Value
@@ -1179,7 +1179,7 @@ vra:
                     DataGridView40.Item(12, w40).Style.ForeColor = Color.Black
                 End If
             Next
-            ' Fittings still marked "2" are added last. qwe_5 continues from any numbers already
+            ' Fittings still marked "2" are added last. idKataloga continues from any numbers already
             ' used for fittings taken through supports.
             For w50 = 0 To DataGridView50.RowCount - 1
                 If DataGridView50.Item(24, w50).Tag = "2" Then
@@ -1187,20 +1187,20 @@ vra:
                     If pr_5_proverka = 0 Then
                         Try
                             For p4 = 0 To Me.Database1DataSet1.Каталог.Rows.Count - 1
-                                If Me.Database1DataSet1.Каталог.Rows(p4).Item(0) > qwe_5 Then
-                                    qwe_5 = Me.Database1DataSet1.Каталог.Rows(p4).Item(0)
+                                If Me.Database1DataSet1.Каталог.Rows(p4).Item(0) > idKataloga Then
+                                    idKataloga = Me.Database1DataSet1.Каталог.Rows(p4).Item(0)
                                 End If
                             Next
                         Catch ex As Exception
                         End Try
-                        qwe_5 += 1
+                        idKataloga += 1
                         pr_5_proverka = 1
                     Else
-                        qwe_5 += 1
+                        idKataloga += 1
                     End If
                     row5 = Me.Database1DataSet1.Каталог.NewRow
                     With row5
-                        .Item(0) = qwe_5
+                        .Item(0) = idKataloga
                         .Item(1) = DataGridView50.Item(2, w50).Value
                         .Item(2) = DataGridView50.Item(3, w50).Value
                         .Item(3) = DataGridView50.Item(4, w50).Value

@@ -13,7 +13,7 @@ Partial Public Class Редактор_БАЗЫ
     ''' </summary>
     Private Sub ToolStripMenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem2.Click
         Dim row As DataRow
-        Dim ttt As Integer
+        Dim naideno As Integer
         Dim strs(,) As String
         Dim mss As String
         Dim ww As Integer
@@ -95,20 +95,20 @@ Partial Public Class Редактор_БАЗЫ
                             ' which is caught below and leaves column 10 with the raw value set
                             ' above.
                             Dim arrmarks() As String = DataGridView20.Item(11, r).Value.ToString.Split(CChar("^"))
-                            Dim utt As String = ""
+                            Dim spisokMetok As String = ""
                             ' Rebuilds the mark list in DataGridView1 row order, one entry per
                             ' row, taking the first DataGridView10 row with the same column 2
                             ' value. Example: DataGridView1 keys A, B, C and DataGridView10 keys
                             ' C, A with marks "1^0" give "0^0^1".
                             For iu = 0 To DataGridView1.RowCount - 1
-                                ttt = 0
+                                naideno = 0
                                 For i = 0 To DataGridView10.RowCount - 1
                                     If DataGridView10.Item(2, i).Value = DataGridView1.Item(2, iu).Value Then
-                                        ttt = 1
-                                        If utt = "" Then
-                                            utt = arrmarks(i)
+                                        naideno = 1
+                                        If spisokMetok = "" Then
+                                            spisokMetok = arrmarks(i)
                                         Else
-                                            utt = utt & "^" & arrmarks(i)
+                                            spisokMetok = spisokMetok & "^" & arrmarks(i)
                                         End If
 
                                         Try
@@ -196,17 +196,17 @@ Partial Public Class Редактор_БАЗЫ
                                 Next i
                                 ' A row with no match still adds "0", so positions stay aligned
                                 ' with DataGridView1 rows.
-                                If ttt = 0 Then
-                                    If utt = "" Then
-                                        utt = "0"
+                                If naideno = 0 Then
+                                    If spisokMetok = "" Then
+                                        spisokMetok = "0"
                                     Else
-                                        utt = utt & "^" & "0"
+                                        spisokMetok = spisokMetok & "^" & "0"
                                     End If
                                 End If
                             Next iu
                             ' Replaces the raw value written to column 10 above; reached only if
                             ' the whole mark loop succeeds.
-                            row.Item(10) = utt
+                            row.Item(10) = spisokMetok
                         Catch ex As Exception
 
                         End Try

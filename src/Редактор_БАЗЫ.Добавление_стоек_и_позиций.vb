@@ -31,7 +31,7 @@ Partial Public Class Редактор_БАЗЫ
             Dim строки(DataGridView4.RowCount - 1, 2) As String
             Dim Rows_str As Integer
             Rows_str = DataGridView4.RowCount - 1
-            Dim iddd As Integer = 0
+            Dim dobavleno As Integer = 0
             Dim iddr As Integer = 0
             ' Clearing the current cell means no cell of the target grid is current while the
             ' table gains rows.
@@ -40,7 +40,7 @@ Partial Public Class Редактор_БАЗЫ
                 If DataGridView40.Item(14, i).Tag = "2" Then
                     ' The table is scanned for its maximum id and the grid snapshot is taken only
                     ' once, at the first new row. Each later new row just takes the next id.
-                    If iddd = 0 Then
+                    If dobavleno = 0 Then
                         ' The grid's column 1 value and its column 14 status tag are copied before
                         ' any row is added. After saving they are put back by matching column 1.
                         For ggg = 0 To DataGridView4.RowCount - 1
@@ -57,7 +57,7 @@ Partial Public Class Редактор_БАЗЫ
                         Catch ex As Exception
                         End Try
                         iddr = iddr + 1
-                        iddd = 1
+                        dobavleno = 1
                     Else
                         iddr = iddr + 1
                     End If
@@ -93,7 +93,7 @@ Partial Public Class Редактор_БАЗЫ
             Next
             ' The database is written only if at least one row was added. The notice is shown in
             ' either case.
-            If iddd = 1 Then
+            If dobavleno = 1 Then
                 DataGridView4.Update()
                 Try
                     Стойка_ж_бTableAdapter.Update(Database1DataSet1._Стойка_ж_б)
@@ -200,11 +200,11 @@ Partial Public Class Редактор_БАЗЫ
             Dim строки(DataGridView5.RowCount - 1, 2) As String
             Dim Rows_str As Integer
             Rows_str = DataGridView5.RowCount - 1
-            Dim iddd As Integer = 0
+            Dim dobavleno As Integer = 0
             Dim iddr As Integer = 0
             For i = 0 To DataGridView50.RowCount - 1
                 If DataGridView50.Item(24, i).Tag = "2" And (Одна_строка < 0 Or Одна_строка = i) Then
-                    If iddd = 0 Then
+                    If dobavleno = 0 Then
                         ' The grid's column 1 value and its column 24 status tag are copied before
                         ' any row is added. After saving they are put back by matching column 1.
                         For ggg = 0 To DataGridView5.RowCount - 1
@@ -218,7 +218,7 @@ Partial Public Class Редактор_БАЗЫ
                         Catch ex As Exception
                         End Try
                         iddr = iddr + 1
-                        iddd = 1
+                        dobavleno = 1
                     Else
                         iddr = iddr + 1
                     End If
@@ -263,7 +263,7 @@ Partial Public Class Редактор_БАЗЫ
                     DataGridView50.Item(26, i).Value = DBNull.Value
                 End If
             Next
-            If iddd = 1 Then
+            If dobavleno = 1 Then
                 DataGridView5.Update()
                 Try
                     КаталогTableAdapter.Update(Database1DataSet1.Каталог)

@@ -44,15 +44,15 @@ Partial Public Class Редактор_БАЗЫ
                 ' A separate Try lets a malformed specification leave only this tooltip unfilled.
                 ' The rows after it are still filled.
                 Try
-                    Dim sss As String = "Основная спецификация:" & vbCr
+                    Dim podskazka As String = "Основная спецификация:" & vbCr
                     ' The specification text is split on "^" into groups. Group 0 is the main
                     ' list. Groups 1–3 are the 1-phase, 3-phase and trunk branches. Groups past 3
                     ' get no header of their own and are appended under the trunk branch.
                     Dim mas() As String = DataGridView3(13, e.RowIndex).Value.ToString().Split("^")
                     For n As Integer = 0 To mas.Length - 1
-                        If n = 1 Then sss += "1ф. абонентское ответвление:" & vbCr
-                        If n = 2 Then sss += "3ф. абонентское ответвление:" & vbCr
-                        If n = 3 Then sss += "Магистральное ответвление:" & vbCr
+                        If n = 1 Then podskazka += "1ф. абонентское ответвление:" & vbCr
+                        If n = 2 Then podskazka += "3ф. абонентское ответвление:" & vbCr
+                        If n = 3 Then podskazka += "Магистральное ответвление:" & vbCr
                         Dim mas2() As String = mas(n).Split("*")
                         ' A bad group loses only its own lines. The other groups are still added.
                         Try
@@ -62,7 +62,7 @@ Partial Public Class Редактор_БАЗЫ
                             ' and 1 give "A =2 шт" and "B =1 м". An empty group has length 1, so
                             ' the bound is -0.67 and nothing is added.
                             For i As Double = 0 To mas2.Length / 3 - 1
-                                sss += mas2(i * 3) & " =" & mas2(i * 3 + 1) & " " & mas2(i * 3 + 2) & vbCr
+                                podskazka += mas2(i * 3) & " =" & mas2(i * 3 + 1) & " " & mas2(i * 3 + 2) & vbCr
                             Next
                         Catch ex As Exception
                         End Try
@@ -70,7 +70,7 @@ Partial Public Class Редактор_БАЗЫ
                     If DataGridView3(13, e.RowIndex).Value.ToString() = "" Then
                         Редактор_БАЗЫ_Info.DataGridView1(1, 10).ToolTipText = "Спецификация не заполнена!"
                     Else
-                        Редактор_БАЗЫ_Info.DataGridView1(1, 10).ToolTipText = sss
+                        Редактор_БАЗЫ_Info.DataGridView1(1, 10).ToolTipText = podskazka
                     End If
                 Catch ex As Exception
                 End Try
@@ -101,24 +101,24 @@ Partial Public Class Редактор_БАЗЫ
                 ' Same isolation as the main specification. A malformed value here does not stop
                 ' the rows below.
                 Try
-                    Dim sss As String = "Дополнительная спецификация:" & vbCr
+                    Dim podskazka As String = "Дополнительная спецификация:" & vbCr
                     Dim mas() As String = DataGridView3(17, e.RowIndex).Value.ToString().Split("^")
                     For n As Integer = 0 To mas.Length - 1
                         Dim mas2() As String = mas(n).Split("*")
                         Try
                             ' A title without "]" is shown whole.
                             If Not mas2(0).Contains("]") Then
-                                sss += mas2(0) & ":" & vbCr
+                                podskazka += mas2(0) & ":" & vbCr
                             Else
                                 ' Everything up to and including the first "]" is dropped from the
                                 ' title. For example, "abc]Title" shows as "Title:".
-                                sss += mas2(0).Remove(0, mas2(0).IndexOf("]") + 1) & ":" & vbCr
+                                podskazka += mas2(0).Remove(0, mas2(0).IndexOf("]") + 1) & ":" & vbCr
                             End If
                             ' Here element 0 is the section title, so the triples start at index
                             ' 1. For example, "Title*A*2*шт" has length 4, and (4-1)/3 - 1 = 0,
                             ' which gives "Title:" and then "A =2 шт".
                             For i As Double = 0 To (mas2.Length - 1) / 3 - 1
-                                sss += mas2(i * 3 + 1) & " =" & mas2(i * 3 + 2) & " " & mas2(i * 3 + 3) & vbCr
+                                podskazka += mas2(i * 3 + 1) & " =" & mas2(i * 3 + 2) & " " & mas2(i * 3 + 3) & vbCr
                             Next
                         Catch ex As Exception
                         End Try
@@ -126,7 +126,7 @@ Partial Public Class Редактор_БАЗЫ
                     If DataGridView3(17, e.RowIndex).Value.ToString() = "" Then
                         Редактор_БАЗЫ_Info.DataGridView1(1, 14).ToolTipText = "Спецификация не заполнена!"
                     Else
-                        Редактор_БАЗЫ_Info.DataGridView1(1, 14).ToolTipText = sss
+                        Редактор_БАЗЫ_Info.DataGridView1(1, 14).ToolTipText = podskazka
                     End If
                 Catch ex As Exception
                 End Try
@@ -134,22 +134,22 @@ Partial Public Class Редактор_БАЗЫ
                 Редактор_БАЗЫ_Info.DataGridView1(1, 15).Value = "наведите на ячейку мышь..."
                 ' Same isolation as the specifications above.
                 Try
-                    Dim sss As String = ""
+                    Dim podskazka As String = ""
                     ' An empty column 18 skips parsing and leaves the text empty.
                     If DataGridView3(18, e.RowIndex).Value <> "" Then
                         Dim mas() As String = DataGridView3(18, e.RowIndex).Value.ToString().Split("^")
                         For n As Integer = 0 To mas.Length - 1
                             ' Group 0 is the left side and group 1 the right side. Any further
                             ' groups are appended without a heading.
-                            If n = 0 Then sss += "Расположение слево:" & vbCr
-                            If n = 1 Then sss += "Расположение справо:" & vbCr
+                            If n = 0 Then podskazka += "Расположение слево:" & vbCr
+                            If n = 1 Then podskazka += "Расположение справо:" & vbCr
                             Dim mas2() As String = mas(n).Split("*")
                             Try
                                 ' Wire positions are triples of name, height H and offset S, both
                                 ' in mm. For example, "A*9000*500" becomes "A H=9000 мм; S=500
                                 ' мм".
                                 For i As Double = 0 To mas2.Length / 3 - 1
-                                    sss += mas2(i * 3) & " H=" & mas2(i * 3 + 1) & " мм; S=" & mas2(i * 3 + 2) & " мм" & vbCr
+                                    podskazka += mas2(i * 3) & " H=" & mas2(i * 3 + 1) & " мм; S=" & mas2(i * 3 + 2) & " мм" & vbCr
                                 Next
                             Catch ex As Exception
                             End Try
@@ -157,10 +157,10 @@ Partial Public Class Редактор_БАЗЫ
                     End If
                     ' Here the text starts empty. An empty column 18 therefore shows "НЕ
                     ' заполнено!".
-                    If sss = "" Then
+                    If podskazka = "" Then
                         Редактор_БАЗЫ_Info.DataGridView1(1, 15).ToolTipText = "НЕ заполнено!"
                     Else
-                        Редактор_БАЗЫ_Info.DataGridView1(1, 15).ToolTipText = sss
+                        Редактор_БАЗЫ_Info.DataGridView1(1, 15).ToolTipText = podskazka
                     End If
                 Catch ex As Exception
                 End Try
@@ -239,16 +239,16 @@ Partial Public Class Редактор_БАЗЫ
                             ' row. DataGridView2 is mirrored: values are in column 0 and labels in
                             ' column 1.
                             Try
-                                Dim sss As String = "Основная спецификация:" & vbCr
+                                Dim podskazka As String = "Основная спецификация:" & vbCr
                                 Dim mas() As String = DataGridView30(13, p).Value.ToString().Split("^")
                                 For n As Integer = 0 To mas.Length - 1
-                                    If n = 1 Then sss += "1ф. абонентское ответвление:" & vbCr
-                                    If n = 2 Then sss += "3ф. абонентское ответвление:" & vbCr
-                                    If n = 3 Then sss += "Магистральное ответвление:" & vbCr
+                                    If n = 1 Then podskazka += "1ф. абонентское ответвление:" & vbCr
+                                    If n = 2 Then podskazka += "3ф. абонентское ответвление:" & vbCr
+                                    If n = 3 Then podskazka += "Магистральное ответвление:" & vbCr
                                     Dim mas2() As String = mas(n).Split("*")
                                     Try
                                         For i As Double = 0 To mas2.Length / 3 - 1
-                                            sss += mas2(i * 3) & " =" & mas2(i * 3 + 1) & " " & mas2(i * 3 + 2) & vbCr
+                                            podskazka += mas2(i * 3) & " =" & mas2(i * 3 + 1) & " " & mas2(i * 3 + 2) & vbCr
                                         Next
                                     Catch ex As Exception
                                     End Try
@@ -256,7 +256,7 @@ Partial Public Class Редактор_БАЗЫ
                                 If DataGridView30(13, p).Value.ToString() = "" Then
                                     Редактор_БАЗЫ_Info.DataGridView2(0, 10).ToolTipText = "Спецификация не заполнена!"
                                 Else
-                                    Редактор_БАЗЫ_Info.DataGridView2(0, 10).ToolTipText = sss
+                                    Редактор_БАЗЫ_Info.DataGridView2(0, 10).ToolTipText = podskazka
                                 End If
                             Catch ex As Exception
                             End Try
@@ -285,18 +285,18 @@ Partial Public Class Редактор_БАЗЫ
                             ' Same title and triple format as the additional specification of the
                             ' edited row.
                             Try
-                                Dim sss As String = "Дополнительная спецификация:" & vbCr
+                                Dim podskazka As String = "Дополнительная спецификация:" & vbCr
                                 Dim mas() As String = DataGridView30(17, p).Value.ToString().Split("^")
                                 For n As Integer = 0 To mas.Length - 1
                                     Dim mas2() As String = mas(n).Split("*")
                                     Try
                                         If Not mas2(0).Contains("]") Then
-                                            sss += mas2(0) & ":" & vbCr
+                                            podskazka += mas2(0) & ":" & vbCr
                                         Else
-                                            sss += mas2(0).Remove(0, mas2(0).IndexOf("]") + 1) & ":" & vbCr
+                                            podskazka += mas2(0).Remove(0, mas2(0).IndexOf("]") + 1) & ":" & vbCr
                                         End If
                                         For i As Double = 0 To (mas2.Length - 1) / 3 - 1
-                                            sss += mas2(i * 3 + 1) & " =" & mas2(i * 3 + 2) & " " & mas2(i * 3 + 3) & vbCr
+                                            podskazka += mas2(i * 3 + 1) & " =" & mas2(i * 3 + 2) & " " & mas2(i * 3 + 3) & vbCr
                                         Next
                                     Catch ex As Exception
                                     End Try
@@ -304,7 +304,7 @@ Partial Public Class Редактор_БАЗЫ
                                 If DataGridView30(17, p).Value.ToString() = "" Then
                                     Редактор_БАЗЫ_Info.DataGridView2(0, 14).ToolTipText = "Спецификация не заполнена!"
                                 Else
-                                    Редактор_БАЗЫ_Info.DataGridView2(0, 14).ToolTipText = sss
+                                    Редактор_БАЗЫ_Info.DataGridView2(0, 14).ToolTipText = podskazka
                                 End If
                             Catch ex As Exception
                             End Try
@@ -312,25 +312,25 @@ Partial Public Class Редактор_БАЗЫ
                             Редактор_БАЗЫ_Info.DataGridView2(0, 15).Value = "наведите на ячейку мышь..."
                             ' Same left/right and H/S format as the edited row.
                             Try
-                                Dim sss As String = ""
+                                Dim podskazka As String = ""
                                 If DataGridView30(18, p).Value <> "" Then
                                     Dim mas() As String = DataGridView30(18, p).Value.ToString().Split("^")
                                     For n As Integer = 0 To mas.Length - 1
-                                        If n = 0 Then sss += "Расположение слево:" & vbCr
-                                        If n = 1 Then sss += "Расположение справо:" & vbCr
+                                        If n = 0 Then podskazka += "Расположение слево:" & vbCr
+                                        If n = 1 Then podskazka += "Расположение справо:" & vbCr
                                         Dim mas2() As String = mas(n).Split("*")
                                         Try
                                             For i As Double = 0 To mas2.Length / 3 - 1
-                                                sss += mas2(i * 3) & " H=" & mas2(i * 3 + 1) & " мм; S=" & mas2(i * 3 + 2) & " мм" & vbCr
+                                                podskazka += mas2(i * 3) & " H=" & mas2(i * 3 + 1) & " мм; S=" & mas2(i * 3 + 2) & " мм" & vbCr
                                             Next
                                         Catch ex As Exception
                                         End Try
                                     Next
                                 End If
-                                If sss = "" Then
+                                If podskazka = "" Then
                                     Редактор_БАЗЫ_Info.DataGridView2(0, 15).ToolTipText = "НЕ заполнено!"
                                 Else
-                                    Редактор_БАЗЫ_Info.DataGridView2(0, 15).ToolTipText = sss
+                                    Редактор_БАЗЫ_Info.DataGridView2(0, 15).ToolTipText = podskazka
                                 End If
                             Catch ex As Exception
                             End Try

@@ -44,18 +44,18 @@ Partial Public Class Редактор_БАЗЫ
                 ' ToString throw. The inner Catch then leaves the tooltip unset and filling
                 ' continues with the next row.
                 Try
-                    Dim ggg As String = ""
-                    Dim rtm() As String = DataGridView6.Item(9, e.RowIndex).Value.ToString.Split("^")
-                    Dim tym() As String = DataGridView6.Item(10, e.RowIndex).Value.ToString.Split("^")
-                    If rtm.Length = tym.Length AndAlso (rtm.Length > 1 OrElse rtm(0) <> "" OrElse tym(0) <> "") Then
-                        For j As Integer = 0 To rtm.Length - 1
-                            ggg = ggg + rtm(j) + " - " + tym(j) + vbCr
+                    Dim svoistvaText As String = ""
+                    Dim imenaSvoistv() As String = DataGridView6.Item(9, e.RowIndex).Value.ToString.Split("^")
+                    Dim znachSvoistv() As String = DataGridView6.Item(10, e.RowIndex).Value.ToString.Split("^")
+                    If imenaSvoistv.Length = znachSvoistv.Length AndAlso (imenaSvoistv.Length > 1 OrElse imenaSvoistv(0) <> "" OrElse znachSvoistv(0) <> "") Then
+                        For j As Integer = 0 To imenaSvoistv.Length - 1
+                            svoistvaText = svoistvaText + imenaSvoistv(j) + " - " + znachSvoistv(j) + vbCr
                         Next
                     End If
-                    If ggg = "" Then
+                    If svoistvaText = "" Then
                         ZENTATIX.Редактор_БАЗЫ_Info.DataGridView1.Item(1, 6).ToolTipText = "Свойства не заполнены!"
                     Else
-                        ZENTATIX.Редактор_БАЗЫ_Info.DataGridView1.Item(1, 6).ToolTipText = ggg
+                        ZENTATIX.Редактор_БАЗЫ_Info.DataGridView1.Item(1, 6).ToolTipText = svoistvaText
                     End If
                 Catch ex As Exception
 
@@ -72,11 +72,11 @@ Partial Public Class Редактор_БАЗЫ
                 ZENTATIX.Редактор_БАЗЫ_Info.DataGridView1.Item(1, 11).Value = "наведите на ячейку мышь..."
                 Try
                     ' Each "^"-separated analogue goes on its own tooltip line.
-                    Dim tty As String = DataGridView6.Item(15, e.RowIndex).Value.ToString.Replace("^", vbCr)
-                    If tty = "" Then
+                    Dim analogi As String = DataGridView6.Item(15, e.RowIndex).Value.ToString.Replace("^", vbCr)
+                    If analogi = "" Then
                         ZENTATIX.Редактор_БАЗЫ_Info.DataGridView1.Item(1, 11).ToolTipText = "Аналоги не заполнены!"
                     Else
-                        ZENTATIX.Редактор_БАЗЫ_Info.DataGridView1.Item(1, 11).ToolTipText = tty
+                        ZENTATIX.Редактор_БАЗЫ_Info.DataGridView1.Item(1, 11).ToolTipText = analogi
                     End If
                 Catch ex As Exception
 
@@ -86,16 +86,16 @@ Partial Public Class Редактор_БАЗЫ
                 ZENTATIX.Редактор_БАЗЫ_Info.DataGridView1.Item(0, 13).Value = "Список проводов магистрали"
                 ZENTATIX.Редактор_БАЗЫ_Info.DataGridView1.Item(1, 13).Value = "наведите на ячейку мышь..."
                 Try
-                    Dim ytp As String = DataGridView6.Item(17, e.RowIndex).Value.ToString.Replace("^", vbCr)
+                    Dim provodaMag As String = DataGridView6.Item(17, e.RowIndex).Value.ToString.Replace("^", vbCr)
                     ' A stored "0" means an empty wire list and gets the same tooltip as a blank
                     ' cell. Any other value is shown one wire per line.
-                    If ytp = "0" Then
-                        ytp = ""
+                    If provodaMag = "0" Then
+                        provodaMag = ""
                     End If
-                    If ytp = "" Then
+                    If provodaMag = "" Then
                         ZENTATIX.Редактор_БАЗЫ_Info.DataGridView1.Item(1, 13).ToolTipText = "Провода не заполнены!"
                     Else
-                        ZENTATIX.Редактор_БАЗЫ_Info.DataGridView1.Item(1, 13).ToolTipText = ytp
+                        ZENTATIX.Редактор_БАЗЫ_Info.DataGridView1.Item(1, 13).ToolTipText = provodaMag
                     End If
                 Catch ex As Exception
 
@@ -103,15 +103,15 @@ Partial Public Class Редактор_БАЗЫ
                 ZENTATIX.Редактор_БАЗЫ_Info.DataGridView1.Item(0, 14).Value = "Список проводов ответвления"
                 ZENTATIX.Редактор_БАЗЫ_Info.DataGridView1.Item(1, 14).Value = "наведите на ячейку мышь..."
                 Try
-                    Dim tyj As String = DataGridView6.Item(18, e.RowIndex).Value.ToString.Replace("^", vbCr)
+                    Dim provodaOtv As String = DataGridView6.Item(18, e.RowIndex).Value.ToString.Replace("^", vbCr)
                     ' The same "0" rule as for the trunk wires applies here.
-                    If tyj = "0" Then
-                        tyj = ""
+                    If provodaOtv = "0" Then
+                        provodaOtv = ""
                     End If
-                    If tyj = "" Then
+                    If provodaOtv = "" Then
                         ZENTATIX.Редактор_БАЗЫ_Info.DataGridView1.Item(1, 14).ToolTipText = "Провода не заполнены!"
                     Else
-                        ZENTATIX.Редактор_БАЗЫ_Info.DataGridView1.Item(1, 14).ToolTipText = tyj
+                        ZENTATIX.Редактор_БАЗЫ_Info.DataGridView1.Item(1, 14).ToolTipText = provodaOtv
                     End If
                 Catch ex As Exception
 
@@ -162,18 +162,18 @@ Partial Public Class Редактор_БАЗЫ
                             ' The same pairing rule as for the analysed item, applied to reference
                             ' columns 9 and 10.
                             Try
-                                Dim ggg As String = ""
-                                Dim rtm() As String = DataGridView50.Item(9, j).Value.ToString.Split("^")
-                                Dim tym() As String = DataGridView50.Item(10, j).Value.ToString.Split("^")
-                                If rtm.Length = tym.Length AndAlso (rtm.Length > 1 OrElse rtm(0) <> "" OrElse tym(0) <> "") Then
-                                    For ff As Integer = 0 To rtm.Length - 1
-                                        ggg = ggg + rtm(ff) + " - " + tym(ff) + vbCr
+                                Dim svoistvaText As String = ""
+                                Dim imenaSvoistv() As String = DataGridView50.Item(9, j).Value.ToString.Split("^")
+                                Dim znachSvoistv() As String = DataGridView50.Item(10, j).Value.ToString.Split("^")
+                                If imenaSvoistv.Length = znachSvoistv.Length AndAlso (imenaSvoistv.Length > 1 OrElse imenaSvoistv(0) <> "" OrElse znachSvoistv(0) <> "") Then
+                                    For ff As Integer = 0 To imenaSvoistv.Length - 1
+                                        svoistvaText = svoistvaText + imenaSvoistv(ff) + " - " + znachSvoistv(ff) + vbCr
                                     Next
                                 End If
-                                If ggg = "" Then
+                                If svoistvaText = "" Then
                                     ZENTATIX.Редактор_БАЗЫ_Info.DataGridView2.Item(0, 6).ToolTipText = "Свойства не заполнены!"
                                 Else
-                                    ZENTATIX.Редактор_БАЗЫ_Info.DataGridView2.Item(0, 6).ToolTipText = ggg
+                                    ZENTATIX.Редактор_БАЗЫ_Info.DataGridView2.Item(0, 6).ToolTipText = svoistvaText
                                 End If
                             Catch ex As Exception
 
@@ -189,11 +189,11 @@ Partial Public Class Редактор_БАЗЫ
                             ZENTATIX.Редактор_БАЗЫ_Info.DataGridView2.Item(1, 11).Value = "Аналоги позиции"
                             ZENTATIX.Редактор_БАЗЫ_Info.DataGridView2.Item(0, 11).Value = "наведите на ячейку мышь..."
                             Try
-                                Dim tty As String = DataGridView50.Item(15, j).Value.ToString.Replace("^", vbCr)
-                                If tty = "" Then
+                                Dim analogi As String = DataGridView50.Item(15, j).Value.ToString.Replace("^", vbCr)
+                                If analogi = "" Then
                                     ZENTATIX.Редактор_БАЗЫ_Info.DataGridView2.Item(0, 11).ToolTipText = "Аналоги не заполнены!"
                                 Else
-                                    ZENTATIX.Редактор_БАЗЫ_Info.DataGridView2.Item(0, 11).ToolTipText = tty
+                                    ZENTATIX.Редактор_БАЗЫ_Info.DataGridView2.Item(0, 11).ToolTipText = analogi
                                 End If
                             Catch ex As Exception
 
@@ -203,14 +203,14 @@ Partial Public Class Редактор_БАЗЫ
                             ZENTATIX.Редактор_БАЗЫ_Info.DataGridView2.Item(1, 13).Value = "Список проводов магистрали"
                             ZENTATIX.Редактор_БАЗЫ_Info.DataGridView2.Item(0, 13).Value = "наведите на ячейку мышь..."
                             Try
-                                Dim ytp As String = DataGridView50.Item(17, j).Value.ToString.Replace("^", vbCr)
-                                If ytp = "0" Then
-                                    ytp = ""
+                                Dim provodaMag As String = DataGridView50.Item(17, j).Value.ToString.Replace("^", vbCr)
+                                If provodaMag = "0" Then
+                                    provodaMag = ""
                                 End If
-                                If ytp = "" Then
+                                If provodaMag = "" Then
                                     ZENTATIX.Редактор_БАЗЫ_Info.DataGridView2.Item(0, 13).ToolTipText = "Провода не заполнены!"
                                 Else
-                                    ZENTATIX.Редактор_БАЗЫ_Info.DataGridView2.Item(0, 13).ToolTipText = ytp
+                                    ZENTATIX.Редактор_БАЗЫ_Info.DataGridView2.Item(0, 13).ToolTipText = provodaMag
                                 End If
                             Catch ex As Exception
 
@@ -218,14 +218,14 @@ Partial Public Class Редактор_БАЗЫ
                             ZENTATIX.Редактор_БАЗЫ_Info.DataGridView2.Item(1, 14).Value = "Список проводов ответвления"
                             ZENTATIX.Редактор_БАЗЫ_Info.DataGridView2.Item(0, 14).Value = "наведите на ячейку мышь..."
                             Try
-                                Dim tyj As String = DataGridView50.Item(18, j).Value.ToString.Replace("^", vbCr)
-                                If tyj = "0" Then
-                                    tyj = ""
+                                Dim provodaOtv As String = DataGridView50.Item(18, j).Value.ToString.Replace("^", vbCr)
+                                If provodaOtv = "0" Then
+                                    provodaOtv = ""
                                 End If
-                                If tyj = "" Then
+                                If provodaOtv = "" Then
                                     ZENTATIX.Редактор_БАЗЫ_Info.DataGridView2.Item(0, 14).ToolTipText = "Провода не заполнены!"
                                 Else
-                                    ZENTATIX.Редактор_БАЗЫ_Info.DataGridView2.Item(0, 14).ToolTipText = tyj
+                                    ZENTATIX.Редактор_БАЗЫ_Info.DataGridView2.Item(0, 14).ToolTipText = provodaOtv
                                 End If
                             Catch ex As Exception
 

@@ -220,9 +220,9 @@ Partial Public Class Редактор_БАЗЫ
                     If DataGridView30.Item(18, e.RowIndex).Value <> "" Then
                         ' Column 18 holds the left side before "^" and the right side after it. A
                         ' third part is listed with no side heading.
-                        Dim rulazz = DataGridView30.Item(18, e.RowIndex).Value.ToString.Split("^")
+                        Dim storony = DataGridView30.Item(18, e.RowIndex).Value.ToString.Split("^")
 
-                        For yy = 0 To rulazz.Length - 1
+                        For yy = 0 To storony.Length - 1
 
                             'Расположение слево
                             If yy = 0 Then
@@ -234,7 +234,7 @@ Partial Public Class Редактор_БАЗЫ
                                 rowload = rowload & "Расположение справо:" & chr(13)
                             End If
 
-                            Dim s12 = rulazz(yy).Split("*")
+                            Dim s12 = storony(yy).Split("*")
 
                             Try
 
@@ -495,9 +495,9 @@ Partial Public Class Редактор_БАЗЫ
                                 Dim rowload = ""
 
                                 If DataGridView3.Item(18, A).Value <> "" Then
-                                    Dim rulazz = DataGridView3.Item(18, A).Value.ToString.Split("^")
+                                    Dim storony = DataGridView3.Item(18, A).Value.ToString.Split("^")
 
-                                    For yy = 0 To rulazz.Length - 1
+                                    For yy = 0 To storony.Length - 1
 
                                         'Расположение слево
                                         If yy = 0 Then
@@ -509,7 +509,7 @@ Partial Public Class Редактор_БАЗЫ
                                             rowload = rowload & "Расположение справо:" & chr(13)
                                         End If
 
-                                        Dim s12 = rulazz(yy).Split("*")
+                                        Dim s12 = storony(yy).Split("*")
 
                                         Try
 
@@ -835,12 +835,12 @@ Partial Public Class Редактор_БАЗЫ
                             ' mark*project. A variant is copied only when it equals column 2 + "*"
                             ' + column 12 of a rack in DataGridView40 whose marker tag is "2", the
                             ' state that allows adding.
-                            Dim ryu = DataGridView30.Item(5, A20).Value.ToString.Split("^")
+                            Dim variantyStoek = DataGridView30.Item(5, A20).Value.ToString.Split("^")
                             DataGridView4.EndEdit()
-                            For yu = 0 To ryu.Length - 1
+                            For yu = 0 To variantyStoek.Length - 1
 
                                 For yy = 0 To DataGridView40.RowCount - 1
-                                    If (ryu(yu) = (DataGridView40.Item(2, yy).Value + "*" + DataGridView40.Item(12, yy).Value)) And (DataGridView40.Item(14, yy).Tag = "2") Then
+                                    If (variantyStoek(yu) = (DataGridView40.Item(2, yy).Value + "*" + DataGridView40.Item(12, yy).Value)) And (DataGridView40.Item(14, yy).Tag = "2") Then
 
                                         If ComboBox24.SelectedIndex <> 0 Then ComboBox24.SelectedIndex = 0
 
@@ -955,18 +955,18 @@ Partial Public Class Редактор_БАЗЫ
                             ' info form. The name at position 0 of each triple is matched against
                             ' DataGridView50 column 2 + " " + column 11. Only fittings tagged "2"
                             ' are copied to Каталог.
-                            Dim fger = DataGridView30.Item(13, A20).Value.ToString.Split("^")
+                            Dim gruppySpec = DataGridView30.Item(13, A20).Value.ToString.Split("^")
                             DataGridView5.EndEdit()
-                            For kkh = 0 To fger.Length - 1
+                            For kkh = 0 To gruppySpec.Length - 1
 
-                                Dim fgern = fger(kkh).Split("*")
+                                Dim chastiGruppy = gruppySpec(kkh).Split("*")
 
                                 ' In effect the triple count is rounded down, so 7 parts are read
                                 ' as two triples.
-                                For klo = 0 To fgern.Length / 3 - 1
+                                For klo = 0 To chastiGruppy.Length / 3 - 1
 
                                     For yy = 0 To DataGridView50.RowCount - 1
-                                        If (fgern(klo * 3) = (DataGridView50.Item(2, yy).Value + " " + DataGridView50.Item(11, yy).Value)) And (DataGridView50.Item(24, yy).Tag = "2") Then
+                                        If (chastiGruppy(klo * 3) = (DataGridView50.Item(2, yy).Value + " " + DataGridView50.Item(11, yy).Value)) And (DataGridView50.Item(24, yy).Tag = "2") Then
 
                                             If ComboBox21.SelectedIndex <> 0 Then ComboBox21.SelectedIndex = 0
 
@@ -1071,18 +1071,18 @@ Partial Public Class Редактор_БАЗЫ
                         'Дополнительная спецификация
                         Try
 
-                            Dim fger = DataGridView30.Item(17, A20).Value.ToString.Split("^")
-                            For kkh = 0 To fger.Length - 1
+                            Dim gruppySpec = DataGridView30.Item(17, A20).Value.ToString.Split("^")
+                            For kkh = 0 To gruppySpec.Length - 1
 
-                                Dim fgern = fger(kkh).Split("*")
+                                Dim chastiGruppy = gruppySpec(kkh).Split("*")
 
                                 ' Part 0 of each group is its title, so the fitting names sit at
                                 ' positions 1, 4, 7 and so on.
-                                For klo = 0 To (fgern.Length - 1) / 3 - 1
+                                For klo = 0 To (chastiGruppy.Length - 1) / 3 - 1
 
                                     For yy = 0 To DataGridView50.RowCount - 1
 
-                                        If (fgern(klo * 3 + 1) = (DataGridView50.Item(2, yy).Value + " " + DataGridView50.Item(11, yy).Value)) And (DataGridView50.Item(24, yy).Tag = "2") Then
+                                        If (chastiGruppy(klo * 3 + 1) = (DataGridView50.Item(2, yy).Value + " " + DataGridView50.Item(11, yy).Value)) And (DataGridView50.Item(24, yy).Tag = "2") Then
 
                                             If ComboBox21.SelectedIndex <> 0 Then ComboBox21.SelectedIndex = 0
 

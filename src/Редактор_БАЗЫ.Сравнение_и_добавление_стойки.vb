@@ -144,7 +144,7 @@ Partial Public Class Редактор_БАЗЫ
                         ' is used to put the markers back after the table is saved. Slot 2 is
                         ' never filled. With 0 rows the upper bound is -1, so the array is empty
                         ' and no copy or restore runs.
-                        Dim coursewww(DataGridView4.RowCount - 1, 2) As String
+                        Dim metkiStoek(DataGridView4.RowCount - 1, 2) As String
                         Dim x11 = DataGridView4.RowCount - 1                                 '//количество строк
                         Dim y11 As Integer = 0              'переменная для определения нужно ли создавать
                         Dim z11 As Int32 = 0                'номер последнего ID  в базе
@@ -152,8 +152,8 @@ Partial Public Class Редактор_БАЗЫ
                         Try
                             DataGridView4.CurrentCell = Nothing                '//чтоб не показывалась выделенная строка...
                             For jjjj = 0 To DataGridView4.RowCount - 1
-                                coursewww(jjjj, 0) = DataGridView4.Item(1, jjjj).Value     '//марка стойки
-                                coursewww(jjjj, 1) = DataGridView4.Item(14, jjjj).Tag       '//Типы сравнения стоек (сверка на их соответствие)
+                                metkiStoek(jjjj, 0) = DataGridView4.Item(1, jjjj).Value     '//марка стойки
+                                metkiStoek(jjjj, 1) = DataGridView4.Item(14, jjjj).Tag       '//Типы сравнения стоек (сверка на их соответствие)
                             Next
 
                             f11 = e.RowIndex
@@ -236,23 +236,23 @@ Partial Public Class Редактор_БАЗЫ
                                         ' Markers are restored by matching the column-1 value
                                         ' against the snapshot. If several snapshot rows share a
                                         ' value, the first one's tag is used.
-                                        If DataGridView4.Item(1, jjjj).Value = coursewww(jjjjj, 0) Then
-                                            DataGridView4.Item(14, jjjj).Tag = coursewww(jjjjj, 1)
-                                            If coursewww(jjjjj, 1) = "0" Then
+                                        If DataGridView4.Item(1, jjjj).Value = metkiStoek(jjjjj, 0) Then
+                                            DataGridView4.Item(14, jjjj).Tag = metkiStoek(jjjjj, 1)
+                                            If metkiStoek(jjjjj, 1) = "0" Then
                                                 DataGridView4.Item(14, jjjj).Value = My.Resources.Неравно
                                                 DataGridView4.Item(14, jjjj).ToolTipText = "Стойки НЕ соответствуют!!!"
                                                 DataGridView4.Item(2, jjjj).Style.ForeColor = Color.Red
                                                 DataGridView4.Item(0, jjjj).Style.ForeColor = Color.Red
                                                 DataGridView4.Item(12, jjjj).Style.ForeColor = Color.Red
                                             End If
-                                            If coursewww(jjjjj, 1) = "1" Then
+                                            If metkiStoek(jjjjj, 1) = "1" Then
                                                 DataGridView4.Item(14, jjjj).Value = My.Resources.равно
                                                 DataGridView4.Item(14, jjjj).ToolTipText = "Стойки СООТВЕТСТВУЮТ!!!"
                                                 DataGridView4.Item(2, jjjj).Style.ForeColor = Color.Black
                                                 DataGridView4.Item(0, jjjj).Style.ForeColor = Color.Black
                                                 DataGridView4.Item(12, jjjj).Style.ForeColor = Color.Black
                                             End If
-                                            If coursewww(jjjjj, 1) = "2" Then
+                                            If metkiStoek(jjjjj, 1) = "2" Then
                                                 DataGridView4.Item(14, jjjj).ToolTipText = "Новая стойка!!!"
                                                 DataGridView4.Item(2, jjjj).Style.ForeColor = Color.Red
                                                 DataGridView4.Item(0, jjjj).Style.ForeColor = Color.Red
