@@ -146,16 +146,16 @@ Partial Public Class База_данных
                     End If
                 End If
                 If ComboBox2.SelectedIndex = 1 Then
-                    Dim as4a As Double = 0
+                    Dim dlinaPodkosa As Double = 0
                     If TextBox32.Text <> "" Then
-                        as4a = TextBox32.Text
+                        dlinaPodkosa = TextBox32.Text
 
                     End If
                     ' TextBox32 is compared with TextBox28 times 1000. Example: TextBox28 = 0.5
                     ' gives 500, so TextBox32 = 600 shows diagram 2 and TextBox32 = 400 shows
                     ' diagram 1. An empty TextBox32 counts as 0; since TextBox28 is at least 0.3
                     ' here, it always gives diagram 1.
-                    If as4a >= TextBox28.Text * 1000 Then
+                    If dlinaPodkosa >= TextBox28.Text * 1000 Then
                         If ComboBox10.SelectedIndex = 0 Then
                             PictureBox_2.Visible = True
                         End If
@@ -483,12 +483,12 @@ Partial Public Class База_данных
                     End If
                 End If
                 If ComboBox2.SelectedIndex = 1 Then
-                    Dim as4a As Double = 0
+                    Dim dlinaPodkosa As Double = 0
                     If TextBox32.Text <> "" Then
-                        as4a = TextBox32.Text
+                        dlinaPodkosa = TextBox32.Text
 
                     End If
-                    If as4a >= TextBox28.Text * 1000 Then
+                    If dlinaPodkosa >= TextBox28.Text * 1000 Then
                         If ComboBox10.SelectedIndex = 0 Then
                             PictureBox_2.Visible = True
                         End If
@@ -775,12 +775,12 @@ Partial Public Class База_данных
                         PictureBox_3TK.Visible = False
                     End If
                     If ComboBox2.SelectedIndex = 1 Then
-                        Dim as4a As Double = 0
+                        Dim dlinaPodkosa As Double = 0
                         If TextBox32.Text <> "" Then
-                            as4a = TextBox32.Text
+                            dlinaPodkosa = TextBox32.Text
 
                         End If
-                        If as4a >= TextBox28.Text * 1000 Then
+                        If dlinaPodkosa >= TextBox28.Text * 1000 Then
                             If ComboBox10.SelectedIndex = 0 Then
                                 PictureBox_2.Visible = True
                             ElseIf ComboBox10.SelectedIndex = 1 Then

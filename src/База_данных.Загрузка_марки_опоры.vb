@@ -410,11 +410,11 @@ Partial Public Class База_данных
                             TextBox25.Text = ""
                             TextBox26.Text = ""
                         Else
-                            Dim defer38() As String = Form1.Database1DataSet1.Опора.Rows(i).Item(15).ToString.Split("*".ToCharArray)
-                            If defer38.Length = 2 Then
+                            Dim chastiOttyazhki() As String = Form1.Database1DataSet1.Опора.Rows(i).Item(15).ToString.Split("*".ToCharArray)
+                            If chastiOttyazhki.Length = 2 Then
                                 ComboBox6.SelectedIndex = 1
-                                TextBox25.Text = defer38(0)
-                                TextBox26.Text = defer38(1)
+                                TextBox25.Text = chastiOttyazhki(0)
+                                TextBox26.Text = chastiOttyazhki(1)
                             End If
                         End If
                     Catch ex As Exception
@@ -440,25 +440,25 @@ Partial Public Class База_данных
                                     TextBox10.Text = "1"
                                 End If
                             Else
-                                Dim defer48() As String = Form1.Database1DataSet1.Опора.Rows(i).Item(19).ToString.Split("*".ToCharArray)
-                                If defer48.Length = 2 Or defer48.Length = 4 Then
-                                    If defer48(0) = "0" Then ComboBox10.SelectedIndex = 0
-                                    If defer48(0) = "1" Then ComboBox10.SelectedIndex = 1
-                                    If defer48(0) = "2" Then ComboBox10.SelectedIndex = 2
-                                    TextBox28.Text = defer48(1) / 1000
+                                Dim razmeryStoiki() As String = Form1.Database1DataSet1.Опора.Rows(i).Item(19).ToString.Split("*".ToCharArray)
+                                If razmeryStoiki.Length = 2 Or razmeryStoiki.Length = 4 Then
+                                    If razmeryStoiki(0) = "0" Then ComboBox10.SelectedIndex = 0
+                                    If razmeryStoiki(0) = "1" Then ComboBox10.SelectedIndex = 1
+                                    If razmeryStoiki(0) = "2" Then ComboBox10.SelectedIndex = 2
+                                    TextBox28.Text = razmeryStoiki(1) / 1000
                                     ' In the two-part form, the second combo follows the same code
                                     ' and TextBox10 copies the first length. Code "2" leaves
                                     ' ComboBox11 unchanged.
-                                    If defer48.Length = 2 Then
-                                        If defer48(0) = "0" Then ComboBox11.SelectedIndex = 0
-                                        If defer48(0) = "1" Then ComboBox11.SelectedIndex = 1
+                                    If razmeryStoiki.Length = 2 Then
+                                        If razmeryStoiki(0) = "0" Then ComboBox11.SelectedIndex = 0
+                                        If razmeryStoiki(0) = "1" Then ComboBox11.SelectedIndex = 1
                                         TextBox10.Text = TextBox28.Text
                                     End If
                                 End If
-                                If defer48.Length = 4 Then
-                                    If defer48(2) = "0" Then ComboBox11.SelectedIndex = 0
-                                    If defer48(2) = "1" Then ComboBox11.SelectedIndex = 1
-                                    TextBox10.Text = defer48(3) / 1000
+                                If razmeryStoiki.Length = 4 Then
+                                    If razmeryStoiki(2) = "0" Then ComboBox11.SelectedIndex = 0
+                                    If razmeryStoiki(2) = "1" Then ComboBox11.SelectedIndex = 1
+                                    TextBox10.Text = razmeryStoiki(3) / 1000
                                 End If
                             End If
                         End If
@@ -694,15 +694,15 @@ Partial Public Class База_данных
                             ' index is 3 for code 2, 5 for 1, 6 for 0, 7 for 4, 9 for 5, 10 for 7,
                             ' 12 for 9 and 13 for 8. Any other code shows no sketch.
                             If Form1.Database1DataSet1.Опора.Rows(i).Item(18).ToString.Contains("*") Then
-                                Dim defer38() As String = Form1.Database1DataSet1.Опора.Rows(i).Item(18).ToString.Split("*".ToCharArray)
+                                Dim variantRazmer() As String = Form1.Database1DataSet1.Опора.Rows(i).Item(18).ToString.Split("*".ToCharArray)
                                 '------------------------------------------------------
-                                If defer38(0) = "2" Then
+                                If variantRazmer(0) = "2" Then
                                     TextBox27.Text = "1"
                                     ComboBox2.SelectedIndex = 3
                                     Label43.Visible = True
                                     Label43.Text = "Длина траверсы, мм:"
                                     TextBox32.Visible = True
-                                    TextBox32.Text = defer38(1)
+                                    TextBox32.Text = variantRazmer(1)
                                     TextBox33.Visible = False
                                     Label40.Visible = False
                                     Label42.Visible = False
@@ -724,13 +724,13 @@ Partial Public Class База_данных
                                         PictureBox_4T.Visible = True
                                     End If
                                 End If
-                                If defer38(0) = "1" Then
+                                If variantRazmer(0) = "1" Then
                                     TextBox27.Text = Tipopora 'RV-h=
                                     ComboBox2.SelectedIndex = 5
                                     Label43.Visible = True
                                     Label43.Text = "Длина консоли, мм:"
                                     TextBox32.Visible = True
-                                    TextBox32.Text = defer38(1)
+                                    TextBox32.Text = variantRazmer(1)
                                     TextBox33.Visible = False
                                     Label40.Visible = False
                                     Label42.Visible = False
@@ -747,13 +747,13 @@ Partial Public Class База_данных
 
                                 End If
                                 '-------------------------------------------------------
-                                If defer38(0) = "0" Then
+                                If variantRazmer(0) = "0" Then
                                     TextBox27.Text = Tipopora 'LN-h=
                                     ComboBox2.SelectedIndex = 6
                                     Label43.Visible = True
                                     Label43.Text = "Длина подкоса, мм:"
                                     TextBox32.Visible = True
-                                    TextBox32.Text = defer38(1)
+                                    TextBox32.Text = variantRazmer(1)
                                     TextBox33.Visible = False
                                     Label40.Visible = False
                                     Label42.Visible = False
@@ -778,7 +778,7 @@ Partial Public Class База_данных
                                 End If
                                 '-------------------------------
 
-                                If defer38(0) = "4" Then
+                                If variantRazmer(0) = "4" Then
                                     TextBox27.Text = Tipopora 'RV-h=
                                     ComboBox2.SelectedIndex = 7
                                     Label43.Visible = True
@@ -790,7 +790,7 @@ Partial Public Class База_данных
                                     ' angle box.
                                     TextBox32.Text = L_arm_1
                                     TextBox33.Visible = True
-                                    TextBox33.Text = defer38(1)
+                                    TextBox33.Text = variantRazmer(1)
                                     Label40.Visible = True
                                     Label42.Visible = False
                                     TextBox34.Visible = False
@@ -805,7 +805,7 @@ Partial Public Class База_данных
                                     End If
                                 End If
                                 '------------------------------------
-                                If defer38(0) = "5" Then
+                                If variantRazmer(0) = "5" Then
                                     TextBox27.Text = Tipopora
                                     ComboBox2.SelectedIndex = 9
                                     Label43.Visible = True
@@ -813,7 +813,7 @@ Partial Public Class База_данных
                                     TextBox32.Visible = True
                                     TextBox32.Text = L_arm_1
                                     TextBox33.Visible = True
-                                    TextBox33.Text = defer38(1)
+                                    TextBox33.Text = variantRazmer(1)
                                     Label40.Visible = True
                                     Label42.Visible = False
                                     TextBox34.Visible = False
@@ -828,7 +828,7 @@ Partial Public Class База_данных
                                     End If
                                 End If
                                 '--------------------------------------------
-                                If defer38(0) = "7" Then
+                                If variantRazmer(0) = "7" Then
                                     TextBox27.Text = Tipopora 'KN-h=
                                     ComboBox2.SelectedIndex = 10
                                     Label43.Visible = True
@@ -840,7 +840,7 @@ Partial Public Class База_данных
                                     Label40.Visible = True
                                     Label42.Visible = True
                                     TextBox34.Visible = True
-                                    TextBox34.Text = defer38(1)
+                                    TextBox34.Text = variantRazmer(1)
                                     Label44.Visible = True
                                     Label45.Visible = True
                                     ComboBox11.Visible = True
@@ -860,7 +860,7 @@ Partial Public Class База_данных
                                     End If
                                 End If
                                 '-----------------------------
-                                If defer38(0) = "9" Then
+                                If variantRazmer(0) = "9" Then
                                     TextBox27.Text = Tipopora 'KNR-h=
                                     ComboBox2.SelectedIndex = 12
                                     Label43.Visible = True
@@ -868,7 +868,7 @@ Partial Public Class База_данных
                                     TextBox32.Visible = True
                                     TextBox32.Text = L_arm_1
                                     TextBox33.Visible = True
-                                    TextBox33.Text = defer38(1)
+                                    TextBox33.Text = variantRazmer(1)
                                     Label40.Visible = True
                                     Label42.Visible = False
                                     TextBox34.Visible = False
@@ -891,7 +891,7 @@ Partial Public Class База_данных
                                     End If
                                 End If
                                 '------------------------------------
-                                If defer38(0) = "8" Then
+                                If variantRazmer(0) = "8" Then
                                     TextBox27.Text = Tipopora 'RN-h=
                                     ComboBox2.SelectedIndex = 13
                                     Label43.Visible = True
@@ -899,7 +899,7 @@ Partial Public Class База_данных
                                     TextBox32.Visible = True
                                     TextBox32.Text = L_arm_1
                                     TextBox33.Visible = True
-                                    TextBox33.Text = defer38(1)
+                                    TextBox33.Text = variantRazmer(1)
                                     Label40.Visible = True
                                     Label42.Visible = False
                                     TextBox34.Visible = False

@@ -531,22 +531,22 @@ Partial Public Class База_данных
                         Try
                             ' spec is expected to have six "^"-separated parts. Part 4 is replaced
                             ' by the work list, and the other five are written back unchanged.
-                            Dim aaa() As String = spec.Split("^")
-                            Dim bbb As String = ""
+                            Dim chastiSpec() As String = spec.Split("^")
+                            Dim vedomostRabot As String = ""
 
                             For i As Integer = 0 To DataGridView7.RowCount - 1
 
                                 If i = 0 Then
                                     ' Rows are flattened into one "*" list of four fields each.
                                     ' For example, two rows give "n1*q1*u1*c1*n2*q2*u2*c2".
-                                    bbb = DataGridView7(0, i).Value + "*" + DataGridView7(1, i).Value + "*" + DataGridView7(2, i).Value + "*" + DataGridView7(3, i).Value
+                                    vedomostRabot = DataGridView7(0, i).Value + "*" + DataGridView7(1, i).Value + "*" + DataGridView7(2, i).Value + "*" + DataGridView7(3, i).Value
                                 Else
-                                    bbb = bbb + "*" + DataGridView7(0, i).Value + "*" + DataGridView7(1, i).Value + "*" + DataGridView7(2, i).Value + "*" + DataGridView7(3, i).Value
+                                    vedomostRabot = vedomostRabot + "*" + DataGridView7(0, i).Value + "*" + DataGridView7(1, i).Value + "*" + DataGridView7(2, i).Value + "*" + DataGridView7(3, i).Value
                                 End If
 
                             Next
-                            aaa(4) = bbb
-                            spec = aaa(0) + "^" + aaa(1) + "^" + aaa(2) + "^" + aaa(3) + "^" + aaa(4) + "^" + aaa(5)
+                            chastiSpec(4) = vedomostRabot
+                            spec = chastiSpec(0) + "^" + chastiSpec(1) + "^" + chastiSpec(2) + "^" + chastiSpec(3) + "^" + chastiSpec(4) + "^" + chastiSpec(5)
                         Catch ex As Exception
                         End Try
 
@@ -605,27 +605,27 @@ Partial Public Class База_данных
                             ' concrete post. Columns 6, 7 and 8 get fields 2, 3 and 4 of the
                             ' entry.
                             If stoica <> "" Then
-                                Dim baaa() As String = stoica.Split("^")
-                                For i As Integer = 0 To baaa.Length - 1
-                                    Dim baaa3() As String = baaa(i).Split("*")
+                                Dim zapisiStoek() As String = stoica.Split("^")
+                                For i As Integer = 0 To zapisiStoek.Length - 1
+                                    Dim polyaStoiki() As String = zapisiStoek(i).Split("*")
 
                                     For j As Integer = 0 To Form1.Database1DataSet1._Стойка_ж_б.Rows.Count - 1
                                         ' An entry matches a concrete post when "column 1" + " " +
                                         ' "column 11" of that post equals field 0. An entry with
                                         ' no match adds nothing.
-                                        If Form1.Database1DataSet1._Стойка_ж_б.Rows(j)(1) + " " + Form1.Database1DataSet1._Стойка_ж_б.Rows(j)(11) = baaa3(0) Then
+                                        If Form1.Database1DataSet1._Стойка_ж_б.Rows(j)(1) + " " + Form1.Database1DataSet1._Стойка_ж_б.Rows(j)(11) = polyaStoiki(0) Then
                                             ' The last entry gets no trailing "^". For example,
                                             ' two matched posts give "A*x^B*y" in column 4.
-                                            If i = baaa.Length - 1 Then
+                                            If i = zapisiStoek.Length - 1 Then
                                                 Form1.Database1DataSet1.Опора.Rows(Form1.Database1DataSet1.Опора.Rows.Count - 1).Item(4) = Form1.Database1DataSet1.Опора.Rows(Form1.Database1DataSet1.Опора.Rows.Count - 1).Item(4) + Form1.Database1DataSet1._Стойка_ж_б.Rows(j)(1) + "*" + Form1.Database1DataSet1._Стойка_ж_б.Rows(j)(11)
-                                                Form1.Database1DataSet1.Опора.Rows(Form1.Database1DataSet1.Опора.Rows.Count - 1).Item(6) = Form1.Database1DataSet1.Опора.Rows(Form1.Database1DataSet1.Опора.Rows.Count - 1).Item(6) + baaa3(2)
-                                                Form1.Database1DataSet1.Опора.Rows(Form1.Database1DataSet1.Опора.Rows.Count - 1).Item(7) = Form1.Database1DataSet1.Опора.Rows(Form1.Database1DataSet1.Опора.Rows.Count - 1).Item(7) + baaa3(3)
-                                                Form1.Database1DataSet1.Опора.Rows(Form1.Database1DataSet1.Опора.Rows.Count - 1).Item(8) = Form1.Database1DataSet1.Опора.Rows(Form1.Database1DataSet1.Опора.Rows.Count - 1).Item(8) + baaa3(4)
+                                                Form1.Database1DataSet1.Опора.Rows(Form1.Database1DataSet1.Опора.Rows.Count - 1).Item(6) = Form1.Database1DataSet1.Опора.Rows(Form1.Database1DataSet1.Опора.Rows.Count - 1).Item(6) + polyaStoiki(2)
+                                                Form1.Database1DataSet1.Опора.Rows(Form1.Database1DataSet1.Опора.Rows.Count - 1).Item(7) = Form1.Database1DataSet1.Опора.Rows(Form1.Database1DataSet1.Опора.Rows.Count - 1).Item(7) + polyaStoiki(3)
+                                                Form1.Database1DataSet1.Опора.Rows(Form1.Database1DataSet1.Опора.Rows.Count - 1).Item(8) = Form1.Database1DataSet1.Опора.Rows(Form1.Database1DataSet1.Опора.Rows.Count - 1).Item(8) + polyaStoiki(4)
                                             Else
                                                 Form1.Database1DataSet1.Опора.Rows(Form1.Database1DataSet1.Опора.Rows.Count - 1).Item(4) = Form1.Database1DataSet1.Опора.Rows(Form1.Database1DataSet1.Опора.Rows.Count - 1).Item(4) + Form1.Database1DataSet1._Стойка_ж_б.Rows(j)(1) + "*" + Form1.Database1DataSet1._Стойка_ж_б.Rows(j)(11) + "^"
-                                                Form1.Database1DataSet1.Опора.Rows(Form1.Database1DataSet1.Опора.Rows.Count - 1).Item(6) = Form1.Database1DataSet1.Опора.Rows(Form1.Database1DataSet1.Опора.Rows.Count - 1).Item(6) + baaa3(2) + "^"
-                                                Form1.Database1DataSet1.Опора.Rows(Form1.Database1DataSet1.Опора.Rows.Count - 1).Item(7) = Form1.Database1DataSet1.Опора.Rows(Form1.Database1DataSet1.Опора.Rows.Count - 1).Item(7) + baaa3(3) + "^"
-                                                Form1.Database1DataSet1.Опора.Rows(Form1.Database1DataSet1.Опора.Rows.Count - 1).Item(8) = Form1.Database1DataSet1.Опора.Rows(Form1.Database1DataSet1.Опора.Rows.Count - 1).Item(8) + baaa3(4) + "^"
+                                                Form1.Database1DataSet1.Опора.Rows(Form1.Database1DataSet1.Опора.Rows.Count - 1).Item(6) = Form1.Database1DataSet1.Опора.Rows(Form1.Database1DataSet1.Опора.Rows.Count - 1).Item(6) + polyaStoiki(2) + "^"
+                                                Form1.Database1DataSet1.Опора.Rows(Form1.Database1DataSet1.Опора.Rows.Count - 1).Item(7) = Form1.Database1DataSet1.Опора.Rows(Form1.Database1DataSet1.Опора.Rows.Count - 1).Item(7) + polyaStoiki(3) + "^"
+                                                Form1.Database1DataSet1.Опора.Rows(Form1.Database1DataSet1.Опора.Rows.Count - 1).Item(8) = Form1.Database1DataSet1.Опора.Rows(Form1.Database1DataSet1.Опора.Rows.Count - 1).Item(8) + polyaStoiki(4) + "^"
                                             End If
 
                                             Exit For
@@ -766,30 +766,30 @@ Partial Public Class База_данных
                                 Catch ex As Exception
                                 End Try
 
-                                Dim aaa As String = ""
-                                Dim bbb As String = ""
+                                Dim raspSleva As String = ""
+                                Dim raspSprava As String = ""
                                 For i = 0 To DataGridView100.RowCount - 1
                                     If i = 0 Then
-                                        aaa = DataGridView100(0, i).Value + "*" + DataGridView100(1, i).Value + "*" + DataGridView100(2, i).Value
+                                        raspSleva = DataGridView100(0, i).Value + "*" + DataGridView100(1, i).Value + "*" + DataGridView100(2, i).Value
                                     Else
-                                        aaa = aaa + "*" + DataGridView100(0, i).Value + "*" + DataGridView100(1, i).Value + "*" + DataGridView100(2, i).Value
+                                        raspSleva = raspSleva + "*" + DataGridView100(0, i).Value + "*" + DataGridView100(1, i).Value + "*" + DataGridView100(2, i).Value
                                     End If
                                 Next
 
 
                                 For i = 0 To DataGridView200.RowCount - 1
                                     If i = 0 Then
-                                        bbb = DataGridView200(0, i).Value + "*" + DataGridView200(1, i).Value + "*" + DataGridView200(2, i).Value
+                                        raspSprava = DataGridView200(0, i).Value + "*" + DataGridView200(1, i).Value + "*" + DataGridView200(2, i).Value
                                     Else
-                                        bbb = bbb + "*" + DataGridView200(0, i).Value + "*" + DataGridView200(1, i).Value + "*" + DataGridView200(2, i).Value
+                                        raspSprava = raspSprava + "*" + DataGridView200(0, i).Value + "*" + DataGridView200(1, i).Value + "*" + DataGridView200(2, i).Value
                                     End If
                                 Next
                                 ' Two empty grids store an empty string rather than a lone "^".
                                 ' For example, one row in each grid gives "a*b*c^d*e*f".
-                                If aaa = "" And bbb = "" Then
+                                If raspSleva = "" And raspSprava = "" Then
                                     Form1.Database1DataSet1.Опора.Rows(Form1.Database1DataSet1.Опора.Rows.Count - 1).Item(17) = ""
                                 Else
-                                    Form1.Database1DataSet1.Опора.Rows(Form1.Database1DataSet1.Опора.Rows.Count - 1).Item(17) = aaa + "^" + bbb
+                                    Form1.Database1DataSet1.Опора.Rows(Form1.Database1DataSet1.Опора.Rows.Count - 1).Item(17) = raspSleva + "^" + raspSprava
                                 End If
 
 
@@ -1028,7 +1028,7 @@ Partial Public Class База_данных
                         End Try
                         Try
                             ' After an insert OBNTAB always runs. In the edit path it runs only
-                            ' when NNN shows a change.
+                            ' when izmeneno shows a change.
                             OBNTAB()
                         Catch ex As Exception
                         End Try
@@ -1036,7 +1036,7 @@ Partial Public Class База_данных
                     ' Edit path. The checks repeat those of the insert path. The duplicate check
                     ' skips the row being edited, and no new id is taken.
                     If RedOpora = 1 Then
-                        Dim NNN As Integer = 0
+                        Dim izmeneno As Integer = 0
                         Try
 
                             If TextBox28.Text = "" Then
@@ -1419,21 +1419,21 @@ Partial Public Class База_данных
                             Exit Sub
                         End Try
                         Try
-                            Dim aaa() As String = spec.Split("^")
-                            Dim bbb As String = ""
+                            Dim chastiSpec() As String = spec.Split("^")
+                            Dim vedomostRabot As String = ""
 
                             For i As Integer = 0 To DataGridView7.RowCount - 1
 
                                 If i = 0 Then
-                                    bbb = DataGridView7(0, i).Value + "*" + DataGridView7(1, i).Value + "*" + DataGridView7(2, i).Value + "*" + DataGridView7(3, i).Value
+                                    vedomostRabot = DataGridView7(0, i).Value + "*" + DataGridView7(1, i).Value + "*" + DataGridView7(2, i).Value + "*" + DataGridView7(3, i).Value
                                 Else
-                                    bbb = bbb + "*" + DataGridView7(0, i).Value + "*" + DataGridView7(1, i).Value + "*" + DataGridView7(2, i).Value + "*" + DataGridView7(3, i).Value
+                                    vedomostRabot = vedomostRabot + "*" + DataGridView7(0, i).Value + "*" + DataGridView7(1, i).Value + "*" + DataGridView7(2, i).Value + "*" + DataGridView7(3, i).Value
                                 End If
 
                             Next
 
-                            aaa(4) = bbb
-                            spec = aaa(0) + "^" + aaa(1) + "^" + aaa(2) + "^" + aaa(3) + "^" + aaa(4) + "^" + aaa(5)
+                            chastiSpec(4) = vedomostRabot
+                            spec = chastiSpec(0) + "^" + chastiSpec(1) + "^" + chastiSpec(2) + "^" + chastiSpec(3) + "^" + chastiSpec(4) + "^" + chastiSpec(5)
                         Catch ex As Exception
                         End Try
                         Try
@@ -1465,17 +1465,17 @@ Partial Public Class База_данных
                             ' written, and the loop stops after the Update.
                             For i As Integer = 0 To Form1.Database1DataSet1.Опора.Rows.Count - 1
                                 If NomerOpora = Form1.Database1DataSet1.Опора.Rows(i)(0) Then
-                                    ' NNN becomes 1 when the mark, type, column 3, column 9,
+                                    ' izmeneno becomes 1 when the mark, type, column 3, column 9,
                                     ' project or role changes. Only these changes trigger OBNTAB
                                     ' at the end.
-                                    If Form1.Database1DataSet1.Опора.Rows(i)(1) <> DataGridView2(1, 1).Value Then NNN = 1
+                                    If Form1.Database1DataSet1.Опора.Rows(i)(1) <> DataGridView2(1, 1).Value Then izmeneno = 1
                                     Form1.Database1DataSet1.Опора.Rows(i)(1) = DataGridView2(1, 1).Value
-                                    If Form1.Database1DataSet1.Опора.Rows(i)(2) <> DataGridView2(1, 2).Value Then NNN = 1
+                                    If Form1.Database1DataSet1.Опора.Rows(i)(2) <> DataGridView2(1, 2).Value Then izmeneno = 1
 
                                     Form1.Database1DataSet1.Опора.Rows(i)(2) = DataGridView2(1, 2).Value
                                     ' The old column 3 value is compared with the row 3 text
                                     ' before any "+1" or "+2" is appended.
-                                    If Form1.Database1DataSet1.Опора.Rows(i)(3) <> DataGridView2(1, 3).Value Then NNN = 1
+                                    If Form1.Database1DataSet1.Опора.Rows(i)(3) <> DataGridView2(1, 3).Value Then izmeneno = 1
 
                                     If ComboBox13.SelectedIndex = 0 Then
                                         Form1.Database1DataSet1.Опора.Rows(i)(3) = DataGridView2(1, 3).Value
@@ -1493,22 +1493,22 @@ Partial Public Class База_данных
                                     Form1.Database1DataSet1.Опора.Rows(i)(7) = ""
                                     Form1.Database1DataSet1.Опора.Rows(i)(8) = ""
                                     If stoica <> "" Then
-                                        Dim baaa() As String = stoica.Split("^")
-                                        For j As Integer = 0 To baaa.Length - 1
-                                            Dim baaa3() As String = baaa(j).Split("*")
+                                        Dim zapisiStoek() As String = stoica.Split("^")
+                                        For j As Integer = 0 To zapisiStoek.Length - 1
+                                            Dim polyaStoiki() As String = zapisiStoek(j).Split("*")
                                             Form1.Database1DataSet1.Опора.Rows(i)(5) = TextBox27.Text
                                             For k As Integer = 0 To Form1.Database1DataSet1._Стойка_ж_б.Rows.Count - 1
-                                                If Form1.Database1DataSet1._Стойка_ж_б.Rows(k)(1) + " " + Form1.Database1DataSet1._Стойка_ж_б.Rows(k)(11) = baaa3(0) Then
-                                                    If j = baaa.Length - 1 Then
+                                                If Form1.Database1DataSet1._Стойка_ж_б.Rows(k)(1) + " " + Form1.Database1DataSet1._Стойка_ж_б.Rows(k)(11) = polyaStoiki(0) Then
+                                                    If j = zapisiStoek.Length - 1 Then
                                                         Form1.Database1DataSet1.Опора.Rows(i)(4) = Form1.Database1DataSet1.Опора.Rows(i)(4) + Form1.Database1DataSet1._Стойка_ж_б.Rows(k)(1) + "*" + Form1.Database1DataSet1._Стойка_ж_б.Rows(k)(11)
-                                                        Form1.Database1DataSet1.Опора.Rows(i)(6) = Form1.Database1DataSet1.Опора.Rows(i)(6) + baaa3(2)
-                                                        Form1.Database1DataSet1.Опора.Rows(i)(7) = Form1.Database1DataSet1.Опора.Rows(i)(7) + baaa3(3)
-                                                        Form1.Database1DataSet1.Опора.Rows(i)(8) = Form1.Database1DataSet1.Опора.Rows(i)(8) + baaa3(4)
+                                                        Form1.Database1DataSet1.Опора.Rows(i)(6) = Form1.Database1DataSet1.Опора.Rows(i)(6) + polyaStoiki(2)
+                                                        Form1.Database1DataSet1.Опора.Rows(i)(7) = Form1.Database1DataSet1.Опора.Rows(i)(7) + polyaStoiki(3)
+                                                        Form1.Database1DataSet1.Опора.Rows(i)(8) = Form1.Database1DataSet1.Опора.Rows(i)(8) + polyaStoiki(4)
                                                     Else
                                                         Form1.Database1DataSet1.Опора.Rows(i)(4) = Form1.Database1DataSet1.Опора.Rows(i)(4) + Form1.Database1DataSet1._Стойка_ж_б.Rows(k)(1) + "*" + Form1.Database1DataSet1._Стойка_ж_б.Rows(k)(11) + "^"
-                                                        Form1.Database1DataSet1.Опора.Rows(i)(6) = Form1.Database1DataSet1.Опора.Rows(i)(6) + baaa3(2) + "^"
-                                                        Form1.Database1DataSet1.Опора.Rows(i)(7) = Form1.Database1DataSet1.Опора.Rows(i)(7) + baaa3(3) + "^"
-                                                        Form1.Database1DataSet1.Опора.Rows(i)(8) = Form1.Database1DataSet1.Опора.Rows(i)(8) + baaa3(4) + "^"
+                                                        Form1.Database1DataSet1.Опора.Rows(i)(6) = Form1.Database1DataSet1.Опора.Rows(i)(6) + polyaStoiki(2) + "^"
+                                                        Form1.Database1DataSet1.Опора.Rows(i)(7) = Form1.Database1DataSet1.Опора.Rows(i)(7) + polyaStoiki(3) + "^"
+                                                        Form1.Database1DataSet1.Опора.Rows(i)(8) = Form1.Database1DataSet1.Опора.Rows(i)(8) + polyaStoiki(4) + "^"
                                                     End If
 
                                                     Exit For
@@ -1524,12 +1524,12 @@ Partial Public Class База_данных
                                     If DataGridView2(1, 4).Value = "" Then
                                         DataGridView2(1, 4).Value = "0"
                                     End If
-                                    If Form1.Database1DataSet1.Опора.Rows(i)(9) <> DataGridView2(1, 4).Value Then NNN = 1
+                                    If Form1.Database1DataSet1.Опора.Rows(i)(9) <> DataGridView2(1, 4).Value Then izmeneno = 1
                                     Form1.Database1DataSet1.Опора.Rows(i)(9) = DataGridView2(1, 4).Value
                                     If DataGridView2(1, 0).Value = Nothing Then
                                         DataGridView2(1, 0).Value = ""
                                     End If
-                                    If Form1.Database1DataSet1.Опора.Rows(i)(11).ToString <> DataGridView2(1, 0).Value Then NNN = 1
+                                    If Form1.Database1DataSet1.Опора.Rows(i)(11).ToString <> DataGridView2(1, 0).Value Then izmeneno = 1
                                     Form1.Database1DataSet1.Опора.Rows(i)(11) = DataGridView2(1, 0).Value
                                     Form1.Database1DataSet1.Опора.Rows(i)(20) = DataGridView2(1, 5).Value
                                     Form1.Database1DataSet1.Опора.Rows(i)(12) = spec
@@ -1560,7 +1560,7 @@ Partial Public Class База_данных
                                     End Try
                                     Try
                                         ' ten keeps the old role, so the change test at the end of
-                                        ' this block can set NNN.
+                                        ' this block can set izmeneno.
                                         Dim ten As String = Form1.Database1DataSet1.Опора.Rows(i)(14)
                                         Form1.Database1DataSet1.Опора.Rows(i)(14) = ""
                                         If ComboBox5.SelectedIndex = 1 Then Form1.Database1DataSet1.Опора.Rows(i)(14) = "ОП"
@@ -1577,8 +1577,8 @@ Partial Public Class База_данных
                                             End If
                                         End If
                                         ' A role cleared on other rows by the loop above does not
-                                        ' set NNN. Only the edited row's role is compared.
-                                        If Form1.Database1DataSet1.Опора.Rows(i)(14) <> ten Then NNN = 1
+                                        ' set izmeneno. Only the edited row's role is compared.
+                                        If Form1.Database1DataSet1.Опора.Rows(i)(14) <> ten Then izmeneno = 1
                                     Catch ex As Exception
                                         MsgBox("Не удалось сохранить, обратитесь к автору!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                                         Exit Sub
@@ -1627,26 +1627,26 @@ Partial Public Class База_данных
                                         Catch ex As Exception
                                         End Try
 
-                                        Dim aaa As String = ""
-                                        Dim bbb As String = ""
+                                        Dim raspSleva As String = ""
+                                        Dim raspSprava As String = ""
                                         For l = 0 To DataGridView100.RowCount - 1
                                             If l = 0 Then
-                                                aaa = DataGridView100(0, l).Value + "*" + DataGridView100(1, l).Value + "*" + DataGridView100(2, l).Value
+                                                raspSleva = DataGridView100(0, l).Value + "*" + DataGridView100(1, l).Value + "*" + DataGridView100(2, l).Value
                                             Else
-                                                aaa = aaa + "*" + DataGridView100(0, l).Value + "*" + DataGridView100(1, l).Value + "*" + DataGridView100(2, l).Value
+                                                raspSleva = raspSleva + "*" + DataGridView100(0, l).Value + "*" + DataGridView100(1, l).Value + "*" + DataGridView100(2, l).Value
                                             End If
                                         Next
                                         For l = 0 To DataGridView200.RowCount - 1
                                             If l = 0 Then
-                                                bbb = DataGridView200(0, l).Value + "*" + DataGridView200(1, l).Value + "*" + DataGridView200(2, l).Value
+                                                raspSprava = DataGridView200(0, l).Value + "*" + DataGridView200(1, l).Value + "*" + DataGridView200(2, l).Value
                                             Else
-                                                bbb = bbb + "*" + DataGridView200(0, l).Value + "*" + DataGridView200(1, l).Value + "*" + DataGridView200(2, l).Value
+                                                raspSprava = raspSprava + "*" + DataGridView200(0, l).Value + "*" + DataGridView200(1, l).Value + "*" + DataGridView200(2, l).Value
                                             End If
                                         Next
-                                        If aaa = "" And bbb = "" Then
+                                        If raspSleva = "" And raspSprava = "" Then
                                             Form1.Database1DataSet1.Опора.Rows(i)(17) = ""
                                         Else
-                                            Form1.Database1DataSet1.Опора.Rows(i)(17) = aaa + "^" + bbb
+                                            Form1.Database1DataSet1.Опора.Rows(i)(17) = raspSleva + "^" + raspSprava
                                         End If
                                     Catch ex As Exception
                                     End Try
@@ -1855,7 +1855,7 @@ Partial Public Class База_данных
                         Catch ex As Exception
                         End Try
                         Try
-                            If NNN = 1 Then OBNTAB()
+                            If izmeneno = 1 Then OBNTAB()
                         Catch ex As Exception
                         End Try
                     End If

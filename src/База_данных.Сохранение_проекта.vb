@@ -75,7 +75,7 @@ Partial Public Class База_данных
                             ' same wire, and both must have the same count. Otherwise
                             ' GetItemChecked throws and the save stops with an error.
                             For i = 0 To Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1   'меняем/добавляем коэф.нагрузки в гриде
-                                Dim rew As String = ""
+                                Dim metkiProektov As String = ""
                                 If CheckedListBox1.GetItemChecked(i) = True Then
                                     ' Column 10 holds one "1"/"0" entry per project, in Проект row
                                     ' order. For example, "0^1^1" with chislo = 1 becomes "0^0^1"
@@ -84,25 +84,25 @@ Partial Public Class База_данных
                                     Dim mas As String() = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i)(10).ToString.Split("^")
                                     For ii = 0 To mas.Length - 1
                                         If ii <> chislo Then
-                                            rew = rew & mas(ii) & "^"
+                                            metkiProektov = metkiProektov & mas(ii) & "^"
                                         Else
-                                            rew = rew & "1" & "^"
+                                            metkiProektov = metkiProektov & "1" & "^"
                                         End If
                                     Next
                                     ' Removes the trailing "^" left by the loop.
-                                    rew = rew.Remove(rew.Length - 1, 1)
-                                    Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(10) = rew
+                                    metkiProektov = metkiProektov.Remove(metkiProektov.Length - 1, 1)
+                                    Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(10) = metkiProektov
                                 Else
                                     Dim mas As String() = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i)(10).ToString.Split("^")
                                     For ii = 0 To mas.Length - 1
                                         If ii <> chislo Then
-                                            rew = rew & mas(ii) & "^"
+                                            metkiProektov = metkiProektov & mas(ii) & "^"
                                         Else
-                                            rew = rew & "0" & "^"
+                                            metkiProektov = metkiProektov & "0" & "^"
                                         End If
                                     Next
-                                    rew = rew.Remove(rew.Length - 1, 1)
-                                    Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(10) = rew
+                                    metkiProektov = metkiProektov.Remove(metkiProektov.Length - 1, 1)
+                                    Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(10) = metkiProektov
                                 End If
                             Next
                             Form1.Провода_УнкомтехTableAdapter.Update(Form1.Database1DataSet1.Провода_Ункомтех)
@@ -158,7 +158,7 @@ Partial Public Class База_данных
                                     ' or the grid is empty, the column is saved empty.
                                     Form1.Database1DataSet1.Проект.Rows(i).Item(4) = ""
                                     Try
-                                        Dim rew As String = ""
+                                        Dim spisokParametrov As String = ""
                                         ' Removing the current cell ends any edit in progress, so
                                         ' the last typed value is included.
                                         DataGridView5.CurrentCell = Nothing
@@ -169,14 +169,14 @@ Partial Public Class База_данных
                                                 ' ",", and rows are joined by "^". For example, rows
                                                 ' (A, 1.5) and (B, 2) give "A*1,5^B*2".
                                                 If DataGridView5(0, k).Value <> "" And DataGridView5(1, k).Value <> "" Then
-                                                    If rew = "" Then
-                                                        rew = DataGridView5(0, k).Value + "*" + DataGridView5(1, k).Value.Replace(".", ",")
+                                                    If spisokParametrov = "" Then
+                                                        spisokParametrov = DataGridView5(0, k).Value + "*" + DataGridView5(1, k).Value.Replace(".", ",")
                                                     Else
-                                                        rew = rew + "^" + DataGridView5(0, k).Value + "*" + DataGridView5(1, k).Value.Replace(".", ",")
+                                                        spisokParametrov = spisokParametrov + "^" + DataGridView5(0, k).Value + "*" + DataGridView5(1, k).Value.Replace(".", ",")
                                                     End If
                                                 End If
                                             Next
-                                            Form1.Database1DataSet1.Проект.Rows(i).Item(4) = rew
+                                            Form1.Database1DataSet1.Проект.Rows(i).Item(4) = spisokParametrov
                                         End If
                                     Catch ex As Exception
                                     End Try
@@ -272,19 +272,19 @@ Partial Public Class База_данных
                             End If
                             Form1.Database1DataSet1.Проект.Rows(Form1.Database1DataSet1.Проект.Rows.Count - 1).Item(4) = ""
                             Try
-                                Dim rew As String = ""
+                                Dim spisokParametrov As String = ""
                                 DataGridView5.CurrentCell = Nothing
                                 If DataGridView5.Rows.Count > 0 Then
                                     For k = 0 To DataGridView5.Rows.Count - 1
                                         If DataGridView5(0, k).Value <> "" And DataGridView5(1, k).Value <> "" Then
-                                            If rew = "" Then
-                                                rew = DataGridView5(0, k).Value + "*" + DataGridView5(1, k).Value.Replace(".", ",")
+                                            If spisokParametrov = "" Then
+                                                spisokParametrov = DataGridView5(0, k).Value + "*" + DataGridView5(1, k).Value.Replace(".", ",")
                                             Else
-                                                rew = rew + "^" + DataGridView5(0, k).Value + "*" + DataGridView5(1, k).Value.Replace(".", ",")
+                                                spisokParametrov = spisokParametrov + "^" + DataGridView5(0, k).Value + "*" + DataGridView5(1, k).Value.Replace(".", ",")
                                             End If
                                         End If
                                     Next
-                                    Form1.Database1DataSet1.Проект.Rows(Form1.Database1DataSet1.Проект.Rows.Count - 1).Item(4) = rew
+                                    Form1.Database1DataSet1.Проект.Rows(Form1.Database1DataSet1.Проект.Rows.Count - 1).Item(4) = spisokParametrov
                                 End If
                             Catch ex As Exception
                             End Try
@@ -305,14 +305,14 @@ Partial Public Class База_данных
                             ' saved at this point. If this step fails, the lists stay one entry
                             ' short.
                             For i = 0 To Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1    ' добавляем коэф нагрузки в колонку к ветке проекта
-                                Dim rew As String
-                                rew = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i)(10)
+                                Dim metkiProektov As String
+                                metkiProektov = Form1.Database1DataSet1.Провода_Ункомтех.Rows(i)(10)
                                 If CheckedListBox1.GetItemChecked(i) = True Then
-                                    rew = rew & "^1"
+                                    metkiProektov = metkiProektov & "^1"
                                 Else
-                                    rew = rew & "^0"
+                                    metkiProektov = metkiProektov & "^0"
                                 End If
-                                Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(10) = rew
+                                Form1.Database1DataSet1.Провода_Ункомтех.Rows(i).Item(10) = metkiProektov
                             Next
                             Form1.Провода_УнкомтехTableAdapter.Update(Form1.Database1DataSet1.Провода_Ункомтех)
                             Form1.Database1DataSet1.Провода_Ункомтех.AcceptChanges()
