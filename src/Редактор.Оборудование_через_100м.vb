@@ -35,11 +35,11 @@ Partial Public Class Редактор
                         Try                 'добавление всех знаков в список
                             ' An empty cell makes the Split call throw; the Catch skips only
                             ' this row's symbols, and its type is still collected below.
-                            Dim SSS As Object = DataGridView1.Item(9, i).Value
+                            Dim spisokZnakov As Object = DataGridView1.Item(9, i).Value
                             ' znas holds every symbol list already added, so the same list, or
                             ' an empty one, is not added again.
-                            If znas.Contains(SSS) = False Then
-                                Dim splt() As String = SSS.Split(";")
+                            If znas.Contains(spisokZnakov) = False Then
+                                Dim splt() As String = spisokZnakov.Split(";")
                                 For s = 0 To splt.Length - 1
                                     Dim bbv As String = ""
                                     bbv = splt(s)
@@ -61,7 +61,7 @@ Partial Public Class Редактор
 
                                     End If
                                 Next
-                                znas.Add(SSS)
+                                znas.Add(spisokZnakov)
 
                             End If
                         Catch ex As Exception

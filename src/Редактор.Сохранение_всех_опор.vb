@@ -157,7 +157,7 @@ Partial Public Class Редактор
             trd.SetApartmentState(ApartmentState.STA)
             trd.Start()
             Try
-                Dim trt As Integer = 0
+                Dim popytki As Integer = 0
                 ' This waits until F2 exists and is visible. Reading F2 while it is Nothing throws
                 ' and is ignored. The 10,000,000 cap lets the update proceed even if F2 never
                 ' appears; the check at 167 then keeps throwing and is ignored, so no cancel is
@@ -170,8 +170,8 @@ Partial Public Class Редактор
                     Catch ex As Exception
 
                     End Try
-                    trt = trt + 1
-                    If trt > 10000000 Then
+                    popytki = popytki + 1
+                    If popytki > 10000000 Then
                         Exit Do
                     End If
                 Loop
@@ -417,19 +417,19 @@ Partial Public Class Редактор
                                 ' "3ф*A*B" puts "A" in attribute 10 and "B" in attribute 12, or in
                                 ' attribute 5 for BricsCAD. Fewer than three fields throws, and
                                 ' the rest of the step is skipped.
-                                Dim uu As String() = DataGridView1(19, i).Value.ToString.Split("^")
-                                For jj As Integer = 0 To uu.Length - 1
-                                    Dim uuu As String() = uu(jj).Split("*")
-                                    If uuu(0) = "1ф" Or uuu(0) = "3ф" Or uuu(0) = "3м" Then
+                                Dim zapisi As String() = DataGridView1(19, i).Value.ToString.Split("^")
+                                For jj As Integer = 0 To zapisi.Length - 1
+                                    Dim polya As String() = zapisi(jj).Split("*")
+                                    If polya(0) = "1ф" Or polya(0) = "3ф" Or polya(0) = "3м" Then
                                         If progIDstr = "AutoCAD.Application" Or progIDstr = "NanoCAD.Application" Then
 
-                                            attributes(10).TextString = uuu(1)
-                                            attributes(12).TextString = uuu(2)
+                                            attributes(10).TextString = polya(1)
+                                            attributes(12).TextString = polya(2)
                                         End If
                                         If progIDstr = "BricscadApp.AcadApplication" Then
 
-                                            attributes(10).TextString = uuu(1)
-                                            attributes(5).TextString = uuu(2)
+                                            attributes(10).TextString = polya(1)
+                                            attributes(5).TextString = polya(2)
                                         End If
                                         Exit For
                                     End If

@@ -102,12 +102,12 @@ Partial Public Class Редактор
         ' ОПРЕДЕЛЯЕМ ПРОЕКТ ОПОЗНОЧЕН ИЛИ НЕТ
         Try
 
-            Dim xVariable0 As String = ""
+            Dim masshtabText As String = ""
             ' A missing key makes GetCustomByKey throw, and the catch stores the current combo
             ' text under that key instead.
-            Activdoc.SummaryInfo.GetCustomByKey("Масштаб_ЛЭП_ПРО", xVariable0)
+            Activdoc.SummaryInfo.GetCustomByKey("Масштаб_ЛЭП_ПРО", masshtabText)
             'Если есть то номер масштаба определен и заносим показываем его в окошко
-            Form1.ComboBox14.Text = xVariable0
+            Form1.ComboBox14.Text = masshtabText
 
             ' Index to scale: 0→10, 1→5, 2→2, 3→1, 4→0.5, 5→0.2. Text matching no item gives index
             ' -1 and leaves MASHTAB unchanged.
@@ -124,10 +124,10 @@ Partial Public Class Редактор
         End Try
 
         Try
-            Dim xVariable0 As String = ""
-            Activdoc.SummaryInfo.GetCustomByKey("Коэффициент_ЛЭП_ПРО", xVariable0)
+            Dim koefText As String = ""
+            Activdoc.SummaryInfo.GetCustomByKey("Коэффициент_ЛЭП_ПРО", koefText)
             'Если есть то коэффициент определен и показываем его в окошке
-            Form1.TextBox16.Text = xVariable0.Replace(".", ",")
+            Form1.TextBox16.Text = koefText.Replace(".", ",")
 
         Catch ex As Exception
             Activdoc.SummaryInfo.AddCustomInfo("Коэффициент_ЛЭП_ПРО", Form1.TextBox16.Text.Replace(",", "."))
