@@ -106,7 +106,7 @@ Partial Public Class Редактор
                 Dim ymax As Double = -1.0E+8
 
                 Dim kk As String
-                Dim xx As Integer
+                Dim estOpora As Integer
 
 
                 Try
@@ -127,7 +127,7 @@ Partial Public Class Редактор
                 End Try
 
                 kk = ""
-                xx = 0
+                estOpora = 0
                 Dim n As Integer
                 For n = 0 To DataGridView1.Rows.Count - 1
                     ' Only rows ticked in column 1 and still visible are used. Column 0 holds the
@@ -147,14 +147,14 @@ Partial Public Class Редактор
                             If progIDstr = "NanoCAD.Application" Then
                                 oBlk.Highlight(True)
                             End If
-                            ' xx marks that at least one pole was found. Without one there is no
+                            ' estOpora marks that at least one pole was found. Without one there is no
                             ' zoom or selection.
-                            xx = 1
+                            estOpora = 1
                         End With
                     End If
                 Next
 
-                If xx = 0 Then
+                If estOpora = 0 Then
                     MsgBox("Нет выделенных опор!!!", MsgBoxStyle.Information + MsgBoxStyle.SystemModal, "Сообщение")
                     Exit Sub
                 End If

@@ -16,7 +16,7 @@ Partial Public Class Редактор
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         Try
-            Dim nps As Integer = 0
+            Dim estZheltye As Integer = 0
             ' Only visible rows count, so a yellow cell in a hidden row does not start the
             ' blinking.
             For i As Integer = 0 To DataGridView1.Rows.Count - 1
@@ -24,14 +24,14 @@ Partial Public Class Редактор
                     'Проверка На Чужую документацию к выдаче
                     If DataGridView1.Item(3, i).Style.BackColor = Color.Yellow Then
                         If Timer2.Enabled = False Then Timer2.Enabled = True
-                        ' Any single match sets nps, and nothing in the loop resets it.
-                        nps = 1
+                        ' Any single match sets estZheltye, and nothing in the loop resets it.
+                        estZheltye = 1
                     End If
                 End If
             Next
             ' With no match, blinking stops and the field is set to green on white, even if Timer2
             ' stopped on its yellow phase.
-            If nps = 0 Then
+            If estZheltye = 0 Then
                 Timer2.Enabled = False
                 ToolStripTextBox9.BackColor = Color.Green
                 ToolStripTextBox9.ForeColor = Color.White

@@ -276,25 +276,25 @@ Partial Public Class Редактор
                         kod01 = kod01.Replace("%%U", "")
                     End If
 
-                    Dim mtbt = kod01
+                    Dim nadpis = kod01
                     Dim Rez34 As String()
                     ' This collects every integer or decimal in the label. With one number, for
                     ' example "Оп.12", column 2 is "Оп." and column 3 is 12. With several numbers,
                     ' column 2 is the text before the first number and column 3 is everything from
                     ' that number on. With no number, Rez34(0) throws and the rest of the row is
                     ' left as it was, although columns 0 and 1 are already written.
-                    Rez34 = (From M As Match In Regex.Matches(mtbt, "[0-9]+(\.[0-9]+)?") Select M.Groups(0).Value).ToArray
+                    Rez34 = (From M As Match In Regex.Matches(nadpis, "[0-9]+(\.[0-9]+)?") Select M.Groups(0).Value).ToArray
                     Try
                         DataGridView1.Item(0, l).Value = obj.Handle
                         DataGridView1.Item(1, l).Value = True
                         If Rez34.Length = 1 Then
 
 
-                            DataGridView1.Item(2, l).Value = (mtbt.Replace(Rez34(0), ""))
-                            DataGridView1.Item(2, l).ToolTipText = "На трассе: " + (mtbt.Replace(Rez34(0), ""))
+                            DataGridView1.Item(2, l).Value = (nadpis.Replace(Rez34(0), ""))
+                            DataGridView1.Item(2, l).ToolTipText = "На трассе: " + (nadpis.Replace(Rez34(0), ""))
                         Else
-                            DataGridView1.Item(2, l).Value = (mtbt.Substring(0, mtbt.IndexOf(Rez34(0))))
-                            DataGridView1.Item(2, l).ToolTipText = "На трассе: " + (mtbt.Substring(0, mtbt.IndexOf(Rez34(0))))
+                            DataGridView1.Item(2, l).Value = (nadpis.Substring(0, nadpis.IndexOf(Rez34(0))))
+                            DataGridView1.Item(2, l).ToolTipText = "На трассе: " + (nadpis.Substring(0, nadpis.IndexOf(Rez34(0))))
                         End If
 
                         If Rez34.Length = 1 Then
@@ -302,8 +302,8 @@ Partial Public Class Редактор
                             DataGridView1.Item(3, l).ToolTipText = "На трассе: " + Rez34(0)
                             DataGridView1.Item(3, l).Style.BackColor = Color.White
                         Else
-                            DataGridView1.Item(3, l).Value = (mtbt.Substring(mtbt.IndexOf(Rez34(0))))
-                            DataGridView1.Item(3, l).ToolTipText = "На трассе: " + (mtbt.Substring(mtbt.IndexOf(Rez34(0))))
+                            DataGridView1.Item(3, l).Value = (nadpis.Substring(nadpis.IndexOf(Rez34(0))))
+                            DataGridView1.Item(3, l).ToolTipText = "На трассе: " + (nadpis.Substring(nadpis.IndexOf(Rez34(0))))
                             DataGridView1.Item(3, l).Style.BackColor = Color.White
                         End If
                         DataGridView1.Item(4, l).Value = objAttribs(4).TextString

@@ -16,7 +16,7 @@ Partial Public Class Редактор
                 Dim kolrasst As Integer = 0
                 Dim parlist As New List(Of String) From {""}
                 Редактор_спецификация.CheckedListBox1.Items.Clear()
-                Dim zz As Integer
+                Dim estVarianty As Integer
                 For etap = 0 To DataGridView1.Rows.Count - 1
                     If DataGridView1.Rows(etap).Visible = True And DataGridView1.Item(1, etap).Value = True Then
                         Редактор_спецификация.kol += 1
@@ -77,7 +77,7 @@ Partial Public Class Редактор
                     End If
                 Next
                 Редактор_спецификация.DataGridView1.RowCount = kolrasst * 10
-                zz = 0
+                estVarianty = 0
                 For k = 0 To kolrasst - 1
                     For j = 0 To 9 Step 1
                         Редактор_спецификация.DataGridView1.Item(0, k * 10 + j).Value = partrasst(k)
@@ -95,91 +95,91 @@ Partial Public Class Редактор
                                 For red = 0 To massred.Length - 1
                                     Dim massred1() As String
                                     massred1 = massred(red).Split("*")
-                                    Dim gh As DataGridViewComboBoxCell
+                                    Dim yacheikaCombo As DataGridViewComboBoxCell
                                     For jj = 0 To 9
                                         ' Each check pairs row offset jj with prefix "jj+1]" and
                                         ' with stroka1 = 30 + jj, so only the row for the column
                                         ' being edited gets options. For example, stroka1 = 32 and
                                         ' entry "3]X*Y" add option "X" to row k*10+2.
                                         If jj = 0 And massred1(0).Contains("1]") And stroka1 = 30 Then
-                                            gh = Редактор_спецификация.DataGridView1.Item(2, k * 10 + jj)
+                                            yacheikaCombo = Редактор_спецификация.DataGridView1.Item(2, k * 10 + jj)
                                             ' The nine single-digit prefixes are two characters
                                             ' long, so removing two leaves the option text.
                                             massred1(0) = massred1(0).Remove(0, 2)
-                                            gh.Items.Add(massred1(0))
+                                            yacheikaCombo.Items.Add(massred1(0))
                                             ' The first option found becomes the cell's value, so
                                             ' the combo does not start empty when the database has
                                             ' an entry.
-                                            If gh.Items.Count = 1 Then Редактор_спецификация.DataGridView1.Item(2, k * 10 + jj).Value = massred1(0)
+                                            If yacheikaCombo.Items.Count = 1 Then Редактор_спецификация.DataGridView1.Item(2, k * 10 + jj).Value = massred1(0)
                                             ' Without at least one option found here, the
                                             ' specification dialog is not shown.
-                                            zz = 1
+                                            estVarianty = 1
                                         End If
                                         If jj = 1 And massred1(0).Contains("2]") And stroka1 = 31 Then
-                                            gh = Редактор_спецификация.DataGridView1.Item(2, k * 10 + jj)
+                                            yacheikaCombo = Редактор_спецификация.DataGridView1.Item(2, k * 10 + jj)
                                             massred1(0) = massred1(0).Remove(0, 2)
-                                            gh.Items.Add(massred1(0))
-                                            If gh.Items.Count = 1 Then Редактор_спецификация.DataGridView1.Item(2, k * 10 + jj).Value = massred1(0)
-                                            zz = 1
+                                            yacheikaCombo.Items.Add(massred1(0))
+                                            If yacheikaCombo.Items.Count = 1 Then Редактор_спецификация.DataGridView1.Item(2, k * 10 + jj).Value = massred1(0)
+                                            estVarianty = 1
                                         End If
                                         If jj = 2 And massred1(0).Contains("3]") And stroka1 = 32 Then
-                                            gh = Редактор_спецификация.DataGridView1.Item(2, k * 10 + jj)
+                                            yacheikaCombo = Редактор_спецификация.DataGridView1.Item(2, k * 10 + jj)
                                             massred1(0) = massred1(0).Remove(0, 2)
-                                            gh.Items.Add(massred1(0))
-                                            If gh.Items.Count = 1 Then Редактор_спецификация.DataGridView1.Item(2, k * 10 + jj).Value = massred1(0)
-                                            zz = 1
+                                            yacheikaCombo.Items.Add(massred1(0))
+                                            If yacheikaCombo.Items.Count = 1 Then Редактор_спецификация.DataGridView1.Item(2, k * 10 + jj).Value = massred1(0)
+                                            estVarianty = 1
                                         End If
                                         If jj = 3 And massred1(0).Contains("4]") And stroka1 = 33 Then
-                                            gh = Редактор_спецификация.DataGridView1.Item(2, k * 10 + jj)
+                                            yacheikaCombo = Редактор_спецификация.DataGridView1.Item(2, k * 10 + jj)
                                             massred1(0) = massred1(0).Remove(0, 2)
-                                            gh.Items.Add(massred1(0))
-                                            If gh.Items.Count = 1 Then Редактор_спецификация.DataGridView1.Item(2, k * 10 + jj).Value = massred1(0)
-                                            zz = 1
+                                            yacheikaCombo.Items.Add(massred1(0))
+                                            If yacheikaCombo.Items.Count = 1 Then Редактор_спецификация.DataGridView1.Item(2, k * 10 + jj).Value = massred1(0)
+                                            estVarianty = 1
                                         End If
                                         If jj = 4 And massred1(0).Contains("5]") And stroka1 = 34 Then
-                                            gh = Редактор_спецификация.DataGridView1.Item(2, k * 10 + jj)
+                                            yacheikaCombo = Редактор_спецификация.DataGridView1.Item(2, k * 10 + jj)
                                             massred1(0) = massred1(0).Remove(0, 2)
-                                            gh.Items.Add(massred1(0))
-                                            If gh.Items.Count = 1 Then Редактор_спецификация.DataGridView1.Item(2, k * 10 + jj).Value = massred1(0)
-                                            zz = 1
+                                            yacheikaCombo.Items.Add(massred1(0))
+                                            If yacheikaCombo.Items.Count = 1 Then Редактор_спецификация.DataGridView1.Item(2, k * 10 + jj).Value = massred1(0)
+                                            estVarianty = 1
                                         End If
                                         If jj = 5 And massred1(0).Contains("6]") And stroka1 = 35 Then
-                                            gh = Редактор_спецификация.DataGridView1.Item(2, k * 10 + jj)
+                                            yacheikaCombo = Редактор_спецификация.DataGridView1.Item(2, k * 10 + jj)
                                             massred1(0) = massred1(0).Remove(0, 2)
-                                            gh.Items.Add(massred1(0))
-                                            If gh.Items.Count = 1 Then Редактор_спецификация.DataGridView1.Item(2, k * 10 + jj).Value = massred1(0)
-                                            zz = 1
+                                            yacheikaCombo.Items.Add(massred1(0))
+                                            If yacheikaCombo.Items.Count = 1 Then Редактор_спецификация.DataGridView1.Item(2, k * 10 + jj).Value = massred1(0)
+                                            estVarianty = 1
                                         End If
                                         If jj = 6 And massred1(0).Contains("7]") And stroka1 = 36 Then
-                                            gh = Редактор_спецификация.DataGridView1.Item(2, k * 10 + jj)
+                                            yacheikaCombo = Редактор_спецификация.DataGridView1.Item(2, k * 10 + jj)
                                             massred1(0) = massred1(0).Remove(0, 2)
-                                            gh.Items.Add(massred1(0))
-                                            If gh.Items.Count = 1 Then Редактор_спецификация.DataGridView1.Item(2, k * 10 + jj).Value = massred1(0)
-                                            zz = 1
+                                            yacheikaCombo.Items.Add(massred1(0))
+                                            If yacheikaCombo.Items.Count = 1 Then Редактор_спецификация.DataGridView1.Item(2, k * 10 + jj).Value = massred1(0)
+                                            estVarianty = 1
                                         End If
                                         If jj = 7 And massred1(0).Contains("8]") And stroka1 = 37 Then
-                                            gh = Редактор_спецификация.DataGridView1.Item(2, k * 10 + jj)
+                                            yacheikaCombo = Редактор_спецификация.DataGridView1.Item(2, k * 10 + jj)
                                             massred1(0) = massred1(0).Remove(0, 2)
-                                            gh.Items.Add(massred1(0))
-                                            If gh.Items.Count = 1 Then Редактор_спецификация.DataGridView1.Item(2, k * 10 + jj).Value = massred1(0)
-                                            zz = 1
+                                            yacheikaCombo.Items.Add(massred1(0))
+                                            If yacheikaCombo.Items.Count = 1 Then Редактор_спецификация.DataGridView1.Item(2, k * 10 + jj).Value = massred1(0)
+                                            estVarianty = 1
                                         End If
                                         If jj = 8 And massred1(0).Contains("9]") And stroka1 = 38 Then
-                                            gh = Редактор_спецификация.DataGridView1.Item(2, k * 10 + jj)
+                                            yacheikaCombo = Редактор_спецификация.DataGridView1.Item(2, k * 10 + jj)
                                             massred1(0) = massred1(0).Remove(0, 2)
-                                            gh.Items.Add(massred1(0))
-                                            If gh.Items.Count = 1 Then Редактор_спецификация.DataGridView1.Item(2, k * 10 + jj).Value = massred1(0)
-                                            zz = 1
+                                            yacheikaCombo.Items.Add(massred1(0))
+                                            If yacheikaCombo.Items.Count = 1 Then Редактор_спецификация.DataGridView1.Item(2, k * 10 + jj).Value = massred1(0)
+                                            estVarianty = 1
                                         End If
                                         If jj = 9 And massred1(0).Contains("10]") And stroka1 = 39 Then
-                                            gh = Редактор_спецификация.DataGridView1.Item(2, k * 10 + jj)
+                                            yacheikaCombo = Редактор_спецификация.DataGridView1.Item(2, k * 10 + jj)
                                             ' The "10]" prefix is three characters, so the cut
                                             ' runs through the first "]" instead of a fixed two.
                                             Dim ind As Integer = massred1(0).IndexOf("]")
                                             massred1(0) = massred1(0).Remove(0, ind + 1)
-                                            gh.Items.Add(massred1(0))
-                                            If gh.Items.Count = 1 Then Редактор_спецификация.DataGridView1.Item(2, k * 10 + jj).Value = massred1(0)
-                                            zz = 1
+                                            yacheikaCombo.Items.Add(massred1(0))
+                                            If yacheikaCombo.Items.Count = 1 Then Редактор_спецификация.DataGridView1.Item(2, k * 10 + jj).Value = massred1(0)
+                                            estVarianty = 1
                                         End If
                                     Next
                                 Next
@@ -219,7 +219,7 @@ Partial Public Class Редактор
                 Next
                 ' ZNA1 = 1 makes the CAD placement below skip after the dialog has been shown. It
                 ' is reset to 0 once that block is passed.
-                If zz = 1 Then
+                If estVarianty = 1 Then
                     ZNA1 = 1
                     Редактор_спецификация.ShowDialog(Me)
                 Else

@@ -127,17 +127,17 @@ Partial Public Class Редактор
             DataGridView1.CurrentCell = Nothing
 
             Try
-                Dim ggk0 As Integer = 0
+                Dim kolvoStrok As Integer = 0
                 ' This count must use the same condition as the main loop, because each processed
                 ' row advances the bar by one step to reach Maximum.
                 For ggn As Integer = 0 To DataGridView1.Rows.Count - 1 Step +1
                     If DataGridView1.Rows(ggn).Visible = True And DataGridView1.Item(1, ggn).Value = True Then
-                        ggk0 = ggk0 + 1
+                        kolvoStrok = kolvoStrok + 1
                     End If
                 Next
                 ToolStripProgressBar1.Visible = True
                 ToolStripProgressBar1.Minimum = 0
-                ToolStripProgressBar1.Maximum = ggk0
+                ToolStripProgressBar1.Maximum = kolvoStrok
                 ToolStripProgressBar1.Value = 0
                 ToolStripProgressBar1.Step = 1
             Catch ex As Exception
@@ -162,9 +162,9 @@ Partial Public Class Редактор
                     ' Column 11 holds "X;Y" split on ';' and converted with CDbl under the current
                     ' culture. "1250.5;300" gives the point (1250.5, 300, 0) when '.' is the
                     ' decimal separator. A missing Y part throws and aborts the whole loop.
-                    Dim gf4 As String() = DataGridView1.Item(11, ir3).Value.ToString.Split(New Char() {";"c})
-                    insPT3(0) = CDbl(gf4(0))
-                    insPT3(1) = CDbl(gf4(1))
+                    Dim koordinaty As String() = DataGridView1.Item(11, ir3).Value.ToString.Split(New Char() {";"c})
+                    insPT3(0) = CDbl(koordinaty(0))
+                    insPT3(1) = CDbl(koordinaty(1))
                     insPT3(2) = 0
                     Dim RS2ptA As Double() = New Double(2) {}
                     Dim RS2ptB As Double() = New Double(2) {}
