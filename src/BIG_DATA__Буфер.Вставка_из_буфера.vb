@@ -284,38 +284,38 @@ Public Class BIG_DATA__Буфер
             End Try
 
             Try 'попробовать загрузить в программу
-                Dim hotfix As Integer = 0
+                Dim shirinaKolonki As Integer = 0
                 ' The width is read while AllCells still applies, so switching to None and writing
                 ' it back keeps the content-based width but stops further auto-sizing. The columns
                 ' frozen here must match the list set to AllCells above.
-                hotfix = BIG_DATA.DataGridView100.Columns(1).Width
+                shirinaKolonki = BIG_DATA.DataGridView100.Columns(1).Width
                 'Фикс бага с пропажей первой колонки после экспорта из буфера обмена(видимо из-за настройки BIG_DATA.DataGridView100.Columns(1).AutoSizeMode = DataGridViewAutoSizeColumnMode.AllCells)
                 BIG_DATA.DataGridView100.Columns(1).AutoSizeMode = DataGridViewAutoSizeColumnMode.None
-                BIG_DATA.DataGridView100.Columns(1).Width = hotfix
+                BIG_DATA.DataGridView100.Columns(1).Width = shirinaKolonki
 
-                hotfix = BIG_DATA.DataGridView100.Columns(2).Width
+                shirinaKolonki = BIG_DATA.DataGridView100.Columns(2).Width
                 BIG_DATA.DataGridView100.Columns(2).AutoSizeMode = DataGridViewAutoSizeColumnMode.None
-                BIG_DATA.DataGridView100.Columns(2).Width = hotfix
+                BIG_DATA.DataGridView100.Columns(2).Width = shirinaKolonki
 
-                hotfix = BIG_DATA.DataGridView100.Columns(3).Width
+                shirinaKolonki = BIG_DATA.DataGridView100.Columns(3).Width
                 BIG_DATA.DataGridView100.Columns(3).AutoSizeMode = DataGridViewAutoSizeColumnMode.None
-                BIG_DATA.DataGridView100.Columns(3).Width = hotfix
+                BIG_DATA.DataGridView100.Columns(3).Width = shirinaKolonki
 
-                hotfix = BIG_DATA.DataGridView100.Columns(5).Width
+                shirinaKolonki = BIG_DATA.DataGridView100.Columns(5).Width
                 BIG_DATA.DataGridView100.Columns(5).AutoSizeMode = DataGridViewAutoSizeColumnMode.None
-                BIG_DATA.DataGridView100.Columns(5).Width = hotfix
+                BIG_DATA.DataGridView100.Columns(5).Width = shirinaKolonki
 
-                hotfix = BIG_DATA.DataGridView100.Columns(7).Width
+                shirinaKolonki = BIG_DATA.DataGridView100.Columns(7).Width
                 BIG_DATA.DataGridView100.Columns(7).AutoSizeMode = DataGridViewAutoSizeColumnMode.None
-                BIG_DATA.DataGridView100.Columns(7).Width = hotfix
+                BIG_DATA.DataGridView100.Columns(7).Width = shirinaKolonki
 
-                hotfix = BIG_DATA.DataGridView100.Columns(8).Width
+                shirinaKolonki = BIG_DATA.DataGridView100.Columns(8).Width
                 BIG_DATA.DataGridView100.Columns(8).AutoSizeMode = DataGridViewAutoSizeColumnMode.None
-                BIG_DATA.DataGridView100.Columns(8).Width = hotfix
+                BIG_DATA.DataGridView100.Columns(8).Width = shirinaKolonki
 
-                hotfix = BIG_DATA.DataGridView100.Columns(37).Width
+                shirinaKolonki = BIG_DATA.DataGridView100.Columns(37).Width
                 BIG_DATA.DataGridView100.Columns(37).AutoSizeMode = DataGridViewAutoSizeColumnMode.None
-                BIG_DATA.DataGridView100.Columns(37).Width = hotfix
+                BIG_DATA.DataGridView100.Columns(37).Width = shirinaKolonki
 
                 ' No cell is left current or selected in the main table after the fill.
                 BIG_DATA.DataGridView100.CurrentCell = Nothing
