@@ -208,39 +208,39 @@ Partial Public Class Редактор_траншеи_и_скважины
                 End If
                 ' The mark panel stays visible, and PAR stays 1, while any row in any of the four
                 ' grids has Tag = 1. PAR returns to 0 when the last mark is cleared.
-                Dim ZMEY As Integer = 0
+                Dim estMetka As Integer = 0
                 Try
 
 
                     Dim j, i As Integer
                     For j = 0 To DataGridView1P.RowCount - 1
                         If DataGridView1P.Item(1, j).Tag = 1 Then
-                            ZMEY = 1
+                            estMetka = 1
                             Exit For
                         End If
                     Next
                     For i = 0 To DataGridView1K.RowCount - 1
                         If DataGridView1K.Item(1, i).Tag = 1 Then
-                            ZMEY = 1
+                            estMetka = 1
                             Exit For
                         End If
                     Next
                     For i = 0 To DataGridView1T.RowCount - 1
                         If DataGridView1T.Item(1, i).Tag = 1 Then
-                            ZMEY = 1
+                            estMetka = 1
                             Exit For
                         End If
                     Next
                     For i = 0 To DataGridView1L.RowCount - 1
                         If DataGridView1L.Item(1, i).Tag = 1 Then
-                            ZMEY = 1
+                            estMetka = 1
                             Exit For
                         End If
                     Next
                 Catch ex As Exception
 
                 End Try
-                If ZMEY = 1 Then
+                If estMetka = 1 Then
                     PAR = 1
                     Panel1.Visible = True
                     TextBox1R.Focus()
