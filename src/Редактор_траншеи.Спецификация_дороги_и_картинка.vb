@@ -90,15 +90,15 @@ Partial Public Class Редактор_траншеи
     Private Sub DataGridView2D_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView2D.CellValueChanged
         Try
             ' Columns 2, 8 and 12 map to fields 1, 7 and 9 of one '*'-separated unit inside the
-            ' '^'-separated list kept in BazaD(nnz - 1, 6). Edits are written back only while
+            ' '^'-separated list kept in BazaD(nomerZapisi - 1, 6). Edits are written back only while
             ' MOZHNOIZMD is 1.
             If e.ColumnIndex = 2 Or e.ColumnIndex = 8 Or e.ColumnIndex = 12 Then
                 If MOZHNOIZMD = 1 Then
 
-                    Dim nnz As Integer
-                    ' Column 0 holds the record number, which is 1-based, so BazaD is read at nnz
+                    Dim nomerZapisi As Integer
+                    ' Column 0 holds the record number, which is 1-based, so BazaD is read at nomerZapisi
                     ' - 1.
-                    nnz = CType(DataGridView2D.Item(0, e.RowIndex).Value, Integer)
+                    nomerZapisi = CType(DataGridView2D.Item(0, e.RowIndex).Value, Integer)
 
                     Dim stol As Integer
                     stol = 0
@@ -113,7 +113,7 @@ Partial Public Class Редактор_траншеи
                         ' '^' segment.
                         For i As Integer = e.RowIndex - 1 To 0 Step -1
 
-                            If DataGridView2D.Item(0, i).Value <> CStr(nnz) Then
+                            If DataGridView2D.Item(0, i).Value <> CStr(nomerZapisi) Then
                                 Exit For
                             Else
                                 stol = stol + 1
@@ -127,7 +127,7 @@ Partial Public Class Редактор_траншеи
 
                     ' If the matching unit has fewer than 10 '*' fields, the assignments below
                     ' throw, the outer Catch swallows it, and nothing is saved.
-                    Dim strokaIZ As String = BazaD(nnz - 1, 6).ToString
+                    Dim strokaIZ As String = BazaD(nomerZapisi - 1, 6).ToString
                     Dim usliA() As String = strokaIZ.Split("^")
 
 
@@ -174,7 +174,7 @@ Partial Public Class Редактор_траншеи
                         End If
                     Next
 
-                    BazaD(nnz - 1, 6) = bufh10
+                    BazaD(nomerZapisi - 1, 6) = bufh10
                 End If
             End If
         Catch ex As Exception
