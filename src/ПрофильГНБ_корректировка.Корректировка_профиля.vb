@@ -37,11 +37,11 @@ Partial Public Class ПрофильГНБ_корректировка
             GoTo 1
         End If
         If CheckBox1.Checked Then If TextBox1.Text = "" Or TextBox1.Text = "0" Then MsgBox("Установите диаметр скважины!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка") : Me.Close()
-        Dim ZZ(0 To 2) As Double
-        Dim YY(0 To 2) As Double
+        Dim zoomUgol1(0 To 2) As Double
+        Dim zoomUgol2(0 To 2) As Double
         ' Buffer for ellipses to redraw, filled at 400-405 and 461-507 and drawn at 712. II is the
         ' count of filled rows, and at most 1001 fit.
-        Dim TTT(0 To 1000, 0 To 8) As Object
+        Dim ellipsy(0 To 1000, 0 To 8) As Object
         Dim II As Integer = 0
 
         Try
@@ -124,11 +124,11 @@ Partial Public Class ПрофильГНБ_корректировка
                     Catch ex As Exception
                     End Try
                     Try
-                        ZZ(0) = 1
-                        ZZ(1) = 39
-                        YY(0) = 33
-                        YY(1) = 55
-                        Activdoc0.Application.ZoomWindow(ZZ, YY)
+                        zoomUgol1(0) = 1
+                        zoomUgol1(1) = 39
+                        zoomUgol2(0) = 33
+                        zoomUgol2(1) = 55
+                        Activdoc0.Application.ZoomWindow(zoomUgol1, zoomUgol2)
                     Catch ex As Exception
                     End Try
 
@@ -191,27 +191,27 @@ Partial Public Class ПрофильГНБ_корректировка
 
                         ProgressBar1.Maximum = 2 * Mdl_Space_0.Count
                         Try
-                            Dim ZZZ(0 To 2) As Double
-                            Dim YYY(0 To 2) As Double
+                            Dim tochka1(0 To 2) As Double
+                            Dim tochka2(0 To 2) As Double
                             Dim PT_PR_KOMMUN_I22 As Object
                             For K = 0 To Mdl_Space_0.Count - 1
                                 ProgressBar1.PerformStep()
                                 obj5 = Mdl_Space_0.Item(K)
                                 If obj5.ObjectName = "AcDbLine" Then
                                     obj5 = Mdl_Space_0.Item(K)
-                                    ZZZ = obj5.StartPoint
+                                    tochka1 = obj5.StartPoint
                                     obj5 = Mdl_Space_0.Item(K)
-                                    YYY = obj5.EndPoint
+                                    tochka2 = obj5.EndPoint
                                     ' Only lines lying wholly at x > 0 are checked. Lines at or
                                     ' left of the scale axis are left as they are.
-                                    If ZZZ(0) > 0 And YYY(0) > 0 Then
+                                    If tochka1(0) > 0 And tochka2(0) > 0 Then
 
 
                                         ' Only this local copy is shifted and tested. Nothing is
                                         ' written back to the drawing in this pass.
-                                        ZZZ(1) = (ZZZ(1) / mashtabZanyaZ) + Pereyx
-                                        YYY(1) = (YYY(1) / mashtabZanyaZ) + Pereyx
-                                        If ZZZ(1) < 0 Or YYY(1) < 0 Then 'нельзя уходить за ось шкалы по глубине
+                                        tochka1(1) = (tochka1(1) / mashtabZanyaZ) + Pereyx
+                                        tochka2(1) = (tochka2(1) / mashtabZanyaZ) + Pereyx
+                                        If tochka1(1) < 0 Or tochka2(1) < 0 Then 'нельзя уходить за ось шкалы по глубине
                                             MsgBox("Нельзя опустить профиль ниже уровня шкалы!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                                             GoTo 1
                                         End If
@@ -228,8 +228,8 @@ Partial Public Class ПрофильГНБ_корректировка
                                         obj5 = Mdl_Space_0.Item(K)
                                         PT_PR_KOMMUN_I22 = obj5.getdynamicblockproperties
                                         obj5 = Mdl_Space_0.Item(K)
-                                        ZZZ = obj5.Insertionpoint
-                                        If ZZZ(0) > 0 Then
+                                        tochka1 = obj5.Insertionpoint
+                                        If tochka1(0) > 0 Then
 
                                             ' Communications are checked on property 0, the value
                                             ' that receives the shift at 443, not on the insertion
@@ -252,9 +252,9 @@ Partial Public Class ПрофильГНБ_корректировка
                                             obj5 = Mdl_Space_0.Item(K) 'обозначения подземной линии
                                             PT_PR_KOMMUN_I22 = obj5.getdynamicblockproperties
                                             obj5 = Mdl_Space_0.Item(K)
-                                            ZZZ = obj5.Insertionpoint
-                                            If ZZZ(0) > 0 Then 'Для конечной отрисовки ГНБ
-                                                If ZZZ(1) / mashtabZanyaZ + Pereyx < 0 Then 'нельзя уходить за ось шкалы по глубине
+                                            tochka1 = obj5.Insertionpoint
+                                            If tochka1(0) > 0 Then 'Для конечной отрисовки ГНБ
+                                                If tochka1(1) / mashtabZanyaZ + Pereyx < 0 Then 'нельзя уходить за ось шкалы по глубине
                                                     MsgBox("Нельзя опустить профиль ниже уровня шкалы!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                                                     GoTo 1
                                                 End If
@@ -268,9 +268,9 @@ Partial Public Class ПрофильГНБ_корректировка
                                         obj5 = Mdl_Space_0.Item(K)
                                         PT_PR_KOMMUN_I22 = obj5.getdynamicblockproperties
                                         obj5 = Mdl_Space_0.Item(K)
-                                        ZZZ = obj5.Insertionpoint
-                                        If ZZZ(0) > 0 Then 'Для конечной отрисовки ГНБ
-                                            If ZZZ(1) / mashtabZanyaZ + Pereyx < 0 Then 'нельзя уходить за ось шкалы по глубине
+                                        tochka1 = obj5.Insertionpoint
+                                        If tochka1(0) > 0 Then 'Для конечной отрисовки ГНБ
+                                            If tochka1(1) / mashtabZanyaZ + Pereyx < 0 Then 'нельзя уходить за ось шкалы по глубине
                                                 MsgBox("Нельзя опустить профиль ниже уровня шкалы!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                                                 GoTo 1
                                             End If
@@ -282,9 +282,9 @@ Partial Public Class ПрофильГНБ_корректировка
                                     If obj5.EffectiveName = "точка ГНБ" Then
                                         Try
                                             obj5 = Mdl_Space_0.Item(K)
-                                            ZZZ = obj5.Insertionpoint
-                                            If ZZZ(0) > 0 Then 'Для конечной отрисовки ГНБ
-                                                If ZZZ(1) / mashtabZanyaZ + Pereyx < 0 Then 'нельзя уходить за ось шкалы по глубине
+                                            tochka1 = obj5.Insertionpoint
+                                            If tochka1(0) > 0 Then 'Для конечной отрисовки ГНБ
+                                                If tochka1(1) / mashtabZanyaZ + Pereyx < 0 Then 'нельзя уходить за ось шкалы по глубине
                                                     MsgBox("Нельзя опустить профиль ниже уровня шкалы!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                                                     GoTo 1
                                                 End If
@@ -296,10 +296,10 @@ Partial Public Class ПрофильГНБ_корректировка
                                     If obj5.EffectiveName = "Машина ГНБ" Then
                                         Try
                                             obj5 = Mdl_Space_0.Item(K)
-                                            ZZZ = obj5.Insertionpoint
+                                            tochka1 = obj5.Insertionpoint
                                             ' No x > 0 test here, because the move at 290-299 also
                                             ' ignores x.
-                                            If ZZZ(1) / mashtabZanyaZ + Pereyx < 0 Then 'нельзя уходить за ось шкалы по глубине
+                                            If tochka1(1) / mashtabZanyaZ + Pereyx < 0 Then 'нельзя уходить за ось шкалы по глубине
                                                 MsgBox("Нельзя опустить профиль ниже уровня шкалы!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                                                 GoTo 1
                                             End If
@@ -374,61 +374,61 @@ Partial Public Class ПрофильГНБ_корректировка
                         '-------------------------------------------------
                         Dim PT_PR_KOMMUN_I As Object
                         Dim ATR_SKV As Object
-                        Dim ZZZZ(0 To 2) As Double
-                        Dim YYYY(0 To 2) As Double
-                        Dim ZZZZname As String
+                        Dim tochka1(0 To 2) As Double
+                        Dim tochka2(0 To 2) As Double
+                        Dim tipObekta As String
                         obj5 = Mdl_Space_0.Item(K)
-                        ZZZZname = obj5.ObjectName
+                        tipObekta = obj5.ObjectName
 
-                        If ZZZZname = "AcDbLine" Then
+                        If tipObekta = "AcDbLine" Then
                             Try
 
                                 obj5 = Mdl_Space_0.Item(K)
-                                ZZZZ = obj5.StartPoint
+                                tochka1 = obj5.StartPoint
                                 obj5 = Mdl_Space_0.Item(K)
-                                YYYY = obj5.EndPoint
+                                tochka2 = obj5.EndPoint
 
                                 ' Lines with either end at x <= 0 are not changed in this pass.
-                                If ZZZZ(0) > 0 And YYYY(0) > 0 Then
+                                If tochka1(0) > 0 And tochka2(0) > 0 Then
                                     ' These are separate Ifs, not ElseIf, and each tests values
                                     ' the branch before may already have changed. A second branch
                                     ' does not run again only because dividing by a positive ratio
                                     ' keeps each end on the same side of TT (0 here). Example:
                                     ' ends at x 40 and 60 with a horizontal ratio of 2 become 20
                                     ' and 30, both still above TT.
-                                    If ZZZZ(0) > TT And YYYY(0) > TT Then
-                                        ZZZZ(0) = TT + (ZZZZ(0) - TT) / mashtabZanya
-                                        ZZZZ(1) = ZZZZ(1) / mashtabZanyaZ + Pereyx
-                                        YYYY(0) = TT + (YYYY(0) - TT) / mashtabZanya
-                                        YYYY(1) = YYYY(1) / mashtabZanyaZ + Pereyx
+                                    If tochka1(0) > TT And tochka2(0) > TT Then
+                                        tochka1(0) = TT + (tochka1(0) - TT) / mashtabZanya
+                                        tochka1(1) = tochka1(1) / mashtabZanyaZ + Pereyx
+                                        tochka2(0) = TT + (tochka2(0) - TT) / mashtabZanya
+                                        tochka2(1) = tochka2(1) / mashtabZanyaZ + Pereyx
                                     End If
 
-                                    If ZZZZ(0) > TT And YYYY(0) = TT Or ZZZZ(0) = TT And YYYY(0) > TT Then
-                                        ZZZZ(0) = TT + (ZZZZ(0) - TT) / mashtabZanya
-                                        ZZZZ(1) = ZZZZ(1) / mashtabZanyaZ + Pereyx
-                                        YYYY(0) = TT + (YYYY(0) - TT) / mashtabZanya
-                                        YYYY(1) = YYYY(1) / mashtabZanyaZ + Pereyx
+                                    If tochka1(0) > TT And tochka2(0) = TT Or tochka1(0) = TT And tochka2(0) > TT Then
+                                        tochka1(0) = TT + (tochka1(0) - TT) / mashtabZanya
+                                        tochka1(1) = tochka1(1) / mashtabZanyaZ + Pereyx
+                                        tochka2(0) = TT + (tochka2(0) - TT) / mashtabZanya
+                                        tochka2(1) = tochka2(1) / mashtabZanyaZ + Pereyx
                                     End If
 
-                                    If ZZZZ(0) < TT And YYYY(0) < TT Then
-                                        ZZZZ(0) = TT - (TT - ZZZZ(0)) / mashtabZanya
-                                        ZZZZ(1) = ZZZZ(1) / mashtabZanyaZ + Pereyx
-                                        YYYY(0) = TT - (TT - YYYY(0)) / mashtabZanya
-                                        YYYY(1) = YYYY(1) / mashtabZanyaZ + Pereyx
+                                    If tochka1(0) < TT And tochka2(0) < TT Then
+                                        tochka1(0) = TT - (TT - tochka1(0)) / mashtabZanya
+                                        tochka1(1) = tochka1(1) / mashtabZanyaZ + Pereyx
+                                        tochka2(0) = TT - (TT - tochka2(0)) / mashtabZanya
+                                        tochka2(1) = tochka2(1) / mashtabZanyaZ + Pereyx
                                     End If
 
-                                    If ZZZZ(0) < TT And YYYY(0) = TT Or ZZZZ(0) = TT And YYYY(0) < TT Then
-                                        ZZZZ(0) = TT - (TT - ZZZZ(0)) / mashtabZanya
-                                        ZZZZ(1) = ZZZZ(1) / mashtabZanyaZ + Pereyx
-                                        YYYY(0) = TT - (TT - YYYY(0)) / mashtabZanya
-                                        YYYY(1) = YYYY(1) / mashtabZanyaZ + Pereyx
+                                    If tochka1(0) < TT And tochka2(0) = TT Or tochka1(0) = TT And tochka2(0) < TT Then
+                                        tochka1(0) = TT - (TT - tochka1(0)) / mashtabZanya
+                                        tochka1(1) = tochka1(1) / mashtabZanyaZ + Pereyx
+                                        tochka2(0) = TT - (TT - tochka2(0)) / mashtabZanya
+                                        tochka2(1) = tochka2(1) / mashtabZanyaZ + Pereyx
                                     End If
 
                                     obj5 = Mdl_Space_0.Item(K)
-                                    obj5.StartPoint = ZZZZ
+                                    obj5.StartPoint = tochka1
 
                                     obj5 = Mdl_Space_0.Item(K)
-                                    obj5.EndPoint = YYYY
+                                    obj5.EndPoint = tochka2
                                 End If
 
                             Catch ex As Exception
@@ -436,23 +436,23 @@ Partial Public Class ПрофильГНБ_корректировка
 
                         End If
                         '----------------------------------------------------------
-                        If ZZZZname = "AcDbEllipse" Then
+                        If tipObekta = "AcDbEllipse" Then
 
                             Try
 
                                 obj5 = Mdl_Space_0.Item(K)
-                                ZZZZ = obj5.Center
+                                tochka1 = obj5.Center
 
-                                If ZZZZ(0) > 0 Then
+                                If tochka1(0) > 0 Then
 
-                                    ZZZZ(0) = TT + (ZZZZ(0) - TT) / mashtabZanya
-                                    ZZZZ(1) = ZZZZ(1) / mashtabZanyaZ + Pereyx
-                                    ZZZZ(2) = 0
+                                    tochka1(0) = TT + (tochka1(0) - TT) / mashtabZanya
+                                    tochka1(1) = tochka1(1) / mashtabZanyaZ + Pereyx
+                                    tochka1(2) = 0
                                     '--------------------------
                                     Try
                                         Dim PT0(0 To 2) As Double
                                         Dim PT1(0 To 2) As Double
-                                        PT0 = ZZZZ
+                                        PT0 = tochka1
                                         PT0(2) = 0
 
                                         PT1(0) = 0
@@ -465,14 +465,14 @@ Partial Public Class ПрофильГНБ_корректировка
                                         ' all ellipses and draw new ones. Example: MajorRadius 4
                                         ' with a horizontal ratio of 2 gives a vertical major axis
                                         ' of length 2.
-                                        TTT(II, 0) = PT0
-                                        TTT(II, 1) = PT1
+                                        ellipsy(II, 0) = PT0
+                                        ellipsy(II, 1) = PT1
                                         ' Ratio of the vertical change to the horizontal change.
                                         ' Example: 1:100 to 1:200 vertically and unchanged
                                         ' horizontally gives 2 / 1 = 2.
-                                        TTT(II, 2) = mashtabZanyaZ / mashtabZanya
+                                        ellipsy(II, 2) = mashtabZanyaZ / mashtabZanya
                                         obj5 = Mdl_Space_0.Item(K)
-                                        TTT(II, 3) = obj5.Layer
+                                        ellipsy(II, 3) = obj5.Layer
                                         II = II + 1
 
                                     Catch ex As Exception
@@ -488,16 +488,16 @@ Partial Public Class ПрофильГНБ_корректировка
                             GoTo Dimens
                         End If
 
-                        If ZZZZname = "AcDbRotatedDimension" Or ZZZZname = "AcDbAlignedDimension" Then
-                            ZZZZ(0) = 0
-                            ZZZZ(1) = 0
-                            YYYY(0) = ZZZZ(0)
-                            YYYY(1) = ZZZZ(1) + Pereyx 'Перемещаем подпись ШКАЛЫ.
+                        If tipObekta = "AcDbRotatedDimension" Or tipObekta = "AcDbAlignedDimension" Then
+                            tochka1(0) = 0
+                            tochka1(1) = 0
+                            tochka2(0) = tochka1(0)
+                            tochka2(1) = tochka1(1) + Pereyx 'Перемещаем подпись ШКАЛЫ.
                             obj5 = Mdl_Space_0.Item(K)
-                            obj5.Move(ZZZZ, YYYY)
+                            obj5.Move(tochka1, tochka2)
                         End If
 Dimens:
-                        If ZZZZname = "AcDbBlockReference" Then
+                        If tipObekta = "AcDbBlockReference" Then
                             If ComboBox1.Text.Replace("1:", "") <> CStr(mashtab) Or ComboBox2.Text.Replace("1:", "") <> CStr(mashtabZ) Or TextBox5.Text <> "0" And TextBox5.Text <> "" Then
                                 obj5 = Mdl_Space_0.Item(K)
                                 If obj5.EffectiveName = "Коммуникация" Then
@@ -505,17 +505,17 @@ Dimens:
                                         obj5 = Mdl_Space_0.Item(K)
                                         PT_PR_KOMMUN_I = obj5.getdynamicblockproperties
                                         obj5 = Mdl_Space_0.Item(K)
-                                        ZZZZ = obj5.Insertionpoint '--------------------------------	
+                                        tochka1 = obj5.Insertionpoint '--------------------------------	
                                         ' The insertion Y is scaled without the shift. For this
                                         ' block the shift goes into dynamic property 0 at 443
                                         ' instead, which matches the pre-check at 193.
-                                        If ZZZZ(0) > 0 Then
-                                            If ZZZZ(0) > TT Then
-                                                ZZZZ(0) = TT + (ZZZZ(0) - TT) / mashtabZanya
+                                        If tochka1(0) > 0 Then
+                                            If tochka1(0) > TT Then
+                                                tochka1(0) = TT + (tochka1(0) - TT) / mashtabZanya
                                             End If
-                                            ZZZZ(1) = ZZZZ(1) / mashtabZanyaZ
+                                            tochka1(1) = tochka1(1) / mashtabZanyaZ
                                             obj5 = Mdl_Space_0.Item(K)
-                                            obj5.Insertionpoint = ZZZZ
+                                            obj5.Insertionpoint = tochka1
                                             ' Dynamic properties are read by position. These
                                             ' indexes hold only for the block definition whose
                                             ' property order they were written against.
@@ -532,7 +532,7 @@ Dimens:
                                                 PT_PR_KOMMUN_I(8).value = "8) Пусто"
                                                 Try
                                                     Dim L_C(0 To 2) As Double
-                                                    L_C(0) = ZZZZ(0)
+                                                    L_C(0) = tochka1(0)
                                                     ' Centre Y is the shifted property 0 plus half of
                                                     ' property 2 divided by the vertical ratio. Example:
                                                     ' property 0 = 10, property 2 = 1.0, ratio 2 gives
@@ -545,10 +545,10 @@ Dimens:
                                                     L_CN(1) = CDbl(PT_PR_KOMMUN_I(2).value / (2 * mashtabZanyaZ))
                                                     L_CN(2) = 0
                                                     '--------------------------------
-                                                    TTT(II, 0) = L_C
-                                                    TTT(II, 1) = L_CN
-                                                    TTT(II, 2) = mashtabZanyaZ / mashtabZanya
-                                                    TTT(II, 3) = "Профиль_Коммуникации"
+                                                    ellipsy(II, 0) = L_C
+                                                    ellipsy(II, 1) = L_CN
+                                                    ellipsy(II, 2) = mashtabZanyaZ / mashtabZanya
+                                                    ellipsy(II, 3) = "Профиль_Коммуникации"
 
                                                     II = II + 1
                                                 Catch ex As Exception
@@ -561,7 +561,7 @@ Dimens:
                                                 PT_PR_KOMMUN_I(8).value = "8) Пусто"
                                                 Try
                                                     Dim L_C(0 To 2) As Double
-                                                    L_C(0) = ZZZZ(0)
+                                                    L_C(0) = tochka1(0)
                                                     L_C(1) = CDbl(PT_PR_KOMMUN_I(0).value + PT_PR_KOMMUN_I(2).value / (2 * mashtabZanyaZ))
                                                     L_C(2) = 0
                                                     '----------------нижняя горизонталь
@@ -570,17 +570,17 @@ Dimens:
                                                     L_CN(1) = CDbl(PT_PR_KOMMUN_I(2).value / (2 * mashtabZanyaZ))
                                                     L_CN(2) = 0
                                                     '--------------------------------
-                                                    TTT(II, 0) = L_C
-                                                    TTT(II, 1) = L_CN
-                                                    TTT(II, 2) = mashtabZanyaZ / mashtabZanya
-                                                    TTT(II, 3) = "Профиль_Коммуникации"
+                                                    ellipsy(II, 0) = L_C
+                                                    ellipsy(II, 1) = L_CN
+                                                    ellipsy(II, 2) = mashtabZanyaZ / mashtabZanya
+                                                    ellipsy(II, 3) = "Профиль_Коммуникации"
                                                     II = II + 1
                                                 Catch ex As Exception
                                                 End Try
 
                                                 Try
                                                     Dim L_C(0 To 2) As Double
-                                                    L_C(0) = ZZZZ(0)
+                                                    L_C(0) = tochka1(0)
                                                     L_C(1) = CDbl(PT_PR_KOMMUN_I(0).value + PT_PR_KOMMUN_I(6).value / (2 * mashtabZanyaZ))
                                                     L_C(2) = 0
                                                     '----------------нижняя горизонталь
@@ -589,10 +589,10 @@ Dimens:
                                                     L_CN(1) = CDbl(PT_PR_KOMMUN_I(6).value / (2 * mashtabZanyaZ))
                                                     L_CN(2) = 0
                                                     '--------------------------------
-                                                    TTT(II, 0) = L_C
-                                                    TTT(II, 1) = L_CN
-                                                    TTT(II, 2) = mashtabZanyaZ / mashtabZanya
-                                                    TTT(II, 3) = "Профиль_Коммуникации"
+                                                    ellipsy(II, 0) = L_C
+                                                    ellipsy(II, 1) = L_CN
+                                                    ellipsy(II, 2) = mashtabZanyaZ / mashtabZanya
+                                                    ellipsy(II, 3) = "Профиль_Коммуникации"
 
                                                     II = II + 1
                                                 Catch ex As Exception
@@ -617,14 +617,14 @@ Dimens:
                                         obj5 = Mdl_Space_0.Item(K) 'обозначения подземной линии
                                         PT_PR_KOMMUN_I = obj5.getdynamicblockproperties
                                         obj5 = Mdl_Space_0.Item(K)
-                                        ZZZZ = obj5.Insertionpoint
-                                        If ZZZZ(0) > 0 Then
-                                            If ZZZZ(0) > TT Then
-                                                ZZZZ(0) = TT + (ZZZZ(0) - TT) / mashtabZanya
+                                        tochka1 = obj5.Insertionpoint
+                                        If tochka1(0) > 0 Then
+                                            If tochka1(0) > TT Then
+                                                tochka1(0) = TT + (tochka1(0) - TT) / mashtabZanya
                                             End If
-                                            ZZZZ(1) = ZZZZ(1) / mashtabZanyaZ + Pereyx
+                                            tochka1(1) = tochka1(1) / mashtabZanyaZ + Pereyx
                                             obj5 = Mdl_Space_0.Item(K)
-                                            obj5.Insertionpoint = ZZZZ
+                                            obj5.Insertionpoint = tochka1
                                         End If
 
                                     Catch ex As Exception
@@ -656,16 +656,16 @@ Dimens:
                                 If obj5.EffectiveName = "Граница листа" Then
                                     Try
                                         obj5 = Mdl_Space_0.Item(K)
-                                        ZZZZ = obj5.Insertionpoint
-                                        If ZZZZ(0) > 0 Then
-                                            ZZZZ(0) = ZZZZ(0) / mashtabZanya
+                                        tochka1 = obj5.Insertionpoint
+                                        If tochka1(0) > 0 Then
+                                            tochka1(0) = tochka1(0) / mashtabZanya
                                         Else
-                                            ZZZZ(0) = ZZZZ(0) / mashtabZanya
+                                            tochka1(0) = tochka1(0) / mashtabZanya
                                         End If
-                                        ZZZZ(1) = ZZZZ(1) / mashtabZanyaZ + Pereyx
-                                        ZZZZ(2) = 0
+                                        tochka1(1) = tochka1(1) / mashtabZanyaZ + Pereyx
+                                        tochka1(2) = 0
                                         obj5 = Mdl_Space_0.Item(K)
-                                        obj5.Insertionpoint = ZZZZ
+                                        obj5.Insertionpoint = tochka1
                                     Catch ex As Exception
                                     End Try
                                 End If
@@ -676,13 +676,13 @@ Dimens:
                                         obj5 = Mdl_Space_0.Item(K)
                                         PT_PR_KOMMUN_I = obj5.getdynamicblockproperties
                                         obj5 = Mdl_Space_0.Item(K)
-                                        ZZZZ = obj5.Insertionpoint
-                                        If ZZZZ(0) > 0 Then
-                                            If ZZZZ(0) > TT Then
-                                                ZZZZ(0) = TT + (ZZZZ(0) - TT) / mashtabZanya
+                                        tochka1 = obj5.Insertionpoint
+                                        If tochka1(0) > 0 Then
+                                            If tochka1(0) > TT Then
+                                                tochka1(0) = TT + (tochka1(0) - TT) / mashtabZanya
                                             End If
                                             obj5 = Mdl_Space_0.Item(K)
-                                            obj5.Insertionpoint = ZZZZ
+                                            obj5.Insertionpoint = tochka1
                                             ' When property 3 holds 20 it is kept as is. Otherwise
                                             ' it is rescaled along with property 1.
                                             If PT_PR_KOMMUN_I(3).value = 20 Then
@@ -704,13 +704,13 @@ Dimens:
                                     obj5 = Mdl_Space_0.Item(K)
                                     ATR_SKV = obj5.GetAttributes
                                     obj5 = Mdl_Space_0.Item(K)
-                                    ZZZZ = obj5.Insertionpoint
-                                    If ZZZZ(0) > 0 Then 'Для конечной отрисовки ГНБ
-                                        ZZZZ(0) = ZZZZ(0) / mashtabZanyaZ
-                                        ZZZZ(1) = ZZZZ(1) / mashtabZanyaZ + Pereyx
-                                        ZZZZ(2) = 0
+                                    tochka1 = obj5.Insertionpoint
+                                    If tochka1(0) > 0 Then 'Для конечной отрисовки ГНБ
+                                        tochka1(0) = tochka1(0) / mashtabZanyaZ
+                                        tochka1(1) = tochka1(1) / mashtabZanyaZ + Pereyx
+                                        tochka1(2) = 0
                                         obj5 = Mdl_Space_0.Item(K)
-                                        obj5.Insertionpoint = ZZZZ
+                                        obj5.Insertionpoint = tochka1
 
                                         PT_PR_KOMMUN_I(2).value = PT_PR_KOMMUN_I(2).value / mashtabZanya
                                         PT_PR_KOMMUN_I(21).value = PT_PR_KOMMUN_I(21).value / mashtabZanya
@@ -753,14 +753,14 @@ Dimens:
                                     obj5 = Mdl_Space_0.Item(K)
                                     ATR_SKV = obj5.GetAttributes
                                     obj5 = Mdl_Space_0.Item(K)
-                                    ZZZZ = obj5.Insertionpoint
-                                    If ZZZZ(0) > 0 Then 'Для конечной отрисовки ГНБ
-                                        If ZZZZ(0) > TT Then
-                                            ZZZZ(0) = TT + (ZZZZ(0) - TT) / mashtabZanya
+                                    tochka1 = obj5.Insertionpoint
+                                    If tochka1(0) > 0 Then 'Для конечной отрисовки ГНБ
+                                        If tochka1(0) > TT Then
+                                            tochka1(0) = TT + (tochka1(0) - TT) / mashtabZanya
                                         End If
-                                        ZZZZ(1) = ZZZZ(1) / mashtabZanyaZ + Pereyx
+                                        tochka1(1) = tochka1(1) / mashtabZanyaZ + Pereyx
                                         obj5 = Mdl_Space_0.Item(K)
-                                        obj5.Insertionpoint = ZZZZ
+                                        obj5.Insertionpoint = tochka1
                                         ' Properties 0, 2 and 16 are rescaled and shifted.
                                         ' Property 10 is only rescaled.
                                         PT_PR_KOMMUN_I(0).value = PT_PR_KOMMUN_I(0).value / mashtabZanyaZ + Pereyx
@@ -785,10 +785,10 @@ Dimens:
                                     ' rescale.
                                     PT_PR_KOMMUN_I(4).value = "Убрать сетку"
                                     ' The grid's new extents are kept for the final zoom at 1074.
-                                    ' Without a grid, YY keeps the values set at 113-114, or zeros
+                                    ' Without a grid, zoomUgol2 keeps the values set at 113-114, or zeros
                                     ' if the rescale branch did not run.
-                                    YY(0) = CDbl(PT_PR_KOMMUN_I(0).value)
-                                    YY(1) = CDbl(PT_PR_KOMMUN_I(2).value)
+                                    zoomUgol2(0) = CDbl(PT_PR_KOMMUN_I(0).value)
+                                    zoomUgol2(1) = CDbl(PT_PR_KOMMUN_I(2).value)
 
                                 Catch ex As Exception
                                 End Try
@@ -810,7 +810,7 @@ Dimens:
                         Dim Mdl_Space_0 As Object
                         Mdl_Space_0 = Activdoc0.ModelSpace
                         ' Every ellipse is deleted, including ones whose centre is at x <= 0 and
-                        ' so were never recorded in TTT. Those are not redrawn at 712.
+                        ' so were never recorded in ellipsy. Those are not redrawn at 712.
                         For K = 0 To Mdl_Space_0.Count - 1
                             Dim obj0 As Object
                             obj0 = Mdl_Space_0.Item(K)
@@ -827,12 +827,12 @@ Dimens:
                     End Try
                     Try
                         For I = 0 To II - 1 'Перерисовываем эллипсики-кружки размерные
-                            ' One record in each TTT row: 0 is the centre, 1 is the major-axis
+                            ' One record in each ellipsy row: 0 is the centre, 1 is the major-axis
                             ' vector (vertical), 2 is the radius ratio and 3 is the layer.
                             ' AddEllipse accepts a radius ratio only up to 1. Because the Try
                             ' encloses the whole loop, the first failed AddEllipse stops the
                             ' remaining redraws.
-                            Activdoc0.ModelSpace.AddEllipse(TTT(I, 0), TTT(I, 1), TTT(I, 2)).Layer = TTT(I, 3)
+                            Activdoc0.ModelSpace.AddEllipse(ellipsy(I, 0), ellipsy(I, 1), ellipsy(I, 2)).Layer = ellipsy(I, 3)
                         Next
                     Catch ex As Exception
                     End Try
@@ -887,7 +887,7 @@ Dimens:
                         ProgressBar1.Visible = True
                         Button9.Visible = False
                     End If
-                    Dim rtr As Integer = 0
+                    Dim skvVlevo As Integer = 0
                     Dim Reg As Integer = 0
                     For Each obj In ssetx
                         ProgressBar1.PerformStep()
@@ -939,9 +939,9 @@ Dimens:
                                     End Try
 
                                     ' A single well whose far end lies left of its insertion point
-                                    ' sets rtr, and that reverses the SOPRB argument order for
+                                    ' sets skvVlevo, and that reverses the SOPRB argument order for
                                     ' every pair.
-                                    If PP222(0) < PP22(0) Then rtr = 1 'можно делать только кабельные 'выше оси скважины по вертикали
+                                    If PP222(0) < PP22(0) Then skvVlevo = 1 'можно делать только кабельные 'выше оси скважины по вертикали
                                     tb = tb + 1
                                 End If
                             End If
@@ -950,50 +950,50 @@ Dimens:
                     Next
                     If Reg = 0 Then
                         Dim Hm As Double = 0, Hma As Double
-                        Dim rty, rtgr
-                        Dim bhj As Object = New Object
-                        Dim oj As Object = New Object
+                        Dim skvSvoistva, skvTochka
+                        Dim skvBlok As Object = New Object
+                        Dim predSkvBlok As Object = New Object
                         Dim Linl As Object = Nothing
                         Dim PtrL As Object = Nothing
                         Dim FF% = 0
                         ' Each pass picks the smallest insertion X that is greater than the
                         ' previous pick, so wells are visited in ascending X. Wells with X of
                         ' 100000 or more are never picked. Wells that share an X are picked once.
-                        ' On the extra passes bhj keeps the last well, so that well is paired with
+                        ' On the extra passes skvBlok keeps the last well, so that well is paired with
                         ' itself.
                         For jz = 0 To tb - 1
                             ProgressBar1.PerformStep()
                             Hma = 100000
                             For jgz = 0 To tb - 1
-                                If TABRGen(jgz, 1) < Hma And TABRGen(jgz, 1) > Hm Then Hma = CDbl(TABRGen(jgz, 1)) : bhj = TABRGen(jgz, 0)
+                                If TABRGen(jgz, 1) < Hma And TABRGen(jgz, 1) > Hm Then Hma = CDbl(TABRGen(jgz, 1)) : skvBlok = TABRGen(jgz, 0)
                             Next
                             '--------------------------------------------------------------
-                            rty = bhj.GetDynamicBlockProperties 'Какая первая?
-                            rtgr = bhj.Insertionpoint
+                            skvSvoistva = skvBlok.GetDynamicBlockProperties 'Какая первая?
+                            skvTochka = skvBlok.Insertionpoint
                             Hm = Hma
                             Try
                                 ' The first well visited is only stored. From the second one on,
                                 ' SOPRB gets the current well and the previous well.
                                 If FF = 1 Then
-                                    If rtr = 0 Then
-                                        Экспресс_панель.SOPRB(rty, Linl, rtgr, PtrL, bhj, oj)
+                                    If skvVlevo = 0 Then
+                                        Экспресс_панель.SOPRB(skvSvoistva, Linl, skvTochka, PtrL, skvBlok, predSkvBlok)
                                     Else
-                                        Экспресс_панель.SOPRB(Linl, rty, PtrL, rtgr, oj, bhj)
+                                        Экспресс_панель.SOPRB(Linl, skvSvoistva, PtrL, skvTochka, predSkvBlok, skvBlok)
                                     End If
                                 End If
                             Catch ex As Exception
                             End Try
                             FF = 1
-                            oj = bhj
-                            Linl = oj.GetDynamicBlockProperties
-                            PtrL = oj.Insertionpoint
+                            predSkvBlok = skvBlok
+                            Linl = predSkvBlok.GetDynamicBlockProperties
+                            PtrL = predSkvBlok.Insertionpoint
                         Next
                     Else '1 Бетонный канал.
                         Try '2 Труба в бетонном канале.
                             Dim Hmx As Double = 0, Hmaz As Double
-                            Dim rtyx, rtgrz
-                            Dim bhjx As Object = New Object
-                            Dim ojz As Object = New Object
+                            Dim skvSvoistva1, skvTochka1
+                            Dim skvBlok1 As Object = New Object
+                            Dim predSkvBlok1 As Object = New Object
                             Dim Linr As Object = Nothing
                             Dim PtrR As Object = Nothing
                             Dim FFx% = 0
@@ -1005,27 +1005,27 @@ Dimens:
                                     Hmaz = 100000
                                     For jgzx = 0 To tb - 1
                                         If TABRGen(jgzx, 7) = 1 Then
-                                            If TABRGen(jgzx, 1) < Hmaz And TABRGen(jgzx, 1) > Hmx Then Hmaz = CDbl(TABRGen(jgzx, 1)) : bhjx = TABRGen(jgzx, 0)
+                                            If TABRGen(jgzx, 1) < Hmaz And TABRGen(jgzx, 1) > Hmx Then Hmaz = CDbl(TABRGen(jgzx, 1)) : skvBlok1 = TABRGen(jgzx, 0)
                                         End If
                                     Next
                                     '--------------------------------------------------------------
-                                    rtyx = bhjx.GetDynamicBlockProperties 'Какая первая?
-                                    rtgrz = bhjx.Insertionpoint
+                                    skvSvoistva1 = skvBlok1.GetDynamicBlockProperties 'Какая первая?
+                                    skvTochka1 = skvBlok1.Insertionpoint
                                     Hmx = Hmaz
                                     Try
                                         If FFx = 1 Then
-                                            If rtr = 0 Then
-                                                Экспресс_панель.SOPRB(rtyx, Linr, rtgrz, PtrR, bhjx, ojz)
+                                            If skvVlevo = 0 Then
+                                                Экспресс_панель.SOPRB(skvSvoistva1, Linr, skvTochka1, PtrR, skvBlok1, predSkvBlok1)
                                             Else
-                                                Экспресс_панель.SOPRB(Linr, rtyx, PtrR, rtgrz, ojz, bhjx)
+                                                Экспресс_панель.SOPRB(Linr, skvSvoistva1, PtrR, skvTochka1, predSkvBlok1, skvBlok1)
                                             End If
                                         End If
                                     Catch ex As Exception
                                     End Try
                                     FFx = 1
-                                    ojz = bhjx
-                                    Linr = ojz.GetDynamicBlockProperties
-                                    PtrR = ojz.Insertionpoint
+                                    predSkvBlok1 = skvBlok1
+                                    Linr = predSkvBlok1.GetDynamicBlockProperties
+                                    PtrR = predSkvBlok1.Insertionpoint
                                 End If
                             Next
                         Catch ex As Exception
@@ -1033,9 +1033,9 @@ Dimens:
 
                         Try '3 сооружение
                             Dim Hmxs As Double = 0, Hmazs As Double
-                            Dim rtyxs, rtgrzs
-                            Dim bhjxs As Object = New Object
-                            Dim ojzs As Object = New Object
+                            Dim skvSvoistva2, skvTochka2
+                            Dim skvBlok2 As Object = New Object
+                            Dim predSkvBlok2 As Object = New Object
                             Dim Linr2 As Object = Nothing
                             Dim PtrR2 As Object = Nothing
                             Dim FFxs% = 0
@@ -1046,27 +1046,27 @@ Dimens:
                                     Hmazs = 100000
                                     For jgzxs = 0 To tb - 1
                                         If TABRGen(jgzxs, 7) = 2 Then
-                                            If TABRGen(jgzxs, 1) < Hmazs And TABRGen(jgzxs, 1) > Hmxs Then Hmazs = CDbl(TABRGen(jgzxs, 1)) : bhjxs = TABRGen(jgzxs, 0)
+                                            If TABRGen(jgzxs, 1) < Hmazs And TABRGen(jgzxs, 1) > Hmxs Then Hmazs = CDbl(TABRGen(jgzxs, 1)) : skvBlok2 = TABRGen(jgzxs, 0)
                                         End If
                                     Next
                                     '--------------------------------------------------------------
-                                    rtyxs = bhjxs.GetDynamicBlockProperties 'Какая первая?
-                                    rtgrzs = bhjxs.Insertionpoint
+                                    skvSvoistva2 = skvBlok2.GetDynamicBlockProperties 'Какая первая?
+                                    skvTochka2 = skvBlok2.Insertionpoint
                                     Hmxs = Hmazs
                                     Try
                                         If FFxs = 1 Then
-                                            If rtr = 0 Then
-                                                Экспресс_панель.SOPRB(rtyxs, Linr2, rtgrzs, PtrR2, bhjxs, ojzs)
+                                            If skvVlevo = 0 Then
+                                                Экспресс_панель.SOPRB(skvSvoistva2, Linr2, skvTochka2, PtrR2, skvBlok2, predSkvBlok2)
                                             Else
-                                                Экспресс_панель.SOPRB(Linr2, rtyxs, PtrR2, rtgrzs, ojzs, bhjxs)
+                                                Экспресс_панель.SOPRB(Linr2, skvSvoistva2, PtrR2, skvTochka2, predSkvBlok2, skvBlok2)
                                             End If
                                         End If
                                     Catch ex As Exception
                                     End Try
                                     FFxs = 1
-                                    ojzs = bhjxs
-                                    Linr2 = ojzs.GetDynamicBlockProperties
-                                    PtrR2 = ojzs.Insertionpoint
+                                    predSkvBlok2 = skvBlok2
+                                    Linr2 = predSkvBlok2.GetDynamicBlockProperties
+                                    PtrR2 = predSkvBlok2.Insertionpoint
                                 End If
                             Next
                         Catch ex As Exception
@@ -1254,12 +1254,12 @@ Dimens:
 
 
             Try
-                ZZ(0) = 0
-                ZZ(1) = 0
-                ' Lower-left (0, 0), upper-right from YY. The zoom is skipped while either corner
+                zoomUgol1(0) = 0
+                zoomUgol1(1) = 0
+                ' Lower-left (0, 0), upper-right from zoomUgol2. The zoom is skipped while either corner
                 ' value is 0.
-                If YY(0) <> 0 And YY(1) <> 0 Then
-                    Activdoc0.Application.ZoomWindow(ZZ, YY)
+                If zoomUgol2(0) <> 0 And zoomUgol2(1) <> 0 Then
+                    Activdoc0.Application.ZoomWindow(zoomUgol1, zoomUgol2)
                 End If
             Catch ex As Exception
             End Try
