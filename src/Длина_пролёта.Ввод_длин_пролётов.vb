@@ -142,17 +142,17 @@ Public Class Длина_пролёта
         Try
             If kk = 0 Then
                 Form1.CSIFRA(TextBox1)
-                Dim zzz As String = TextBox1.Text
-                If TextBox2.Text <> zzz Or
-                    TextBox3.Text <> zzz Or
-                    TextBox4.Text <> zzz Or
-                    TextBox5.Text <> zzz Or
-                    TextBox6.Text <> zzz Or
-                    TextBox7.Text <> zzz Or
-                    TextBox8.Text <> zzz Or
-                    TextBox9.Text <> zzz Or
-                    TextBox10.Text <> zzz Or
-                    TextBox11.Text <> zzz Then
+                Dim pervayaDlina As String = TextBox1.Text
+                If TextBox2.Text <> pervayaDlina Or
+                    TextBox3.Text <> pervayaDlina Or
+                    TextBox4.Text <> pervayaDlina Or
+                    TextBox5.Text <> pervayaDlina Or
+                    TextBox6.Text <> pervayaDlina Or
+                    TextBox7.Text <> pervayaDlina Or
+                    TextBox8.Text <> pervayaDlina Or
+                    TextBox9.Text <> pervayaDlina Or
+                    TextBox10.Text <> pervayaDlina Or
+                    TextBox11.Text <> pervayaDlina Then
                     ' Any difference among boxes 1 to 11 means there is no longer one common
                     ' length, so the "all lengths" field goes back to "0". This write fires
                     ' TextBox14_TextChanged, which ignores "0", so nothing is copied back.
@@ -180,17 +180,17 @@ Public Class Длина_пролёта
                 Form1.CSIFRA(TextBox2)
                 ' The reference value is always TextBox1, whichever box changed. The same check
                 ' appears in the handlers of boxes 1 to 10.
-                Dim zzz As String = TextBox1.Text
-                If TextBox2.Text <> zzz Or
-                    TextBox3.Text <> zzz Or
-                    TextBox4.Text <> zzz Or
-                    TextBox5.Text <> zzz Or
-                    TextBox6.Text <> zzz Or
-                    TextBox7.Text <> zzz Or
-                    TextBox8.Text <> zzz Or
-                    TextBox9.Text <> zzz Or
-                    TextBox10.Text <> zzz Or
-                    TextBox11.Text <> zzz Then
+                Dim pervayaDlina As String = TextBox1.Text
+                If TextBox2.Text <> pervayaDlina Or
+                    TextBox3.Text <> pervayaDlina Or
+                    TextBox4.Text <> pervayaDlina Or
+                    TextBox5.Text <> pervayaDlina Or
+                    TextBox6.Text <> pervayaDlina Or
+                    TextBox7.Text <> pervayaDlina Or
+                    TextBox8.Text <> pervayaDlina Or
+                    TextBox9.Text <> pervayaDlina Or
+                    TextBox10.Text <> pervayaDlina Or
+                    TextBox11.Text <> pervayaDlina Then
                     TextBox14.Text = "0"
                 End If
             End If
@@ -213,17 +213,17 @@ Public Class Длина_пролёта
         Try
             If kk = 0 Then
                 Form1.CSIFRA(TextBox3)
-                Dim zzz As String = TextBox1.Text
-                If TextBox2.Text <> zzz Or
-                    TextBox3.Text <> zzz Or
-                    TextBox4.Text <> zzz Or
-                    TextBox5.Text <> zzz Or
-                    TextBox6.Text <> zzz Or
-                    TextBox7.Text <> zzz Or
-                    TextBox8.Text <> zzz Or
-                    TextBox9.Text <> zzz Or
-                    TextBox10.Text <> zzz Or
-                    TextBox11.Text <> zzz Then
+                Dim pervayaDlina As String = TextBox1.Text
+                If TextBox2.Text <> pervayaDlina Or
+                    TextBox3.Text <> pervayaDlina Or
+                    TextBox4.Text <> pervayaDlina Or
+                    TextBox5.Text <> pervayaDlina Or
+                    TextBox6.Text <> pervayaDlina Or
+                    TextBox7.Text <> pervayaDlina Or
+                    TextBox8.Text <> pervayaDlina Or
+                    TextBox9.Text <> pervayaDlina Or
+                    TextBox10.Text <> pervayaDlina Or
+                    TextBox11.Text <> pervayaDlina Then
                     TextBox14.Text = "0"
                 End If
             End If
@@ -246,17 +246,17 @@ Public Class Длина_пролёта
         Try
             If kk = 0 Then
                 Form1.CSIFRA(TextBox4)
-                Dim zzz As String = TextBox1.Text
-                If TextBox2.Text <> zzz Or
-                    TextBox3.Text <> zzz Or
-                    TextBox4.Text <> zzz Or
-                    TextBox5.Text <> zzz Or
-                    TextBox6.Text <> zzz Or
-                    TextBox7.Text <> zzz Or
-                    TextBox8.Text <> zzz Or
-                    TextBox9.Text <> zzz Or
-                    TextBox10.Text <> zzz Or
-                    TextBox11.Text <> zzz Then
+                Dim pervayaDlina As String = TextBox1.Text
+                If TextBox2.Text <> pervayaDlina Or
+                    TextBox3.Text <> pervayaDlina Or
+                    TextBox4.Text <> pervayaDlina Or
+                    TextBox5.Text <> pervayaDlina Or
+                    TextBox6.Text <> pervayaDlina Or
+                    TextBox7.Text <> pervayaDlina Or
+                    TextBox8.Text <> pervayaDlina Or
+                    TextBox9.Text <> pervayaDlina Or
+                    TextBox10.Text <> pervayaDlina Or
+                    TextBox11.Text <> pervayaDlina Then
                     TextBox14.Text = "0"
                 End If
             End If
@@ -279,17 +279,17 @@ Public Class Длина_пролёта
         Try
             If kk = 0 Then
                 Form1.CSIFRA(TextBox5)
-                Dim zzz As String = TextBox1.Text
-                If TextBox2.Text <> zzz Or
-                    TextBox3.Text <> zzz Or
-                    TextBox4.Text <> zzz Or
-                    TextBox5.Text <> zzz Or
-                    TextBox6.Text <> zzz Or
-                    TextBox7.Text <> zzz Or
-                    TextBox8.Text <> zzz Or
-                    TextBox9.Text <> zzz Or
-                    TextBox10.Text <> zzz Or
-                    TextBox11.Text <> zzz Then
+                Dim pervayaDlina As String = TextBox1.Text
+                If TextBox2.Text <> pervayaDlina Or
+                    TextBox3.Text <> pervayaDlina Or
+                    TextBox4.Text <> pervayaDlina Or
+                    TextBox5.Text <> pervayaDlina Or
+                    TextBox6.Text <> pervayaDlina Or
+                    TextBox7.Text <> pervayaDlina Or
+                    TextBox8.Text <> pervayaDlina Or
+                    TextBox9.Text <> pervayaDlina Or
+                    TextBox10.Text <> pervayaDlina Or
+                    TextBox11.Text <> pervayaDlina Then
                     TextBox14.Text = "0"
                 End If
             End If
@@ -312,17 +312,17 @@ Public Class Длина_пролёта
         Try
             If kk = 0 Then
                 Form1.CSIFRA(TextBox6)
-                Dim zzz As String = TextBox1.Text
-                If TextBox2.Text <> zzz Or
-                    TextBox3.Text <> zzz Or
-                    TextBox4.Text <> zzz Or
-                    TextBox5.Text <> zzz Or
-                    TextBox6.Text <> zzz Or
-                    TextBox7.Text <> zzz Or
-                    TextBox8.Text <> zzz Or
-                    TextBox9.Text <> zzz Or
-                    TextBox10.Text <> zzz Or
-                    TextBox11.Text <> zzz Then
+                Dim pervayaDlina As String = TextBox1.Text
+                If TextBox2.Text <> pervayaDlina Or
+                    TextBox3.Text <> pervayaDlina Or
+                    TextBox4.Text <> pervayaDlina Or
+                    TextBox5.Text <> pervayaDlina Or
+                    TextBox6.Text <> pervayaDlina Or
+                    TextBox7.Text <> pervayaDlina Or
+                    TextBox8.Text <> pervayaDlina Or
+                    TextBox9.Text <> pervayaDlina Or
+                    TextBox10.Text <> pervayaDlina Or
+                    TextBox11.Text <> pervayaDlina Then
                     TextBox14.Text = "0"
                 End If
             End If
@@ -345,17 +345,17 @@ Public Class Длина_пролёта
         Try
             If kk = 0 Then
                 Form1.CSIFRA(TextBox7)
-                Dim zzz As String = TextBox1.Text
-                If TextBox2.Text <> zzz Or
-                    TextBox3.Text <> zzz Or
-                    TextBox4.Text <> zzz Or
-                    TextBox5.Text <> zzz Or
-                    TextBox6.Text <> zzz Or
-                    TextBox7.Text <> zzz Or
-                    TextBox8.Text <> zzz Or
-                    TextBox9.Text <> zzz Or
-                    TextBox10.Text <> zzz Or
-                    TextBox11.Text <> zzz Then
+                Dim pervayaDlina As String = TextBox1.Text
+                If TextBox2.Text <> pervayaDlina Or
+                    TextBox3.Text <> pervayaDlina Or
+                    TextBox4.Text <> pervayaDlina Or
+                    TextBox5.Text <> pervayaDlina Or
+                    TextBox6.Text <> pervayaDlina Or
+                    TextBox7.Text <> pervayaDlina Or
+                    TextBox8.Text <> pervayaDlina Or
+                    TextBox9.Text <> pervayaDlina Or
+                    TextBox10.Text <> pervayaDlina Or
+                    TextBox11.Text <> pervayaDlina Then
                     TextBox14.Text = "0"
                 End If
             End If
@@ -378,17 +378,17 @@ Public Class Длина_пролёта
         Try
             If kk = 0 Then
                 Form1.CSIFRA(TextBox8)
-                Dim zzz As String = TextBox1.Text
-                If TextBox2.Text <> zzz Or
-                    TextBox3.Text <> zzz Or
-                    TextBox4.Text <> zzz Or
-                    TextBox5.Text <> zzz Or
-                    TextBox6.Text <> zzz Or
-                    TextBox7.Text <> zzz Or
-                    TextBox8.Text <> zzz Or
-                    TextBox9.Text <> zzz Or
-                    TextBox10.Text <> zzz Or
-                    TextBox11.Text <> zzz Then
+                Dim pervayaDlina As String = TextBox1.Text
+                If TextBox2.Text <> pervayaDlina Or
+                    TextBox3.Text <> pervayaDlina Or
+                    TextBox4.Text <> pervayaDlina Or
+                    TextBox5.Text <> pervayaDlina Or
+                    TextBox6.Text <> pervayaDlina Or
+                    TextBox7.Text <> pervayaDlina Or
+                    TextBox8.Text <> pervayaDlina Or
+                    TextBox9.Text <> pervayaDlina Or
+                    TextBox10.Text <> pervayaDlina Or
+                    TextBox11.Text <> pervayaDlina Then
                     TextBox14.Text = "0"
                 End If
             End If
@@ -411,17 +411,17 @@ Public Class Длина_пролёта
         Try
             If kk = 0 Then
                 Form1.CSIFRA(TextBox9)
-                Dim zzz As String = TextBox1.Text
-                If TextBox2.Text <> zzz Or
-                    TextBox3.Text <> zzz Or
-                    TextBox4.Text <> zzz Or
-                    TextBox5.Text <> zzz Or
-                    TextBox6.Text <> zzz Or
-                    TextBox7.Text <> zzz Or
-                    TextBox8.Text <> zzz Or
-                    TextBox9.Text <> zzz Or
-                    TextBox10.Text <> zzz Or
-                    TextBox11.Text <> zzz Then
+                Dim pervayaDlina As String = TextBox1.Text
+                If TextBox2.Text <> pervayaDlina Or
+                    TextBox3.Text <> pervayaDlina Or
+                    TextBox4.Text <> pervayaDlina Or
+                    TextBox5.Text <> pervayaDlina Or
+                    TextBox6.Text <> pervayaDlina Or
+                    TextBox7.Text <> pervayaDlina Or
+                    TextBox8.Text <> pervayaDlina Or
+                    TextBox9.Text <> pervayaDlina Or
+                    TextBox10.Text <> pervayaDlina Or
+                    TextBox11.Text <> pervayaDlina Then
                     TextBox14.Text = "0"
                 End If
             End If
@@ -444,17 +444,17 @@ Public Class Длина_пролёта
         Try
             If kk = 0 Then
                 Form1.CSIFRA(TextBox10)
-                Dim zzz As String = TextBox1.Text
-                If TextBox2.Text <> zzz Or
-                    TextBox3.Text <> zzz Or
-                    TextBox4.Text <> zzz Or
-                    TextBox5.Text <> zzz Or
-                    TextBox6.Text <> zzz Or
-                    TextBox7.Text <> zzz Or
-                    TextBox8.Text <> zzz Or
-                    TextBox9.Text <> zzz Or
-                    TextBox10.Text <> zzz Or
-                    TextBox11.Text <> zzz Then
+                Dim pervayaDlina As String = TextBox1.Text
+                If TextBox2.Text <> pervayaDlina Or
+                    TextBox3.Text <> pervayaDlina Or
+                    TextBox4.Text <> pervayaDlina Or
+                    TextBox5.Text <> pervayaDlina Or
+                    TextBox6.Text <> pervayaDlina Or
+                    TextBox7.Text <> pervayaDlina Or
+                    TextBox8.Text <> pervayaDlina Or
+                    TextBox9.Text <> pervayaDlina Or
+                    TextBox10.Text <> pervayaDlina Or
+                    TextBox11.Text <> pervayaDlina Then
                     TextBox14.Text = "0"
                 End If
             End If
