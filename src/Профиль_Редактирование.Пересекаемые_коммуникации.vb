@@ -64,10 +64,10 @@ Partial Public Class Профиль_Редактирование
                     pp = CType(objTemp, Double())
                 End If
                 If Кабель_основная.progIDstr = "NanoCAD.Application" Then
-                    Dim gep As [Object] = Nothing
+                    Dim objPicked As [Object] = Nothing
                     pp = Nothing
-                    doc.Utility.GetEntity(gep, pp, "Выберите трубный переход!")
-                    PicPnt = gep
+                    doc.Utility.GetEntity(objPicked, pp, "Выберите трубный переход!")
+                    PicPnt = objPicked
                 End If
                 If Кабель_основная.progIDstr = "BricscadApp.AcadApplication" Then
                     Dim MTcab As Object = Nothing
