@@ -16,10 +16,10 @@ Partial Public Class Кабельное_освещение_Выронять2
     ''' </summary>
     Private Sub PictureBox1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox1.Click
         Try
-            Dim vs2 As Integer = 0
-            Кабель_основная.FunCADminus(vs2, Кабельное_освещение.AcadApp)
-            ' A value of 1 in vs2 stops the command before anything is read.
-            If vs2 = 1 Then Exit Sub
+            Dim ret_CADminus As Integer = 0
+            Кабель_основная.FunCADminus(ret_CADminus, Кабельное_освещение.AcadApp)
+            ' A value of 1 in ret_CADminus stops the command before anything is read.
+            If ret_CADminus = 1 Then Exit Sub
 
             Try
                 Кабельное_освещение.Activdoc.Activate()
@@ -121,11 +121,11 @@ Partial Public Class Кабельное_освещение_Выронять2
 
 
                             End Try
-                            Dim objj As Object = Nothing
+                            Dim objPicked As Object = Nothing
                             pickPoint = Nothing
 
-                            Кабельное_освещение.Activdoc.Utility.GetEntity(objj, pickPoint, "Выберите полилинию!")
-                            obj = objj
+                            Кабельное_освещение.Activdoc.Utility.GetEntity(objPicked, pickPoint, "Выберите полилинию!")
+                            obj = objPicked
 
                         End If
                         If Кабель_основная.progIDstr = "BricscadApp.AcadApplication" Then
@@ -237,9 +237,9 @@ Partial Public Class Кабельное_освещение_Выронять2
                                                     point11(1) = point1(1)
 
 
-                                                    Dim vs As Integer = 0
+                                                    Dim tochkaNaidena As Integer = 0
 
-                                                    Dim pmove33(2) As Double
+                                                    Dim tochkaSdviga(2) As Double
 
                                                     ' On the first segment the target lies rvector along
                                                     ' the line from the pole toward the start point. The
@@ -248,15 +248,15 @@ Partial Public Class Кабельное_освещение_Выронять2
                                                     ' gives ostatok 7 and target (3,0). The 0.001 slack
                                                     ' lets a shift equal to the remaining length land on
                                                     ' the start point itself. A shorter remaining length
-                                                    ' leaves vs at 0 and ostatok nonzero, so the next
+                                                    ' leaves tochkaNaidena at 0 and ostatok nonzero, so the next
                                                     ' segment takes the intersection branch.
                                                     If ostatok = 0 Then
                                                         ostatok = ostatok + Radius
                                                         While ostatok > rvector - 0.001
                                                             ostatok = ostatok - rvector
-                                                            pmove33(0) = point1(0) + (point2(0) - point1(0)) * (Radius - ostatok) / Radius
-                                                            pmove33(1) = point1(1) + (point2(1) - point1(1)) * (Radius - ostatok) / Radius
-                                                            vs = 1
+                                                            tochkaSdviga(0) = point1(0) + (point2(0) - point1(0)) * (Radius - ostatok) / Radius
+                                                            tochkaSdviga(1) = point1(1) + (point2(1) - point1(1)) * (Radius - ostatok) / Radius
+                                                            tochkaNaidena = 1
                                                             Exit While
                                                         End While
                                                     Else
@@ -292,29 +292,29 @@ Partial Public Class Кабельное_освещение_Выронять2
                                                             If xi >= 0 And xi <= 1 Then 'есть пересечение с линией
                                                                 yi = y0 + xi * (y1 - y0)
                                                                 xi = x0 + xi * (x1 - x0)
-                                                                pmove33(0) = xi
-                                                                pmove33(1) = yi
-                                                                vs = 1
+                                                                tochkaSdviga(0) = xi
+                                                                tochkaSdviga(1) = yi
+                                                                tochkaNaidena = 1
                                                             End If
 
                                                             If xi1 >= 0 And xi1 <= 1 Then 'есть пересечение с линией
                                                                 yi1 = y0 + xi1 * (y1 - y0)
                                                                 xi1 = x0 + xi1 * (x1 - x0)
-                                                                pmove33(0) = xi1
-                                                                pmove33(1) = yi1
-                                                                vs = 1
+                                                                tochkaSdviga(0) = xi1
+                                                                tochkaSdviga(1) = yi1
+                                                                tochkaNaidena = 1
                                                             End If
                                                         Catch ex3 As Exception
                                                         End Try
 
                                                     End If
 
-                                                    If vs = 1 Then
+                                                    If tochkaNaidena = 1 Then
                                                         Try
-                                                            ' pmove33 keeps Z at 0, so the move also brings the
+                                                            ' tochkaSdviga keeps Z at 0, so the move also brings the
                                                             ' pole to Z 0. A failed move is ignored, and the
                                                             ' walk still stops.
-                                                            tobj.Move(spoint, pmove33)
+                                                            tobj.Move(spoint, tochkaSdviga)
                                                         Catch ex11 As Exception
                                                         End Try
                                                         Exit For
@@ -340,9 +340,9 @@ Partial Public Class Кабельное_освещение_Выронять2
                                                     point11(1) = point1(1)
 
 
-                                                    Dim vs As Integer = 0
+                                                    Dim tochkaNaidena As Integer = 0
 
-                                                    Dim pmove33(2) As Double
+                                                    Dim tochkaSdviga(2) As Double
                                                     Try
                                                         Dim x0 As Double = centrdugi(0)
                                                         Dim y0 As Double = centrdugi(1)
@@ -359,7 +359,7 @@ Partial Public Class Кабельное_освещение_Выронять2
                                                         ' ≈ 1.984 and crossings (2.25, ±1.984).
                                                         Dim dlinavectora As Double = Math.Sqrt((x0 - x1) * (x0 - x1) + (y0 - y1) * (y0 - y1))
                                                         Dim d1 As Double = (rvector * rvector - radiusdugi * radiusdugi + dlinavectora * dlinavectora) / (2 * dlinavectora)
-                                                        ' When d1 is not below rvector, vs stays 0 and the
+                                                        ' When d1 is not below rvector, tochkaNaidena stays 0 and the
                                                         ' walk goes on to the next segment.
                                                         If d1 < rvector Then
                                                             Dim h As Double = Math.Sqrt(rvector * rvector - d1 * d1)
@@ -382,13 +382,13 @@ Partial Public Class Кабельное_освещение_Выронять2
                                                             ' Of the two crossings, the one with the smaller
                                                             ' summed distance to point1 and point2 is used.
                                                             If dl11 + dl21 < dl12 + dl22 Then
-                                                                pmove33(0) = xc1
-                                                                pmove33(1) = yc1
-                                                                vs = 1
+                                                                tochkaSdviga(0) = xc1
+                                                                tochkaSdviga(1) = yc1
+                                                                tochkaNaidena = 1
                                                             Else
-                                                                pmove33(0) = xc2
-                                                                pmove33(1) = yc2
-                                                                vs = 1
+                                                                tochkaSdviga(0) = xc2
+                                                                tochkaSdviga(1) = yc2
+                                                                tochkaNaidena = 1
                                                             End If
 
                                                         End If
@@ -396,9 +396,9 @@ Partial Public Class Кабельное_освещение_Выронять2
                                                     Catch ex3 As Exception
                                                     End Try
 
-                                                    If vs = 1 Then
+                                                    If tochkaNaidena = 1 Then
                                                         Try
-                                                            tobj.Move(spoint, pmove33)
+                                                            tobj.Move(spoint, tochkaSdviga)
                                                         Catch ex11 As Exception
                                                         End Try
                                                         Exit For
@@ -462,17 +462,17 @@ Partial Public Class Кабельное_освещение_Выронять2
                                                         point11(1) = point1(1)
 
 
-                                                        Dim vs As Integer = 0
+                                                        Dim tochkaNaidena As Integer = 0
 
-                                                        Dim pmove33(2) As Double
+                                                        Dim tochkaSdviga(2) As Double
 
                                                         If imas2 = imas Then
                                                             ostatok = ostatok + Radius
                                                             While ostatok > rvector - 0.001
                                                                 ostatok = ostatok - rvector
-                                                                pmove33(0) = point1(0) + (point2(0) - point1(0)) * (Radius - ostatok) / Radius
-                                                                pmove33(1) = point1(1) + (point2(1) - point1(1)) * (Radius - ostatok) / Radius
-                                                                vs = 1
+                                                                tochkaSdviga(0) = point1(0) + (point2(0) - point1(0)) * (Radius - ostatok) / Radius
+                                                                tochkaSdviga(1) = point1(1) + (point2(1) - point1(1)) * (Radius - ostatok) / Radius
+                                                                tochkaNaidena = 1
                                                                 Exit While
                                                             End While
                                                         Else
@@ -498,26 +498,26 @@ Partial Public Class Кабельное_освещение_Выронять2
                                                                 If xi >= 0 And xi <= 1 Then 'есть пересечение с линией
                                                                     yi = y0 + xi * (y1 - y0)
                                                                     xi = x0 + xi * (x1 - x0)
-                                                                    pmove33(0) = xi
-                                                                    pmove33(1) = yi
-                                                                    vs = 1
+                                                                    tochkaSdviga(0) = xi
+                                                                    tochkaSdviga(1) = yi
+                                                                    tochkaNaidena = 1
                                                                 End If
 
                                                                 If xi1 >= 0 And xi1 <= 1 Then 'есть пересечение с линией
                                                                     yi1 = y0 + xi1 * (y1 - y0)
                                                                     xi1 = x0 + xi1 * (x1 - x0)
-                                                                    pmove33(0) = xi1
-                                                                    pmove33(1) = yi1
-                                                                    vs = 1
+                                                                    tochkaSdviga(0) = xi1
+                                                                    tochkaSdviga(1) = yi1
+                                                                    tochkaNaidena = 1
                                                                 End If
                                                             Catch ex3 As Exception
                                                             End Try
 
                                                         End If
 
-                                                        If vs = 1 Then
+                                                        If tochkaNaidena = 1 Then
                                                             Try
-                                                                tobj.Move(spoint, pmove33)
+                                                                tobj.Move(spoint, tochkaSdviga)
                                                             Catch ex11 As Exception
                                                             End Try
                                                             Exit For
@@ -541,9 +541,9 @@ Partial Public Class Кабельное_освещение_Выронять2
                                                         point11(1) = point1(1)
 
 
-                                                        Dim vs As Integer = 0
+                                                        Dim tochkaNaidena As Integer = 0
 
-                                                        Dim pmove33(2) As Double
+                                                        Dim tochkaSdviga(2) As Double
                                                         Try
                                                             Dim x0 As Double = centrdugi(0)
                                                             Dim y0 As Double = centrdugi(1)
@@ -572,13 +572,13 @@ Partial Public Class Кабельное_освещение_Выронять2
                                                                 Dim dl22 As Double = Math.Sqrt((xc2 - point2(0)) * (xc2 - point2(0)) + (yc2 - point2(1)) * (yc2 - point2(1)))
 
                                                                 If dl11 + dl21 < dl12 + dl22 Then
-                                                                    pmove33(0) = xc1
-                                                                    pmove33(1) = yc1
-                                                                    vs = 1
+                                                                    tochkaSdviga(0) = xc1
+                                                                    tochkaSdviga(1) = yc1
+                                                                    tochkaNaidena = 1
                                                                 Else
-                                                                    pmove33(0) = xc2
-                                                                    pmove33(1) = yc2
-                                                                    vs = 1
+                                                                    tochkaSdviga(0) = xc2
+                                                                    tochkaSdviga(1) = yc2
+                                                                    tochkaNaidena = 1
                                                                 End If
 
                                                             End If
@@ -586,9 +586,9 @@ Partial Public Class Кабельное_освещение_Выронять2
                                                         Catch ex3 As Exception
                                                         End Try
 
-                                                        If vs = 1 Then
+                                                        If tochkaNaidena = 1 Then
                                                             Try
-                                                                tobj.Move(spoint, pmove33)
+                                                                tobj.Move(spoint, tochkaSdviga)
                                                             Catch ex11 As Exception
                                                             End Try
                                                             Exit For
@@ -730,17 +730,17 @@ Partial Public Class Кабельное_освещение_Выронять2
                                                     point11(1) = point1(1)
 
 
-                                                    Dim vs As Integer = 0
+                                                    Dim tochkaNaidena As Integer = 0
 
-                                                    Dim pmove33(2) As Double
+                                                    Dim tochkaSdviga(2) As Double
 
                                                     If ostatok = 0 Then
                                                         ostatok = ostatok + Radius
                                                         While ostatok > rvector - 0.001
                                                             ostatok = ostatok - rvector
-                                                            pmove33(0) = point1(0) + (point2(0) - point1(0)) * (Radius - ostatok) / Radius
-                                                            pmove33(1) = point1(1) + (point2(1) - point1(1)) * (Radius - ostatok) / Radius
-                                                            vs = 1
+                                                            tochkaSdviga(0) = point1(0) + (point2(0) - point1(0)) * (Radius - ostatok) / Radius
+                                                            tochkaSdviga(1) = point1(1) + (point2(1) - point1(1)) * (Radius - ostatok) / Radius
+                                                            tochkaNaidena = 1
                                                             Exit While
                                                         End While
                                                     Else
@@ -766,26 +766,26 @@ Partial Public Class Кабельное_освещение_Выронять2
                                                             If xi >= 0 And xi <= 1 Then 'есть пересечение с линией
                                                                 yi = y0 + xi * (y1 - y0)
                                                                 xi = x0 + xi * (x1 - x0)
-                                                                pmove33(0) = xi
-                                                                pmove33(1) = yi
-                                                                vs = 1
+                                                                tochkaSdviga(0) = xi
+                                                                tochkaSdviga(1) = yi
+                                                                tochkaNaidena = 1
                                                             End If
 
                                                             If xi1 >= 0 And xi1 <= 1 Then 'есть пересечение с линией
                                                                 yi1 = y0 + xi1 * (y1 - y0)
                                                                 xi1 = x0 + xi1 * (x1 - x0)
-                                                                pmove33(0) = xi1
-                                                                pmove33(1) = yi1
-                                                                vs = 1
+                                                                tochkaSdviga(0) = xi1
+                                                                tochkaSdviga(1) = yi1
+                                                                tochkaNaidena = 1
                                                             End If
                                                         Catch ex3 As Exception
                                                         End Try
 
                                                     End If
 
-                                                    If vs = 1 Then
+                                                    If tochkaNaidena = 1 Then
                                                         Try
-                                                            tobj.Move(spoint, pmove33)
+                                                            tobj.Move(spoint, tochkaSdviga)
                                                         Catch ex11 As Exception
                                                         End Try
                                                         Exit For
@@ -809,9 +809,9 @@ Partial Public Class Кабельное_освещение_Выронять2
                                                     point11(1) = point1(1)
 
 
-                                                    Dim vs As Integer = 0
+                                                    Dim tochkaNaidena As Integer = 0
 
-                                                    Dim pmove33(2) As Double
+                                                    Dim tochkaSdviga(2) As Double
                                                     Try
                                                         Dim x0 As Double = centrdugi(0)
                                                         Dim y0 As Double = centrdugi(1)
@@ -840,13 +840,13 @@ Partial Public Class Кабельное_освещение_Выронять2
                                                             Dim dl22 As Double = Math.Sqrt((xc2 - point2(0)) * (xc2 - point2(0)) + (yc2 - point2(1)) * (yc2 - point2(1)))
 
                                                             If dl11 + dl21 < dl12 + dl22 Then
-                                                                pmove33(0) = xc1
-                                                                pmove33(1) = yc1
-                                                                vs = 1
+                                                                tochkaSdviga(0) = xc1
+                                                                tochkaSdviga(1) = yc1
+                                                                tochkaNaidena = 1
                                                             Else
-                                                                pmove33(0) = xc2
-                                                                pmove33(1) = yc2
-                                                                vs = 1
+                                                                tochkaSdviga(0) = xc2
+                                                                tochkaSdviga(1) = yc2
+                                                                tochkaNaidena = 1
                                                             End If
 
                                                         End If
@@ -854,9 +854,9 @@ Partial Public Class Кабельное_освещение_Выронять2
                                                     Catch ex3 As Exception
                                                     End Try
 
-                                                    If vs = 1 Then
+                                                    If tochkaNaidena = 1 Then
                                                         Try
-                                                            tobj.Move(spoint, pmove33)
+                                                            tobj.Move(spoint, tochkaSdviga)
                                                         Catch ex11 As Exception
                                                         End Try
                                                         Exit For
@@ -906,17 +906,17 @@ Partial Public Class Кабельное_освещение_Выронять2
                                                         point11(1) = point1(1)
 
 
-                                                        Dim vs As Integer = 0
+                                                        Dim tochkaNaidena As Integer = 0
 
-                                                        Dim pmove33(2) As Double
+                                                        Dim tochkaSdviga(2) As Double
 
                                                         If imas2 = imas Then
                                                             ostatok = ostatok + Radius
                                                             While ostatok > rvector - 0.001
                                                                 ostatok = ostatok - rvector
-                                                                pmove33(0) = point1(0) + (point2(0) - point1(0)) * (Radius - ostatok) / Radius
-                                                                pmove33(1) = point1(1) + (point2(1) - point1(1)) * (Radius - ostatok) / Radius
-                                                                vs = 1
+                                                                tochkaSdviga(0) = point1(0) + (point2(0) - point1(0)) * (Radius - ostatok) / Radius
+                                                                tochkaSdviga(1) = point1(1) + (point2(1) - point1(1)) * (Radius - ostatok) / Radius
+                                                                tochkaNaidena = 1
                                                                 Exit While
                                                             End While
                                                         Else
@@ -942,26 +942,26 @@ Partial Public Class Кабельное_освещение_Выронять2
                                                                 If xi >= 0 And xi <= 1 Then 'есть пересечение с линией
                                                                     yi = y0 + xi * (y1 - y0)
                                                                     xi = x0 + xi * (x1 - x0)
-                                                                    pmove33(0) = xi
-                                                                    pmove33(1) = yi
-                                                                    vs = 1
+                                                                    tochkaSdviga(0) = xi
+                                                                    tochkaSdviga(1) = yi
+                                                                    tochkaNaidena = 1
                                                                 End If
 
                                                                 If xi1 >= 0 And xi1 <= 1 Then 'есть пересечение с линией
                                                                     yi1 = y0 + xi1 * (y1 - y0)
                                                                     xi1 = x0 + xi1 * (x1 - x0)
-                                                                    pmove33(0) = xi1
-                                                                    pmove33(1) = yi1
-                                                                    vs = 1
+                                                                    tochkaSdviga(0) = xi1
+                                                                    tochkaSdviga(1) = yi1
+                                                                    tochkaNaidena = 1
                                                                 End If
                                                             Catch ex3 As Exception
                                                             End Try
 
                                                         End If
 
-                                                        If vs = 1 Then
+                                                        If tochkaNaidena = 1 Then
                                                             Try
-                                                                tobj.Move(spoint, pmove33)
+                                                                tobj.Move(spoint, tochkaSdviga)
                                                             Catch ex11 As Exception
                                                             End Try
                                                             Exit For
@@ -985,9 +985,9 @@ Partial Public Class Кабельное_освещение_Выронять2
                                                         point11(1) = point1(1)
 
 
-                                                        Dim vs As Integer = 0
+                                                        Dim tochkaNaidena As Integer = 0
 
-                                                        Dim pmove33(2) As Double
+                                                        Dim tochkaSdviga(2) As Double
                                                         Try
                                                             Dim x0 As Double = centrdugi(0)
                                                             Dim y0 As Double = centrdugi(1)
@@ -1016,13 +1016,13 @@ Partial Public Class Кабельное_освещение_Выронять2
                                                                 Dim dl22 As Double = Math.Sqrt((xc2 - point2(0)) * (xc2 - point2(0)) + (yc2 - point2(1)) * (yc2 - point2(1)))
 
                                                                 If dl11 + dl21 < dl12 + dl22 Then
-                                                                    pmove33(0) = xc1
-                                                                    pmove33(1) = yc1
-                                                                    vs = 1
+                                                                    tochkaSdviga(0) = xc1
+                                                                    tochkaSdviga(1) = yc1
+                                                                    tochkaNaidena = 1
                                                                 Else
-                                                                    pmove33(0) = xc2
-                                                                    pmove33(1) = yc2
-                                                                    vs = 1
+                                                                    tochkaSdviga(0) = xc2
+                                                                    tochkaSdviga(1) = yc2
+                                                                    tochkaNaidena = 1
                                                                 End If
 
                                                             End If
@@ -1030,9 +1030,9 @@ Partial Public Class Кабельное_освещение_Выронять2
                                                         Catch ex3 As Exception
                                                         End Try
 
-                                                        If vs = 1 Then
+                                                        If tochkaNaidena = 1 Then
                                                             Try
-                                                                tobj.Move(spoint, pmove33)
+                                                                tobj.Move(spoint, tochkaSdviga)
                                                             Catch ex11 As Exception
                                                             End Try
                                                             Exit For
@@ -1073,8 +1073,8 @@ Partial Public Class Кабельное_освещение_Выронять2
                     ' restarts at 0.
                     For ismr3 = 0 To masRAZMkol - 1
                         Try
-                            Dim smr As Object = masRAZM(ismr3)
-                            smr.Delete()
+                            Dim razmObj As Object = masRAZM(ismr3)
+                            razmObj.Delete()
                         Catch ex344 As Exception
                         End Try
                     Next
@@ -1113,12 +1113,12 @@ Partial Public Class Кабельное_освещение_Выронять2
                                 tblrazm.HorizontalAlignment = 1
                                 tblrazm.VerticalAlignment = 2
 
-                                Dim spoin69 As Double() = New Double(2) {}
+                                Dim tochkaNol As Double() = New Double(2) {}
 
 
-                                ' spoin69 is a new array, so every element is 0 and the move
+                                ' tochkaNol is a new array, so every element is 0 and the move
                                 ' shifts the text by point6 itself.
-                                tblrazm.Move(spoin69, point6)
+                                tblrazm.Move(tochkaNol, point6)
                                 ' Colour 6 is magenta in the AutoCAD colour index.
                                 tblrazm.color = 6
                                 tblrazm.Update()
@@ -1158,10 +1158,10 @@ Partial Public Class Кабельное_освещение_Выронять2
                                 tblrazm.HorizontalAlignment = 1
                                 tblrazm.VerticalAlignment = 2
 
-                                Dim spoin69 As Double() = New Double(2) {}
+                                Dim tochkaNol As Double() = New Double(2) {}
 
 
-                                tblrazm.Move(spoin69, point6)
+                                tblrazm.Move(tochkaNol, point6)
                                 tblrazm.color = 6
                                 tblrazm.Update()
 
