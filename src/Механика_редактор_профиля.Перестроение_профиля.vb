@@ -97,11 +97,11 @@ Partial Public Class Механика_редактор_профиля
 
             Me.Text = "Идет процесс корректировки профиля!!!"
 
-            Dim xx As Integer = 0
-            Dim yy As Integer = 0
+            Dim kolonkaNach As Integer = 0
+            Dim kolonkaKon As Integer = 0
             Dim overstressed As Integer = 0
             ' Maps the combo index to a support column. Example: index 3 → column 7.
-            Dim zz As Integer = ToolStripComboBox1.SelectedIndex * 2 + 1
+            Dim kolonkaOpory As Integer = ToolStripComboBox1.SelectedIndex * 2 + 1
             Dim ll1 As String = ""
             ' pp1min and pp1max bound the x of a wire polyline's first vertex for deletion. Both
             ' sit 0.1 drawing units left of an anchor's stored x (row 6 Tag). Lines starting at
@@ -109,17 +109,17 @@ Partial Public Class Механика_редактор_профиля
             ' the next section and fall outside.
             Dim pp1min As Double = 0.0
             Dim pp1max As Double = 0.0
-            Dim pr6 As Integer = 1
+            Dim kolProhodov As Integer = 1
             ' A middle support marked "А" is an anchor between two sections, so two passes rebuild
             ' the section on its left and then the one on its right. Every other case needs one
             ' pass.
             If ToolStripComboBox1.SelectedIndex = 0 Or ToolStripComboBox1.SelectedIndex = ToolStripComboBox1.Items.Count - 1 Then  'до первой или после последней опоры
-                pr6 = 1
+                kolProhodov = 1
             Else                                                                                                                   'перед или после анкерной опоры
                 If ComboBox4.Text = "А" Then                                                                                       'слева
-                    pr6 = 2
+                    kolProhodov = 2
                 Else                                                                                                               'справа
-                    pr6 = 1
+                    kolProhodov = 1
                 End If
             End If
 
@@ -129,25 +129,25 @@ Partial Public Class Механика_редактор_профиля
             Dim ipFirst As Object = blkRefObjFirst.Insertionpoint
 
             ''''''''''''''''''''''''''''Для комбобокса на 1-ом листе до и после ал.опоры''''''''''''''''''''''''''''''''''''
-            For i01 As Integer = 1 To pr6
-                If pr6 = 1 Then
+            For i01 As Integer = 1 To kolProhodov
+                If kolProhodov = 1 Then
                     If ToolStripComboBox1.SelectedIndex = 0 Or ToolStripComboBox1.SelectedIndex = ToolStripComboBox1.Items.Count - 1 Then  'до первой или после последней опоры
-                        ' xx = 1: the section starts at the first support and ends at the first
+                        ' kolonkaNach = 1: the section starts at the first support and ends at the first
                         ' anchor to the right.
                         If ToolStripComboBox1.SelectedIndex = 0 Then  ' До первой опоры
                             Dim nap As Integer
                             Dim nim As Integer
                             Try
-                                nap = zz + 2
+                                nap = kolonkaOpory + 2
                                 nim = Механика.DataGridView2P.ColumnCount - 1
                                 For i As Integer = nap To nim Step 2
                                     If Механика.DataGridView2P(i, 4).Value = "А" Then
-                                        yy = i
+                                        kolonkaKon = i
                                         pp1max = CDbl(Механика.DataGridView2P(i, 6).Tag) - 0.1
                                         Exit For
                                     End If
                                 Next
-                                xx = 1
+                                kolonkaNach = 1
                                 pp1min = CDbl(Механика.DataGridView2P(1, 6).Tag) - 0.1
                                 ' ll1 is the right-hand half of the starting anchor's "left^right"
                                 ' tag. A tag without "^" throws here, and ll1 stays "".
@@ -161,15 +161,15 @@ Partial Public Class Механика_редактор_профиля
                         ' the left.
                         If ToolStripComboBox1.SelectedIndex = ToolStripComboBox1.Items.Count - 1 Then  ' После последней опоры
                             Try
-                                yy = Механика.DataGridView2P.ColumnCount - 1
+                                kolonkaKon = Механика.DataGridView2P.ColumnCount - 1
                                 pp1max = CDbl(Механика.DataGridView2P(Механика.DataGridView2P.ColumnCount - 1, 6).Tag) - 0.1
                                 Dim nap As Integer
                                 Dim nim As Integer
-                                nap = zz - 2
+                                nap = kolonkaOpory - 2
                                 nim = 1
                                 For i As Integer = nap To nim Step -2
                                     If Механика.DataGridView2P(i, 4).Value = "А" Then
-                                        xx = i
+                                        kolonkaNach = i
                                         pp1min = CDbl(Механика.DataGridView2P(i, 6).Tag) - 0.1
                                         Dim st As String() = Механика.DataGridView2P(i, 16).Tag.Split("^")
                                         ll1 = st(1)
@@ -184,20 +184,20 @@ Partial Public Class Механика_редактор_профиля
                         Try
                             Dim nap As Integer
                             Dim nim As Integer
-                            nap = zz + 2
+                            nap = kolonkaOpory + 2
                             nim = Механика.DataGridView2P.ColumnCount - 1
                             For i As Integer = nap To nim Step 2
                                 If Механика.DataGridView2P(i, 4).Value = "А" Then
-                                    yy = i
+                                    kolonkaKon = i
                                     pp1max = CDbl(Механика.DataGridView2P(i, 6).Tag) - 0.1
                                     Exit For
                                 End If
                             Next
-                            nap = zz - 2
+                            nap = kolonkaOpory - 2
                             nim = 1
                             For i As Integer = nap To nim Step -2
                                 If Механика.DataGridView2P(i, 4).Value = "А" Then
-                                    xx = i
+                                    kolonkaNach = i
                                     pp1min = CDbl(Механика.DataGridView2P(i, 6).Tag) - 0.1
                                     Dim st As String() = Механика.DataGridView2P(i, 16).Tag.Split("^")
                                     ll1 = st(1)
@@ -213,15 +213,15 @@ Partial Public Class Механика_редактор_профиля
                     ' nearest anchor to the left.
                     If i01 = 1 Then                                                        'справа
                         Try
-                            yy = zz
-                            pp1max = CDbl(Механика.DataGridView2P(zz, 6).Tag) - 0.1
+                            kolonkaKon = kolonkaOpory
+                            pp1max = CDbl(Механика.DataGridView2P(kolonkaOpory, 6).Tag) - 0.1
                             Dim nap As Integer
                             Dim nim As Integer
-                            nap = zz - 2
+                            nap = kolonkaOpory - 2
                             nim = 1
                             For i As Integer = nap To nim Step -2
                                 If Механика.DataGridView2P(i, 4).Value = "А" Then
-                                    xx = i
+                                    kolonkaNach = i
                                     pp1min = CDbl(Механика.DataGridView2P(i, 6).Tag) - 0.1
                                     Dim st As String() = Механика.DataGridView2P(i, 16).Tag.Split("^")
                                     ll1 = st(1)
@@ -238,18 +238,18 @@ Partial Public Class Механика_редактор_профиля
                         Try
                             Dim nap As Integer
                             Dim nim As Integer
-                            nap = zz + 2
+                            nap = kolonkaOpory + 2
                             nim = Механика.DataGridView2P.ColumnCount - 1
                             For i As Integer = nap To nim Step 2
                                 If Механика.DataGridView2P(i, 4).Value = "А" Then
-                                    yy = i
+                                    kolonkaKon = i
                                     pp1max = CDbl(Механика.DataGridView2P(i, 6).Tag) - 0.1
                                     Exit For
                                 End If
                             Next
-                            xx = zz
-                            pp1min = CDbl(Механика.DataGridView2P(zz, 6).Tag) - 0.1
-                            Dim st As String() = Механика.DataGridView2P(zz, 16).Tag.Split("^")
+                            kolonkaNach = kolonkaOpory
+                            pp1min = CDbl(Механика.DataGridView2P(kolonkaOpory, 6).Tag) - 0.1
+                            Dim st As String() = Механика.DataGridView2P(kolonkaOpory, 16).Tag.Split("^")
                             ll1 = st(1)
                         Catch
                         End Try
@@ -257,7 +257,7 @@ Partial Public Class Механика_редактор_профиля
                 End If
 
                 Try
-                    For i12 As Integer = xx To yy - 2 Step 2
+                    For i12 As Integer = kolonkaNach To kolonkaKon - 2 Step 2
                         Dim blkRefObj = DirectCast(Механика.Activdoc99.HandleToObject(Механика.DataGridView2P(i12, 0).Tag), Object)
                         Dim blkRefObj2 = DirectCast(Механика.Activdoc99.HandleToObject(Механика.DataGridView2P(i12 + 2, 0).Tag), Object)
                         ' Refreshes grid rows from the drawing: row 6 Tag = insertion x, span row
@@ -274,32 +274,32 @@ Partial Public Class Механика_редактор_профиля
                         Механика.DataGridView2P(i12 + 1, 8).Value = Format(ipend(0) * MASHg - ipstart(0) * MASHg, "0.00")
                         Механика.DataGridView2P(i12, 14).Tag = CStr(CDbl(dbxProps(5).value) * MASHv)
                         Механика.DataGridView2P(i12, 12).Value = Format(ipstart(1) * MASHv + CDbl(Механика.TextBox18.Text), "0.00")
-                        ' Inner supports get ll1 on both sides. The start anchor (xx) is left
+                        ' Inner supports get ll1 on both sides. The start anchor (kolonkaNach) is left
                         ' alone, because its left half belongs to the previous section.
-                        If i12 <> xx Then
+                        If i12 <> kolonkaNach Then
                             Механика.DataGridView2P(i12, 16).Tag = ll1 + "^" + ll1
                         End If
-                        If i12 = yy - 2 Then
+                        If i12 = kolonkaKon - 2 Then
                             Механика.DataGridView2P(i12 + 2, 6).Tag = ipend(0)
                             Механика.DataGridView2P(i12 + 2, 14).Tag = CStr(CDbl(dbxProps2(5).value) * MASHv)
                             Механика.DataGridView2P(i12 + 2, 12).Value = Format(ipend(1) * MASHv + CDbl(Механика.TextBox18.Text), "0.00")
 
-                            If pr6 = 2 Then                                                        'справа от анкерной опоры
+                            If kolProhodov = 2 Then                                                        'справа от анкерной опоры
                                 If i01 = 2 Then
                                     ' The end anchor keeps its right half, which belongs to the
                                     ' next section; a tag without exactly one "^" is left
                                     ' unchanged.
-                                    Dim sp9() As String = Механика.DataGridView2P(i12 + 2, 16).Tag.ToString.Split("^")
-                                    If sp9.Length = 2 Then
-                                        Механика.DataGridView2P(i12 + 2, 16).Tag = ll1 + "^" + sp9(1)
+                                    Dim chastiTega() As String = Механика.DataGridView2P(i12 + 2, 16).Tag.ToString.Split("^")
+                                    If chastiTega.Length = 2 Then
+                                        Механика.DataGridView2P(i12 + 2, 16).Tag = ll1 + "^" + chastiTega(1)
                                     End If
                                 Else
                                     Механика.DataGridView2P(i12 + 2, 16).Tag = ll1 + "^" + ll1
                                 End If
                             Else                                                                   'слева от анкерной опоры
-                                Dim sp9() As String = Механика.DataGridView2P(i12 + 2, 16).Tag.ToString.Split("^")
-                                If sp9.Length = 2 Then
-                                    Механика.DataGridView2P(i12 + 2, 16).Tag = ll1 + "^" + sp9(1)
+                                Dim chastiTega() As String = Механика.DataGridView2P(i12 + 2, 16).Tag.ToString.Split("^")
+                                If chastiTega.Length = 2 Then
+                                    Механика.DataGridView2P(i12 + 2, 16).Tag = ll1 + "^" + chastiTega(1)
                                 End If
                             End If
                         End If
@@ -356,11 +356,11 @@ Partial Public Class Механика_редактор_профиля
                         End Try
 
                         Try
-                            If i12 <> xx Then
+                            If i12 <> kolonkaNach Then
                                 ' Attribute 9 mirrors the row 16 tag.
                                 ats(9).TextString = Механика.DataGridView2P(i12, 16).Tag
                             End If
-                            If i12 = yy - 2 Then
+                            If i12 = kolonkaKon - 2 Then
                                 ats2(9).TextString = Механика.DataGridView2P(i12 + 2, 16).Tag
                             End If
 
@@ -427,9 +427,9 @@ Partial Public Class Механика_редактор_профиля
                 End Try
                 '''''''''''''''''''''''''''''''''''''''''''''''''''''''
                 ''''''''''''''''''''''''''''''''''''''''''''''''''''''
-                Dim btk(10000) As Object
+                Dim atrOtmetok(10000) As Object
                 Try
-                    For i40 As Integer = xx To yy - 2 Step 2
+                    For i40 As Integer = kolonkaNach To kolonkaKon - 2 Step 2
                         Dim blkRefObj4 = DirectCast(Механика.Activdoc99.HandleToObject(Механика.DataGridView2P(i40, 0).Tag), Object)
                         Dim blkRefObj5 = DirectCast(Механика.Activdoc99.HandleToObject(Механика.DataGridView2P(i40 + 2, 0).Tag), Object)
                         Dim ipstart As Object = blkRefObj4.Insertionpoint
@@ -445,7 +445,7 @@ Partial Public Class Механика_редактор_профиля
                                 Dim blRef5 As Object = Nothing
                                 Dim varAttributesArray9 As Object = Nothing
                                 Dim alignmentPointArray As Double() = New Double(2) {}
-                                If i40 = xx Then
+                                If i40 = kolonkaNach Then
                                     ' The support's attribute at index DISTANCE holds the handle
                                     ' of its label block; the same constant also indexes the grid
                                     ' row.
@@ -482,7 +482,7 @@ Partial Public Class Механика_редактор_профиля
                                 ' Keeps the end label's attributes by span start column for the
                                 ' sag text written below. The array has 10001 slots, so column
                                 ' indices above 10000 fail.
-                                btk(i40) = blRef5
+                                atrOtmetok(i40) = blRef5
                                 varAttributesArray9 = OTM.GetDynamicBlockProperties()
 
                                 varAttributesArray9(2).value = ipend(1)
@@ -549,7 +549,7 @@ Partial Public Class Механика_редактор_профиля
                 Catch ex As Exception
 
                 End Try
-                Механика.RASCHETPROVOD1(xx, yy, overstressed) ' корректировка линий
+                Механика.RASCHETPROVOD1(kolonkaNach, kolonkaKon, overstressed) ' корректировка линий
                 ' The call must set overstressed. Stopping here happens before any old wire polyline is
                 ' deleted, though labels have already been moved.
                 If overstressed = 1 Then
@@ -568,11 +568,11 @@ Partial Public Class Механика_редактор_профиля
                         ' of any other type on these layers are never removed here.
                         If doc.Item(intCount).ObjectName = "AcDb2dPolyline" Then
                             If doc.Item(intCount).Layer = "Профиль ВЛ_Провод" Or doc.Item(intCount).Layer = "Профиль ВЛ_Трос" Then
-                                Dim sng1 As Double() = doc.Item(intCount).Coordinates
+                                Dim vershiny As Double() = doc.Item(intCount).Coordinates
                                 ' Only the first vertex is tested, so a polyline whose first
                                 ' vertex lies outside this section is kept even if it crosses the
                                 ' section.
-                                If sng1(0) >= pp1min And sng1(0) <= pp1max Then
+                                If vershiny(0) >= pp1min And vershiny(0) <= pp1max Then
                                     doc.Item(intCount).Delete()
                                 End If
                             End If
@@ -586,7 +586,7 @@ Partial Public Class Механика_редактор_профиля
                 Dim l111(2) As Double
                 Dim l222(2) As Double
                 Dim nap00 As Double = Механика.TextBox18.Text
-                For i12 As Integer = xx To yy - 2 Step 2
+                For i12 As Integer = kolonkaNach To kolonkaKon - 2 Step 2
                     Dim blkRefObj = DirectCast(Механика.Activdoc99.HandleToObject(Механика.DataGridView2P(i12, 0).Tag), Object)
                     Dim blkRefObj2 = DirectCast(Механика.Activdoc99.HandleToObject(Механика.DataGridView2P(i12 + 2, 0).Tag), Object)
                     Dim dbxProps As Object = blkRefObj.getdynamicblockproperties
@@ -786,14 +786,14 @@ Partial Public Class Механика_редактор_профиля
                         Next
                         '''''''''''''''''''''''''Вставка стрел в переходные опоры''''''''''''''''''''''''''''''''
                         Try
-                            ' btk(i12) is Nothing when the label step failed for this span; the
+                            ' atrOtmetok(i12) is Nothing when the label step failed for this span; the
                             ' catch then leaves the sag text unwritten.
-                            Dim OTM33 = btk(i12)
+                            Dim OTM33 = atrOtmetok(i12)
                             OTM33(7).TextString = Stroka
                         Catch
                         End Try
                         Try
-                            Dim OTM34 = btk(i12)
+                            Dim OTM34 = atrOtmetok(i12)
                             OTM34(8).TextString = Stroka2
                         Catch
                         End Try
