@@ -185,7 +185,7 @@ Partial Public Class ПрофильГНБ_корректировка
 
 
                 Try
-                    Dim jrl = 0
+                    Dim sosedNaiden = 0
                     ' Add fails when a set with this name already exists, so any leftover set is
                     ' deleted first.
                     For Each i In Activdoc0.SelectionSets
@@ -227,7 +227,7 @@ Partial Public Class ПрофильГНБ_корректировка
                                     attributes = i.GetAttributes
                                     TextBox3.Text = attributes(0).TextString
                                     If attributes(3).TextString <> "Z" Then TextBox7.Text = attributes(3).TextString
-                                    jrl = 1
+                                    sosedNaiden = 1
                                     Exit For
                                 End If
                             End If
@@ -235,7 +235,7 @@ Partial Public Class ПрофильГНБ_корректировка
                     Next
                     ' With no neighbour found, the next number is this block's number plus 1. Val
                     ' of non-numeric text is 0, which gives 1.
-                    If jrl = 0 Then TextBox3.Text = Val(TextBox2.Text) + 1
+                    If sosedNaiden = 0 Then TextBox3.Text = Val(TextBox2.Text) + 1
                 Catch ex As Exception
                 End Try
             Else
