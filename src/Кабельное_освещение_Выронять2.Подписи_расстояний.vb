@@ -116,9 +116,9 @@ Partial Public Class Кабельное_освещение_Выронять2
                     ' deletes.
                     For i As Integer = 0 To masRAZMkol - 1
                         Try
-                            Dim iitmm As Object
-                            iitmm = masRAZM(i)
-                            iitmm.Delete()
+                            Dim razmObj As Object
+                            razmObj = masRAZM(i)
+                            razmObj.Delete()
                         Catch ex As Exception
                         End Try
                     Next

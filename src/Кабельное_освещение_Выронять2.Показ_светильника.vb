@@ -111,9 +111,9 @@ Partial Public Class Кабельное_освещение_Выронять2
                             razmer = Кабельное_освещение.Activdoc.ModelSpace.AddText(Format(S, "0.0"), centre, 4)
                             razmer.HorizontalAlignment = 1 'Нумеруем по горизонтали
                             razmer.VerticalAlignment = 2
-                            Dim qq(2) As Double
+                            Dim tochkaNol(2) As Double
                             ' Shifts the text by the vector from the origin to centre.
-                            razmer.Move(qq, centre)
+                            razmer.Move(tochkaNol, centre)
                             razmer.color = 6
                             razmer.Update()
                             masRAZM(masRAZMkol) = razmer
@@ -147,8 +147,8 @@ Partial Public Class Кабельное_освещение_Выронять2
                             razmer = Кабельное_освещение.Activdoc.ModelSpace.AddText(Format(S, "0.0"), centre, 4)
                             razmer.HorizontalAlignment = 1 'Нумеруем по горизонтали
                             razmer.VerticalAlignment = 2
-                            Dim qq(2) As Double
-                            razmer.Move(qq, centre)
+                            Dim tochkaNol(2) As Double
+                            razmer.Move(tochkaNol, centre)
                             razmer.color = 6
                             razmer.Update()
                             masRAZM(masRAZMkol) = razmer
