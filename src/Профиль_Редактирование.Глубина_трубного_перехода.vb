@@ -54,13 +54,13 @@ Partial Public Class Профиль_Редактирование
             ' The defaults 50, 500 and 100 apply when the document lacks these properties. If a
             ' read throws, values read before it are kept.
             Try
-                Dim ft39 As String = ""
-                acadApp.SummaryInfo.GetCustomByKey("Масштаб вертикальный", ft39)
-                scale = ft39
-                acadApp.SummaryInfo.GetCustomByKey("Масштаб горизонтальный", ft39)
-                scaleG = ft39
-                acadApp.SummaryInfo.GetCustomByKey("Точка отсчета", ft39)
-                start = ft39.Replace(".", ",")
+                Dim customValue As String = ""
+                acadApp.SummaryInfo.GetCustomByKey("Масштаб вертикальный", customValue)
+                scale = customValue
+                acadApp.SummaryInfo.GetCustomByKey("Масштаб горизонтальный", customValue)
+                scaleG = customValue
+                acadApp.SummaryInfo.GetCustomByKey("Точка отсчета", customValue)
+                start = customValue.Replace(".", ",")
             Catch ex As Exception
             End Try
 
