@@ -248,8 +248,8 @@ Partial Public Class Form2
                         ' field that is never read. Example: "A*B*2*x" becomes "A B*2*x", which
                         ' splits to {"A B", "2", "x"}, so b = 1. A value with no "*" makes IndexOf
                         ' return -1, Substring throws, and the Catch skips the whole pole row.
-                        Dim zamddre As String = specOpory.Substring(0, specOpory.IndexOf("*")) & " " & specOpory.Substring(specOpory.IndexOf("*") + 1, specOpory.Length - specOpory.IndexOf("*") - 1)
-                        Dim masZam() As String = zamddre.Split("*")
+                        Dim specOporyNorm As String = specOpory.Substring(0, specOpory.IndexOf("*")) & " " & specOpory.Substring(specOpory.IndexOf("*") + 1, specOpory.Length - specOpory.IndexOf("*") - 1)
+                        Dim masZam() As String = specOporyNorm.Split("*")
                         ' CInt rounds, so 4 fields give 1 entry and 5 fields give 2. A missing
                         ' third field in the last entry does no harm because index y * 3 + 2 is
                         ' never read.
@@ -544,14 +544,14 @@ Partial Public Class Form2
                                 ' total quantity for this pole type.
                                 Dim zamdrevo As String = masZam(y * 3 + 0)
                                 Dim zamdrevokol As String = CDbl(masZam(y * 3 + 1)) * CDbl(DataGridView2.Item(2, f).Value)
-                                Dim gotreto As String = ""
+                                Dim tselRazdel As String = ""
                                 If masLinii.Length = CInt(b) Then
                                     Dim masrazdel() As String = PRAZDEL.Split("^")
                                     Dim masrazdelgot() As String = PRAZDELgot.Split("^")
                                     'проверяем и присваиваем значение по линейности
                                     For zn As Integer = 0 To masrazdel.Length - 1
                                         If masLinii(y) = masrazdel(zn) Then
-                                            gotreto = masrazdelgot(zn)
+                                            tselRazdel = masrazdelgot(zn)
                                             Exit For
                                         End If
                                     Next
@@ -559,14 +559,14 @@ Partial Public Class Form2
                                 Else
                                     ' With column 7 empty, the item takes the target listed for
                                     ' "!Раздел отсутствует". With a list of the wrong length,
-                                    ' gotreto stays "".
+                                    ' tselRazdel stays "".
                                     If DataGridView2.Item(7, f).Value = "" Then
                                         Dim masrazdel() As String = PRAZDEL.Split("^")
                                         Dim masrazdelgot() As String = PRAZDELgot.Split("^")
                                         'проверяем и присваиваем значение по линейности
                                         For zn As Integer = 0 To masrazdel.Length - 1
                                             If masrazdel(zn) = "!Раздел отсутствует" Then
-                                                gotreto = masrazdelgot(zn)
+                                                tselRazdel = masrazdelgot(zn)
                                                 Exit For
                                             End If
                                         Next
@@ -579,7 +579,7 @@ Partial Public Class Form2
                                 ' is what the Double-to-String conversion above gives for zero.
                                 If zamdrevokol <> "0" Then
 
-                                    PZapolnenie1(gotreto, zamdrevo, zamdrevokol, PAR_MAS_Iz_zh_b, ii, PAR_MAS, i2, PAR_MASMK, iii, PAR_MASMatr, iii2, PAR_MASMatrPost, iv, MasPROV1, iv2, MasPROV2, iv3, MasDW, iv5, MasSVAZ1, iv4, MasDop, iv6)
+                                    PZapolnenie1(tselRazdel, zamdrevo, zamdrevokol, PAR_MAS_Iz_zh_b, ii, PAR_MAS, i2, PAR_MASMK, iii, PAR_MASMatr, iii2, PAR_MASMatrPost, iv, MasPROV1, iv2, MasPROV2, iv3, MasDW, iv5, MasSVAZ1, iv4, MasDop, iv6)
                                 End If
                             End If
 
@@ -627,20 +627,20 @@ Partial Public Class Form2
                                         ' The line number is the 1-based position of the "#"
                                         ' group. If PRAZDEL has no such name, the raw text "prefix
                                         ' - линия №n" stays as the section.
-                                        Dim gotreto As String = elementPolya(1) & " - линия №" & z + 1
+                                        Dim tselRazdel As String = elementPolya(1) & " - линия №" & z + 1
 
                                         Dim masrazdel() As String = PRAZDEL.Split("^")
                                         Dim masrazdelgot() As String = PRAZDELgot.Split("^")
                                         'проверяем и присваиваем значение по линейности
                                         For zn As Integer = 0 To masrazdel.Length - 1
-                                            If gotreto = masrazdel(zn) Then
-                                                gotreto = masrazdelgot(zn)
+                                            If tselRazdel = masrazdel(zn) Then
+                                                tselRazdel = masrazdelgot(zn)
                                                 Exit For
                                             End If
                                         Next
                                         ' Unlike the pole entries above, a zero quantity is not
                                         ' filtered out here.
-                                        PZapolnenie1(gotreto, zamdrevo, zamdrevokol, PAR_MAS_Iz_zh_b, ii, PAR_MAS, i2, PAR_MASMK, iii, PAR_MASMatr, iii2, PAR_MASMatrPost, iv, MasPROV1, iv2, MasPROV2, iv3, MasDW, iv5, MasSVAZ1, iv4, MasDop, iv6)
+                                        PZapolnenie1(tselRazdel, zamdrevo, zamdrevokol, PAR_MAS_Iz_zh_b, ii, PAR_MAS, i2, PAR_MASMK, iii, PAR_MASMatr, iii2, PAR_MASMatrPost, iv, MasPROV1, iv2, MasPROV2, iv3, MasDW, iv5, MasSVAZ1, iv4, MasDop, iv6)
                                     Next
 
                                 Catch ex As Exception
@@ -865,14 +865,14 @@ Partial Public Class Form2
                                                         ' count times the multiplier. Example: 3 per pole,
                                                         ' 15 poles and multiplier 2 give 90.
                                                         Dim zamdrevokol As String = CDbl(zamenazanulenieMass(st * 3 + 2)) * CDbl(DataGridView2.Item(2, ij).Value) * CDbl(masZanul1(0))
-                                                        Dim gotreto As String = masZanul1(1) & " - линия №" & zanul + 1
+                                                        Dim tselRazdel As String = masZanul1(1) & " - линия №" & zanul + 1
 
                                                         Dim masrazdel() As String = PRAZDEL.Split("^")
                                                         Dim masrazdelgot() As String = PRAZDELgot.Split("^")
                                                         'проверяем и присваиваем значение по линейности
                                                         For zn As Integer = 0 To masrazdel.Length - 1
-                                                            If gotreto = masrazdel(zn) Then
-                                                                gotreto = masrazdelgot(zn)
+                                                            If tselRazdel = masrazdel(zn) Then
+                                                                tselRazdel = masrazdelgot(zn)
                                                                 Exit For
                                                             End If
                                                         Next
@@ -881,7 +881,7 @@ Partial Public Class Form2
                                                         'встраиваем замену по разделам
                                                         For rw As Integer = 1 To DataGridView500.Rows.Count() - 1
                                                             If DataGridView500.Item(2, rw).Value <> "" Then
-                                                                If DataGridView500.Item(2, rw).Value + " " + DataGridView500.Item(3, rw).Value = zamdrevo And DataGridView500.Item(1, rw).Tag = gotreto Then
+                                                                If DataGridView500.Item(2, rw).Value + " " + DataGridView500.Item(3, rw).Value = zamdrevo And DataGridView500.Item(1, rw).Tag = tselRazdel Then
 
                                                                     ' Several entries can hit the same row, so a value
                                                                     ' already there is summed rather than replaced.
@@ -895,7 +895,7 @@ Partial Public Class Form2
                                                                 End If
 
                                                             Else
-                                                                If DataGridView500.Item(1, rw).Value + " " + DataGridView500.Item(3, rw).Value = zamdrevo And DataGridView500.Item(1, rw).Tag = gotreto Then
+                                                                If DataGridView500.Item(1, rw).Value + " " + DataGridView500.Item(3, rw).Value = zamdrevo And DataGridView500.Item(1, rw).Tag = tselRazdel Then
 
                                                                     If DataGridView500.Item(DataGridView500.ColumnCount - 1, rw).Value = "" Or DataGridView500.Item(DataGridView500.ColumnCount - 1, rw).Value = Nothing Then
                                                                         DataGridView500(DataGridView500.ColumnCount - 1, rw).Value = zamdrevokol
