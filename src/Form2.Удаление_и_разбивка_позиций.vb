@@ -331,7 +331,7 @@ Partial Public Class Form2
                         ' searches from the assembly's old position, not from where the previous
                         ' part was placed.
                         DataGridView13.CurrentCell = DataGridView13.Item(0, delnom)
-                        Dim founed As Integer = 0
+                        Dim rowFound As Integer = 0
                         Try
                             ' Scan the catalogue for the part named in this entry.
                             For n As Integer = 0 To Form1.Database1DataSet1.Каталог.Rows.Count - 1
@@ -366,7 +366,7 @@ Partial Public Class Form2
 
                                             ' Scan the section for a row whose columns 2 and 3
                                             ' match the catalogue part. If one is found, it is
-                                            ' reused (founed = 1) and its quantity is increased.
+                                            ' reused (rowFound = 1) and its quantity is increased.
                                             For iii As Integer = DataGridView13.CurrentCell.RowIndex + 1 To DataGridView13.RowCount - 1
                                                 Try
                                                     Dim nam1 As String = ""
@@ -378,7 +378,7 @@ Partial Public Class Form2
                                                         ' Reuse the existing row.
                                                         targetRow = iii
                                                         DataGridView13.CurrentCell = DataGridView13.Item(1, targetRow)
-                                                        founed = 1
+                                                        rowFound = 1
                                                         GoTo promejytok
 
                                                     End If
@@ -493,13 +493,13 @@ Partial Public Class Form2
                                                                 ' Reuse the existing row.
                                                                 targetRow = ik
                                                                 DataGridView13.CurrentCell = DataGridView13.Item(1, targetRow)
-                                                                founed = 1
+                                                                rowFound = 1
                                                                 GoTo promejytok
 
                                                             End If
                                                         Catch
                                                         End Try
-                                                        If founed = 0 Then
+                                                        If rowFound = 0 Then
                                                             ' Stop at the next category or section.
                                                             If DataGridView13.Item(1, ik).Style.BackColor = Color.Yellow Or DataGridView13.Item(0, ik).Style.BackColor = Color.FromArgb(255, 192, 192) Then
 
@@ -529,7 +529,7 @@ Partial Public Class Form2
                                     End If
                                     ' VidSPEC 2: sections are marked by green in column 0 and the
                                     ' scan starts after yy. There is no search for an existing
-                                    ' row, so founed stays 0 and the quantity is always assigned,
+                                    ' row, so rowFound stays 0 and the quantity is always assigned,
                                     ' never added. A category header is created whatever CheckBox2
                                     ' says.
                                     If VidSPEC = 2 Then
@@ -648,7 +648,7 @@ promejytok:
                                     DataGridView13.Item(3, targetRow).Value = Form1.Database1DataSet1.Каталог.Rows(n).Item(10)
                                     ' Unit text is rewritten with superscript ² and ³.
                                     DataGridView13.Item(4, targetRow).Value = Form1.Database1DataSet1.Каталог.Rows(n).Item(13).ToString.Replace("м2", "м²").Replace("м3", "м³")
-                                    If founed = 0 Then
+                                    If rowFound = 0 Then
                                         ' For a new row, the quantity is the assembly quantity
                                         ' times the part's multiplier. For example, obem 4 × 2
                                         ' gives "8".
