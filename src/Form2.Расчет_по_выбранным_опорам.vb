@@ -232,7 +232,7 @@ Partial Public Class Form2
         End Try
 
         Dim PERE2() As String, PERE7, PERE8 As Integer, PERE6 As String
-        Dim nzv As Object, perem10 As Object, nomz As Integer
+        Dim blokOpory As Object, vybrObj As Object, nomz As Integer
 
         PERE7 = 0
         ' PERE2 collects distinct pole layers, one per line. PERE8 is the index of the last one
@@ -245,20 +245,20 @@ Partial Public Class Form2
         PERE8 = 0
 
         Try
-            For Each perem10 In ss1
-                If perem10.ObjectName = "AcDbBlockReference" Then
+            For Each vybrObj In ss1
+                If vybrObj.ObjectName = "AcDbBlockReference" Then
                     ' EffectiveName also matches dynamic block references, whose Name is
                     ' anonymous.
-                    If perem10.EffectiveName = "Блок_Опора_Нилед" Then
-                        nzv = perem10
+                    If vybrObj.EffectiveName = "Блок_Опора_Нилед" Then
+                        blokOpory = vybrObj
                         ' Linear de-duplication, e.g. layers A, B, A give PERE2 = {A, B} and PERE8
                         ' = 1. The first pole fills the empty slot 0.
                         For pir101 = 0 To PERE8
-                            If PERE2(pir101) = "" Then PERE2(pir101) = nzv.Layer
-                            If PERE2(pir101) = nzv.Layer Then Exit For
-                            If PERE2(pir101) <> nzv.Layer And pir101 = PERE8 Then
+                            If PERE2(pir101) = "" Then PERE2(pir101) = blokOpory.Layer
+                            If PERE2(pir101) = blokOpory.Layer Then Exit For
+                            If PERE2(pir101) <> blokOpory.Layer And pir101 = PERE8 Then
                                 PERE8 = PERE8 + 1
-                                PERE2(PERE8) = nzv.Layer
+                                PERE2(PERE8) = blokOpory.Layer
                             End If
                         Next
                         ' Marks that at least one pole block was selected.
