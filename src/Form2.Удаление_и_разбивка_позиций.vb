@@ -540,30 +540,30 @@ Partial Public Class Form2
                                                 If DataGridView13.Item(0, iii).Style.BackColor = Color.Green Then
                                                     ' Only when nothing has been placed yet.
                                                     If targetRow = -1 Then
-                                                        Dim infe As Integer = iii
+                                                        Dim headerRow As Integer = iii
                                                         ' A header is inserted before the next green
                                                         ' section, and the part row goes after it.
                                                         DataGridView13.Rows.Insert(iii, New Object() {})
 
-                                                        DataGridView13.Item(1, infe).Style.BackColor = Color.Yellow
-                                                        DataGridView13.Item(1, infe).Value = Form1.Database1DataSet1.Каталог.Rows(n).Item(6)
-                                                        DataGridView13.Item(8, infe).Value = DBNull.Value
-                                                        DataGridView13.Item(11, infe).Value = DBNull.Value
+                                                        DataGridView13.Item(1, headerRow).Style.BackColor = Color.Yellow
+                                                        DataGridView13.Item(1, headerRow).Value = Form1.Database1DataSet1.Каталог.Rows(n).Item(6)
+                                                        DataGridView13.Item(8, headerRow).Value = DBNull.Value
+                                                        DataGridView13.Item(11, headerRow).Value = DBNull.Value
                                                         If DataGridView13.RowCount = 1 Then
                                                             DataGridView13.Item(0, DataGridView13.RowCount - 1).Value = "1"
                                                         Else
                                                             Dim masStr As String()
                                                             Dim currPoz As String = ""
 
-                                                            masStr = DataGridView13.Item(0, infe - 1).Value.ToString.Split(".")
+                                                            masStr = DataGridView13.Item(0, headerRow - 1).Value.ToString.Split(".")
 
                                                             If masStr.Length = 2 Then
-                                                                DataGridView13.Item(0, infe).Value = CStr(CInt(masStr(0) + 1))
+                                                                DataGridView13.Item(0, headerRow).Value = CStr(CInt(masStr(0) + 1))
                                                             Else
                                                             End If
                                                         End If
-                                                        DataGridView13.Rows.Insert(infe + 1, New Object() {})
-                                                        targetRow = infe + 1
+                                                        DataGridView13.Rows.Insert(headerRow + 1, New Object() {})
+                                                        targetRow = headerRow + 1
 
 
                                                         DataGridView13.CurrentCell = DataGridView13.Item(1, targetRow)
@@ -713,26 +713,26 @@ promejytok:
                                     End Try
 
                                     Try
-                                        Dim iys As String = ""
-                                        iys = DataGridView13.Item(6, targetRow).Value
+                                        Dim vesText As String = ""
+                                        vesText = DataGridView13.Item(6, targetRow).Value
                                         ' An empty weight is left as it is.
-                                        If iys = Nothing Or iys = "" Then
+                                        If vesText = Nothing Or vesText = "" Then
                                         Else
                                             ' This trims trailing zeros and then a trailing "," or
                                             ' ".". Setting item to the new length lets Next bring
                                             ' it back to the new last character. For example, 1250
                                             ' / 1000 gives "1.250", which becomes "1.25", and 2000
                                             ' gives "2.000", which becomes "2".
-                                            For item As Integer = iys.Length - 1 To 0 Step -1
-                                                If iys(item) = "0" Then
-                                                    iys = iys.Substring(0, iys.Length - 1)
-                                                    item = iys.Length
+                                            For item As Integer = vesText.Length - 1 To 0 Step -1
+                                                If vesText(item) = "0" Then
+                                                    vesText = vesText.Substring(0, vesText.Length - 1)
+                                                    item = vesText.Length
                                                 Else
-                                                    If iys(item) = "," Or iys(item) = "." Then iys = iys.Substring(0, iys.Length - 1)
+                                                    If vesText(item) = "," Or vesText(item) = "." Then vesText = vesText.Substring(0, vesText.Length - 1)
                                                     Exit For
                                                 End If
                                             Next
-                                            DataGridView13.Item(6, targetRow).Value = iys
+                                            DataGridView13.Item(6, targetRow).Value = vesText
                                         End If
 
                                     Catch
