@@ -189,8 +189,8 @@ Partial Public Class Form2
             For i = 0 To 100
                 MASPROVOD(i) = ""
             Next
-            Dim nnnn1 As Integer = 0
-            Dim nnnn2 As Integer = 0
+            Dim nachNaidena As Integer = 0
+            Dim konNaidena As Integer = 0
 
             Try
                 TabControl4.SelectedIndex = 0
@@ -280,7 +280,7 @@ Partial Public Class Form2
                             ' the Exit For further down.
                             If PK1 = PK3 And attributes(6).TextString = "Магистральная линия" Then
                                 PamHandle = SS1.Handle
-                                nnnn1 = 1
+                                nachNaidena = 1
                                 ' A red "0" is a placeholder until the pole's option is found in
                                 ' the reference table. Red marks any value taken from the drawing
                                 ' that the reference data does not confirm.
@@ -739,35 +739,35 @@ Partial Public Class Form2
                                                 ' example, "A*B*C" gives "A B". Attribute 7 without
                                                 ' a '*' makes Substring throw, and the catch below
                                                 ' skips the rest of the pole step.
-                                                Dim v1075 As String = specOpory.Substring(0, specOpory.IndexOf("*")) & " " & specOpory.Substring(specOpory.IndexOf("*") + 1, specOpory.Length - specOpory.IndexOf("*") - 1)
-                                                Dim oo943 As String() = v1075.Split("*")
+                                                Dim specOporyNorm As String = specOpory.Substring(0, specOpory.IndexOf("*")) & " " & specOpory.Substring(specOpory.IndexOf("*") + 1, specOpory.Length - specOpory.IndexOf("*") - 1)
+                                                Dim chastiSpec As String() = specOporyNorm.Split("*")
 
 
                                                 ' Column 4 lists the options as '^'-separated "a*b"
                                                 ' items, and column 6 holds one value per option in
                                                 ' the same order. The two lists must stay aligned by
                                                 ' position.
-                                                Dim oo7 As String() = Form1.Database1DataSet1.Опора.Rows(iик).Item(4).ToString.Split("^")
+                                                Dim variantyOpory As String() = Form1.Database1DataSet1.Опора.Rows(iик).Item(4).ToString.Split("^")
 
-                                                Dim oo5 As String() = Form1.Database1DataSet1.Опора.Rows(iик).Item(6).ToString.Split("^")
+                                                Dim znachVariantov As String() = Form1.Database1DataSet1.Опора.Rows(iик).Item(6).ToString.Split("^")
 
-                                                For iик7 = 0 To oo7.Length - 1
-                                                    ComboBox21.Items.Add(oo7(iик7).Replace("*", " "))
-                                                    If oo943(0) = oo7(iик7).Replace("*", " ") Then
+                                                For iик7 = 0 To variantyOpory.Length - 1
+                                                    ComboBox21.Items.Add(variantyOpory(iик7).Replace("*", " "))
+                                                    If chastiSpec(0) = variantyOpory(iик7).Replace("*", " ") Then
                                                         ' The stored value is divided by 1000, so 1500 is
                                                         ' shown as 1.5. A matching option turns the red "0"
                                                         ' placeholder black.
-                                                        TextBox20.Text = oo5(iик7) / 1000
+                                                        TextBox20.Text = znachVariantov(iик7) / 1000
                                                         TextBox20.ForeColor = Color.Black
                                                     End If
                                                 Next
 
-                                                If ComboBox21.Items.Contains(oo943(0).Replace("*", " ")) = True Then
-                                                    ComboBox21.Text = oo943(0).Replace("*", " ")
+                                                If ComboBox21.Items.Contains(chastiSpec(0).Replace("*", " ")) = True Then
+                                                    ComboBox21.Text = chastiSpec(0).Replace("*", " ")
                                                     ComboBox21.ForeColor = Color.Black
                                                 Else
-                                                    ComboBox21.Items.Add(oo943(0).Replace("*", " "))
-                                                    ComboBox21.Text = oo943(0).Replace("*", " ")
+                                                    ComboBox21.Items.Add(chastiSpec(0).Replace("*", " "))
+                                                    ComboBox21.Text = chastiSpec(0).Replace("*", " ")
                                                     ComboBox21.ForeColor = Color.Red
                                                 End If
                                             End If
@@ -902,7 +902,7 @@ Partial Public Class Form2
 
 
                                 If PK2 = PK3 And attributes(6).TextString = "Магистральная линия" Then
-                                    nnnn2 = 1
+                                    konNaidena = 1
                                     TextBox28.ForeColor = Color.Red
                                     TextBox28.Text = "0"
 
@@ -938,27 +938,27 @@ Partial Public Class Form2
                                                         specOpory = attributes(7).TextString
                                                     End If
 
-                                                    Dim v1075 As String = specOpory.Substring(0, specOpory.IndexOf("*")) & " " & specOpory.Substring(specOpory.IndexOf("*") + 1, specOpory.Length - specOpory.IndexOf("*") - 1)
-                                                    Dim oo943 As String() = v1075.Split("*")
+                                                    Dim specOporyNorm As String = specOpory.Substring(0, specOpory.IndexOf("*")) & " " & specOpory.Substring(specOpory.IndexOf("*") + 1, specOpory.Length - specOpory.IndexOf("*") - 1)
+                                                    Dim chastiSpec As String() = specOporyNorm.Split("*")
 
-                                                    Dim oo7 As String() = Form1.Database1DataSet1.Опора.Rows(iик).Item(4).ToString.Split("^")
+                                                    Dim variantyOpory As String() = Form1.Database1DataSet1.Опора.Rows(iик).Item(4).ToString.Split("^")
 
-                                                    Dim oo5 As String() = Form1.Database1DataSet1.Опора.Rows(iик).Item(6).ToString.Split("^")
+                                                    Dim znachVariantov As String() = Form1.Database1DataSet1.Опора.Rows(iик).Item(6).ToString.Split("^")
 
-                                                    For iик7 = 0 To oo7.Length - 1
-                                                        ComboBox22.Items.Add(oo7(iик7).Replace("*", " "))
-                                                        If oo943(0) = oo7(iик7).Replace("*", " ") Then
-                                                            TextBox28.Text = oo5(iик7) / 1000
+                                                    For iик7 = 0 To variantyOpory.Length - 1
+                                                        ComboBox22.Items.Add(variantyOpory(iик7).Replace("*", " "))
+                                                        If chastiSpec(0) = variantyOpory(iик7).Replace("*", " ") Then
+                                                            TextBox28.Text = znachVariantov(iик7) / 1000
                                                             TextBox28.ForeColor = Color.Black
                                                         End If
                                                     Next
 
-                                                    If ComboBox22.Items.Contains(oo943(0).Replace("*", " ")) = True Then
-                                                        ComboBox22.Text = oo943(0).Replace("*", " ")
+                                                    If ComboBox22.Items.Contains(chastiSpec(0).Replace("*", " ")) = True Then
+                                                        ComboBox22.Text = chastiSpec(0).Replace("*", " ")
                                                         ComboBox22.ForeColor = Color.Black
                                                     Else
-                                                        ComboBox22.Items.Add(oo943(0).Replace("*", " "))
-                                                        ComboBox22.Text = oo943(0).Replace("*", " ")
+                                                        ComboBox22.Items.Add(chastiSpec(0).Replace("*", " "))
+                                                        ComboBox22.Text = chastiSpec(0).Replace("*", " ")
                                                         ComboBox22.ForeColor = Color.Red
                                                     End If
                                                 End If
@@ -987,7 +987,7 @@ Partial Public Class Form2
                 End If
 
                 ' Success is reported only when both the start pole and the end pole were found.
-                If i10 = 1 And nnnn2 = 1 Then
+                If i10 = 1 And konNaidena = 1 Then
                     MsgBox("Команда выполнена УСПЕШНО!!!", MsgBoxStyle.Information + MsgBoxStyle.SystemModal, "Сообщение")
 
                 Else
