@@ -578,7 +578,7 @@ Partial Public Class Form2
                 Dim ty As MsgBoxStyle = MsgBoxStyle.YesNoCancel
                 Dim dd As MsgBoxResult = MsgBox(t1, ty + vbExclamation + TopMostMsg, t2)
                 If dd = vbYes Then
-                    Dim art As String() = DataGridView5.Item(10, e.RowIndex).Value.ToString().Split("^")
+                    Dim komponenty As String() = DataGridView5.Item(10, e.RowIndex).Value.ToString().Split("^")
                     ' Column 5 is converted to Double before any row changes. Non-numeric text
                     ' throws here and leaves the grid untouched.
                     Dim countA As Double = DataGridView5.Item(5, e.RowIndex).Value
@@ -599,15 +599,15 @@ Partial Public Class Form2
                     DataGridView5.Rows.RemoveAt(e.RowIndex)
 
                     Dim tyre As Integer = 0
-                    For aaa = 0 To art.Length - 1
+                    For aaa = 0 To komponenty.Length - 1
 
 
                         ' Each column 10 item is "key*factor*..." separated by "^". The factor is
                         ' read only when the item has exactly three parts. One or two parts give
-                        ' factor 1. ttt(0) must equal catalogue column 1 + " " + column 10.
-                        Dim ttt As String() = art(aaa).Split("*")
+                        ' factor 1. polyaKomponenta(0) must equal catalogue column 1 + " " + column 10.
+                        Dim polyaKomponenta As String() = komponenty(aaa).Split("*")
                         Dim countF As Double = 1
-                        If ttt.Length = 3 Then countF = ttt(1)
+                        If polyaKomponenta.Length = 3 Then countF = polyaKomponenta(1)
                         ' Every component search restarts from the row above the removed assembly,
                         ' not from where the previous component was placed.
                         DataGridView5.CurrentCell = DataGridView5.Item(0, rowa)
@@ -615,7 +615,7 @@ Partial Public Class Form2
                         Try
                             For e11111 = 0 To Form1.Database1DataSet1.Каталог.Rows.Count - 1
 
-                                If ttt(0) = Form1.Database1DataSet1.Каталог.Rows(e11111)(1) + " " + Form1.Database1DataSet1.Каталог.Rows(e11111)(10) Then
+                                If polyaKomponenta(0) = Form1.Database1DataSet1.Каталог.Rows(e11111)(1) + " " + Form1.Database1DataSet1.Каталог.Rows(e11111)(10) Then
 
                                     Dim rowNomer As Integer = -1
                                     Try
@@ -945,16 +945,16 @@ lll:
                     ' row gives 1, 1.1, 1.2, 2, 2.1. Rows above the first category get "0.1",
                     ' "0.2".
                     Try
-                        Dim Nomeraaa As Integer = 1
+                        Dim NomeraKat As Integer = 1
                         Dim NomeraSub As Integer = 1
                         For r = 0 To DataGridView5.RowCount - 1
                             If DataGridView5.Item(0, r).Style.BackColor <> Color.Green Then
                                 If DataGridView5.Item(1, r).Style.BackColor = Color.Yellow Then 'если категория
-                                    DataGridView5.Item(0, r).Value = CStr(Nomeraaa)
-                                    Nomeraaa = Nomeraaa + 1
+                                    DataGridView5.Item(0, r).Value = CStr(NomeraKat)
+                                    NomeraKat = NomeraKat + 1
                                     NomeraSub = 1
                                 Else 'если позиция
-                                    DataGridView5.Item(0, r).Value = Nomeraaa - 1 & "." & NomeraSub
+                                    DataGridView5.Item(0, r).Value = NomeraKat - 1 & "." & NomeraSub
                                     NomeraSub = NomeraSub + 1
                                 End If
                             Else
