@@ -990,28 +990,28 @@ Partial Public Class Form2
                     ' numbers are never stripped.
                     Try
                         For kk As Integer = 0 To DataGridView330.Rows.Count - 1
-                            Dim ddj As String = DataGridView330.Item(2, kk).Value
+                            Dim kolText As String = DataGridView330.Item(2, kk).Value
                             ' In Visual Basic, Nothing and "" compare equal as strings, so this
                             ' test is false only for an empty cell. Header rows have no quantity
                             ' and are skipped.
-                            If ddj <> vbNullString Or ddj <> "" Then
-                                If ddj.Contains(",") Or ddj.Contains(".") Then
+                            If kolText <> vbNullString Or kolText <> "" Then
+                                If kolText.Contains(",") Or kolText.Contains(".") Then
                                     ' After a zero is dropped, jj is set to the new length so that
                                     ' Next lands on the new last character. The scan stops at the
                                     ' first character that is not a zero, and removes the
                                     ' separator only if it is now the last character.
-                                    For jj As Integer = (ddj.Length - 1) To 0 Step -1
-                                        If ddj(jj) = "0" Then
-                                            ddj = ddj.Substring(0, ddj.Length - 1)
-                                            jj = ddj.Length
+                                    For jj As Integer = (kolText.Length - 1) To 0 Step -1
+                                        If kolText(jj) = "0" Then
+                                            kolText = kolText.Substring(0, kolText.Length - 1)
+                                            jj = kolText.Length
                                         Else
-                                            If ddj(jj) = "," Or ddj(jj) = "." Then
-                                                ddj = ddj.Substring(0, ddj.Length - 1)
+                                            If kolText(jj) = "," Or kolText(jj) = "." Then
+                                                kolText = kolText.Substring(0, kolText.Length - 1)
                                             End If
                                             Exit For
                                         End If
                                     Next
-                                    DataGridView330.Item(2, kk).Value = ddj
+                                    DataGridView330.Item(2, kk).Value = kolText
                                 End If
                             End If
                         Next
