@@ -573,34 +573,34 @@ Partial Public Class Form2
                     Try
                         Dim proch As String = DataGridView100(5, k).Value
                         If proch <> "0" And proch <> "" Then
-                            Dim proch11() As String = proch.ToString.Split("^")
-                            For f As Integer = 0 To proch11.Length - 1
-                                Dim proch111() As String = proch11(f).Split("*")
-                                Dim kol_sh_ As Integer = proch111.Length / 3
+                            Dim prochZapisi() As String = proch.ToString.Split("^")
+                            For f As Integer = 0 To prochZapisi.Length - 1
+                                Dim prochPolya() As String = prochZapisi(f).Split("*")
+                                Dim kol_sh_ As Integer = prochPolya.Length / 3
                                 For g As Integer = 1 To kol_sh_ - 1
-                                    Dim s4 As String = proch111(g * 3 + 0)
-                                    Dim s5 As String = proch111(g * 3 + 1)
-                                    Dim nmn As String = ""
+                                    Dim s4 As String = prochPolya(g * 3 + 0)
+                                    Dim s5 As String = prochPolya(g * 3 + 1)
+                                    Dim tselRazdel As String = ""
                                     Try 'проходы абонентские и магистральные
                                         ' The label comes from the first fields of entry f, so
                                         ' each entry gets its own kind and line number. "1ф", "3ф"
                                         ' and "3м" select the kind text; any other code gives no
                                         ' kind text.
-                                        Dim sh22() As String = proch11(f).Split("*")
+                                        Dim sh22() As String = prochZapisi(f).Split("*")
                                         If sh22(0) = "1ф" Then
-                                            nmn = "Абонентское ответвление (1-фазное)"
+                                            tselRazdel = "Абонентское ответвление (1-фазное)"
                                         End If
                                         If sh22(0) = "3ф" Then
-                                            nmn = "Абонентское ответвление (3-фазное)"
+                                            tselRazdel = "Абонентское ответвление (3-фазное)"
                                         End If
                                         If sh22(0) = "3м" Then
-                                            nmn = "Магистральное ответвление"
+                                            tselRazdel = "Магистральное ответвление"
                                         End If
                                         Try
                                             Dim ld() As String = sh22(1).Split(";")
                                             ' The line number is the part after ";" in the second
                                             ' field; without it the label has no line number.
-                                            nmn = nmn + " - линия №" + ld(1)
+                                            tselRazdel = tselRazdel + " - линия №" + ld(1)
                                         Catch ex As Exception
 
                                         End Try
@@ -610,15 +610,15 @@ Partial Public Class Form2
                                         Dim razd_0() As String = RAZDEL.Split("^")
                                         Dim razdgot() As String = RAZDELgot.Split("^")
                                         For w As Integer = 0 To razd_0.Length - 1
-                                            If nmn = razd_0(w) Then
-                                                nmn = razdgot(w)
+                                            If tselRazdel = razd_0(w) Then
+                                                tselRazdel = razdgot(w)
                                                 Exit For
                                             End If
                                         Next
                                     Catch ex As Exception
 
                                     End Try
-                                    zapolnenie1(nmn, s4, s5, masteOsmotr, ostChis, masteOsmotrFund, ostChisFund, masteOsmotrMetConstr, ostChisMetConstr, masteOsmotrMonsht, ostChisMonsht, masteOsmotrmaterial, ostChisMaterial,
+                                    zapolnenie1(tselRazdel, s4, s5, masteOsmotr, ostChis, masteOsmotrFund, ostChisFund, masteOsmotrMetConstr, ostChisMetConstr, masteOsmotrMonsht, ostChisMonsht, masteOsmotrmaterial, ostChisMaterial,
                             masteOsmotrMetiz, ostChisMetiz, masteOsmotrMeh_usl, ostChisMeh_usl, masteOsmotrDer, ostChisDer, masteOsmotrpr_rab, ostChispr_rab, masteOsmotrProch, ostChisProch)
                                 Next
                             Next
@@ -634,19 +634,19 @@ Partial Public Class Form2
                     Try 'анкерные опоры
                         Dim proch As String = DataGridView100(7, k).Value
                         If proch <> "0" And proch <> "" Then
-                            Dim proch11() As String = proch.ToString.Split("^")
-                            For f As Integer = 0 To proch11.Length - 1
-                                Dim proch111() As String = proch11(f).Split("*")
+                            Dim prochZapisi() As String = proch.ToString.Split("^")
+                            For f As Integer = 0 To prochZapisi.Length - 1
+                                Dim prochPolya() As String = prochZapisi(f).Split("*")
                                 ' (Length - 1) / 3 leaves out field 0, and the same rounding
                                 ' applies: 6 fields give 1.67, so 2 groups.
-                                Dim kol_sh_ As Integer = (proch111.Length - 1) / 3
+                                Dim kol_sh_ As Integer = (prochPolya.Length - 1) / 3
                                 For g As Integer = 0 To kol_sh_ - 1
-                                    Dim s4 As String = proch111(g * 3 + 1)
-                                    Dim s5 As String = proch111(g * 3 + 2)
-                                    Dim nmn As String = ""
+                                    Dim s4 As String = prochPolya(g * 3 + 1)
+                                    Dim s5 As String = prochPolya(g * 3 + 2)
+                                    Dim tselRazdel As String = ""
                                     Try
 
-                                        Dim sh22() As String = proch11(f).Split("*")
+                                        Dim sh22() As String = prochZapisi(f).Split("*")
                                         Try
 
 
@@ -654,7 +654,7 @@ Partial Public Class Form2
                                             If ld(0).Contains("]") Then
                                                 ld(0) = ld(0).Remove(0, ld(0).IndexOf("]") + 1)
                                             End If
-                                            nmn = ld(0) + " - линия №" + ld(1)
+                                            tselRazdel = ld(0) + " - линия №" + ld(1)
                                         Catch ex As Exception
 
                                         End Try
@@ -666,12 +666,12 @@ Partial Public Class Form2
                                     Dim razd_0() As String = RAZDEL.Split("^")
                                     Dim razdgot() As String = RAZDELgot.Split("^")
                                     For w As Integer = 0 To razd_0.Length - 1
-                                        If nmn = razd_0(w) Then
-                                            nmn = razdgot(w)
+                                        If tselRazdel = razd_0(w) Then
+                                            tselRazdel = razdgot(w)
                                             Exit For
                                         End If
                                     Next
-                                    zapolnenie1(nmn, s4, s5, masteOsmotr, ostChis, masteOsmotrFund, ostChisFund, masteOsmotrMetConstr, ostChisMetConstr, masteOsmotrMonsht, ostChisMonsht, masteOsmotrmaterial, ostChisMaterial,
+                                    zapolnenie1(tselRazdel, s4, s5, masteOsmotr, ostChis, masteOsmotrFund, ostChisFund, masteOsmotrMetConstr, ostChisMetConstr, masteOsmotrMonsht, ostChisMonsht, masteOsmotrmaterial, ostChisMaterial,
                             masteOsmotrMetiz, ostChisMetiz, masteOsmotrMeh_usl, ostChisMeh_usl, masteOsmotrDer, ostChisDer, masteOsmotrpr_rab, ostChispr_rab, masteOsmotrProch, ostChisProch)
                                 Next
                             Next
@@ -686,23 +686,23 @@ Partial Public Class Form2
                         ' compares equal to "", so the block is skipped.
                         Dim proch As String = DataGridView100(7, k).Tag
                         If proch <> "0" And proch <> "" Then
-                            Dim proch11() As String = proch.ToString.Split("^")
-                            For f As Integer = 0 To proch11.Length - 1
-                                Dim proch111() As String = proch11(f).Split("*")
-                                Dim kol_sh_ As Integer = (proch111.Length - 1) / 3
+                            Dim prochZapisi() As String = proch.ToString.Split("^")
+                            For f As Integer = 0 To prochZapisi.Length - 1
+                                Dim prochPolya() As String = prochZapisi(f).Split("*")
+                                Dim kol_sh_ As Integer = (prochPolya.Length - 1) / 3
                                 For g As Integer = 0 To kol_sh_ - 1
-                                    Dim s4 As String = proch111(g * 3 + 1)
-                                    Dim s5 As String = proch111(g * 3 + 2)
-                                    Dim nmn As String = ""
+                                    Dim s4 As String = prochPolya(g * 3 + 1)
+                                    Dim s5 As String = prochPolya(g * 3 + 2)
+                                    Dim tselRazdel As String = ""
                                     Try
 
-                                        Dim sh22() As String = proch11(f).Split("*")
+                                        Dim sh22() As String = prochZapisi(f).Split("*")
                                         Try
 
 
                                             ' The label is the whole field 0, so no "]" prefix or
                                             ' ";" part is removed here.
-                                            nmn = "Дополнительная линия - " + sh22(0)
+                                            tselRazdel = "Дополнительная линия - " + sh22(0)
                                         Catch ex As Exception
 
                                         End Try
@@ -714,12 +714,12 @@ Partial Public Class Form2
                                     Dim razd_0() As String = RAZDEL.Split("^")
                                     Dim razdgot() As String = RAZDELgot.Split("^")
                                     For w As Integer = 0 To razd_0.Length - 1
-                                        If nmn = razd_0(w) Then
-                                            nmn = razdgot(w)
+                                        If tselRazdel = razd_0(w) Then
+                                            tselRazdel = razdgot(w)
                                             Exit For
                                         End If
                                     Next
-                                    zapolnenie1(nmn, s4, s5, masteOsmotr, ostChis, masteOsmotrFund, ostChisFund, masteOsmotrMetConstr, ostChisMetConstr, masteOsmotrMonsht, ostChisMonsht, masteOsmotrmaterial, ostChisMaterial,
+                                    zapolnenie1(tselRazdel, s4, s5, masteOsmotr, ostChis, masteOsmotrFund, ostChisFund, masteOsmotrMetConstr, ostChisMetConstr, masteOsmotrMonsht, ostChisMonsht, masteOsmotrmaterial, ostChisMaterial,
                             masteOsmotrMetiz, ostChisMetiz, masteOsmotrMeh_usl, ostChisMeh_usl, masteOsmotrDer, ostChisDer, masteOsmotrpr_rab, ostChispr_rab, masteOsmotrProch, ostChisProch)
                                 Next
                             Next
