@@ -153,8 +153,8 @@ Partial Public Class Form2
                                         ' The tooltip keeps the text of ss(0) before its first
                                         ' "*", so "A*B" gives "A". Form1.marcaOPOR is set to this
                                         ' value before each SPEC call for the row.
-                                        Dim dvv() As String = ss(0).Split("*") 'название опоры
-                                        DataGridView2(9, DataGridView2.Rows.Count - 1).ToolTipText = dvv(0) 'название опоры
+                                        Dim polyaOpory() As String = ss(0).Split("*") 'название опоры
+                                        DataGridView2(9, DataGridView2.Rows.Count - 1).ToolTipText = polyaOpory(0) 'название опоры
 
 
                                     Catch ex As Exception
