@@ -225,18 +225,18 @@ Partial Public Class Form2
                                 Next
                                 DataGridView2.Item(6, DataGridView2.Rows.Count - 1).Value = str6
                                 Try
-                                    Dim strwsr As String = ""
+                                    Dim spisokOborud As String = ""
                                     ' The equipment list is repeated once per wire row and joined
                                     ' by "#". With 3 rows and list S the cell holds S#S#S; an
                                     ' empty list gives "##".
                                     For ff = 0 To DataGridView3.RowCount - 1
                                         If ff = 0 Then
-                                            strwsr = DataGridView2.Item(6, DataGridView2.Rows.Count - 1).Value
+                                            spisokOborud = DataGridView2.Item(6, DataGridView2.Rows.Count - 1).Value
                                         Else
-                                            strwsr = strwsr + "#" + DataGridView2.Item(6, DataGridView2.Rows.Count - 1).Value
+                                            spisokOborud = spisokOborud + "#" + DataGridView2.Item(6, DataGridView2.Rows.Count - 1).Value
                                         End If
                                     Next
-                                    DataGridView2.Item(6, DataGridView2.Rows.Count - 1).Value = strwsr
+                                    DataGridView2.Item(6, DataGridView2.Rows.Count - 1).Value = spisokOborud
                                 Catch ex As Exception
                                 End Try
                                 DataGridView2.Item(7, DataGridView2.Rows.Count - 1).Value = ""
@@ -248,10 +248,10 @@ Partial Public Class Form2
                                     DataGridView2.Item(8, DataGridView2.Rows.Count - 1).Value = DataGridViewopora12array(4)
                                 End If
                                 DataGridView2.Item(9, DataGridView2.Rows.Count - 1).Value = Form1.Database1DataSet1.Опора.Rows.Item(i).Item(4).ToString
-                                Dim oa As String() = DataGridViewopora4array(0).Split("*"c)
+                                Dim polyaOpory As String() = DataGridViewopora4array(0).Split("*"c)
                                 ' The cell keeps all of column 4, while the tooltip shows only the
                                 ' text before the first "*" of its first "^" part.
-                                DataGridView2.Item(9, DataGridView2.Rows.Count - 1).ToolTipText = oa(0)
+                                DataGridView2.Item(9, DataGridView2.Rows.Count - 1).ToolTipText = polyaOpory(0)
                             Catch ex As Exception
                             End Try
                         Catch ex As Exception
