@@ -341,16 +341,16 @@ Partial Public Class Form2
                     End If
                 Next
             Else
-                ' Both strings must split into the same number of parts, because strre is read at
+                ' Both strings must split into the same number of parts, because razdelyGot is read at
                 ' every index of stre. The build branch keeps them in step, and this restores the
                 ' dialog grid without rescanning the data.
                 Dim stre As String() = PRAZDEL.Split("^")
-                Dim strre As String() = PRAZDELgot.Split("^")
+                Dim razdelyGot As String() = PRAZDELgot.Split("^")
                 For i2 = 0 To stre.Length - 1
                     Form2_Настройки.DataGridView1.Rows.Add()
                     Form2_Настройки.DataGridView1.Item(0, i2).Value = CStr(i2 + 1)
                     Form2_Настройки.DataGridView1.Item(1, i2).Value = stre(i2)
-                    Form2_Настройки.DataGridView1.Item(2, i2).Value = strre(i2)
+                    Form2_Настройки.DataGridView1.Item(2, i2).Value = razdelyGot(i2)
                 Next
             End If
             ' VID is set before ShowDialog, so its value is in place when the dialog opens.
