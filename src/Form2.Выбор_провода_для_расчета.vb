@@ -456,11 +456,11 @@ Partial Public Class Form2
 
                                         ' All or nothing: if any row in either grid is still
                                         ' without a number, every number is cleared again.
-                                        Dim tect As Integer = 0
+                                        Dim hasEmptyNumber As Integer = 0
 
                                         For po As Integer = 0 To DataGridView50.RowCount - 1
                                             If DataGridView50(3, po).Value = "" Then
-                                                tect = 1
+                                                hasEmptyNumber = 1
                                                 Exit For
                                             End If
                                         Next
@@ -468,12 +468,12 @@ Partial Public Class Form2
 
                                         For po As Integer = 0 To DataGridView51.RowCount - 1
                                             If DataGridView51(0, po).Value = "" Then
-                                                tect = 1
+                                                hasEmptyNumber = 1
                                                 Exit For
                                             End If
                                         Next
 
-                                        If tect = 1 Then
+                                        If hasEmptyNumber = 1 Then
                                             For i As Integer = 0 To DataGridView50.RowCount - 1
                                                 DataGridView50(3, i).Value = ""
                                             Next
