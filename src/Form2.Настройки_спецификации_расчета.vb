@@ -143,7 +143,7 @@ Partial Public Class Form2
 
 
                         If DataGridView100.Item(7, i).Value <> "" And DataGridView100.Item(7, i).Value <> "0" Then
-                            Dim lll As String = ""
+                            Dim razdelLinii As String = ""
                             ' Column 7 holds "^"-separated entries. The first "*" field of each
                             ' entry is "name;number".
                             Dim Array1s() As String = DataGridView100.Item(7, i).Value.ToString.Split("^")
@@ -161,7 +161,7 @@ Partial Public Class Form2
                                     If Array3(0).Contains("]") Then
                                         Array3(0) = Array3(0).Remove(0, Array3(0).IndexOf("]") + 1)
                                     End If
-                                    lll = Array3(0) + " - линия №" + Array3(1)
+                                    razdelLinii = Array3(0) + " - линия №" + Array3(1)
 
                                 Catch ex As Exception
                                     Continue For
@@ -171,7 +171,7 @@ Partial Public Class Form2
 
                                 Dim z = 0
                                 For r = 0 To Form2_Настройки.DataGridView1.RowCount - 1
-                                    If Form2_Настройки.DataGridView1.Item(1, r).Value = lll Then
+                                    If Form2_Настройки.DataGridView1.Item(1, r).Value = razdelLinii Then
                                         z = 1
                                         Exit For
                                     End If
@@ -180,10 +180,10 @@ Partial Public Class Form2
                                 If z = 0 Then
                                     Form2_Настройки.DataGridView1.Rows.Add()
                                     Form2_Настройки.DataGridView1.Item(0, Form2_Настройки.DataGridView1.RowCount - 1).Value = CStr(Form2_Настройки.DataGridView1.RowCount)
-                                    Form2_Настройки.DataGridView1.Item(1, Form2_Настройки.DataGridView1.RowCount - 1).Value = lll
-                                    Form2_Настройки.DataGridView1.Item(2, Form2_Настройки.DataGridView1.RowCount - 1).Value = lll
-                                    RAZDEL = RAZDEL + "^" + lll
-                                    RAZDELgot = RAZDELgot + "^" + lll
+                                    Form2_Настройки.DataGridView1.Item(1, Form2_Настройки.DataGridView1.RowCount - 1).Value = razdelLinii
+                                    Form2_Настройки.DataGridView1.Item(2, Form2_Настройки.DataGridView1.RowCount - 1).Value = razdelLinii
+                                    RAZDEL = RAZDEL + "^" + razdelLinii
+                                    RAZDELgot = RAZDELgot + "^" + razdelLinii
                                 End If
                             Next
 
@@ -193,7 +193,7 @@ Partial Public Class Form2
                         ' The Tag of column 7 holds extra lines in the same "^" and "*" layout.
                         ' Only the first field is used.
                         If DataGridView100.Item(7, i).Tag <> "" And DataGridView100.Item(7, i).Tag <> "0" Then
-                            Dim lll As String = ""
+                            Dim razdelLinii As String = ""
                             Dim Array1s() As String = DataGridView100.Item(7, i).Tag.ToString.Split("^")
 
                             For s = 0 To Array1s.Length - 1
@@ -201,7 +201,7 @@ Partial Public Class Form2
                                 Dim Array2() As String = Array1s(s).Split("*")
                                 Try
 
-                                    lll = "Дополнительная линия - " + Array2(0)
+                                    razdelLinii = "Дополнительная линия - " + Array2(0)
 
 
                                 Catch ex As Exception
@@ -210,7 +210,7 @@ Partial Public Class Form2
 
                                 Dim z = 0
                                 For r = 0 To Form2_Настройки.DataGridView1.RowCount - 1
-                                    If Form2_Настройки.DataGridView1.Item(1, r).Value = lll Then
+                                    If Form2_Настройки.DataGridView1.Item(1, r).Value = razdelLinii Then
                                         z = 1
                                         Exit For
                                     End If
@@ -219,10 +219,10 @@ Partial Public Class Form2
                                 If z = 0 Then
                                     Form2_Настройки.DataGridView1.Rows.Add()
                                     Form2_Настройки.DataGridView1.Item(0, Form2_Настройки.DataGridView1.RowCount - 1).Value = CStr(Form2_Настройки.DataGridView1.RowCount)
-                                    Form2_Настройки.DataGridView1.Item(1, Form2_Настройки.DataGridView1.RowCount - 1).Value = lll
-                                    Form2_Настройки.DataGridView1.Item(2, Form2_Настройки.DataGridView1.RowCount - 1).Value = lll
-                                    RAZDEL = RAZDEL + "^" + lll
-                                    RAZDELgot = RAZDELgot + "^" + lll
+                                    Form2_Настройки.DataGridView1.Item(1, Form2_Настройки.DataGridView1.RowCount - 1).Value = razdelLinii
+                                    Form2_Настройки.DataGridView1.Item(2, Form2_Настройки.DataGridView1.RowCount - 1).Value = razdelLinii
+                                    RAZDEL = RAZDEL + "^" + razdelLinii
+                                    RAZDELgot = RAZDELgot + "^" + razdelLinii
                                 End If
                             Next
 
