@@ -213,7 +213,7 @@ Partial Public Class Form2
                                         ' is the merge key, so merging does not depend on the text
                                         ' in column 2.
                                         If words1(0) = Form1.Database1DataSet1.Кабель.Rows.Item(j1).Item(1) + " " + Form1.Database1DataSet1.Кабель.Rows.Item(j1).Item(4) Then
-                                            Dim nnn_Add As Integer = 0
+                                            Dim rowMerged As Integer = 0
                                             For y2 = 0 To DataGridView5.RowCount - 1
                                                 If DataGridView5.Item(9, y2).Value = words1(0) Then
                                                     Try
@@ -231,11 +231,11 @@ Partial Public Class Form2
                                                         End If
                                                     Catch ex As Exception
                                                     End Try
-                                                    nnn_Add = 1
+                                                    rowMerged = 1
                                                     Exit For
                                                 End If
                                             Next
-                                            If nnn_Add = 0 Then
+                                            If rowMerged = 0 Then
                                                 DataGridView5.Rows.Add()
                                                 DataGridView5.Item(0, DataGridView5.RowCount - 1).Value = j & "." & k
                                                 DataGridView5.Item(1, DataGridView5.RowCount - 1).Value = Form1.Database1DataSet1.Кабель.Rows.Item(j1).Item(2)
@@ -267,7 +267,7 @@ Partial Public Class Form2
                                 If words1(8) = "Кабель" And words1(1) = "1" Then
                                     For j1 = 0 To Form1.Database1DataSet1.Кабель.Rows.Count - 1
                                         If words1(0) = Form1.Database1DataSet1.Кабель.Rows.Item(j1).Item(1) + " " + Form1.Database1DataSet1.Кабель.Rows.Item(j1).Item(4) Then
-                                            Dim nnn_Add As Integer = 0
+                                            Dim rowMerged As Integer = 0
                                             For y2 = 0 To DataGridView5.RowCount - 1
                                                 If DataGridView5.Item(9, y2).Value = words1(0) Then
                                                     Try
@@ -278,11 +278,11 @@ Partial Public Class Form2
                                                         End If
                                                     Catch ex As Exception
                                                     End Try
-                                                    nnn_Add = 1
+                                                    rowMerged = 1
                                                     Exit For
                                                 End If
                                             Next
-                                            If nnn_Add = 0 Then
+                                            If rowMerged = 0 Then
                                                 DataGridView5.Rows.Add()
                                                 DataGridView5.Item(0, DataGridView5.RowCount - 1).Value = j & "." & k
                                                 DataGridView5.Item(1, DataGridView5.RowCount - 1).Value = Form1.Database1DataSet1.Кабель.Rows.Item(j1).Item(2)
