@@ -78,7 +78,7 @@ Partial Public Class Form2
             Dim predupr As String = ""
             Dim normal As String = ""
             Dim proverka As String = ""
-            Dim adp As String = ""
+            Dim tokNulevogoText As String = ""
             Dim nominalVoltage As Double = 0
             Dim sum1lp As Double = 0
             Dim n As Integer = 0
@@ -634,7 +634,7 @@ Partial Public Class Form2
                                     tokNulevogo = Math.Sqrt(x_sum * x_sum + y_sum * y_sum)
 
                                     ' The neutral current is reported only when it is not zero.
-                                    If tokNulevogo <> 0 Then adp = "Ток в нулевом проводе:" & Chr(13) & "Iн=" & Format(tokNulevogo, "0.00") & " A" & Chr(13)
+                                    If tokNulevogo <> 0 Then tokNulevogoText = "Ток в нулевом проводе:" & Chr(13) & "Iн=" & Format(tokNulevogo, "0.00") & " A" & Chr(13)
                                 Catch ex As Exception
                                 End Try
 
@@ -918,7 +918,7 @@ Partial Public Class Form2
                         End If
                         ' The summary joins the failing poles, missing wires, asymmetry, phase
                         ' currents, drops and neutral current. Empty parts add nothing.
-                        MsgBox("Расчет цепи №" & ComboBox8.Text & " ВЫПОЛНЕН" & Chr(13) & otvetv & proverka_nagr & predupr & normal & proverka & adp, MsgBoxStyle.Information + MsgBoxStyle.SystemModal, "Сообщение")
+                        MsgBox("Расчет цепи №" & ComboBox8.Text & " ВЫПОЛНЕН" & Chr(13) & otvetv & proverka_nagr & predupr & normal & proverka & tokNulevogoText, MsgBoxStyle.Information + MsgBoxStyle.SystemModal, "Сообщение")
                     Catch ex As Exception
                     End Try
                 End If
