@@ -790,62 +790,62 @@ Partial Public Class Form2
                                     ' '*'-separated fields. "0" or empty means there are none.
                                     If attributes(14).TextString <> "0" And attributes(14).TextString <> "" Then 'Заполняем переходы
                                         Dim crossings = attributes(14).TextString.ToString.Split("^")
-                                        Dim kk1 As Integer = 0
-                                        Dim kk2 As Integer = 0
+                                        Dim perekhodDorogiNaiden As Integer = 0
+                                        Dim perekhodVLNaiden As Integer = 0
                                         For nn = 0 To crossings.Length - 1
                                             Dim crossingFields = crossings(nn).Split("*")
                                             ' Field 0 is written for every entry, so the last
                                             ' crossing's value remains.
                                             TextBox45.Text = crossingFields(0)
                                             ' Only the first road or water crossing is used,
-                                            ' flagged by kk1. Such an entry needs at least 7
+                                            ' flagged by perekhodDorogiNaiden. Such an entry needs at least 7
                                             ' fields, or the index error stops the remaining
                                             ' crossings.
-                                            If crossingFields(1) = "Автодорога" And kk1 = 0 Then
+                                            If crossingFields(1) = "Автодорога" And perekhodDorogiNaiden = 0 Then
                                                 ComboBox28.Text = "Автодорога"
                                                 TextBox47.Text = crossingFields(2)
                                                 TextBox48.Text = crossingFields(3)
                                                 TextBox52.Text = crossingFields(4)
                                                 TextBox53.Text = crossingFields(5)
                                                 TextBox54.Text = crossingFields(6)
-                                                kk1 = 1
+                                                perekhodDorogiNaiden = 1
                                             End If
-                                            If crossingFields(1) = "Водное препятствие" And kk1 = 0 Then
+                                            If crossingFields(1) = "Водное препятствие" And perekhodDorogiNaiden = 0 Then
                                                 ComboBox28.Text = "Водное препятствие"
                                                 TextBox47.Text = crossingFields(2)
                                                 TextBox48.Text = crossingFields(3)
                                                 TextBox52.Text = crossingFields(4)
                                                 TextBox53.Text = crossingFields(5)
                                                 TextBox54.Text = crossingFields(6)
-                                                kk1 = 1
+                                                perekhodDorogiNaiden = 1
                                             End If
 
                                             ' Only the first power-line crossing is used, flagged
-                                            ' by kk2. Field 4 is not read for this kind of
+                                            ' by perekhodVLNaiden. Field 4 is not read for this kind of
                                             ' crossing.
-                                            If crossingFields(1) = "ВЛ 0,4кВ" And kk2 = 0 Then
+                                            If crossingFields(1) = "ВЛ 0,4кВ" And perekhodVLNaiden = 0 Then
                                                 ComboBox32.Text = "ВЛ 0,4кВ"
                                                 TextBox55.Text = crossingFields(2)
                                                 TextBox56.Text = crossingFields(3)
                                                 TextBox50.Text = crossingFields(5)
                                                 TextBox49.Text = crossingFields(6)
-                                                kk2 = 1
+                                                perekhodVLNaiden = 1
                                             End If
-                                            If crossingFields(1) = "ВЛ 6-20кВ" And kk2 = 0 Then
+                                            If crossingFields(1) = "ВЛ 6-20кВ" And perekhodVLNaiden = 0 Then
                                                 ComboBox32.Text = "ВЛ 6-20кВ"
                                                 TextBox55.Text = crossingFields(2)
                                                 TextBox56.Text = crossingFields(3)
                                                 TextBox50.Text = crossingFields(5)
                                                 TextBox49.Text = crossingFields(6)
-                                                kk2 = 1
+                                                perekhodVLNaiden = 1
                                             End If
-                                            If crossingFields(1) = "ВЛ более 20кВ" And kk2 = 0 Then
+                                            If crossingFields(1) = "ВЛ более 20кВ" And perekhodVLNaiden = 0 Then
                                                 ComboBox32.Text = "ВЛ более 20кВ"
                                                 TextBox55.Text = crossingFields(2)
                                                 TextBox56.Text = crossingFields(3)
                                                 TextBox50.Text = crossingFields(5)
                                                 TextBox49.Text = crossingFields(6)
-                                                kk2 = 1
+                                                perekhodVLNaiden = 1
                                             End If
                                         Next
                                     End If
