@@ -66,19 +66,19 @@ Partial Public Class Form2
                                 DataGridView2(2, DataGridView2.Rows.Count - 1).Value = "0"
 
                                 Try
-                                    Dim ss() As String = Form1.Database1DataSet1.Опора.Rows(i)(4).ToString.Split("^")
+                                    Dim variantyOpory() As String = Form1.Database1DataSet1.Опора.Rows(i)(4).ToString.Split("^")
 
                                     ' otv is padded to at least four parts for the branch checks
                                     ' below, and missing parts count as empty.
                                     Dim otv() As String = Form1.Database1DataSet1.Опора.Rows(i)(12).ToString.Split("^")
                                     If otv.Length < 4 Then ReDim Preserve otv(3)
-                                    Dim et() As String = Form1.Database1DataSet1.Опора.Rows(i)(16).ToString.Split("^")
+                                    Dim otvetvleniya() As String = Form1.Database1DataSet1.Опора.Rows(i)(16).ToString.Split("^")
 
 
                                     Try
-                                        DataGridView2(5, DataGridView2.Rows.Count - 1).Value = ss(0) + "*" + Form1.Database1DataSet1.Опора.Rows(i)(5) + "*" + "шт.*" + otv(0)
+                                        DataGridView2(5, DataGridView2.Rows.Count - 1).Value = variantyOpory(0) + "*" + Form1.Database1DataSet1.Опора.Rows(i)(5) + "*" + "шт.*" + otv(0)
 
-                                        DataGridView2(5, DataGridView2.Rows.Count - 1).ToolTipText = ss(0) + "*" + Form1.Database1DataSet1.Опора.Rows(i)(5) + "*" + "шт.*" + otv(0)
+                                        DataGridView2(5, DataGridView2.Rows.Count - 1).ToolTipText = variantyOpory(0) + "*" + Form1.Database1DataSet1.Опора.Rows(i)(5) + "*" + "шт.*" + otv(0)
 
                                         ' Column 6 gets "^"-joined entries of the form
                                         ' "0*label*value", one for each non-empty branch part,
@@ -104,17 +104,17 @@ Partial Public Class Form2
 
                                         End If
 
-                                        For yy As Integer = 0 To et.Length - 1 Step 1
-                                            If et(yy) <> "" Then
+                                        For yy As Integer = 0 To otvetvleniya.Length - 1 Step 1
+                                            If otvetvleniya(yy) <> "" Then
                                                 ' Text up to and including the first "]" is dropped,
                                                 ' so "ab]cd" is stored as "0*cd".
-                                                If et(yy).Contains("]") Then
-                                                    et(yy) = et(yy).Remove(0, et(yy).IndexOf("]") + 1)
+                                                If otvetvleniya(yy).Contains("]") Then
+                                                    otvetvleniya(yy) = otvetvleniya(yy).Remove(0, otvetvleniya(yy).IndexOf("]") + 1)
                                                 End If
                                                 If otvodi = "" Then
-                                                    otvodi = "0*" + et(yy)
+                                                    otvodi = "0*" + otvetvleniya(yy)
                                                 Else
-                                                    otvodi = otvodi + "^" + "0*" + et(yy)
+                                                    otvodi = otvodi + "^" + "0*" + otvetvleniya(yy)
                                                 End If
                                             End If
                                         Next
@@ -150,10 +150,10 @@ Partial Public Class Form2
 
                                         '25-07
                                         DataGridView2(9, DataGridView2.Rows.Count - 1).Value = Form1.Database1DataSet1.Опора.Rows(i)(4).ToString
-                                        ' The tooltip keeps the text of ss(0) before its first
+                                        ' The tooltip keeps the text of variantyOpory(0) before its first
                                         ' "*", so "A*B" gives "A". Form1.marcaOPOR is set to this
                                         ' value before each SPEC call for the row.
-                                        Dim polyaOpory() As String = ss(0).Split("*") 'название опоры
+                                        Dim polyaOpory() As String = variantyOpory(0).Split("*") 'название опоры
                                         DataGridView2(9, DataGridView2.Rows.Count - 1).ToolTipText = polyaOpory(0) 'название опоры
 
 
