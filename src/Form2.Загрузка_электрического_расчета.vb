@@ -46,7 +46,7 @@ Partial Public Class Form2
                     If SetB <> "" Then
                         ' The property holds '#'-separated fields. Fields 0 to 3 are the header
                         ' values, and after them come exactly 19 fields per grid row.
-                        Dim ppp() As String = SetB.Split("#")
+                        Dim polyaRascheta() As String = SetB.Split("#")
                         Try
                             Try
                                 ComboBox8.Items.Clear() 'Выбор страницы
@@ -78,7 +78,7 @@ Partial Public Class Form2
                             ' VB "\" divides as integers and drops any remainder. For example, 61
                             ' fields give (61 - 4) \ 19 = 3 rows. Leftover fields after the last
                             ' whole row are ignored. Fewer than four fields give zero rows.
-                            KolChast = (ppp.Length - 4) \ 19
+                            KolChast = (polyaRascheta.Length - 4) \ 19
                         Catch
                             MsgBox("Вы выбрали не файл с электрическим расчетом!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                             ' Exit Sub skips the final line that shows the grid, so it is shown
@@ -95,7 +95,7 @@ Partial Public Class Form2
                         ' 19 * indx through 22 + 19 * indx into columns 0 to 18.
                         For indx = 0 To DataGridView1.RowCount - 1 Step 1
                             For jj = 0 To 18 Step 1
-                                DataGridView1.Item(jj, indx).Value = ppp(numl)
+                                DataGridView1.Item(jj, indx).Value = polyaRascheta(numl)
                                 numl += 1
                             Next
                             ' Row 0 is the starting row and is never copied into Tablica. Only
@@ -119,10 +119,10 @@ Partial Public Class Form2
                                 Tablica(indx, 0, 17) = DataGridView1.Item(10, indx).Value
                             End If
                         Next
-                        TextBox12.Text = ppp(0)
-                        ComboBox7.Text = ppp(1)
-                        ComboBox5.Text = ppp(2)
-                        TextBox57.Text = ppp(3)
+                        TextBox12.Text = polyaRascheta(0)
+                        ComboBox7.Text = polyaRascheta(1)
+                        ComboBox5.Text = polyaRascheta(2)
+                        TextBox57.Text = polyaRascheta(3)
 
 
                         Try
