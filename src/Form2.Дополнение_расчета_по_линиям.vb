@@ -229,7 +229,7 @@ Partial Public Class Form2
         Dim SOOBSHENIE As String = ""
         Try
             If Button17.Text = "Выбрать участок линии" Then
-                Dim tt As String = ""
+                Dim sobrannoeSoobshenie As String = ""
                 For i = 0 To CheckedListBox1.Items.Count - 1
                     If CheckedListBox1.GetItemChecked(i) Then
                         NAIDENO = 0
@@ -239,23 +239,23 @@ Partial Public Class Form2
                         ' NAIDENO 1 is shown alone. A message with NAIDENO 0 is shown after the
                         ' no-poles line.
                         If NAIDENO = 0 And SOOBSHENIE = "" Then
-                            tt = tt + "На линии: " + CheckedListBox1.Items(i) + "- нет таких опор!" + vbCr
+                            sobrannoeSoobshenie = sobrannoeSoobshenie + "На линии: " + CheckedListBox1.Items(i) + "- нет таких опор!" + vbCr
                         End If
                         If SOOBSHENIE <> "" And NAIDENO = 1 Then
-                            tt = tt + SOOBSHENIE + vbCr
+                            sobrannoeSoobshenie = sobrannoeSoobshenie + SOOBSHENIE + vbCr
                         End If
                         If SOOBSHENIE <> "" And NAIDENO = 0 Then
-                            tt = tt + "На линии: " + CheckedListBox1.Items(i) + "- нет таких опор!" + vbCr
-                            tt = tt + SOOBSHENIE + vbCr
+                            sobrannoeSoobshenie = sobrannoeSoobshenie + "На линии: " + CheckedListBox1.Items(i) + "- нет таких опор!" + vbCr
+                            sobrannoeSoobshenie = sobrannoeSoobshenie + SOOBSHENIE + vbCr
                         End If
                     End If
                 Next
                 ' Any collected text replaces the success message and also makes DataGridView10
                 ' visible.
-                If tt = "" Then
+                If sobrannoeSoobshenie = "" Then
                     MsgBox("Команда выполнена УСПЕШНО!!!", MsgBoxStyle.Information + MsgBoxStyle.SystemModal, "Сообщение")
                 Else
-                    MsgBox(tt, MsgBoxStyle.Information + MsgBoxStyle.SystemModal, "Сообщение")
+                    MsgBox(sobrannoeSoobshenie, MsgBoxStyle.Information + MsgBoxStyle.SystemModal, "Сообщение")
                     DataGridView10.Visible = True
                 End If
                 Try
@@ -266,21 +266,21 @@ Partial Public Class Form2
                 Catch ex As Exception
                 End Try
             Else
-                Dim tt As String = ""
+                Dim sobrannoeSoobshenie As String = ""
                 NAIDENO = 0
                 SOOBSHENIE = ""
                 zapolnenie10(ComboBox10.Text, NAIDENO, SOOBSHENIE)
                 If NAIDENO = 0 And SOOBSHENIE = "" Then
-                    tt = tt + "На линии: " + ComboBox10.Text + "- нет опор!" + vbCr
+                    sobrannoeSoobshenie = sobrannoeSoobshenie + "На линии: " + ComboBox10.Text + "- нет опор!" + vbCr
                 End If
                 ' In single-line mode a message is reported whatever NAIDENO holds.
                 If SOOBSHENIE <> "" Then
-                    tt = tt + SOOBSHENIE + vbCr
+                    sobrannoeSoobshenie = sobrannoeSoobshenie + SOOBSHENIE + vbCr
                 End If
-                If tt = "" Then
+                If sobrannoeSoobshenie = "" Then
                     MsgBox("Команда выполнена УСПЕШНО!!!", MsgBoxStyle.Information + MsgBoxStyle.SystemModal, "Сообщение")
                 Else
-                    MsgBox(tt, MsgBoxStyle.Information + MsgBoxStyle.SystemModal, "Сообщение")
+                    MsgBox(sobrannoeSoobshenie, MsgBoxStyle.Information + MsgBoxStyle.SystemModal, "Сообщение")
                     DataGridView10.Visible = True
                 End If
                 Try
