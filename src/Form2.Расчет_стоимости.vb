@@ -54,10 +54,10 @@ Partial Public Class Form2
                                 ' Field 8 holds "^"-separated attribute names and field 9 their
                                 ' values in the same order. The price is the value whose index
                                 ' matches "Стоимость, руб.".
-                                Dim dev() As String = Form1.Database1DataSet1.Каталог.Rows(j).Item(8).ToString.Split(CChar("^"))
+                                Dim nazv() As String = Form1.Database1DataSet1.Каталог.Rows(j).Item(8).ToString.Split(CChar("^"))
                                 Dim znach() As String = Form1.Database1DataSet1.Каталог.Rows(j).Item(9).ToString.Split(CChar("^"))
-                                For h = 0 To dev.Length - 1
-                                    If dev(h) = "Стоимость, руб." Then
+                                For h = 0 To nazv.Length - 1
+                                    If nazv(h) = "Стоимость, руб." Then
                                         Стоимость.DataGridView1.Item(4, i).Value = znach(h).Replace(".", ",")
                                         Стоимость.DataGridView1.Item(5, i).Value = Format(CDbl(Стоимость.DataGridView1.Item(4, i).Value) * 1.2, "0.00")
                                         Exit For
@@ -140,10 +140,10 @@ Partial Public Class Form2
                     For i As Integer = 0 To Стоимость.DataGridView1.RowCount - 1
                         For j = 0 To Form1.Database1DataSet1.Каталог.Rows.Count - 1
                             If Form1.Database1DataSet1.Каталог.Rows(j).Item(1) = Стоимость.DataGridView1.Item(1, i).Value And Form1.Database1DataSet1.Каталог.Rows(j).Item(10) = Стоимость.DataGridView1.Item(2, i).Value Then
-                                Dim dev() As String = Form1.Database1DataSet1.Каталог.Rows(j).Item(8).ToString.Split(CChar("^"))
+                                Dim nazv() As String = Form1.Database1DataSet1.Каталог.Rows(j).Item(8).ToString.Split(CChar("^"))
                                 Dim znach() As String = Form1.Database1DataSet1.Каталог.Rows(j).Item(9).ToString.Split(CChar("^"))
-                                For h = 0 To dev.Length - 1
-                                    If dev(h) = "Стоимость, руб." Then
+                                For h = 0 To nazv.Length - 1
+                                    If nazv(h) = "Стоимость, руб." Then
                                         Стоимость.DataGridView1.Item(4, i).Value = znach(h).Replace(".", ",")
                                         Стоимость.DataGridView1.Item(5, i).Value = Format(CDbl(Стоимость.DataGridView1.Item(4, i).Value) * 1.2, "0.00")
                                         Exit For
