@@ -346,13 +346,13 @@ Partial Public Class Form2
                                 ' divided by 1000: "2500" becomes 2.5. A non-numeric entry throws
                                 ' and leaves the fitting lists partly filled.
                                 Dim m As String() = Form1.Database1DataSet1.Опора.Rows.Item(mk).Item(4).ToString.Split("^")
-                                Dim bn As String() = Form1.Database1DataSet1.Опора.Rows.Item(mk).Item(6).ToString.Split("^")
+                                Dim znachVariantov As String() = Form1.Database1DataSet1.Опора.Rows.Item(mk).Item(6).ToString.Split("^")
                                 For b = 0 To m.Length - 1
                                     ComboBox21.Items.Add(m(b).Replace("*", " "))
                                     ComboBox22.Items.Add(m(b).Replace("*", " "))
                                     If b = 0 Then
-                                        TextBox20.Text = CDbl(bn(b)) / 1000
-                                        TextBox28.Text = CDbl(bn(b)) / 1000
+                                        TextBox20.Text = CDbl(znachVariantov(b)) / 1000
+                                        TextBox28.Text = CDbl(znachVariantov(b)) / 1000
                                     End If
                                 Next
                                 ' Split always returns at least one element, so index 0 exists
