@@ -84,19 +84,19 @@ Partial Public Class Form2
                             Exit Sub
                         End If
                         Dim i As Integer
-                        Dim bb As Integer
+                        Dim lastRow As Integer
                         i = DataGridView5.CurrentRow.Index
-                        bb = DataGridView5.CurrentRow.Index
+                        lastRow = DataGridView5.CurrentRow.Index
                         ' A category runs from its yellow header to the row before the next yellow
-                        ' or pink header, or to the last row. bb ends on its last row.
+                        ' or pink header, or to the last row. lastRow ends on its last row.
                         For i = i + 1 To DataGridView5.Rows.Count - 1
                             If DataGridView5.Item(1, i).Style.BackColor = Color.Yellow Or DataGridView5.Item(1, i).Style.BackColor = Color.FromArgb(255, 192, 192) Then Exit For
-                            bb = i
+                            lastRow = i
                         Next
                         ' Rows go bottom-up so each RemoveAt leaves the indices still to be
                         ' removed in place. The loop bound CurrentRow.Index is read once, before
                         ' any removal.
-                        For i = bb To DataGridView5.CurrentRow.Index Step -1
+                        For i = lastRow To DataGridView5.CurrentRow.Index Step -1
                             DataGridView5.Rows.RemoveAt(i)
                         Next
                         MsgBox("Категория удалена, выполните нумерацию!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Information, "Сообщение")
@@ -110,16 +110,16 @@ Partial Public Class Form2
                             Exit Sub
                         End If
                         Dim i As Integer
-                        Dim bb As Integer
+                        Dim lastRow As Integer
                         i = DataGridView5.CurrentRow.Index
-                        bb = DataGridView5.CurrentRow.Index
+                        lastRow = DataGridView5.CurrentRow.Index
                         ' A section stops only at the next pink header, so the yellow categories
                         ' inside it are deleted with it.
                         For i = i + 1 To DataGridView5.Rows.Count - 1
                             If DataGridView5.Item(1, i).Style.BackColor = Color.FromArgb(255, 192, 192) Then Exit For
-                            bb = i
+                            lastRow = i
                         Next
-                        For i = bb To DataGridView5.CurrentRow.Index Step -1
+                        For i = lastRow To DataGridView5.CurrentRow.Index Step -1
                             DataGridView5.Rows.RemoveAt(i)
                         Next
                         MsgBox("Раздел удален, выполните нумерацию!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Information, "Сообщение")
@@ -178,14 +178,14 @@ Partial Public Class Form2
                             Exit Sub
                         End If
                         Dim i As Integer
-                        Dim bb As Integer
+                        Dim lastRow As Integer
                         i = DataGridView500.CurrentRow.Index
-                        bb = DataGridView500.CurrentRow.Index
+                        lastRow = DataGridView500.CurrentRow.Index
                         For i = i + 1 To DataGridView500.Rows.Count - 1
                             If DataGridView500.Item(1, i).Style.BackColor = Color.Yellow Or DataGridView500.Item(1, i).Style.BackColor = Color.FromArgb(255, 192, 192) Then Exit For
-                            bb = i
+                            lastRow = i
                         Next
-                        For i = bb To DataGridView500.CurrentRow.Index Step -1
+                        For i = lastRow To DataGridView500.CurrentRow.Index Step -1
                             DataGridView500.Rows.RemoveAt(i)
                         Next
                         MsgBox("Категория удалена, выполните нумерацию!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Information, "Сообщение")
@@ -199,14 +199,14 @@ Partial Public Class Form2
                             Exit Sub
                         End If
                         Dim i As Integer
-                        Dim bb As Integer
+                        Dim lastRow As Integer
                         i = DataGridView500.CurrentRow.Index
-                        bb = DataGridView500.CurrentRow.Index
+                        lastRow = DataGridView500.CurrentRow.Index
                         For i = i + 1 To DataGridView500.Rows.Count - 1
                             If DataGridView500.Item(1, i).Style.BackColor = Color.FromArgb(255, 192, 192) Then Exit For
-                            bb = i
+                            lastRow = i
                         Next
-                        For i = bb To DataGridView500.CurrentRow.Index Step -1
+                        For i = lastRow To DataGridView500.CurrentRow.Index Step -1
                             DataGridView500.Rows.RemoveAt(i)
                         Next
                         MsgBox("Раздел удален, выполните нумерацию!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Information, "Сообщение")
