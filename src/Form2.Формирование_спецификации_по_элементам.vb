@@ -165,7 +165,7 @@ Partial Public Class Form2
                 For i As Integer = 0 To DataGridView100.Rows.Count - 1
                     If DataGridView100(1, i).Style.BackColor <> Color.Yellow And DataGridView100(0, i).Value = True Then
                         If DataGridView100(4, i).Value <> "" And DataGridView100(4, i).Value <> "0" Then
-                            Dim tt As Integer = 0
+                            Dim gruppaNaidena As Integer = 0
                             ' Poles are grouped by the pair of column 6 and column 4. The same
                             ' pole type with a different composition string becomes a separate
                             ' group with its own heading.
@@ -176,11 +176,11 @@ Partial Public Class Form2
                                     ' Example: groups met at rows whose column 2 holds 3, 5 and 7
                                     ' give "3,5,7". The heading then shows "(№3,5,7)".
                                     SOUP(nn, 3) = SOUP(nn, 3) + "," + DataGridView100(2, i).Value
-                                    tt = 1
+                                    gruppaNaidena = 1
                                     Exit For
                                 End If
                             Next
-                            If tt = 0 Then
+                            If gruppaNaidena = 0 Then
                                 SOUP(chetSOUP, 0) = DataGridView100(6, i).Value
                                 SOUP(chetSOUP, 1) = DataGridView100(4, i).Value
                                 SOUP(chetSOUP, 2) = "1"
@@ -190,7 +190,7 @@ Partial Public Class Form2
                         End If
 
                         If DataGridView100(5, i).Value <> "" And DataGridView100(5, i).Value <> "0" Then
-                            Dim tt As Integer = 0
+                            Dim gruppaNaidena As Integer = 0
                             ' Column 5 is read as name*…*…*composition. The name is the text
                             ' before the first "*", and the composition is the text after the
                             ' third "*". Example: "3ф*a*b*rest" gives name "3ф" and composition
@@ -205,11 +205,11 @@ Partial Public Class Form2
                                 If nomen = SB(nm, 1) And SB(nm, 0) = name Then
                                     SB(nm, 2) = CInt(SB(nm, 2)) + 1
                                     SB(nm, 3) = SB(nm, 3) + "," + DataGridView100(2, i).Value
-                                    tt = 1
+                                    gruppaNaidena = 1
                                     Exit For
                                 End If
                             Next
-                            If tt = 0 Then
+                            If gruppaNaidena = 0 Then
                                 SB(chetSB, 0) = name
                                 SB(chetSB, 1) = nomen
                                 SB(chetSB, 2) = "1"
@@ -224,7 +224,7 @@ Partial Public Class Form2
                             ' is grouped separately.
                             Dim rozettkaa() As String = DataGridView100(7, i).Value.ToString.Split("^")
                             For mm As Integer = 0 To rozettkaa.Length - 1
-                                Dim tt As Integer = 0
+                                Dim gruppaNaidena As Integer = 0
                                 ' Each lighting piece takes its name from the text before the
                                 ' first ";" and its composition from the text after the first "*".
                                 ' A piece without ";" throws.
@@ -234,11 +234,11 @@ Partial Public Class Form2
                                     If nomen = rozetka(nm, 1) And rozetka(nm, 0) = name Then
                                         rozetka(nm, 2) = CInt(rozetka(nm, 2)) + 1
                                         rozetka(nm, 3) = rozetka(nm, 3) + "," + DataGridView100(2, i).Value
-                                        tt = 1
+                                        gruppaNaidena = 1
                                         Exit For
                                     End If
                                 Next
-                                If tt = 0 Then
+                                If gruppaNaidena = 0 Then
                                     rozetka(chetrozetka, 0) = name
                                     rozetka(chetrozetka, 1) = nomen
                                     rozetka(chetrozetka, 2) = "1"
@@ -252,7 +252,7 @@ Partial Public Class Form2
                         If DataGridView100(7, i).Tag <> "" And DataGridView100(7, i).Tag <> "0" Then
                             Dim rozettkaa() As String = DataGridView100(7, i).Tag.ToString.Split("^")
                             For mm As Integer = 0 To rozettkaa.Length - 1
-                                Dim tt As Integer = 0
+                                Dim gruppaNaidena As Integer = 0
                                 ' Pieces without "*" are skipped here instead of throwing.
                                 If rozettkaa(mm).Contains("*") Then
                                     ' The prefix keeps extra lines apart from lighting lines that
@@ -263,11 +263,11 @@ Partial Public Class Form2
                                         If nomen = dopline(nm, 1) And dopline(nm, 0) = name Then
                                             dopline(nm, 2) = CInt(dopline(nm, 2)) + 1
                                             dopline(nm, 3) = dopline(nm, 3) + "," + DataGridView100(2, i).Value
-                                            tt = 1
+                                            gruppaNaidena = 1
                                             Exit For
                                         End If
                                     Next
-                                    If tt = 0 Then
+                                    If gruppaNaidena = 0 Then
                                         dopline(chetdopline, 0) = name
                                         dopline(chetdopline, 1) = nomen
                                         dopline(chetdopline, 2) = "1"
