@@ -227,7 +227,7 @@ Partial Public Class Form2
                     For i = 0 To DataGridView2.Rows.Count - 1
                         If DataGridView2.Item(6, i).Value <> "" Then
                             Dim b() As String = DataGridView2.Item(6, i).Value.ToString.Split("#")
-                            Dim bb As String = ""
+                            Dim rebuiltText As String = ""
                             ' Segment i2 is paired with item i2 of ToolStripComboBox2 by position.
                             For i2 = 0 To b.Length - 1
                                 Dim rebuiltSegment As String = ""
@@ -272,12 +272,12 @@ Partial Public Class Form2
 
                                 Next
                                 If i2 = 0 Then
-                                    bb = rebuiltSegment
+                                    rebuiltText = rebuiltSegment
                                 Else
-                                    bb = bb & "#" & rebuiltSegment
+                                    rebuiltText = rebuiltText & "#" & rebuiltSegment
                                 End If
                             Next
-                            DataGridView2.Item(6, i).Value = bb
+                            DataGridView2.Item(6, i).Value = rebuiltText
                         End If
                     Next
                 Catch
