@@ -328,7 +328,7 @@ Partial Public Class Form2
                 End Try
                     If Activdoc.Active = True Then
                         Try
-                            Dim ijk = 0
+                            Dim nextSlot = 0
                             Try
                                 ' Every slot is reset to "#" so that entries after the last found
                                 ' layer read "#". Slots 0 to 1000 are valid.
@@ -380,9 +380,9 @@ Partial Public Class Form2
                                     If enitty.EffectiveName = "Блок_Опора_Нилед" Then
                                         Try
                                             ' Past index 1000 this assignment throws and the layer
-                                            ' is dropped, but ijk still increases.
-                                            IMALINII(ijk) = CStr(enitty.layer)
-                                            ijk = ijk + 1
+                                            ' is dropped, but nextSlot still increases.
+                                            IMALINII(nextSlot) = CStr(enitty.layer)
+                                            nextSlot = nextSlot + 1
                                         Catch ex As Exception
 
                                         End Try
