@@ -224,7 +224,7 @@ And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToSt
                         ' Integer rounds it: 7 fields give 2 records.
                         Dim act_count As Integer = words.Length / 3
 
-                        Dim arrys() As String = DataGridView100(12, ii).Value.ToString().Split(New Char() {"*"c})
+                        Dim masLinii() As String = DataGridView100(12, ii).Value.ToString().Split(New Char() {"*"c})
                         For j = 0 To act_count - 1
                             ' Only the first record is looked up directly in _Стойка_ж_б and
                             ' sorted into the four category buffers here. Every later record goes
@@ -236,11 +236,11 @@ And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToSt
                                         If Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(1) + " " + Form1.Database1DataSet1._Стойка_ж_б.Rows(jj).Item(11) = words(j * 3) Then
                                             Dim razdel As String = ""
                                             'ккон----------------------------------------------
-                                            If arrys.Length = act_count Then
+                                            If masLinii.Length = act_count Then
                                                 Dim words221 As String() = RAZDEL.Split(New Char() {"^"c})
                                                 Dim words222 As String() = RAZDELgot.Split(New Char() {"^"c})
                                                 For ras = 0 To words221.Length - 1
-                                                    If arrys(j) = words221(ras) Then
+                                                    If masLinii(j) = words221(ras) Then
                                                         razdel = words222(ras)
                                                         Exit For
                                                     End If
@@ -475,11 +475,11 @@ And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToSt
                                 Dim A2 As String = words(j * 3 + 1)
                                 Dim razdel As String = ""
                                 'ккон----------------------------------------------
-                                If arrys.Length = act_count Then
+                                If masLinii.Length = act_count Then
                                     Dim words221 As String() = RAZDEL.Split(New Char() {"^"c})
                                     Dim words222 As String() = RAZDELgot.Split(New Char() {"^"c})
                                     For ras = 0 To words221.Length - 1
-                                        If arrys(j) = words221(ras) Then
+                                        If masLinii(j) = words221(ras) Then
                                             razdel = words222(ras)
                                             Exit For
                                         End If
@@ -868,18 +868,18 @@ And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToSt
                                     Dim act_zap1 As String = act_zap.Substring(0, act_zap.IndexOf("*")) + " " + act_zap.Substring(act_zap.IndexOf("*") + 1, act_zap.Length - act_zap.IndexOf("*") - 1)
                                     Dim words As String() = act_zap1.Split(New Char() {"*"c})
                                     Dim act_count As Integer = words.Length / 3
-                                    Dim arrys() As String = DataGridView100(12, k).Value.ToString().Split(New Char() {"*"c})
+                                    Dim masLinii() As String = DataGridView100(12, k).Value.ToString().Split(New Char() {"*"c})
                                     For j = 0 To act_count - 1
                                         Dim A1 As String = words(j * 3 + 0)
                                         Dim A2 As String = words(j * 3 + 1)
                                         Dim razdel As String = ""
 
                                         'ккон----------------------------------------------
-                                        If arrys.Length = act_count Then
+                                        If masLinii.Length = act_count Then
                                             Dim words221 As String() = RAZDEL.Split(New Char() {"^"c})
                                             Dim words222 As String() = RAZDELgot.Split(New Char() {"^"c})
                                             For ras = 0 To words221.Length - 1
-                                                If arrys(j) = words221(ras) Then
+                                                If masLinii(j) = words221(ras) Then
                                                     razdel = words222(ras)
                                                     Exit For
                                                 End If
