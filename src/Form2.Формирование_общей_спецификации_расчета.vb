@@ -787,47 +787,47 @@ Partial Public Class Form2
 
             Try '1
                 For i As Integer = 0 To DataGridView13.Rows.Count - 1
-                    Dim vivosdat As String = DataGridView13(5, i).Value
+                    Dim kolText As String = DataGridView13(5, i).Value
                     ' VB compares a Nothing string equal to "", so this test just means "not
                     ' empty". Only values with a decimal separator are trimmed, so "100" keeps its
                     ' zeros.
-                    If vivosdat <> Nothing Or vivosdat <> "" Then
-                        If vivosdat.Contains(",") Or vivosdat.Contains(".") Then
+                    If kolText <> Nothing Or kolText <> "" Then
+                        If kolText.Contains(",") Or kolText.Contains(".") Then
 
                             ' Setting l to the new length makes Next recheck the new last
                             ' character. Zeros are dropped first, then a bare separator: "1.500"
                             ' becomes "1.5", and "2.000" becomes "2." and then "2".
-                            For l As Integer = vivosdat.Length - 1 To 0 Step -1
-                                If vivosdat.Chars(l) = "0" Then
-                                    vivosdat = vivosdat.Substring(0, vivosdat.Length - 1)
-                                    l = vivosdat.Length
+                            For l As Integer = kolText.Length - 1 To 0 Step -1
+                                If kolText.Chars(l) = "0" Then
+                                    kolText = kolText.Substring(0, kolText.Length - 1)
+                                    l = kolText.Length
                                 Else
-                                    If vivosdat.Chars(l) = "," Or vivosdat.Chars(l) = "." Then
-                                        vivosdat = vivosdat.Substring(0, vivosdat.Length - 1)
+                                    If kolText.Chars(l) = "," Or kolText.Chars(l) = "." Then
+                                        kolText = kolText.Substring(0, kolText.Length - 1)
                                     End If
                                     Exit For
                                 End If
                             Next
-                            DataGridView13(5, i).Value = vivosdat
+                            DataGridView13(5, i).Value = kolText
                         End If
                     End If
 
-                    vivosdat = DataGridView13(6, i).Value
-                    If vivosdat <> Nothing Or vivosdat <> "" Then
-                        If vivosdat.Contains(",") Or vivosdat.Contains(".") Then
+                    kolText = DataGridView13(6, i).Value
+                    If kolText <> Nothing Or kolText <> "" Then
+                        If kolText.Contains(",") Or kolText.Contains(".") Then
 
-                            For l As Integer = vivosdat.Length - 1 To 0 Step -1
-                                If vivosdat.Chars(l) = "0" Then
-                                    vivosdat = vivosdat.Substring(0, vivosdat.Length - 1)
-                                    l = vivosdat.Length
+                            For l As Integer = kolText.Length - 1 To 0 Step -1
+                                If kolText.Chars(l) = "0" Then
+                                    kolText = kolText.Substring(0, kolText.Length - 1)
+                                    l = kolText.Length
                                 Else
-                                    If vivosdat.Chars(l) = "," Or vivosdat.Chars(l) = "." Then
-                                        vivosdat = vivosdat.Substring(0, vivosdat.Length - 1)
+                                    If kolText.Chars(l) = "," Or kolText.Chars(l) = "." Then
+                                        kolText = kolText.Substring(0, kolText.Length - 1)
                                     End If
                                     Exit For
                                 End If
                             Next
-                            DataGridView13(6, i).Value = vivosdat
+                            DataGridView13(6, i).Value = kolText
                         End If
                     End If
                 Next
