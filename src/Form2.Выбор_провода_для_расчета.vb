@@ -190,7 +190,7 @@ Partial Public Class Form2
                                     Dim max2 As Double = 0
                                     Dim max3 As Double = 0
                                     Dim max4 As Double = 0
-                                    Dim maketo As Integer = 0
+                                    Dim tiajNaiden As Integer = 0
 
                                     ' The project row is found by column 1 equal to the ComboBox11
                                     ' selection. An empty column 4 means stresses come from the
@@ -249,7 +249,7 @@ Partial Public Class Form2
 
                                                         ' The count is compared as text with the number of
                                                         ' wire rows, and the first matching entry wins. With
-                                                        ' no match maketo stays 0 and the stresses are
+                                                        ' no match tiajNaiden stays 0 and the stresses are
                                                         ' computed further down.
                                                         If CStr(DataGridView8.RowCount) = zapis_tiaj(0) Then
                                                             DataGridView9(0, 10).Value = "Максимальное тяжение провода, Н"
@@ -257,12 +257,12 @@ Partial Public Class Form2
                                                             DataGridView9(1, 10).Value = zapis_tiaj(1)
                                                             DataGridView9(1, 11).Value = ""
                                                             vstavka_tiaj = zapis_tiaj(1)
-                                                            maketo = 1
+                                                            tiajNaiden = 1
                                                             Exit For
                                                         End If
                                                     Next
 
-                                                    If maketo = 1 Then
+                                                    If tiajNaiden = 1 Then
                                                         For d As Integer = 0 To DataGridView8.RowCount - 1
                                                             Try
                                                                 Dim aa As String() = MASPROVOD(d).Split("^")
@@ -288,7 +288,7 @@ Partial Public Class Form2
                                     ' Runs whenever no tension entry applied: no matching project
                                     ' row, no entry for this wire count, or an empty column 4,
                                     ' where it repeats the same calculation.
-                                    If DataGridView9(1, 9).Value <> "" And maketo = 0 Then
+                                    If DataGridView9(1, 9).Value <> "" And tiajNaiden = 0 Then
                                         max1 = CType(DataGridView9(1, 9).Value, Double) * 1000
                                         max2 = max1 / otvet3
 
