@@ -125,15 +125,15 @@ Partial Public Class Form2
                                         ' joined by "#". With three rows "X" becomes "X#X#X", and
                                         ' with no rows it becomes empty.
                                         Try
-                                            Dim zavok As String = ""
+                                            Dim spisokOborud As String = ""
                                             For min As Integer = 0 To DataGridView3.RowCount - 1 Step 1
                                                 If min = 0 Then
-                                                    zavok = DataGridView2(6, DataGridView2.Rows.Count - 1).Value
+                                                    spisokOborud = DataGridView2(6, DataGridView2.Rows.Count - 1).Value
                                                 Else
-                                                    zavok = zavok + "#" + DataGridView2(6, DataGridView2.Rows.Count - 1).Value
+                                                    spisokOborud = spisokOborud + "#" + DataGridView2(6, DataGridView2.Rows.Count - 1).Value
                                                 End If
                                             Next
-                                            DataGridView2(6, DataGridView2.Rows.Count - 1).Value = zavok
+                                            DataGridView2(6, DataGridView2.Rows.Count - 1).Value = spisokOborud
                                         Catch ex As Exception
 
                                         End Try
