@@ -77,14 +77,14 @@ Partial Public Class Form2
                         ' treated as a category. Categories come out in the order they are listed
                         ' there, not in the order of the checks below.
                         For KAG = 1 To LKATEGORIA.Length - 1
-                            ' pri becomes 1 only when this category name matched and its count is
+                            ' kategoriyaVyvedena becomes 1 only when this category name matched and its count is
                             ' non-zero. With PSORT3 = "1", rows are copied only in that case.
-                            Dim pri = 0
+                            Dim kategoriyaVyvedena = 0
                             If LKATEGORIA(KAG) = "Железобетонные элементы" Then
                                 If ZHBKol <> 0 Then
 
                                     PVIVKATEGORIA500(nomer, ZHB, ZHBKol, "Железобетонные элементы", PRAZDELans2)
-                                    pri = 1
+                                    kategoriyaVyvedena = 1
                                 End If
                             End If
                             If LKATEGORIA(KAG) = "Деревянные изделия" Then
@@ -93,7 +93,7 @@ Partial Public Class Form2
 
 
                                     PVIVKATEGORIA500(nomer, DEREVO, DEREVOKol, "Деревянные изделия", PRAZDELans2)
-                                    pri = 1
+                                    kategoriyaVyvedena = 1
                                 End If
                             End If
                             If LKATEGORIA(KAG) = "Металлические конструкции" Then
@@ -102,7 +102,7 @@ Partial Public Class Form2
 
 
                                     PVIVKATEGORIA500(nomer, STAL, STALKol, "Металлические конструкции", PRAZDELans2)
-                                    pri = 1
+                                    kategoriyaVyvedena = 1
                                 End If
                             End If
                             If LKATEGORIA(KAG) = "Электротехнические изделия и прочее" Then
@@ -110,7 +110,7 @@ Partial Public Class Form2
 
 
                                     PVIVKATEGORIA500(nomer, ELECTROT, ELECTROTKol, "Электротехнические изделия и прочее", PRAZDELans2)
-                                    pri = 1
+                                    kategoriyaVyvedena = 1
                                 End If
                             End If
                             If LKATEGORIA(KAG) = "Линейная арматура" Then
@@ -119,7 +119,7 @@ Partial Public Class Form2
 
 
                                     PVIVKATEGORIA500(nomer, ARM, ARMKol, "Линейная арматура", PRAZDELans2)
-                                    pri = 1
+                                    kategoriyaVyvedena = 1
                                 End If
                             End If
                             If LKATEGORIA(KAG) = "Материалы" Then
@@ -129,7 +129,7 @@ Partial Public Class Form2
 
 
                                     PVIVKATEGORIA500(nomer, MATER, MATERKol, "Материалы", PRAZDELans2)
-                                    pri = 1
+                                    kategoriyaVyvedena = 1
                                 End If
                             End If
                             If LKATEGORIA(KAG) = "Стандартные изделия" Then
@@ -139,7 +139,7 @@ Partial Public Class Form2
 
 
                                     PVIVKATEGORIA500(nomer, STANDART, STANDARTKol, "Стандартные изделия", PRAZDELans2)
-                                    pri = 1
+                                    kategoriyaVyvedena = 1
                                 End If
                             End If
                             If LKATEGORIA(KAG) = "Инструмент" Then
@@ -147,7 +147,7 @@ Partial Public Class Form2
 
 
                                     PVIVKATEGORIA500(nomer, INSTRUMENT, INSTRUMENTKol, "Инструмент", PRAZDELans2)
-                                    pri = 1
+                                    kategoriyaVyvedena = 1
                                 End If
                             End If
                             If LKATEGORIA(KAG) = "Сборочный узел" Then
@@ -155,7 +155,7 @@ Partial Public Class Form2
 
 
                                     PVIVKATEGORIA500(nomer, SBORUZEL, SBORUZELKol, "Сборочный узел", PRAZDELans2)
-                                    pri = 1
+                                    kategoriyaVyvedena = 1
                                 End If
                             End If
                             If LKATEGORIA(KAG) = "Металлопрокат" Then
@@ -163,7 +163,7 @@ Partial Public Class Form2
 
 
                                     PVIVKATEGORIA500(nomer, MATPROKAT, MATPROKATKol, "Металлопрокат", PRAZDELans2)
-                                    pri = 1
+                                    kategoriyaVyvedena = 1
                                 End If
                             End If
                             Dim pervyi As Integer = 1
@@ -178,7 +178,7 @@ Partial Public Class Form2
                             ' number: its rows become nomer.1, nomer.2 and so on, then nomer
                             ' advances. Here nomer advances only if DataGridView23 has rows.
                             If PSORT3 = "1" Then
-                                If pri = 1 Then
+                                If kategoriyaVyvedena = 1 Then
                                     For I As Integer = 0 To DataGridView23.Rows.Count - 1
                                         DataGridView500.Rows.Add()
                                         ' Item numbers take the form nomer.pervyi, so nomer 3
@@ -272,12 +272,12 @@ Partial Public Class Form2
                 DataGridView23.Rows.Clear()
                 Dim LKATEGORIA As String() = PKATEGORIA.Split("^")
                 For KAG = 1 To LKATEGORIA.Length - 1
-                    Dim pri = 0
+                    Dim kategoriyaVyvedena = 0
                     If LKATEGORIA(KAG) = "Железобетонные элементы" Then
                         If ZHBKol <> 0 Then
 
                             PVIVKATEGORIA500(nomer, ZHB, ZHBKol, "Железобетонные элементы", PRAZDELans1)
-                            pri = 1
+                            kategoriyaVyvedena = 1
                         End If
                     End If
                     If LKATEGORIA(KAG) = "Деревянные изделия" Then
@@ -286,7 +286,7 @@ Partial Public Class Form2
 
 
                             PVIVKATEGORIA500(nomer, DEREVO, DEREVOKol, "Деревянные изделия", PRAZDELans1)
-                            pri = 1
+                            kategoriyaVyvedena = 1
                         End If
                     End If
                     If LKATEGORIA(KAG) = "Металлические конструкции" Then
@@ -295,7 +295,7 @@ Partial Public Class Form2
 
 
                             PVIVKATEGORIA500(nomer, STAL, STALKol, "Металлические конструкции", PRAZDELans1)
-                            pri = 1
+                            kategoriyaVyvedena = 1
                         End If
                     End If
                     If LKATEGORIA(KAG) = "Электротехнические изделия и прочее" Then
@@ -303,7 +303,7 @@ Partial Public Class Form2
 
 
                             PVIVKATEGORIA500(nomer, ELECTROT, ELECTROTKol, "Электротехнические изделия и прочее", PRAZDELans1)
-                            pri = 1
+                            kategoriyaVyvedena = 1
                         End If
                     End If
                     If LKATEGORIA(KAG) = "Линейная арматура" Then
@@ -312,7 +312,7 @@ Partial Public Class Form2
 
 
                             PVIVKATEGORIA500(nomer, ARM, ARMKol, "Линейная арматура", PRAZDELans1)
-                            pri = 1
+                            kategoriyaVyvedena = 1
                         End If
                     End If
                     If LKATEGORIA(KAG) = "Материалы" Then
@@ -322,7 +322,7 @@ Partial Public Class Form2
 
 
                             PVIVKATEGORIA500(nomer, MATER, MATERKol, "Материалы", PRAZDELans1)
-                            pri = 1
+                            kategoriyaVyvedena = 1
                         End If
                     End If
                     If LKATEGORIA(KAG) = "Стандартные изделия" Then
@@ -332,7 +332,7 @@ Partial Public Class Form2
 
 
                             PVIVKATEGORIA500(nomer, STANDART, STANDARTKol, "Стандартные изделия", PRAZDELans1)
-                            pri = 1
+                            kategoriyaVyvedena = 1
                         End If
                     End If
                     If LKATEGORIA(KAG) = "Инструмент" Then
@@ -340,7 +340,7 @@ Partial Public Class Form2
 
 
                             PVIVKATEGORIA500(nomer, INSTRUMENT, INSTRUMENTKol, "Инструмент", PRAZDELans1)
-                            pri = 1
+                            kategoriyaVyvedena = 1
                         End If
                     End If
                     If LKATEGORIA(KAG) = "Сборочный узел" Then
@@ -348,7 +348,7 @@ Partial Public Class Form2
 
 
                             PVIVKATEGORIA500(nomer, SBORUZEL, SBORUZELKol, "Сборочный узел", PRAZDELans1)
-                            pri = 1
+                            kategoriyaVyvedena = 1
                         End If
                     End If
                     If LKATEGORIA(KAG) = "Металлопрокат" Then
@@ -356,7 +356,7 @@ Partial Public Class Form2
 
 
                             PVIVKATEGORIA500(nomer, MATPROKAT, MATPROKATKol, "Металлопрокат", PRAZDELans1)
-                            pri = 1
+                            kategoriyaVyvedena = 1
                         End If
                     End If
                     Dim pervyi As Integer = 1
@@ -364,7 +364,7 @@ Partial Public Class Form2
                         DataGridView23.Sort(DataGridView23.Columns.Item(1), System.ComponentModel.ListSortDirection.Ascending)
                     End If
                     If PSORT3 = "1" Then
-                        If pri = 1 Then
+                        If kategoriyaVyvedena = 1 Then
 
                             For I As Integer = 0 To DataGridView23.Rows.Count - 1
                                 DataGridView500.Rows.Add()
