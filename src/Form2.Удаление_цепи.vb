@@ -196,16 +196,16 @@ Partial Public Class Form2
                 End Try
                 'вставляем спецификацию в ячейки пролётов
                 Try
-                    Dim propr As String = ""
+                    Dim spisokProvodov As String = ""
                     Dim propr1 As String = ""
 
                     For i = 0 To DataGridView3.RowCount - 1
                         ' Wire names are joined by ";" with the trailing one removed, so wires A
                         ' and B give "A;B".
-                        propr = propr + DataGridView3.Item(0, i).Value + ";"
+                        spisokProvodov = spisokProvodov + DataGridView3.Item(0, i).Value + ";"
                     Next
-                    If propr.EndsWith(";") Then
-                        propr = propr.Remove(propr.Length - 1, 1)
+                    If spisokProvodov.EndsWith(";") Then
+                        spisokProvodov = spisokProvodov.Remove(spisokProvodov.Length - 1, 1)
                     End If
                     For i = 0 To DataGridView2.Rows.Count - 1
                         ' The pole row never gets a column 5 value, and Nothing compares equal to
@@ -215,7 +215,7 @@ Partial Public Class Form2
                             ' marcaOPOR is set per row right before each Form1 call, so that call
                             ' sees the mark of the row being processed.
                             Form1.marcaOPOR = DataGridView2.Item(9, i).ToolTipText
-                            Form1.SPEC(DataGridView2.Item(5, i).Value, propr, propr1, max1)
+                            Form1.SPEC(DataGridView2.Item(5, i).Value, spisokProvodov, propr1, max1)
                         End If
                     Next
                 Catch
