@@ -80,14 +80,14 @@ Partial Public Class Form2
             Catch ex As Exception
 
             End Try
-            Dim proy As Integer = 0
+            Dim proektIndex As Integer = 0
             Try
-                ' proy is the position of the selected project in Проект, matched on column 1
+                ' proektIndex is the position of the selected project in Проект, matched on column 1
                 ' text. It stays 0 when nothing matches, so the first project's flags are used.
                 For bn As Integer = 0 To Form1.Database1DataSet1.Проект.Rows.Count - 1
 
                     If Form1.Database1DataSet1.Проект.Rows(bn).Item(1).ToString = ComboBox100.Text Then
-                        proy = bn
+                        proektIndex = bn
                         Информация1.proect = ComboBox100.Text
                         Exit For
                     End If
@@ -104,10 +104,10 @@ Partial Public Class Form2
                         Dim Stroki() As String
                         ' Item(10) holds one "^"-separated flag per project, in the row order of
                         ' Проект. Only "1" lets the wire into this specification. A list with
-                        ' fewer entries than proy + 1 counts as not flagged for that project.
+                        ' fewer entries than proektIndex + 1 counts as not flagged for that project.
                         Stroki = Form1.Database1DataSet1.Провода_Ункомтех.Rows(ki).Item(10).ToString().Split("^")
 
-                        If Form1.Database1DataSet1.Провода_Ункомтех.Rows(ki).Item(1).ToString & " " & Form1.Database1DataSet1.Провода_Ункомтех.Rows(ki).Item(2).ToString = DataGridView3.Item(0, j).Value And proy < Stroki.Length AndAlso Stroki(proy) = "1" Then
+                        If Form1.Database1DataSet1.Провода_Ункомтех.Rows(ki).Item(1).ToString & " " & Form1.Database1DataSet1.Провода_Ункомтех.Rows(ki).Item(2).ToString = DataGridView3.Item(0, j).Value And proektIndex < Stroki.Length AndAlso Stroki(proektIndex) = "1" Then
                             ' A row that already has this name in column 2 gets the length added
                             ' instead of a duplicate row. The loop bound is fixed when the loop
                             ' starts, so a row appended at the last index ends the loop.
