@@ -236,12 +236,12 @@ Partial Public Class Form2
                     ' A catalogue row matches when column 1, a space and column 10 equal the item
                     ' text.
                     If Form1.Database1DataSet1.Каталог.Rows(ii).Item(1) + " " + Form1.Database1DataSet1.Каталог.Rows(ii).Item(10) = ComboBox24.Items(i) Then
-                        Dim fasad As String()
+                        Dim spisokProvodov As String()
                         ' Column 16 holds values separated by "^"; any exact match selects the
                         ' item.
-                        fasad = Form1.Database1DataSet1.Каталог.Rows(ii).Item(16).ToString.Split("^")
-                        For iii = 0 To fasad.Length - 1
-                            If fasad(iii) = DataGridView8.Item(0, rr).Value Then
+                        spisokProvodov = Form1.Database1DataSet1.Каталог.Rows(ii).Item(16).ToString.Split("^")
+                        For iii = 0 To spisokProvodov.Length - 1
+                            If spisokProvodov(iii) = DataGridView8.Item(0, rr).Value Then
                                 ComboBox24.SelectedIndex = i
 
                                 ' Setting i to the last index makes the outer loop end after the
@@ -260,10 +260,10 @@ Partial Public Class Form2
             For i = 0 To ComboBox25.Items.Count - 1
                 For ii = 0 To Form1.Database1DataSet1.Каталог.Rows.Count - 1
                     If Form1.Database1DataSet1.Каталог.Rows(ii).Item(1) + " " + Form1.Database1DataSet1.Каталог.Rows(ii).Item(10) = ComboBox25.Items(i) Then
-                        Dim fasad As String()
-                        fasad = Form1.Database1DataSet1.Каталог.Rows(ii).Item(16).ToString.Split("^")
-                        For iii = 0 To fasad.Length - 1
-                            If fasad(iii) = DataGridView8.Item(0, rr).Value Then
+                        Dim spisokProvodov As String()
+                        spisokProvodov = Form1.Database1DataSet1.Каталог.Rows(ii).Item(16).ToString.Split("^")
+                        For iii = 0 To spisokProvodov.Length - 1
+                            If spisokProvodov(iii) = DataGridView8.Item(0, rr).Value Then
                                 ComboBox25.SelectedIndex = i
 
                                 i = ComboBox25.Items.Count - 1
