@@ -222,14 +222,14 @@ Partial Public Class Form2
                         If DataGridView100(7, i).Value <> "" And DataGridView100(7, i).Value <> "0" Then
                             ' Column 7 can hold several lighting lines separated by "^". Each one
                             ' is grouped separately.
-                            Dim rozettkaa() As String = DataGridView100(7, i).Value.ToString.Split("^")
-                            For mm As Integer = 0 To rozettkaa.Length - 1
+                            Dim liniiOsvesheniya() As String = DataGridView100(7, i).Value.ToString.Split("^")
+                            For mm As Integer = 0 To liniiOsvesheniya.Length - 1
                                 Dim gruppaNaidena As Integer = 0
                                 ' Each lighting piece takes its name from the text before the
                                 ' first ";" and its composition from the text after the first "*".
                                 ' A piece without ";" throws.
-                                Dim name As String = rozettkaa(mm).Substring(0, rozettkaa(mm).ToString.IndexOf(";"))
-                                Dim nomen As String = rozettkaa(mm).ToString.Remove(0, rozettkaa(mm).ToString.IndexOf("*") + 1)
+                                Dim name As String = liniiOsvesheniya(mm).Substring(0, liniiOsvesheniya(mm).ToString.IndexOf(";"))
+                                Dim nomen As String = liniiOsvesheniya(mm).ToString.Remove(0, liniiOsvesheniya(mm).ToString.IndexOf("*") + 1)
                                 For nm As Integer = 0 To chetrozetka - 1
                                     If nomen = rozetka(nm, 1) And rozetka(nm, 0) = name Then
                                         rozetka(nm, 2) = CInt(rozetka(nm, 2)) + 1
@@ -250,15 +250,15 @@ Partial Public Class Form2
 
                         ' A missing Tag compares equal to "", so the row is skipped.
                         If DataGridView100(7, i).Tag <> "" And DataGridView100(7, i).Tag <> "0" Then
-                            Dim rozettkaa() As String = DataGridView100(7, i).Tag.ToString.Split("^")
-                            For mm As Integer = 0 To rozettkaa.Length - 1
+                            Dim liniiOsvesheniya() As String = DataGridView100(7, i).Tag.ToString.Split("^")
+                            For mm As Integer = 0 To liniiOsvesheniya.Length - 1
                                 Dim gruppaNaidena As Integer = 0
                                 ' Pieces without "*" are skipped here instead of throwing.
-                                If rozettkaa(mm).Contains("*") Then
+                                If liniiOsvesheniya(mm).Contains("*") Then
                                     ' The prefix keeps extra lines apart from lighting lines that
                                     ' have the same name.
-                                    Dim name As String = "Дополнительная линия - " + rozettkaa(mm).Substring(0, rozettkaa(mm).ToString.IndexOf("*"))
-                                    Dim nomen As String = rozettkaa(mm).ToString.Remove(0, rozettkaa(mm).ToString.IndexOf("*") + 1)
+                                    Dim name As String = "Дополнительная линия - " + liniiOsvesheniya(mm).Substring(0, liniiOsvesheniya(mm).ToString.IndexOf("*"))
+                                    Dim nomen As String = liniiOsvesheniya(mm).ToString.Remove(0, liniiOsvesheniya(mm).ToString.IndexOf("*") + 1)
                                     For nm As Integer = 0 To chetdopline - 1
                                         If nomen = dopline(nm, 1) And dopline(nm, 0) = name Then
                                             dopline(nm, 2) = CInt(dopline(nm, 2)) + 1
