@@ -195,17 +195,17 @@ Partial Public Class Form2
                             Dim stt As String() = Me.DataGridView2.Item(7, j).Value.ToString.Split("*")
                             For ty = 0 To stt.Length - 1
                                 If stt(ty) <> "" Then
-                                    Dim su1 As Integer = 0
+                                    Dim razdelEst As Integer = 0
                                     ' A name already in column 1 of the dialog grid is not added
                                     ' again. This keeps each section once, both in the grid and in
                                     ' PRAZDEL.
                                     For hh = 0 To Form2_Настройки.DataGridView1.RowCount - 1
                                         If Form2_Настройки.DataGridView1.Item(1, hh).Value = stt(ty) Then
-                                            su1 = 1
+                                            razdelEst = 1
                                             Exit For
                                         End If
                                     Next
-                                    If su1 = 0 Then
+                                    If razdelEst = 0 Then
                                         Form2_Настройки.DataGridView1.Rows.Add()
                                         ' RowCount is read after Rows.Add, so the new row is
                                         ' numbered with its 1-based position. This continues the
@@ -249,14 +249,14 @@ Partial Public Class Form2
                                             ' is skipped. The same name on two lines gives two
                                             ' sections.
                                             ptext = polya(1) & " - линия №" & k + 1
-                                            Dim su As Integer = 0
+                                            Dim razdelEst As Integer = 0
                                             For et = 0 To Form2_Настройки.DataGridView1.RowCount - 1
                                                 If Form2_Настройки.DataGridView1.Item(1, et).Value = ptext Then
-                                                    su = 1
+                                                    razdelEst = 1
                                                     Exit For
                                                 End If
                                             Next
-                                            If su = 0 Then
+                                            If razdelEst = 0 Then
                                                 Form2_Настройки.DataGridView1.Rows.Add()
                                                 Form2_Настройки.DataGridView1.Item(0, Form2_Настройки.DataGridView1.RowCount - 1).Value = CStr(Form2_Настройки.DataGridView1.RowCount)
                                                 Form2_Настройки.DataGridView1.Item(1, Form2_Настройки.DataGridView1.RowCount - 1).Value = ptext
@@ -293,14 +293,14 @@ Partial Public Class Form2
                                     ' records before the next click takes the restore
                                     ' branch.
                                     If strurovslovnew.Length > 7 AndAlso (strurovslovnew(6) <> "" And strurovslovnew(1) = "1" And strurovslovnew(7) <> "Кабель") Then
-                                        Dim su As Integer = 0
+                                        Dim razdelEst As Integer = 0
                                         For et = 0 To Form2_Настройки.DataGridView1.RowCount - 1
                                             If Form2_Настройки.DataGridView1.Item(1, et).Value = strurovslovnew(6) Then
-                                                su = 1
+                                                razdelEst = 1
                                                 Exit For
                                             End If
                                         Next
-                                        If su = 0 Then
+                                        If razdelEst = 0 Then
                                             Form2_Настройки.DataGridView1.Rows.Add()
                                             Form2_Настройки.DataGridView1.Item(0, Form2_Настройки.DataGridView1.RowCount - 1).Value = CStr(Form2_Настройки.DataGridView1.RowCount)
                                             Form2_Настройки.DataGridView1.Item(1, Form2_Настройки.DataGridView1.RowCount - 1).Value = strurovslovnew(6)
@@ -319,14 +319,14 @@ Partial Public Class Form2
                                     ' Records of other crossing types need at least 10 fields.
                                     ' Records with fewer fields are skipped in the same way as above.
                                     If strurovslovnew.Length > 9 AndAlso (strurovslovnew(9) <> "" And strurovslovnew(1) = "1" And strurovslovnew(8) <> "Кабель") Then
-                                        Dim su As Integer = 0
+                                        Dim razdelEst As Integer = 0
                                         For et = 0 To Form2_Настройки.DataGridView1.RowCount - 1
                                             If Form2_Настройки.DataGridView1.Item(1, et).Value = strurovslovnew(9) Then
-                                                su = 1
+                                                razdelEst = 1
                                                 Exit For
                                             End If
                                         Next
-                                        If su = 0 Then
+                                        If razdelEst = 0 Then
                                             Form2_Настройки.DataGridView1.Rows.Add()
                                             Form2_Настройки.DataGridView1.Item(0, Form2_Настройки.DataGridView1.RowCount - 1).Value = CStr(Form2_Настройки.DataGridView1.RowCount)
                                             Form2_Настройки.DataGridView1.Item(1, Form2_Настройки.DataGridView1.RowCount - 1).Value = strurovslovnew(9)
