@@ -322,7 +322,7 @@ Partial Public Class Form2
 
                     Dim curRow = DataGridView330.CurrentRow.Index
 
-                    Dim uz As Integer = curRow
+                    Dim lastRow As Integer = curRow
 
                     ' A category ends at the next category or section header, or at the end of the
                     ' grid.
@@ -330,13 +330,13 @@ Partial Public Class Form2
                         If DataGridView330.Item(1, g).Style.BackColor = Color.Yellow Or DataGridView330.Item(1, g).Style.BackColor = Color.FromArgb(255, 192, 192) Then
                             Exit For
                         Else
-                            uz = g
+                            lastRow = g
                         End If
                     Next
                     ' Rows are removed from the bottom up, so earlier removals do not shift the
                     ' indices still to be removed. Numbers are not rebuilt here, hence the message
                     ' asking for renumbering.
-                    For i As Integer = uz To curRow Step -1
+                    For i As Integer = lastRow To curRow Step -1
                         DataGridView330.Rows.RemoveAt(i)
                     Next
 
@@ -358,7 +358,7 @@ Partial Public Class Form2
 
                     Dim curRow = DataGridView330.CurrentRow.Index
 
-                    Dim uz As Integer = curRow
+                    Dim lastRow As Integer = curRow
 
                     ' A section ends only at the next section header, so its categories and their
                     ' items go with it.
@@ -366,10 +366,10 @@ Partial Public Class Form2
                         If DataGridView330.Item(1, g).Style.BackColor = Color.FromArgb(255, 192, 192) Then
                             Exit For
                         Else
-                            uz = g
+                            lastRow = g
                         End If
                     Next
-                    For i As Integer = uz To curRow Step -1
+                    For i As Integer = lastRow To curRow Step -1
                         DataGridView330.Rows.RemoveAt(i)
                     Next
 
