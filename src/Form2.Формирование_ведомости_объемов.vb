@@ -110,9 +110,9 @@ Partial Public Class Form2
                                 ' its catalog rules only when the flag for the selected project is
                                 ' "1". A flag string shorter than the project index counts as not
                                 ' flagged for that project.
-                                Dim pg As String() = Form1.Database1DataSet1.Провода_Ункомтех.Rows(c6).Item(10).ToString.Split("^")
+                                Dim projectFlags As String() = Form1.Database1DataSet1.Провода_Ункомтех.Rows(c6).Item(10).ToString.Split("^")
                                 If Form1.Database1DataSet1.Провода_Ункомтех.Rows(c6).Item(1).ToString & " " & Form1.Database1DataSet1.Провода_Ункомтех.Rows(c6).Item(2).ToString = DataGridView3.Item(0, c4).Value _
-                                    AndAlso nomoper3 < pg.Length AndAlso pg(nomoper3) = "1" Then
+                                    AndAlso nomoper3 < projectFlags.Length AndAlso projectFlags(nomoper3) = "1" Then
                                     ' Existing list rows are searched by name, so a wire repeated
                                     ' in DataGridView3 adds to one total. The section header added
                                     ' above guarantees at least one row, so the check on the last
@@ -216,7 +216,7 @@ Partial Public Class Form2
                                                 ' wire's row. Only the first matching catalog row is
                                                 ' used.
                                                 If polya(0) = Form1.Database1DataSet1.Кабель.Rows(c6).Item(1) + " " + Form1.Database1DataSet1.Кабель.Rows(c6).Item(4) Then
-                                                    Dim nj As Integer = 0
+                                                    Dim rowFound As Integer = 0
                                                     For j3 As Integer = 0 To DataGridView330.RowCount - 1
                                                         If DataGridView330.Item(1, j3).Value = Form1.Database1DataSet1.Кабель.Rows(c6).Item(1) Then
                                                             Try
@@ -235,13 +235,13 @@ Partial Public Class Form2
                                                             Catch ex As Exception
 
                                                             End Try
-                                                            nj = 1
+                                                            rowFound = 1
                                                             Exit For
                                                         End If
                                                     Next
                                                     ' No row of this cable name exists yet, so a new
                                                     ' item is opened under the next sub-number.
-                                                    If nj = 0 Then
+                                                    If rowFound = 0 Then
                                                         DataGridView330.Rows.Add()
                                                         DataGridView330.Item(0, DataGridView330.RowCount - 1).Value = ColNach & "." & nachstolb
                                                         DataGridView330.Item(1, DataGridView330.RowCount - 1).Value = Form1.Database1DataSet1.Кабель.Rows(c6).Item(1)
@@ -265,7 +265,7 @@ Partial Public Class Form2
                                         If polya(8) = "Кабель" And polya(1) = "1" Then
                                             For c6 As Integer = 0 To Form1.Database1DataSet1.Кабель.Rows.Count - 1
                                                 If polya(0) = Form1.Database1DataSet1.Кабель.Rows(c6).Item(1) + " " + Form1.Database1DataSet1.Кабель.Rows(c6).Item(4) Then
-                                                    Dim nj As Integer = 0
+                                                    Dim rowFound As Integer = 0
                                                     For j3 As Integer = 0 To DataGridView330.RowCount - 1
                                                         If DataGridView330.Item(1, j3).Value = Form1.Database1DataSet1.Кабель.Rows(c6).Item(1) Then
                                                             Try
@@ -277,11 +277,11 @@ Partial Public Class Form2
                                                             Catch ex As Exception
 
                                                             End Try
-                                                            nj = 1
+                                                            rowFound = 1
                                                             Exit For
                                                         End If
                                                     Next
-                                                    If nj = 0 Then
+                                                    If rowFound = 0 Then
                                                         DataGridView330.Rows.Add()
                                                         DataGridView330.Item(0, DataGridView330.RowCount - 1).Value = ColNach & "." & nachstolb
                                                         DataGridView330.Item(1, DataGridView330.RowCount - 1).Value = Form1.Database1DataSet1.Кабель.Rows(c6).Item(1)
@@ -538,15 +538,15 @@ Partial Public Class Form2
                                                 ' quantity, with no reserve percentage.
                                                 If polya(5) = "1" And polya(7) <> "Кабель" Then
                                                     Dim naim As String = polya(4)
-                                                    Dim nj As Integer = 0
+                                                    Dim rowFound As Integer = 0
                                                     For j3 As Integer = 0 To DataGridView23.RowCount - 1
                                                         If DataGridView23.Item(1, j3).Value = naim Then
                                                             DataGridView23.Item(2, j3).Value = CStr(CDbl(DataGridView23.Item(2, j3).Value) + CDbl(polya(2)) * CDbl(DataGridView10K.Item(4, c4).Value))
-                                                            nj = 1
+                                                            rowFound = 1
                                                             Exit For
                                                         End If
                                                     Next
-                                                    If nj = 0 Then
+                                                    If rowFound = 0 Then
                                                         DataGridView23.Rows.Add()
                                                         DataGridView23.Item(1, DataGridView23.RowCount - 1).Value = naim
                                                         DataGridView23.Item(2, DataGridView23.RowCount - 1).Value = CStr(CDbl(polya(2)) * CDbl(DataGridView10K.Item(4, c4).Value))
@@ -617,15 +617,15 @@ Partial Public Class Form2
                                                         End Try
                                                     End If
                                                     Dim naimm As String = polya(6)
-                                                    Dim nj As Integer = 0
+                                                    Dim rowFound As Integer = 0
                                                     For j3 As Integer = 0 To DataGridView23.RowCount - 1
                                                         If DataGridView23.Item(1, j3).Value = naimm Then
                                                             DataGridView23.Item(2, j3).Value = CStr(CDbl(DataGridView23.Item(2, j3).Value) + CDbl(naim))
-                                                            nj = 1
+                                                            rowFound = 1
                                                             Exit For
                                                         End If
                                                     Next
-                                                    If nj = 0 Then
+                                                    If rowFound = 0 Then
                                                         DataGridView23.Rows.Add()
                                                         DataGridView23.Item(1, DataGridView23.RowCount - 1).Value = naimm
                                                         DataGridView23.Item(2, DataGridView23.RowCount - 1).Value = CStr(naim)
@@ -696,7 +696,7 @@ Partial Public Class Form2
                                 If DataGridView2(2, ji).Value <> "0" And DataGridView2(2, ji).Value <> "" Then
                                     If DataGridView2.Item(8, ji).Value <> "" And DataGridView2.Item(8, ji).Value <> "0" Then
                                         Dim polya As String() = DataGridView2.Item(8, ji).Value.ToString.Split("*")
-                                        ' Here nj is a Double loop counter, unrelated to the nj
+                                        ' Here nj is a Double loop counter, unrelated to the rowFound
                                         ' found-flags in the cable loops.
                                         For nj As Double = 0 To (polya.Length / 4) - 1
                                             If polya((nj * 4) + 3) = qq Then
@@ -730,15 +730,15 @@ Partial Public Class Form2
                                                     Dim polya As String() = form10k(hj).Split("*")
                                                     If polya(5) = "1" And polya(7) <> "Кабель" And polya(6) = qq Then
                                                         Dim naim As String = polya(4)
-                                                        Dim nj As Integer = 0
+                                                        Dim rowFound As Integer = 0
                                                         For j3 As Integer = 0 To DataGridView23.RowCount - 1
                                                             If DataGridView23.Item(1, j3).Value = naim Then
                                                                 DataGridView23.Item(2, j3).Value = CStr(CDbl(DataGridView23.Item(2, j3).Value) + CDbl(polya(2)) * CDbl(DataGridView10K.Item(4, jj).Value))
-                                                                nj = 1
+                                                                rowFound = 1
                                                                 Exit For
                                                             End If
                                                         Next
-                                                        If nj = 0 Then
+                                                        If rowFound = 0 Then
                                                             DataGridView23.Rows.Add()
                                                             DataGridView23.Item(1, DataGridView23.RowCount - 1).Value = naim
                                                             DataGridView23.Item(2, DataGridView23.RowCount - 1).Value = CStr(CDbl(polya(2)) * CDbl(DataGridView10K.Item(4, jj).Value))
@@ -786,15 +786,15 @@ Partial Public Class Form2
                                                             End Try
                                                         End If
                                                         Dim naimm As String = polya(6)
-                                                        Dim nj As Integer = 0
+                                                        Dim rowFound As Integer = 0
                                                         For j3 As Integer = 0 To DataGridView23.RowCount - 1
                                                             If DataGridView23.Item(1, j3).Value = naimm Then
                                                                 DataGridView23.Item(2, j3).Value = CStr(CDbl(DataGridView23.Item(2, j3).Value) + CDbl(naim))
-                                                                nj = 1
+                                                                rowFound = 1
                                                                 Exit For
                                                             End If
                                                         Next
-                                                        If nj = 0 Then
+                                                        If rowFound = 0 Then
                                                             DataGridView23.Rows.Add()
                                                             DataGridView23.Item(1, DataGridView23.RowCount - 1).Value = naimm
                                                             DataGridView23.Item(2, DataGridView23.RowCount - 1).Value = CStr(naim)
