@@ -134,7 +134,7 @@ Partial Public Class Form2
                     ' example, with column 3 values 10 and 7, row 1 gets 0.00 and row 2 gets
                     ' 10.00.
                     Dim nagruz As Double = 0
-                    Dim wr As Integer = 2
+                    Dim wordRow As Integer = 2
                     Try
                         For i As Integer = 1 To DataGridView1.RowCount - 1
                             Try
@@ -145,29 +145,29 @@ Partial Public Class Form2
                             End Try
 
 
-                            ' Rows with an empty column 1 are skipped. wr is the next Word row to
+                            ' Rows with an empty column 1 are skipped. wordRow is the next Word row to
                             ' fill because Word row 1 is the header.
                             If DataGridView1.Rows(i).Cells(1).Value <> Nothing Then
                                 If DataGridView1.Rows(i).Cells(1).Value <> "" Then
 
                                     If Not (DataGridView1.Rows(i).Cells(0).Value.ToString.Contains("-")) Then
 
-                                        ObjWordTable.Cell(wr, 1).Range.Text = DataGridView1.Rows(i).Cells(0).Value
-                                        ObjWordTable.Cell(wr, 2).Range.Text = DataGridView1.Rows(i).Cells(1).Value
-                                        ObjWordTable.Cell(wr, 3).Range.Text = DataGridView1.Rows(i).Cells(2).Value
+                                        ObjWordTable.Cell(wordRow, 1).Range.Text = DataGridView1.Rows(i).Cells(0).Value
+                                        ObjWordTable.Cell(wordRow, 2).Range.Text = DataGridView1.Rows(i).Cells(1).Value
+                                        ObjWordTable.Cell(wordRow, 3).Range.Text = DataGridView1.Rows(i).Cells(2).Value
                                         Try
-                                            ObjWordTable.Cell(wr, 4).Range.Text = Format(nagruz - CDbl(DataGridView1.Rows(i).Cells(3).Value), "0.00")
+                                            ObjWordTable.Cell(wordRow, 4).Range.Text = Format(nagruz - CDbl(DataGridView1.Rows(i).Cells(3).Value), "0.00")
                                         Catch ex As Exception
                                         End Try
 
-                                        ObjWordTable.Cell(wr, 5).Range.Text = DataGridView1.Rows(i).Cells(4).Value
-                                        ObjWordTable.Cell(wr, 6).Range.Text = DataGridView1.Rows(i).Cells(5).Value
-                                        ObjWordTable.Cell(wr, 7).Range.Text = DataGridView1.Rows(i).Cells(6).Value
-                                        ObjWordTable.Cell(wr, 8).Range.Text = DataGridView1.Rows(i).Cells(7).Value
+                                        ObjWordTable.Cell(wordRow, 5).Range.Text = DataGridView1.Rows(i).Cells(4).Value
+                                        ObjWordTable.Cell(wordRow, 6).Range.Text = DataGridView1.Rows(i).Cells(5).Value
+                                        ObjWordTable.Cell(wordRow, 7).Range.Text = DataGridView1.Rows(i).Cells(6).Value
+                                        ObjWordTable.Cell(wordRow, 8).Range.Text = DataGridView1.Rows(i).Cells(7).Value
                                         ' An empty row is appended for the next write, so one
                                         ' spare row is left at the end and deleted after the loop.
                                         ObjWordTable.Rows.Add()
-                                        wr += 1
+                                        wordRow += 1
                                         nagruz = DataGridView1.Rows(i).Cells(3).Value
                                     Else
 
@@ -177,33 +177,33 @@ Partial Public Class Form2
                                         For j = i To DataGridView1.RowCount - 1
 
                                             If DataGridView1.Rows(j).Cells(0).Value.ToString.Contains("-") Then
-                                                ObjWordTable.Cell(wr, 1).Range.Text = DataGridView1.Rows(j).Cells(0).Value
-                                                ObjWordTable.Cell(wr, 2).Range.Text = DataGridView1.Rows(j).Cells(1).Value
-                                                ObjWordTable.Cell(wr, 3).Range.Text = DataGridView1.Rows(j).Cells(2).Value
-                                                ObjWordTable.Cell(wr, 4).Range.Text = DataGridView1.Rows(j).Cells(3).Value
+                                                ObjWordTable.Cell(wordRow, 1).Range.Text = DataGridView1.Rows(j).Cells(0).Value
+                                                ObjWordTable.Cell(wordRow, 2).Range.Text = DataGridView1.Rows(j).Cells(1).Value
+                                                ObjWordTable.Cell(wordRow, 3).Range.Text = DataGridView1.Rows(j).Cells(2).Value
+                                                ObjWordTable.Cell(wordRow, 4).Range.Text = DataGridView1.Rows(j).Cells(3).Value
 
-                                                ObjWordTable.Cell(wr, 5).Range.Text = DataGridView1.Rows(j).Cells(4).Value
-                                                ObjWordTable.Cell(wr, 6).Range.Text = DataGridView1.Rows(j).Cells(5).Value
-                                                ObjWordTable.Cell(wr, 7).Range.Text = DataGridView1.Rows(j).Cells(6).Value
-                                                ObjWordTable.Cell(wr, 8).Range.Text = DataGridView1.Rows(j).Cells(7).Value
+                                                ObjWordTable.Cell(wordRow, 5).Range.Text = DataGridView1.Rows(j).Cells(4).Value
+                                                ObjWordTable.Cell(wordRow, 6).Range.Text = DataGridView1.Rows(j).Cells(5).Value
+                                                ObjWordTable.Cell(wordRow, 7).Range.Text = DataGridView1.Rows(j).Cells(6).Value
+                                                ObjWordTable.Cell(wordRow, 8).Range.Text = DataGridView1.Rows(j).Cells(7).Value
                                                 ObjWordTable.Rows.Add()
-                                                wr += 1
+                                                wordRow += 1
                                                 i = j
                                             Else
-                                                ObjWordTable.Cell(wr, 1).Range.Text = DataGridView1.Rows(j).Cells(0).Value
-                                                ObjWordTable.Cell(wr, 2).Range.Text = DataGridView1.Rows(j).Cells(1).Value
-                                                ObjWordTable.Cell(wr, 3).Range.Text = DataGridView1.Rows(j).Cells(2).Value
+                                                ObjWordTable.Cell(wordRow, 1).Range.Text = DataGridView1.Rows(j).Cells(0).Value
+                                                ObjWordTable.Cell(wordRow, 2).Range.Text = DataGridView1.Rows(j).Cells(1).Value
+                                                ObjWordTable.Cell(wordRow, 3).Range.Text = DataGridView1.Rows(j).Cells(2).Value
                                                 Try
-                                                    ObjWordTable.Cell(wr, 4).Range.Text = Format(nagruz, "0.00")
+                                                    ObjWordTable.Cell(wordRow, 4).Range.Text = Format(nagruz, "0.00")
                                                 Catch ex As Exception
                                                 End Try
 
-                                                ObjWordTable.Cell(wr, 5).Range.Text = DataGridView1.Rows(j).Cells(4).Value
-                                                ObjWordTable.Cell(wr, 6).Range.Text = DataGridView1.Rows(j).Cells(5).Value
-                                                ObjWordTable.Cell(wr, 7).Range.Text = DataGridView1.Rows(j).Cells(6).Value
-                                                ObjWordTable.Cell(wr, 8).Range.Text = DataGridView1.Rows(j).Cells(7).Value
+                                                ObjWordTable.Cell(wordRow, 5).Range.Text = DataGridView1.Rows(j).Cells(4).Value
+                                                ObjWordTable.Cell(wordRow, 6).Range.Text = DataGridView1.Rows(j).Cells(5).Value
+                                                ObjWordTable.Cell(wordRow, 7).Range.Text = DataGridView1.Rows(j).Cells(6).Value
+                                                ObjWordTable.Cell(wordRow, 8).Range.Text = DataGridView1.Rows(j).Cells(7).Value
                                                 ObjWordTable.Rows.Add()
-                                                wr += 1
+                                                wordRow += 1
                                                 nagruz = DataGridView1.Rows(j).Cells(3).Value
                                                 ' Setting i = j makes the outer loop resume after
                                                 ' the row just written.
@@ -246,7 +246,7 @@ Partial Public Class Form2
                     Dim osnov_z_1 = ""
                     Dim yz_nast As String = ""
                     Dim add As String = ""
-                    Dim wr2 As Integer = 2
+                    Dim wordRow2 As Integer = 2
 
 
                     Try
@@ -254,12 +254,12 @@ Partial Public Class Form2
 
                             If DataGridView1.Rows(i).Cells(17).Value <> Nothing Then
                                 If DataGridView1.Rows(i).Cells(17).Value <> "" And Not (DataGridView1.Rows(i).Cells(0).Value.ToString.Contains("-")) Then
-                                    ObjWordTable.Cell(wr2, 1).Range.Text = otn_z + " - " + DataGridView1.Rows(i).Cells(0).Value
-                                    objWordTable1.Cell(wr2, 1).Range.Text = otn_z + " - " + DataGridView1.Rows(i).Cells(0).Value
+                                    ObjWordTable.Cell(wordRow2, 1).Range.Text = otn_z + " - " + DataGridView1.Rows(i).Cells(0).Value
+                                    objWordTable1.Cell(wordRow2, 1).Range.Text = otn_z + " - " + DataGridView1.Rows(i).Cells(0).Value
                                     otn_z = DataGridView1.Rows(i).Cells(0).Value
 
 
-                                    ObjWordTable.Cell(wr2, 2).Range.Text = DataGridView1.Rows(i).Cells(11).Value
+                                    ObjWordTable.Cell(wordRow2, 2).Range.Text = DataGridView1.Rows(i).Cells(11).Value
 
                                     Try
                                         ' The row with the largest column 11 supplies the limit,
@@ -277,14 +277,14 @@ Partial Public Class Form2
 
                                     ' Column 14 is a percentage of the TextBox12 voltage. For
                                     ' example, 2.5 with 10000 gives 250.00.
-                                    objWordTable1.Cell(wr2, 2).Range.Text = Format(CDbl(DataGridView1.Rows(i).Cells(14).Value) * CDbl(TextBox12.Text) / 100, "0.00")
-                                    objWordTable1.Cell(wr2, 3).Range.Text = DataGridView1.Rows(i).Cells(14).Value
+                                    objWordTable1.Cell(wordRow2, 2).Range.Text = Format(CDbl(DataGridView1.Rows(i).Cells(14).Value) * CDbl(TextBox12.Text) / 100, "0.00")
+                                    objWordTable1.Cell(wordRow2, 3).Range.Text = DataGridView1.Rows(i).Cells(14).Value
                                     ' Holds the column 14 value of the last row written. That
                                     ' value goes into the "Условие" bookmark.
                                     add = DataGridView1.Rows(i).Cells(14).Value
                                     ObjWordTable.Rows.Add()
                                     objWordTable1.Rows.Add()
-                                    wr2 += 1
+                                    wordRow2 += 1
                                 End If
                             End If
 
