@@ -154,20 +154,20 @@ Partial Public Class Form2
                     ' Column 6 of the selected DataGridView2 row holds every line's poles. Lines
                     ' are split by "#", poles by "^", and pole fields by "*", in the order
                     ' quantity, name, then material triples.
-                    Dim MAS60 As String() = DataGridView2.Rows(stroka).Cells(6).Value.ToString.Split("#")
-                    Dim MAS6060 As String() = MAS60(ToolStripComboBox2.SelectedIndex).Split("^")
-                    For i = 0 To MAS6060.Length - 1
+                    Dim oborudPoLiniyam As String() = DataGridView2.Rows(stroka).Cells(6).Value.ToString.Split("#")
+                    Dim oborudLinii As String() = oborudPoLiniyam(ToolStripComboBox2.SelectedIndex).Split("^")
+                    For i = 0 To oborudLinii.Length - 1
                         ' Empty segments and segments without "*" get no row. Grid row indexes
                         ' match "^" segment indexes only while nothing was skipped here, and the
                         ' write-back handlers index segments by grid row.
-                        If MAS6060(i) <> "" Then
-                            Dim MAS6070 As String() = MAS6060(i).Split("*")
-                            If MAS6070.Length > 1 Then
+                        If oborudLinii(i) <> "" Then
+                            Dim polyaOborud As String() = oborudLinii(i).Split("*")
+                            If polyaOborud.Length > 1 Then
                                 DataGridView60.Rows.Add()
                                 ' Storage puts quantity before name, while the grid shows name in
                                 ' column 0 and quantity in column 1.
-                                DataGridView60(0, DataGridView60.RowCount - 1).Value = MAS6070(1)
-                                DataGridView60(1, DataGridView60.RowCount - 1).Value = MAS6070(0)
+                                DataGridView60(0, DataGridView60.RowCount - 1).Value = polyaOborud(1)
+                                DataGridView60(1, DataGridView60.RowCount - 1).Value = polyaOborud(0)
                             End If
                         End If
                     Next
@@ -194,39 +194,39 @@ Partial Public Class Form2
         If pred = 0 Then
             Try
                 If e.ColumnIndex = 1 Then
-                    Dim MAS60 As String() = DataGridView2.Rows(stroka).Cells(6).Value.ToString.Split("#")
-                    Dim MAS6060 As String() = MAS60(ToolStripComboBox2.SelectedIndex).Split("^")
-                    Dim MAS6070 As String() = MAS6060(e.RowIndex).Split("*")
+                    Dim oborudPoLiniyam As String() = DataGridView2.Rows(stroka).Cells(6).Value.ToString.Split("#")
+                    Dim oborudLinii As String() = oborudPoLiniyam(ToolStripComboBox2.SelectedIndex).Split("^")
+                    Dim polyaOborud As String() = oborudLinii(e.RowIndex).Split("*")
                     ' Only the quantity field is replaced. The name and material triples are kept,
                     ' and all three levels are rejoined with the same separators.
-                    MAS6070(0) = DataGridView60(1, e.RowIndex).Value
+                    polyaOborud(0) = DataGridView60(1, e.RowIndex).Value
 
                     ' Same result as joining with "*": the fields 3, P, A, 4, шт. become
                     ' "3*P*A*4*шт.".
                     Dim SKLEI As String = ""
-                    For j = 0 To MAS6070.Length - 1
+                    For j = 0 To polyaOborud.Length - 1
                         If j = 0 Then
-                            SKLEI = MAS6070(j)
+                            SKLEI = polyaOborud(j)
                         Else
-                            SKLEI = SKLEI + "*" + MAS6070(j)
+                            SKLEI = SKLEI + "*" + polyaOborud(j)
                         End If
                     Next
-                    MAS6060(e.RowIndex) = SKLEI
+                    oborudLinii(e.RowIndex) = SKLEI
                     SKLEI = ""
-                    For j = 0 To MAS6060.Length - 1
+                    For j = 0 To oborudLinii.Length - 1
                         If j = 0 Then
-                            SKLEI = MAS6060(j)
+                            SKLEI = oborudLinii(j)
                         Else
-                            SKLEI = SKLEI + "^" + MAS6060(j)
+                            SKLEI = SKLEI + "^" + oborudLinii(j)
                         End If
                     Next
-                    MAS60(ToolStripComboBox2.SelectedIndex) = SKLEI
+                    oborudPoLiniyam(ToolStripComboBox2.SelectedIndex) = SKLEI
                     SKLEI = ""
-                    For j = 0 To MAS60.Length - 1
+                    For j = 0 To oborudPoLiniyam.Length - 1
                         If j = 0 Then
-                            SKLEI = MAS60(j)
+                            SKLEI = oborudPoLiniyam(j)
                         Else
-                            SKLEI = SKLEI + "#" + MAS60(j)
+                            SKLEI = SKLEI + "#" + oborudPoLiniyam(j)
                         End If
                     Next
                     ' This raises DataGridView2_CellValueChanged, but that handler recounts only
@@ -311,21 +311,21 @@ Partial Public Class Form2
                 Try
                     DataGridView40.Rows.Clear()
                     DataGridView40.Visible = True
-                    Dim MAS60 As String() = DataGridView2.Rows(stroka).Cells(6).Value.ToString.Split("#")
-                    Dim MAS6060 As String() = MAS60(ToolStripComboBox2.SelectedIndex).Split("^")
+                    Dim oborudPoLiniyam As String() = DataGridView2.Rows(stroka).Cells(6).Value.ToString.Split("#")
+                    Dim oborudLinii As String() = oborudPoLiniyam(ToolStripComboBox2.SelectedIndex).Split("^")
 
-                    If MAS6060.Length - 1 >= e.RowIndex Then
+                    If oborudLinii.Length - 1 >= e.RowIndex Then
                         ' Strips the first two fields, pole quantity and name, along with their
                         ' separators: "2*P*A*4*шт." becomes "A*4*шт.". Without a "*", IndexOf
                         ' gives -1 and nothing is removed.
-                        Dim MAS404040 As String = MAS6060(e.RowIndex).Remove(0, MAS6060(e.RowIndex).IndexOf("*") + 1)
-                        MAS404040 = MAS404040.Remove(0, MAS404040.IndexOf("*") + 1)
-                        Dim MAS6070 As String() = MAS404040.ToString.Split("*")
+                        Dim materialy As String = oborudLinii(e.RowIndex).Remove(0, oborudLinii(e.RowIndex).IndexOf("*") + 1)
+                        materialy = materialy.Remove(0, materialy.IndexOf("*") + 1)
+                        Dim polyaMaterialov As String() = materialy.ToString.Split("*")
 
                         ' The remainder holds material triples (name*quantity*unit), so rows =
                         ' fields / 3. "A*4*шт.*B*1,5*м" has 6 fields, giving 2 rows. An empty
                         ' remainder splits into one field, and 1 / 3 rounds to 0 rows.
-                        DataGridView40.RowCount = (MAS6070.Length) / 3
+                        DataGridView40.RowCount = (polyaMaterialov.Length) / 3
                         DataGridView40.Refresh()
                         For j = 0 To DataGridView40.RowCount - 1
                             Try
@@ -337,7 +337,7 @@ Partial Public Class Form2
                                         ' Catalog rows match on columns 1 and 10 joined by one
                                         ' space. Only the first match supplies options, taken from
                                         ' column 14 and split on "^".
-                                        If Form1.Database1DataSet1.Каталог.Rows(q).Item(1) + " " + Form1.Database1DataSet1.Каталог.Rows(q).Item(10) = MAS6070(j * 3 + 0) Then
+                                        If Form1.Database1DataSet1.Каталог.Rows(q).Item(1) + " " + Form1.Database1DataSet1.Каталог.Rows(q).Item(10) = polyaMaterialov(j * 3 + 0) Then
                                             If Form1.Database1DataSet1.Каталог.Rows(q).Item(14) <> Nothing Then
 
                                                 Dim MAS60170 As String() = Form1.Database1DataSet1.Каталог.Rows(q).Item(14).ToString.Split("^")
@@ -357,18 +357,18 @@ Partial Public Class Form2
                                 ' A combo cell raises DataError for a value missing from its
                                 ' Items, so the stored name is added when the catalog gave no
                                 ' match.
-                                If Not CBC.Items.Contains(MAS6070(j * 3 + 0)) Then
-                                    CBC.Items.Add(MAS6070(j * 3 + 0))
+                                If Not CBC.Items.Contains(polyaMaterialov(j * 3 + 0)) Then
+                                    CBC.Items.Add(polyaMaterialov(j * 3 + 0))
                                 End If
-                                DataGridView40(0, j).Value = MAS6070(j * 3 + 0)
+                                DataGridView40(0, j).Value = polyaMaterialov(j * 3 + 0)
                             Catch ex As Exception
 
                             End Try
-                            DataGridView40(1, j).Value = MAS6070(j * 3 + 1)
+                            DataGridView40(1, j).Value = polyaMaterialov(j * 3 + 1)
                             ' The write-back in the DataGridView40 handlers joins column 2 as
                             ' displayed, so after any edit of this pole the stored units hold the
                             ' superscript form.
-                            DataGridView40(2, j).Value = MAS6070(j * 3 + 2).Replace("м2", "м²").Replace("м3", "м³")
+                            DataGridView40(2, j).Value = polyaMaterialov(j * 3 + 2).Replace("м2", "м²").Replace("м3", "м³")
                             ' Column 3 repeats the pole name from DataGridView60 on every material
                             ' row.
                             DataGridView40(3, j).Value = DataGridView60(0, strokaDOP).Value
@@ -424,27 +424,27 @@ Partial Public Class Form2
                         SKLEI = SKLEI + DataGridView40(0, j).Value + "*" + DataGridView40(1, j).Value + "*" + DataGridView40(2, j).Value + "*"
                     End If
                 Next
-                Dim MAS60 As String() = DataGridView2.Rows(stroka).Cells(6).Value.ToString.Split("#")
-                Dim MAS6060 As String() = MAS60(ToolStripComboBox2.SelectedIndex).Split("^")
-                Dim MAS6070 As String() = MAS6060(strokaDOP).Split("*")
+                Dim oborudPoLiniyam As String() = DataGridView2.Rows(stroka).Cells(6).Value.ToString.Split("#")
+                Dim oborudLinii As String() = oborudPoLiniyam(ToolStripComboBox2.SelectedIndex).Split("^")
+                Dim polyaOborud As String() = oborudLinii(strokaDOP).Split("*")
                 ' Rebuilt in storage order, quantity then name, followed by the remaining
                 ' materials.
-                MAS6060(strokaDOP) = DataGridView60(1, strokaDOP).Value + "*" + DataGridView60(0, strokaDOP).Value + "*" + SKLEI
+                oborudLinii(strokaDOP) = DataGridView60(1, strokaDOP).Value + "*" + DataGridView60(0, strokaDOP).Value + "*" + SKLEI
                 SKLEI = ""
-                For j = 0 To MAS6060.Length - 1
+                For j = 0 To oborudLinii.Length - 1
                     If j = 0 Then
-                        SKLEI = MAS6060(j)
+                        SKLEI = oborudLinii(j)
                     Else
-                        SKLEI = SKLEI + "^" + MAS6060(j)
+                        SKLEI = SKLEI + "^" + oborudLinii(j)
                     End If
                 Next
-                MAS60(ToolStripComboBox2.SelectedIndex) = SKLEI
+                oborudPoLiniyam(ToolStripComboBox2.SelectedIndex) = SKLEI
                 SKLEI = ""
-                For j = 0 To MAS60.Length - 1
+                For j = 0 To oborudPoLiniyam.Length - 1
                     If j = 0 Then
-                        SKLEI = MAS60(j)
+                        SKLEI = oborudPoLiniyam(j)
                     Else
-                        SKLEI = SKLEI + "#" + MAS60(j)
+                        SKLEI = SKLEI + "#" + oborudPoLiniyam(j)
                     End If
                 Next
                 DataGridView2.Rows(stroka).Cells(6).Value = SKLEI
@@ -493,25 +493,25 @@ Partial Public Class Form2
                         End If
                     Next
 
-                    Dim MAS60 As String() = DataGridView2.Rows(stroka).Cells(6).Value.ToString.Split("#")
-                    Dim MAS6060 As String() = MAS60(ToolStripComboBox2.SelectedIndex).Split("^")
-                    Dim MAS6070 As String() = MAS6060(strokaDOP).Split("*")
-                    MAS6060(strokaDOP) = DataGridView60(1, strokaDOP).Value + "*" + DataGridView60(0, strokaDOP).Value + "*" + SKLEI
+                    Dim oborudPoLiniyam As String() = DataGridView2.Rows(stroka).Cells(6).Value.ToString.Split("#")
+                    Dim oborudLinii As String() = oborudPoLiniyam(ToolStripComboBox2.SelectedIndex).Split("^")
+                    Dim polyaOborud As String() = oborudLinii(strokaDOP).Split("*")
+                    oborudLinii(strokaDOP) = DataGridView60(1, strokaDOP).Value + "*" + DataGridView60(0, strokaDOP).Value + "*" + SKLEI
                     SKLEI = ""
-                    For j = 0 To MAS6060.Length - 1
+                    For j = 0 To oborudLinii.Length - 1
                         If j = 0 Then
-                            SKLEI = MAS6060(j)
+                            SKLEI = oborudLinii(j)
                         Else
-                            SKLEI = SKLEI + "^" + MAS6060(j)
+                            SKLEI = SKLEI + "^" + oborudLinii(j)
                         End If
                     Next
-                    MAS60(ToolStripComboBox2.SelectedIndex) = SKLEI
+                    oborudPoLiniyam(ToolStripComboBox2.SelectedIndex) = SKLEI
                     SKLEI = ""
-                    For j = 0 To MAS60.Length - 1
+                    For j = 0 To oborudPoLiniyam.Length - 1
                         If j = 0 Then
-                            SKLEI = MAS60(j)
+                            SKLEI = oborudPoLiniyam(j)
                         Else
-                            SKLEI = SKLEI + "#" + MAS60(j)
+                            SKLEI = SKLEI + "#" + oborudPoLiniyam(j)
                         End If
                     Next
                     DataGridView2.Rows(stroka).Cells(6).Value = SKLEI
