@@ -775,20 +775,20 @@ Partial Public Class Form2
                                 If (DataGridView2.Item(5, ij).Value <> "" And DataGridView2.Item(5, ij).Value <> "0" And DataGridView2.Item(5, ij).Value <> Nothing) Then
                                     'встраиваем заземление
                                     Dim stolb As String = zountingZanulenie.Substring(0, zountingZanulenie.IndexOf("*")) & " " & zountingZanulenie.Substring(zountingZanulenie.IndexOf("*") + 1, zountingZanulenie.Length - zountingZanulenie.IndexOf("*") - 1)
-                                    Dim masspamvas() As String = stolb.Split("*")
-                                    Dim zanulenie_zamena As Integer = CInt(masspamvas.Length / 3)
-                                    Dim masituline() As String = DataGridView2.Item(7, ij).Value.ToString.Split("*")
+                                    Dim chastiSpec() As String = stolb.Split("*")
+                                    Dim zanulenie_zamena As Integer = CInt(chastiSpec.Length / 3)
+                                    Dim masLinii() As String = DataGridView2.Item(7, ij).Value.ToString.Split("*")
                                     For zanul As Integer = 0 To zanulenie_zamena - 1
 
-                                        Dim separatorsts As String = masspamvas(zanul * 3 + 0)
-                                        Dim workingweightKolmag As String = masspamvas(zanul * 3 + 1)
+                                        Dim imyaElementa As String = chastiSpec(zanul * 3 + 0)
+                                        Dim kolElementa As String = chastiSpec(zanul * 3 + 1)
                                         Dim razdeless As String = ""
-                                        If masituline.Length = zanulenie_zamena Then
+                                        If masLinii.Length = zanulenie_zamena Then
                                             Dim masrazdel() As String = PRAZDEL.Split("^")
                                             Dim masrazdelgot() As String = PRAZDELgot.Split("^")
                                             'проверяем и присваиваем значение по линейности
                                             For zns As Integer = 0 To masrazdel.Length - 1
-                                                If masituline(zanul) = masrazdel(zns) Then
+                                                If masLinii(zanul) = masrazdel(zns) Then
                                                     razdeless = masrazdelgot(zns)
                                                     Exit For
                                                 End If
@@ -817,14 +817,14 @@ Partial Public Class Form2
                                             ' column 1's Tag. Only the first matching row is
                                             ' written, and its value is replaced.
                                             If DataGridView500.Item(2, rw).Value <> "" Then
-                                                If DataGridView500.Item(2, rw).Value + " " + DataGridView500.Item(3, rw).Value = separatorsts And DataGridView500.Item(1, rw).Tag = razdeless Then
-                                                    DataGridView500(DataGridView500.ColumnCount - 1, rw).Value = workingweightKolmag
+                                                If DataGridView500.Item(2, rw).Value + " " + DataGridView500.Item(3, rw).Value = imyaElementa And DataGridView500.Item(1, rw).Tag = razdeless Then
+                                                    DataGridView500(DataGridView500.ColumnCount - 1, rw).Value = kolElementa
                                                     Exit For
                                                 End If
 
                                             Else
-                                                If DataGridView500.Item(1, rw).Value + " " + DataGridView500.Item(3, rw).Value = separatorsts And DataGridView500.Item(1, rw).Tag = razdeless Then
-                                                    DataGridView500(DataGridView500.ColumnCount - 1, rw).Value = workingweightKolmag
+                                                If DataGridView500.Item(1, rw).Value + " " + DataGridView500.Item(3, rw).Value = imyaElementa And DataGridView500.Item(1, rw).Tag = razdeless Then
+                                                    DataGridView500(DataGridView500.ColumnCount - 1, rw).Value = kolElementa
                                                     Exit For
 
                                                 End If
