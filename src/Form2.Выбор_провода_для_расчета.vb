@@ -347,7 +347,7 @@ Partial Public Class Form2
                                         ' one.
                                         For z As Integer = 0 To DataGridView8.RowCount - 1
                                             chislo = ""
-                                            Dim most109 As Double = 0
+                                            Dim maxMassa As Double = 0
                                             Dim optim As String()
                                             Dim vyvod As String()
 
@@ -362,8 +362,8 @@ Partial Public Class Form2
                                                         ' The >= lets the last of equal masses win. Indices
                                                         ' already placed are kept as text in pickedIndices and tested
                                                         ' by substring.
-                                                        If vyvod(0) >= most109 And (Not pickedIndices.Contains("|" & g & "|") Or pickedIndices = "") And vyvod(14) <> "1" Then
-                                                            most109 = vyvod(0)
+                                                        If vyvod(0) >= maxMassa And (Not pickedIndices.Contains("|" & g & "|") Or pickedIndices = "") And vyvod(14) <> "1" Then
+                                                            maxMassa = vyvod(0)
                                                             chislo = g
                                                             optim = vyvod
                                                         End If
@@ -378,12 +378,12 @@ Partial Public Class Form2
 
 
                                             Dim minet As Double = 1000000
-                                            ' nom200 starts at -1, so when no row of either grid
+                                            ' row50 starts at -1, so when no row of either grid
                                             ' qualifies, the number is not written to
-                                            ' DataGridView50. The value 10000 in nom210 means no
+                                            ' DataGridView50. The value 10000 in row51 means no
                                             ' row of DataGridView51 was found.
-                                            Dim nom200 As Integer = -1
-                                            Dim nom210 As Integer = 10000
+                                            Dim row50 As Integer = -1
+                                            Dim row51 As Integer = 10000
 
                                             If optim(14) = "1" Then
 
@@ -428,7 +428,7 @@ Partial Public Class Form2
                                                     If DataGridView50(1, t).Value <> "" Then
                                                         If CType(DataGridView50(1, t).Value, Double) < minet And DataGridView50(3, t).Value = "" And optim(15) = DataGridView50(0, t).Value Then
                                                             minet = DataGridView50(1, t).Value
-                                                            nom200 = t
+                                                            row50 = t
                                                         End If
                                                     End If
                                                 Next
@@ -438,15 +438,15 @@ Partial Public Class Form2
                                                     If DataGridView51(2, t).Value <> "" Then
                                                         If CType(DataGridView51(2, t).Value, Double) < minet And DataGridView51(0, t).Value = "" And optim(15) = DataGridView51(1, t).Value Then
                                                             minet = DataGridView51(2, t).Value
-                                                            nom210 = t
+                                                            row51 = t
                                                         End If
                                                     End If
                                                 Next
 
-                                                If Not nom210 = 10000 Then
-                                                    DataGridView51(0, nom210).Value = CStr(CType(chislo, Double) + 1)
-                                                ElseIf nom200 >= 0 Then
-                                                    DataGridView50(3, nom200).Value = CStr(CType(chislo, Double) + 1)
+                                                If Not row51 = 10000 Then
+                                                    DataGridView51(0, row51).Value = CStr(CType(chislo, Double) + 1)
+                                                ElseIf row50 >= 0 Then
+                                                    DataGridView50(3, row50).Value = CStr(CType(chislo, Double) + 1)
                                                 End If
 
                                             End If
