@@ -205,7 +205,7 @@ Partial Public Class Form2
                 Dim entities, ent
                 Dim dynPropColl
                 Dim attributes
-                Dim Autideintif As String = ""
+                Dim nomerOpory As String = ""
                 Dim i10 As Integer = 0
                 entities = Activdoc.SelectionSets
 
@@ -245,20 +245,20 @@ Partial Public Class Form2
                             ' order must stay fixed. Index 0 holds the wire list, 1 the number and
                             ' type split by "\P", 2 the project, 6 the line kind, 7 a '*'-joined
                             ' pair and 14 the crossings.
-                            Autideintif = attributes(1).TextString 'Номер опоры
-                            Autideintif = БезКодовШирины(Autideintif)
+                            nomerOpory = attributes(1).TextString 'Номер опоры
+                            nomerOpory = БезКодовШирины(nomerOpory)
                             ' Only the text before the first "\P" paragraph break is kept as the
                             ' pole number, and "{\L" underline codes and braces are dropped. A
                             ' label without "\P" makes Remove throw, which ends the whole scan
                             ' through the outer catch.
-                            Autideintif = Autideintif.Remove(Autideintif.IndexOf("\P"), Autideintif.Length - Autideintif.IndexOf("\P")).Replace("{\L", "").Replace("}", "")
+                            nomerOpory = nomerOpory.Remove(nomerOpory.IndexOf("\P"), nomerOpory.Length - nomerOpory.IndexOf("\P")).Replace("{\L", "").Replace("}", "")
 
                             ' NanoCAD and BricsCAD return underlining as a "%%U" code, which would
                             ' otherwise add to the number text.
-                            If Form1.progIDstr = "NanoCAD.Application" Or Form1.progIDstr = "BricscadApp.AcadApplication" Then Autideintif = Autideintif.Replace("%%U", "")
+                            If Form1.progIDstr = "NanoCAD.Application" Or Form1.progIDstr = "BricscadApp.AcadApplication" Then nomerOpory = nomerOpory.Replace("%%U", "")
 
 
-                            Dim val As String = Autideintif
+                            Dim val As String = nomerOpory
                             Dim values() As String = (From M As System.Text.RegularExpressions.Match In System.Text.RegularExpressions.Regex.Matches(val, "[0-9]+(\[0-9]+)?"
                                                                                     ) Select M.Groups(0).Value).ToArray
                             Dim PK3 As Integer = 0
@@ -877,16 +877,16 @@ Partial Public Class Form2
                                 SS1 = item
                                 attributes = SS1.GetAttributes()
                                 dynPropColl = SS1.GetDynamicBlockProperties()
-                                Autideintif = attributes(1).TextString 'Номер опоры
+                                nomerOpory = attributes(1).TextString 'Номер опоры
 
                                 ' As in the start-pole pass, \W width codes are stripped here
                                 ' before the number is extracted.
-                                Autideintif = БезКодовШирины(Autideintif)
-                                Autideintif = Autideintif.Remove(Autideintif.IndexOf("\P"), Autideintif.Length - Autideintif.IndexOf("\P")).Replace("{\L", "").Replace("}", "")
+                                nomerOpory = БезКодовШирины(nomerOpory)
+                                nomerOpory = nomerOpory.Remove(nomerOpory.IndexOf("\P"), nomerOpory.Length - nomerOpory.IndexOf("\P")).Replace("{\L", "").Replace("}", "")
 
-                                If Form1.progIDstr = "NanoCAD.Application" Or Form1.progIDstr = "BricscadApp.AcadApplication" Then Autideintif = Autideintif.Replace("%%U", "")
+                                If Form1.progIDstr = "NanoCAD.Application" Or Form1.progIDstr = "BricscadApp.AcadApplication" Then nomerOpory = nomerOpory.Replace("%%U", "")
 
-                                Dim val As String = Autideintif
+                                Dim val As String = nomerOpory
                                 Dim values() As String = (From M As System.Text.RegularExpressions.Match In System.Text.RegularExpressions.Regex.Matches(val, "[0-9]+(\[0-9]+)?"
                                                                                         ) Select M.Groups(0).Value).ToArray
                                 Dim PK3 As Integer = 0
