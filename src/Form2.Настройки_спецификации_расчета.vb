@@ -232,15 +232,15 @@ Partial Public Class Form2
             Else
                 ' Indexes into both arrays in step, which relies on RAZDELgot having at least as
                 ' many "^" parts as RAZDEL.
-                Dim Array11() As String
-                Dim Array22() As String
-                Array11 = RAZDEL.Split("^")
-                Array22 = RAZDELgot.Split("^")
-                For i = 0 To Array11.Length - 1
+                Dim razdely() As String
+                Dim razdelyGot() As String
+                razdely = RAZDEL.Split("^")
+                razdelyGot = RAZDELgot.Split("^")
+                For i = 0 To razdely.Length - 1
                     Form2_Настройки.DataGridView1.Rows.Add()
                     Form2_Настройки.DataGridView1.Item(0, i).Value = CStr(i + 1)
-                    Form2_Настройки.DataGridView1.Item(1, i).Value = Array11(i)
-                    Form2_Настройки.DataGridView1.Item(2, i).Value = Array22(i)
+                    Form2_Настройки.DataGridView1.Item(1, i).Value = razdely(i)
+                    Form2_Настройки.DataGridView1.Item(2, i).Value = razdelyGot(i)
                 Next
             End If
 
