@@ -204,14 +204,14 @@ Partial Public Class Form2
                             For j As Integer = 0 To Form1.Database1DataSet1.Провода_Ункомтех.Rows.Count - 1
                                 Try
                                     ' Column 10 holds "^"-separated flags, one per row of Проект,
-                                    ' and ARR(ROW) picks the flag by the matched project's row
+                                    ' and projectFlags(ROW) picks the flag by the matched project's row
                                     ' index, so the order of Проект decides which wires are
                                     ' offered. The test does not depend on j2: a wire is added to
                                     ' column 0 on the first pass when its flag is "1". An array
                                     ' shorter than ROW+1 throws and that wire is skipped.
-                                    Dim ARR() As String = Form1.Database1DataSet1.Провода_Ункомтех.Rows(j)(10).ToString.Split("^")
-                                    For j2 As Integer = 0 To ARR.Length - 1
-                                        If ARR(ROW) = "1" Then
+                                    Dim projectFlags() As String = Form1.Database1DataSet1.Провода_Ункомтех.Rows(j)(10).ToString.Split("^")
+                                    For j2 As Integer = 0 To projectFlags.Length - 1
+                                        If projectFlags(ROW) = "1" Then
                                             Dim column As DataGridViewComboBoxCell = CType(DataGridView8(j2, 0), DataGridViewComboBoxCell)
                                             column.Items.Add(Form1.Database1DataSet1.Провода_Ункомтех.Rows(j)(1).ToString + " " + Form1.Database1DataSet1.Провода_Ункомтех.Rows(j)(2).ToString)
                                             Exit For
@@ -400,18 +400,18 @@ Partial Public Class Form2
                                 'При выборе опоры заполняется список стоек
                                 If Form1.Database1DataSet1.Опора.Rows(j)(1) = ComboBox30.Text Then
                                     '' Заполняем последний тип  на вкладке подвеска
-                                    Dim ARR() As String = Form1.Database1DataSet1.Опора.Rows(j)(4).ToString.Split("^")
-                                    Dim ARR2() As String = Form1.Database1DataSet1.Опора.Rows(j)(6).ToString.Split("^")
-                                    For j3 As Integer = 0 To ARR.Length - 1
+                                    Dim variantyOpory() As String = Form1.Database1DataSet1.Опора.Rows(j)(4).ToString.Split("^")
+                                    Dim znachVariantov() As String = Form1.Database1DataSet1.Опора.Rows(j)(6).ToString.Split("^")
+                                    For j3 As Integer = 0 To variantyOpory.Length - 1
                                         ' Each "*" in a column 4 entry is shown as a space.
-                                        ComboBox21.Items.Add(ARR(j3).Replace("*", " "))
-                                        ComboBox22.Items.Add(ARR(j3).Replace("*", " "))
+                                        ComboBox21.Items.Add(variantyOpory(j3).Replace("*", " "))
+                                        ComboBox22.Items.Add(variantyOpory(j3).Replace("*", " "))
                                         If j3 = 0 Then
                                             ' Column 6 is split like column 4, but only its first
                                             ' entry is used, divided by 1000: "1500^2000" puts 1.5
                                             ' in both offset boxes.
-                                            TextBox20.Text = ARR2(j3) / 1000
-                                            TextBox28.Text = ARR2(j3) / 1000
+                                            TextBox20.Text = znachVariantov(j3) / 1000
+                                            TextBox28.Text = znachVariantov(j3) / 1000
                                         End If
                                     Next
                                     ComboBox21.SelectedIndex = 0
