@@ -252,9 +252,9 @@ Partial Public Class Form2
                 ' For "A;B" the row is "Трос A", and a scaled span of 100 adds 200.
                 If varAttributesBl(18).TextString <> "" And varAttributesBl(18).TextString <> "0" Then
                     Dim otsetka_tross As String() = varAttributesBl(18).TextString.ToString.Split(";")
-                    Dim koefff As Integer = 1
+                    Dim mnozhitelDliny As Integer = 1
                     If otsetka_tross.Length = 2 Then
-                        koefff = 2
+                        mnozhitelDliny = 2
                     End If
                     str = "Трос " + otsetka_tross(0)
                     If DataGridView201.Rows.Count = 0 Then
@@ -262,7 +262,7 @@ Partial Public Class Form2
                         DataGridView201.Item(0, DataGridView201.Rows.Count - 1).Value = True
                         DataGridView201.Item(1, DataGridView201.Rows.Count - 1).Value = str
                         If vardynamicblockpropertiesBl(23).value <> "2. Только опора" Then
-                            DataGridView201.Item(2, DataGridView201.Rows.Count - 1).Value = Strings.Format(vardynamicblockpropertiesBl(0).value * koefff / Form1.MASHTAB, "0.0") 'значение прмера длины
+                            DataGridView201.Item(2, DataGridView201.Rows.Count - 1).Value = Strings.Format(vardynamicblockpropertiesBl(0).value * mnozhitelDliny / Form1.MASHTAB, "0.0") 'значение прмера длины
                         End If
                         Try 'Это проверка на условие чтобы отображать неправильные провода (которых нет в базе)
                             '------------------------
@@ -283,9 +283,9 @@ Partial Public Class Form2
                         For h = 0 To DataGridView201.Rows.Count - 1 'пройдем по созданному ранее массиву с данными проводом
                             If DataGridView201.Item(1, h).Value = str Then 'проверим существует ли такой провод в нашей таблице
                                 If vardynamicblockpropertiesBl(23).value <> "2. Только опора" Then
-                                    ' koefff doubles the scaled span here just as when the row is
+                                    ' mnozhitelDliny doubles the scaled span here just as when the row is
                                     ' created, so repeated blocks accumulate the same way.
-                                    DataGridView201.Item(2, h).Value = Strings.Format(CDbl(DataGridView201.Item(2, h).Value) + CDbl(vardynamicblockpropertiesBl(0).value) * koefff / Form1.MASHTAB, "0.0") 'если проводник уже был то мы к существующему количеству добавляем еще
+                                    DataGridView201.Item(2, h).Value = Strings.Format(CDbl(DataGridView201.Item(2, h).Value) + CDbl(vardynamicblockpropertiesBl(0).value) * mnozhitelDliny / Form1.MASHTAB, "0.0") 'если проводник уже был то мы к существующему количеству добавляем еще
                                 End If
                                 Exit For
                             Else
@@ -294,7 +294,7 @@ Partial Public Class Form2
                                     DataGridView201.Item(0, DataGridView201.Rows.Count - 1).Value = True
                                     DataGridView201.Item(1, DataGridView201.Rows.Count - 1).Value = str
                                     If vardynamicblockpropertiesBl(23).value <> "2. Только опора" Then
-                                        DataGridView201.Item(2, DataGridView201.Rows.Count - 1).Value = Strings.Format(CDbl(vardynamicblockpropertiesBl(0).value) * koefff / Form1.MASHTAB, "0.0") 'значение прмера длины
+                                        DataGridView201.Item(2, DataGridView201.Rows.Count - 1).Value = Strings.Format(CDbl(vardynamicblockpropertiesBl(0).value) * mnozhitelDliny / Form1.MASHTAB, "0.0") 'значение прмера длины
                                     End If
                                     Try 'Это проверка на условие чтобы отображать неправильные провода (которых нет в базе)
                                         '------------------------
