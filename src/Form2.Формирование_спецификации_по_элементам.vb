@@ -302,12 +302,12 @@ Partial Public Class Form2
                         'ОПОРЫ
                         Dim opora As String = SOUP(i, 1)
                         Dim FULLNAME As String = opora.Substring(0, opora.IndexOf("*")) + " " + opora.Substring(opora.IndexOf("*") + 1, opora.Length - opora.IndexOf("*") - 1)
-                        Dim ARRAY() As String = FULLNAME.Split("*")
+                        Dim chastiSpec() As String = FULLNAME.Split("*")
                         ' Assigning a Double to an Integer rounds to the nearest whole number, so
                         ' a trailing partial triple with two fields is still read. Example: 8
                         ' fields give 2.67, rounded to 3 triples, and the last one uses fields 6
                         ' and 7. 7 fields give 2.33, rounded to 2, and field 6 is ignored.
-                        Dim chet22 As Integer = ARRAY.Length / 3
+                        Dim chet22 As Integer = chastiSpec.Length / 3
                         For k1 As Integer = 0 To chet22 - 1
                             If k1 = 0 Then
                                 Try
@@ -316,7 +316,7 @@ Partial Public Class Form2
                                         ' _Стойка_ж_б, by item 1 plus a space plus item 11. Column
                                         ' 10 then routes the item to the reinforced-concrete,
                                         ' wooden, metal or materials list.
-                                        If Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(1) + " " + Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(11) = ARRAY(k1 * 3) Then
+                                        If Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(1) + " " + Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(11) = chastiSpec(k1 * 3) Then
                                             If Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(10) = "Железобетонные элементы" Then
                                                 ' The first item of each list is added explicitly
                                                 ' because the merge loop below runs zero times on an
@@ -327,7 +327,7 @@ Partial Public Class Form2
                                                     SOUP2(chet2SOUP, 1) = Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(1)
                                                     SOUP2(chet2SOUP, 2) = Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(11)
                                                     SOUP2(chet2SOUP, 3) = "шт."
-                                                    SOUP2(chet2SOUP, 4) = ARRAY(k1 * 3 + 1)
+                                                    SOUP2(chet2SOUP, 4) = chastiSpec(k1 * 3 + 1)
                                                     ' Item 5 is multiplied by 1000 with three decimals.
                                                     ' Example: 0.35 becomes "350.000", which the
                                                     ' trimming pass later shortens to "350". Here an
@@ -347,14 +347,14 @@ Partial Public Class Form2
                                                             ' converted back to a string explicitly. The other
                                                             ' lists are String and convert the Double
                                                             ' implicitly.
-                                                            SOUP2(n, 4) = CStr(CDbl(SOUP2(n, 4)) + CDbl(ARRAY(k1 * 3 + 1)))
+                                                            SOUP2(n, 4) = CStr(CDbl(SOUP2(n, 4)) + CDbl(chastiSpec(k1 * 3 + 1)))
                                                             Exit For
                                                         ElseIf n = chet2SOUP - 1 Then
                                                             SOUP2(chet2SOUP, 0) = Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(2)
                                                             SOUP2(chet2SOUP, 1) = Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(1)
                                                             SOUP2(chet2SOUP, 2) = Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(11)
                                                             SOUP2(chet2SOUP, 3) = "шт."
-                                                            SOUP2(chet2SOUP, 4) = ARRAY(k1 * 3 + 1)
+                                                            SOUP2(chet2SOUP, 4) = chastiSpec(k1 * 3 + 1)
                                                             SOUP2(chet2SOUP, 5) = Format(CDbl(Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5)) * 1000, "0.000")
                                                             SOUP2(chet2SOUP, 6) = Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(12)
                                                             chet2SOUP += 1
@@ -369,7 +369,7 @@ Partial Public Class Form2
                                                     RAMA2(chet2RAMA, 1) = Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(1)
                                                     RAMA2(chet2RAMA, 2) = Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(11)
                                                     RAMA2(chet2RAMA, 3) = "шт."
-                                                    RAMA2(chet2RAMA, 4) = ARRAY(k1 * 3 + 1)
+                                                    RAMA2(chet2RAMA, 4) = chastiSpec(k1 * 3 + 1)
                                                     If IsDBNull(Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5)) OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5) = "" OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5) = Nothing Then
                                                         RAMA2(chet2RAMA, 5) = "0"
                                                     Else
@@ -380,14 +380,14 @@ Partial Public Class Form2
                                                 Else
                                                     For n As Integer = 0 To chet2RAMA - 1
                                                         If RAMA2(n, 1) = Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(1) Then
-                                                            RAMA2(n, 4) = CDbl(RAMA2(n, 4)) + CDbl(ARRAY(k1 * 3 + 1))
+                                                            RAMA2(n, 4) = CDbl(RAMA2(n, 4)) + CDbl(chastiSpec(k1 * 3 + 1))
                                                             Exit For
                                                         ElseIf n = chet2RAMA - 1 Then
                                                             RAMA2(chet2RAMA, 0) = Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(2)
                                                             RAMA2(chet2RAMA, 1) = Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(1)
                                                             RAMA2(chet2RAMA, 2) = Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(11)
                                                             RAMA2(chet2RAMA, 3) = "шт."
-                                                            RAMA2(chet2RAMA, 4) = ARRAY(k1 * 3 + 1)
+                                                            RAMA2(chet2RAMA, 4) = chastiSpec(k1 * 3 + 1)
                                                             If IsDBNull(Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5)) OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5) = "" OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5) = Nothing Then
                                                                 RAMA2(chet2RAMA, 5) = "0"
                                                             Else
@@ -406,7 +406,7 @@ Partial Public Class Form2
                                                     RAMKA22(chet2RAMKA2, 1) = Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(1)
                                                     RAMKA22(chet2RAMKA2, 2) = Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(11)
                                                     RAMKA22(chet2RAMKA2, 3) = "шт."
-                                                    RAMKA22(chet2RAMKA2, 4) = ARRAY(k1 * 3 + 1)
+                                                    RAMKA22(chet2RAMKA2, 4) = chastiSpec(k1 * 3 + 1)
                                                     If IsDBNull(Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5)) OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5) = "" OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5) = Nothing Then
                                                         RAMKA22(chet2RAMKA2, 5) = "0"
                                                     Else
@@ -417,14 +417,14 @@ Partial Public Class Form2
                                                 Else
                                                     For n As Integer = 0 To chet2RAMKA2 - 1
                                                         If RAMKA22(n, 1) = Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(1) Then
-                                                            RAMKA22(n, 4) = CDbl(RAMKA22(n, 4)) + CDbl(ARRAY(k1 * 3 + 1))
+                                                            RAMKA22(n, 4) = CDbl(RAMKA22(n, 4)) + CDbl(chastiSpec(k1 * 3 + 1))
                                                             Exit For
                                                         ElseIf n = chet2RAMKA2 - 1 Then
                                                             RAMKA22(chet2RAMKA2, 0) = Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(2)
                                                             RAMKA22(chet2RAMKA2, 1) = Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(1)
                                                             RAMKA22(chet2RAMKA2, 2) = Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(11)
                                                             RAMKA22(chet2RAMKA2, 3) = "шт."
-                                                            RAMKA22(chet2RAMKA2, 4) = ARRAY(k1 * 3 + 1)
+                                                            RAMKA22(chet2RAMKA2, 4) = chastiSpec(k1 * 3 + 1)
                                                             If IsDBNull(Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5)) OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5) = "" OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5) = Nothing Then
                                                                 RAMKA22(chet2RAMKA2, 5) = "0"
                                                             Else
@@ -443,7 +443,7 @@ Partial Public Class Form2
                                                     UGOL2(chet2UGOL, 1) = Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(1)
                                                     UGOL2(chet2UGOL, 2) = Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(11)
                                                     UGOL2(chet2UGOL, 3) = "шт."
-                                                    UGOL2(chet2UGOL, 4) = ARRAY(k1 * 3 + 1)
+                                                    UGOL2(chet2UGOL, 4) = chastiSpec(k1 * 3 + 1)
                                                     If IsDBNull(Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5)) OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5) = "" OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5) = Nothing Then
                                                         UGOL2(chet2UGOL, 5) = "0"
                                                     Else
@@ -454,14 +454,14 @@ Partial Public Class Form2
                                                 Else
                                                     For n As Integer = 0 To chet2UGOL - 1
                                                         If UGOL2(n, 1) = Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(1) Then
-                                                            UGOL2(n, 4) = CDbl(UGOL2(n, 4)) + CDbl(ARRAY(k1 * 3 + 1))
+                                                            UGOL2(n, 4) = CDbl(UGOL2(n, 4)) + CDbl(chastiSpec(k1 * 3 + 1))
                                                             Exit For
                                                         ElseIf n = chet2UGOL - 1 Then
                                                             UGOL2(chet2UGOL, 0) = Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(2)
                                                             UGOL2(chet2UGOL, 1) = Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(1)
                                                             UGOL2(chet2UGOL, 2) = Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(11)
                                                             UGOL2(chet2UGOL, 3) = "шт."
-                                                            UGOL2(chet2UGOL, 4) = ARRAY(k1 * 3 + 1)
+                                                            UGOL2(chet2UGOL, 4) = chastiSpec(k1 * 3 + 1)
                                                             If IsDBNull(Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5)) OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5) = "" OrElse Form1.Database1DataSet1._Стойка_ж_б.Rows(k2).Item(5) = Nothing Then
                                                                 UGOL2(chet2UGOL, 5) = "0"
                                                             Else
@@ -481,8 +481,8 @@ Partial Public Class Form2
                                 Catch ex As Exception
                                 End Try
                             Else
-                                Dim tip As String = ARRAY(k1 * 3 + 0)
-                                Dim opora2 As String = ARRAY(k1 * 3 + 1)
+                                Dim tip As String = chastiSpec(k1 * 3 + 0)
+                                Dim opora2 As String = chastiSpec(k1 * 3 + 1)
 
                                 ' Triples after the first go to Zapolnenie with the same lists and
                                 ' counters. Triples with quantity "0" are skipped.
