@@ -23,11 +23,11 @@ Partial Public Class Form2
                     If SORT3 = "1" Then
                         ' The header is added only if the section has at least one row with column
                         ' 4 other than "0", so empty sections get no header.
-                        Dim flk As Integer = 0
+                        Dim estPozicii As Integer = 0
                         For k = 0 To KOL - 1
-                            If MASSIV(k, 10) = razd And MASSIV(k, 4) <> "0" Then flk = 1 : Exit For
+                            If MASSIV(k, 10) = razd And MASSIV(k, 4) <> "0" Then estPozicii = 1 : Exit For
                         Next
-                        If flk = 1 Then
+                        If estPozicii = 1 Then
                             ' A failure while building the header is swallowed so the item listing
                             ' below still runs.
                             Try
