@@ -606,24 +606,24 @@ Partial Public Class Form2
                     Dim doski() As String = DataGridView2.Item(6, k).Value.Split("#")
 
                     For z As Integer = 0 To doski.Length - 1
-                        Dim AccorrdinDonSupp() As String = doski(z).Split("^") 'определяем количество доборных и опорных досок
-                        For b As Integer = 0 To AccorrdinDonSupp.Length - 1
-                            Dim elementPolya() As String = AccorrdinDonSupp(b).Split("*")
+                        Dim zapisiLinii() As String = doski(z).Split("^") 'определяем количество доборных и опорных досок
+                        For b As Integer = 0 To zapisiLinii.Length - 1
+                            Dim elementPolya() As String = zapisiLinii(b).Split("*")
                             'Поиск строки
                             If elementPolya(0) <> "0" And elementPolya(0) <> "" Then
                                 Try
-                                    Dim AccorrdinooIzmenenie As String = AccorrdinDonSupp(b).Remove(0, AccorrdinDonSupp(b).IndexOf("*") + 1)
-                                    Dim AccorrdinooIzmenenieMass() As String = AccorrdinooIzmenenie.Split("*")
+                                    Dim zapisBezMnozh As String = zapisiLinii(b).Remove(0, zapisiLinii(b).IndexOf("*") + 1)
+                                    Dim polyaBezMnozh() As String = zapisBezMnozh.Split("*")
 
 
                                     ' After the multiplier is dropped, the section prefix is not
                                     ' counted, so the count is (fields - 1) / 3. "Л*N*3*x" has 4
                                     ' fields, which gives 1.
-                                    Dim masstolb As Integer = CInt((AccorrdinooIzmenenieMass.Length - 1) / 3) 'количество столбцов в формуле сечения
+                                    Dim masstolb As Integer = CInt((polyaBezMnozh.Length - 1) / 3) 'количество столбцов в формуле сечения
                                     For st As Integer = 0 To masstolb - 1
 
-                                        Dim zamdrevo As String = AccorrdinooIzmenenieMass(st * 3 + 1)
-                                        Dim zamdrevokol As String = CDbl(AccorrdinooIzmenenieMass(st * 3 + 2)) * CDbl(DataGridView2.Item(2, k).Value) * CDbl(elementPolya(0)) ' Получили количество доборной доcки без учета длины
+                                        Dim zamdrevo As String = polyaBezMnozh(st * 3 + 1)
+                                        Dim zamdrevokol As String = CDbl(polyaBezMnozh(st * 3 + 2)) * CDbl(DataGridView2.Item(2, k).Value) * CDbl(elementPolya(0)) ' Получили количество доборной доcки без учета длины
                                         ' The line number is the 1-based position of the "#"
                                         ' group. If PRAZDEL has no such name, the raw text "prefix
                                         ' - линия №n" stays as the section.
@@ -742,7 +742,7 @@ Partial Public Class Form2
                 For ij As Integer = 0 To DataGridView2.Rows.Count() - 1
                     If DataGridView2.Item(2, ij).Value <> "0" And DataGridView2.Item(2, ij).Value <> "" Then
                         Try
-                            Dim zountingZanulenie As String = DataGridView2.Item(5, ij).Value
+                            Dim specStolba As String = DataGridView2.Item(5, ij).Value
                             ' A pole type with items in column 5 or 6 gets its own quantity column
                             ' at the right end. Row 0 of that column shows the type's pole count
                             ' and is read-only.
@@ -774,7 +774,7 @@ Partial Public Class Form2
                                 ' the pole pass above.
                                 If (DataGridView2.Item(5, ij).Value <> "" And DataGridView2.Item(5, ij).Value <> "0" And DataGridView2.Item(5, ij).Value <> Nothing) Then
                                     'встраиваем заземление
-                                    Dim stolb As String = zountingZanulenie.Substring(0, zountingZanulenie.IndexOf("*")) & " " & zountingZanulenie.Substring(zountingZanulenie.IndexOf("*") + 1, zountingZanulenie.Length - zountingZanulenie.IndexOf("*") - 1)
+                                    Dim stolb As String = specStolba.Substring(0, specStolba.IndexOf("*")) & " " & specStolba.Substring(specStolba.IndexOf("*") + 1, specStolba.Length - specStolba.IndexOf("*") - 1)
                                     Dim chastiSpec() As String = stolb.Split("*")
                                     Dim zanulenie_zamena As Integer = CInt(chastiSpec.Length / 3)
                                     Dim masLinii() As String = DataGridView2.Item(7, ij).Value.ToString.Split("*")
