@@ -408,13 +408,13 @@ Partial Public Class Form2
                                     If Form1.Database1DataSet1.Каталог_для_КЛ.Rows(e11111)(14) <> "" Then
                                         Try
 
-                                            Dim w7 As String() = Form1.Database1DataSet1.Каталог_для_КЛ.Rows(e11111)(14).ToString().Split("^")
-                                            Dim w8 As String() = Form1.Database1DataSet1.Каталог_для_КЛ.Rows(e11111)(15).ToString().Split("^")
+                                            Dim paramNazv As String() = Form1.Database1DataSet1.Каталог_для_КЛ.Rows(e11111)(14).ToString().Split("^")
+                                            Dim paramZnach As String() = Form1.Database1DataSet1.Каталог_для_КЛ.Rows(e11111)(15).ToString().Split("^")
 
-                                            For e123 = 0 To w7.Length - 1
+                                            For e123 = 0 To paramNazv.Length - 1
                                                 Кабель_информация.DataGridView1.Rows.Add()
-                                                Кабель_информация.DataGridView1.Item(0, 11 + e123).Value = w7(e123)
-                                                Кабель_информация.DataGridView1.Item(1, 11 + e123).Value = w8(e123)
+                                                Кабель_информация.DataGridView1.Item(0, 11 + e123).Value = paramNazv(e123)
+                                                Кабель_информация.DataGridView1.Item(1, 11 + e123).Value = paramZnach(e123)
                                             Next
 
 
