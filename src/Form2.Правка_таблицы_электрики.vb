@@ -302,7 +302,7 @@ Partial Public Class Form2
                 ' koff stays 1 across the whole lookup, so none of the derived-cell writes
                 ' re-enter.
                 koff = 1
-                Dim yy = 0
+                Dim provodNaiden = 0
                 ' Column 4 holds a wire name. It is matched against columns 1 and 2 of each
                 ' catalogue row, joined by one space, and the first match wins.
                 If DataGridView1.CurrentCell.ColumnIndex = 4 Then
@@ -355,14 +355,14 @@ Partial Public Class Form2
                                     Else
                                         DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(4).Style.BackColor = Color.White
                                     End If
-                                    yy = 1
+                                    provodNaiden = 1
                                     Exit For
                                 End If
                             Next
                             ' On no match, the derived cells are emptied and cell 4 turns red. The
                             ' row colouring above keeps that red until a known name is entered.
                             ' Tablica is not emptied here.
-                            If yy = 0 Then
+                            If provodNaiden = 0 Then
                                 DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(5).Value = ""
                                 DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(6).Value = ""
                                 DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(7).Value = ""
