@@ -51,49 +51,49 @@ Partial Public Class Form2
                             ' quantity in the first "*" field. This pass sets every quantity to
                             ' "0" and rebuilds the string with the same separators, keeping empty
                             ' parts.
-                            Dim ss As String() = DataGridView2.Rows(i).Cells(6).Value.ToString.Split("#")
-                            Dim ss1 As String = ""
-                            For k As Integer = 0 To ss.Length - 1
-                                Dim sp As String() = ss(k).Split("^")
-                                For t As Integer = 0 To sp.Length - 1
-                                    If sp(t) <> "" Then
-                                        Dim sp1 As String() = sp(t).Split("*")
+                            Dim oborudPoLiniyam As String() = DataGridView2.Rows(i).Cells(6).Value.ToString.Split("#")
+                            Dim rebuiltText As String = ""
+                            For k As Integer = 0 To oborudPoLiniyam.Length - 1
+                                Dim oborudLinii As String() = oborudPoLiniyam(k).Split("^")
+                                For t As Integer = 0 To oborudLinii.Length - 1
+                                    If oborudLinii(t) <> "" Then
+                                        Dim polyaOborud As String() = oborudLinii(t).Split("*")
                                         ' A part with no "*" has no quantity field and is left as
                                         ' is.
-                                        If sp1.Length > 1 Then
-                                            sp1(0) = "0"
-                                            Dim sp3 As String = ""
-                                            For t1 As Integer = 0 To sp1.Length - 1
+                                        If polyaOborud.Length > 1 Then
+                                            polyaOborud(0) = "0"
+                                            Dim rebuiltItem As String = ""
+                                            For t1 As Integer = 0 To polyaOborud.Length - 1
                                                 If t1 = 0 Then
-                                                    sp3 = sp1(t1)
+                                                    rebuiltItem = polyaOborud(t1)
                                                 Else
-                                                    sp3 = sp3 & "*" & sp1(t1)
+                                                    rebuiltItem = rebuiltItem & "*" & polyaOborud(t1)
                                                 End If
                                             Next
-                                            sp(t) = sp3
+                                            oborudLinii(t) = rebuiltItem
                                         End If
                                     End If
                                 Next
-                                Dim sp2 As String = ""
-                                For t2 As Integer = 0 To sp.Length - 1
+                                Dim rebuiltSegment As String = ""
+                                For t2 As Integer = 0 To oborudLinii.Length - 1
                                     If t2 = 0 Then
-                                        sp2 = sp(t2)
+                                        rebuiltSegment = oborudLinii(t2)
                                     Else
-                                        sp2 = sp2 & "^" & sp(t2)
+                                        rebuiltSegment = rebuiltSegment & "^" & oborudLinii(t2)
                                     End If
                                 Next
 
-                                ss(k) = sp2
+                                oborudPoLiniyam(k) = rebuiltSegment
                             Next
 
-                            For f As Integer = 0 To ss.Length - 1
+                            For f As Integer = 0 To oborudPoLiniyam.Length - 1
                                 If f = 0 Then
-                                    ss1 = ss(f)
+                                    rebuiltText = oborudPoLiniyam(f)
                                 Else
-                                    ss1 = ss1 & "#" & ss(f)
+                                    rebuiltText = rebuiltText & "#" & oborudPoLiniyam(f)
                                 End If
                             Next
-                            DataGridView2.Rows(i).Cells(6).Value = ss1
+                            DataGridView2.Rows(i).Cells(6).Value = rebuiltText
                         End If
                     Next
                 Catch ex As Exception
@@ -198,68 +198,68 @@ Partial Public Class Form2
                     ' Rows whose count stayed "0" are skipped, so their items keep the zeros from
                     ' the first pass.
                     If DataGridView2.Item(1, i).Value <> "" And DataGridView2.Item(2, i).Value <> "0" Then
-                        Dim ss As String() = DataGridView2.Rows(i).Cells(6).Value.ToString.Split("#")
-                        Dim ss1 As String = ""
-                        For k As Integer = 0 To ss.Length - 1
-                            Dim sp As String() = ss(k).Split("^")
-                            For t As Integer = 0 To sp.Length - 1
-                                If sp(t) <> "" Then
-                                    Dim sp1 As String() = sp(t).Split("*")
-                                    If sp1.Length > 1 Then
+                        Dim oborudPoLiniyam As String() = DataGridView2.Rows(i).Cells(6).Value.ToString.Split("#")
+                        Dim rebuiltText As String = ""
+                        For k As Integer = 0 To oborudPoLiniyam.Length - 1
+                            Dim oborudLinii As String() = oborudPoLiniyam(k).Split("^")
+                            For t As Integer = 0 To oborudLinii.Length - 1
+                                If oborudLinii(t) <> "" Then
+                                    Dim polyaOborud As String() = oborudLinii(t).Split("*")
+                                    If polyaOborud.Length > 1 Then
                                         ' One-phase subscriber branches get 1 only on "Сложная";
                                         ' three-phase ones get 1 on "Средняя" and "Сложная".
-                                        If sp1(1) = "Абонентское ответвление (1-фазное)" Or sp1(1) = "Спецификация (абонент-1 ф.)" Then
-                                            If ComboBox103.Text = "Простая" Then sp1(0) = "0"
-                                            If ComboBox103.Text = "Средняя" Then sp1(0) = "0"
-                                            If ComboBox103.Text = "Сложная" Then sp1(0) = "1"
+                                        If polyaOborud(1) = "Абонентское ответвление (1-фазное)" Or polyaOborud(1) = "Спецификация (абонент-1 ф.)" Then
+                                            If ComboBox103.Text = "Простая" Then polyaOborud(0) = "0"
+                                            If ComboBox103.Text = "Средняя" Then polyaOborud(0) = "0"
+                                            If ComboBox103.Text = "Сложная" Then polyaOborud(0) = "1"
                                         End If
-                                        If sp1(1) = "Абонентское ответвление (3-фазное)" Or sp1(1) = "Спецификация (абонент-3 ф.)" Then
-                                            If ComboBox103.Text = "Простая" Then sp1(0) = "0"
-                                            If ComboBox103.Text = "Средняя" Then sp1(0) = "1"
-                                            If ComboBox103.Text = "Сложная" Then sp1(0) = "1"
+                                        If polyaOborud(1) = "Абонентское ответвление (3-фазное)" Or polyaOborud(1) = "Спецификация (абонент-3 ф.)" Then
+                                            If ComboBox103.Text = "Простая" Then polyaOborud(0) = "0"
+                                            If ComboBox103.Text = "Средняя" Then polyaOborud(0) = "1"
+                                            If ComboBox103.Text = "Сложная" Then polyaOborud(0) = "1"
                                         End If
                                         ' The loop-joint specification is set to 1 only on rows
                                         ' whose name contains "анкерная" or "концевая"; on other
                                         ' rows it stays 0.
                                         If DataGridView2.Item(1, i).Value.ToString.Contains("анкерная") Or DataGridView2.Item(1, i).Value.ToString.Contains("концевая") Then
-                                            If sp1(1) = "Спецификация (соединение в шлейфе)" Then sp1(0) = "1"
+                                            If polyaOborud(1) = "Спецификация (соединение в шлейфе)" Then polyaOborud(0) = "1"
                                         End If
-                                        Dim sp3 As String = ""
-                                        For t1 As Integer = 0 To sp1.Length - 1
+                                        Dim rebuiltItem As String = ""
+                                        For t1 As Integer = 0 To polyaOborud.Length - 1
                                             If t1 = 0 Then
-                                                sp3 = sp1(t1)
+                                                rebuiltItem = polyaOborud(t1)
                                             Else
-                                                sp3 = sp3 & "*" & sp1(t1)
+                                                rebuiltItem = rebuiltItem & "*" & polyaOborud(t1)
                                             End If
                                         Next
-                                        sp(t) = sp3
+                                        oborudLinii(t) = rebuiltItem
                                     End If
                                 End If
                             Next
-                            Dim sp2 As String = ""
-                            For t2 As Integer = 0 To sp.Length - 1
+                            Dim rebuiltSegment As String = ""
+                            For t2 As Integer = 0 To oborudLinii.Length - 1
                                 ' Unlike the first pass, empty "^" parts after the first are
                                 ' dropped here, so the rebuilt cell can be shorter than before.
-                                If sp(t2) <> "" Then
+                                If oborudLinii(t2) <> "" Then
                                     If t2 = 0 Then
-                                        sp2 = sp(t2)
+                                        rebuiltSegment = oborudLinii(t2)
                                     Else
-                                        sp2 = sp2 & "^" & sp(t2)
+                                        rebuiltSegment = rebuiltSegment & "^" & oborudLinii(t2)
                                     End If
                                 End If
                             Next
 
-                            ss(k) = sp2
+                            oborudPoLiniyam(k) = rebuiltSegment
                         Next
 
-                        For f As Integer = 0 To ss.Length - 1
+                        For f As Integer = 0 To oborudPoLiniyam.Length - 1
                             If f = 0 Then
-                                ss1 = ss(f)
+                                rebuiltText = oborudPoLiniyam(f)
                             Else
-                                ss1 = ss1 & "#" & ss(f)
+                                rebuiltText = rebuiltText & "#" & oborudPoLiniyam(f)
                             End If
                         Next
-                        DataGridView2.Rows(i).Cells(6).Value = ss1
+                        DataGridView2.Rows(i).Cells(6).Value = rebuiltText
                     End If
                 Next
             Catch ex As Exception
