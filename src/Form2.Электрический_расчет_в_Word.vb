@@ -241,11 +241,11 @@ Partial Public Class Form2
                     ' Each section label is "previous point - this point", starting from the name
                     ' in row 1.
                     Dim otn_z As String = DataGridView1.Rows(1).Cells(0).Value
-                    Dim razr As Double = 0
-                    Dim osnov_z = ""
-                    Dim osnov_z_1 = ""
-                    Dim yz_nast As String = ""
-                    Dim add As String = ""
+                    Dim maxTok As Double = 0
+                    Dim dopustTok = ""
+                    Dim sechenieZhily = ""
+                    Dim markaProvoda As String = ""
+                    Dim poteryNaprProc As String = ""
                     Dim wordRow2 As Integer = 2
 
 
@@ -266,11 +266,11 @@ Partial Public Class Form2
                                         ' the wire grade and the cross-section used in the "Выбор"
                                         ' and "Марка" bookmarks. The cell text is compared as a
                                         ' number after "." becomes ",".
-                                        If DataGridView1.Rows(i).Cells(11).Value.ToString.Replace(".", ",") > razr Then
-                                            razr = DataGridView1.Rows(i).Cells(11).Value
-                                            osnov_z = DataGridView1.Rows(i).Cells(7).Value
-                                            yz_nast = DataGridView1.Rows(i).Cells(4).Value
-                                            osnov_z_1 = DataGridView1.Rows(i).Cells(15).Value
+                                        If DataGridView1.Rows(i).Cells(11).Value.ToString.Replace(".", ",") > maxTok Then
+                                            maxTok = DataGridView1.Rows(i).Cells(11).Value
+                                            dopustTok = DataGridView1.Rows(i).Cells(7).Value
+                                            markaProvoda = DataGridView1.Rows(i).Cells(4).Value
+                                            sechenieZhily = DataGridView1.Rows(i).Cells(15).Value
                                         End If
                                     Catch ex As Exception
                                     End Try
@@ -281,7 +281,7 @@ Partial Public Class Form2
                                     objWordTable1.Cell(wordRow2, 3).Range.Text = DataGridView1.Rows(i).Cells(14).Value
                                     ' Holds the column 14 value of the last row written. That
                                     ' value goes into the "Условие" bookmark.
-                                    add = DataGridView1.Rows(i).Cells(14).Value
+                                    poteryNaprProc = DataGridView1.Rows(i).Cells(14).Value
                                     ObjWordTable.Rows.Add()
                                     objWordTable1.Rows.Add()
                                     wordRow2 += 1
@@ -304,14 +304,14 @@ Partial Public Class Form2
                         ' TextBox12 is in volts and is shown in kilovolts. For example, 10000
                         ' becomes "10,0".
                         objWordDoc.Bookmarks.Item("Напряжение").Range.Text = Format(TextBox12.Text / 1000, "0.0").Replace(".", ",")
-                        objWordDoc.Bookmarks.Item("Выбор").Range.Text = razr & " < " & osnov_z & ", выбираем сечение токоведущей жилы: " & osnov_z_1
+                        objWordDoc.Bookmarks.Item("Выбор").Range.Text = maxTok & " < " & dopustTok & ", выбираем сечение токоведущей жилы: " & sechenieZhily
                         objWordDoc.Bookmarks.Item("Нагрузка").Range.Text = ComboBox7.Text
-                        objWordDoc.Bookmarks.Item("Сечение").Range.Text = osnov_z_1
-                        objWordDoc.Bookmarks.Item("Марка").Range.Text = yz_nast
+                        objWordDoc.Bookmarks.Item("Сечение").Range.Text = sechenieZhily
+                        objWordDoc.Bookmarks.Item("Марка").Range.Text = markaProvoda
 
 
                         objWordDoc.Bookmarks.Item("Плотность").Range.Text = plo
-                        objWordDoc.Bookmarks.Item("Условие").Range.Text = add & " < " & TextBox57.Text & "% - условие выполняется. Окончательно выбираем марку провода: " & yz_nast
+                        objWordDoc.Bookmarks.Item("Условие").Range.Text = poteryNaprProc & " < " & TextBox57.Text & "% - условие выполняется. Окончательно выбираем марку провода: " & markaProvoda
                     Catch
 
                     End Try
