@@ -652,14 +652,14 @@ Partial Public Class Form2
                                         ' inside that category.
                                         For i = DataGridView5.CurrentCell.RowIndex + 1 To DataGridView5.RowCount - 1
                                             Try
-                                                Dim gg As String = ""
-                                                Dim gg1 As String = ""
-                                                gg = Form1.Database1DataSet1.Каталог.Rows(e11111)(1)
-                                                gg1 = Form1.Database1DataSet1.Каталог.Rows(e11111)(10)
+                                                Dim marka As String = ""
+                                                Dim izgotovitel As String = ""
+                                                marka = Form1.Database1DataSet1.Каталог.Rows(e11111)(1)
+                                                izgotovitel = Form1.Database1DataSet1.Каталог.Rows(e11111)(10)
                                                 ' Matches on grid column 2 = catalogue column 1 and
                                                 ' grid column 3 = catalogue column 10, the same pair
                                                 ' used in the key at 536.
-                                                If DataGridView5.Item(2, i).Value = gg And DataGridView5.Item(3, i).Value = gg1 Then
+                                                If DataGridView5.Item(2, i).Value = marka And DataGridView5.Item(3, i).Value = izgotovitel Then
                                                     rowNomer = i
                                                     DataGridView5.CurrentCell = DataGridView5.Item(1, rowNomer)
                                                     rowFound = 1
@@ -765,11 +765,11 @@ Partial Public Class Form2
                                                 For ggg = i + 1 To DataGridView5.RowCount - 1
 
                                                     Try
-                                                        Dim gg As String = ""
-                                                        Dim gg1 As String = ""
-                                                        gg = Form1.Database1DataSet1.Каталог.Rows(e11111)(1)
-                                                        gg1 = Form1.Database1DataSet1.Каталог.Rows(e11111)(10)
-                                                        If DataGridView5.Item(2, ggg).Value = gg And DataGridView5.Item(3, ggg).Value = gg1 Then
+                                                        Dim marka As String = ""
+                                                        Dim izgotovitel As String = ""
+                                                        marka = Form1.Database1DataSet1.Каталог.Rows(e11111)(1)
+                                                        izgotovitel = Form1.Database1DataSet1.Каталог.Rows(e11111)(10)
+                                                        If DataGridView5.Item(2, ggg).Value = marka And DataGridView5.Item(3, ggg).Value = izgotovitel Then
                                                             rowNomer = ggg
                                                             DataGridView5.CurrentCell = DataGridView5.Item(1, rowNomer)
                                                             rowFound = 1
