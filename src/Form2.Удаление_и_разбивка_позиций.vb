@@ -369,12 +369,12 @@ Partial Public Class Form2
                                             ' reused (rowFound = 1) and its quantity is increased.
                                             For iii As Integer = DataGridView13.CurrentCell.RowIndex + 1 To DataGridView13.RowCount - 1
                                                 Try
-                                                    Dim nam1 As String = ""
-                                                    Dim nam2 As String = ""
-                                                    nam1 = Form1.Database1DataSet1.Каталог.Rows(n).Item(1)
-                                                    nam2 = Form1.Database1DataSet1.Каталог.Rows(n).Item(10)
+                                                    Dim marka As String = ""
+                                                    Dim izgotovitel As String = ""
+                                                    marka = Form1.Database1DataSet1.Каталог.Rows(n).Item(1)
+                                                    izgotovitel = Form1.Database1DataSet1.Каталог.Rows(n).Item(10)
 
-                                                    If DataGridView13.Item(2, iii).Value = nam1 And DataGridView13.Item(3, iii).Value = nam2 Then
+                                                    If DataGridView13.Item(2, iii).Value = marka And DataGridView13.Item(3, iii).Value = izgotovitel Then
                                                         ' Reuse the existing row.
                                                         targetRow = iii
                                                         DataGridView13.CurrentCell = DataGridView13.Item(1, targetRow)
@@ -484,12 +484,12 @@ Partial Public Class Form2
                                                 If DataGridView13.Item(1, iii).Value = Form1.Database1DataSet1.Каталог.Rows(n).Item(6) And DataGridView13.Item(1, iii).Style.BackColor = Color.Yellow Then
                                                     For ik As Integer = iii + 1 To DataGridView13.RowCount - 1
                                                         Try
-                                                            Dim nam1 As String = ""
-                                                            Dim nam2 As String = ""
-                                                            nam1 = Form1.Database1DataSet1.Каталог.Rows(n).Item(1)
-                                                            nam2 = Form1.Database1DataSet1.Каталог.Rows(n).Item(10)
+                                                            Dim marka As String = ""
+                                                            Dim izgotovitel As String = ""
+                                                            marka = Form1.Database1DataSet1.Каталог.Rows(n).Item(1)
+                                                            izgotovitel = Form1.Database1DataSet1.Каталог.Rows(n).Item(10)
 
-                                                            If DataGridView13.Item(2, ik).Value = nam1 And DataGridView13.Item(3, ik).Value = nam2 Then
+                                                            If DataGridView13.Item(2, ik).Value = marka And DataGridView13.Item(3, ik).Value = izgotovitel Then
                                                                 ' Reuse the existing row.
                                                                 targetRow = ik
                                                                 DataGridView13.CurrentCell = DataGridView13.Item(1, targetRow)
