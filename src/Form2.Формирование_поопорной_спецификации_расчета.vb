@@ -471,8 +471,8 @@ And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToSt
 
                                 End Try
                             Else
-                                Dim A1 As String = words(j * 3 + 0)
-                                Dim A2 As String = words(j * 3 + 1)
+                                Dim imyaElementa As String = words(j * 3 + 0)
+                                Dim kolElementa As String = words(j * 3 + 1)
                                 Dim razdel As String = ""
                                 'ккон----------------------------------------------
                                 If masLinii.Length = act_count Then
@@ -500,8 +500,8 @@ And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToSt
                                 End If
 
                                 '--------------------------------------------------------
-                                If A2 <> "0" Then
-                                    zapolnenie1(razdel, A1, A2, masspec, m_count, masspec1, m_count1, masspec2, m_count2, masspec3, m_count3, masspec4, m_count4, masspec5, _
+                                If kolElementa <> "0" Then
+                                    zapolnenie1(razdel, imyaElementa, kolElementa, masspec, m_count, masspec1, m_count1, masspec2, m_count2, masspec3, m_count3, masspec4, m_count4, masspec5, _
                                     m_count5, masspec6, m_count6, masspec7, m_count7, masspec8, m_count8, masspec9, m_count9)
                                 End If
                             End If
@@ -530,8 +530,8 @@ And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToSt
 
                                 For j1 = 1 To act_count - 1
 
-                                    Dim A1 As String = words4(j1 * 3 + 0)
-                                    Dim A2 As String = words4(j1 * 3 + 1)
+                                    Dim imyaElementa As String = words4(j1 * 3 + 0)
+                                    Dim kolElementa As String = words4(j1 * 3 + 1)
                                     Dim razdel As String = ""
                                     Try
                                         Dim ArrayElem() As String = act_zap_ar(j).Split(New Char() {"*"c})
@@ -566,7 +566,7 @@ And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToSt
 
                                     End Try
 
-                                    zapolnenie1(razdel, A1, A2, masspec, m_count, masspec1, m_count1, masspec2, m_count2, masspec3, m_count3, masspec4, m_count4, masspec5, _
+                                    zapolnenie1(razdel, imyaElementa, kolElementa, masspec, m_count, masspec1, m_count1, masspec2, m_count2, masspec3, m_count3, masspec4, m_count4, masspec5, _
                                 m_count5, masspec6, m_count6, masspec7, m_count7, masspec8, m_count8, masspec9, m_count9)
                                 Next
 
@@ -594,8 +594,8 @@ And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToSt
                                 Dim act_count As Integer = (words.Length - 1) / 3
 
                                 For j1 = 0 To act_count - 1
-                                    Dim A1 As String = words(j1 * 3 + 1)
-                                    Dim A2 As String = words(j1 * 3 + 2)
+                                    Dim imyaElementa As String = words(j1 * 3 + 1)
+                                    Dim kolElementa As String = words(j1 * 3 + 2)
                                     Dim razdel As String = ""
                                     Try
 
@@ -622,7 +622,7 @@ And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToSt
                                             Exit For
                                         End If
                                     Next
-                                    zapolnenie1(razdel, A1, A2, masspec, m_count, masspec1, m_count1, masspec2, m_count2, masspec3, m_count3, masspec4, m_count4, masspec5, _
+                                    zapolnenie1(razdel, imyaElementa, kolElementa, masspec, m_count, masspec1, m_count1, masspec2, m_count2, masspec3, m_count3, masspec4, m_count4, masspec5, _
                             m_count5, masspec6, m_count6, masspec7, m_count7, masspec8, m_count8, masspec9, m_count9)
 
                                 Next
@@ -653,8 +653,8 @@ And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToSt
 
                                 For j1 = 0 To act_count - 1
 
-                                    Dim A1 As String = words(j1 * 3 + 1)
-                                    Dim A2 As String = words(j1 * 3 + 2)
+                                    Dim imyaElementa As String = words(j1 * 3 + 1)
+                                    Dim kolElementa As String = words(j1 * 3 + 2)
                                     Dim razdel As String = ""
                                     Try
                                         Dim ArrayElem() As String
@@ -678,7 +678,7 @@ And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToSt
                                         End If
                                     Next
 
-                                    zapolnenie1(razdel, A1, A2, masspec, m_count, masspec1, m_count1, masspec2, m_count2, masspec3, m_count3, masspec4, m_count4, masspec5, _
+                                    zapolnenie1(razdel, imyaElementa, kolElementa, masspec, m_count, masspec1, m_count1, masspec2, m_count2, masspec3, m_count3, masspec4, m_count4, masspec5, _
                                             m_count5, masspec6, m_count6, masspec7, m_count7, masspec8, m_count8, masspec9, m_count9)
                                 Next
 
@@ -711,15 +711,15 @@ And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToSt
                                 Dim words As String() = act_zap.Split(New Char() {"*"c})
                                 Dim act_count As Integer = words.Length / 3
                                 For j1 = 0 To act_count - 1
-                                    Dim A1 As String = words(j1 * 3 + 0)
+                                    Dim imyaElementa As String = words(j1 * 3 + 0)
                                     ' Implicit conversion multiplies the quantity by the
                                     ' multiplier: "2" × "3" gives "6". These records get an empty
                                     ' section.
-                                    Dim A2 As String = words(j1 * 3 + 1) * masP(1)
+                                    Dim kolElementa As String = words(j1 * 3 + 1) * masP(1)
                                     Dim razdel As String = ""
-                                    If A2 <> "0" Then
+                                    If kolElementa <> "0" Then
 
-                                        zapolnenie1(razdel, A1, A2, masspec, m_count, masspec1, m_count1, masspec2, m_count2, masspec3, m_count3, masspec4, m_count4, masspec5, _
+                                        zapolnenie1(razdel, imyaElementa, kolElementa, masspec, m_count, masspec1, m_count1, masspec2, m_count2, masspec3, m_count3, masspec4, m_count4, masspec5, _
                                   m_count5, masspec6, m_count6, masspec7, m_count7, masspec8, m_count8, masspec9, m_count9)
 
                                     End If
@@ -870,8 +870,8 @@ And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToSt
                                     Dim act_count As Integer = words.Length / 3
                                     Dim masLinii() As String = DataGridView100(12, k).Value.ToString().Split(New Char() {"*"c})
                                     For j = 0 To act_count - 1
-                                        Dim A1 As String = words(j * 3 + 0)
-                                        Dim A2 As String = words(j * 3 + 1)
+                                        Dim imyaElementa As String = words(j * 3 + 0)
+                                        Dim kolElementa As String = words(j * 3 + 1)
                                         Dim razdel As String = ""
 
                                         'ккон----------------------------------------------
@@ -904,13 +904,13 @@ And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToSt
                                             ' also equal column 1's Tag, so a quantity is written
                                             ' only where both the item and the section agree.
                                             If DataGridView130(2, jj).Value <> "" Then
-                                                If DataGridView130(2, jj).Value + " " + DataGridView130(3, jj).Value = A1 And DataGridView130(1, jj).Tag = razdel Then
-                                                    DataGridView130(DataGridView130.ColumnCount - 1, jj).Value = A2
+                                                If DataGridView130(2, jj).Value + " " + DataGridView130(3, jj).Value = imyaElementa And DataGridView130(1, jj).Tag = razdel Then
+                                                    DataGridView130(DataGridView130.ColumnCount - 1, jj).Value = kolElementa
                                                     Exit For
                                                 End If
                                             Else
-                                                If DataGridView130(1, jj).Value + " " + DataGridView130(3, jj).Value = A1 And DataGridView130(1, jj).Tag = razdel Then
-                                                    DataGridView130(DataGridView130.ColumnCount - 1, jj).Value = A2
+                                                If DataGridView130(1, jj).Value + " " + DataGridView130(3, jj).Value = imyaElementa And DataGridView130(1, jj).Tag = razdel Then
+                                                    DataGridView130(DataGridView130.ColumnCount - 1, jj).Value = kolElementa
                                                     Exit For
                                                 End If
                                             End If
@@ -930,8 +930,8 @@ And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToSt
                                         Dim words As String() = act_zap_ar(j).Split(New Char() {"*"c})
                                         Dim act_count As Integer = (words.Length - 1) / 3
                                         For j1 = 0 To act_count - 1
-                                            Dim A1 As String = words(j1 * 3 + 1)
-                                            Dim A2 As String = words(j1 * 3 + 2)
+                                            Dim imyaElementa As String = words(j1 * 3 + 1)
+                                            Dim kolElementa As String = words(j1 * 3 + 2)
                                             Dim razdel As String = ""
                                             Try
 
@@ -960,22 +960,22 @@ And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToSt
                                             Next
                                             For jjj = 1 To DataGridView130.Rows.Count - 1
                                                 If DataGridView130(2, jjj).Value <> "" Then
-                                                    If DataGridView130(2, jjj).Value + " " + DataGridView130(3, jjj).Value = A1 And DataGridView130(1, jjj).Tag = razdel Then
-                                                        ' An empty cell takes A2. Otherwise the quantities
+                                                    If DataGridView130(2, jjj).Value + " " + DataGridView130(3, jjj).Value = imyaElementa And DataGridView130(1, jjj).Tag = razdel Then
+                                                        ' An empty cell takes kolElementa. Otherwise the quantities
                                                         ' are summed: "2" and "3" give "5".
                                                         If DataGridView130(DataGridView130.ColumnCount - 1, jjj).Value = "" Or DataGridView130(DataGridView130.ColumnCount - 1, jjj).Value = Nothing Then
-                                                            DataGridView130(DataGridView130.ColumnCount - 1, jjj).Value = A2
+                                                            DataGridView130(DataGridView130.ColumnCount - 1, jjj).Value = kolElementa
                                                         Else
-                                                            DataGridView130(DataGridView130.ColumnCount - 1, jjj).Value = CStr(CDbl(DataGridView130(DataGridView130.ColumnCount - 1, jjj).Value) + CDbl(A2))
+                                                            DataGridView130(DataGridView130.ColumnCount - 1, jjj).Value = CStr(CDbl(DataGridView130(DataGridView130.ColumnCount - 1, jjj).Value) + CDbl(kolElementa))
                                                         End If
                                                         Exit For
                                                     End If
                                                 Else
-                                                    If DataGridView130(1, jjj).Value + " " + DataGridView130(3, jjj).Value = A1 And DataGridView130(1, jjj).Tag = razdel Then
+                                                    If DataGridView130(1, jjj).Value + " " + DataGridView130(3, jjj).Value = imyaElementa And DataGridView130(1, jjj).Tag = razdel Then
                                                         If DataGridView130(DataGridView130.ColumnCount - 1, jjj).Value = "" Or DataGridView130(DataGridView130.ColumnCount - 1, jjj).Value = Nothing Then
-                                                            DataGridView130(DataGridView130.ColumnCount - 1, jjj).Value = A2
+                                                            DataGridView130(DataGridView130.ColumnCount - 1, jjj).Value = kolElementa
                                                         Else
-                                                            DataGridView130(DataGridView130.ColumnCount - 1, jjj).Value = CStr(CDbl(DataGridView130(DataGridView130.ColumnCount - 1, jjj).Value) + CDbl(A2))
+                                                            DataGridView130(DataGridView130.ColumnCount - 1, jjj).Value = CStr(CDbl(DataGridView130(DataGridView130.ColumnCount - 1, jjj).Value) + CDbl(kolElementa))
                                                         End If
                                                         Exit For
                                                     End If
@@ -996,8 +996,8 @@ And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToSt
                                         Dim words As String() = act_zap_ar(j).Split(New Char() {"*"c})
                                         Dim act_count As Integer = (words.Length - 1) / 3
                                         For j1 = 0 To act_count - 1
-                                            Dim A1 As String = words(j1 * 3 + 1)
-                                            Dim A2 As String = words(j1 * 3 + 2)
+                                            Dim imyaElementa As String = words(j1 * 3 + 1)
+                                            Dim kolElementa As String = words(j1 * 3 + 2)
                                             Dim razdel As String = ""
                                             Try
                                                 Dim ArrayElem() As String
@@ -1024,22 +1024,22 @@ And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToSt
 
                                             For jjj = 1 To DataGridView130.Rows.Count - 1
                                                 If DataGridView130(2, jjj).Value <> "" Then
-                                                    If DataGridView130(2, jjj).Value + " " + DataGridView130(3, jjj).Value = A1 And DataGridView130(1, jjj).Tag = razdel Then
+                                                    If DataGridView130(2, jjj).Value + " " + DataGridView130(3, jjj).Value = imyaElementa And DataGridView130(1, jjj).Tag = razdel Then
                                                         If DataGridView130(DataGridView130.ColumnCount - 1, jjj).Value = "" Or DataGridView130(DataGridView130.ColumnCount - 1, jjj).Value = Nothing Then
-                                                            DataGridView130(DataGridView130.ColumnCount - 1, jjj).Value = A2
+                                                            DataGridView130(DataGridView130.ColumnCount - 1, jjj).Value = kolElementa
                                                         Else
-                                                            DataGridView130(DataGridView130.ColumnCount - 1, jjj).Value = CStr(CDbl(DataGridView130(DataGridView130.ColumnCount - 1, jjj).Value) + CDbl(A2))
+                                                            DataGridView130(DataGridView130.ColumnCount - 1, jjj).Value = CStr(CDbl(DataGridView130(DataGridView130.ColumnCount - 1, jjj).Value) + CDbl(kolElementa))
                                                         End If
 
 
                                                         Exit For
                                                     End If
                                                 Else
-                                                    If DataGridView130(1, jjj).Value + " " + DataGridView130(3, jjj).Value = A1 And DataGridView130(1, jjj).Tag = razdel Then
+                                                    If DataGridView130(1, jjj).Value + " " + DataGridView130(3, jjj).Value = imyaElementa And DataGridView130(1, jjj).Tag = razdel Then
                                                         If DataGridView130(DataGridView130.ColumnCount - 1, jjj).Value = "" Or DataGridView130(DataGridView130.ColumnCount - 1, jjj).Value = Nothing Then
-                                                            DataGridView130(DataGridView130.ColumnCount - 1, jjj).Value = A2
+                                                            DataGridView130(DataGridView130.ColumnCount - 1, jjj).Value = kolElementa
                                                         Else
-                                                            DataGridView130(DataGridView130.ColumnCount - 1, jjj).Value = CStr(CDbl(DataGridView130(DataGridView130.ColumnCount - 1, jjj).Value) + CDbl(A2))
+                                                            DataGridView130(DataGridView130.ColumnCount - 1, jjj).Value = CStr(CDbl(DataGridView130(DataGridView130.ColumnCount - 1, jjj).Value) + CDbl(kolElementa))
                                                         End If
 
                                                         Exit For
@@ -1065,8 +1065,8 @@ And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToSt
                                         Dim act_count As Integer = words.Length / 3
 
                                         For j1 = 1 To act_count - 1
-                                            Dim A1 As String = words(j1 * 3 + 0)
-                                            Dim A2 As String = words(j1 * 3 + 1)
+                                            Dim imyaElementa As String = words(j1 * 3 + 0)
+                                            Dim kolElementa As String = words(j1 * 3 + 1)
                                             Dim razdel As String = ""
 
                                             Try
@@ -1104,22 +1104,22 @@ And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToSt
 
                                             For jjj = 1 To DataGridView130.Rows.Count - 1
                                                 If DataGridView130(2, jjj).Value <> "" Then
-                                                    If DataGridView130(2, jjj).Value + " " + DataGridView130(3, jjj).Value = A1 And DataGridView130(1, jjj).Tag = razdel Then
+                                                    If DataGridView130(2, jjj).Value + " " + DataGridView130(3, jjj).Value = imyaElementa And DataGridView130(1, jjj).Tag = razdel Then
                                                         If DataGridView130(DataGridView130.ColumnCount - 1, jjj).Value = "" Or DataGridView130(DataGridView130.ColumnCount - 1, jjj).Value = Nothing Then
-                                                            DataGridView130(DataGridView130.ColumnCount - 1, jjj).Value = A2
+                                                            DataGridView130(DataGridView130.ColumnCount - 1, jjj).Value = kolElementa
                                                         Else
-                                                            DataGridView130(DataGridView130.ColumnCount - 1, jjj).Value = CStr(CDbl(DataGridView130(DataGridView130.ColumnCount - 1, jjj).Value) + CDbl(A2))
+                                                            DataGridView130(DataGridView130.ColumnCount - 1, jjj).Value = CStr(CDbl(DataGridView130(DataGridView130.ColumnCount - 1, jjj).Value) + CDbl(kolElementa))
                                                         End If
 
 
                                                         Exit For
                                                     End If
                                                 Else
-                                                    If DataGridView130(1, jjj).Value + " " + DataGridView130(3, jjj).Value = A1 And DataGridView130(1, jjj).Tag = razdel Then
+                                                    If DataGridView130(1, jjj).Value + " " + DataGridView130(3, jjj).Value = imyaElementa And DataGridView130(1, jjj).Tag = razdel Then
                                                         If DataGridView130(DataGridView130.ColumnCount - 1, jjj).Value = "" Or DataGridView130(DataGridView130.ColumnCount - 1, jjj).Value = Nothing Then
-                                                            DataGridView130(DataGridView130.ColumnCount - 1, jjj).Value = A2
+                                                            DataGridView130(DataGridView130.ColumnCount - 1, jjj).Value = kolElementa
                                                         Else
-                                                            DataGridView130(DataGridView130.ColumnCount - 1, jjj).Value = CStr(CDbl(DataGridView130(DataGridView130.ColumnCount - 1, jjj).Value) + CDbl(A2))
+                                                            DataGridView130(DataGridView130.ColumnCount - 1, jjj).Value = CStr(CDbl(DataGridView130(DataGridView130.ColumnCount - 1, jjj).Value) + CDbl(kolElementa))
                                                         End If
                                                         Exit For
                                                     End If
