@@ -5,15 +5,15 @@ Partial Public Class Редактор_траншеи
     ' Remainder row ("Остаток" tooltip, column 2) = section area h·(b1+b2)/2 less the areas of the other layers and slabs.
     Private Sub ПлощадьОстатка(g As DataGridView, h As TextBox, b1 As TextBox, b2 As TextBox)
         Dim s As Double = CDbl(h.Text) * (CDbl(b1.Text) + CDbl(If(b2.Text = "", b1.Text, b2.Text))) / 2
-        Dim ost As Integer = -1
+        Dim strokaOstatka As Integer = -1
         For i As Integer = 0 To g.RowCount - 1
             If g.Item(1, i).ToolTipText = "Остаток" Then
-                ost = i
+                strokaOstatka = i
             ElseIf (g.Item(8, i).Value = "Слой" Or g.Item(8, i).Value = "Плита" Or g.Item(8, i).Value = "Труба") AndAlso IsNumeric(g.Item(2, i).Value) Then
                 s -= CDbl(g.Item(2, i).Value)
             End If
         Next
-        If ost >= 0 Then g.Item(2, ost).Value = Format(s, "0.000")
+        If strokaOstatka >= 0 Then g.Item(2, strokaOstatka).Value = Format(s, "0.000")
     End Sub
     Private Sub PLOSHAD()
         ПлощадьОстатка(DataGridView1, TextBox1, TextBox2, TextBox3)

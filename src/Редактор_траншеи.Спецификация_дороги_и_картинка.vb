@@ -103,8 +103,8 @@ Partial Public Class Редактор_траншеи
                     Dim stol As Integer
                     stol = 0
 
-                    Dim bufh10 As String
-                    bufh10 = ""
+                    Dim strokaNov As String
+                    strokaNov = ""
 
                     Try
                         ' stol counts the rows just above that share the same record number,
@@ -161,20 +161,20 @@ Partial Public Class Редактор_траншеи
                                 End If
                             Next
                             If i = 0 Then
-                                bufh10 = stavka2
+                                strokaNov = stavka2
                             Else
-                                bufh10 = bufh10 & "^" & stavka2
+                                strokaNov = strokaNov & "^" & stavka2
                             End If
                         Else
                             If i = 0 Then
-                                bufh10 = usliA(i)
+                                strokaNov = usliA(i)
                             Else
-                                bufh10 = bufh10 & "^" & usliA(i)
+                                strokaNov = strokaNov & "^" & usliA(i)
                             End If
                         End If
                     Next
 
-                    BazaD(nomerZapisi - 1, 6) = bufh10
+                    BazaD(nomerZapisi - 1, 6) = strokaNov
                 End If
             End If
         Catch ex As Exception
@@ -242,12 +242,12 @@ Partial Public Class Редактор_траншеи
             If stroka11D = 2 Then
                 'спецификация
                 If DataGridView1D.Item(2, stroka10D).Tag <> "" Then
-                    Dim bufh11() As String
-                    ' Tag is stored as "first*second". If it has no '*', bufh11(1) throws and the
+                    Dim chastiTega() As String
+                    ' Tag is stored as "first*second". If it has no '*', chastiTega(1) throws and the
                     ' second box keeps its previous text.
-                    bufh11 = DataGridView1D.Item(2, stroka10D).Tag.ToString.Split("*")
-                    ToolStripTextBox5.Text = bufh11(0)
-                    ToolStripTextBox6.Text = bufh11(1)
+                    chastiTega = DataGridView1D.Item(2, stroka10D).Tag.ToString.Split("*")
+                    ToolStripTextBox5.Text = chastiTega(0)
+                    ToolStripTextBox6.Text = chastiTega(1)
                 Else
                     ToolStripTextBox5.Text = ""
                     ToolStripTextBox6.Text = ""
