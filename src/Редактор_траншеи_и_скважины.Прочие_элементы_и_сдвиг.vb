@@ -300,12 +300,12 @@ Partial Public Class Редактор_траншеи_и_скважины
             If DataGridView1L.CurrentCell.ColumnIndex = 2 Or DataGridView1L.CurrentCell.ColumnIndex = 3 Then
                 Dim tb As DataGridViewTextBoxEditingControl = CType(sender, DataGridViewTextBoxEditingControl)
                 ' Columns 2 and 3 accept digits and minus; columns 6-8 below accept digits only.
-                Dim rx As String = "[^0-9-]" 'Регулярное выражение
-                If Regex.IsMatch(tb.Text, rx) Then
-                    Dim cursorPosition As Integer = Regex.Replace(tb.Text.Substring(0, tb.SelectionStart), rx, "").Length
+                Dim pattern As String = "[^0-9-]" 'Регулярное выражение
+                If Regex.IsMatch(tb.Text, pattern) Then
+                    Dim cursorPosition As Integer = Regex.Replace(tb.Text.Substring(0, tb.SelectionStart), pattern, "").Length
                     ' Setting Text raises TextChanged again, but the cleaned text no longer
                     ' matches, so the second pass does nothing.
-                    tb.Text = Regex.Replace(tb.Text, rx, "")
+                    tb.Text = Regex.Replace(tb.Text, pattern, "")
                     ' Steps back over the removed characters before the caret, e.g. typing "a" at
                     ' the end of "12" gives "12a", caret 3, then "12", caret 2.
                     tb.SelectionStart = cursorPosition
@@ -323,10 +323,10 @@ Partial Public Class Редактор_траншеи_и_скважины
             End If
             If DataGridView1L.CurrentCell.ColumnIndex = 6 Or DataGridView1L.CurrentCell.ColumnIndex = 7 Or DataGridView1L.CurrentCell.ColumnIndex = 8 Then
                 Dim tb As DataGridViewTextBoxEditingControl = CType(sender, DataGridViewTextBoxEditingControl)
-                Dim rx As String = "[^0-9]" 'Регулярное выражение
-                If Regex.IsMatch(tb.Text, rx) Then
-                    Dim cursorPosition As Integer = Regex.Replace(tb.Text.Substring(0, tb.SelectionStart), rx, "").Length
-                    tb.Text = Regex.Replace(tb.Text, rx, "")
+                Dim pattern As String = "[^0-9]" 'Регулярное выражение
+                If Regex.IsMatch(tb.Text, pattern) Then
+                    Dim cursorPosition As Integer = Regex.Replace(tb.Text.Substring(0, tb.SelectionStart), pattern, "").Length
+                    tb.Text = Regex.Replace(tb.Text, pattern, "")
                     tb.SelectionStart = cursorPosition
 
                     Dim VtY As Integer = (Me.Height / 2)

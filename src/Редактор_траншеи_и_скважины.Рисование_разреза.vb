@@ -2548,18 +2548,18 @@ Partial Public Class Редактор_траншеи_и_скважины
                         ' The label is the difference of the column 2 offsets in input units, not
                         ' pixels. Abs makes the order of the pair irrelevant.
                         stroka = Math.Abs(vi - vi1)
-                        Dim xpxp1 As Single = 0
+                        Dim xSeredina As Single = 0
                         If xp1 > xp Then
-                            xpxp1 = xp + (xp1 - xp) / 2
+                            xSeredina = xp + (xp1 - xp) / 2
                         Else
-                            xpxp1 = xp1 + (xp - xp1) / 2
+                            xSeredina = xp1 + (xp - xp1) / 2
                         End If
                         ' The label sits at the midpoint between the two points, whichever lies
                         ' further left.
                         e.Graphics.DrawLine(penDimLine, xp, y4tr + 100 * tt, xp1, y4tr + 100 * tt)
                         e.Graphics.DrawLine(krai2, xp, yp, xp, y4tr + 110 * tt)
                         e.Graphics.DrawLine(krai2, xp1, yp1, xp1, y4tr + 110 * tt)
-                        e.Graphics.DrawString(stroka, myFont1m, myBrush1m, xpxp1, y4tr + 100 * tt, sf2)
+                        e.Graphics.DrawString(stroka, myFont1m, myBrush1m, xSeredina, y4tr + 100 * tt, sf2)
                     Next
                 Catch ex As Exception
                 End Try
