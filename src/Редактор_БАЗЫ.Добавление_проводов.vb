@@ -24,9 +24,9 @@ Partial Public Class Редактор_БАЗЫ
             mss = Convert.ToString("Вы уверены, что хотите добавить ВСЕ новые провода???")
             Dim intResponse As MsgBoxStyle = vbYesNoCancel
             Dim stCaption As String = "Сообщение"
-            Dim vbrep As MsgBoxResult = MsgBox(mss, intResponse + vbQuestion + TopMostMsg, stCaption)
+            Dim otvet As MsgBoxResult = MsgBox(mss, intResponse + vbQuestion + TopMostMsg, stCaption)
             ' Any answer but Yes leaves without changes; the toolbar lines at the end still run.
-            If vbrep = MsgBoxResult.No = True Or vbrep = MsgBoxResult.Cancel = True Or vbrep = MsgBoxResult.Abort = True Or vbrep = MsgBoxResult.Ignore = True Then Exit Try
+            If otvet = MsgBoxResult.No = True Or otvet = MsgBoxResult.Cancel = True Or otvet = MsgBoxResult.Abort = True Or otvet = MsgBoxResult.Ignore = True Then Exit Try
             If ComboBox22.SelectedIndex <> 0 Then ComboBox22.SelectedIndex = 0
 
             ToolStripTextBox1.Visible = True

@@ -234,15 +234,15 @@ Partial Public Class Редактор_БАЗЫ
                                 rowload = rowload & "Расположение справо:" & chr(13)
                             End If
 
-                            Dim s12 = storony(yy).Split("*")
+                            Dim chastiStorony = storony(yy).Split("*")
 
                             Try
 
                                 ' Each triple is a name followed by the H and S values in
                                 ' millimetres. For example, "A*9000*500" becomes "A H=9000 мм;
                                 ' S=500 мм".
-                                For yyy = 0 To s12.Length / 3 - 1
-                                    rowload = rowload & s12(yyy * 3) & " " & "H=" & s12(yyy * 3 + 1) & " мм; " & "S=" & s12(yyy * 3 + 2) & " мм" & chr(13)
+                                For yyy = 0 To chastiStorony.Length / 3 - 1
+                                    rowload = rowload & chastiStorony(yyy * 3) & " " & "H=" & chastiStorony(yyy * 3 + 1) & " мм; " & "S=" & chastiStorony(yyy * 3 + 2) & " мм" & chr(13)
                                 Next
 
                             Catch ex As Exception
@@ -509,12 +509,12 @@ Partial Public Class Редактор_БАЗЫ
                                             rowload = rowload & "Расположение справо:" & chr(13)
                                         End If
 
-                                        Dim s12 = storony(yy).Split("*")
+                                        Dim chastiStorony = storony(yy).Split("*")
 
                                         Try
 
-                                            For yyy = 0 To s12.Length / 3 - 1
-                                                rowload = rowload & s12(yyy * 3) & " " & "H=" & s12(yyy * 3 + 1) & " мм; " & "S=" & s12(yyy * 3 + 2) & " мм" & chr(13)
+                                            For yyy = 0 To chastiStorony.Length / 3 - 1
+                                                rowload = rowload & chastiStorony(yyy * 3) & " " & "H=" & chastiStorony(yyy * 3 + 1) & " мм; " & "S=" & chastiStorony(yyy * 3 + 2) & " мм" & chr(13)
                                             Next
 
                                         Catch ex As Exception

@@ -140,12 +140,12 @@ Partial Public Class Редактор_БАЗЫ
                 If DataGridView10(9, e.RowIndex).Tag = "2" Then
                     Dim msgText As String
                     Dim titl As String
-                    Dim dhis As MsgBoxStyle
+                    Dim msgStyle As MsgBoxStyle
                     Dim result As MsgBoxResult
                     msgText = "Вы уверены, что хотите добавить типовой проект" + vbCr + DataGridView10(2, e.RowIndex).Value + " ???"
                     titl = "Сообщение"
-                    dhis = MsgBoxStyle.YesNoCancel
-                    result = MsgBox(msgText, CInt(dhis) + MsgBoxStyle.Question + TopMostMsg, titl)
+                    msgStyle = MsgBoxStyle.YesNoCancel
+                    result = MsgBox(msgText, CInt(msgStyle) + MsgBoxStyle.Question + TopMostMsg, titl)
                     ' Anything but Yes ends the import. Exit Try still reaches the toolbar reset
                     ' after the outer Try.
                     If result = MsgBoxResult.No Or result = MsgBoxResult.Cancel Or result = MsgBoxResult.Abort Or result = MsgBoxResult.Ignore Then Exit Try
