@@ -506,30 +506,30 @@ Partial Public Class База_данных
                                         End If
                                     Else
 
-                                        Dim szg() As String = Form1.Database1DataSet1.Опора.Rows(i).Item(19).ToString.Split("*")
-                                        If szg.Length = 2 Or szg.Length = 4 Then
-                                            If szg(0) = "0" Then
+                                        Dim razmeryStoiki() As String = Form1.Database1DataSet1.Опора.Rows(i).Item(19).ToString.Split("*")
+                                        If razmeryStoiki.Length = 2 Or razmeryStoiki.Length = 4 Then
+                                            If razmeryStoiki(0) = "0" Then
                                                 ComboBox10.SelectedIndex = 0
                                             End If
-                                            If szg(0) = "1" Then
+                                            If razmeryStoiki(0) = "1" Then
                                                 ComboBox10.SelectedIndex = 1
                                             End If
-                                            If szg(0) = "2" Then
+                                            If razmeryStoiki(0) = "2" Then
                                                 ComboBox10.SelectedIndex = 2
                                             End If
                                             ' The stored length is in millimetres and is shown in
                                             ' metres, formatted with the current culture. For
                                             ' example, "2*1500" gives ComboBox10 index 2 and
                                             ' "1,5".
-                                            TextBox28.Text = szg(1) / 1000
-                                            If szg.Length = 2 Then
+                                            TextBox28.Text = razmeryStoiki(1) / 1000
+                                            If razmeryStoiki.Length = 2 Then
                                                 ' Only flags "0" and "1" are mirrored into
                                                 ' ComboBox11. A flag of "2" leaves ComboBox11
                                                 ' unchanged.
-                                                If szg(0) = "0" Then
+                                                If razmeryStoiki(0) = "0" Then
                                                     ComboBox11.SelectedIndex = 0
                                                 End If
-                                                If szg(0) = "1" Then
+                                                If razmeryStoiki(0) = "1" Then
                                                     ComboBox11.SelectedIndex = 1
                                                 End If
 
@@ -537,14 +537,14 @@ Partial Public Class База_данных
                                             End If
 
                                         End If
-                                        If szg.Length = 4 Then
-                                            If szg(2) = "0" Then
+                                        If razmeryStoiki.Length = 4 Then
+                                            If razmeryStoiki(2) = "0" Then
                                                 ComboBox11.SelectedIndex = 0
                                             End If
-                                            If szg(2) = "1" Then
+                                            If razmeryStoiki(2) = "1" Then
                                                 ComboBox11.SelectedIndex = 1
                                             End If
-                                            TextBox10.Text = szg(3) / 1000
+                                            TextBox10.Text = razmeryStoiki(3) / 1000
                                         End If
                                     End If
                                 End If

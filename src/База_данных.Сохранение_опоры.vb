@@ -942,17 +942,17 @@ Partial Public Class База_данных
                             ' ОУА. ОУП is not required. A complete project loses its "!" in
                             ' ListBox1.
                             If DataGridView2(1, 0).Value <> "" Then
-                                Dim QAS(3) As Integer
-                                QAS(0) = 0
-                                QAS(1) = 0
-                                QAS(2) = 0
-                                QAS(3) = 0
+                                Dim estRoli(3) As Integer
+                                estRoli(0) = 0
+                                estRoli(1) = 0
+                                estRoli(2) = 0
+                                estRoli(3) = 0
                                 For i As Integer = 0 To Form1.Database1DataSet1.Опора.Rows.Count - 1
                                     If Form1.Database1DataSet1.Опора.Rows(i).Item(11).ToString = DataGridView2(1, 0).Value Then
-                                        If Form1.Database1DataSet1.Опора.Rows(i).Item(14) = "ОП" Then QAS(0) = 1
-                                        If Form1.Database1DataSet1.Опора.Rows(i).Item(14) = "ОА" Then QAS(2) = 1
-                                        If Form1.Database1DataSet1.Опора.Rows(i).Item(14) = "ОУА" Then QAS(3) = 1
-                                        If QAS(0) = 1 And QAS(2) = 1 And QAS(3) = 1 Then
+                                        If Form1.Database1DataSet1.Опора.Rows(i).Item(14) = "ОП" Then estRoli(0) = 1
+                                        If Form1.Database1DataSet1.Опора.Rows(i).Item(14) = "ОА" Then estRoli(2) = 1
+                                        If Form1.Database1DataSet1.Опора.Rows(i).Item(14) = "ОУА" Then estRoli(3) = 1
+                                        If estRoli(0) = 1 And estRoli(2) = 1 And estRoli(3) = 1 Then
                                             For j As Integer = 0 To ListBox1.Items.Count - 1
                                                 If ListBox1.Items(j).ToString.Replace("!", "") = DataGridView2(1, 0).Value Then
                                                     ListBox1.Items(j) = ListBox1.Items(j).ToString.Replace("!", "")
@@ -964,7 +964,7 @@ Partial Public Class База_данных
                                     End If
                                     ' After the last row, a project still missing a required role
                                     ' gets one "!" appended, never a second one.
-                                    If i = Form1.Database1DataSet1.Опора.Rows.Count - 1 And (QAS(0) = 0 Or QAS(3) = 0 Or QAS(2) = 0) Then
+                                    If i = Form1.Database1DataSet1.Опора.Rows.Count - 1 And (estRoli(0) = 0 Or estRoli(3) = 0 Or estRoli(2) = 0) Then
                                         For j As Integer = 0 To ListBox1.Items.Count - 1
                                             If ListBox1.Items(j).ToString.Replace("!", "") = DataGridView2(1, 0).Value Then
                                                 If ListBox1.Items(j).ToString.Contains("!") = False Then
@@ -978,17 +978,17 @@ Partial Public Class База_данных
                             Else
                                 ' With no project set, the project in StarPR is checked again
                                 ' instead, because this support no longer counts towards it.
-                                Dim QAS(3) As Integer
-                                QAS(0) = 0
-                                QAS(1) = 0
-                                QAS(2) = 0
-                                QAS(3) = 0
+                                Dim estRoli(3) As Integer
+                                estRoli(0) = 0
+                                estRoli(1) = 0
+                                estRoli(2) = 0
+                                estRoli(3) = 0
                                 For i As Integer = 0 To Form1.Database1DataSet1.Опора.Rows.Count - 1
                                     If Form1.Database1DataSet1.Опора.Rows(i).Item(11).ToString = StarPR Then
-                                        If Form1.Database1DataSet1.Опора.Rows(i).Item(14) = "ОП" Then QAS(0) = 1
-                                        If Form1.Database1DataSet1.Опора.Rows(i).Item(14) = "ОА" Then QAS(2) = 1
-                                        If Form1.Database1DataSet1.Опора.Rows(i).Item(14) = "ОУА" Then QAS(3) = 1
-                                        If QAS(0) = 1 And QAS(2) = 1 And QAS(3) = 1 Then
+                                        If Form1.Database1DataSet1.Опора.Rows(i).Item(14) = "ОП" Then estRoli(0) = 1
+                                        If Form1.Database1DataSet1.Опора.Rows(i).Item(14) = "ОА" Then estRoli(2) = 1
+                                        If Form1.Database1DataSet1.Опора.Rows(i).Item(14) = "ОУА" Then estRoli(3) = 1
+                                        If estRoli(0) = 1 And estRoli(2) = 1 And estRoli(3) = 1 Then
                                             For j As Integer = 0 To ListBox1.Items.Count - 1
                                                 If ListBox1.Items(j).ToString.Replace("!", "") = DataGridView2(1, 0).Value Then
                                                     ListBox1.Items(j) = ListBox1.Items(j).ToString.Replace("!", "")
@@ -999,7 +999,7 @@ Partial Public Class База_данных
                                             Exit For
                                         End If
                                     End If
-                                    If i = Form1.Database1DataSet1.Опора.Rows.Count - 1 And (QAS(0) = 0 Or QAS(3) = 0 Or QAS(2) = 0) Then
+                                    If i = Form1.Database1DataSet1.Опора.Rows.Count - 1 And (estRoli(0) = 0 Or estRoli(3) = 0 Or estRoli(2) = 0) Then
                                         For j As Integer = 0 To ListBox1.Items.Count - 1
                                             If ListBox1.Items(j).ToString.Replace("!", "") = StarPR Then
                                                 If ListBox1.Items(j).ToString.Contains("!") = False Then
@@ -1776,17 +1776,17 @@ Partial Public Class База_данных
                         ''''''''''''''''''''''''''''''Смотрим есть ли эта опора в ведомостях проекта''''''
                         Try
                             If DataGridView2(1, 0).Value <> "" Then
-                                Dim QAS(3) As Integer
-                                QAS(0) = 0
-                                QAS(1) = 0
-                                QAS(2) = 0
-                                QAS(3) = 0
+                                Dim estRoli(3) As Integer
+                                estRoli(0) = 0
+                                estRoli(1) = 0
+                                estRoli(2) = 0
+                                estRoli(3) = 0
                                 For i As Integer = 0 To Form1.Database1DataSet1.Опора.Rows.Count - 1
                                     If Form1.Database1DataSet1.Опора.Rows(i).Item(11).ToString = DataGridView2(1, 0).Value Then
-                                        If Form1.Database1DataSet1.Опора.Rows(i).Item(14) = "ОП" Then QAS(0) = 1
-                                        If Form1.Database1DataSet1.Опора.Rows(i).Item(14) = "ОА" Then QAS(2) = 1
-                                        If Form1.Database1DataSet1.Опора.Rows(i).Item(14) = "ОУА" Then QAS(3) = 1
-                                        If QAS(0) = 1 And QAS(2) = 1 And QAS(3) = 1 Then
+                                        If Form1.Database1DataSet1.Опора.Rows(i).Item(14) = "ОП" Then estRoli(0) = 1
+                                        If Form1.Database1DataSet1.Опора.Rows(i).Item(14) = "ОА" Then estRoli(2) = 1
+                                        If Form1.Database1DataSet1.Опора.Rows(i).Item(14) = "ОУА" Then estRoli(3) = 1
+                                        If estRoli(0) = 1 And estRoli(2) = 1 And estRoli(3) = 1 Then
                                             For j As Integer = 0 To ListBox1.Items.Count - 1
                                                 If ListBox1.Items(j).ToString.Replace("!", "") = DataGridView2(1, 0).Value Then
                                                     ListBox1.Items(j) = ListBox1.Items(j).ToString.Replace("!", "")
@@ -1797,7 +1797,7 @@ Partial Public Class База_данных
                                             Exit For
                                         End If
                                     End If
-                                    If i = Form1.Database1DataSet1.Опора.Rows.Count - 1 And (QAS(0) = 0 Or QAS(3) = 0 Or QAS(2) = 0) Then
+                                    If i = Form1.Database1DataSet1.Опора.Rows.Count - 1 And (estRoli(0) = 0 Or estRoli(3) = 0 Or estRoli(2) = 0) Then
                                         For j As Integer = 0 To ListBox1.Items.Count - 1
                                             If ListBox1.Items(j).ToString.Replace("!", "") = DataGridView2(1, 0).Value Then
                                                 If ListBox1.Items(j).ToString.Contains("!") = False Then
@@ -1809,17 +1809,17 @@ Partial Public Class База_данных
                                     End If
                                 Next
                             Else
-                                Dim QAS(3) As Integer
-                                QAS(0) = 0
-                                QAS(1) = 0
-                                QAS(2) = 0
-                                QAS(3) = 0
+                                Dim estRoli(3) As Integer
+                                estRoli(0) = 0
+                                estRoli(1) = 0
+                                estRoli(2) = 0
+                                estRoli(3) = 0
                                 For i As Integer = 0 To Form1.Database1DataSet1.Опора.Rows.Count - 1
                                     If Form1.Database1DataSet1.Опора.Rows(i).Item(11).ToString = StarPR Then
-                                        If Form1.Database1DataSet1.Опора.Rows(i).Item(14) = "ОП" Then QAS(0) = 1
-                                        If Form1.Database1DataSet1.Опора.Rows(i).Item(14) = "ОА" Then QAS(2) = 1
-                                        If Form1.Database1DataSet1.Опора.Rows(i).Item(14) = "ОУА" Then QAS(3) = 1
-                                        If QAS(0) = 1 And QAS(2) = 1 And QAS(3) = 1 Then
+                                        If Form1.Database1DataSet1.Опора.Rows(i).Item(14) = "ОП" Then estRoli(0) = 1
+                                        If Form1.Database1DataSet1.Опора.Rows(i).Item(14) = "ОА" Then estRoli(2) = 1
+                                        If Form1.Database1DataSet1.Опора.Rows(i).Item(14) = "ОУА" Then estRoli(3) = 1
+                                        If estRoli(0) = 1 And estRoli(2) = 1 And estRoli(3) = 1 Then
                                             For j As Integer = 0 To ListBox1.Items.Count - 1
                                                 If ListBox1.Items(j).ToString.Replace("!", "") = StarPR Then
                                                     ListBox1.Items(j) = ListBox1.Items(j).ToString.Replace("!", "")
@@ -1830,7 +1830,7 @@ Partial Public Class База_данных
                                             Exit For
                                         End If
                                     End If
-                                    If i = Form1.Database1DataSet1.Опора.Rows.Count - 1 And (QAS(0) = 0 Or QAS(3) = 0 Or QAS(2) = 0) Then
+                                    If i = Form1.Database1DataSet1.Опора.Rows.Count - 1 And (estRoli(0) = 0 Or estRoli(3) = 0 Or estRoli(2) = 0) Then
                                         For j As Integer = 0 To ListBox1.Items.Count - 1
                                             If ListBox1.Items(j).ToString.Replace("!", "") = StarPR Then
                                                 If ListBox1.Items(j).ToString.Contains("!") = False Then
