@@ -243,8 +243,8 @@ Partial Public Class Редактор
             End Try
 
         Else
-            Dim zik As Integer = 0
-            Dim zik1 As Integer = 0
+            Dim pervayaOtmechena As Integer = 0
+            Dim poslednyayaStroka As Integer = 0
             Try
                 For i = 0 To DataGridView1.Rows.Count - 1
                     ' Rows whose cell Tag is 1 keep their current mark; all other selected visible
@@ -258,7 +258,7 @@ Partial Public Class Редактор
             End Try
             Try
 
-                Dim ZIK2 As Double = 0
+                Dim summaProletov As Double = 0
                 For i = 0 To DataGridView1.Rows.Count - 1
                     ' Rows with "Отв. №" in column 2 are skipped. The first eligible row is
                     ' marked. Column 16 is then summed, and the row that pushes the sum past 100
@@ -268,21 +268,21 @@ Partial Public Class Редактор
                     If DataGridView1.Rows(i).Visible = True And DataGridView1.Item(1, i).Value = True And DataGridView1.Item(2, i).Value <> "Отв. №" And DataGridView1.Item(stroka1, i).Tag <> 1 Then
                         ' A value CDbl cannot convert throws, and the Catch leaves the remaining
                         ' rows unmarked and the selection unchanged.
-                        ZIK2 = ZIK2 + CDbl(DataGridView1.Item(16, i).Value)
-                        If ZIK2 > 100 Then
+                        summaProletov = summaProletov + CDbl(DataGridView1.Item(16, i).Value)
+                        If summaProletov > 100 Then
                             DataGridView1.Item(stroka1, i).Value = True
-                            ZIK2 = DataGridView1.Item(16, i).Value
+                            summaProletov = DataGridView1.Item(16, i).Value
                         End If
-                        If zik = 0 Then
+                        If pervayaOtmechena = 0 Then
                             DataGridView1.Item(stroka1, i).Value = True
-                            zik = 1
+                            pervayaOtmechena = 1
                         End If
-                        zik1 = i
+                        poslednyayaStroka = i
                     End If
                 Next
                 ' The last eligible row is always marked. If none qualified, no row is marked
                 ' here.
-                If zik = 1 Then DataGridView1.Item(stroka1, zik1).Value = True
+                If pervayaOtmechena = 1 Then DataGridView1.Item(stroka1, poslednyayaStroka).Value = True
                 DataGridView1.ClearSelection()
                 DataGridView1.CurrentCell = Nothing
 

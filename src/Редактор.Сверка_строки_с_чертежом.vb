@@ -17,7 +17,7 @@ Partial Public Class Редактор
             Dim s As String = ""
             Dim Actionname As String = ""
             Dim Массив(2) As Double
-            Dim Масфоринс(2) As Double
+            Dim ВтораяТочка(2) As Double
             Dim x As Integer = 0
             If Activdoc.Active = True Then
                 Try
@@ -232,9 +232,9 @@ Partial Public Class Редактор
                                                         End If
                                                         Массив = BLOCK.InsertionPoint
                                                         Массив(2) = 0
-                                                        Масфоринс(0) = Массив(0) + Проп(0).value * Math.Cos(Проп(1).value)
-                                                        Масфоринс(1) = Массив(1) + Проп(0).value * Math.Sin(Проп(1).value)
-                                                        Масфоринс(2) = 0
+                                                        ВтораяТочка(0) = Массив(0) + Проп(0).value * Math.Cos(Проп(1).value)
+                                                        ВтораяТочка(1) = Массив(1) + Проп(0).value * Math.Sin(Проп(1).value)
+                                                        ВтораяТочка(2) = 0
                                                         ' The insertion point is written as "X; Y" with four
                                                         ' decimals in the current culture, e.g. "10.0000;
                                                         ' 20.0000" or "10,0000; 20,0000". Z is ignored.
@@ -254,14 +254,14 @@ Partial Public Class Редактор
                                                             ' Insertion (10, 20) with 5 and 0 gives "15.0000;
                                                             ' 20.0000". With angle π/2 it gives "10.0000;
                                                             ' 25.0000".
-                                                            If DataGridView1.Item(12, i).Value <> (Format(Масфоринс(0), "0.0000") + "; " + Format(Масфоринс(1), "0.0000")) Then
+                                                            If DataGridView1.Item(12, i).Value <> (Format(ВтораяТочка(0), "0.0000") + "; " + Format(ВтораяТочка(1), "0.0000")) Then
                                                                 x = 1
-                                                                If DataGridView1.Item(12, i).ToolTipText <> "На трассе: " & (Format(Масфоринс(0), "0.0000") + "; " + Format(Масфоринс(1), "0.0000")) Then
-                                                                    DataGridView1.Item(12, i).ToolTipText = "На трассе: " & (Format(Масфоринс(0), "0.0000") + "; " + Format(Масфоринс(1), "0.0000"))
+                                                                If DataGridView1.Item(12, i).ToolTipText <> "На трассе: " & (Format(ВтораяТочка(0), "0.0000") + "; " + Format(ВтораяТочка(1), "0.0000")) Then
+                                                                    DataGridView1.Item(12, i).ToolTipText = "На трассе: " & (Format(ВтораяТочка(0), "0.0000") + "; " + Format(ВтораяТочка(1), "0.0000"))
                                                                 End If
                                                             Else
-                                                                If DataGridView1.Item(12, i).ToolTipText <> "На трассе: " & (Format(Масфоринс(0), "0.0000") + "; " + Format(Масфоринс(1), "0.0000")) Then
-                                                                    DataGridView1.Item(12, i).ToolTipText = "На трассе: " & (Format(Масфоринс(0), "0.0000") + "; " + Format(Масфоринс(1), "0.0000"))
+                                                                If DataGridView1.Item(12, i).ToolTipText <> "На трассе: " & (Format(ВтораяТочка(0), "0.0000") + "; " + Format(ВтораяТочка(1), "0.0000")) Then
+                                                                    DataGridView1.Item(12, i).ToolTipText = "На трассе: " & (Format(ВтораяТочка(0), "0.0000") + "; " + Format(ВтораяТочка(1), "0.0000"))
                                                                 End If
                                                                 If DataGridView1.Item(13, i).Value <> Attributes(3).TextString Then
                                                                     x = 1
