@@ -31,7 +31,7 @@ Partial Public Class Редактор_траншеи
                 ' in metres.
                 Pli = Math.PI * ((CDbl(TextBox11.Text) - 2 * CDbl(TextBox12.Text)) / 2000) ^ 2
 
-                Dim Diru As Double = 0
+                Dim ploshchadTrub As Double = 0
 
                 ' Column 0 holds the pipe count and column 2 its diameter. A row with either cell
                 ' empty adds nothing.
@@ -42,15 +42,15 @@ Partial Public Class Редактор_траншеи
                         DataGridView3G.Item(2, x).Value <> Nothing Then
 
                         ' Each row adds count × π·r².
-                        Diru += Math.PI * (CDbl(DataGridView3G.Item(2, x).Value) / 2000) ^ 2 * CDbl(DataGridView3G.Item(0, x).Value)
+                        ploshchadTrub += Math.PI * (CDbl(DataGridView3G.Item(2, x).Value) / 2000) ^ 2 * CDbl(DataGridView3G.Item(0, x).Value)
 
                     End If
                 Next
 
                 ' The comparison is strict, so pipes that exactly fill the casing also give the
                 ' "less than 0" message.
-                If Pli > Diru Then
-                    GroupBox8.Text = "Площадь забутовки = " & Format(Pli - Diru, "0.000") & " м²"
+                If Pli > ploshchadTrub Then
+                    GroupBox8.Text = "Площадь забутовки = " & Format(Pli - ploshchadTrub, "0.000") & " м²"
                 Else
                     GroupBox8.Text = "Площадь забутовки меньше 0!"
                 End If

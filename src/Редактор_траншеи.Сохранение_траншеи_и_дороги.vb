@@ -333,19 +333,19 @@ Partial Public Class Редактор_траншеи
                     NewRow.Item(6) = ""
                     NewRow.Item(7) = ""
                     Try
-                        Dim df As Integer = 0
+                        Dim vtorayaStroka As Integer = 0
                         Dim t3 As String = ""
                         For jj As Integer = 0 To DataGridView4.RowCount - 1
-                            If df = 0 Then
+                            If vtorayaStroka = 0 Then
                                 If jj = 0 Then
                                     t3 = DataGridView4.Item(1, jj).Value + "*" + DataGridView4.Item(2, jj).Value
                                 Else
                                     t3 = t3 + "^" + DataGridView4.Item(1, jj).Value + "*" + DataGridView4.Item(2, jj).Value
                                 End If
-                                df = 1
+                                vtorayaStroka = 1
                             Else
                                 t3 = t3 + "^" + DataGridView4.Item(2, jj).Value
-                                df = 0
+                                vtorayaStroka = 0
                             End If
                         Next
                         NewRow.Item(7) = t3
