@@ -208,16 +208,16 @@ Partial Public Class Редактор_БАЗЫ
                                         ' throws, item 10 keeps the copy made just above.
                                         Try 'обновляем tag проводов которые присутствуют в  проекте
                                             Dim massprov() As String = DataGridView20(11, k10v).Value.ToString.Split("^")
-                                            Dim nkr As String = ""
+                                            Dim kolvoProvodov As String = ""
                                             For prr As Integer = 0 To DataGridView1.RowCount - 1
                                                 Dim colxKT As Integer = 0
                                                 For kkv As Integer = 0 To DataGridView10.RowCount - 1
                                                     If DataGridView10(2, kkv).Value = DataGridView1(2, prr).Value Then
                                                         colxKT = 1 'проверяем существует ли коплекс с таким типовым проектом
-                                                        If nkr = "" Then
-                                                            nkr = massprov(kkv) 'обновляем количество проводов
+                                                        If kolvoProvodov = "" Then
+                                                            kolvoProvodov = massprov(kkv) 'обновляем количество проводов
                                                         Else
-                                                            nkr += "^" + massprov(kkv)
+                                                            kolvoProvodov += "^" + massprov(kkv)
                                                         End If
                                                         Try 'обновляем tag проводки в массиве
                                                             ' Only a flag of "1" changes DataGridView1 tags, and
@@ -271,14 +271,14 @@ Partial Public Class Редактор_БАЗЫ
                                                     End If
                                                 Next
                                                 If colxKT = 0 Then 'проверяем существует ли коплекс с таким типовым проектом
-                                                    If nkr = "" Then
-                                                        nkr = "0"
+                                                    If kolvoProvodov = "" Then
+                                                        kolvoProvodov = "0"
                                                     Else
-                                                        nkr += "^0"
+                                                        kolvoProvodov += "^0"
                                                     End If
                                                 End If
                                             Next
-                                            .Item(10) = nkr 'обновляем количество проводов
+                                            .Item(10) = kolvoProvodov 'обновляем количество проводов
                                         Catch ex As Exception : End Try
 
                                         .Item(11) = DataGridView20(12, k10v).Value

@@ -684,10 +684,10 @@ Partial Public Class Редактор_БАЗЫ
                     msgbstyle = MsgBoxStyle.YesNoCancel
                     msgbtitle = "Сообщение"
 
-                    Dim vsr As MsgBoxResult = If(Без_вопроса, MsgBoxResult.Yes, MsgBox(msgb, msgbstyle + vbExclamation + TopMostMsg, msgbtitle))
+                    Dim otvet As MsgBoxResult = If(Без_вопроса, MsgBoxResult.Yes, MsgBox(msgb, msgbstyle + vbExclamation + TopMostMsg, msgbtitle))
                     ' The add goes ahead only after an explicit Yes. Any other answer jumps to
                     ' ennnd with nothing changed.
-                    Select Case vsr
+                    Select Case otvet
                         Case MsgBoxResult.No : GoTo ennnd
                         Case MsgBoxResult.Cancel : GoTo ennnd
                         Case MsgBoxResult.Abort : GoTo ennnd
