@@ -439,9 +439,9 @@ Partial Public Class База_данных
                                                                 Exit For
                                                             End If
                                                         Else
-                                                            Dim conr() As String = typ(2 * j).Split("-")
+                                                            Dim diapazon() As String = typ(2 * j).Split("-")
 
-                                                            If CInt(conr(0)) <= CInt(Form1.Database1DataSet1.Каталог.Rows(z).Item(0)) And CInt(conr(1)) >= CInt(Form1.Database1DataSet1.Каталог.Rows(z).Item(0)) Then
+                                                            If CInt(diapazon(0)) <= CInt(Form1.Database1DataSet1.Каталог.Rows(z).Item(0)) And CInt(diapazon(1)) >= CInt(Form1.Database1DataSet1.Каталог.Rows(z).Item(0)) Then
                                                                 DataGridView8.Rows.Add()
                                                                 DataGridView8.Item(0, DataGridView8.RowCount - 1).Value = CStr(DataGridView8.RowCount)
                                                                 DataGridView8.Item(1, DataGridView8.RowCount - 1).Value = Form1.Database1DataSet1.Каталог.Rows(z).Item(1)
@@ -612,9 +612,9 @@ Partial Public Class База_данных
                                 Dim porvdop As Double = 0
                                 If poper(0) <> "" Then
                                     If poper(0).Contains("/") = True Then
-                                        Dim hf() As String = poper(0).Split("/")
-                                        porvper = hf(0)
-                                        porvdop = hf(1)
+                                        Dim dliny() As String = poper(0).Split("/")
+                                        porvper = dliny(0)
+                                        porvdop = dliny(1)
 
                                     Else
                                         porvper = poper(0)
