@@ -121,12 +121,12 @@ Partial Public Class Редактор
             End Try
 
             Try
-                Dim KOEF123 As String = ""
-                Activdoc.SummaryInfo.GetCustomByKey("Коэффициент_ЛЭП_ПРО", KOEF123)
+                Dim koefLEP As String = ""
+                Activdoc.SummaryInfo.GetCustomByKey("Коэффициент_ЛЭП_ПРО", koefLEP)
                 ' The drawing stores the coefficient with a dot and the form shows it with a
                 ' comma, so "1.25" becomes "1,25". The write-back in the catch converts the other
                 ' way.
-                Form1.TextBox16.Text = KOEF123.Replace(".", ",")
+                Form1.TextBox16.Text = koefLEP.Replace(".", ",")
             Catch ex As Exception
                 Activdoc.SummaryInfo.AddCustomInfo("Коэффициент_ЛЭП_ПРО", Form1.TextBox16.Text.Replace(",", "."))
             End Try

@@ -285,10 +285,10 @@ Partial Public Class Редактор
             End Try
 
         Else
-            ' bk records whether the first eligible row was marked; bm keeps the index of the last
+            ' pervayaOtmechena records whether the first eligible row was marked; poslednyayaStroka keeps the index of the last
             ' eligible row.
-            Dim bk As Integer = 0
-            Dim bm As Integer = 0
+            Dim pervayaOtmechena As Integer = 0
+            Dim poslednyayaStroka As Integer = 0
             Try
 
 
@@ -322,19 +322,19 @@ Partial Public Class Редактор
                             End If
 
                             ' The first eligible row is always marked.
-                            If bk = 0 Then
+                            If pervayaOtmechena = 0 Then
                                 DataGridView1.Item(stroka1, i).Value = True
-                                bk = 1
+                                pervayaOtmechena = 1
                             End If
-                            bm = i
+                            poslednyayaStroka = i
                         End If
                     End If
 
                 Next
                 ' The last eligible row is always marked; if no row qualified, nothing is marked
                 ' here.
-                If bk = 1 Then
-                    DataGridView1.Item(stroka1, bm).Value = True
+                If pervayaOtmechena = 1 Then
+                    DataGridView1.Item(stroka1, poslednyayaStroka).Value = True
                 End If
                 DataGridView1.ClearSelection()
                 DataGridView1.CurrentCell = Nothing

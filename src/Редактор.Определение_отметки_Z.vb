@@ -528,7 +528,7 @@ Partial Public Class Редактор
                         ' to Raschet. Whatever literal holds after the loops is written to column
                         ' 13.
                         If Кабель_редактор.TriTochki = "1" Then
-                            Dim Ras As Double = 1000000
+                            Dim minRast As Double = 1000000
                             For II1 As Object = 0 To (Acad_Sel.Count - 1)
                                 Try
                                     If F2.Visible = False Then
@@ -656,11 +656,11 @@ Partial Public Class Редактор
                                                             If IsPointInABC(InsertOtm1, InsertOtm2, InsertOtm3, St_otmetki) = True Then
                                                                 Dim Rast As Double = 0
                                                                 Rast = Math.Sqrt((St_otmetki(0) - InsertOtm1(0)) ^ 2 + (St_otmetki(1) - InsertOtm1(1)) ^ 2) + Math.Sqrt((St_otmetki(0) - InsertOtm2(0)) ^ 2 + (St_otmetki(1) - InsertOtm2(1)) ^ 2) + Math.Sqrt((St_otmetki(0) - InsertOtm3(0)) ^ 2 + (St_otmetki(1) - InsertOtm3(1)) ^ 2)
-                                                                ' Ras starts at 1,000,000, and the strict "<" keeps
+                                                                ' minRast starts at 1,000,000, and the strict "<" keeps
                                                                 ' the first triple when sums are equal.
-                                                                If Rast < Ras Then
+                                                                If Rast < minRast Then
                                                                     Raschet(InsertOtm1, InsertOtm2, InsertOtm3, St_otmetki, OtmOtm1, OtmOtm2, OtmOtm3, literal)
-                                                                    Ras = Rast
+                                                                    minRast = Rast
                                                                 End If
                                                             End If
                                                         Catch ex As Exception

@@ -1226,15 +1226,15 @@ Partial Public Class Редактор
                         For i14 = 0 To MAS.Length - 1
                             Dim MAS2() = MAS(i14).Split("^")
                             If MAS2(1) = DataGridView1(4, DataGridView1.CurrentCell.RowIndex).Value Then
-                                Dim VETCVETC = MAS2(6)
-                                If VETCVETC <> "" Then
-                                    Dim PRVO() = VETCVETC.Split("^")
-                                    For i1234 = 0 To PRVO.Length - 1
+                                Dim dannyeOtvetvlenii = MAS2(6)
+                                If dannyeOtvetvlenii <> "" Then
+                                    Dim zapisiOtvetvlenii() = dannyeOtvetvlenii.Split("^")
+                                    For i1234 = 0 To zapisiOtvetvlenii.Length - 1
                                         ' Each part of field 6 holds #-separated entries with
                                         ' @-separated fields. The entry whose field 0 equals the
                                         ' pole type in column 10 supplies field 6, with "&"
                                         ' replaced by "^", as the Tag of column 19.
-                                        Dim MAS5() = PRVO(i1234).Split("#")
+                                        Dim MAS5() = zapisiOtvetvlenii(i1234).Split("#")
                                         For i14567 = 0 To MAS5.Length - 1
                                             Dim MAS4() As String = MAS5(i14567).Split("@")
                                             If MAS4(0) = DataGridView1(10, DataGridView1.CurrentCell.RowIndex).Value Then
@@ -1335,13 +1335,13 @@ Partial Public Class Редактор
                                         Dim ZNCAH22 As Double = CDbl(branchXY(1))
                                         If (Math.Abs(ZNACH1 - ZNACH12) < 0.5 And Math.Abs(ZNCAH2 - ZNCAH22) < 0.5) Then
                                             Dim branchNomerText As String = DataGridView1(3, i1234).Value
-                                            Dim SpStr123() = (From M As Match In Regex.Matches(branchNomerText, "[0-9]+(\[0-9]+)?") Select M.Groups(0).Value).ToArray()
+                                            Dim branchNomerParts() = (From M As Match In Regex.Matches(branchNomerText, "[0-9]+(\[0-9]+)?") Select M.Groups(0).Value).ToArray()
                                             ' Only branch rows whose own number has exactly two
                                             ' parts are renumbered. They keep their second part
                                             ' and take this row's number as the first. Example:
                                             ' this row "7" and a branch row "3-1" give "7-1".
-                                            If SpStr123.Length = 2 Then
-                                                DataGridView1(3, i1234).Value = CStr(NAZ) + "-" + SpStr123(1)
+                                            If branchNomerParts.Length = 2 Then
+                                                DataGridView1(3, i1234).Value = CStr(NAZ) + "-" + branchNomerParts(1)
                                                 ' IZM runs for each renumbered branch row.
                                                 IZMENENIE(i1234)
                                             End If

@@ -19,7 +19,7 @@ Partial Public Class Редактор
             Dim atr As Object
             Dim props As Object
             Dim pt As Object
-            Dim sorc As String = ""
+            Dim podpis As String = ""
             Dim nmb As Integer = 0
             ' Add fails when a set with this name already exists, so an old "Sokol7" set is
             ' deleted first.
@@ -84,20 +84,20 @@ Partial Public Class Редактор
                             Try
                                 ' atr(1), the second attribute, holds the pole label. Its first
                                 ' line carries the number.
-                                sorc = atr(1).TextString
+                                podpis = atr(1).TextString
                                 Try
                                     ' Strips width codes. Each pass removes text from \W through
                                     ' the next ";" after it, or through the next "}" when no ";"
                                     ' follows.
-                                    While sorc.Contains("\W")
-                                        Dim i As Integer = sorc.IndexOf("\W")
+                                    While podpis.Contains("\W")
+                                        Dim i As Integer = podpis.IndexOf("\W")
                                         Dim p As Integer
-                                        If sorc.IndexOf(";", i) >= 0 Then
-                                            p = sorc.IndexOf(";", i)
+                                        If podpis.IndexOf(";", i) >= 0 Then
+                                            p = podpis.IndexOf(";", i)
                                         Else
-                                            p = sorc.IndexOf("}", i)
+                                            p = podpis.IndexOf("}", i)
                                         End If
-                                        sorc = sorc.Remove(i, p - i + 1)
+                                        podpis = podpis.Remove(i, p - i + 1)
                                     End While
                                 Catch ex As Exception
                                 End Try
@@ -105,11 +105,11 @@ Partial Public Class Редактор
                                 ' braces. Example: "{\L12}\Pabc" becomes "{\L12}", then "12}",
                                 ' then "12". A label without \P makes IndexOf return -1, so Remove
                                 ' throws and the block is skipped.
-                                sorc = sorc.Remove(sorc.IndexOf("\P"), sorc.Length - sorc.IndexOf("\P")).Replace("{\L", "").Replace("}", "")
+                                podpis = podpis.Remove(podpis.IndexOf("\P"), podpis.Length - podpis.IndexOf("\P")).Replace("{\L", "").Replace("}", "")
                                 ' The %%U underline code is removed only under nanoCAD and
                                 ' BricsCAD. Under AutoCAD it stays in the label.
-                                If Form1.progIDstr = "NanoCAD.Application" Or Form1.progIDstr = "BricscadApp.AcadApplication" Then sorc = sorc.Replace("%%U", "")
-                                Dim Su As String = sorc
+                                If Form1.progIDstr = "NanoCAD.Application" Or Form1.progIDstr = "BricscadApp.AcadApplication" Then podpis = podpis.Replace("%%U", "")
+                                Dim Su As String = podpis
                                 ' Each run of digits in the cleaned label becomes one element of
                                 ' au, so "12" gives {"12"} and "A5-3" gives {"5","3"}. One number
                                 ' means a main pole and two numbers mean a branch pole. A label

@@ -279,8 +279,8 @@ Partial Public Class Редактор
                                             ' attribute 5 is left as it was.
                                             Dim nomerParts() As String = CStr(DataGridView1(3, i).Value).Split("-")
                                             If nomerParts.Length = 2 Then
-                                                Dim spos22 As Integer = attributes(5).TextString.ToString.IndexOf("=")
-                                                attributes(5).TextString = "L" & nomerParts(1) & attributes(5).TextString.ToString.Remove(0, spos22)
+                                                Dim pozRavno As Integer = attributes(5).TextString.ToString.IndexOf("=")
+                                                attributes(5).TextString = "L" & nomerParts(1) & attributes(5).TextString.ToString.Remove(0, pozRavno)
                                             End If
                                         End If
                                     End If
