@@ -869,19 +869,19 @@ Partial Public Class База_данных
                         ' stoica holds records joined by "^", and each record is a list of fields
                         ' joined by "*". It is cleared before the loop and rebuilt record by
                         ' record, so every record needs at least five fields. A shorter record
-                        ' throws at zv(2), the catch below swallows the exception, and stoica
+                        ' throws at polyaStoiki(2), the catch below swallows the exception, and stoica
                         ' keeps only the records rebuilt before it.
                         Dim str() As String = stoica.Split("^")
                         stoica = ""
                         For ai = 0 To str.Length - 1
-                            Dim zv() As String = str(ai).Split("*")
+                            Dim polyaStoiki() As String = str(ai).Split("*")
                             ' Only the record whose first field equals ComboBox30.Text is
                             ' rewritten from the text boxes. Every other record keeps fields 0, 2,
                             ' 3 and 4 but also takes TextBox27's count, and any fields past the
                             ' fifth are dropped. Example: with stoica "A*2*x*y*5^B*3*p*q*7",
                             ' ComboBox30 "A" and TextBox27 "4", the result is "A*4*" plus the
                             ' TextBox30, TextBox31 and TextBox32 texts, then "^B*4*p*q*7".
-                            If ComboBox30.Text = zv(0) Then
+                            If ComboBox30.Text = polyaStoiki(0) Then
                                 Dim zz As String = ""
                                 If ComboBox2.SelectedIndex = 2 Or ComboBox2.SelectedIndex = 10 Or ComboBox2.SelectedIndex = 11 Then
                                     ' For ComboBox2 indices 2, 10 and 11 the fifth field holds
@@ -907,10 +907,10 @@ Partial Public Class База_данных
                                 End If
                             Else
                                 If ai = str.Length - 1 Then
-                                    stoica = stoica & zv(0) & "*" & TextBox27.Text & "*" & zv(2) & "*" & zv(3) & "*" & zv(4)
+                                    stoica = stoica & polyaStoiki(0) & "*" & TextBox27.Text & "*" & polyaStoiki(2) & "*" & polyaStoiki(3) & "*" & polyaStoiki(4)
                                 Else
 
-                                    stoica = stoica & zv(0) & "*" & TextBox27.Text & "*" & zv(2) & "*" & zv(3) & "*" & zv(4) & "^"
+                                    stoica = stoica & polyaStoiki(0) & "*" & TextBox27.Text & "*" & polyaStoiki(2) & "*" & polyaStoiki(3) & "*" & polyaStoiki(4) & "^"
 
                                 End If
                             End If

@@ -356,7 +356,7 @@ Partial Public Class База_данных
                     ' Every record whose key equals ComboBox30.Text is overwritten, so duplicate
                     ' keys all receive the same values. If no key matches, nothing is added.
                     If ComboBox30.Text = stroka2(0) Then
-                        Dim III As String = ""
+                        Dim novayaZapis As String = ""
                         Dim III1 As String = "0"
                         ' Empty boxes are stored as "0" so every rewritten record keeps five
                         ' filled fields.
@@ -372,19 +372,19 @@ Partial Public Class База_данных
                         ' 300 give "400/300", while 400 and 400 give "400".
                         If ComboBox2.SelectedIndex = 2 Or ComboBox2.SelectedIndex = 10 Or ComboBox2.SelectedIndex = 11 Then
                             If III3 = III4 Then
-                                III = ComboBox30.Text & "*" & TextBox27.Text & "*" & III1 & "*" & III2 & "*" & III3
+                                novayaZapis = ComboBox30.Text & "*" & TextBox27.Text & "*" & III1 & "*" & III2 & "*" & III3
                             Else
-                                III = ComboBox30.Text & "*" & TextBox27.Text & "*" & III1 & "*" & III2 & "*" & III3 & "/" & III4
+                                novayaZapis = ComboBox30.Text & "*" & TextBox27.Text & "*" & III1 & "*" & III2 & "*" & III3 & "/" & III4
                             End If
                         Else
-                            III = ComboBox30.Text & "*" & TextBox27.Text & "*" & III1 & "*" & III2 & "*" & III3
+                            novayaZapis = ComboBox30.Text & "*" & TextBox27.Text & "*" & III1 & "*" & III2 & "*" & III3
                         End If
                         ' No "^" follows the last record, so the record count stays the same after
                         ' a rebuild.
                         If k = stroka1.Length - 1 Then
-                            stoica = stoica & III
+                            stoica = stoica & novayaZapis
                         Else
-                            stoica = stoica & III & "^"
+                            stoica = stoica & novayaZapis & "^"
 
                         End If
                     Else
