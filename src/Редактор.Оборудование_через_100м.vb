@@ -27,7 +27,7 @@ Partial Public Class Редактор
                 ' dialog or a message.
                 Dim sp(0 To 500) As String          'Массив спецификаций
                 Dim ss As Integer = 0
-                Dim znas As New List(Of String) From {""}
+                Dim dobavlennyeSpiski As New List(Of String) From {""}
                 Редактор_спецификация.CheckedListBox1.Items.Clear()
                 For i = 0 To DataGridView1.Rows.Count - 1
                     If DataGridView1.Rows(i).Visible = True And DataGridView1.Item(1, i).Value = True Then
@@ -36,17 +36,17 @@ Partial Public Class Редактор
                             ' An empty cell makes the Split call throw; the Catch skips only
                             ' this row's symbols, and its type is still collected below.
                             Dim spisokZnakov As Object = DataGridView1.Item(9, i).Value
-                            ' znas holds every symbol list already added, so the same list, or
+                            ' dobavlennyeSpiski holds every symbol list already added, so the same list, or
                             ' an empty one, is not added again.
-                            If znas.Contains(spisokZnakov) = False Then
+                            If dobavlennyeSpiski.Contains(spisokZnakov) = False Then
                                 Dim splt() As String = spisokZnakov.Split(";")
                                 For s = 0 To splt.Length - 1
-                                    Dim bbv As String = ""
-                                    bbv = splt(s)
-                                    If bbv.StartsWith(" ") Then
-                                        bbv = bbv.Remove(0, 1)
+                                    Dim znak As String = ""
+                                    znak = splt(s)
+                                    If znak.StartsWith(" ") Then
+                                        znak = znak.Remove(0, 1)
                                     End If
-                                    Dim idx As Integer = Редактор_спецификация.CheckedListBox1.Items.Add(bbv)
+                                    Dim idx As Integer = Редактор_спецификация.CheckedListBox1.Items.Add(znak)
                                     ' Combo index 0 checks every added item; index n checks only
                                     ' the item at position n - 1 of this row's list.
                                     If ToolStripComboBox1.Text <> "" Then
@@ -61,7 +61,7 @@ Partial Public Class Редактор
 
                                     End If
                                 Next
-                                znas.Add(spisokZnakov)
+                                dobavlennyeSpiski.Add(spisokZnakov)
 
                             End If
                         Catch ex As Exception

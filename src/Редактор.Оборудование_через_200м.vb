@@ -21,7 +21,7 @@ Partial Public Class Редактор
                 ' the whole build without a message.
                 Dim newarray(500) As String
                 Dim nk As Integer = 0
-                Dim speuz As New List(Of String) From {""}
+                Dim dobavlennyeSpiski As New List(Of String) From {""}
 
                 Редактор_спецификация.CheckedListBox1.Items.Clear()
 
@@ -33,17 +33,17 @@ Partial Public Class Редактор
 
                             ' A row's column 9 text is listed only when it is not empty and no
                             ' earlier row had the same text.
-                            If Not speuz.Contains(wireMark) Then
+                            If Not dobavlennyeSpiski.Contains(wireMark) Then
                                 Dim p() As String = wireMark.Split(";")
                                 For ik As Integer = 0 To p.Length - 1
-                                    Dim forfor3 As String = ""
-                                    forfor3 = (p(ik))
+                                    Dim znak As String = ""
+                                    znak = (p(ik))
                                     ' Removes a single leading space left after splitting on ";",
                                     ' so "A; B" yields "B".
-                                    If forfor3.StartsWith(" ") Then
-                                        forfor3 = forfor3.Remove(0, 1)
+                                    If znak.StartsWith(" ") Then
+                                        znak = znak.Remove(0, 1)
                                     End If
-                                    Dim newIdx As Integer = Редактор_спецификация.CheckedListBox1.Items.Add(forfor3)
+                                    Dim newIdx As Integer = Редактор_спецификация.CheckedListBox1.Items.Add(znak)
                                     ' Combo index 0 checks every item; index n checks only the
                                     ' n-th part (ik = n - 1).
                                     If ToolStripComboBox1.Text <> "" Then
@@ -59,7 +59,7 @@ Partial Public Class Редактор
 
                                     End If
                                 Next
-                                speuz.Add(wireMark)
+                                dobavlennyeSpiski.Add(wireMark)
                             End If
 
                         Catch ex As Exception
