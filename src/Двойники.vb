@@ -445,7 +445,7 @@ Module Двойники
                     If (DataGridView10K(1, Nomerspec).Value = "Закрытый переход") Then
                         ' A closed crossing record has no fields for columns 3 and 6, so those
                         ' columns are hidden. Every later field sits one index lower than in the
-                        ' other branch, e.g. the unit is mm(3) here and mm(4) there.
+                        ' other branch, e.g. the unit is fields(3) here and fields(4) there.
                         Try
 
                             REM Заполнение массива ДОПОЛНИТЕЛЬНЫХ материалов DataGridView30
@@ -456,7 +456,7 @@ Module Двойники
                             DataGridView30.RowCount = 0
                             ' Column 5 of the route row holds the composition. Records are
                             ' separated by "^" and fields by "*". An empty string still gives one
-                            ' record with one field, which throws on mm(1).
+                            ' record with one field, which throws on fields(1).
                             Dim ar() As String = Sostav.Split(New Char() {"^"c})
                             Dim entry As String
 
@@ -464,43 +464,43 @@ Module Двойники
 
                                 REM Форма: пустая, Материал, кол-во, Величина, единица измерения, название нагрузки, коэфф запаса, проверка фильтра, проверка грунта,код нагрузки
                                 DataGridView30.Rows.Add()
-                                Dim mm() As String = entry.Split(New Char() {"*"c})
+                                Dim fields() As String = entry.Split(New Char() {"*"c})
                                 ' After Rows.Add, RowCount is the 1-based number of the new row.
                                 ' For the third record this gives "3".
                                 DataGridView30.Item(0, DataGridView30.RowCount - 1).Value = DataGridView30.RowCount.ToString
-                                DataGridView30.Item(1, DataGridView30.RowCount - 1).Value = mm(0)
+                                DataGridView30.Item(1, DataGridView30.RowCount - 1).Value = fields(0)
                                 DataGridView30.Item(1, DataGridView30.RowCount - 1).Style.Alignment = DataGridViewContentAlignment.MiddleLeft
-                                If mm(1) = "1" Then
+                                If fields(1) = "1" Then
                                     DataGridView30.Item(2, DataGridView30.RowCount - 1).Value = True
                                 Else
                                     DataGridView30.Item(2, DataGridView30.RowCount - 1).Value = False
                                 End If
 
-                                DataGridView30.Item(4, DataGridView30.RowCount - 1).Value = mm(2)
+                                DataGridView30.Item(4, DataGridView30.RowCount - 1).Value = fields(2)
 
                                 ' Only "м2" and "м3" are turned into superscript units. Any other
                                 ' unit is copied as it is.
-                                If mm(3) = "м2" Then DataGridView30.Item(5, DataGridView30.RowCount - 1).Value = "м²"
-                                If mm(3) = "м3" Then DataGridView30.Item(5, DataGridView30.RowCount - 1).Value = "м³"
-                                If mm(3) = "м2" = False And mm(3) = "м3" = False Then
-                                    DataGridView30.Item(5, DataGridView30.RowCount - 1).Value = mm(3)
+                                If fields(3) = "м2" Then DataGridView30.Item(5, DataGridView30.RowCount - 1).Value = "м²"
+                                If fields(3) = "м3" Then DataGridView30.Item(5, DataGridView30.RowCount - 1).Value = "м³"
+                                If fields(3) = "м2" = False And fields(3) = "м3" = False Then
+                                    DataGridView30.Item(5, DataGridView30.RowCount - 1).Value = fields(3)
                                 End If
 
 
-                                DataGridView30.Item(7, DataGridView30.RowCount - 1).Value = mm(4)
+                                DataGridView30.Item(7, DataGridView30.RowCount - 1).Value = fields(4)
                                 DataGridView30.Item(7, DataGridView30.RowCount - 1).Style.Alignment = DataGridViewContentAlignment.MiddleLeft
-                                If mm(5) = "1" Then
+                                If fields(5) = "1" Then
                                     DataGridView30.Item(8, DataGridView30.RowCount - 1).Value = True
                                 Else
                                     DataGridView30.Item(8, DataGridView30.RowCount - 1).Value = False
                                 End If
-                                DataGridView30.Item(13, DataGridView30.RowCount - 1).Value = mm(7)     '!!! будет код типа кабеля
-                                ' A record with fewer than 8 fields throws on mm(7) above, and the
+                                DataGridView30.Item(13, DataGridView30.RowCount - 1).Value = fields(7)     '!!! будет код типа кабеля
+                                ' A record with fewer than 8 fields throws on fields(7) above, and the
                                 ' Catch around the whole branch drops that record and every record
-                                ' after it. Column 9 gets mm(6) only when there are exactly 8
+                                ' after it. Column 9 gets fields(6) only when there are exactly 8
                                 ' fields.
-                                If mm.Length = 8 Then
-                                    DataGridView30.Item(9, DataGridView30.RowCount - 1).Value = mm(6)
+                                If fields.Length = 8 Then
+                                    DataGridView30.Item(9, DataGridView30.RowCount - 1).Value = fields(6)
                                 Else
                                     DataGridView30.Item(9, DataGridView30.RowCount - 1).Value = ""
                                 End If
@@ -508,12 +508,12 @@ Module Двойники
                                 ' only this row without its tooltip and columns 12 and 14, and the
                                 ' loop goes on.
                                 Try
-                                    If mm(7) = "Кабель" Then
+                                    If fields(7) = "Кабель" Then
                                         For i5 = 0 To Database1DataSet1.Кабель.Rows.Count - 1
                                             ' The name must equal catalogue column 1, a space,
                                             ' then column 4. The first match wins. With no match,
                                             ' the tooltip and columns 12 and 14 stay empty.
-                                            If mm(0) = Database1DataSet1.Кабель.Rows(i5)(1) + " " + Database1DataSet1.Кабель.Rows(i5)(4) Then
+                                            If fields(0) = Database1DataSet1.Кабель.Rows(i5)(1) + " " + Database1DataSet1.Кабель.Rows(i5)(4) Then
                                                 DataGridView30.Item(1, DataGridView30.RowCount - 1).ToolTipText = Database1DataSet1.Кабель.Rows(i5)(2)
                                                 DataGridView30.Item(12, DataGridView30.RowCount - 1).Value = Database1DataSet1.Кабель.Rows(i5)(3).ToString
                                                 DataGridView30.Item(14, DataGridView30.RowCount - 1).Value = Database1DataSet1.Кабель.Rows(i5)(5).ToString
@@ -525,7 +525,7 @@ Module Двойники
                                             ' For catalogue materials the name is matched against
                                             ' column 1 plus a space plus column 9. The other data
                                             ' comes from columns 2, 12 and 16 of that table.
-                                            If mm(0) = Database1DataSet1.Каталог_для_КЛ.Rows(i5)(1) + " " + Database1DataSet1.Каталог_для_КЛ.Rows(i5)(9) Then
+                                            If fields(0) = Database1DataSet1.Каталог_для_КЛ.Rows(i5)(1) + " " + Database1DataSet1.Каталог_для_КЛ.Rows(i5)(9) Then
                                                 DataGridView30.Item(1, DataGridView30.RowCount - 1).ToolTipText = Database1DataSet1.Каталог_для_КЛ.Rows(i5)(2)
                                                 DataGridView30.Item(12, DataGridView30.RowCount - 1).Value = Database1DataSet1.Каталог_для_КЛ.Rows(i5)(12).ToString
                                                 DataGridView30.Item(14, DataGridView30.RowCount - 1).Value = Database1DataSet1.Каталог_для_КЛ.Rows(i5)(16).ToString
@@ -566,45 +566,45 @@ Module Двойники
 
                             REM Форма: пустая, Материал, кол-во, Величина, единица измерения, название нагрузки, коэфф запаса, проверка фильтра, проверка грунта,код нагрузки
                             DataGridView30.Rows.Add()
-                            Dim mm() As String = entry.Split(New Char() {"*"c})
+                            Dim fields() As String = entry.Split(New Char() {"*"c})
                             DataGridView30.Item(0, DataGridView30.RowCount - 1).Value = DataGridView30.RowCount.ToString
-                            DataGridView30.Item(1, DataGridView30.RowCount - 1).Value = mm(0)
+                            DataGridView30.Item(1, DataGridView30.RowCount - 1).Value = fields(0)
                             DataGridView30.Item(1, DataGridView30.RowCount - 1).Style.Alignment = DataGridViewContentAlignment.MiddleLeft
-                            If mm(1) = "1" Then
+                            If fields(1) = "1" Then
                                 DataGridView30.Item(2, DataGridView30.RowCount - 1).Value = True
                             Else
                                 DataGridView30.Item(2, DataGridView30.RowCount - 1).Value = False
                             End If
-                            DataGridView30.Item(3, DataGridView30.RowCount - 1).Value = mm(2)
-                            DataGridView30.Item(4, DataGridView30.RowCount - 1).Value = mm(3)
+                            DataGridView30.Item(3, DataGridView30.RowCount - 1).Value = fields(2)
+                            DataGridView30.Item(4, DataGridView30.RowCount - 1).Value = fields(3)
 
 
-                            If mm(4) = "м2" Then DataGridView30.Item(5, DataGridView30.RowCount - 1).Value = "м²"
-                            If mm(4) = "м3" Then DataGridView30.Item(5, DataGridView30.RowCount - 1).Value = "м³"
-                            If mm(4) = "м2" = False And mm(4) = "м3" = False Then
-                                DataGridView30.Item(5, DataGridView30.RowCount - 1).Value = mm(4)
+                            If fields(4) = "м2" Then DataGridView30.Item(5, DataGridView30.RowCount - 1).Value = "м²"
+                            If fields(4) = "м3" Then DataGridView30.Item(5, DataGridView30.RowCount - 1).Value = "м³"
+                            If fields(4) = "м2" = False And fields(4) = "м3" = False Then
+                                DataGridView30.Item(5, DataGridView30.RowCount - 1).Value = fields(4)
                             End If
-                            DataGridView30.Item(6, DataGridView30.RowCount - 1).Value = mm(5)
-                            DataGridView30.Item(7, DataGridView30.RowCount - 1).Value = mm(6)
+                            DataGridView30.Item(6, DataGridView30.RowCount - 1).Value = fields(5)
+                            DataGridView30.Item(7, DataGridView30.RowCount - 1).Value = fields(6)
                             DataGridView30.Item(7, DataGridView30.RowCount - 1).Style.Alignment = DataGridViewContentAlignment.MiddleLeft
-                            If mm(7) = "1" Then
+                            If fields(7) = "1" Then
                                 DataGridView30.Item(8, DataGridView30.RowCount - 1).Value = True
                             Else
                                 DataGridView30.Item(8, DataGridView30.RowCount - 1).Value = False
                             End If
-                            DataGridView30.Item(13, DataGridView30.RowCount - 1).Value = mm(8)     '!!! будет код типа кабеля
-                            ' This branch needs at least 9 fields per record, because mm(8) is
-                            ' read first. Column 9 gets mm(9) only when there are exactly 10
+                            DataGridView30.Item(13, DataGridView30.RowCount - 1).Value = fields(8)     '!!! будет код типа кабеля
+                            ' This branch needs at least 9 fields per record, because fields(8) is
+                            ' read first. Column 9 gets fields(9) only when there are exactly 10
                             ' fields.
-                            If mm.Length = 10 Then
-                                DataGridView30.Item(9, DataGridView30.RowCount - 1).Value = mm(9)
+                            If fields.Length = 10 Then
+                                DataGridView30.Item(9, DataGridView30.RowCount - 1).Value = fields(9)
                             Else
                                 DataGridView30.Item(9, DataGridView30.RowCount - 1).Value = ""
                             End If
                             Try
-                                If mm(8) = "Кабель" Then
+                                If fields(8) = "Кабель" Then
                                     For i5 = 0 To Database1DataSet1.Кабель.Rows.Count - 1
-                                        If mm(0) = Database1DataSet1.Кабель.Rows(i5)(1) + " " + Database1DataSet1.Кабель.Rows(i5)(4) Then
+                                        If fields(0) = Database1DataSet1.Кабель.Rows(i5)(1) + " " + Database1DataSet1.Кабель.Rows(i5)(4) Then
                                             DataGridView30.Item(1, DataGridView30.RowCount - 1).ToolTipText = Database1DataSet1.Кабель.Rows(i5)(2)
                                             DataGridView30.Item(12, DataGridView30.RowCount - 1).Value = Database1DataSet1.Кабель.Rows(i5)(3).ToString
                                             DataGridView30.Item(14, DataGridView30.RowCount - 1).Value = Database1DataSet1.Кабель.Rows(i5)(5).ToString
@@ -613,7 +613,7 @@ Module Двойники
                                     Next
                                 Else
                                     For i5 = 0 To Database1DataSet1.Каталог_для_КЛ.Rows.Count - 1
-                                        If mm(0) = Database1DataSet1.Каталог_для_КЛ.Rows(i5)(1) + " " + Database1DataSet1.Каталог_для_КЛ.Rows(i5)(9) Then
+                                        If fields(0) = Database1DataSet1.Каталог_для_КЛ.Rows(i5)(1) + " " + Database1DataSet1.Каталог_для_КЛ.Rows(i5)(9) Then
                                             DataGridView30.Item(1, DataGridView30.RowCount - 1).ToolTipText = Database1DataSet1.Каталог_для_КЛ.Rows(i5)(2)
                                             DataGridView30.Item(12, DataGridView30.RowCount - 1).Value = Database1DataSet1.Каталог_для_КЛ.Rows(i5)(12).ToString
                                             DataGridView30.Item(14, DataGridView30.RowCount - 1).Value = Database1DataSet1.Каталог_для_КЛ.Rows(i5)(16).ToString
@@ -1025,7 +1025,7 @@ Module Двойники
             Try
                 ' Restores from the cell's ToolTipText, not its Value. Saving writes only Value,
                 ' so a cancel after a save still goes back to whatever the tooltip holds.
-                Dim ps As String = DataGridView10K.Item(5, Nomerspec).ToolTipText
+                Dim savedComposition As String = DataGridView10K.Item(5, Nomerspec).ToolTipText
                 If DataGridView10K.Item(1, Nomerspec).Value = "Закрытый переход" Then
                     ' This catch sits outside the loop. The first malformed record ends the
                     ' rebuild, and the rows added before it stay in the grid.
@@ -1040,41 +1040,41 @@ Module Двойники
                         DataGridView30.RowCount = 0
 
                         ' An empty tooltip still splits into one element. One row is added, then
-                        ' ps3(1) throws and the catch keeps that partial row.
-                        Dim ps2() As String = ps.Split("^")
+                        ' fields(1) throws and the catch keeps that partial row.
+                        Dim records() As String = savedComposition.Split("^")
 
-                        For i As Integer = 0 To ps2.Length - 1
+                        For i As Integer = 0 To records.Length - 1
                             DataGridView30.Rows.Add()
 
-                            Dim ps3() As String = ps2(i).Split("*")
+                            Dim fields() As String = records(i).Split("*")
                             ' RowCount already includes the new row, so numbering is 1-based.
                             DataGridView30.Item(0, DataGridView30.RowCount - 1).Value = CStr(DataGridView30.RowCount)
-                            DataGridView30.Item(1, DataGridView30.RowCount - 1).Value = ps3(0)
+                            DataGridView30.Item(1, DataGridView30.RowCount - 1).Value = fields(0)
                             DataGridView30.Item(1, DataGridView30.RowCount - 1).Style.Alignment = DataGridViewContentAlignment.MiddleLeft
-                            If ps3(1) = "1" Then
+                            If fields(1) = "1" Then
                                 DataGridView30.Item(2, DataGridView30.RowCount - 1).Value = True
                             Else
                                 DataGridView30.Item(2, DataGridView30.RowCount - 1).Value = False
                             End If
-                            DataGridView30.Item(4, DataGridView30.RowCount - 1).Value = ps3(2)
+                            DataGridView30.Item(4, DataGridView30.RowCount - 1).Value = fields(2)
                             ' Only "м2" and "м3" are turned into superscript units. Any other unit
                             ' text is copied unchanged.
-                            If ps3(3) = "м2" Then DataGridView30.Item(5, DataGridView30.RowCount - 1).Value = "м²"
-                            If ps3(3) = "м3" Then DataGridView30.Item(5, DataGridView30.RowCount - 1).Value = "м³"
-                            If (ps3(3) <> "м2") And (ps3(3) <> "м3") Then DataGridView30.Item(5, DataGridView30.RowCount - 1).Value = ps3(3)
-                            DataGridView30.Item(7, DataGridView30.RowCount - 1).Value = ps3(4)
+                            If fields(3) = "м2" Then DataGridView30.Item(5, DataGridView30.RowCount - 1).Value = "м²"
+                            If fields(3) = "м3" Then DataGridView30.Item(5, DataGridView30.RowCount - 1).Value = "м³"
+                            If (fields(3) <> "м2") And (fields(3) <> "м3") Then DataGridView30.Item(5, DataGridView30.RowCount - 1).Value = fields(3)
+                            DataGridView30.Item(7, DataGridView30.RowCount - 1).Value = fields(4)
                             DataGridView30.Item(7, DataGridView30.RowCount - 1).Style.Alignment = DataGridViewContentAlignment.MiddleLeft
-                            If ps3(5) = "1" Then
+                            If fields(5) = "1" Then
                                 DataGridView30.Item(8, DataGridView30.RowCount - 1).Value = True
                             Else
                                 DataGridView30.Item(8, DataGridView30.RowCount - 1).Value = False
                             End If
-                            DataGridView30.Item(13, DataGridView30.RowCount - 1).Value = ps3(7)
-                            ' ps3(7) is read above, so a record shorter than 8 fields has already
+                            DataGridView30.Item(13, DataGridView30.RowCount - 1).Value = fields(7)
+                            ' fields(7) is read above, so a record shorter than 8 fields has already
                             ' thrown. Column 9 is filled only when there are exactly 8 fields. Any
                             ' extra field leaves it blank.
-                            If ps3.Length = 8 Then
-                                DataGridView30.Item(9, DataGridView30.RowCount - 1).Value = ps3(6)
+                            If fields.Length = 8 Then
+                                DataGridView30.Item(9, DataGridView30.RowCount - 1).Value = fields(6)
                             Else
                                 DataGridView30.Item(9, DataGridView30.RowCount - 1).Value = ""
                             End If
@@ -1086,9 +1086,9 @@ Module Двойники
                                 ' on col1 + " " + col9. The first match wins. With no match, the
                                 ' tooltip and columns 12 and 14 stay empty, and a lookup failure
                                 ' is swallowed so the row still shows.
-                                If ps3(7) = "Кабель" Then
+                                If fields(7) = "Кабель" Then
                                     For ii As Integer = 0 To Database1DataSet1.Кабель.Rows.Count - 1
-                                        If ps3(0) = Database1DataSet1.Кабель.Rows(ii).Item(1) + " " + Database1DataSet1.Кабель.Rows(ii).Item(4) Then
+                                        If fields(0) = Database1DataSet1.Кабель.Rows(ii).Item(1) + " " + Database1DataSet1.Кабель.Rows(ii).Item(4) Then
 
                                             DataGridView30.Item(1, DataGridView30.RowCount - 1).ToolTipText = Database1DataSet1.Кабель.Rows(ii).Item(2)
                                             DataGridView30.Item(12, DataGridView30.RowCount - 1).Value = Database1DataSet1.Кабель.Rows(ii).Item(3).ToString
@@ -1099,7 +1099,7 @@ Module Двойники
                                     Next
                                 Else
                                     For ig As Integer = 0 To Database1DataSet1.Каталог_для_КЛ.Rows.Count - 1
-                                        If ps3(0) = Database1DataSet1.Каталог_для_КЛ.Rows(ig).Item(1) + " " + Database1DataSet1.Каталог_для_КЛ.Rows(ig).Item(9) Then
+                                        If fields(0) = Database1DataSet1.Каталог_для_КЛ.Rows(ig).Item(1) + " " + Database1DataSet1.Каталог_для_КЛ.Rows(ig).Item(9) Then
 
                                             DataGridView30.Item(1, DataGridView30.RowCount - 1).ToolTipText = Database1DataSet1.Каталог_для_КЛ.Rows(ig).Item(2)
                                             DataGridView30.Item(12, DataGridView30.RowCount - 1).Value = Database1DataSet1.Каталог_для_КЛ.Rows(ig).Item(12).ToString
@@ -1123,55 +1123,55 @@ Module Двойники
                     DataGridView30.Columns(3).Visible = True
                     DataGridView30.Columns(6).Visible = True
                     DataGridView30.RowCount = 0
-                    Dim ps2() As String = ps.Split("^")
+                    Dim records() As String = savedComposition.Split("^")
 
                     ' This branch has no per-row catch. A malformed record jumps to the outer
                     ' handler, which skips the toast and the selection reset.
-                    For i As Integer = 0 To ps2.Length - 1
+                    For i As Integer = 0 To records.Length - 1
                         DataGridView30.Rows.Add()
 
-                        Dim ps3() As String = ps2(i).Split("*")
+                        Dim fields() As String = records(i).Split("*")
                         DataGridView30.Item(0, DataGridView30.RowCount - 1).Value = CStr(DataGridView30.RowCount)
-                        DataGridView30.Item(1, DataGridView30.RowCount - 1).Value = ps3(0)
+                        DataGridView30.Item(1, DataGridView30.RowCount - 1).Value = fields(0)
                         DataGridView30.Item(1, DataGridView30.RowCount - 1).Style.Alignment = DataGridViewContentAlignment.MiddleLeft
-                        If ps3(1) = "1" Then
+                        If fields(1) = "1" Then
                             DataGridView30.Item(2, DataGridView30.RowCount - 1).Value = True
                         Else
                             DataGridView30.Item(2, DataGridView30.RowCount - 1).Value = False
                         End If
-                        DataGridView30.Item(3, DataGridView30.RowCount - 1).Value = ps3(2)
-                        DataGridView30.Item(4, DataGridView30.RowCount - 1).Value = ps3(3)
-                        If ps3(4) = "м2" Then DataGridView30.Item(5, DataGridView30.RowCount - 1).Value = "м²"
-                        If ps3(4) = "м3" Then DataGridView30.Item(5, DataGridView30.RowCount - 1).Value = "м³"
-                        If (ps3(4) <> "м2") And (ps3(4) <> "м3") Then DataGridView30.Item(5, DataGridView30.RowCount - 1).Value = ps3(4)
-                        DataGridView30.Item(6, DataGridView30.RowCount - 1).Value = ps3(5)
-                        DataGridView30.Item(7, DataGridView30.RowCount - 1).Value = ps3(6)
+                        DataGridView30.Item(3, DataGridView30.RowCount - 1).Value = fields(2)
+                        DataGridView30.Item(4, DataGridView30.RowCount - 1).Value = fields(3)
+                        If fields(4) = "м2" Then DataGridView30.Item(5, DataGridView30.RowCount - 1).Value = "м²"
+                        If fields(4) = "м3" Then DataGridView30.Item(5, DataGridView30.RowCount - 1).Value = "м³"
+                        If (fields(4) <> "м2") And (fields(4) <> "м3") Then DataGridView30.Item(5, DataGridView30.RowCount - 1).Value = fields(4)
+                        DataGridView30.Item(6, DataGridView30.RowCount - 1).Value = fields(5)
+                        DataGridView30.Item(7, DataGridView30.RowCount - 1).Value = fields(6)
 
 
                         DataGridView30.Item(7, DataGridView30.RowCount - 1).Style.Alignment = DataGridViewContentAlignment.MiddleLeft
 
 
-                        If ps3(7) = "1" Then
+                        If fields(7) = "1" Then
                             DataGridView30.Item(8, DataGridView30.RowCount - 1).Value = True
                         Else
                             DataGridView30.Item(8, DataGridView30.RowCount - 1).Value = False
                         End If
 
-                        DataGridView30.Item(13, DataGridView30.RowCount - 1).Value = ps3(8)
+                        DataGridView30.Item(13, DataGridView30.RowCount - 1).Value = fields(8)
 
                         ' Same rule for the 10-field layout: column 9 is set only when there are
                         ' exactly 10 fields.
-                        If ps3.Length = 10 Then
-                            DataGridView30.Item(9, DataGridView30.RowCount - 1).Value = ps3(9)
+                        If fields.Length = 10 Then
+                            DataGridView30.Item(9, DataGridView30.RowCount - 1).Value = fields(9)
                         Else
                             DataGridView30.Item(9, DataGridView30.RowCount - 1).Value = ""
                         End If
 
                         Try
 
-                            If ps3(8) = "Кабель" Then
+                            If fields(8) = "Кабель" Then
                                 For ii As Integer = 0 To Database1DataSet1.Кабель.Rows.Count - 1
-                                    If ps3(0) = Database1DataSet1.Кабель.Rows(ii).Item(1) + " " + Database1DataSet1.Кабель.Rows(ii).Item(4) Then
+                                    If fields(0) = Database1DataSet1.Кабель.Rows(ii).Item(1) + " " + Database1DataSet1.Кабель.Rows(ii).Item(4) Then
 
                                         DataGridView30.Item(1, DataGridView30.RowCount - 1).ToolTipText = Database1DataSet1.Кабель.Rows(ii).Item(2)
                                         DataGridView30.Item(12, DataGridView30.RowCount - 1).Value = Database1DataSet1.Кабель.Rows(ii).Item(3).ToString
@@ -1182,7 +1182,7 @@ Module Двойники
                                 Next
                             Else
                                 For ig As Integer = 0 To Database1DataSet1.Каталог_для_КЛ.Rows.Count - 1
-                                    If ps3(0) = Database1DataSet1.Каталог_для_КЛ.Rows(ig).Item(1) + " " + Database1DataSet1.Каталог_для_КЛ.Rows(ig).Item(9) Then
+                                    If fields(0) = Database1DataSet1.Каталог_для_КЛ.Rows(ig).Item(1) + " " + Database1DataSet1.Каталог_для_КЛ.Rows(ig).Item(9) Then
 
                                         DataGridView30.Item(1, DataGridView30.RowCount - 1).ToolTipText = Database1DataSet1.Каталог_для_КЛ.Rows(ig).Item(2)
                                         DataGridView30.Item(12, DataGridView30.RowCount - 1).Value = Database1DataSet1.Каталог_для_КЛ.Rows(ig).Item(12).ToString
