@@ -1110,33 +1110,33 @@ Partial Public Class Добавить_КЛ
                             ' For KOFSPEC 4 the whole DataGridView100 table is packed into one
                             ' string. Fields of a row are joined by "*" and rows by "^", and the
                             ' check boxes in columns 2 and 6 are written as "1" or "0".
-                            Dim vst As String = ""
+                            Dim sostavStroka As String = ""
                             ' Columns 1 to 10 are written in order and column 0 is left out. A row
                             ' X, True, 5, м, n, True, 5, м, "", Кабель becomes
                             ' "X*1*5*м*n*1*5*м**Кабель".
                             For jh As Integer = 0 To Кабель_спецификация.DataGridView100.RowCount - 1 Step +1
                                 If jh = 0 Then
-                                    vst = Кабель_спецификация.DataGridView100(1, jh).Value
+                                    sostavStroka = Кабель_спецификация.DataGridView100(1, jh).Value
                                     ' A check box that reads True gives "1". Any other value,
                                     ' including an unset cell, gives "0".
-                                    If Кабель_спецификация.DataGridView100(2, jh).Value = True Then vst = vst + "*1" Else vst = vst + "*0"
-                                    vst = vst + "*" + Кабель_спецификация.DataGridView100(3, jh).Value + "*" + Кабель_спецификация.DataGridView100(4, jh).Value + "*" + Кабель_спецификация.DataGridView100(5, jh).Value
-                                    If Кабель_спецификация.DataGridView100(6, jh).Value = True Then vst = vst + "*1" Else vst = vst + "*0"
-                                    vst = vst + "*" + Кабель_спецификация.DataGridView100(7, jh).Value + "*" + Кабель_спецификация.DataGridView100(8, jh).Value + "*" + Кабель_спецификация.DataGridView100(9, jh).Value + "*" + Кабель_спецификация.DataGridView100(10, jh).Value
+                                    If Кабель_спецификация.DataGridView100(2, jh).Value = True Then sostavStroka = sostavStroka + "*1" Else sostavStroka = sostavStroka + "*0"
+                                    sostavStroka = sostavStroka + "*" + Кабель_спецификация.DataGridView100(3, jh).Value + "*" + Кабель_спецификация.DataGridView100(4, jh).Value + "*" + Кабель_спецификация.DataGridView100(5, jh).Value
+                                    If Кабель_спецификация.DataGridView100(6, jh).Value = True Then sostavStroka = sostavStroka + "*1" Else sostavStroka = sostavStroka + "*0"
+                                    sostavStroka = sostavStroka + "*" + Кабель_спецификация.DataGridView100(7, jh).Value + "*" + Кабель_спецификация.DataGridView100(8, jh).Value + "*" + Кабель_спецификация.DataGridView100(9, jh).Value + "*" + Кабель_спецификация.DataGridView100(10, jh).Value
                                 Else
                                     ' Every row after the first is preceded by "^". Column 5 holds
                                     ' only the text before the first "^" of the note, so it
                                     ' carries no "^".
-                                    vst = vst + "^" + Кабель_спецификация.DataGridView100(1, jh).Value
-                                    If Кабель_спецификация.DataGridView100(2, jh).Value = True Then vst = vst + "*1" Else vst = vst + "*0"
-                                    vst = vst + "*" + Кабель_спецификация.DataGridView100(3, jh).Value + "*" + Кабель_спецификация.DataGridView100(4, jh).Value + "*" + Кабель_спецификация.DataGridView100(5, jh).Value
-                                    If Кабель_спецификация.DataGridView100(6, jh).Value = True Then vst = vst + "*1" Else vst = vst + "*0"
-                                    vst = vst + "*" + Кабель_спецификация.DataGridView100(7, jh).Value + "*" + Кабель_спецификация.DataGridView100(8, jh).Value + "*" + Кабель_спецификация.DataGridView100(9, jh).Value + "*" + Кабель_спецификация.DataGridView100(10, jh).Value
+                                    sostavStroka = sostavStroka + "^" + Кабель_спецификация.DataGridView100(1, jh).Value
+                                    If Кабель_спецификация.DataGridView100(2, jh).Value = True Then sostavStroka = sostavStroka + "*1" Else sostavStroka = sostavStroka + "*0"
+                                    sostavStroka = sostavStroka + "*" + Кабель_спецификация.DataGridView100(3, jh).Value + "*" + Кабель_спецификация.DataGridView100(4, jh).Value + "*" + Кабель_спецификация.DataGridView100(5, jh).Value
+                                    If Кабель_спецификация.DataGridView100(6, jh).Value = True Then sostavStroka = sostavStroka + "*1" Else sostavStroka = sostavStroka + "*0"
+                                    sostavStroka = sostavStroka + "*" + Кабель_спецификация.DataGridView100(7, jh).Value + "*" + Кабель_спецификация.DataGridView100(8, jh).Value + "*" + Кабель_спецификация.DataGridView100(9, jh).Value + "*" + Кабель_спецификация.DataGridView100(10, jh).Value
                                 End If
                             Next
                             Кабель_спецификация.DataGridView100.RowCount = 0
 
-                            ' DataGridView100 is emptied just before this step, so vst is the only
+                            ' DataGridView100 is emptied just before this step, so sostavStroka is the only
                             ' copy of those rows. It goes into column 6 of a new DataGridView81
                             ' row named after the added item.
                             Try
@@ -1176,7 +1176,7 @@ Partial Public Class Добавить_КЛ
                                 Кабель_спецификация.DataGridView81.Visible = True
                                 Кабель_спецификация.DataGridView81.Item(1, Кабель_спецификация.DataGridView81.RowCount - 1).Value = ComboBox3.Text
                                 Кабель_спецификация.DataGridView81.Item(2, Кабель_спецификация.DataGridView81.RowCount - 1).Value = "!Установленный параметр"
-                                Кабель_спецификация.DataGridView81.Item(6, Кабель_спецификация.DataGridView81.RowCount - 1).Value = vst
+                                Кабель_спецификация.DataGridView81.Item(6, Кабель_спецификация.DataGridView81.RowCount - 1).Value = sostavStroka
 
                                 Кабель_спецификация.DataGridView81.CurrentCell = Nothing
                                 Кабель_спецификация.DataGridView81.ClearSelection()
@@ -1315,35 +1315,35 @@ Partial Public Class Добавить_КЛ
                 Try
                     ' This reads back the mass written by the lookup. An item with no mass leaves
                     ' the cell empty, and this step changes nothing.
-                    Dim rm As String = Кабель_спецификация.DataGridView13.Item(6, stroka).Value
+                    Dim massa As String = Кабель_спецификация.DataGridView13.Item(6, stroka).Value
                     ' For strings VB treats Nothing as "", so both tests mean the same thing:
                     ' trimming runs only on a non-empty mass.
-                    If rm <> Nothing Or rm <> "" Then
+                    If massa <> Nothing Or massa <> "" Then
                         ' Format writes the current culture's decimal separator, so both comma and
                         ' period are checked. A mass with no separator, such as "100", is left
                         ' alone and keeps its zeros.
-                        If rm.Contains(",") Or rm.Contains(".") Then
+                        If massa.Contains(",") Or massa.Contains(".") Then
                             ' Trailing zeros of the formatted mass are cut from the end, then the
                             ' separator if it becomes the last character. "1.250" gives "1.25",
                             ' "2.000" gives "2" and "0.000" gives "0".
-                            For k As Integer = rm.Length - 1 To 0 Step -1
-                                If rm.Chars(k) = "0" Then
-                                    rm = rm.Substring(0, rm.Length - 1)
+                            For k As Integer = massa.Length - 1 To 0 Step -1
+                                If massa.Chars(k) = "0" Then
+                                    massa = massa.Substring(0, massa.Length - 1)
                                     ' After one character is cut, k is set to the new length, so
                                     ' Next lowers it to the new last index and the scan starts
                                     ' again from the end.
-                                    k = rm.Length
+                                    k = massa.Length
                                 Else
                                     ' Only a separator is removed here, and any other digit ends
                                     ' the scan. "10.500" stops at "10.5" and the integer digits
                                     ' are never touched.
-                                    If rm.Chars(k) = "," Or rm.Chars(k) = "." Then
-                                        rm = rm.Substring(0, rm.Length - 1)
+                                    If massa.Chars(k) = "," Or massa.Chars(k) = "." Then
+                                        massa = massa.Substring(0, massa.Length - 1)
                                     End If
                                     Exit For
                                 End If
                             Next
-                            Кабель_спецификация.DataGridView13.Item(6, stroka).Value = rm
+                            Кабель_спецификация.DataGridView13.Item(6, stroka).Value = massa
                         End If
                     End If
                 Catch ex As Exception
