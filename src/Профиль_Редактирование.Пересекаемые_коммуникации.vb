@@ -125,28 +125,28 @@ Partial Public Class Профиль_Редактирование
                             ' second-segment test requires. Only row 0 is filled. If any property
                             ' fails to convert, kof2 stays 0, no clearance is computed, and rows
                             ' are listed with an empty clearance cell.
-                            Dim ww(1, 5) As Object
+                            Dim truby(1, 5) As Object
                             Dim kof2 As Integer = 0
                             ' Holds up to 1001 core ellipses. One more throws out of range, and
                             ' the outer catch reports it and ends the command.
-                            Dim MT2(1000, 2) As Object
+                            Dim zhily(1000, 2) As Object
                             Dim kof3 As Integer = 0
                             Try
                                 Dim pdiam(2) As Double
                                 pdiam(0) = pp(0)
                                 pdiam(1) = pp(1)
-                                Dim pd1(2) As Double
-                                Dim pd2(2) As Double
-                                pd1(0) = pdiam(0) + CDbl(kvlH2(0).value)
-                                pd1(1) = pdiam(1) + CDbl(kvlH2(1).value)
-                                pd2(0) = pdiam(0) + CDbl(kvlH2(2).value)
-                                pd2(1) = pdiam(1) + CDbl(kvlH2(3).value)
-                                ww(kof2, 5) = 1
-                                ww(kof2, 0) = pdiam
-                                ww(kof2, 1) = pd1
-                                ww(kof2, 2) = pd2
-                                ww(kof2, 3) = CDbl(kvlH2(16).value) 'диаметр трубы
-                                ww(kof2, 4) = CDbl(kvlH2(20).value) 'толщина футляра
+                                Dim konec1(2) As Double
+                                Dim konec2(2) As Double
+                                konec1(0) = pdiam(0) + CDbl(kvlH2(0).value)
+                                konec1(1) = pdiam(1) + CDbl(kvlH2(1).value)
+                                konec2(0) = pdiam(0) + CDbl(kvlH2(2).value)
+                                konec2(1) = pdiam(1) + CDbl(kvlH2(3).value)
+                                truby(kof2, 5) = 1
+                                truby(kof2, 0) = pdiam
+                                truby(kof2, 1) = konec1
+                                truby(kof2, 2) = konec2
+                                truby(kof2, 3) = CDbl(kvlH2(16).value) 'диаметр трубы
+                                truby(kof2, 4) = CDbl(kvlH2(20).value) 'толщина футляра
                                 kof2 += 1
                             Catch ex As Exception
                             End Try
@@ -161,8 +161,8 @@ Partial Public Class Профиль_Редактирование
                                     ' Both range tests assume the first end lies left of the
                                     ' second. A pipe whose ends run right to left matches nothing.
                                     If insr(0) > p1(0) And insr(0) < p2(0) Then
-                                        MT2(kof3, 0) = insr
-                                        MT2(kof3, 1) = kvlFT2.Item(index).MajorRadius 'диаметр жилы
+                                        zhily(kof3, 0) = insr
+                                        zhily(kof3, 1) = kvlFT2.Item(index).MajorRadius 'диаметр жилы
                                         kof3 += 1
                                     End If
                                 End If
@@ -232,16 +232,16 @@ Partial Public Class Профиль_Редактирование
                                                         Dim p01(2) As Double
                                                         Dim p02(2) As Double
                                                         Dim ptr(2) As Double
-                                                        p01 = ww(jj, 0)
-                                                        p02 = ww(jj, 1)
-                                                        ptr = ww(jj, 2)
+                                                        p01 = truby(jj, 0)
+                                                        p02 = truby(jj, 1)
+                                                        ptr = truby(jj, 2)
                                                         ' Both halves of the Or need x within the first
                                                         ' segment, from the insertion point to the first
                                                         ' end. Exit For below means only the first segment
                                                         ' that matches is measured. A crossing exactly at
                                                         ' the first end is never checked against the second
                                                         ' segment.
-                                                        If (insrt(0) >= p01(0) And insrt(0) <= p02(0) And ww(jj, 5) = 0) Or (insrt(0) >= p01(0) And insrt(0) <= p02(0) And ww(jj, 5) = 1) Then
+                                                        If (insrt(0) >= p01(0) And insrt(0) <= p02(0) And truby(jj, 5) = 0) Or (insrt(0) >= p01(0) And insrt(0) <= p02(0) And truby(jj, 5) = 1) Then
                                                             ' Property 0 is taken as the crossing's height. A
                                                             ' crossing above the segment start has the pipe
                                                             ' diameter subtracted from its gap to the line.
@@ -259,7 +259,7 @@ Partial Public Class Профиль_Редактирование
 
                                                                 Dim ins31# = kvlH5(0).value
                                                                 Dim ins34# = Math.Abs(ins31 - kvl33(1))
-                                                                ins34 = ins34 - ww(jj, 3)
+                                                                ins34 = ins34 - truby(jj, 3)
                                                                 ' The gap in drawing units is shown as min * kofPROF
                                                                 ' / 50. A gap of 30 at vertical scale 100 shows
                                                                 ' 60.00. min starts at 1000, so a gap of 1000 or
@@ -275,7 +275,7 @@ Partial Public Class Профиль_Редактирование
                                                                     kvlp31(1) = ins31
                                                                     ' The pipe-side point is raised by the pipe
                                                                     ' diameter, so the two points span the measured gap.
-                                                                    kvlp32(1) = kvl33(1) + ww(jj, 3)
+                                                                    kvlp32(1) = kvl33(1) + truby(jj, 3)
                                                                     Профиль_Габарит.DataGridView1.Item(4, Профиль_Габарит.DataGridView1.RowCount - 1).Value = kvlp31
                                                                     Профиль_Габарит.DataGridView1.Item(5, Профиль_Габарит.DataGridView1.RowCount - 1).Value = kvlp32
 
@@ -336,8 +336,8 @@ Partial Public Class Профиль_Редактирование
                                                                     If kvlH5(8).value = "8) Пусто" Then
                                                                         For jj2 = 0 To kof3 - 1
                                                                             Dim p01_2(2) As Double
-                                                                            p01_2 = MT2(jj2, 0)
-                                                                            Dim p02_2# = MT2(jj2, 1) * 2 'диаметр жилы
+                                                                            p01_2 = zhily(jj2, 0)
+                                                                            Dim p02_2# = zhily(jj2, 1) * 2 'диаметр жилы
                                                                             Dim ins31_2# = ins31
                                                                             If Math.Abs(p01_2(1) - ins31_2 - p02_2) < 2 And Math.Abs(p01_2(0) - insrt(0)) < 2 Then
                                                                                 kvl33(0) = p01_2(0)
@@ -411,7 +411,7 @@ Partial Public Class Профиль_Редактирование
                                                         ' The second segment runs from the first end to the
                                                         ' second end. Here the casing thickness is
                                                         ' subtracted instead of the pipe diameter.
-                                                        If insrt(0) >= p02(0) And insrt(0) <= ptr(0) And ww(jj, 5) = 1 Then
+                                                        If insrt(0) >= p02(0) And insrt(0) <= ptr(0) And truby(jj, 5) = 1 Then
                                                             p01 = p02
                                                             p02 = ptr
                                                             If kvlH5(0).value > p01(1) Then
@@ -421,7 +421,7 @@ Partial Public Class Профиль_Редактирование
 
                                                                 Dim ins31# = kvlH5(0).value
                                                                 Dim ins34# = Math.Abs(ins31 - kvl33(1))
-                                                                ins34 = ins34 - ww(jj, 4)
+                                                                ins34 = ins34 - truby(jj, 4)
                                                                 If min > ins34 Then
                                                                     min = ins34
 
@@ -433,7 +433,7 @@ Partial Public Class Профиль_Редактирование
                                                                     kvlp31(1) = ins31
                                                                     ' The pipe-side point is raised by the casing
                                                                     ' thickness, matching the value subtracted above.
-                                                                    kvlp32(1) = kvl33(1) + ww(jj, 4)
+                                                                    kvlp32(1) = kvl33(1) + truby(jj, 4)
                                                                     Профиль_Габарит.DataGridView1.Item(4, Профиль_Габарит.DataGridView1.RowCount - 1).Value = kvlp31
                                                                     Профиль_Габарит.DataGridView1.Item(5, Профиль_Габарит.DataGridView1.RowCount - 1).Value = kvlp32
 
@@ -479,8 +479,8 @@ Partial Public Class Профиль_Редактирование
                                                                     If kvlH5(8).value = "8) Пусто" Then
                                                                         For jj2 = 0 To kof3 - 1
                                                                             Dim p01_2(2) As Double
-                                                                            p01_2 = MT2(jj2, 0)
-                                                                            Dim p02_2# = MT2(jj2, 1) * 2 'диаметр жилы
+                                                                            p01_2 = zhily(jj2, 0)
+                                                                            Dim p02_2# = zhily(jj2, 1) * 2 'диаметр жилы
                                                                             Dim ins31_2# = ins31
                                                                             If Math.Abs(p01_2(1) - ins31_2 - p02_2) < 2 And Math.Abs(p01_2(0) - insrt(0)) < 2 Then
                                                                                 kvl33(0) = p01_2(0)
