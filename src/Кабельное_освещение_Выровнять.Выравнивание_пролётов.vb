@@ -319,8 +319,8 @@ Public Class Кабельное_освещение_Выровнять
                 CoordinatePostKON = cell_tag2.Insertionpoint
 
                 Dim PERVLAMP As Integer = 0
-                Dim Q1 As Integer = 0 'номер участка полилинии с начальной точкой
-                Dim Q2 As Integer = 0 'номер участка полилинии с конечной точкой
+                Dim nachUchastok As Integer = 0 'номер участка полилинии с начальной точкой
+                Dim konUchastok As Integer = 0 'номер участка полилинии с конечной точкой
                 'Определяем направление обхода полилинии по первой и последней точкам на грид
                 Try
                     ' Direction is settled only once, on the first pass: STOYKA 2 means not yet
@@ -419,7 +419,7 @@ Public Class Кабельное_освещение_Выровнять
                             ' no early exit, so a point on a shared vertex is assigned to the
                             ' later matching segment.
                             If Math.Abs(LUCH - L1 - L2) < 0.1 Then
-                                Q1 = i 'номер участка стартовой точки
+                                nachUchastok = i 'номер участка стартовой точки
                                 ' The start segment is cut to begin at the start point, and its
                                 ' length becomes the remainder L2.
                                 masPOLY(i, 1) = CoordinatePostIZnach(0)
@@ -501,7 +501,7 @@ Public Class Кабельное_освещение_Выровнять
                                 End If
 
                                 If STRELKA = 1 Then
-                                    Q1 = i
+                                    nachUchastok = i
                                     masPOLY(i, 1) = CoordinatePostIZnach(0)
                                     masPOLY(i, 2) = CoordinatePostIZnach(1)
                                     NOM1Ok = 1
@@ -514,7 +514,7 @@ Public Class Кабельное_освещение_Выровнять
                             Dim L1 As Double = Math.Sqrt((CoordinatePostKON(0) - Coordinate1(0)) * (CoordinatePostKON(0) - Coordinate1(0)) + (CoordinatePostKON(1) - Coordinate1(1)) * (CoordinatePostKON(1) - Coordinate1(1)))
                             Dim L2 As Double = Math.Sqrt((Coordinate2(0) - CoordinatePostKON(0)) * (Coordinate2(0) - CoordinatePostKON(0)) + (Coordinate2(1) - CoordinatePostKON(1)) * (Coordinate2(1) - CoordinatePostKON(1)))
                             If Math.Abs(LUCH - L1 - L2) < 0.1 Then
-                                Q2 = i 'номер участка последней точки
+                                konUchastok = i 'номер участка последней точки
                                 masPOLY(i, 3) = CoordinatePostKON(0)
                                 masPOLY(i, 4) = CoordinatePostKON(1)
                                 ' The end segment is cut to stop at the end point, with its length
@@ -590,7 +590,7 @@ Public Class Кабельное_освещение_Выровнять
                                 End If
 
                                 If STRELKA = 1 Then
-                                    Q2 = i
+                                    konUchastok = i
                                     masPOLY(i, 3) = CoordinatePostKON(0)
                                     masPOLY(i, 4) = CoordinatePostKON(1)
                                     NOM2Ok = 1
@@ -618,14 +618,14 @@ Povtor1:
                     Dim remainder As Double = 0 'Остаток последнего участка - лишние
                     Dim Coordinate1(2) As Double
                     ' Declared outside the loop so that after it Coordinate2 still holds the end
-                    ' of segment Q2, which is the end point appended below.
+                    ' of segment konUchastok, which is the end point appended below.
                     Dim Coordinate2(2) As Double
-                    For i = Q1 To Q2 'Q1 - Начало Q2 - Конец СТАРТОВАЯ И ПОСЛЕДНЯЯ ТОЧКА (номера в масиве полилиний)
+                    For i = nachUchastok To konUchastok 'nachUchastok - Начало konUchastok - Конец СТАРТОВАЯ И ПОСЛЕДНЯЯ ТОЧКА (номера в масиве полилиний)
                         Coordinate1(0) = masPOLY(i, 1) 'координаты точки НАЧАЛА
                         Coordinate1(1) = masPOLY(i, 2) 'координаты точки НАЧАЛА
                         Coordinate2(0) = masPOLY(i, 3) 'координаты точки КОНЦА
                         Coordinate2(1) = masPOLY(i, 4) 'координаты точки КОНЦА
-                        If i = Q1 Then
+                        If i = nachUchastok Then
                             elem(elemSchet, 0) = Coordinate1(0)
                             elem(elemSchet, 1) = Coordinate1(1)
                             elemSchet = elemSchet + 1
@@ -827,8 +827,8 @@ ESL:
                         Dim DPOST As Double = Math.Sqrt((elem(elemSchet - 1, 0) - elem(elemSchet - 2, 0)) * (elem(elemSchet - 1, 0) - elem(elemSchet - 2, 0)) + (elem(elemSchet - 1, 1) - elem(elemSchet - 2, 1)) * (elem(elemSchet - 1, 1) - elem(elemSchet - 2, 1)))
                         If DPOST < 0.01 Then
                             'если последняя совпадает с предпоследней, то перемещаем на конечную
-                            elem(elemSchet - 1, 0) = masPOLY(Q2, 3)
-                            elem(elemSchet - 1, 1) = masPOLY(Q2, 4)
+                            elem(elemSchet - 1, 0) = masPOLY(konUchastok, 3)
+                            elem(elemSchet - 1, 1) = masPOLY(konUchastok, 4)
                         Else
                             'иначе перезапускаем цикл
                             R_ras = R_ras - 0.001
