@@ -8,11 +8,11 @@ Partial Class Чужая_трасса
     Private Sub ToolStripButton9_Click(sender As Object, e As EventArgs) Handles ToolStripButton9.Click
 
         Try
-            Dim MyButt As MsgBoxStyle
-            Dim Mystr1, MyTitle As String
+            Dim knopki As MsgBoxStyle
+            Dim Mystr1, zagolovok As String
             Dim Response As MsgBoxResult
             Dim tn As Object
-            Dim MassAddin1(0 To 2) As Double
+            Dim tochkaZoom(0 To 2) As Double
             Dim PTN(0 To 2) As Double
             Dim PTConec(0 To 2) As Double
             Dim PtAvar(0 To 2) As Double
@@ -21,7 +21,7 @@ Partial Class Чужая_трасса
             Dim Mameroper As Integer
             ' Holds one code per table row, so at most 5001 rows fit.
             Dim MasTN(0 To 5000) As Integer
-            Dim VV As Integer
+            Dim ugolPrevyshen As Integer
             '*ПРОВЕРКИ 1
             Try
 
@@ -145,10 +145,10 @@ Partial Class Чужая_трасса
             End Try
             Form1.MASHMOZHNO = 0
             Mystr1 = "Построить трассу ВЛ???"
-            MyButt = vbYesNoCancel
-            MyTitle = "Сообщение"
+            knopki = vbYesNoCancel
+            zagolovok = "Сообщение"
             ' 32 adds the question icon. Any answer other than Yes ends the command.
-            response = MsgBox(Mystr1, MyButt + MsgBoxStyle.Question + TopMostMsg, MyTitle)
+            response = MsgBox(Mystr1, knopki + MsgBoxStyle.Question + TopMostMsg, zagolovok)
             If response = vbNo Or response = vbCancel Or response = vbAbort Or response = vbIgnore Then Exit Sub
 
             ' The span length limit must be off, which is index 0.
@@ -201,7 +201,7 @@ Partial Class Чужая_трасса
                 If Form1.DataGridView2.Item(0, p).Value = "" Then
 
                     Mystr1 = "Отсутствует марка кабеля, продолжить???"
-                    response = MsgBox(Mystr1, MyButt + MsgBoxStyle.Question + TopMostMsg, MyTitle)
+                    response = MsgBox(Mystr1, knopki + MsgBoxStyle.Question + TopMostMsg, zagolovok)
                     If response = vbYes Then
                     Else
                         Exit Sub
@@ -261,7 +261,7 @@ Partial Class Чужая_трасса
                 ' Asked once for all unmatched rows together.
                 If VRMAR = 1 Then
                     Mystr1 = "В таблице есть марки опор, не соответствующие проекту, продолжить???"
-                    response = MsgBox(Mystr1, MyButt + MsgBoxStyle.Question + TopMostMsg, MyTitle)
+                    response = MsgBox(Mystr1, knopki + MsgBoxStyle.Question + TopMostMsg, zagolovok)
                     If response = vbYes Then
                     Else
                         Exit Sub
@@ -272,8 +272,8 @@ Partial Class Чужая_трасса
             End Try
             ' OSNAPZ 1 makes object snaps take the current elevation instead of the snapped Z.
             Try
-                Dim OS = Activdoc.GetVariable("OSNAPZ")
-                If OS = 0S Then
+                Dim osnapZ = Activdoc.GetVariable("OSNAPZ")
+                If osnapZ = 0S Then
                     Activdoc.SetVariable("OSNAPZ", 1S)
 
                 End If
@@ -296,7 +296,7 @@ Partial Class Чужая_трасса
             tn = New Object
             Mystr1 = ""
             Mameroper = 0
-            VV = 0
+            ugolPrevyshen = 0
 
             Try
 
@@ -343,7 +343,7 @@ Partial Class Чужая_трасса
                                         ' Column 5 of MassivOpor rows 0 to 2 holds upper turn
                                         ' limits in degrees for codes 0, 1 and 2. Example with
                                         ' limits 10, 30 and 60: a 20° turn gives 1, 45° gives 2,
-                                        ' and 75° gives 2 and sets VV. A row 1 limit of "-1" skips
+                                        ' and 75° gives 2 and sets ugolPrevyshen. A row 1 limit of "-1" skips
                                         ' code 1, so any turn above row 0's limit up to row 2's
                                         ' limit gets 2.
                                         If Math.Abs(UG - UG1) / Math.PI * 180.0# <= CDbl(Form1.MassivOpor(0, 5)) Then
@@ -368,7 +368,7 @@ Partial Class Чужая_трасса
                                         End If
                                         If Math.Abs(UG - UG1) / Math.PI * 180.0# > CDbl(Form1.MassivOpor(2, 5)) Then
                                             MasTN(r - 1) = 2
-                                            VV = 1
+                                            ugolPrevyshen = 1
 
                                         End If
                                     End If
@@ -397,7 +397,7 @@ Partial Class Чужая_трасса
                                         End If
                                         If Math.Abs(6.283185307179586 + UG - UG1) / Math.PI * 180.0# > CDbl(Form1.MassivOpor(2, 5)) Then
                                             MasTN(r - 1) = 2
-                                            VV = 1
+                                            ugolPrevyshen = 1
                                         End If
                                     End If
                                     If UG1 / Math.PI * 180.0# < 180.0# And UG / Math.PI * 180.0# > 270.0# And Math.Abs(UG1 / Math.PI * 180.0# - UG / Math.PI * 180.0#) > 180.0# Or UG1 / Math.PI * 180.0# <= 90.0# And UG / Math.PI * 180.0# <= 270.0# And UG / Math.PI * 180.0# > 180.0# And Math.Abs(UG1 / Math.PI * 180.0# - UG / Math.PI * 180.0#) > 180.0# Then
@@ -420,33 +420,33 @@ Partial Class Чужая_трасса
                                         End If
                                         If Math.Abs(6.283185307179586 - UG + UG1) / Math.PI * 180.0# > CDbl(Form1.MassivOpor(2, 5)) Then
                                             MasTN(r - 1) = 2
-                                            VV = 1
+                                            ugolPrevyshen = 1
                                         End If
                                     End If
                                 Else
                                     ' With a project brand the point keeps code 4 whatever the
                                     ' turn. The turn is only compared with the limit held in the
-                                    ' column-0 Tag, and it can raise VV.
+                                    ' column-0 Tag, and it can raise ugolPrevyshen.
                                     MasTN(r - 1) = 4
                                     If UG1 / Math.PI * 180.0# >= 90.0# And UG / Math.PI * 180.0# > 180.0# And UG / Math.PI * 180.0# <= 270.0# Or UG1 / Math.PI * 180.0# <= 270.0# And UG / Math.PI * 180.0# <= 180.0# And UG / Math.PI * 180.0# >= 90.0# Or UG1 / Math.PI * 180.0# <= 180.0# And UG / Math.PI * 180.0# <= 90.0# Or UG1 / Math.PI * 180.0# >= 180.0# And UG / Math.PI * 180.0# >= 180.0# Or UG1 / Math.PI * 180.0# <= 90.0# And UG / Math.PI * 180.0# <= 270.0# And
                                    UG / Math.PI * 180.0# > 180.0# And Math.Abs(UG1 / Math.PI * 180.0# - UG / Math.PI * 180.0#) < 180.0# Or UG1 / Math.PI * 180.0# > 270.0# And UG / Math.PI * 180.0# >= 90.0# And UG / Math.PI * 180.0# < 180.0# And Math.Abs(UG1 / Math.PI * 180.0# - UG / Math.PI * 180.0#) < 180.0# Or UG1 / Math.PI * 180.0# > 180.0# And UG / Math.PI * 180.0# < 90.0# And Math.Abs(UG1 / Math.PI * 180.0# - UG / Math.PI * 180.0#) < 180.0# Or UG1 / Math.PI * 180.0# < 180.0# And UG / Math.PI * 180.0# > 270.0# And
                                     Math.Abs(UG1 / Math.PI * 180.0# - UG / Math.PI * 180.0#) < 180.0# Then
                                         If Math.Abs(UG - UG1) / Math.PI * 180.0# > CDbl(DataGridView1.Item(0, r - 1).Tag) Then
-                                            VV = 1
+                                            ugolPrevyshen = 1
                                         End If
 
 
                                     End If
                                     If UG1 / Math.PI * 180.0# > 180.0# And UG / Math.PI * 180.0# < 90.0# And Math.Abs(UG1 / Math.PI * 180.0# - UG / Math.PI * 180.0#) > 180.0# Or UG1 / Math.PI * 180.0# > 270.0# And UG / Math.PI * 180.0# >= 90.0# And UG / Math.PI * 180.0# < 180.0# And Math.Abs(UG1 / Math.PI * 180.0# - UG / Math.PI * 180.0#) > 180.0# Then
                                         If Math.Abs(6.283185307179586 + UG - UG1) / Math.PI * 180.0# > CDbl(DataGridView1.Item(0, r - 1).Tag) Then
-                                            VV = 1
+                                            ugolPrevyshen = 1
                                         End If
 
 
                                     End If
                                     If UG1 / Math.PI * 180.0# < 180.0# And UG / Math.PI * 180.0# > 270.0# And Math.Abs(UG1 / Math.PI * 180.0# - UG / Math.PI * 180.0#) > 180.0# Or UG1 / Math.PI * 180.0# <= 90.0# And UG / Math.PI * 180.0# <= 270.0# And UG / Math.PI * 180.0# > 180.0# And Math.Abs(UG1 / Math.PI * 180.0# - UG / Math.PI * 180.0#) > 180.0# Then
                                         If Math.Abs(6.283185307179586 - UG + UG1) / Math.PI * 180.0# > CDbl(DataGridView1.Item(0, r - 1).Tag) Then
-                                            VV = 1
+                                            ugolPrevyshen = 1
                                         End If
 
 
@@ -481,8 +481,8 @@ Partial Class Чужая_трасса
 
 
 
-            ' VV only warns; drawing still goes on.
-            If VV = 1 Then
+            ' ugolPrevyshen only warns; drawing still goes on.
+            If ugolPrevyshen = 1 Then
                 MsgBox("Угол поворота трассы больше допустимого для опоры!!!", vbCritical + vbSystemModal, "Ошибка")
             End If
             ' This form stays hidden during drawing and is shown again at the end.
@@ -492,10 +492,10 @@ Partial Class Чужая_трасса
 
                 PTConec(0) = 0.0#
                 PTConec(1) = 0.0#
-                MassAddin1(0) = 10.0#
-                MassAddin1(1) = 10.0#
+                tochkaZoom(0) = 10.0#
+                tochkaZoom(1) = 10.0#
 
-                Activdoc.Application.ZoomWindow(PTConec, MassAddin1)
+                Activdoc.Application.ZoomWindow(PTConec, tochkaZoom)
 
             Catch ex As Exception
 
