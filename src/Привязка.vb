@@ -26,7 +26,7 @@ Partial Public Class Привязка
             Dim ugol2 As Double = 0
             Dim l1, l2, l3, l4, l5, l6 As Double
             Dim P201(2), P202(2), P301(2), P302(2), P1(2), P2(2), P101(2), P102(2), PP1(2) As Double
-            Dim dop, dlin, ost, dop1, ygl1, dddxz23, dddxz24, dddxz25, dddxz26, Ua, Ub, Uc, ua1, ub1 As Object
+            Dim dop, dlin, ost, dop1, ygl1, liniya1, liniya2, duga1, duga2, Ua, Ub, Uc, ua1, ub1 As Object
             Dim P20(2), P21(2), P22(2), PP2(2) As Double
 
             ' Property 4 of each block holds an angle in radians, and both angles are compared in
@@ -204,40 +204,40 @@ Partial Public Class Привязка
                 ' The two hidden lines from the centre to the tangent points are only there so
                 ' their Angle can be read as the arc's end angles. Both are deleted once an arc
                 ' has been kept.
-                dddxz23 = Activdoc.ModelSpace.AddLine(PP2, P20)
+                liniya1 = Activdoc.ModelSpace.AddLine(PP2, P20)
 
-                dddxz23.Visible = False
+                liniya1.Visible = False
 
-                dddxz24 = Activdoc.ModelSpace.AddLine(PP2, P21)
+                liniya2 = Activdoc.ModelSpace.AddLine(PP2, P21)
 
-                dddxz24.Visible = False
+                liniya2.Visible = False
 
                 ' AddArc runs counterclockwise from the start angle to the end angle. With the
                 ' angles swapped, the two calls give two arcs that together make up the whole
-                ' circle. The longer one is deleted; at equal lengths dddxz25 is kept.
-                dddxz25 = Activdoc.ModelSpace.AddArc(PP2, l3, dddxz23.Angle, dddxz24.Angle)
+                ' circle. The longer one is deleted; at equal lengths duga1 is kept.
+                duga1 = Activdoc.ModelSpace.AddArc(PP2, l3, liniya1.Angle, liniya2.Angle)
 
-                dddxz25.Layer = sloy
-                dddxz26 = Activdoc.ModelSpace.AddArc(PP2, l3, dddxz24.Angle, dddxz23.Angle)
+                duga1.Layer = sloy
+                duga2 = Activdoc.ModelSpace.AddArc(PP2, l3, liniya2.Angle, liniya1.Angle)
 
-                dddxz26.Layer = sloy
-                If dddxz25.ArcLength > dddxz26.ArcLength Then
-                    dddxz25.Delete()
+                duga2.Layer = sloy
+                If duga1.ArcLength > duga2.ArcLength Then
+                    duga1.Delete()
                     If DugaHandle = "" Then
-                        DugaHandle = dddxz26.Handle
+                        DugaHandle = duga2.Handle
                     Else
-                        DugaHandle = DugaHandle + "^" + dddxz26.Handle
+                        DugaHandle = DugaHandle + "^" + duga2.Handle
                     End If
                 Else
-                    dddxz26.Delete()
+                    duga2.Delete()
                     If DugaHandle = "" Then
-                        DugaHandle = dddxz25.Handle
+                        DugaHandle = duga1.Handle
                     Else
-                        DugaHandle = DugaHandle + "^" + dddxz25.Handle
+                        DugaHandle = DugaHandle + "^" + duga1.Handle
                     End If
                 End If
-                dddxz23.Delete()
-                dddxz24.Delete()
+                liniya1.Delete()
+                liniya2.Delete()
                 End If
             End If
 
@@ -304,45 +304,45 @@ Partial Public Class Привязка
                 PP2(0) = PP1(0) - ((dop1 * (PP1(0) - P22(0))) / ygl1)
                 PP2(1) = PP1(1) - ((dop1 * (PP1(1) - P22(1))) / ygl1)
 
-                dddxz23 = Activdoc.ModelSpace.AddLine(PP2, P20)
+                liniya1 = Activdoc.ModelSpace.AddLine(PP2, P20)
 
-                dddxz23.Visible = False
+                liniya1.Visible = False
 
-                dddxz24 = Activdoc.ModelSpace.AddLine(PP2, P21)
+                liniya2 = Activdoc.ModelSpace.AddLine(PP2, P21)
 
-                dddxz24.Visible = False
+                liniya2.Visible = False
 
-                dddxz25 = Activdoc.ModelSpace.AddArc(PP2, l4, dddxz23.Angle, dddxz24.Angle)
+                duga1 = Activdoc.ModelSpace.AddArc(PP2, l4, liniya1.Angle, liniya2.Angle)
 
                 ' If the layer "Кабель_ВОЛС" cannot be assigned, the error is ignored and the arc
                 ' stays on the layer it was created on.
                 Try
-                    dddxz25.Layer = "Кабель_ВОЛС"
+                    duga1.Layer = "Кабель_ВОЛС"
                 Catch ex As Exception
                 End Try
-                dddxz26 = Activdoc.ModelSpace.AddArc(PP2, l4, dddxz24.Angle, dddxz23.Angle)
+                duga2 = Activdoc.ModelSpace.AddArc(PP2, l4, liniya2.Angle, liniya1.Angle)
 
                 Try
-                    dddxz26.Layer = "Кабель_ВОЛС"
+                    duga2.Layer = "Кабель_ВОЛС"
                 Catch ex As Exception
                 End Try
-                If dddxz25.ArcLength > dddxz26.ArcLength Then
-                    dddxz25.Delete()
+                If duga1.ArcLength > duga2.ArcLength Then
+                    duga1.Delete()
                     If DugaHandle = "" Then
-                        DugaHandle = dddxz26.Handle
+                        DugaHandle = duga2.Handle
                     Else
-                        DugaHandle = DugaHandle + "^" + dddxz26.Handle
+                        DugaHandle = DugaHandle + "^" + duga2.Handle
                     End If
                 Else
-                    dddxz26.Delete()
+                    duga2.Delete()
                     If DugaHandle = "" Then
-                        DugaHandle = dddxz25.Handle
+                        DugaHandle = duga1.Handle
                     Else
-                        DugaHandle = DugaHandle + "^" + dddxz25.Handle
+                        DugaHandle = DugaHandle + "^" + duga1.Handle
                     End If
                 End If
-                dddxz23.Delete()
-                dddxz24.Delete()
+                liniya1.Delete()
+                liniya2.Delete()
                 End If
             End If
 
@@ -410,37 +410,37 @@ Partial Public Class Привязка
                 PP2(0) = PP1(0) - ((dop1 * (PP1(0) - P22(0))) / ygl1)
                 PP2(1) = PP1(1) - ((dop1 * (PP1(1) - P22(1))) / ygl1)
 
-                dddxz23 = Activdoc.ModelSpace.AddLine(PP2, P20)
+                liniya1 = Activdoc.ModelSpace.AddLine(PP2, P20)
 
-                dddxz23.Visible = False
+                liniya1.Visible = False
 
-                dddxz24 = Activdoc.ModelSpace.AddLine(PP2, P21)
+                liniya2 = Activdoc.ModelSpace.AddLine(PP2, P21)
 
-                dddxz24.Visible = False
+                liniya2.Visible = False
 
-                dddxz25 = Activdoc.ModelSpace.AddArc(PP2, l5,
-                    dddxz23.Angle, dddxz24.Angle)
-                dddxz25.Layer = sloy
-                dddxz26 = Activdoc.ModelSpace.AddArc(PP2, l5,
-                    dddxz24.Angle, dddxz23.Angle)
-                dddxz26.Layer = sloy
-                If dddxz25.ArcLength > dddxz26.ArcLength Then
-                    dddxz25.Delete()
+                duga1 = Activdoc.ModelSpace.AddArc(PP2, l5,
+                    liniya1.Angle, liniya2.Angle)
+                duga1.Layer = sloy
+                duga2 = Activdoc.ModelSpace.AddArc(PP2, l5,
+                    liniya2.Angle, liniya1.Angle)
+                duga2.Layer = sloy
+                If duga1.ArcLength > duga2.ArcLength Then
+                    duga1.Delete()
                     If DugaHandle = "" Then
-                        DugaHandle = dddxz26.Handle
+                        DugaHandle = duga2.Handle
                     Else
-                        DugaHandle = DugaHandle + "^" + dddxz26.Handle
+                        DugaHandle = DugaHandle + "^" + duga2.Handle
                     End If
                 Else
-                    dddxz26.Delete()
+                    duga2.Delete()
                     If DugaHandle = "" Then
-                        DugaHandle = dddxz25.Handle
+                        DugaHandle = duga1.Handle
                     Else
-                        DugaHandle = DugaHandle + "^" + dddxz25.Handle
+                        DugaHandle = DugaHandle + "^" + duga1.Handle
                     End If
                 End If
-                dddxz23.Delete()
-                dddxz24.Delete()
+                liniya1.Delete()
+                liniya2.Delete()
                 End If
             End If
 
@@ -508,37 +508,37 @@ Partial Public Class Привязка
                 PP2(0) = PP1(0) - ((dop1 * (PP1(0) - P22(0))) / ygl1)
                 PP2(1) = PP1(1) - ((dop1 * (PP1(1) - P22(1))) / ygl1)
 
-                dddxz23 = Activdoc.ModelSpace.AddLine(PP2, P20)
+                liniya1 = Activdoc.ModelSpace.AddLine(PP2, P20)
 
-                dddxz23.Visible = False
+                liniya1.Visible = False
 
-                dddxz24 = Activdoc.ModelSpace.AddLine(PP2, P21)
+                liniya2 = Activdoc.ModelSpace.AddLine(PP2, P21)
 
-                dddxz24.Visible = False
+                liniya2.Visible = False
 
-                dddxz25 = Activdoc.ModelSpace.AddArc(PP2, l1, dddxz23.Angle, dddxz24.Angle)
+                duga1 = Activdoc.ModelSpace.AddArc(PP2, l1, liniya1.Angle, liniya2.Angle)
 
-                dddxz25.Layer = sloy
-                dddxz26 = Activdoc.ModelSpace.AddArc(PP2, l1, dddxz24.Angle, dddxz23.Angle)
+                duga1.Layer = sloy
+                duga2 = Activdoc.ModelSpace.AddArc(PP2, l1, liniya2.Angle, liniya1.Angle)
 
-                dddxz26.Layer = sloy
-                If dddxz25.ArcLength > dddxz26.ArcLength Then
-                    dddxz25.Delete()
+                duga2.Layer = sloy
+                If duga1.ArcLength > duga2.ArcLength Then
+                    duga1.Delete()
                     If DugaHandle = "" Then
-                        DugaHandle = dddxz26.Handle
+                        DugaHandle = duga2.Handle
                     Else
-                        DugaHandle = DugaHandle + "^" + dddxz26.Handle
+                        DugaHandle = DugaHandle + "^" + duga2.Handle
                     End If
                 Else
-                    dddxz26.Delete()
+                    duga2.Delete()
                     If DugaHandle = "" Then
-                        DugaHandle = dddxz25.Handle
+                        DugaHandle = duga1.Handle
                     Else
-                        DugaHandle = DugaHandle + "^" + dddxz25.Handle
+                        DugaHandle = DugaHandle + "^" + duga1.Handle
                     End If
                 End If
-                dddxz23.Delete()
-                dddxz24.Delete()
+                liniya1.Delete()
+                liniya2.Delete()
                 End If
 
             End If
@@ -606,39 +606,39 @@ Partial Public Class Привязка
                 PP2(0) = PP1(0) - ((dop1 * (PP1(0) - P22(0))) / ygl1)
                 PP2(1) = PP1(1) - ((dop1 * (PP1(1) - P22(1))) / ygl1)
 
-                dddxz23 = Activdoc.ModelSpace.AddLine(PP2, P20)
+                liniya1 = Activdoc.ModelSpace.AddLine(PP2, P20)
 
-                dddxz23.Visible = False
+                liniya1.Visible = False
 
-                dddxz24 = Activdoc.ModelSpace.AddLine(PP2, P21)
+                liniya2 = Activdoc.ModelSpace.AddLine(PP2, P21)
 
-                dddxz24.Visible = False
+                liniya2.Visible = False
 
-                dddxz25 = Activdoc.ModelSpace.AddArc(PP2, l6,
-                    dddxz23.Angle, dddxz24.Angle)
+                duga1 = Activdoc.ModelSpace.AddArc(PP2, l6,
+                    liniya1.Angle, liniya2.Angle)
                 ' An error setting this layer goes to the outer Catch and ends the method. Both
                 ' arcs, the hidden lines and the lengths written so far stay in the drawing.
-                dddxz25.Layer = "Кабель_ВОЛС"
-                dddxz26 = Activdoc.ModelSpace.AddArc(PP2, l6,
-                    dddxz24.Angle, dddxz23.Angle)
-                dddxz26.Layer = "Кабель_ВОЛС"
-                If dddxz25.ArcLength > dddxz26.ArcLength Then
-                    dddxz25.Delete()
+                duga1.Layer = "Кабель_ВОЛС"
+                duga2 = Activdoc.ModelSpace.AddArc(PP2, l6,
+                    liniya2.Angle, liniya1.Angle)
+                duga2.Layer = "Кабель_ВОЛС"
+                If duga1.ArcLength > duga2.ArcLength Then
+                    duga1.Delete()
                     If DugaHandle = "" Then
-                        DugaHandle = dddxz26.Handle
+                        DugaHandle = duga2.Handle
                     Else
-                        DugaHandle = DugaHandle + "^" + dddxz26.Handle
+                        DugaHandle = DugaHandle + "^" + duga2.Handle
                     End If
                 Else
-                    dddxz26.Delete()
+                    duga2.Delete()
                     If DugaHandle = "" Then
-                        DugaHandle = dddxz25.Handle
+                        DugaHandle = duga1.Handle
                     Else
-                        DugaHandle = DugaHandle + "^" + dddxz25.Handle
+                        DugaHandle = DugaHandle + "^" + duga1.Handle
                     End If
                 End If
-                dddxz23.Delete()
-                dddxz24.Delete()
+                liniya1.Delete()
+                liniya2.Delete()
                 End If
 
             End If
@@ -706,39 +706,39 @@ Partial Public Class Привязка
                 PP2(0) = PP1(0) - ((dop1 * (PP1(0) - P22(0))) / ygl1)
                 PP2(1) = PP1(1) - ((dop1 * (PP1(1) - P22(1))) / ygl1)
 
-                dddxz23 = Activdoc.ModelSpace.AddLine(PP2, P20)
+                liniya1 = Activdoc.ModelSpace.AddLine(PP2, P20)
 
-                dddxz23.Visible = False
+                liniya1.Visible = False
 
-                dddxz24 = Activdoc.ModelSpace.AddLine(PP2, P21)
+                liniya2 = Activdoc.ModelSpace.AddLine(PP2, P21)
 
-                dddxz24.Visible = False
+                liniya2.Visible = False
 
-                dddxz25 = Activdoc.ModelSpace.AddArc(PP2, l2,
-                    dddxz23.Angle, dddxz24.Angle)
+                duga1 = Activdoc.ModelSpace.AddArc(PP2, l2,
+                    liniya1.Angle, liniya2.Angle)
                 ' As for the 29/31 cable, an error setting this layer ends the method and leaves
                 ' both arcs and the hidden lines in the drawing.
-                dddxz25.Layer = "Кабель_ВОЛС"
-                dddxz26 = Activdoc.ModelSpace.AddArc(PP2, l2,
-                    dddxz24.Angle, dddxz23.Angle)
-                dddxz26.Layer = "Кабель_ВОЛС"
-                If dddxz25.ArcLength > dddxz26.ArcLength Then
-                    dddxz25.Delete()
+                duga1.Layer = "Кабель_ВОЛС"
+                duga2 = Activdoc.ModelSpace.AddArc(PP2, l2,
+                    liniya2.Angle, liniya1.Angle)
+                duga2.Layer = "Кабель_ВОЛС"
+                If duga1.ArcLength > duga2.ArcLength Then
+                    duga1.Delete()
                     If DugaHandle = "" Then
-                        DugaHandle = dddxz26.Handle
+                        DugaHandle = duga2.Handle
                     Else
-                        DugaHandle = DugaHandle + "^" + dddxz26.Handle
+                        DugaHandle = DugaHandle + "^" + duga2.Handle
                     End If
                 Else
-                    dddxz26.Delete()
+                    duga2.Delete()
                     If DugaHandle = "" Then
-                        DugaHandle = dddxz25.Handle
+                        DugaHandle = duga1.Handle
                     Else
-                        DugaHandle = DugaHandle + "^" + dddxz25.Handle
+                        DugaHandle = DugaHandle + "^" + duga1.Handle
                     End If
                 End If
-                dddxz23.Delete()
-                dddxz24.Delete()
+                liniya1.Delete()
+                liniya2.Delete()
                 End If
 
             End If
