@@ -69,16 +69,16 @@ Partial Public Class Механика_редактор_профиля
                 Exit Sub
             End Try
             Dim s1, s2 As String
-            Dim q1 As MsgBoxStyle
-            Dim q2 As MsgBoxResult
+            Dim knopki As MsgBoxStyle
+            Dim otvet As MsgBoxResult
 
             s1 = "Вы уверены, что хотите перестроить провода/тросы в анкерном пролёте???"   ' Задаем нужные переменные
-            q1 = vbYesNoCancel
+            knopki = vbYesNoCancel
             s2 = "Сообщение"     ' Заголовок
-            q2 = MsgBox(s1, q1 + vbQuestion + TopMostMsg, s2)   ' Выводим окно сообщения и определяем, какая кнопка была нажата.
+            otvet = MsgBox(s1, knopki + vbQuestion + TopMostMsg, s2)   ' Выводим окно сообщения и определяем, какая кнопка была нажата.
             ' Only Yes continues. Closing the box counts as Cancel, and Abort or Ignore cannot
             ' come from this button set.
-            If q2 = vbNo Or q2 = vbCancel Or q2 = vbAbort Or q2 = vbIgnore Then
+            If otvet = vbNo Or otvet = vbCancel Or otvet = vbAbort Or otvet = vbIgnore Then
                 Exit Sub
             End If
             ' Clearing the current cell ends any pending cell edit before the check reads the
@@ -102,7 +102,7 @@ Partial Public Class Механика_редактор_профиля
             Dim overstressed As Integer = 0
             ' Maps the combo index to a support column. Example: index 3 → column 7.
             Dim kolonkaOpory As Integer = ToolStripComboBox1.SelectedIndex * 2 + 1
-            Dim ll1 As String = ""
+            Dim pravayaChast As String = ""
             ' pp1min and pp1max bound the x of a wire polyline's first vertex for deletion. Both
             ' sit 0.1 drawing units left of an anchor's stored x (row 6 Tag). Lines starting at
             ' the left anchor fall inside the window; lines starting at the right anchor belong to
@@ -135,12 +135,12 @@ Partial Public Class Механика_редактор_профиля
                         ' kolonkaNach = 1: the section starts at the first support and ends at the first
                         ' anchor to the right.
                         If ToolStripComboBox1.SelectedIndex = 0 Then  ' До первой опоры
-                            Dim nap As Integer
-                            Dim nim As Integer
+                            Dim kolonkaOt As Integer
+                            Dim kolonkaDo As Integer
                             Try
-                                nap = kolonkaOpory + 2
-                                nim = Механика.DataGridView2P.ColumnCount - 1
-                                For i As Integer = nap To nim Step 2
+                                kolonkaOt = kolonkaOpory + 2
+                                kolonkaDo = Механика.DataGridView2P.ColumnCount - 1
+                                For i As Integer = kolonkaOt To kolonkaDo Step 2
                                     If Механика.DataGridView2P(i, 4).Value = "А" Then
                                         kolonkaKon = i
                                         pp1max = CDbl(Механика.DataGridView2P(i, 6).Tag) - 0.1
@@ -149,10 +149,10 @@ Partial Public Class Механика_редактор_профиля
                                 Next
                                 kolonkaNach = 1
                                 pp1min = CDbl(Механика.DataGridView2P(1, 6).Tag) - 0.1
-                                ' ll1 is the right-hand half of the starting anchor's "left^right"
-                                ' tag. A tag without "^" throws here, and ll1 stays "".
+                                ' pravayaChast is the right-hand half of the starting anchor's "left^right"
+                                ' tag. A tag without "^" throws here, and pravayaChast stays "".
                                 Dim st As String() = Механика.DataGridView2P(1, 16).Tag.Split("^")
-                                ll1 = st(1)
+                                pravayaChast = st(1)
                             Catch
                             End Try
                         End If
@@ -163,16 +163,16 @@ Partial Public Class Механика_редактор_профиля
                             Try
                                 kolonkaKon = Механика.DataGridView2P.ColumnCount - 1
                                 pp1max = CDbl(Механика.DataGridView2P(Механика.DataGridView2P.ColumnCount - 1, 6).Tag) - 0.1
-                                Dim nap As Integer
-                                Dim nim As Integer
-                                nap = kolonkaOpory - 2
-                                nim = 1
-                                For i As Integer = nap To nim Step -2
+                                Dim kolonkaOt As Integer
+                                Dim kolonkaDo As Integer
+                                kolonkaOt = kolonkaOpory - 2
+                                kolonkaDo = 1
+                                For i As Integer = kolonkaOt To kolonkaDo Step -2
                                     If Механика.DataGridView2P(i, 4).Value = "А" Then
                                         kolonkaNach = i
                                         pp1min = CDbl(Механика.DataGridView2P(i, 6).Tag) - 0.1
                                         Dim st As String() = Механика.DataGridView2P(i, 16).Tag.Split("^")
-                                        ll1 = st(1)
+                                        pravayaChast = st(1)
                                         Exit For
                                     End If
                                 Next
@@ -182,25 +182,25 @@ Partial Public Class Механика_редактор_профиля
 
                     Else                                                                                                               'перед или после анкерной опоры
                         Try
-                            Dim nap As Integer
-                            Dim nim As Integer
-                            nap = kolonkaOpory + 2
-                            nim = Механика.DataGridView2P.ColumnCount - 1
-                            For i As Integer = nap To nim Step 2
+                            Dim kolonkaOt As Integer
+                            Dim kolonkaDo As Integer
+                            kolonkaOt = kolonkaOpory + 2
+                            kolonkaDo = Механика.DataGridView2P.ColumnCount - 1
+                            For i As Integer = kolonkaOt To kolonkaDo Step 2
                                 If Механика.DataGridView2P(i, 4).Value = "А" Then
                                     kolonkaKon = i
                                     pp1max = CDbl(Механика.DataGridView2P(i, 6).Tag) - 0.1
                                     Exit For
                                 End If
                             Next
-                            nap = kolonkaOpory - 2
-                            nim = 1
-                            For i As Integer = nap To nim Step -2
+                            kolonkaOt = kolonkaOpory - 2
+                            kolonkaDo = 1
+                            For i As Integer = kolonkaOt To kolonkaDo Step -2
                                 If Механика.DataGridView2P(i, 4).Value = "А" Then
                                     kolonkaNach = i
                                     pp1min = CDbl(Механика.DataGridView2P(i, 6).Tag) - 0.1
                                     Dim st As String() = Механика.DataGridView2P(i, 16).Tag.Split("^")
-                                    ll1 = st(1)
+                                    pravayaChast = st(1)
                                     Exit For
                                 End If
                             Next
@@ -215,32 +215,32 @@ Partial Public Class Механика_редактор_профиля
                         Try
                             kolonkaKon = kolonkaOpory
                             pp1max = CDbl(Механика.DataGridView2P(kolonkaOpory, 6).Tag) - 0.1
-                            Dim nap As Integer
-                            Dim nim As Integer
-                            nap = kolonkaOpory - 2
-                            nim = 1
-                            For i As Integer = nap To nim Step -2
+                            Dim kolonkaOt As Integer
+                            Dim kolonkaDo As Integer
+                            kolonkaOt = kolonkaOpory - 2
+                            kolonkaDo = 1
+                            For i As Integer = kolonkaOt To kolonkaDo Step -2
                                 If Механика.DataGridView2P(i, 4).Value = "А" Then
                                     kolonkaNach = i
                                     pp1min = CDbl(Механика.DataGridView2P(i, 6).Tag) - 0.1
                                     Dim st As String() = Механика.DataGridView2P(i, 16).Tag.Split("^")
-                                    ll1 = st(1)
+                                    pravayaChast = st(1)
                                     Exit For
                                 End If
                             Next
                         Catch
                         End Try
                     End If
-                    ' Second pass: the section starts at the selected anchor. ll1 is reread from
-                    ' it, and the first pass has just written ll1 to both its sides, so the right
+                    ' Second pass: the section starts at the selected anchor. pravayaChast is reread from
+                    ' it, and the first pass has just written pravayaChast to both its sides, so the right
                     ' section carries the left section's value.
                     If i01 = 2 Then                                                      'слева
                         Try
-                            Dim nap As Integer
-                            Dim nim As Integer
-                            nap = kolonkaOpory + 2
-                            nim = Механика.DataGridView2P.ColumnCount - 1
-                            For i As Integer = nap To nim Step 2
+                            Dim kolonkaOt As Integer
+                            Dim kolonkaDo As Integer
+                            kolonkaOt = kolonkaOpory + 2
+                            kolonkaDo = Механика.DataGridView2P.ColumnCount - 1
+                            For i As Integer = kolonkaOt To kolonkaDo Step 2
                                 If Механика.DataGridView2P(i, 4).Value = "А" Then
                                     kolonkaKon = i
                                     pp1max = CDbl(Механика.DataGridView2P(i, 6).Tag) - 0.1
@@ -250,7 +250,7 @@ Partial Public Class Механика_редактор_профиля
                             kolonkaNach = kolonkaOpory
                             pp1min = CDbl(Механика.DataGridView2P(kolonkaOpory, 6).Tag) - 0.1
                             Dim st As String() = Механика.DataGridView2P(kolonkaOpory, 16).Tag.Split("^")
-                            ll1 = st(1)
+                            pravayaChast = st(1)
                         Catch
                         End Try
                     End If
@@ -274,10 +274,10 @@ Partial Public Class Механика_редактор_профиля
                         Механика.DataGridView2P(i12 + 1, 8).Value = Format(ipend(0) * MASHg - ipstart(0) * MASHg, "0.00")
                         Механика.DataGridView2P(i12, 14).Tag = CStr(CDbl(dbxProps(5).value) * MASHv)
                         Механика.DataGridView2P(i12, 12).Value = Format(ipstart(1) * MASHv + CDbl(Механика.TextBox18.Text), "0.00")
-                        ' Inner supports get ll1 on both sides. The start anchor (kolonkaNach) is left
+                        ' Inner supports get pravayaChast on both sides. The start anchor (kolonkaNach) is left
                         ' alone, because its left half belongs to the previous section.
                         If i12 <> kolonkaNach Then
-                            Механика.DataGridView2P(i12, 16).Tag = ll1 + "^" + ll1
+                            Механика.DataGridView2P(i12, 16).Tag = pravayaChast + "^" + pravayaChast
                         End If
                         If i12 = kolonkaKon - 2 Then
                             Механика.DataGridView2P(i12 + 2, 6).Tag = ipend(0)
@@ -291,15 +291,15 @@ Partial Public Class Механика_редактор_профиля
                                     ' unchanged.
                                     Dim chastiTega() As String = Механика.DataGridView2P(i12 + 2, 16).Tag.ToString.Split("^")
                                     If chastiTega.Length = 2 Then
-                                        Механика.DataGridView2P(i12 + 2, 16).Tag = ll1 + "^" + chastiTega(1)
+                                        Механика.DataGridView2P(i12 + 2, 16).Tag = pravayaChast + "^" + chastiTega(1)
                                     End If
                                 Else
-                                    Механика.DataGridView2P(i12 + 2, 16).Tag = ll1 + "^" + ll1
+                                    Механика.DataGridView2P(i12 + 2, 16).Tag = pravayaChast + "^" + pravayaChast
                                 End If
                             Else                                                                   'слева от анкерной опоры
                                 Dim chastiTega() As String = Механика.DataGridView2P(i12 + 2, 16).Tag.ToString.Split("^")
                                 If chastiTega.Length = 2 Then
-                                    Механика.DataGridView2P(i12 + 2, 16).Tag = ll1 + "^" + chastiTega(1)
+                                    Механика.DataGridView2P(i12 + 2, 16).Tag = pravayaChast + "^" + chastiTega(1)
                                 End If
                             End If
                         End If
@@ -468,8 +468,8 @@ Partial Public Class Механика_редактор_профиля
                                     Try
                                         Dim acadobject As Object = OTM
                                         Dim command As String = "_UPDATEFIELD "
-                                        Dim value3 As String = "(handent " + Chr(34) + acadobject.Handle + Chr(34) + ")"
-                                        command = command + value3 + Chr(13)
+                                        Dim handentExpr As String = "(handent " + Chr(34) + acadobject.Handle + Chr(34) + ")"
+                                        command = command + handentExpr + Chr(13)
                                         Механика.Activdoc99.SendCommand(command + Chr(13))
                                     Catch
                                     End Try
@@ -501,8 +501,8 @@ Partial Public Class Механика_редактор_профиля
                                 Try
                                     Dim acadobject As Object = OTM
                                     Dim command As String = "_UPDATEFIELD "
-                                    Dim value3 As String = "(handent " + Chr(34) + acadobject.Handle + Chr(34) + ")"
-                                    command = command + value3 + Chr(13)
+                                    Dim handentExpr As String = "(handent " + Chr(34) + acadobject.Handle + Chr(34) + ")"
+                                    command = command + handentExpr + Chr(13)
                                     Механика.Activdoc99.SendCommand(command + Chr(13))
                                 Catch
                                 End Try
@@ -520,9 +520,9 @@ Partial Public Class Механика_редактор_профиля
                 Try
                     For i5 As Integer = 0 To Механика.DataGridView8P.RowCount - 1
                         Dim mi0() As String = Механика.MASPROVODP(i5).Split("^")
-                        ' ll1 holds one "*"-separated entry per row of DataGridView8P. Rows beyond
+                        ' pravayaChast holds one "*"-separated entry per row of DataGridView8P. Rows beyond
                         ' the entry count get "".
-                        Dim entries As String() = (ll1).Split("*")
+                        Dim entries As String() = (pravayaChast).Split("*")
                         If entries.Length > i5 Then
                             mi0(16) = entries(i5)
                         Else
