@@ -61,8 +61,8 @@ Partial Public Class ПрофильГНБ_корректировка
             Dim mashtab As Double = 100
             Dim mashtabZ As Double = 100
             Dim Numobj As String = ""
-            Dim VarWell111 As String = ""
-            Dim Dwell22 As String = ""
+            Dim variantSkv As String = ""
+            Dim diametrSkv As String = ""
             Try
                 Dim MashtabStr As String = ""
                 ' GetCustomByKey returns the value through the second argument.
@@ -73,9 +73,9 @@ Partial Public Class ПрофильГНБ_корректировка
                 Activdoc0.SummaryInfo.GetCustomByKey("Шифр проекта", MashtabStr)
                 Numobj = MashtabStr
                 Activdoc0.SummaryInfo.GetCustomByKey("Вариант скважины", MashtabStr)
-                VarWell111 = MashtabStr
+                variantSkv = MashtabStr
                 Activdoc0.SummaryInfo.GetCustomByKey("Диаметр скважины", MashtabStr)
-                Dwell22 = MashtabStr
+                diametrSkv = MashtabStr
 
             Catch ex As Exception
             End Try
@@ -90,7 +90,7 @@ Partial Public Class ПрофильГНБ_корректировка
                 End Try
             End If
 
-            If ComboBox3.Text <> VarWell111 Then
+            If ComboBox3.Text <> variantSkv Then
                 Try
                     Activdoc0.SummaryInfo.SetCustomByKey("Вариант скважины", ComboBox3.Text)
                 Catch ex As Exception
@@ -104,7 +104,7 @@ Partial Public Class ПрофильГНБ_корректировка
                 End Try
             End If
             If CheckBox1.Checked Then
-                If TextBox1.Text <> Dwell22 Then
+                If TextBox1.Text <> diametrSkv Then
                     Try
                         Activdoc0.SummaryInfo.SetCustomByKey("Диаметр скважины", TextBox1.Text)
                     Catch ex As Exception
@@ -174,12 +174,12 @@ Partial Public Class ПрофильГНБ_корректировка
                     Pereyx = (CDbl(TextBox5.Text) / mashtabZanyaZ)
                     Dim referencePoint As Double = 0
                     If TextBox5.Text <> "0" And TextBox5.Text <> "" Then
-                        Dim Stx As String = ""
-                        Activdoc0.SummaryInfo.GetCustomByKey("Точка отсчета", Stx)
+                        Dim tochkaOtschetaStr As String = ""
+                        Activdoc0.SummaryInfo.GetCustomByKey("Точка отсчета", tochkaOtschetaStr)
                         ' The stored value uses a dot. The dot is swapped for a comma before CDbl,
                         ' so parsing expects a culture whose decimal separator is a comma.
                         ' Example: "12.50" with Pereyx 2.5 is written back as "10.00".
-                        referencePoint = CDbl(Stx.Replace(".", ",")) - Pereyx
+                        referencePoint = CDbl(tochkaOtschetaStr.Replace(".", ",")) - Pereyx
                         Activdoc0.SummaryInfo.SetCustomByKey("Точка отсчета", Format(referencePoint, "0.00").Replace(",", "."))
                     End If
 
@@ -888,31 +888,31 @@ Dimens:
                         Button9.Visible = False
                     End If
                     Dim skvVlevo As Integer = 0
-                    Dim Reg As Integer = 0
+                    Dim estGruppa As Integer = 0
                     For Each obj In ssetx
                         ProgressBar1.PerformStep()
                         If obj.ObjectName = "AcDbBlockReference" Then
                             If obj.EffectiveName = "Скважина ГНБ" Then
-                                Dim PP22(0 To 2) As Double
-                                Dim PP222(0 To 2) As Double
-                                PP22 = obj.Insertionpoint
-                                Dim ObjSK222 = Nothing
-                                ObjSK222 = obj.GetDynamicBlockProperties
+                                Dim tochkaVstavki(0 To 2) As Double
+                                Dim tochkaZaboya(0 To 2) As Double
+                                tochkaVstavki = obj.Insertionpoint
+                                Dim dynSvoistva = Nothing
+                                dynSvoistva = obj.GetDynamicBlockProperties
                                 ' The far end of the well is the insertion point plus length
                                 ' (property 2) along the angle (property 3, in radians). Example:
                                 ' insertion (10, 5), length 20, angle 0 gives (30, 5).
-                                PP222(0) = PP22(0) + ObjSK222(2).value * Math.Cos(ObjSK222(3).value)
-                                PP222(1) = PP22(1) + ObjSK222(2).value * Math.Sin(ObjSK222(3).value) 'это забойная точка e ГНБ
+                                tochkaZaboya(0) = tochkaVstavki(0) + dynSvoistva(2).value * Math.Cos(dynSvoistva(3).value)
+                                tochkaZaboya(1) = tochkaVstavki(1) + dynSvoistva(2).value * Math.Sin(dynSvoistva(3).value) 'это забойная точка e ГНБ
 
-                                If PP22(0) > 0 Then 'Для конечной отрисовки ГНБ
+                                If tochkaVstavki(0) > 0 Then 'Для конечной отрисовки ГНБ
                                     Try
 
                                         If CheckBox1.Checked Then
                                             ' TextBox1 is divided by 1000 for index 0 and by 2000
                                             ' for index 1. Example: 200 gives 0.2 or 0.1. Any
                                             ' other index leaves property 15 as it was.
-                                            If ComboBox1.SelectedIndex = 0 Then ObjSK222(15).value = CDbl(TextBox1.Text) / 1000
-                                            If ComboBox1.SelectedIndex = 1 Then ObjSK222(15).value = CDbl(TextBox1.Text) / 2000
+                                            If ComboBox1.SelectedIndex = 0 Then dynSvoistva(15).value = CDbl(TextBox1.Text) / 1000
+                                            If ComboBox1.SelectedIndex = 1 Then dynSvoistva(15).value = CDbl(TextBox1.Text) / 2000
                                         End If
                                     Catch ex As Exception
                                     End Try
@@ -920,35 +920,35 @@ Dimens:
                                     ' and 4 are the far-end X/Y, 5 is property 15, 6 is the angle,
                                     ' and 7 is the group (0, 1 or 2). At most 2001 wells fit.
                                     TABRGen(tb, 0) = obj
-                                    TABRGen(tb, 1) = PP22(0)
-                                    TABRGen(tb, 2) = PP22(1)
-                                    TABRGen(tb, 3) = PP222(0)
-                                    TABRGen(tb, 4) = PP222(1)
-                                    TABRGen(tb, 5) = ObjSK222(15).value
-                                    TABRGen(tb, 6) = ObjSK222(3).value
+                                    TABRGen(tb, 1) = tochkaVstavki(0)
+                                    TABRGen(tb, 2) = tochkaVstavki(1)
+                                    TABRGen(tb, 3) = tochkaZaboya(0)
+                                    TABRGen(tb, 4) = tochkaZaboya(1)
+                                    TABRGen(tb, 5) = dynSvoistva(15).value
+                                    TABRGen(tb, 6) = dynSvoistva(3).value
                                     TABRGen(tb, 7) = 0
 
                                     Try
                                         ' The group comes from property 5 minus the insertion Y.
                                         ' About 7 (plus or minus 0.1) is group 1 and about 9 is
-                                        ' group 2. Any grouped well sets Reg, which makes the
+                                        ' group 2. Any grouped well sets estGruppa, which makes the
                                         ' group-0 pairing at 801 skip all wells.
-                                        If ObjSK222(5).value - PP22(1) >= 6.9 And ObjSK222(5).value - PP22(1) <= 7.1 Then TABRGen(tb, 7) = 1 : Reg = 1
-                                        If ObjSK222(5).value - PP22(1) >= 8.9 And ObjSK222(5).value - PP22(1) <= 9.1 Then TABRGen(tb, 7) = 2 : Reg = 1
+                                        If dynSvoistva(5).value - tochkaVstavki(1) >= 6.9 And dynSvoistva(5).value - tochkaVstavki(1) <= 7.1 Then TABRGen(tb, 7) = 1 : estGruppa = 1
+                                        If dynSvoistva(5).value - tochkaVstavki(1) >= 8.9 And dynSvoistva(5).value - tochkaVstavki(1) <= 9.1 Then TABRGen(tb, 7) = 2 : estGruppa = 1
                                     Catch ex As Exception
                                     End Try
 
                                     ' A single well whose far end lies left of its insertion point
                                     ' sets skvVlevo, and that reverses the SOPRB argument order for
                                     ' every pair.
-                                    If PP222(0) < PP22(0) Then skvVlevo = 1 'можно делать только кабельные 'выше оси скважины по вертикали
+                                    If tochkaZaboya(0) < tochkaVstavki(0) Then skvVlevo = 1 'можно делать только кабельные 'выше оси скважины по вертикали
                                     tb = tb + 1
                                 End If
                             End If
 
                         End If
                     Next
-                    If Reg = 0 Then
+                    If estGruppa = 0 Then
                         Dim Hm As Double = 0, Hma As Double
                         Dim skvSvoistva, skvTochka
                         Dim skvBlok As Object = New Object
@@ -1111,11 +1111,11 @@ Dimens:
                         ProgressBar1.PerformStep()
                         If Obj1.ObjectName = "AcDbBlockReference" Then
                             If Obj1.EffectiveName = "точка ГНБ" Then
-                                Dim PP22(0 To 2) As Double
-                                Dim ObjSK222 = Nothing
-                                PP22 = Obj1.Insertionpoint
-                                If PP22(0) > 0 Then 'Для конечной отрисовки ГНБ
-                                    ObjSK222 = Obj1.GetDynamicBlockProperties
+                                Dim tochkaVstavki(0 To 2) As Double
+                                Dim dynSvoistva = Nothing
+                                tochkaVstavki = Obj1.Insertionpoint
+                                If tochkaVstavki(0) > 0 Then 'Для конечной отрисовки ГНБ
+                                    dynSvoistva = Obj1.GetDynamicBlockProperties
                                     Try
                                         Dim Dvoy As Integer = 0
                                         For NHx = 0 To tb - 1
@@ -1131,19 +1131,19 @@ Dimens:
                                                     ' The range test includes both ends. If several
                                                     ' group-0 wells cover the same X, the last one in
                                                     ' table order sets property 2.
-                                                    If TABRGen(NHx, 3) >= PP22(0) And TABRGen(NHx, 1) <= PP22(0) Then
-                                                        If ComboBox4.SelectedIndex = 0 Then ObjSK222(2).value = ((TABRGen(NHx, 4) - TABRGen(NHx, 2)) * (PP22(0) - TABRGen(NHx, 1)) / (TABRGen(NHx, 3) - TABRGen(NHx, 1)) + TABRGen(NHx, 2)) - Math.Abs((TABRGen(NHx, 5) / (Math.Cos(TABRGen(NHx, 6)) * 2)))
-                                                        If ComboBox4.SelectedIndex = 1 Then ObjSK222(2).value = ((TABRGen(NHx, 4) - TABRGen(NHx, 2)) * (PP22(0) - TABRGen(NHx, 1)) / (TABRGen(NHx, 3) - TABRGen(NHx, 1)) + TABRGen(NHx, 2))
-                                                        If ComboBox4.SelectedIndex = 2 Then ObjSK222(2).value = ((TABRGen(NHx, 4) - TABRGen(NHx, 2)) * (PP22(0) - TABRGen(NHx, 1)) / (TABRGen(NHx, 3) - TABRGen(NHx, 1)) + TABRGen(NHx, 2)) + Math.Abs((TABRGen(NHx, 5) / (Math.Cos(TABRGen(NHx, 6)) * 2)))
+                                                    If TABRGen(NHx, 3) >= tochkaVstavki(0) And TABRGen(NHx, 1) <= tochkaVstavki(0) Then
+                                                        If ComboBox4.SelectedIndex = 0 Then dynSvoistva(2).value = ((TABRGen(NHx, 4) - TABRGen(NHx, 2)) * (tochkaVstavki(0) - TABRGen(NHx, 1)) / (TABRGen(NHx, 3) - TABRGen(NHx, 1)) + TABRGen(NHx, 2)) - Math.Abs((TABRGen(NHx, 5) / (Math.Cos(TABRGen(NHx, 6)) * 2)))
+                                                        If ComboBox4.SelectedIndex = 1 Then dynSvoistva(2).value = ((TABRGen(NHx, 4) - TABRGen(NHx, 2)) * (tochkaVstavki(0) - TABRGen(NHx, 1)) / (TABRGen(NHx, 3) - TABRGen(NHx, 1)) + TABRGen(NHx, 2))
+                                                        If ComboBox4.SelectedIndex = 2 Then dynSvoistva(2).value = ((TABRGen(NHx, 4) - TABRGen(NHx, 2)) * (tochkaVstavki(0) - TABRGen(NHx, 1)) / (TABRGen(NHx, 3) - TABRGen(NHx, 1)) + TABRGen(NHx, 2)) + Math.Abs((TABRGen(NHx, 5) / (Math.Cos(TABRGen(NHx, 6)) * 2)))
                                                     End If
                                                 Else 'если скв Идет из Забойная точка-приемный котлован.
                                                     ' Far end left of or equal to the insertion X: the
                                                     ' interpolation runs from the far end to the
                                                     ' insertion point.
-                                                    If TABRGen(NHx, 1) >= PP22(0) And TABRGen(NHx, 3) <= PP22(0) Then
-                                                        If ComboBox4.SelectedIndex = 0 Then ObjSK222(2).value = ((TABRGen(NHx, 2) - TABRGen(NHx, 4)) * (PP22(0) - TABRGen(NHx, 3)) / (TABRGen(NHx, 1) - TABRGen(NHx, 3)) + TABRGen(NHx, 4)) - Math.Abs((TABRGen(NHx, 5) / (Math.Cos(TABRGen(NHx, 6)) * 2)))
-                                                        If ComboBox4.SelectedIndex = 1 Then ObjSK222(2).value = ((TABRGen(NHx, 2) - TABRGen(NHx, 4)) * (PP22(0) - TABRGen(NHx, 3)) / (TABRGen(NHx, 1) - TABRGen(NHx, 3)) + TABRGen(NHx, 4))
-                                                        If ComboBox4.SelectedIndex = 2 Then ObjSK222(2).value = ((TABRGen(NHx, 2) - TABRGen(NHx, 4)) * (PP22(0) - TABRGen(NHx, 3)) / (TABRGen(NHx, 1) - TABRGen(NHx, 3)) + TABRGen(NHx, 4)) + Math.Abs((TABRGen(NHx, 5) / (Math.Cos(TABRGen(NHx, 6)) * 2)))
+                                                    If TABRGen(NHx, 1) >= tochkaVstavki(0) And TABRGen(NHx, 3) <= tochkaVstavki(0) Then
+                                                        If ComboBox4.SelectedIndex = 0 Then dynSvoistva(2).value = ((TABRGen(NHx, 2) - TABRGen(NHx, 4)) * (tochkaVstavki(0) - TABRGen(NHx, 3)) / (TABRGen(NHx, 1) - TABRGen(NHx, 3)) + TABRGen(NHx, 4)) - Math.Abs((TABRGen(NHx, 5) / (Math.Cos(TABRGen(NHx, 6)) * 2)))
+                                                        If ComboBox4.SelectedIndex = 1 Then dynSvoistva(2).value = ((TABRGen(NHx, 2) - TABRGen(NHx, 4)) * (tochkaVstavki(0) - TABRGen(NHx, 3)) / (TABRGen(NHx, 1) - TABRGen(NHx, 3)) + TABRGen(NHx, 4))
+                                                        If ComboBox4.SelectedIndex = 2 Then dynSvoistva(2).value = ((TABRGen(NHx, 2) - TABRGen(NHx, 4)) * (tochkaVstavki(0) - TABRGen(NHx, 3)) / (TABRGen(NHx, 1) - TABRGen(NHx, 3)) + TABRGen(NHx, 4)) + Math.Abs((TABRGen(NHx, 5) / (Math.Cos(TABRGen(NHx, 6)) * 2)))
                                                     End If
                                                 End If
                                             End If
@@ -1151,35 +1151,35 @@ Dimens:
 
                                             If TABRGen(NHx, 7) = 1 Then
                                                 If TABRGen(NHx, 3) > TABRGen(NHx, 1) Then 'кабель ведет вверх
-                                                    If TABRGen(NHx, 3) >= PP22(0) And TABRGen(NHx, 1) <= PP22(0) Then
-                                                        If ComboBox4.SelectedIndex = 0 Then ObjSK222(18).value = ((TABRGen(NHx, 4) - TABRGen(NHx, 2)) * (PP22(0) - TABRGen(NHx, 1)) / (TABRGen(NHx, 3) - TABRGen(NHx, 1)) + TABRGen(NHx, 2)) - Math.Abs((TABRGen(NHx, 5) / (Math.Cos(TABRGen(NHx, 6)) * 2)))
-                                                        If ComboBox4.SelectedIndex = 1 Then ObjSK222(18).value = ((TABRGen(NHx, 4) - TABRGen(NHx, 2)) * (PP22(0) - TABRGen(NHx, 1)) / (TABRGen(NHx, 3) - TABRGen(NHx, 1)) + TABRGen(NHx, 2))
-                                                        If ComboBox4.SelectedIndex = 2 Then ObjSK222(18).value = ((TABRGen(NHx, 4) - TABRGen(NHx, 2)) * (PP22(0) - TABRGen(NHx, 1)) / (TABRGen(NHx, 3) - TABRGen(NHx, 1)) + TABRGen(NHx, 2)) + Math.Abs((TABRGen(NHx, 5) / (Math.Cos(TABRGen(NHx, 6)) * 2)))
+                                                    If TABRGen(NHx, 3) >= tochkaVstavki(0) And TABRGen(NHx, 1) <= tochkaVstavki(0) Then
+                                                        If ComboBox4.SelectedIndex = 0 Then dynSvoistva(18).value = ((TABRGen(NHx, 4) - TABRGen(NHx, 2)) * (tochkaVstavki(0) - TABRGen(NHx, 1)) / (TABRGen(NHx, 3) - TABRGen(NHx, 1)) + TABRGen(NHx, 2)) - Math.Abs((TABRGen(NHx, 5) / (Math.Cos(TABRGen(NHx, 6)) * 2)))
+                                                        If ComboBox4.SelectedIndex = 1 Then dynSvoistva(18).value = ((TABRGen(NHx, 4) - TABRGen(NHx, 2)) * (tochkaVstavki(0) - TABRGen(NHx, 1)) / (TABRGen(NHx, 3) - TABRGen(NHx, 1)) + TABRGen(NHx, 2))
+                                                        If ComboBox4.SelectedIndex = 2 Then dynSvoistva(18).value = ((TABRGen(NHx, 4) - TABRGen(NHx, 2)) * (tochkaVstavki(0) - TABRGen(NHx, 1)) / (TABRGen(NHx, 3) - TABRGen(NHx, 1)) + TABRGen(NHx, 2)) + Math.Abs((TABRGen(NHx, 5) / (Math.Cos(TABRGen(NHx, 6)) * 2)))
                                                         ' Dvoy counts group 1 and group 2 matches together
                                                         ' for this point. On the second match the point
                                                         ' becomes the two-bore type, property 18 takes what
                                                         ' property 2 held, and property 2 is recomputed from
                                                         ' this well.
                                                         If Dvoy = 1 Then 'это бетонный канал
-                                                            ObjSK222(4).value = "5) 2 прокола ( один под другим)"
-                                                            ObjSK222(18).value = ObjSK222(2).value
-                                                            If ComboBox4.SelectedIndex = 0 Then ObjSK222(2).value = ((TABRGen(NHx, 4) - TABRGen(NHx, 2)) * (PP22(0) - TABRGen(NHx, 1)) / (TABRGen(NHx, 3) - TABRGen(NHx, 1)) + TABRGen(NHx, 2)) - Math.Abs((TABRGen(NHx, 5) / (Math.Cos(TABRGen(NHx, 6)) * 2)))
-                                                            If ComboBox4.SelectedIndex = 1 Then ObjSK222(2).value = ((TABRGen(NHx, 4) - TABRGen(NHx, 2)) * (PP22(0) - TABRGen(NHx, 1)) / (TABRGen(NHx, 3) - TABRGen(NHx, 1)) + TABRGen(NHx, 2))
-                                                            If ComboBox4.SelectedIndex = 2 Then ObjSK222(2).value = ((TABRGen(NHx, 4) - TABRGen(NHx, 2)) * (PP22(0) - TABRGen(NHx, 1)) / (TABRGen(NHx, 3) - TABRGen(NHx, 1)) + TABRGen(NHx, 2)) + Math.Abs((TABRGen(NHx, 5) / (Math.Cos(TABRGen(NHx, 6)) * 2)))
+                                                            dynSvoistva(4).value = "5) 2 прокола ( один под другим)"
+                                                            dynSvoistva(18).value = dynSvoistva(2).value
+                                                            If ComboBox4.SelectedIndex = 0 Then dynSvoistva(2).value = ((TABRGen(NHx, 4) - TABRGen(NHx, 2)) * (tochkaVstavki(0) - TABRGen(NHx, 1)) / (TABRGen(NHx, 3) - TABRGen(NHx, 1)) + TABRGen(NHx, 2)) - Math.Abs((TABRGen(NHx, 5) / (Math.Cos(TABRGen(NHx, 6)) * 2)))
+                                                            If ComboBox4.SelectedIndex = 1 Then dynSvoistva(2).value = ((TABRGen(NHx, 4) - TABRGen(NHx, 2)) * (tochkaVstavki(0) - TABRGen(NHx, 1)) / (TABRGen(NHx, 3) - TABRGen(NHx, 1)) + TABRGen(NHx, 2))
+                                                            If ComboBox4.SelectedIndex = 2 Then dynSvoistva(2).value = ((TABRGen(NHx, 4) - TABRGen(NHx, 2)) * (tochkaVstavki(0) - TABRGen(NHx, 1)) / (TABRGen(NHx, 3) - TABRGen(NHx, 1)) + TABRGen(NHx, 2)) + Math.Abs((TABRGen(NHx, 5) / (Math.Cos(TABRGen(NHx, 6)) * 2)))
                                                         End If
                                                         Dvoy = Dvoy + 1
                                                     End If
                                                 Else 'если скв Идет из Забойная точка-приемный котлован.
-                                                    If TABRGen(NHx, 1) >= PP22(0) And TABRGen(NHx, 3) <= PP22(0) Then
-                                                        If ComboBox4.SelectedIndex = 0 Then ObjSK222(18).value = ((TABRGen(NHx, 2) - TABRGen(NHx, 4)) * (PP22(0) - TABRGen(NHx, 3)) / (TABRGen(NHx, 1) - TABRGen(NHx, 3)) + TABRGen(NHx, 4)) - Math.Abs((TABRGen(NHx, 5) / (Math.Cos(TABRGen(NHx, 6)) * 2)))
-                                                        If ComboBox4.SelectedIndex = 1 Then ObjSK222(18).value = ((TABRGen(NHx, 2) - TABRGen(NHx, 4)) * (PP22(0) - TABRGen(NHx, 3)) / (TABRGen(NHx, 1) - TABRGen(NHx, 3)) + TABRGen(NHx, 4))
-                                                        If ComboBox4.SelectedIndex = 2 Then ObjSK222(18).value = ((TABRGen(NHx, 2) - TABRGen(NHx, 4)) * (PP22(0) - TABRGen(NHx, 3)) / (TABRGen(NHx, 1) - TABRGen(NHx, 3)) + TABRGen(NHx, 4)) + Math.Abs((TABRGen(NHx, 5) / (Math.Cos(TABRGen(NHx, 6)) * 2)))
+                                                    If TABRGen(NHx, 1) >= tochkaVstavki(0) And TABRGen(NHx, 3) <= tochkaVstavki(0) Then
+                                                        If ComboBox4.SelectedIndex = 0 Then dynSvoistva(18).value = ((TABRGen(NHx, 2) - TABRGen(NHx, 4)) * (tochkaVstavki(0) - TABRGen(NHx, 3)) / (TABRGen(NHx, 1) - TABRGen(NHx, 3)) + TABRGen(NHx, 4)) - Math.Abs((TABRGen(NHx, 5) / (Math.Cos(TABRGen(NHx, 6)) * 2)))
+                                                        If ComboBox4.SelectedIndex = 1 Then dynSvoistva(18).value = ((TABRGen(NHx, 2) - TABRGen(NHx, 4)) * (tochkaVstavki(0) - TABRGen(NHx, 3)) / (TABRGen(NHx, 1) - TABRGen(NHx, 3)) + TABRGen(NHx, 4))
+                                                        If ComboBox4.SelectedIndex = 2 Then dynSvoistva(18).value = ((TABRGen(NHx, 2) - TABRGen(NHx, 4)) * (tochkaVstavki(0) - TABRGen(NHx, 3)) / (TABRGen(NHx, 1) - TABRGen(NHx, 3)) + TABRGen(NHx, 4)) + Math.Abs((TABRGen(NHx, 5) / (Math.Cos(TABRGen(NHx, 6)) * 2)))
                                                         If Dvoy = 1 Then 'это бетонный канал
-                                                            ObjSK222(4).value = "5) 2 прокола ( один под другим)"
-                                                            ObjSK222(18).value = ObjSK222(2).value
-                                                            If ComboBox4.SelectedIndex = 0 Then ObjSK222(2).value = ((TABRGen(NHx, 2) - TABRGen(NHx, 4)) * (PP22(0) - TABRGen(NHx, 3)) / (TABRGen(NHx, 1) - TABRGen(NHx, 3)) + TABRGen(NHx, 4)) - Math.Abs((TABRGen(NHx, 5) / (Math.Cos(TABRGen(NHx, 6)) * 2)))
-                                                            If ComboBox4.SelectedIndex = 1 Then ObjSK222(2).value = ((TABRGen(NHx, 2) - TABRGen(NHx, 4)) * (PP22(0) - TABRGen(NHx, 3)) / (TABRGen(NHx, 1) - TABRGen(NHx, 3)) + TABRGen(NHx, 4))
-                                                            If ComboBox4.SelectedIndex = 2 Then ObjSK222(2).value = ((TABRGen(NHx, 2) - TABRGen(NHx, 4)) * (PP22(0) - TABRGen(NHx, 3)) / (TABRGen(NHx, 1) - TABRGen(NHx, 3)) + TABRGen(NHx, 4)) + Math.Abs((TABRGen(NHx, 5) / (Math.Cos(TABRGen(NHx, 6)) * 2)))
+                                                            dynSvoistva(4).value = "5) 2 прокола ( один под другим)"
+                                                            dynSvoistva(18).value = dynSvoistva(2).value
+                                                            If ComboBox4.SelectedIndex = 0 Then dynSvoistva(2).value = ((TABRGen(NHx, 2) - TABRGen(NHx, 4)) * (tochkaVstavki(0) - TABRGen(NHx, 3)) / (TABRGen(NHx, 1) - TABRGen(NHx, 3)) + TABRGen(NHx, 4)) - Math.Abs((TABRGen(NHx, 5) / (Math.Cos(TABRGen(NHx, 6)) * 2)))
+                                                            If ComboBox4.SelectedIndex = 1 Then dynSvoistva(2).value = ((TABRGen(NHx, 2) - TABRGen(NHx, 4)) * (tochkaVstavki(0) - TABRGen(NHx, 3)) / (TABRGen(NHx, 1) - TABRGen(NHx, 3)) + TABRGen(NHx, 4))
+                                                            If ComboBox4.SelectedIndex = 2 Then dynSvoistva(2).value = ((TABRGen(NHx, 2) - TABRGen(NHx, 4)) * (tochkaVstavki(0) - TABRGen(NHx, 3)) / (TABRGen(NHx, 1) - TABRGen(NHx, 3)) + TABRGen(NHx, 4)) + Math.Abs((TABRGen(NHx, 5) / (Math.Cos(TABRGen(NHx, 6)) * 2)))
                                                         End If
                                                         Dvoy = Dvoy + 1
                                                     End If
@@ -1189,33 +1189,33 @@ Dimens:
 
                                             If TABRGen(NHx, 7) = 2 Then
                                                 If TABRGen(NHx, 3) > TABRGen(NHx, 1) Then 'кабель ведет вверх
-                                                    If TABRGen(NHx, 3) >= PP22(0) And TABRGen(NHx, 1) <= PP22(0) Then
-                                                        If ComboBox4.SelectedIndex = 0 Then ObjSK222(2).value = ((TABRGen(NHx, 4) - TABRGen(NHx, 2)) * (PP22(0) - TABRGen(NHx, 1)) / (TABRGen(NHx, 3) - TABRGen(NHx, 1)) + TABRGen(NHx, 2)) - Math.Abs((TABRGen(NHx, 5) / (Math.Cos(TABRGen(NHx, 6)) * 2)))
-                                                        If ComboBox4.SelectedIndex = 1 Then ObjSK222(2).value = ((TABRGen(NHx, 4) - TABRGen(NHx, 2)) * (PP22(0) - TABRGen(NHx, 1)) / (TABRGen(NHx, 3) - TABRGen(NHx, 1)) + TABRGen(NHx, 2))
-                                                        If ComboBox4.SelectedIndex = 2 Then ObjSK222(2).value = ((TABRGen(NHx, 4) - TABRGen(NHx, 2)) * (PP22(0) - TABRGen(NHx, 1)) / (TABRGen(NHx, 3) - TABRGen(NHx, 1)) + TABRGen(NHx, 2)) + Math.Abs((TABRGen(NHx, 5) / (Math.Cos(TABRGen(NHx, 6)) * 2)))
+                                                    If TABRGen(NHx, 3) >= tochkaVstavki(0) And TABRGen(NHx, 1) <= tochkaVstavki(0) Then
+                                                        If ComboBox4.SelectedIndex = 0 Then dynSvoistva(2).value = ((TABRGen(NHx, 4) - TABRGen(NHx, 2)) * (tochkaVstavki(0) - TABRGen(NHx, 1)) / (TABRGen(NHx, 3) - TABRGen(NHx, 1)) + TABRGen(NHx, 2)) - Math.Abs((TABRGen(NHx, 5) / (Math.Cos(TABRGen(NHx, 6)) * 2)))
+                                                        If ComboBox4.SelectedIndex = 1 Then dynSvoistva(2).value = ((TABRGen(NHx, 4) - TABRGen(NHx, 2)) * (tochkaVstavki(0) - TABRGen(NHx, 1)) / (TABRGen(NHx, 3) - TABRGen(NHx, 1)) + TABRGen(NHx, 2))
+                                                        If ComboBox4.SelectedIndex = 2 Then dynSvoistva(2).value = ((TABRGen(NHx, 4) - TABRGen(NHx, 2)) * (tochkaVstavki(0) - TABRGen(NHx, 1)) / (TABRGen(NHx, 3) - TABRGen(NHx, 1)) + TABRGen(NHx, 2)) + Math.Abs((TABRGen(NHx, 5) / (Math.Cos(TABRGen(NHx, 6)) * 2)))
                                                         ' For group 2 the swap goes the other way: property
                                                         ' 2 takes property 18, and property 18 is recomputed
                                                         ' from this well.
                                                         If Dvoy = 1 Then
-                                                            ObjSK222(4).value = "5) 2 прокола ( один под другим)"
-                                                            ObjSK222(2).value = ObjSK222(18).value
-                                                            If ComboBox4.SelectedIndex = 0 Then ObjSK222(18).value = ((TABRGen(NHx, 4) - TABRGen(NHx, 2)) * (PP22(0) - TABRGen(NHx, 1)) / (TABRGen(NHx, 3) - TABRGen(NHx, 1)) + TABRGen(NHx, 2)) - Math.Abs((TABRGen(NHx, 5) / (Math.Cos(TABRGen(NHx, 6)) * 2)))
-                                                            If ComboBox4.SelectedIndex = 1 Then ObjSK222(18).value = ((TABRGen(NHx, 4) - TABRGen(NHx, 2)) * (PP22(0) - TABRGen(NHx, 1)) / (TABRGen(NHx, 3) - TABRGen(NHx, 1)) + TABRGen(NHx, 2))
-                                                            If ComboBox4.SelectedIndex = 2 Then ObjSK222(18).value = ((TABRGen(NHx, 4) - TABRGen(NHx, 2)) * (PP22(0) - TABRGen(NHx, 1)) / (TABRGen(NHx, 3) - TABRGen(NHx, 1)) + TABRGen(NHx, 2)) + Math.Abs((TABRGen(NHx, 5) / (Math.Cos(TABRGen(NHx, 6)) * 2)))
+                                                            dynSvoistva(4).value = "5) 2 прокола ( один под другим)"
+                                                            dynSvoistva(2).value = dynSvoistva(18).value
+                                                            If ComboBox4.SelectedIndex = 0 Then dynSvoistva(18).value = ((TABRGen(NHx, 4) - TABRGen(NHx, 2)) * (tochkaVstavki(0) - TABRGen(NHx, 1)) / (TABRGen(NHx, 3) - TABRGen(NHx, 1)) + TABRGen(NHx, 2)) - Math.Abs((TABRGen(NHx, 5) / (Math.Cos(TABRGen(NHx, 6)) * 2)))
+                                                            If ComboBox4.SelectedIndex = 1 Then dynSvoistva(18).value = ((TABRGen(NHx, 4) - TABRGen(NHx, 2)) * (tochkaVstavki(0) - TABRGen(NHx, 1)) / (TABRGen(NHx, 3) - TABRGen(NHx, 1)) + TABRGen(NHx, 2))
+                                                            If ComboBox4.SelectedIndex = 2 Then dynSvoistva(18).value = ((TABRGen(NHx, 4) - TABRGen(NHx, 2)) * (tochkaVstavki(0) - TABRGen(NHx, 1)) / (TABRGen(NHx, 3) - TABRGen(NHx, 1)) + TABRGen(NHx, 2)) + Math.Abs((TABRGen(NHx, 5) / (Math.Cos(TABRGen(NHx, 6)) * 2)))
                                                         End If
                                                         Dvoy = Dvoy + 1
                                                     End If
                                                 Else 'если скв Идет из Забойная точка-приемный котлован.
-                                                    If TABRGen(NHx, 1) >= PP22(0) And TABRGen(NHx, 3) <= PP22(0) Then
-                                                        If ComboBox4.SelectedIndex = 0 Then ObjSK222(2).value = ((TABRGen(NHx, 2) - TABRGen(NHx, 4)) * (PP22(0) - TABRGen(NHx, 3)) / (TABRGen(NHx, 1) - TABRGen(NHx, 3)) + TABRGen(NHx, 4)) - Math.Abs((TABRGen(NHx, 5) / (Math.Cos(TABRGen(NHx, 6)) * 2)))
-                                                        If ComboBox4.SelectedIndex = 1 Then ObjSK222(2).value = ((TABRGen(NHx, 2) - TABRGen(NHx, 4)) * (PP22(0) - TABRGen(NHx, 3)) / (TABRGen(NHx, 1) - TABRGen(NHx, 3)) + TABRGen(NHx, 4))
-                                                        If ComboBox4.SelectedIndex = 2 Then ObjSK222(2).value = ((TABRGen(NHx, 2) - TABRGen(NHx, 4)) * (PP22(0) - TABRGen(NHx, 3)) / (TABRGen(NHx, 1) - TABRGen(NHx, 3)) + TABRGen(NHx, 4)) + Math.Abs((TABRGen(NHx, 5) / (Math.Cos(TABRGen(NHx, 6)) * 2)))
+                                                    If TABRGen(NHx, 1) >= tochkaVstavki(0) And TABRGen(NHx, 3) <= tochkaVstavki(0) Then
+                                                        If ComboBox4.SelectedIndex = 0 Then dynSvoistva(2).value = ((TABRGen(NHx, 2) - TABRGen(NHx, 4)) * (tochkaVstavki(0) - TABRGen(NHx, 3)) / (TABRGen(NHx, 1) - TABRGen(NHx, 3)) + TABRGen(NHx, 4)) - Math.Abs((TABRGen(NHx, 5) / (Math.Cos(TABRGen(NHx, 6)) * 2)))
+                                                        If ComboBox4.SelectedIndex = 1 Then dynSvoistva(2).value = ((TABRGen(NHx, 2) - TABRGen(NHx, 4)) * (tochkaVstavki(0) - TABRGen(NHx, 3)) / (TABRGen(NHx, 1) - TABRGen(NHx, 3)) + TABRGen(NHx, 4))
+                                                        If ComboBox4.SelectedIndex = 2 Then dynSvoistva(2).value = ((TABRGen(NHx, 2) - TABRGen(NHx, 4)) * (tochkaVstavki(0) - TABRGen(NHx, 3)) / (TABRGen(NHx, 1) - TABRGen(NHx, 3)) + TABRGen(NHx, 4)) + Math.Abs((TABRGen(NHx, 5) / (Math.Cos(TABRGen(NHx, 6)) * 2)))
                                                         If Dvoy = 1 Then
-                                                            ObjSK222(4).value = "5) 2 прокола ( один под другим)"
-                                                            ObjSK222(2).value = ObjSK222(18).value
-                                                            If ComboBox4.SelectedIndex = 0 Then ObjSK222(18).value = ((TABRGen(NHx, 2) - TABRGen(NHx, 4)) * (PP22(0) - TABRGen(NHx, 3)) / (TABRGen(NHx, 1) - TABRGen(NHx, 3)) + TABRGen(NHx, 4)) - Math.Abs((TABRGen(NHx, 5) / (Math.Cos(TABRGen(NHx, 6)) * 2)))
-                                                            If ComboBox4.SelectedIndex = 1 Then ObjSK222(18).value = ((TABRGen(NHx, 2) - TABRGen(NHx, 4)) * (PP22(0) - TABRGen(NHx, 3)) / (TABRGen(NHx, 1) - TABRGen(NHx, 3)) + TABRGen(NHx, 4))
-                                                            If ComboBox4.SelectedIndex = 2 Then ObjSK222(18).value = ((TABRGen(NHx, 2) - TABRGen(NHx, 4)) * (PP22(0) - TABRGen(NHx, 3)) / (TABRGen(NHx, 1) - TABRGen(NHx, 3)) + TABRGen(NHx, 4)) + Math.Abs((TABRGen(NHx, 5) / (Math.Cos(TABRGen(NHx, 6)) * 2)))
+                                                            dynSvoistva(4).value = "5) 2 прокола ( один под другим)"
+                                                            dynSvoistva(2).value = dynSvoistva(18).value
+                                                            If ComboBox4.SelectedIndex = 0 Then dynSvoistva(18).value = ((TABRGen(NHx, 2) - TABRGen(NHx, 4)) * (tochkaVstavki(0) - TABRGen(NHx, 3)) / (TABRGen(NHx, 1) - TABRGen(NHx, 3)) + TABRGen(NHx, 4)) - Math.Abs((TABRGen(NHx, 5) / (Math.Cos(TABRGen(NHx, 6)) * 2)))
+                                                            If ComboBox4.SelectedIndex = 1 Then dynSvoistva(18).value = ((TABRGen(NHx, 2) - TABRGen(NHx, 4)) * (tochkaVstavki(0) - TABRGen(NHx, 3)) / (TABRGen(NHx, 1) - TABRGen(NHx, 3)) + TABRGen(NHx, 4))
+                                                            If ComboBox4.SelectedIndex = 2 Then dynSvoistva(18).value = ((TABRGen(NHx, 2) - TABRGen(NHx, 4)) * (tochkaVstavki(0) - TABRGen(NHx, 3)) / (TABRGen(NHx, 1) - TABRGen(NHx, 3)) + TABRGen(NHx, 4)) + Math.Abs((TABRGen(NHx, 5) / (Math.Cos(TABRGen(NHx, 6)) * 2)))
                                                         End If
                                                         Dvoy = Dvoy + 1
                                                     End If
