@@ -148,16 +148,16 @@ Partial Public Class ПрофильГНБ_корректировка
                 End If
                 TextBox2.Text = attributes(0).TextString
                 Try
-                    Dim x1 = ""
-                    Activdoc0.SummaryInfo.GetCustomByKey("ПРОЕКТ", x1)
-                    Кабель_основная.MASSIVPAM = x1
+                    Dim proektStr = ""
+                    Activdoc0.SummaryInfo.GetCustomByKey("ПРОЕКТ", proektStr)
+                    Кабель_основная.MASSIVPAM = proektStr
                 Catch ex As Exception
                 End Try
 
                 Try
-                    Dim masphb = ""
+                    Dim sloyPerehoda = ""
                     Dim ptype = ""
-                    masphb = ent.Layer
+                    sloyPerehoda = ent.Layer
                     ' Cable type code is the text before the first # of attribute 7.
                     If attributes(7).TextString.ToString.Contains("#") Then
                         ptype = attributes(7).TextString.Substring(0, attributes(7).TextString.IndexOf("#"))
@@ -166,14 +166,14 @@ Partial Public Class ПрофильГНБ_корректировка
                     End If
                     ' Entries are split by #, layer and data by ^, and the data by *. A match only
                     ' changes the combo box when the list already holds that name.
-                    Dim pt = Кабель_основная.MASSIVPAM.Split("#")
-                    For M1 As Integer = 0 To pt.Length - 1
-                        Dim pt0 = pt(M1).Split("^")
-                        If masphb = pt0(0) Then
-                            Dim pt1 = pt0(1).Split("*")
-                            For k As Double = 0 To (pt1.Length / 6) - 1
-                                If pt1(k * 6) = ptype Then
-                                    If ComboBox3.Items.Contains(pt1(k * 6 + 5)) Then ComboBox3.Text = pt1(k * 6 + 5)
+                    Dim zapisiSloev = Кабель_основная.MASSIVPAM.Split("#")
+                    For M1 As Integer = 0 To zapisiSloev.Length - 1
+                        Dim zapisSloya = zapisiSloev(M1).Split("^")
+                        If sloyPerehoda = zapisSloya(0) Then
+                            Dim polyaFiderov = zapisSloya(1).Split("*")
+                            For k As Double = 0 To (polyaFiderov.Length / 6) - 1
+                                If polyaFiderov(k * 6) = ptype Then
+                                    If ComboBox3.Items.Contains(polyaFiderov(k * 6 + 5)) Then ComboBox3.Text = polyaFiderov(k * 6 + 5)
                                     Exit For
                                 End If
                             Next

@@ -39,10 +39,10 @@ Partial Public Class ПрофильГНБ_корректировка
 
             'Привязка
             'Сообщение Выбора 
-            Dim Zag As String = "Вы уверены, что хотите ПРИВЯЗАТЬ закрытый переход для определения отметок земли???"
+            Dim vopros As String = "Вы уверены, что хотите ПРИВЯЗАТЬ закрытый переход для определения отметок земли???"
             Dim Buttons As MsgBoxStyle = vbYesNoCancel
             Dim Caption As String = "Сообщение"
-            Dim Result As MsgBoxResult = MsgBox(Zag, Buttons + vbQuestion + TopMostMsg, Caption)
+            Dim Result As MsgBoxResult = MsgBox(vopros, Buttons + vbQuestion + TopMostMsg, Caption)
             If Result = vbNo Or Result = vbCancel Or Result = vbAbort Or Result = vbIgnore Then Exit Try
             ' The handle is cleared before picking, so any exit before it is set again leaves the
             ' form showing Button3.
@@ -125,7 +125,7 @@ Partial Public Class ПрофильГНБ_корректировка
                 ppp = Entt.Insertionpoint
                 ' The far end is found from dynamic property 4 (length) and 5 (angle in radians).
                 ' Example: insertion (100,50), length 10, angle 0 gives (110,50).
-                Dim ppp1(2) As Double : ppp1(0) = ppp(0) + attn2(4).value * Math.Cos(attn2(5).value) : ppp1(1) = ppp(1) + attn2(4).value * Math.Sin(attn2(5).value) : ppp1(2) = 0
+                Dim konecPerehoda(2) As Double : konecPerehoda(0) = ppp(0) + attn2(4).value * Math.Cos(attn2(5).value) : konecPerehoda(1) = ppp(1) + attn2(4).value * Math.Sin(attn2(5).value) : konecPerehoda(2) = 0
                 TextBox8.Text = Format(attn2(4).value, "0.00")
 
                 'Вставка Динамических атрибутов
@@ -161,15 +161,15 @@ Partial Public Class ПрофильГНБ_корректировка
                     End If
 
                     'Ввод Номера Фидера по слою 
-                    Dim Fidf = Кабель_основная.MASSIVPAM.Split("#")
-                    For i = 0 To Fidf.Length - 1
-                        Dim Fidf2 = Fidf(i).Split("^")
-                        If Layero = Fidf2(0) Then
-                            Dim Fidf3 = Fidf2(1).Split("*")
-                            For j = 0 To (Fidf3.Length / 6) - 1
-                                If Fidf3((j * 6) + 0) = MASSIVPODFID Then
+                    Dim zapisiSloev = Кабель_основная.MASSIVPAM.Split("#")
+                    For i = 0 To zapisiSloev.Length - 1
+                        Dim zapisSloya = zapisiSloev(i).Split("^")
+                        If Layero = zapisSloya(0) Then
+                            Dim polyaFiderov = zapisSloya(1).Split("*")
+                            For j = 0 To (polyaFiderov.Length / 6) - 1
+                                If polyaFiderov((j * 6) + 0) = MASSIVPODFID Then
                                     ' The feeder is set only when its name is already in the list.
-                                    If ComboBox3.Items.Contains(Fidf3((j * 6) + 5)) Then ComboBox3.Text = Fidf3((j * 6) + 5)
+                                    If ComboBox3.Items.Contains(polyaFiderov((j * 6) + 5)) Then ComboBox3.Text = polyaFiderov((j * 6) + 5)
                                     Exit For
                                 End If
                             Next
@@ -182,7 +182,7 @@ Partial Public Class ПрофильГНБ_корректировка
                 '18.11.2022
                 'Вставка Является ли блок 1-й точкой или 2-й
                 Try
-                    Dim BOL1 As Integer = 0
+                    Dim sosedNaiden As Integer = 0
                     ' Adding a selection set under a name that already exists fails, so any
                     ' earlier "Brirolio75" is deleted first.
                     For Each Itm In Activdoc0.SelectionSets
@@ -204,8 +204,8 @@ Partial Public Class ПрофильГНБ_корректировка
                     Dim P2(2) As Double
                     ' This is a 4 by 4 square (±2 units) around the computed far end of the
                     ' crossing.
-                    P1(0) = ppp1(0) - 2 : P1(1) = ppp1(1) - 2 : P1(2) = 0
-                    P2(0) = ppp1(0) + 2 : P2(1) = ppp1(1) + 2 : P2(2) = 0
+                    P1(0) = konecPerehoda(0) - 2 : P1(1) = konecPerehoda(1) - 2 : P1(2) = 0
+                    P2(0) = konecPerehoda(0) + 2 : P2(1) = konecPerehoda(1) + 2 : P2(2) = 0
 
                     ' Window selection only finds objects shown on screen, so the view is zoomed
                     ' first to span the insertion point and the whole search square.
@@ -224,7 +224,7 @@ Partial Public Class ПрофильГНБ_корректировка
                                     attn = Elem.GetAttributes
                                     TextBox3.Text = attn(0).TextString
                                     If attn(3).TextString <> "Z" Then TextBox7.Text = attn(3).TextString
-                                    BOL1 = 1
+                                    sosedNaiden = 1
                                     Exit For
                                 End If
                             End If
@@ -233,7 +233,7 @@ Partial Public Class ПрофильГНБ_корректировка
                     ' With no adjoining cable or joint, the end number is the start number plus 1
                     ' ("5" gives 6). A non-numeric start throws here and leaves the end number at
                     ' "2".
-                    If BOL1 = 0 Then TextBox3.Text = CDbl(TextBox2.Text) + 1
+                    If sosedNaiden = 0 Then TextBox3.Text = CDbl(TextBox2.Text) + 1
                 Catch ex As Exception
                 End Try
 
