@@ -129,11 +129,11 @@ Partial Public Class ПрофильГНБ_корректировка
                             Exit Sub
                         End Try
 
-                        ' maxot is the datum level the profile is measured from and cemle is the
+                        ' maxot is the datum level the profile is measured from and vysotaSetki is the
                         ' grid height. A non-numeric level leaves them at 0 and 26, because the
                         ' conversion error is swallowed below.
                         Dim maxot As Integer = 0
-                        Dim cemle As Integer = 26
+                        Dim vysotaSetki As Integer = 26
 
                         Try
                             Dim Val_s As String = ""
@@ -160,7 +160,7 @@ Partial Public Class ПрофильГНБ_корректировка
                                             maxot = CInt(TextBox7.Text) - 10
                                         End If
 
-                                        cemle = CInt(TextBox4.Text) - maxot + 6
+                                        vysotaSetki = CInt(TextBox4.Text) - maxot + 6
 
                                     Else
 
@@ -170,7 +170,7 @@ Partial Public Class ПрофильГНБ_корректировка
                                             maxot = CInt(TextBox4.Text) - 10
                                         End If
 
-                                        cemle = CInt(TextBox7.Text) - maxot + 6
+                                        vysotaSetki = CInt(TextBox7.Text) - maxot + 6
 
                                     End If
                                 Catch ex As Exception
@@ -337,7 +337,7 @@ Partial Public Class ПрофильГНБ_корректировка
                                 Next
                                 'зачищяем линии
 
-                                Dim c10 As Integer = 0
+                                Dim shirinaSetki As Integer = 0
 
                                 For l = 0 To perecher.Count - 1
 
@@ -378,15 +378,15 @@ Partial Public Class ПрофильГНБ_корректировка
                                             props = blockeff.GetDynamicBlockProperties()
 
                                             ' The grid width is the exit X plus 8 (65 + 8 = 73),
-                                            ' and its height is cemle.
+                                            ' and its height is vysotaSetki.
                                             props(0).value = il2(0) + 8
-                                            ' c10 carries the grid width to the sheet border
+                                            ' shirinaSetki carries the grid width to the sheet border
                                             ' below. It is set only if the "Сетка ГНБ" block comes
                                             ' before the border in ModelSpace order; a border met
                                             ' first gets a width of 0 - 70.
-                                            c10 = props(0).value
+                                            shirinaSetki = props(0).value
 
-                                            props(2).value = cemle
+                                            props(2).value = vysotaSetki
 
 
                                         End If
@@ -429,14 +429,14 @@ Partial Public Class ПрофильГНБ_корректировка
                                             Dim proverk1 As Boolean
                                             proverk1 = loc(0) < 1
 
-                                            ' A border at X below 1 follows only the height (cemle
+                                            ' A border at X below 1 follows only the height (vysotaSetki
                                             ' - 26, so 0 for the default 26). Any other border
-                                            ' also gets the width c10 - 70, e.g. 73 - 70 = 3.
+                                            ' also gets the width shirinaSetki - 70, e.g. 73 - 70 = 3.
                                             If proverk1 = True Then
-                                                props(2).value = cemle - 26
+                                                props(2).value = vysotaSetki - 26
                                             Else
-                                                props(1).value = c10 - 70
-                                                props(2).value = cemle - 26
+                                                props(1).value = shirinaSetki - 70
+                                                props(2).value = vysotaSetki - 26
                                             End If
 
                                         End If
@@ -447,9 +447,9 @@ Partial Public Class ПрофильГНБ_корректировка
 
                                 Try 'Дим точку вставки, стиль масштабнного коэф., угол поворота, 3 атрибута (назв. верхне.объекта, высотн.отметка, назв. нижнего объекта), масштабный коэф., 5 динамических свойств; блок
 
-                                    Dim null = Профиль.Activdoc10.ModelSpace.InsertBlock(il1, "Машина ГНБ", 1, 1, 1, 0)
+                                    Dim blokMashiny = Профиль.Activdoc10.ModelSpace.InsertBlock(il1, "Машина ГНБ", 1, 1, 1, 0)
                                     Dim attributesgnb As Object
-                                    attributesgnb = null.GetDynamicBlockProperties
+                                    attributesgnb = blokMashiny.GetDynamicBlockProperties
                                     ' The rig size comes from the two points: a span of 50 gives
                                     ' property 11 = 50 and properties 5 and 7 = 25.
                                     attributesgnb(11).value = Math.Abs(il2(0) - il1(0))
@@ -473,23 +473,23 @@ Partial Public Class ПрофильГНБ_корректировка
 
                                     ' Update comes before the field refresh and regeneration so
                                     ' the changed dynamic properties are shown.
-                                    null.Update()
+                                    blokMashiny.Update()
 
 
                                     Try
 
                                         Dim blk5 As Object
-                                        blk5 = null
+                                        blk5 = blokMashiny
 
-                                        Dim com12 As String = "_UPDATEFIELD "
-                                        Dim coo12 As String
+                                        Dim komanda As String = "_UPDATEFIELD "
+                                        Dim handentExpr As String
                                         ' handent picks the new rig by its handle, so UPDATEFIELD
                                         ' refreshes only its fields. The first carriage return
                                         ' submits the object and the one added on sending ends the
                                         ' selection.
-                                        coo12 = "(handent " + Chr(34) + blk5.Handle + Chr(34) + ")"
-                                        com12 = com12 + coo12 + vbCr
-                                        Профиль.Activdoc10.SendCommand(com12 + vbCr)
+                                        handentExpr = "(handent " + Chr(34) + blk5.Handle + Chr(34) + ")"
+                                        komanda = komanda + handentExpr + vbCr
+                                        Профиль.Activdoc10.SendCommand(komanda + vbCr)
 
 
                                     Catch ex As Exception
@@ -500,8 +500,8 @@ Partial Public Class ПрофильГНБ_корректировка
                                 End Try
 
 
-                                Dim comgl As String = "_REGEN"
-                                Профиль.Activdoc10.SendCommand(comgl + vbCr)
+                                Dim komandaRegen As String = "_REGEN"
+                                Профиль.Activdoc10.SendCommand(komandaRegen + vbCr)
 
                                 Dim iln1(2), iln2(2) As Double
 
@@ -509,9 +509,9 @@ Partial Public Class ПрофильГНБ_корректировка
                                 iln1(1) = 0
 
                                 ' The zoom covers the area from the origin to the grid's top-right
-                                ' corner, which is (73, cemle) in the example.
+                                ' corner, which is (73, vysotaSetki) in the example.
                                 iln2(0) = il2(0) + 8
-                                iln2(1) = cemle
+                                iln2(1) = vysotaSetki
                                 Профиль.Activdoc10.Application.ZoomWindow(iln1, iln2)
 
                             End If
