@@ -408,8 +408,8 @@ Partial Public Class Профиль_Редактирование
 
                                                 For i = 0 To kolichestvo_kust - 1
 
-                                                    Dim oior1_3(2) As Double
-                                                    oior1_3 = nachodka_kustov(i, 0)
+                                                    Dim tochkaKusta(2) As Double
+                                                    tochkaKusta = nachodka_kustov(i, 0)
 
                                                     Dim dliinna_kust As Double
                                                     dliinna_kust = nachodka_kustov(i, 1) * 2
@@ -425,15 +425,15 @@ Partial Public Class Профиль_Редактирование
                                                     ' y and bottom = top minus diameter. If no ellipse
                                                     ' matches, the utility adds no row and its slot is
                                                     ' reused.
-                                                    If Math.Abs(oior1_3(1) - dlina_kolod - dliinna_kust) < 2 And Math.Abs(oior1_3(0) - nach_n11(0)) < 2 Then
+                                                    If Math.Abs(tochkaKusta(1) - dlina_kolod - dliinna_kust) < 2 And Math.Abs(tochkaKusta(0) - nach_n11(0)) < 2 Then
 
                                                         Dim in_m(2) As Double
-                                                        in_m(0) = oior1_3(0)
+                                                        in_m(0) = tochkaKusta(0)
 
                                                         nachodka_kolod(kolichestvo_kolod, 0) = Stribs_kol_name
                                                         nachodka_kolod(kolichestvo_kolod, 1) = in_m(0)
-                                                        nachodka_kolod(kolichestvo_kolod, 2) = oior1_3(1)
-                                                        nachodka_kolod(kolichestvo_kolod, 3) = oior1_3(1) - dliinna_kust
+                                                        nachodka_kolod(kolichestvo_kolod, 2) = tochkaKusta(1)
+                                                        nachodka_kolod(kolichestvo_kolod, 3) = tochkaKusta(1) - dliinna_kust
                                                         nachodka_kolod(kolichestvo_kolod, 5) = 1
                                                         kolichestvo_kolod = kolichestvo_kolod + 1
 
@@ -465,14 +465,14 @@ Partial Public Class Профиль_Редактирование
 
                                 Dim glubina_dobl As Double = 0
 
-                                Dim veno_iko_pointxxx As Double = nachodka_kolod(iii, 1)
+                                Dim kolodezX As Double = nachodka_kolod(iii, 1)
                                 Dim veno_iko_glubv As Double = CDbl(nachodka_kolod(iii, 0)) / (scale / 50)
 
                                 ' Y of the pipe line at the utility's x when the pipe is laid glr
                                 ' below the ground line, interpolated between the two ground
                                 ' points. Example: ground 10 at x 0 and 12 at x 20, glr 1, utility
                                 ' at x 5 gives 9 + 2 * 5 / 20 = 9.5.
-                                Dim delta_kuda_idet_luch = ((iko_p_k2(1) - glr) - (iko_p_k1(1) - glr)) * (veno_iko_pointxxx - iko_p_k1(0)) / (iko_p_k2(0) - iko_p_k1(0)) + (iko_p_k1(1) - glr)
+                                Dim delta_kuda_idet_luch = ((iko_p_k2(1) - glr) - (iko_p_k1(1) - glr)) * (kolodezX - iko_p_k1(0)) / (iko_p_k2(0) - iko_p_k1(0)) + (iko_p_k1(1) - glr)
 
                                 ' Here the pipe passes above the utility top. If the gap is less
                                 ' than the required one, the code takes the depth that leaves
@@ -555,14 +555,14 @@ Partial Public Class Профиль_Редактирование
                                 Dim nomer_izprocent As Integer = 0
 
                                 For iii = 0 To kolichestvo_kolod - 1
-                                    Dim veno_iko_pointxxx As Double = nachodka_kolod(iii, 1)
+                                    Dim kolodezX As Double = nachodka_kolod(iii, 1)
                                     Dim veno_iko_glubv As Double = CDbl(nachodka_kolod(iii, 0)) / (scale / 50)
 
                                     ' From here on glmin is 0 for the rest of the command, so the
                                     ' user minimum no longer limits the result.
                                     glmin = 0
 
-                                    Dim delta_kuda_idet_luch = ((iko_p_k2(1) - glmin - (iko_p_k1(1) - glmin)) * (veno_iko_pointxxx - iko_p_k1(0)) / (iko_p_k2(0) - iko_p_k1(0))) + (iko_p_k1(1) - glmin)
+                                    Dim delta_kuda_idet_luch = ((iko_p_k2(1) - glmin - (iko_p_k1(1) - glmin)) * (kolodezX - iko_p_k1(0)) / (iko_p_k2(0) - iko_p_k1(0))) + (iko_p_k1(1) - glmin)
 
                                     ' This is the depth that puts the pipe the gap plus iko_y
                                     ' below this utility's bottom, measured from the ground line.
@@ -603,10 +603,10 @@ Partial Public Class Профиль_Редактирование
 
                                         If nachodka_kolod(iii, 5) = 1 Then
 
-                                            Dim veno_iko_pointxxx As Double = nachodka_kolod(iii, 1)
+                                            Dim kolodezX As Double = nachodka_kolod(iii, 1)
                                             Dim veno_iko_glubv As Double = CDbl(nachodka_kolod(iii, 0)) / (scale / 50)
 
-                                            Dim delta_kuda_idet_luch = ((iko_p_k2(1) - iko_p_k1(1)) * (veno_iko_pointxxx - iko_p_k1(0)) / (iko_p_k2(0) - iko_p_k1(0))) + iko_p_k1(1)
+                                            Dim delta_kuda_idet_luch = ((iko_p_k2(1) - iko_p_k1(1)) * (kolodezX - iko_p_k1(0)) / (iko_p_k2(0) - iko_p_k1(0))) + iko_p_k1(1)
 
                                             If (delta_kuda_idet_luch - Glubina_v_iko_v_zdan) > nachodka_kolod(iii, 2) Then
                                                 If (delta_kuda_idet_luch - Glubina_v_iko_v_zdan) - nachodka_kolod(iii, 2) < veno_iko_glubv Then
@@ -656,10 +656,10 @@ Partial Public Class Профиль_Редактирование
 
 
                                     For iii = 0 To kolichestvo_kolod - 1
-                                        Dim veno_iko_pointxxx As Double = nachodka_kolod(iii, 1)
+                                        Dim kolodezX As Double = nachodka_kolod(iii, 1)
                                         Dim veno_iko_glubv As Double = CDbl(nachodka_kolod(iii, 0)) / (scale / 50)
 
-                                        Dim delta_kuda_idet_luch = ((iko_p_k2(1) - iko_p_k1(1)) * (veno_iko_pointxxx - iko_p_k1(0)) / (iko_p_k2(0) - iko_p_k1(0))) + iko_p_k1(1)
+                                        Dim delta_kuda_idet_luch = ((iko_p_k2(1) - iko_p_k1(1)) * (kolodezX - iko_p_k1(0)) / (iko_p_k2(0) - iko_p_k1(0))) + iko_p_k1(1)
 
                                         If (delta_kuda_idet_luch - glr) > nachodka_kolod(iii, 2) Then
                                             If (delta_kuda_idet_luch - glr) - nachodka_kolod(iii, 2) < veno_iko_glubv Then
