@@ -9,11 +9,11 @@ Partial Public Class Первоначальная_настройки
     ''' </summary>
     Public Sub BAZA(ByVal NameP As String)
         Try
-            Dim pr As Integer = 0
-            Dim pr1 As Integer = 0
-            Dim pr2 As Integer = 0
-            Dim pr3 As Integer = 0
-            Dim pr4 As Integer = 0
+            Dim izmProekt As Integer = 0
+            Dim izmProvod As Integer = 0
+            Dim izmOpora As Integer = 0
+            Dim izmKatalog As Integer = 0
+            Dim izmStoyka As Integer = 0
             ' The bar gets one step per imported row across all five import grids, so 3, 2, 10, 4
             ' and 6 rows give a maximum of 25. A section that ends early through its catch leaves
             ' the bar short of the maximum.
@@ -78,10 +78,10 @@ Partial Public Class Первоначальная_настройки
                                 Первоначальная_База.DataGridView5.Item(32, j).Value = ""
                                 Первоначальная_База.DataGridView5.Item(33, j).Value = ""
                                 Первоначальная_База.DataGridView5.Item(34, j).Value = ""
-                                ' it blocks the insert below; pr1 marks dsПровод for the final
+                                ' it blocks the insert below; izmProvod marks dsПровод for the final
                                 ' save and for the success message.
                                 it = 1
-                                pr1 = 1
+                                izmProvod = 1
                                 Exit For
                             End If
                         Next
@@ -135,7 +135,7 @@ Partial Public Class Первоначальная_настройки
                             bs.Rows.Add(newrow)
                             Первоначальная_База.DataGridView5.DataSource = bs
                             Первоначальная.daПровод.Update(Первоначальная.dsПровод.Tables(0))
-                            pr1 = 1
+                            izmProvod = 1
                         End If
                     End If
                 Next
@@ -178,9 +178,9 @@ Partial Public Class Первоначальная_настройки
                                 Первоначальная_База.DataGridView1.Item(15, j).Value = ""
                                 Первоначальная_База.DataGridView1.Item(16, j).Value = ""
                                 Первоначальная_База.DataGridView1.Item(17, j).Value = ""
-                                ' a blocks the insert below; pr marks dsПроект for the final save.
+                                ' a blocks the insert below; izmProekt marks dsПроект for the final save.
                                 a = 1
-                                pr = 1
+                                izmProekt = 1
                                 ' Each DISTANCE value in DataGridView5 is treated as a
                                 ' caret-separated list indexed by project row position. After a
                                 ' project matches, the entry at that project's local position is
@@ -226,7 +226,7 @@ Partial Public Class Первоначальная_настройки
                                                         For uy = 0 To farr.Length - 1
                                                             ' Only the element at index j is replaced and the
                                                             ' element count is kept. When j is past the end of
-                                                            ' the local list, nothing changes, although pr1 is
+                                                            ' the local list, nothing changes, although izmProvod is
                                                             ' still set.
                                                             If uy <> j Then
                                                                 rstring = rstring + farr(uy) + "^"
@@ -242,7 +242,7 @@ Partial Public Class Первоначальная_настройки
                                                         ' Rewriting a wire list counts as a change to
                                                         ' dsПровод, so that table is saved at the end even
                                                         ' if no wire row was imported.
-                                                        pr1 = 1
+                                                        izmProvod = 1
                                                     Catch ex As Exception
                                                     End Try
                                                     ' Only the first imported wire with an equal key is
@@ -292,7 +292,7 @@ Partial Public Class Первоначальная_настройки
 
                             Первоначальная_База.DataGridView1.DataSource = bs
                             Первоначальная.daПроект.Update(Первоначальная.dsПроект.Tables(0))
-                            pr = 1
+                            izmProekt = 1
                             ' A new project row is appended at the end of DataGridView1. Every
                             ' wire in DataGridView5 therefore gets one more list entry, whether or
                             ' not an imported counterpart exists.
@@ -322,9 +322,9 @@ Partial Public Class Первоначальная_настройки
                                         ' local value becomes "^3", which splits into two entries.
                                         Dim sg As String = Первоначальная_База.DataGridView5.Item(DISTANCE, g).Value + "^" + ps
                                         Первоначальная_База.DataGridView5.Item(DISTANCE, g).Value = sg
-                                        ' pr1 is set even when the appended entry is the default
+                                        ' izmProvod is set even when the appended entry is the default
                                         ' "0".
-                                        pr1 = 1
+                                        izmProvod = 1
                                     Catch ex As Exception
                                     End Try
                                 Next
@@ -386,10 +386,10 @@ Partial Public Class Первоначальная_настройки
                                     Первоначальная_База.DataGridView3.Item(30, j).Value = Первоначальная_База.DataGridView31.Item(30, cce).Value
                                     Первоначальная_База.DataGridView3.Item(31, j).Value = ""
                                     Первоначальная_База.DataGridView3.Item(32, j).Value = ""
-                                    ' a blocks the insert below; pr2 marks dsОпора for the final
+                                    ' a blocks the insert below; izmOpora marks dsОпора for the final
                                     ' save.
                                     a = 1
-                                    pr2 = 1
+                                    izmOpora = 1
                                     Exit For
                                 End If
                             Next
@@ -438,7 +438,7 @@ Partial Public Class Первоначальная_настройки
 
                                 Первоначальная_База.DataGridView3.DataSource = bs
                                 Первоначальная.daОпора.Update(Первоначальная.dsОпора.Tables(0))
-                                pr2 = 1
+                                izmOpora = 1
                             End If
                         End If
                     End If
@@ -518,10 +518,10 @@ Partial Public Class Первоначальная_настройки
                                             Первоначальная_База.DataGridView2.Item(27, j).Value = ""
                                             Первоначальная_База.DataGridView2.Item(28, j).Value = ""
                                             Первоначальная_База.DataGridView2.Item(29, j).Value = ""
-                                            ' a blocks the insert below; pr3 marks dsКаталог for
+                                            ' a blocks the insert below; izmKatalog marks dsКаталог for
                                             ' the final save.
                                             a = 1
-                                            pr3 = 1
+                                            izmKatalog = 1
                                             Exit For
                                         End If
                                     Next
@@ -595,7 +595,7 @@ Partial Public Class Первоначальная_настройки
                                         bs.Rows.Add(newrow)
                                         Первоначальная_База.DataGridView2.DataSource = bs
                                         Первоначальная.daКаталог.Update(Первоначальная.dsКаталог.Tables(0))
-                                        pr3 = 1
+                                        izmKatalog = 1
                                     End If
                                 End If
                             End If
@@ -644,10 +644,10 @@ Partial Public Class Первоначальная_настройки
                                     Первоначальная_База.DataGridView4.Item(20, j).Value = ""
                                     Первоначальная_База.DataGridView4.Item(21, j).Value = ""
                                     Первоначальная_База.DataGridView4.Item(22, j).Value = ""
-                                    ' a blocks the insert below; pr4 marks dsСтойка for the final
+                                    ' a blocks the insert below; izmStoyka marks dsСтойка for the final
                                     ' save.
                                     a = 1
-                                    pr4 = 1
+                                    izmStoyka = 1
                                     Exit For
                                 End If
                             Next
@@ -686,7 +686,7 @@ Partial Public Class Первоначальная_настройки
                                 bs.Rows.Add(newrow)
                                 Первоначальная_База.DataGridView4.DataSource = bs
                                 Первоначальная.daСтойка.Update(Первоначальная.dsСтойка.Tables(0))
-                                pr4 = 1
+                                izmStoyka = 1
                             End If
 
                         End If
@@ -701,24 +701,24 @@ Partial Public Class Первоначальная_настройки
             ' Values copied into matched rows are written only to the grid cells. They reach the
             ' database through these Updates, which run only for tables whose flag was set, or
             ' through an insert's Update on the same table.
-            If pr = 1 Then
+            If izmProekt = 1 Then
                 Первоначальная.daПроект.Update(Первоначальная.dsПроект.Tables(0))
             End If
-            If pr1 = 1 Then
+            If izmProvod = 1 Then
                 Первоначальная.daПровод.Update(Первоначальная.dsПровод.Tables(0))
             End If
-            If pr2 = 1 Then
+            If izmOpora = 1 Then
                 Первоначальная.daОпора.Update(Первоначальная.dsОпора.Tables(0))
             End If
-            If pr3 = 1 Then
+            If izmKatalog = 1 Then
                 Первоначальная.daКаталог.Update(Первоначальная.dsКаталог.Tables(0))
             End If
-            If pr4 = 1 Then
+            If izmStoyka = 1 Then
                 Первоначальная.daСтойка.Update(Первоначальная.dsСтойка.Tables(0))
             End If
             ' The message depends only on the flags. A matched row counts as a change even if
             ' every copied value was already equal.
-            If pr = 0 And pr1 = 0 And pr2 = 0 And pr3 = 0 And pr4 = 0 Then
+            If izmProekt = 0 And izmProvod = 0 And izmOpora = 0 And izmKatalog = 0 And izmStoyka = 0 Then
                 ' IAZIK 0 shows the Russian text and 1 the English; any other value shows no
                 ' message.
                 If IAZIK = 0 Then
