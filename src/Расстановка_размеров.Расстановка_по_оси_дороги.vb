@@ -187,7 +187,7 @@ Partial Public Class Расстановка_размеров
                             Dim k2 As Double() = New Double(2) {}
                             Dim k6 As Double() = New Double(2) {}
                             ' Chainage restarts at the start value NACH for every row.
-                            Dim i3 As Double = CDbl(Кабель_основная.NACH)
+                            Dim segmentChainage As Double = CDbl(Кабель_основная.NACH)
                             Dim nh As Double = 0
                             Dim mh As Double = 0
                             For i = 0 To npolyl - 1
@@ -243,9 +243,9 @@ Partial Public Class Расстановка_размеров
                                         Dim attributes = oObj.GetAttributes
                                         Dim properties = oObj.GetDynamicBlockProperties
                                         ' Chainage of the foot point: the distance from the
-                                        ' segment start to k6, plus i3. i3 holds NACH plus the
+                                        ' segment start to k6, plus segmentChainage. segmentChainage holds NACH plus the
                                         ' full lengths of all earlier segments.
-                                        Dim lim As Double = Math.Sqrt((k6(0) - k1(0)) ^ 2 + (k6(1) - k1(1)) ^ 2) + i3
+                                        Dim lim As Double = Math.Sqrt((k6(0) - k1(0)) ^ 2 + (k6(1) - k1(1)) ^ 2) + segmentChainage
                                         ' Whole pickets and remainder. With PICKETL=100 and
                                         ' lim=1234.6, nh=12 and mh=34.6, so the label reads
                                         ' "12+35".
@@ -273,8 +273,8 @@ Partial Public Class Расстановка_размеров
                                         Exit For
                                     Else
                                         ' Mas(i,1) is Length for lines and ArcLength for arcs, so
-                                        ' i3 grows by path length, not chord length.
-                                        i3 = i3 + Mas(i, 1)
+                                        ' segmentChainage grows by path length, not chord length.
+                                        segmentChainage = segmentChainage + Mas(i, 1)
                                     End If
                                 Else
                                     k1 = Mas(i, 2)
@@ -329,7 +329,7 @@ Partial Public Class Расстановка_размеров
                                         Dim lim2 As Double = Math.Acos((a * a + b1 * b1 - lim * lim) / (2 * a * b1))
                                         ' Arc length from the arc start to k6, plus the chainage
                                         ' already accumulated.
-                                        Dim lim3 As Double = radius * lim2 + i3
+                                        Dim lim3 As Double = radius * lim2 + segmentChainage
                                         nh = Int(lim3 / CDbl(Кабель_основная.PICKETL))
                                         mh = lim3 - nh * CDbl(Кабель_основная.PICKETL)
                                         If CDbl(Format(mh, "00")) = CDbl(Кабель_основная.PICKETL) Then
@@ -342,7 +342,7 @@ Partial Public Class Расстановка_размеров
                                         properties(1).value = ang
                                         Exit For
                                     Else
-                                        i3 = i3 + Mas(i, 1)
+                                        segmentChainage = segmentChainage + Mas(i, 1)
                                     End If
                                 End If
                             Next
@@ -491,7 +491,7 @@ Partial Public Class Расстановка_размеров
                         Dim k7 As Double() = New Double(2) {}
                         Dim k6 As Double() = New Double(2) {}
                         ' Chainage restarts at NACH for every picked block.
-                        Dim i3 As Double = CDbl(Кабель_основная.NACH)
+                        Dim segmentChainage As Double = CDbl(Кабель_основная.NACH)
                         Dim nh As Double = 0
                         Dim mh As Double = 0
                         If Кабель_основная.progIDstr = "AutoCAD.Application" Then
@@ -557,7 +557,7 @@ Partial Public Class Расстановка_размеров
                                         oObj.layer = "Кабель_Пикетаж дороги"
                                         Dim attributes = oObj.GetAttributes
                                         Dim properties = oObj.GetDynamicBlockProperties
-                                        Dim lim As Double = Math.Sqrt((k6(0) - k3(0)) ^ 2 + (k6(1) - k3(1)) ^ 2) + i3
+                                        Dim lim As Double = Math.Sqrt((k6(0) - k3(0)) ^ 2 + (k6(1) - k3(1)) ^ 2) + segmentChainage
                                         nh = Int(lim / CDbl(Кабель_основная.PICKETL))
                                         mh = lim - nh * CDbl(Кабель_основная.PICKETL)
                                         If CDbl(Format(mh, "00")) = CDbl(Кабель_основная.PICKETL) Then
@@ -570,7 +570,7 @@ Partial Public Class Расстановка_размеров
                                         properties(1).value = ang
                                         Exit For
                                     Else
-                                        i3 = i3 + Mas(i, 1)
+                                        segmentChainage = segmentChainage + Mas(i, 1)
                                     End If
                                 Else
                                     k3 = Mas(i, 2)
@@ -614,7 +614,7 @@ Partial Public Class Расстановка_размеров
                                         Dim a As Double = radius
                                         Dim b1 As Double = radius
                                         Dim lim2 As Double = Math.Acos((a * a + b1 * b1 - lim * lim) / (2 * a * b1))
-                                        Dim lim3 As Double = radius * lim2 + i3
+                                        Dim lim3 As Double = radius * lim2 + segmentChainage
                                         nh = Int(lim3 / CDbl(Кабель_основная.PICKETL))
                                         mh = lim3 - nh * CDbl(Кабель_основная.PICKETL)
                                         If CDbl(Format(mh, "00")) = CDbl(Кабель_основная.PICKETL) Then
@@ -627,7 +627,7 @@ Partial Public Class Расстановка_размеров
                                         properties(1).value = ang
                                         Exit For
                                     Else
-                                        i3 = i3 + Mas(i, 1)
+                                        segmentChainage = segmentChainage + Mas(i, 1)
                                     End If
                                 End If
                             Next
