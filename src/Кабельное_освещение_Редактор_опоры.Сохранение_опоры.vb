@@ -11,11 +11,11 @@ Partial Class Кабельное_освещение_Редактор_опоры
 
             ' Any answer other than Yes leaves without changes.
             If response1 = MsgBoxResult.Cancel Or response1 = MsgBoxResult.Abort Or response1 = MsgBoxResult.Ignore Or response1 = MsgBoxResult.No Then GoTo ext
-            Dim count1 As Integer = 0
+            Dim ret_CADminus As Integer = 0
 
-            Кабель_основная.FunCADminus(count1, Кабельное_освещение.AcadApp)
-            ' FunCADminus sets count1. A value of 1 stops the save.
-            If count1 = 1 Then GoTo ext
+            Кабель_основная.FunCADminus(ret_CADminus, Кабельное_освещение.AcadApp)
+            ' FunCADminus sets ret_CADminus. A value of 1 stops the save.
+            If ret_CADminus = 1 Then GoTo ext
 
 
             ' If the drawing cannot be activated, it is treated as closed and nothing is written.
@@ -175,13 +175,13 @@ Partial Class Кабельное_освещение_Редактор_опоры
                     Try
                         ' The Tag of the main form's cell holds the row index into its
                         ' DataGridView100. Column 1 of that row holds the block handle.
-                        Dim tr1 As Integer = Кабельное_освещение.DataGridView3.Item(0, i).Tag
-                        Dim Auto = Кабельное_освещение.Activdoc.HandleToObject(Кабельное_освещение.DataGridView100(1, tr1).Value)
+                        Dim nomStroki As Integer = Кабельное_освещение.DataGridView3.Item(0, i).Tag
+                        Dim blokOpory = Кабельное_освещение.Activdoc.HandleToObject(Кабельное_освещение.DataGridView100(1, nomStroki).Value)
 
                         ' Only the current row takes the new number. The other checked poles take
                         ' type, manual and lists but keep their numbers.
                         If i = NOM Then
-                            Кабельное_освещение.DataGridView100.Item(3, tr1).Value = TextBox1.Text
+                            Кабельное_освещение.DataGridView100.Item(3, nomStroki).Value = TextBox1.Text
                             Кабельное_освещение.DataGridView3.Item(1, i).Value = TextBox1.Text
                         End If
                         Try
@@ -189,19 +189,19 @@ Partial Class Кабельное_освещение_Редактор_опоры
                             DataGridView3.Item(2, i).ToolTipText = ComboBox1.Text
                             Кабельное_освещение.DataGridView3.Item(2, i).Value = ComboBox2.Text
                             Кабельное_освещение.DataGridView3.Item(2, i).ToolTipText = ComboBox1.Text
-                            Кабельное_освещение.DataGridView100.Item(4, tr1).Value = ComboBox2.Text
-                            Кабельное_освещение.DataGridView100.Item(5, tr1).Value = ComboBox1.Text
-                            Кабельное_освещение.DataGridView100.Item(8, tr1).Value = Dval
-                            Кабельное_освещение.DataGridView100.Item(9, tr1).Value = provod
-                            Кабельное_освещение.DataGridView100.Item(11, tr1).Value = blockSettings
-                            Кабельное_освещение.DataGridView100.Item(12, tr1).Value = Dop
+                            Кабельное_освещение.DataGridView100.Item(4, nomStroki).Value = ComboBox2.Text
+                            Кабельное_освещение.DataGridView100.Item(5, nomStroki).Value = ComboBox1.Text
+                            Кабельное_освещение.DataGridView100.Item(8, nomStroki).Value = Dval
+                            Кабельное_освещение.DataGridView100.Item(9, nomStroki).Value = provod
+                            Кабельное_освещение.DataGridView100.Item(11, nomStroki).Value = blockSettings
+                            Кабельное_освещение.DataGridView100.Item(12, nomStroki).Value = Dop
                             Try
                                 ' Same block name: the block is edited in place. A different name:
                                 ' a new block is inserted and the old one removed.
-                                If Auto.EffectiveName = words(0) Then
+                                If blokOpory.EffectiveName = words(0) Then
 
-                                    Dim DynProps1 = Auto.GetDynamicBlockProperties
-                                    Dim atts1 = Auto.GetAttributes
+                                    Dim DynProps1 = blokOpory.GetDynamicBlockProperties
+                                    Dim atts1 = blokOpory.GetAttributes
 
 
                                     If words(1) <> "" Then
@@ -246,9 +246,9 @@ Partial Class Кабельное_освещение_Редактор_опоры
                                             Dim current() As String = words(6).Split("*")
                                             If current(1) <> "" Then
                                                 Кабельное_освещение.Button1.ForeColor = Color.FromArgb(current(1))
-                                                Dim tr As Object = Auto.TrueColor
+                                                Dim tr As Object = blokOpory.TrueColor
                                                 tr.SetRGB(Кабельное_освещение.Button1.ForeColor.R, Кабельное_освещение.Button1.ForeColor.G, Кабельное_освещение.Button1.ForeColor.B)
-                                                Auto.TrueColor = tr
+                                                blokOpory.TrueColor = tr
 
                                             End If
                                         Catch ex As Exception
@@ -263,9 +263,9 @@ Partial Class Кабельное_освещение_Редактор_опоры
                                         Dim flag As Boolean
                                         ' Without an extension dictionary, attributes and
                                         ' properties are still set but no XML is rewritten.
-                                        flag = Auto.HasExtensionDictionary()
+                                        flag = blokOpory.HasExtensionDictionary()
                                         If flag Then
-                                            Dim extdict4 = Auto.GetExtensionDictionary()
+                                            Dim extdict4 = blokOpory.GetExtensionDictionary()
                                             Dim xrecord4 = extdict4.GetObject("{90CE424B-0E50-454d-80D1-103A3D746B08}")
                                             xrecord4.GetXRecordData(Resbuf, XDataValues)
 
@@ -302,22 +302,22 @@ Partial Class Кабельное_освещение_Редактор_опоры
 
                                     End Try
 
-                                    Auto.Update()
+                                    blokOpory.Update()
                                 Else
-                                    Dim DynProps1 = Auto.GetDynamicBlockProperties
+                                    Dim DynProps1 = blokOpory.GetDynamicBlockProperties
 
-                                    Dim atts1 = Auto.GetAttributes
+                                    Dim atts1 = blokOpory.GetAttributes
 
 
                                     Dim Resbuf As Object = Nothing
                                     Dim XDataValues As Object = Nothing
 
                                     Dim flag As Boolean
-                                    flag = Auto.HasExtensionDictionary()
+                                    flag = blokOpory.HasExtensionDictionary()
                                     ' Without an extension dictionary the whole replacement is
                                     ' skipped: no new block is inserted and the old one stays.
                                     If flag Then
-                                        Dim extdict5 = Auto.GetExtensionDictionary()
+                                        Dim extdict5 = blokOpory.GetExtensionDictionary()
                                         Dim xrecord5 = extdict5.GetObject("{90CE424B-0E50-454d-80D1-103A3D746B08}")
                                         xrecord5.GetXRecordData(Resbuf, XDataValues)
 
@@ -336,16 +336,16 @@ Partial Class Кабельное_освещение_Редактор_опоры
                                         ' named by words.
                                         Dim atts As String() = Props.ElementAt(9).Attribute("Value").Value.Split("^")
                                         Dim pt(2) As Double
-                                        pt = Auto.Insertionpoint
+                                        pt = blokOpory.Insertionpoint
                                         ' The new block goes at the old insertion point with
                                         ' uniform scale words(5) and rotation 0. If words(5) is
                                         ' empty, CDbl throws before anything is inserted.
-                                        Dim Auto1 = Кабельное_освещение.Activdoc.ModelSpace.InsertBlock(pt, words(0), CDbl(words(5)), CDbl(words(5)), CDbl(words(5)), 0)
+                                        Dim novyiBlok = Кабельное_освещение.Activdoc.ModelSpace.InsertBlock(pt, words(0), CDbl(words(5)), CDbl(words(5)), CDbl(words(5)), 0)
                                         Try
-                                        Auto1.Layer = "Кабельное освещение"
+                                        novyiBlok.Layer = "Кабельное освещение"
 
-                                        Dim DynProps = Auto1.GetDynamicBlockProperties
-                                        Dim atts2 = Auto1.GetAttributes
+                                        Dim DynProps = novyiBlok.GetDynamicBlockProperties
+                                        Dim atts2 = novyiBlok.GetAttributes
 
 
                                         If words(1) <> "" Then
@@ -415,9 +415,9 @@ Partial Class Кабельное_освещение_Редактор_опоры
                                                 Dim current() As String = words(6).Split("*")
                                                 If current(1) <> "" Then
                                                     Кабельное_освещение.Button1.ForeColor = Color.FromArgb(current(1))
-                                                    Dim tr As Object = Auto1.TrueColor
+                                                    Dim tr As Object = novyiBlok.TrueColor
                                                     tr.SetRGB(Кабельное_освещение.Button1.ForeColor.R, Кабельное_освещение.Button1.ForeColor.G, Кабельное_освещение.Button1.ForeColor.B)
-                                                    Auto1.TrueColor = tr
+                                                    novyiBlok.TrueColor = tr
 
                                                 End If
                                             Catch ex As Exception
@@ -426,8 +426,8 @@ Partial Class Кабельное_освещение_Редактор_опоры
 
                                         End If
 
-                                        Dim blockHandle As String = Auto1.Handle
-                                        Кабельное_освещение.DataGridView100.Item(1, tr1).Value = blockHandle
+                                        Dim blockHandle As String = novyiBlok.Handle
+                                        Кабельное_освещение.DataGridView100.Item(1, nomStroki).Value = blockHandle
 
 
                                         ' Previous and next sections come from the old block's XML
@@ -445,7 +445,7 @@ Partial Class Кабельное_освещение_Редактор_опоры
                                             ' back by ElementAt: 0 line name, 1 number, 2 type, 3
                                             ' manual, 4 previous section, 5 next section, 6
                                             ' materials, 7 wiring, 9 block settings.
-                                            Dim DescrOp = New With {.Name = "Опора", .Id = Auto1.Handle, .[Type] = "Кабельное освещение", .Materials = AttValues1,
+                                            Dim DescrOp = New With {.Name = "Опора", .Id = novyiBlok.Handle, .[Type] = "Кабельное освещение", .Materials = AttValues1,
                                                 .Parametres = New Object() {
                                                     New With {.Name = "Имя линии", .Value = Кабельное_освещение.ToolStripComboBox3.Text, .MUnit = ""},
                                                     New With {.Name = "Номер опоры", .Value = DataGridView3.Item(1, i).Value, .MUnit = ""},
@@ -462,7 +462,7 @@ Partial Class Кабельное_освещение_Редактор_опоры
                                             Dim descrXml As String = Кабельное_освещение.GetXmlStringToObject(DescrOp)
 
                                             Try
-                                                Dim extdict6 = Auto1.GetExtensionDictionary()
+                                                Dim extdict6 = novyiBlok.GetExtensionDictionary()
                                                 Dim xrecord6 = extdict6.AddXRecord("{90CE424B-0E50-454d-80D1-103A3D746B08}")
                                                 xrecord6.SetXRecordData(New Short() {1}, New Object() {descrXml})
                                             Catch ex As Exception
@@ -471,13 +471,13 @@ Partial Class Кабельное_освещение_Редактор_опоры
                                         Catch ex As Exception
 
                                         End Try
-                                        Auto1.Update()
+                                        novyiBlok.Update()
                                         ' The old block is deleted last, after the new one holds
                                         ' its attributes and XML.
-                                        Auto.Delete()
+                                        blokOpory.Delete()
                                         Catch ex As Exception
-                                            Auto1.Delete()
-                                            Кабельное_освещение.DataGridView100.Item(1, tr1).Value = Auto.Handle
+                                            novyiBlok.Delete()
+                                            Кабельное_освещение.DataGridView100.Item(1, nomStroki).Value = blokOpory.Handle
                                             Throw
                                         End Try
                                     End If
