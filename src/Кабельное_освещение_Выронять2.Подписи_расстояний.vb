@@ -34,33 +34,33 @@ Partial Public Class Кабельное_освещение_Выронять2
                         ' end is reached, the outer Try ends the loop, and labels added so far
                         ' stay.
                         For i As Integer = 1 To S
-                            Dim EDIN1 As Object
-                            EDIN1 = Кабельное_освещение.Activdoc.HandleToObject _
+                            Dim blok1 As Object
+                            blok1 = Кабельное_освещение.Activdoc.HandleToObject _
                                        (Кабельное_освещение.DataGridView2(1, ComboBox1.SelectedIndex + i - 1).Tag)
-                            Dim EDIN2 As Object
-                            EDIN2 = Кабельное_освещение.Activdoc.HandleToObject _
+                            Dim blok2 As Object
+                            blok2 = Кабельное_освещение.Activdoc.HandleToObject _
                                        (Кабельное_освещение.DataGridView2(1, ComboBox1.SelectedIndex + i).Tag)
-                            Dim TXT1(2) As Double, TXT2(2) As Double
-                            TXT1 = EDIN1.InsertionPoint
-                            TXT2 = EDIN2.InsertionPoint
-                            Dim TXT3(2) As Double
+                            Dim tochka1(2) As Double, tochka2(2) As Double
+                            tochka1 = blok1.InsertionPoint
+                            tochka2 = blok2.InsertionPoint
+                            Dim seredina(2) As Double
                             ' The label sits at the midpoint. For example, (0,0) and (10,0) give
                             ' (5,0).
-                            TXT3(0) = (TXT2(0) - TXT1(0)) / 2 + TXT1(0)
-                            TXT3(1) = (TXT2(1) - TXT1(1)) / 2 + TXT1(1)
-                            TXT3(2) = 0
+                            seredina(0) = (tochka2(0) - tochka1(0)) / 2 + tochka1(0)
+                            seredina(1) = (tochka2(1) - tochka1(1)) / 2 + tochka1(1)
+                            seredina(2) = 0
                             Dim RAST As Double
                             ' This is the planar distance, and Z is ignored. For example, (0,0)
                             ' and (3,4) give the text "5.0".
-                            RAST = Math.Sqrt((Math.Abs(TXT1(0) - TXT2(0))) * (Math.Abs(TXT1(0) - TXT2(0))) + (Math.Abs(TXT1(1) - TXT2(1))) * (Math.Abs(TXT1(1) - TXT2(1))))
+                            RAST = Math.Sqrt((Math.Abs(tochka1(0) - tochka2(0))) * (Math.Abs(tochka1(0) - tochka2(0))) + (Math.Abs(tochka1(1) - tochka2(1))) * (Math.Abs(tochka1(1) - tochka2(1))))
                             Try
                                 Dim itm As Object
-                                itm = Кабельное_освещение.Activdoc.ModelSpace.AddText(Format(RAST, "0.0"), TXT3, 4)
+                                itm = Кабельное_освещение.Activdoc.ModelSpace.AddText(Format(RAST, "0.0"), seredina, 4)
                                 itm.HorizontalAlignment = 1
                                 itm.VerticalAlignment = 2
-                                Dim TEXTNEP1(2) As Double
-                                ' Move shifts the text by the vector from the origin to TXT3.
-                                itm.Move(TEXTNEP1, TXT3)
+                                Dim nachalo(2) As Double
+                                ' Move shifts the text by the vector from the origin to seredina.
+                                itm.Move(nachalo, seredina)
                                 itm.color = 6
                                 itm.Update()
                                 ' masRAZM must have room for every label. A label that is added
@@ -77,30 +77,30 @@ Partial Public Class Кабельное_освещение_Выронять2
                         ' This walks backward over pairs (k-1, k). When the index goes below zero,
                         ' the loop stops the same way.
                         For i As Integer = 1 To S
-                            Dim EDIN1 As Object
-                            EDIN1 = Кабельное_освещение.Activdoc.HandleToObject _
+                            Dim blok1 As Object
+                            blok1 = Кабельное_освещение.Activdoc.HandleToObject _
                                        (Кабельное_освещение.DataGridView2(1, ComboBox1.SelectedIndex - i).Tag)
-                            Dim EDIN2 As Object
-                            EDIN2 = Кабельное_освещение.Activdoc.HandleToObject _
+                            Dim blok2 As Object
+                            blok2 = Кабельное_освещение.Activdoc.HandleToObject _
                                        (Кабельное_освещение.DataGridView2(1, ComboBox1.SelectedIndex - i + 1).Tag)
-                            Dim TXT1(2) As Double, TXT2(2) As Double
-                            TXT1 = EDIN1.InsertionPoint
-                            TXT2 = EDIN2.InsertionPoint
-                            Dim TXT3(2) As Double
-                            TXT3(0) = (TXT2(0) - TXT1(0)) / 2 + TXT1(0)
-                            TXT3(1) = (TXT2(1) - TXT1(1)) / 2 + TXT1(1)
-                            TXT3(2) = 0
+                            Dim tochka1(2) As Double, tochka2(2) As Double
+                            tochka1 = blok1.InsertionPoint
+                            tochka2 = blok2.InsertionPoint
+                            Dim seredina(2) As Double
+                            seredina(0) = (tochka2(0) - tochka1(0)) / 2 + tochka1(0)
+                            seredina(1) = (tochka2(1) - tochka1(1)) / 2 + tochka1(1)
+                            seredina(2) = 0
 
                             Dim RAST As Double
-                            RAST = Math.Sqrt((Math.Abs(TXT1(0) - TXT2(0))) * (Math.Abs(TXT1(0) - TXT2(0))) + (Math.Abs(TXT1(1) - TXT2(1))) * (Math.Abs(TXT1(1) - TXT2(1))))
+                            RAST = Math.Sqrt((Math.Abs(tochka1(0) - tochka2(0))) * (Math.Abs(tochka1(0) - tochka2(0))) + (Math.Abs(tochka1(1) - tochka2(1))) * (Math.Abs(tochka1(1) - tochka2(1))))
 
                             Try
                                 Dim itm As Object
-                                itm = Кабельное_освещение.Activdoc.ModelSpace.AddText(Format(RAST, "0.0"), TXT3, 4)
+                                itm = Кабельное_освещение.Activdoc.ModelSpace.AddText(Format(RAST, "0.0"), seredina, 4)
                                 itm.HorizontalAlignment = 1
                                 itm.VerticalAlignment = 2
-                                Dim TEXTNEP1(2) As Double
-                                itm.Move(TEXTNEP1, TXT3)
+                                Dim nachalo(2) As Double
+                                itm.Move(nachalo, seredina)
                                 itm.color = 6
                                 itm.Update()
                                 masRAZM(masRAZMkol) = itm
