@@ -232,11 +232,11 @@ Public Class Кабельное_освещение_Выровнять
                         Try
                             ' Next(2000, 2000) always returns 2000, and Next(100, 100) always
                             ' returns 100.
-                            Dim TesterROW As New ToastForm(rng.Next(2000, 2000), "Выберите полилинию!") With {
+                            Dim toast As New ToastForm(rng.Next(2000, 2000), "Выберите полилинию!") With {
                                 .Height = rng.Next(100, 100)
                             }
  
-                            TesterROW.Show()
+                            toast.Show()
                         Catch ex1 As Exception
                         End Try
                         GoTo KONEC
@@ -245,11 +245,11 @@ Public Class Кабельное_освещение_Выровнять
                         Кабельное_освещение.POLY = objPolyline
                     Else
                         Try
-                            Dim TesterROW As New ToastForm(rng.Next(2000, 2000), "Выберите полилинию!") With {
+                            Dim toast As New ToastForm(rng.Next(2000, 2000), "Выберите полилинию!") With {
                                 .Height = rng.Next(100, 100)
                             }
 
-                            TesterROW.Show()
+                            toast.Show()
                         Catch ex1 As Exception
                         End Try
                         GoTo KONEC
@@ -261,7 +261,7 @@ Public Class Кабельное_освещение_Выровнять
             'ВЫРОВНИТЬ ПРОЛЕТЫ
             'ТЕКУЩЕЕ ПОЛОЖЕНИЕ RowIndex ДАННЫЕ
             Dim WNOM1, WNOM2 As Integer
-            Dim zzz As Integer
+            Dim nomStroki As Integer
             Dim POINT1() As Double 'первая точка для вставки
             Dim POINT2() As Double 'последняя точка для вставки
             ' Each pass respaces one chunk. It runs from the start point up to the first row
@@ -274,9 +274,9 @@ Public Class Кабельное_освещение_Выровнять
                 WNOM1 = Me.ComboBox1.SelectedIndex + 1 'WNOM1 - Номер строки следующей точки
                 WNOM2 = b - 1 'WNOM2 - Номер строки перед точкой 2
                 'Ищем последнюю лампу внутри отрезка
-                For zzz = WNOM1 To WNOM2
-                    If Кабельное_освещение.DataGridView2.Item(0, zzz).Tag = 1 Then  'Узнаем, лампы последняя или нет
-                        Me.ComboBox2.SelectedIndex = zzz
+                For nomStroki = WNOM1 To WNOM2
+                    If Кабельное_освещение.DataGridView2.Item(0, nomStroki).Tag = 1 Then  'Узнаем, лампы последняя или нет
+                        Me.ComboBox2.SelectedIndex = nomStroki
                         ww = 1
                         Exit For
                     End If
@@ -1136,11 +1136,11 @@ ESL:
 
             'Сообщение об успешном выполнении
             Try
-                Dim TesterROW As New ToastForm(rng.Next(2000, 2000), "Команда выполнена УСПЕШНО!!!") With {
+                Dim toast As New ToastForm(rng.Next(2000, 2000), "Команда выполнена УСПЕШНО!!!") With {
                     .Height = rng.Next(100, 100)
                 }
 
-                TesterROW.Show()
+                toast.Show()
             Catch ex1 As Exception
             End Try
 
