@@ -120,10 +120,10 @@ Partial Public Class Кабельное_освещение_Выронять2
                             ' Random.Next returns the lower bound when both bounds are equal, so
                             ' rng.Next(2000, 2000) is always 2000 and rng.Next(100, 100) is always
                             ' 100.
-                            Dim toastFormm = New ToastForm(rng.Next(2000, 2000), "Выберите полилинию!") With {
+                            Dim toast = New ToastForm(rng.Next(2000, 2000), "Выберите полилинию!") With {
                             .Height = rng.Next(100, 100)
                         }
-                            toastFormm.Show()
+                            toast.Show()
                         Catch
                         End Try
                         Exit Sub
@@ -135,10 +135,10 @@ Partial Public Class Кабельное_освещение_Выронять2
                         Кабельное_освещение.POLY = obAcadSelSet_MS
                     Else
                         Try
-                            Dim toastFormm = New ToastForm(rng.Next(2000, 2000), "Выберите полилинию!") With {
+                            Dim toast = New ToastForm(rng.Next(2000, 2000), "Выберите полилинию!") With {
                             .Height = rng.Next(100, 100)
                         }
-                            toastFormm.Show()
+                            toast.Show()
                         Catch
                         End Try
                         Exit Sub
