@@ -519,29 +519,29 @@ Partial Public Class Механика_редактор_профиля
                 '''''''''''''''''''''''Удаление старых проводов, тросов и трасс''''''''''''''''''''''''''
                 Try
                     For i5 As Integer = 0 To Механика.DataGridView8P.RowCount - 1
-                        Dim mi0() As String = Механика.MASPROVODP(i5).Split("^")
+                        Dim polyaProvoda() As String = Механика.MASPROVODP(i5).Split("^")
                         ' pravayaChast holds one "*"-separated entry per row of DataGridView8P. Rows beyond
                         ' the entry count get "".
                         Dim entries As String() = (pravayaChast).Split("*")
                         If entries.Length > i5 Then
-                            mi0(16) = entries(i5)
+                            polyaProvoda(16) = entries(i5)
                         Else
-                            mi0(16) = ""
+                            polyaProvoda(16) = ""
                         End If
                         ' A record with fewer than 17 "^" fields throws, and the catch then skips
                         ' every remaining row.
                         If Механика.DataGridView8P(3, i5).Value = True Then
                             Механика.MOZHNO = 1
-                            Механика.DataGridView9P(1, 8).Value = mi0(16)
+                            Механика.DataGridView9P(1, 8).Value = polyaProvoda(16)
                             Механика.MOZHNO = 0
                         End If
                         ' Rebuilds the record joined by "^" with field 16 replaced.
                         Dim record As String = 0
-                        For i777 As Integer = 0 To mi0.Length - 1
+                        For i777 As Integer = 0 To polyaProvoda.Length - 1
                             If i777 = 0 Then
-                                record = mi0(i777)
+                                record = polyaProvoda(i777)
                             Else
-                                record = record & "^" & mi0(i777)
+                                record = record & "^" & polyaProvoda(i777)
                             End If
                         Next
                         Механика.MASPROVODP(i5) = record
@@ -583,8 +583,8 @@ Partial Public Class Механика_редактор_профиля
                     Exit Sub
                 End Try
                 '''''''''''''''Вставка новых тросов и проводов от опоры к опоре''''''''''''
-                Dim l111(2) As Double
-                Dim l222(2) As Double
+                Dim tochkaNach(2) As Double
+                Dim tochkaKon(2) As Double
                 Dim nap00 As Double = Механика.TextBox18.Text
                 For i12 As Integer = kolonkaNach To kolonkaKon - 2 Step 2
                     Dim blkRefObj = DirectCast(Механика.Activdoc99.HandleToObject(Механика.DataGridView2P(i12, 0).Tag), Object)
@@ -594,12 +594,12 @@ Partial Public Class Механика_редактор_профиля
 
                     Dim ipstart As Object = blkRefObj.Insertionpoint
                     Dim ipend As Object = blkRefObj2.Insertionpoint
-                    l111(0) = ipstart(0)
-                    l111(1) = ipstart(1)
-                    l111(2) = 0.0
-                    l222(0) = ipend(0)
-                    l222(1) = ipend(1)
-                    l222(2) = 0.0
+                    tochkaNach(0) = ipstart(0)
+                    tochkaNach(1) = ipstart(1)
+                    tochkaNach(2) = 0.0
+                    tochkaKon(0) = ipend(0)
+                    tochkaKon(1) = ipend(1)
+                    tochkaKon(2) = 0.0
                     Try
                         Dim LO As Double = 0.0
                         Dim GL As Double = 0.0
@@ -608,8 +608,8 @@ Partial Public Class Механика_редактор_профиля
                         Dim Stroka As String = ""
                         Dim Stroka2 As String = ""
 
-                        Dim hd1 As Integer = Механика.DataGridView8P.Rows.Count - 1
-                        For I33 As Integer = 0 To hd1
+                        Dim poslStroka As Integer = Механика.DataGridView8P.Rows.Count - 1
+                        For I33 As Integer = 0 To poslStroka
                             If Механика.DataGridView8P(0, I33).Value = True Then
                                 ' The combo picks a row pair 19 + 2k / 20 + 2k for k = 0..5. Each
                                 ' cell is "^"-separated, one entry per wire row. A short list
@@ -717,7 +717,7 @@ Partial Public Class Механика_редактор_профиля
                                             ' right end but mirrors x, so every polyline still
                                             ' starts at the left support. The deletion window
                                             ' above relies on that first vertex.
-                                            If l111(1) + FF / MASHv >= l222(1) + FF2 / MASHv Then
+                                            If tochkaNach(1) + FF / MASHv >= tochkaKon(1) + FF2 / MASHv Then
                                                 ' F2 is the span of a symmetric parabola through the
                                                 ' higher attachment, with its vertex at F2/2. The
                                                 ' curve y = FF − GL·x·(F2 − x)/(2·LO) then meets the
@@ -726,20 +726,20 @@ Partial Public Class Механика_редактор_профиля
                                                 ' span 100, LO 100, GL 1, height difference 5 gives
                                                 ' F2 = 100 + 2·100·5/(100·1) = 110, and at x = 100
                                                 ' the curve is 1·100·10/200 = 5 below its start.
-                                                F2 = CDbl(Механика.DataGridView2P(i12 + 1, 8).Value) + (2 * LO * (l111(1) * MASHv + FF - (l222(1) * MASHv + FF2))) / (CDbl(Механика.DataGridView2P(i12 + 1, 8).Value) * GL)
+                                                F2 = CDbl(Механика.DataGridView2P(i12 + 1, 8).Value) + (2 * LO * (tochkaNach(1) * MASHv + FF - (tochkaKon(1) * MASHv + FF2))) / (CDbl(Механика.DataGridView2P(i12 + 1, 8).Value) * GL)
                                                 ' One vertex per unit of span length (k1 / MASHg
                                                 ' gives the drawing x). A fractional span leaves the
                                                 ' loop short of the end, so the exact end point is
                                                 ' appended after it. ARR_POINTS holds 50001 values,
                                                 ' enough for spans up to about 16,665 units.
                                                 For k1 As Double = 0 To Механика.DataGridView2P(i12 + 1, 8).Value
-                                                    ARR_POINTS(ARR_POINTS_Count) = l111(0) + k1 / MASHg
-                                                    ARR_POINTS(ARR_POINTS_Count + 1) = l111(1) + (FF - GL * k1 * (F2 - k1) / (2 * LO)) / MASHv
+                                                    ARR_POINTS(ARR_POINTS_Count) = tochkaNach(0) + k1 / MASHg
+                                                    ARR_POINTS(ARR_POINTS_Count + 1) = tochkaNach(1) + (FF - GL * k1 * (F2 - k1) / (2 * LO)) / MASHv
                                                     ARR_POINTS(ARR_POINTS_Count + 2) = 0
                                                     ARR_POINTS_Count = ARR_POINTS_Count + 3
                                                 Next
-                                                ARR_POINTS(ARR_POINTS_Count) = l111(0) + CDbl(Механика.DataGridView2P(i12 + 1, 8).Value) / MASHg
-                                                ARR_POINTS(ARR_POINTS_Count + 1) = l222(1) + FF2 / MASHv
+                                                ARR_POINTS(ARR_POINTS_Count) = tochkaNach(0) + CDbl(Механика.DataGridView2P(i12 + 1, 8).Value) / MASHg
+                                                ARR_POINTS(ARR_POINTS_Count + 1) = tochkaKon(1) + FF2 / MASHv
                                                 ARR_POINTS(ARR_POINTS_Count + 2) = 0
                                                 ARR_POINTS_Count = ARR_POINTS_Count + 3
                                                 ' Trims the buffer to the values actually written so
@@ -753,15 +753,15 @@ Partial Public Class Механика_редактор_профиля
                                                 End If
 
                                             Else
-                                                F2 = CDbl(Механика.DataGridView2P(i12 + 1, 8).Value) + (2 * LO * (l222(1) * MASHv + FF2 - (l111(1) * MASHv + FF))) / (CDbl(Механика.DataGridView2P(i12 + 1, 8).Value) * GL)
+                                                F2 = CDbl(Механика.DataGridView2P(i12 + 1, 8).Value) + (2 * LO * (tochkaKon(1) * MASHv + FF2 - (tochkaNach(1) * MASHv + FF))) / (CDbl(Механика.DataGridView2P(i12 + 1, 8).Value) * GL)
                                                 For k1 As Double = Механика.DataGridView2P(i12 + 1, 8).Value To 0 Step -1
-                                                    ARR_POINTS(ARR_POINTS_Count) = l111(0) + (CDbl(Механика.DataGridView2P(i12 + 1, 8).Value) - k1) / MASHg
-                                                    ARR_POINTS(ARR_POINTS_Count + 1) = l222(1) + (FF2 - GL * k1 * (F2 - k1) / (2 * LO)) / MASHv
+                                                    ARR_POINTS(ARR_POINTS_Count) = tochkaNach(0) + (CDbl(Механика.DataGridView2P(i12 + 1, 8).Value) - k1) / MASHg
+                                                    ARR_POINTS(ARR_POINTS_Count + 1) = tochkaKon(1) + (FF2 - GL * k1 * (F2 - k1) / (2 * LO)) / MASHv
                                                     ARR_POINTS(ARR_POINTS_Count + 2) = 0
                                                     ARR_POINTS_Count = ARR_POINTS_Count + 3
                                                 Next
-                                                ARR_POINTS(ARR_POINTS_Count) = l222(0)
-                                                ARR_POINTS(ARR_POINTS_Count + 1) = l222(1) + FF2 / MASHv
+                                                ARR_POINTS(ARR_POINTS_Count) = tochkaKon(0)
+                                                ARR_POINTS(ARR_POINTS_Count + 1) = tochkaKon(1) + FF2 / MASHv
                                                 ARR_POINTS(ARR_POINTS_Count + 2) = 0
                                                 ARR_POINTS_Count = ARR_POINTS_Count + 3
                                                 ReDim Preserve ARR_POINTS(ARR_POINTS_Count - 1)
@@ -822,10 +822,10 @@ Partial Public Class Механика_редактор_профиля
             Try
                 ' Next with equal bounds returns that bound, so this is always 2000 and the height
                 ' is always 100.
-                Dim DK = New ToastForm(rng.Next(2000, 2000), "Команда выполнена успешно!!!") With {
+                Dim toast = New ToastForm(rng.Next(2000, 2000), "Команда выполнена успешно!!!") With {
                     .Height = rng.Next(100, 100)
                 }
-                DK.Show()
+                toast.Show()
             Catch
             End Try
             Me.Text = "Редактор опоры"
