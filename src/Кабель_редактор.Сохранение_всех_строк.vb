@@ -66,14 +66,14 @@ Partial Class Кабель_редактор
                     ' name, and the rest are read by position. A string with too few parts throws
                     ' at the first missing index. Properties set before that point stay set, and
                     ' the rest are skipped.
-                    Dim ssss() As String = DataGridView1.Rows(i).Cells(17).Value.ToString.Split("^")
-                    objDynBlock(8).value = ssss(0)
+                    Dim geometriya_sv() As String = DataGridView1.Rows(i).Cells(17).Value.ToString.Split("^")
+                    objDynBlock(8).value = geometriya_sv(0)
                     ' One-line variants read elements 4 and 7. Two-line variants read 1, 2, 3, 5,
                     ' 6 and 8. Three-line variants read 1 through 8.
-                    If ssss(0) = "1) 1 Линия" Or ssss(0) = "2) 1 Линия с ВОЛС" Then
+                    If geometriya_sv(0) = "1) 1 Линия" Or geometriya_sv(0) = "2) 1 Линия с ВОЛС" Then
                         ' Only the exact string "0" gives 0. Any other value, including an empty
                         ' one, gives 1.
-                        If ssss(7) = "0" Then
+                        If geometriya_sv(7) = "0" Then
                             objDynBlock(15).value = CShort(0)
                         Else
                             objDynBlock(15).value = CShort(1)
@@ -81,45 +81,45 @@ Partial Class Кабель_редактор
                         ' Dots and commas become the culture's decimal separator because CDbl parses
                         ' with the current culture. For example, "0.35" is read as 0.35 where the
                         ' decimal separator is a comma.
-                        objDynBlock(13).value = CDbl(ssss(4).Replace(",", ".").Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
+                        objDynBlock(13).value = CDbl(geometriya_sv(4).Replace(",", ".").Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
                     End If
-                    If ssss(0) = "3) 2 Линии" Or ssss(0) = "4) 2 Линии с ВОЛС (2 шт.)" Or ssss(0) = "5) 2 Линии с ВОЛС (1 шт.в)" _
-                                   Or ssss(0) = "6) 2 Линии с ВОЛС (1 шт.н)" Then
-                        objDynBlock(24).value = CDbl(ssss(1).Replace(",", ".").Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
-                        objDynBlock(26).value = CDbl(ssss(2).Replace(",", ".").Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
-                        objDynBlock(32).value = CDbl(ssss(3).Replace(",", ".").Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
-                        objDynBlock(38).value = CDbl(ssss(5).Replace(",", ".").Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
-                        If ssss(6) = "0" Then
+                    If geometriya_sv(0) = "3) 2 Линии" Or geometriya_sv(0) = "4) 2 Линии с ВОЛС (2 шт.)" Or geometriya_sv(0) = "5) 2 Линии с ВОЛС (1 шт.в)" _
+                                   Or geometriya_sv(0) = "6) 2 Линии с ВОЛС (1 шт.н)" Then
+                        objDynBlock(24).value = CDbl(geometriya_sv(1).Replace(",", ".").Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
+                        objDynBlock(26).value = CDbl(geometriya_sv(2).Replace(",", ".").Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
+                        objDynBlock(32).value = CDbl(geometriya_sv(3).Replace(",", ".").Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
+                        objDynBlock(38).value = CDbl(geometriya_sv(5).Replace(",", ".").Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
+                        If geometriya_sv(6) = "0" Then
                             objDynBlock(40).value = CShort(0)
                         Else
                             objDynBlock(40).value = CShort(1)
                         End If
-                        If ssss(8) = "0" Then
+                        If geometriya_sv(8) = "0" Then
                             objDynBlock(41).value = CShort(0)
                         Else
                             objDynBlock(41).value = CShort(1)
                         End If
                     End If
-                    If ssss(0) = "7) 3 Линии" Or ssss(0) = "8) 3 Линии с ВОЛС" Or ssss(0) = "9) 3 Линии с ВОЛС (1 шт. в)" _
-                                   Or ssss(0) = "10) 3 Линии с ВОЛС (1 шт. ср)" Or ssss(0) = "11) 3 Линии с ВОЛС (1 шт. н)" _
-                                   Or ssss(0) = "12) 3 Линии с ВОЛС (2 шт.нет в)" Or ssss(0) = "13) 3 Линии с ВОЛС (2 шт.нет ср)" _
-                                   Or ssss(0) = "14) 3 Линии с ВОЛС (2 шт.нет н)" Then
-                        objDynBlock(24).value = CDbl(ssss(1).Replace(",", ".").Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
-                        objDynBlock(26).value = CDbl(ssss(2).Replace(",", ".").Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
-                        objDynBlock(32).value = CDbl(ssss(3).Replace(",", ".").Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
-                        objDynBlock(13).value = CDbl(ssss(4).Replace(",", ".").Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
-                        objDynBlock(38).value = CDbl(ssss(5).Replace(",", ".").Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
-                        If ssss(6) = "0" Then
+                    If geometriya_sv(0) = "7) 3 Линии" Or geometriya_sv(0) = "8) 3 Линии с ВОЛС" Or geometriya_sv(0) = "9) 3 Линии с ВОЛС (1 шт. в)" _
+                                   Or geometriya_sv(0) = "10) 3 Линии с ВОЛС (1 шт. ср)" Or geometriya_sv(0) = "11) 3 Линии с ВОЛС (1 шт. н)" _
+                                   Or geometriya_sv(0) = "12) 3 Линии с ВОЛС (2 шт.нет в)" Or geometriya_sv(0) = "13) 3 Линии с ВОЛС (2 шт.нет ср)" _
+                                   Or geometriya_sv(0) = "14) 3 Линии с ВОЛС (2 шт.нет н)" Then
+                        objDynBlock(24).value = CDbl(geometriya_sv(1).Replace(",", ".").Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
+                        objDynBlock(26).value = CDbl(geometriya_sv(2).Replace(",", ".").Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
+                        objDynBlock(32).value = CDbl(geometriya_sv(3).Replace(",", ".").Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
+                        objDynBlock(13).value = CDbl(geometriya_sv(4).Replace(",", ".").Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
+                        objDynBlock(38).value = CDbl(geometriya_sv(5).Replace(",", ".").Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
+                        If geometriya_sv(6) = "0" Then
                             objDynBlock(40).value = CShort(0)
                         Else
                             objDynBlock(40).value = CShort(1)
                         End If
-                        If ssss(7) = "0" Then
+                        If geometriya_sv(7) = "0" Then
                             objDynBlock(15).value = CShort(0)
                         Else
                             objDynBlock(15).value = CShort(1)
                         End If
-                        If ssss(8) = "0" Then
+                        If geometriya_sv(8) = "0" Then
                             objDynBlock(41).value = CShort(0)
                         Else
                             objDynBlock(41).value = CShort(1)
@@ -146,28 +146,28 @@ Partial Class Кабель_редактор
                         ' Cell 23 is split into twelve parts for attributes 6 to 17 in order. With
                         ' fewer parts, the attributes after the last available part keep their old
                         ' text.
-                        Dim ssss() As String = DataGridView1.Rows(i).Cells(23).Value.ToString.Split("^")
-                        objAtts(6).TextString = ssss(0)
-                        objAtts(7).TextString = ssss(1)
-                        objAtts(8).TextString = ssss(2)
-                        objAtts(9).TextString = ssss(3)
-                        objAtts(10).TextString = ssss(4)
-                        objAtts(11).TextString = ssss(5)
-                        objAtts(12).TextString = ssss(6)
-                        objAtts(13).TextString = ssss(7)
-                        objAtts(14).TextString = ssss(8)
-                        objAtts(15).TextString = ssss(9)
-                        objAtts(16).TextString = ssss(10)
-                        objAtts(17).TextString = ssss(11)
+                        Dim vynoska_mufty() As String = DataGridView1.Rows(i).Cells(23).Value.ToString.Split("^")
+                        objAtts(6).TextString = vynoska_mufty(0)
+                        objAtts(7).TextString = vynoska_mufty(1)
+                        objAtts(8).TextString = vynoska_mufty(2)
+                        objAtts(9).TextString = vynoska_mufty(3)
+                        objAtts(10).TextString = vynoska_mufty(4)
+                        objAtts(11).TextString = vynoska_mufty(5)
+                        objAtts(12).TextString = vynoska_mufty(6)
+                        objAtts(13).TextString = vynoska_mufty(7)
+                        objAtts(14).TextString = vynoska_mufty(8)
+                        objAtts(15).TextString = vynoska_mufty(9)
+                        objAtts(16).TextString = vynoska_mufty(10)
+                        objAtts(17).TextString = vynoska_mufty(11)
                     Catch ex As Exception
                     End Try
                     Try
                         ' Cells 12 and 13 hold ";"-separated lists, and only their first entries
                         ' are compared. With "5;…" in column 13 and "3;…" in column 12, property
                         ' 76 gets 0.
-                        Dim ccc() As String = DataGridView1(12, i).Value.ToString.Split(";")
-                        Dim cccn() As String = DataGridView1(13, i).Value.ToString.Split(";")
-                        If CDbl(cccn(0)) >= CDbl(ccc(0)) Then objDynBlock(76).value = CShort(0) Else objDynBlock(76).value = CShort(1)
+                        Dim nachaloXY() As String = DataGridView1(12, i).Value.ToString.Split(";")
+                        Dim konecXY() As String = DataGridView1(13, i).Value.ToString.Split(";")
+                        If CDbl(konecXY(0)) >= CDbl(nachaloXY(0)) Then objDynBlock(76).value = CShort(0) Else objDynBlock(76).value = CShort(1)
                     Catch ex As Exception
                     End Try
                 End If
@@ -243,25 +243,25 @@ Partial Class Кабель_редактор
                 objAtts(7).TextString = DataGridView1.Rows(i).Cells(24).Value + "#" + DataGridView1.Rows(i).Cells(18).Value
 
                 Try
-                    Dim ssss() As String = DataGridView1.Rows(i).Cells(17).Value.ToString.Split("^")
-                    objDynBlock(13).value = ssss(0)
-                    If ssss(0) = "1) ГНБ 1 прокол" Or ssss(0) = "4) ГШБ 1 прокол" Then
+                    Dim geometriya_sv() As String = DataGridView1.Rows(i).Cells(17).Value.ToString.Split("^")
+                    objDynBlock(13).value = geometriya_sv(0)
+                    If geometriya_sv(0) = "1) ГНБ 1 прокол" Or geometriya_sv(0) = "4) ГШБ 1 прокол" Then
                         ' Cell values are divided by 1000 before going to the block. For example,
                         ' "1500" becomes 1.5.
-                        objDynBlock(28).value = CDbl(ssss(4)) / 1000
+                        objDynBlock(28).value = CDbl(geometriya_sv(4)) / 1000
                     End If
-                    If ssss(0) = "2) ГНБ 2 прокола" Or ssss(0) = "5) ГШБ 2 прокола" Then
-                        objDynBlock(32).value = CDbl(ssss(1))
-                        objDynBlock(34).value = CDbl(ssss(2))
-                        objDynBlock(26).value = CDbl(ssss(3)) / 1000
-                        objDynBlock(30).value = CDbl(ssss(5)) / 1000
+                    If geometriya_sv(0) = "2) ГНБ 2 прокола" Or geometriya_sv(0) = "5) ГШБ 2 прокола" Then
+                        objDynBlock(32).value = CDbl(geometriya_sv(1))
+                        objDynBlock(34).value = CDbl(geometriya_sv(2))
+                        objDynBlock(26).value = CDbl(geometriya_sv(3)) / 1000
+                        objDynBlock(30).value = CDbl(geometriya_sv(5)) / 1000
                     End If
-                    If ssss(0) = "3) ГНБ 3 прокола" Or ssss(0) = "6) ГШБ 3 прокола" Then
-                        objDynBlock(32).value = CDbl(ssss(1))
-                        objDynBlock(34).value = CDbl(ssss(2))
-                        objDynBlock(26).value = CDbl(ssss(3)) / 1000
-                        objDynBlock(28).value = CDbl(ssss(4)) / 1000
-                        objDynBlock(30).value = CDbl(ssss(5)) / 1000
+                    If geometriya_sv(0) = "3) ГНБ 3 прокола" Or geometriya_sv(0) = "6) ГШБ 3 прокола" Then
+                        objDynBlock(32).value = CDbl(geometriya_sv(1))
+                        objDynBlock(34).value = CDbl(geometriya_sv(2))
+                        objDynBlock(26).value = CDbl(geometriya_sv(3)) / 1000
+                        objDynBlock(28).value = CDbl(geometriya_sv(4)) / 1000
+                        objDynBlock(30).value = CDbl(geometriya_sv(5)) / 1000
                     End If
                     Try
                         DataGridView1(3, i).Style.BackColor = Color.Blue
@@ -417,50 +417,50 @@ Partial Class Кабель_редактор
 
                 objAtts(6).TextString = DataGridView1.Rows(i).Cells(24).Value + "#" + DataGridView1.Rows(i).Cells(18).Value
                 Try
-                    Dim ssss() As String = DataGridView1.Rows(i).Cells(17).Value.ToString.Split("^")
-                    objDynBlock(5).value = ssss(0)
-                    If ssss(0) = "1) На 1 ЛИНИЮ" Or ssss(0) = "6) Под дорогой 1 Линия" Then
+                    Dim geometriya_sv() As String = DataGridView1.Rows(i).Cells(17).Value.ToString.Split("^")
+                    objDynBlock(5).value = geometriya_sv(0)
+                    If geometriya_sv(0) = "1) На 1 ЛИНИЮ" Or geometriya_sv(0) = "6) Под дорогой 1 Линия" Then
 
                         ' With one line, properties 15 and 17 get the same value.
-                        objDynBlock(15).value = CDbl(ssss(1)) / 1000
-                        objDynBlock(17).value = CDbl(ssss(1)) / 1000
+                        objDynBlock(15).value = CDbl(geometriya_sv(1)) / 1000
+                        objDynBlock(17).value = CDbl(geometriya_sv(1)) / 1000
 
                     End If
 
-                    If ssss(0) = "2) На 2 ЛИНИИ" Or ssss(0) = "7) Под дорогой 2 Линии" Then
+                    If geometriya_sv(0) = "2) На 2 ЛИНИИ" Or geometriya_sv(0) = "7) Под дорогой 2 Линии" Then
 
-                        objDynBlock(15).value = CDbl(ssss(1)) / 1000
+                        objDynBlock(15).value = CDbl(geometriya_sv(1)) / 1000
                         ' Property 17 is the sum of two spacings. For example, "300" and "200"
                         ' give 15 = 0.3, 17 = 0.5 and 19 = 0.2. For three lines the sum uses
                         ' elements 1 and 3 instead.
-                        objDynBlock(17).value = CDbl(ssss(1)) / 1000 + CDbl(ssss(2)) / 1000
-                        objDynBlock(19).value = CDbl(ssss(2)) / 1000
-                        objDynBlock(21).value = CDbl(ssss(3)) / 1000
+                        objDynBlock(17).value = CDbl(geometriya_sv(1)) / 1000 + CDbl(geometriya_sv(2)) / 1000
+                        objDynBlock(19).value = CDbl(geometriya_sv(2)) / 1000
+                        objDynBlock(21).value = CDbl(geometriya_sv(3)) / 1000
 
                     End If
 
-                    If ssss(0) = "3) На 3 ЛИНИИ" Or ssss(0) = "8) Под дорогой 3 Линии" Then
-                        objDynBlock(15).value = CDbl(ssss(1)) / 1000
-                        objDynBlock(17).value = CDbl(ssss(1)) / 1000 + CDbl(ssss(3)) / 1000
-                        objDynBlock(19).value = CDbl(ssss(2)) / 1000
-                        objDynBlock(21).value = CDbl(ssss(3)) / 1000
+                    If geometriya_sv(0) = "3) На 3 ЛИНИИ" Or geometriya_sv(0) = "8) Под дорогой 3 Линии" Then
+                        objDynBlock(15).value = CDbl(geometriya_sv(1)) / 1000
+                        objDynBlock(17).value = CDbl(geometriya_sv(1)) / 1000 + CDbl(geometriya_sv(3)) / 1000
+                        objDynBlock(19).value = CDbl(geometriya_sv(2)) / 1000
+                        objDynBlock(21).value = CDbl(geometriya_sv(3)) / 1000
                     End If
 
                     ' Road-crossing variants also take element 5 as the attribute 4 label.
-                    If ssss(0) = "6) Под дорогой 1 Линия" Or ssss(0) = "7) Под дорогой 2 Линии" Or ssss(0) = "8) Под дорогой 3 Линии" Then
+                    If geometriya_sv(0) = "6) Под дорогой 1 Линия" Or geometriya_sv(0) = "7) Под дорогой 2 Линии" Or geometriya_sv(0) = "8) Под дорогой 3 Линии" Then
 
-                        objAtts(4).TextString = ssss(5)
+                        objAtts(4).TextString = geometriya_sv(5)
 
                     End If
 
-                    If ssss(0) = "4) С футляром d710" Then
-                        objDynBlock(15).value = CDbl(ssss(1)) / 1000
-                        objDynBlock(17).value = CDbl(ssss(1)) / 1000
-                        objAtts(1).TextString = ssss(7)
+                    If geometriya_sv(0) = "4) С футляром d710" Then
+                        objDynBlock(15).value = CDbl(geometriya_sv(1)) / 1000
+                        objDynBlock(17).value = CDbl(geometriya_sv(1)) / 1000
+                        objAtts(1).TextString = geometriya_sv(7)
                         ' Dividing by 2000 gives half of the value over 1000. For example, "710"
                         ' gives 0.355 for both properties 23 and 25.
-                        objDynBlock(23).value = CDbl(ssss(8)) / 2000
-                        objDynBlock(25).value = CDbl(ssss(8)) / 2000
+                        objDynBlock(23).value = CDbl(geometriya_sv(8)) / 2000
+                        objDynBlock(25).value = CDbl(geometriya_sv(8)) / 2000
                     End If
                 Catch ex As Exception
                 End Try

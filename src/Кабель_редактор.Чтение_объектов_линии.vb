@@ -196,8 +196,8 @@ Partial Public Class Кабель_редактор
                                         DataGridView4.Item(8, DataGridView4.RowCount - 1).Value = Format(dinamicheskie(3).value, "0.00").Replace(".", ",")
                                         DataGridView4.Item(9, DataGridView4.RowCount - 1).Value = Raboba(1).TextString
 
-                                        For Each celll In DataGridView4.Rows.Item(DataGridView4.RowCount - 1).Cells
-                                            celll.Style.BackColor = Color.FromArgb(255, 192, 192)
+                                        For Each yacheika In DataGridView4.Rows.Item(DataGridView4.RowCount - 1).Cells
+                                            yacheika.Style.BackColor = Color.FromArgb(255, 192, 192)
                                         Next
                                     End If
                                     If BlockTableRecord = "Муфта" Then
@@ -206,9 +206,9 @@ Partial Public Class Кабель_редактор
                                         DataGridView4.Item(9, DataGridView4.RowCount - 1).Value = Raboba(1).TextString
 
                                         DataGridView4.Item(14, DataGridView4.RowCount - 1).Value = Raboba(5).TextString
-                                        For Each celll In DataGridView4.Rows.Item(DataGridView4.RowCount - 1).Cells
-                                            celll.Style.BackColor = Color.Red
-                                            celll.Style.ForeColor = Color.White
+                                        For Each yacheika In DataGridView4.Rows.Item(DataGridView4.RowCount - 1).Cells
+                                            yacheika.Style.BackColor = Color.Red
+                                            yacheika.Style.ForeColor = Color.White
                                         Next
                                     End If
                                     If BlockTableRecord = "ГНБ" Then
@@ -243,9 +243,9 @@ Partial Public Class Кабель_редактор
                                         Else
                                             DataGridView4.Item(14, DataGridView4.RowCount - 1).Value = Raboba(6).TextString
                                         End If
-                                        For Each celll In DataGridView4.Rows.Item(DataGridView4.RowCount - 1).Cells
-                                            celll.Style.BackColor = Color.Blue
-                                            celll.Style.ForeColor = Color.White
+                                        For Each yacheika In DataGridView4.Rows.Item(DataGridView4.RowCount - 1).Cells
+                                            yacheika.Style.BackColor = Color.Blue
+                                            yacheika.Style.ForeColor = Color.White
                                         Next
                                     End If
                                     Continue For
