@@ -288,7 +288,7 @@ Partial Public Class Кабель_Расчет
             If DataGridView2.RowCount <> 0 Then
                 For i = 0 To DataGridView2.RowCount - 1
                     ProgressBar1.PerformStep()
-                    Dim nnn = 0
+                    Dim strokaVzyata = 0
                     If tP = 1 Then
                         If DataGridView2.Item(2, i).Value <> "-//-" Then
                             ' The range is half-open: a row with column 3 equal to tR is taken,
@@ -300,16 +300,16 @@ Partial Public Class Кабель_Расчет
                                 ' and a row is taken only if one entry's name equals
                                 ' ComboBox30.Text.
                                 If ComboBox30.Items.Count = 0 Then
-                                    nnn = 1
+                                    strokaVzyata = 1
                                 Else
                                     If ComboBox30.SelectedIndex <= 0 Then
-                                        nnn = 1
+                                        strokaVzyata = 1
                                     Else
                                         Dim obj1 = DataGridView2.Item(18, i).Value.ToString.Split(CChar("^"))
                                         For j8 = 0 To obj1.Length - 1
                                             Dim obj = obj1(j8).Split(CChar("*"))
                                             If obj(0) = ComboBox30.Text Then
-                                                nnn = 1
+                                                strokaVzyata = 1
                                                 Exit For
                                             End If
                                         Next
@@ -319,23 +319,23 @@ Partial Public Class Кабель_Расчет
                         End If
                     Else
                         If ComboBox30.Items.Count = 0 Then
-                            nnn = 1
+                            strokaVzyata = 1
                         Else
                             If ComboBox30.SelectedIndex <= 0 Then
-                                nnn = 1
+                                strokaVzyata = 1
                             Else
                                 Dim obj1 = DataGridView2.Item(18, i).Value.ToString.Split(CChar("^"))
                                 For j8 = 0 To obj1.Length - 1
                                     Dim obj = obj1(j8).Split(CChar("*"))
                                     If obj(0) = ComboBox30.Text Then
-                                        nnn = 1
+                                        strokaVzyata = 1
                                         Exit For
                                     End If
                                 Next
                             End If
                         End If
                     End If
-                    If nnn = 1 Then
+                    If strokaVzyata = 1 Then
                         ' ssV = 0 means the current section has no result row yet. It is reset at
                         ' every section-breaking joint, so the next included row opens a new row.
                         If ssV = 0 Then
