@@ -254,18 +254,18 @@ Partial Public Class Кабель_основная
                             If TextBox50.Text = "" Then razn2 = 1
                             For ioo As Integer = 0 To DataGridView2.RowCount - 1
                                 If DataGridView2.Item(6, ioo).Value = "Муфта" Then
-                                    Dim nnn As String = ""
+                                    Dim nomerMufty As String = ""
                                     ' The coupling label in column 14 is compared from its first
                                     ' digit on, so a label "K-12" is matched by the text "12".
                                     Dim mn() As String = (From M As Match In Regex.Matches(DataGridView2.Item(14, ioo).Value, "[0-9]+(\[0-9]+)?") Select M.Groups(0).Value).ToArray
-                                    If mn.Length <> 0 Then nnn = DataGridView2.Item(14, ioo).Value.ToString.Remove(0, DataGridView2.Item(14, ioo).Value.ToString.IndexOf(mn(0)))
+                                    If mn.Length <> 0 Then nomerMufty = DataGridView2.Item(14, ioo).Value.ToString.Remove(0, DataGridView2.Item(14, ioo).Value.ToString.IndexOf(mn(0)))
 
-                                    If TextBox49.Text <> "" And nnn = TextBox49.Text Then
+                                    If TextBox49.Text <> "" And nomerMufty = TextBox49.Text Then
                                         nom11 = DataGridView2.Item(3, ioo).Value
                                         razn1 = 1
                                     End If
 
-                                    If TextBox50.Text <> "" And nnn = TextBox50.Text Then
+                                    If TextBox50.Text <> "" And nomerMufty = TextBox50.Text Then
                                         nom22 = DataGridView2.Item(3, ioo).Value
                                         razn2 = 1
                                     End If

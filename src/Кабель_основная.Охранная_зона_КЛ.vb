@@ -120,8 +120,8 @@ Partial Public Class Кабель_основная
             Try
                 ' A selection set name must be unique in the document, so an old "Brirolio72" is
                 ' deleted before Add.
-                Dim akk As Object = Activdoc.SelectionSets
-                For Each namsel In akk
+                Dim nabory As Object = Activdoc.SelectionSets
+                For Each namsel In nabory
                     If namsel.Name = "Brirolio72" Then
                         namsel.Delete()
                         Exit For
@@ -600,12 +600,12 @@ Partial Public Class Кабель_основная
                                             ' own handle, so no other piece shares it.
                                             If namsel1.Count = 2 Then
                                                 For Each pr In namsel1
-                                                    Dim ddtr As Object = pr.Copy
-                                                    ddtr.color = "255"
+                                                    Dim kopiya As Object = pr.Copy
+                                                    kopiya.color = "255"
                                                     rr8 = rr8 + 1
-                                                    massiv8(rr8, 0) = ddtr
+                                                    massiv8(rr8, 0) = kopiya
                                                     massiv8(rr8, 1) = "1"
-                                                    massiv8(rr8, 2) = ddtr.Handle
+                                                    massiv8(rr8, 2) = kopiya.Handle
                                                     If rr8 >= 1 Then
                                                         massiv8(rr8 - 1, 3) = ""
                                                         massiv8(rr8, 3) = "1"
@@ -618,12 +618,12 @@ Partial Public Class Кабель_основная
                                                     If pervyiPropushen = 0 Then
                                                         pervyiPropushen = 1
                                                     Else
-                                                        Dim ddtr As Object = pr.Copy
-                                                        ddtr.color = "255"
+                                                        Dim kopiya As Object = pr.Copy
+                                                        kopiya.color = "255"
                                                         rr8 = rr8 + 1
-                                                        massiv8(rr8, 0) = ddtr
+                                                        massiv8(rr8, 0) = kopiya
                                                         massiv8(rr8, 1) = "1"
-                                                        massiv8(rr8, 2) = ddtr.Handle
+                                                        massiv8(rr8, 2) = kopiya.Handle
                                                         If rr8 >= 1 Then
                                                             massiv8(rr8 - 1, 3) = ""
                                                             massiv8(rr8, 3) = "1"
@@ -729,13 +729,13 @@ Partial Public Class Кабель_основная
                                 If coordinateY(0) < MAXX2 Then MAXX2 = coordinateY(0)
                                 If coordinateY(1) > MAXY Then MAXY = coordinateY(1)
                                 If coordinateY(1) < MAXY2 Then MAXY2 = coordinateY(1)
-                                Dim coppy As Object = objj444.Copy
-                                coppy.color = "255"
+                                Dim kopiya As Object = objj444.Copy
+                                kopiya.color = "255"
                                 Try
                                     rr8 = rr8 + 1
                                     ' Column 2 stays Nothing here. Compared late-bound, Nothing
                                     ' equals "", so fibre pieces are always eligible for bridging.
-                                    massiv8(rr8, 0) = coppy
+                                    massiv8(rr8, 0) = kopiya
                                     massiv8(rr8, 1) = "1"
                                 Catch ex As Exception
                                 End Try
@@ -892,8 +892,8 @@ Met1:
                                                     ' the selection. JOIN keeps the arc as a curved
                                                     ' segment. mastochdx still gets the far end, so its
                                                     ' count matches the polyline's vertices.
-                                                    Dim jjop213 As String = "(handent " & Chr(34) & stranKZ1.Handle & Chr(34) & ")" & Chr(13) & "(handent " & Chr(34) & obg2.Handle & Chr(34) & ")" & Chr(13)
-                                                    Activdoc.SendCommand("_JOIN" & Chr(13) & jjop213 & Chr(13))
+                                                    Dim komandaJoin As String = "(handent " & Chr(34) & stranKZ1.Handle & Chr(34) & ")" & Chr(13) & "(handent " & Chr(34) & obg2.Handle & Chr(34) & ")" & Chr(13)
+                                                    Activdoc.SendCommand("_JOIN" & Chr(13) & komandaJoin & Chr(13))
                                                     stranKZ1.Update()
                                                     ' A piece absorbed by JOIN no longer exists on its
                                                     ' own. Clearing column 1 keeps the final cleanup
@@ -917,8 +917,8 @@ Met1:
                                                     mastochdx(coltochpisk) = tochka112(0)
                                                     mastochdx(coltochpisk + 1) = tochka112(1)
                                                     coltochpisk = coltochpisk + 2
-                                                    Dim jjop213 As String = "(handent " & Chr(34) & stranKZ1.Handle & Chr(34) & ")" & Chr(13) & "(handent " & Chr(34) & obg2.Handle & Chr(34) & ")" & Chr(13)
-                                                    Activdoc.SendCommand("_JOIN" & Chr(13) & jjop213 & Chr(13))
+                                                    Dim komandaJoin As String = "(handent " & Chr(34) & stranKZ1.Handle & Chr(34) & ")" & Chr(13) & "(handent " & Chr(34) & obg2.Handle & Chr(34) & ")" & Chr(13)
+                                                    Activdoc.SendCommand("_JOIN" & Chr(13) & komandaJoin & Chr(13))
                                                     stranKZ1.Update()
                                                     massiv8(pi, 1) = ""
                                                     lastOriginalHandle = massiv8(pi, 2)
@@ -962,8 +962,8 @@ Met1:
                                                         Next
                                                     Catch ex As Exception
                                                     End Try
-                                                    Dim jjop213 As String = "(handent " & Chr(34) & stranKZ1.Handle & Chr(34) & ")" & Chr(13) & "(handent " & Chr(34) & obg2.Handle & Chr(34) & ")" & Chr(13)
-                                                    Activdoc.SendCommand("_JOIN" & Chr(13) & jjop213 & Chr(13))
+                                                    Dim komandaJoin As String = "(handent " & Chr(34) & stranKZ1.Handle & Chr(34) & ")" & Chr(13) & "(handent " & Chr(34) & obg2.Handle & Chr(34) & ")" & Chr(13)
+                                                    Activdoc.SendCommand("_JOIN" & Chr(13) & komandaJoin & Chr(13))
                                                     stranKZ1.Update()
                                                     massiv8(pi, 1) = ""
                                                     lastOriginalHandle = massiv8(pi, 2)
@@ -993,8 +993,8 @@ Met1:
                                                         Next
                                                     Catch ex As Exception
                                                     End Try
-                                                    Dim jjop213 As String = "(handent " & Chr(34) & stranKZ1.Handle & Chr(34) & ")" & Chr(13) & "(handent " & Chr(34) & obg2.Handle & Chr(34) & ")" & Chr(13)
-                                                    Activdoc.SendCommand("_JOIN" & Chr(13) & jjop213 & Chr(13))
+                                                    Dim komandaJoin As String = "(handent " & Chr(34) & stranKZ1.Handle & Chr(34) & ")" & Chr(13) & "(handent " & Chr(34) & obg2.Handle & Chr(34) & ")" & Chr(13)
+                                                    Activdoc.SendCommand("_JOIN" & Chr(13) & komandaJoin & Chr(13))
                                                     stranKZ1.Update()
                                                     massiv8(pi, 1) = ""
                                                     lastOriginalHandle = massiv8(pi, 2)
@@ -1040,8 +1040,8 @@ Met1:
                                     ' The offset distance is 1 drawing unit. Each side's failure
                                     ' is recorded separately, and the closing warning appears only
                                     ' when both flags are set.
-                                    Dim szx As Object = stranKZ1.Offset(-1)
-                                    szx(0).Layer = "Кабель_Охранная зона"
+                                    Dim smeshennye As Object = stranKZ1.Offset(-1)
+                                    smeshennye(0).Layer = "Кабель_Охранная зона"
                                 Catch ex As Exception
                                     idoff = 1
                                 End Try
@@ -1069,26 +1069,26 @@ Met1:
                                     Try
                                         Dim plg1(2) As Double
                                         Dim plg2(2) As Double
-                                        Dim ssg(0 To 10000) As Double
+                                        Dim koordObyed(0 To 10000) As Double
                                         Dim ikl As Integer = 0
                                         ' The outline is built from every vertex of the −1 side
                                         ' plus the last vertex of the +1 side, so JOIN can attach
                                         ' the +1 side at that shared end. Closing then links the
-                                        ' remaining ends. ssg holds up to 5000 vertices.
+                                        ' remaining ends. koordObyed holds up to 5000 vertices.
                                         For hjh = 0 To oo(0).Coordinates.Length / 2 - 1
                                             plg1 = oo(0).Coordinate(hjh)
-                                            ssg(ikl) = plg1(0)
-                                            ssg(ikl + 1) = plg1(1)
+                                            koordObyed(ikl) = plg1(0)
+                                            koordObyed(ikl + 1) = plg1(1)
                                             ikl = ikl + 2
                                         Next
                                         plg2 = oo1(0).Coordinate(oo1(0).Coordinates.Length / 2 - 1)
-                                        ssg(ikl) = plg2(0)
-                                        ssg(ikl + 1) = plg2(1)
+                                        koordObyed(ikl) = plg2(0)
+                                        koordObyed(ikl + 1) = plg2(1)
                                         ikl = ikl + 2
-                                        ReDim Preserve ssg(0 To ikl - 1)
-                                        oo(0).Coordinates = ssg
-                                        Dim jjop2123 As String = "(handent " & Chr(34) & oo(0).Handle & Chr(34) & ")" & Chr(13) & "(handent " & Chr(34) & oo1(0).Handle & Chr(34) & ")" & Chr(13)
-                                        Activdoc.SendCommand("_JOIN" & Chr(13) & jjop2123 & Chr(13))
+                                        ReDim Preserve koordObyed(0 To ikl - 1)
+                                        oo(0).Coordinates = koordObyed
+                                        Dim komandaJoin As String = "(handent " & Chr(34) & oo(0).Handle & Chr(34) & ")" & Chr(13) & "(handent " & Chr(34) & oo1(0).Handle & Chr(34) & ")" & Chr(13)
+                                        Activdoc.SendCommand("_JOIN" & Chr(13) & komandaJoin & Chr(13))
                                         oo(0).Update()
                                         oo(0).Closed = True
                                         oo(0).Layer = "Кабель_Охранная зона"

@@ -12,9 +12,9 @@ Partial Public Class Кабель_основная
         Try
             ' The block is rewritten only while koff is 0. Any other value leaves it untouched.
             If koff = 0 Then
-                Dim n As Double
-                Dim nn As Double
-                Dim nnn As Double
+                Dim vartoch As Double
+                Dim povorot As Double
+                Dim vartochlen As Double
                 Try
                     If TextBox28.Visible = False Then
                         varAttributesBlPAM.item(6).TextString = TextBox44.Text
@@ -26,16 +26,16 @@ Partial Public Class Кабель_основная
                     End If
                 Catch ex As Exception
                 End Try
-                n = 0
-                nn = 0
-                nnn = 0
+                vartoch = 0
+                povorot = 0
+                vartochlen = 0
                 Try
-                    nnn = vardynamicblockpropertiesBlPAM.item(16).value
+                    vartochlen = vardynamicblockpropertiesBlPAM.item(16).value
                     vardynamicblockpropertiesBlPAM.item(16).value = CShort(0)
-                    n = vardynamicblockpropertiesBlPAM.item(14).value
+                    vartoch = vardynamicblockpropertiesBlPAM.item(14).value
                     vardynamicblockpropertiesBlPAM.item(14).value = 0.0
-                    nn = varAttributesBlPAM.item(5).Rotation
-                    vardynamicblockpropertiesBlPAM.item(14).value = 0 - nn
+                    povorot = varAttributesBlPAM.item(5).Rotation
+                    vardynamicblockpropertiesBlPAM.item(14).value = 0 - povorot
                 Catch ex As Exception
                 End Try
                 Try
@@ -85,10 +85,10 @@ Partial Public Class Кабель_основная
                     End If
                 Catch ex As Exception
                 Finally
-                    vardynamicblockpropertiesBlPAM.item(14).value = n
+                    vardynamicblockpropertiesBlPAM.item(14).value = vartoch
                     ' Item 16 is written back as a Short, so the saved value must fit the Short
                     ' range.
-                    vardynamicblockpropertiesBlPAM.item(16).value = CShort(nnn)
+                    vardynamicblockpropertiesBlPAM.item(16).value = CShort(vartochlen)
                 End Try
                 ' Each step has its own Try, so a failure in one does not stop the later steps.
                 ' Update runs even after earlier failures.

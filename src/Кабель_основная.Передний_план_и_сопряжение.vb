@@ -4,9 +4,9 @@ Partial Public Class Кабель_основная
 
     Private Sub ToolStripMenuItem17_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem17.Click
 
-        Dim gh As Integer = 0
-        FunCAD(gh, AcadApp, Activdoc)
-        If gh = 1 Then
+        Dim oshibkaCAD As Integer = 0
+        FunCAD(oshibkaCAD, AcadApp, Activdoc)
+        If oshibkaCAD = 1 Then
             Exit Sub
         End If
         Dim messagee As String = "Вы уверены, что хотите ПОМЕСТИТЬ трассу на передний план???"

@@ -148,13 +148,13 @@ Partial Public Class Кабель_основная
                 GoTo metka2
             End Try
         End If
-        ' gsg is the number of whole pickets before the start chainage, and skok is the next
-        ' picket boundary after it. With NACH=250 and PICKETL=100, gsg=2 and skok=300. With
+        ' nomerPiketa is the number of whole pickets before the start chainage, and skok is the next
+        ' picket boundary after it. With NACH=250 and PICKETL=100, nomerPiketa=2 and skok=300. With
         ' NACH=200, skok is still 300, because the picket at the start itself is placed separately
         ' below.
         Dim NumPIC As Double = CType(NACH, Double)
-        Dim gsg As Integer = Int(NumPIC / PICKETL)
-        Dim skok As Double = PICKETL + gsg * PICKETL
+        Dim nomerPiketa As Integer = Int(NumPIC / PICKETL)
+        Dim skok As Double = PICKETL + nomerPiketa * PICKETL
         Dim NN As Integer = 0
         Dim NN1 As Integer = 0
         Dim textik As String = ""
@@ -176,8 +176,8 @@ Partial Public Class Кабель_основная
                     Dim str22 As String = ""
                     Dim idic1 As Integer = 0
                     NumPIC = CType(NACH, Double)
-                    gsg = Int(NumPIC / PICKETL)
-                    skok = PICKETL + gsg * PICKETL
+                    nomerPiketa = Int(NumPIC / PICKETL)
+                    skok = PICKETL + nomerPiketa * PICKETL
                     Try
                         ' When OKOF is 0, the routine for the chosen mode is called with this line
                         ' name and OKOF is then set. A pass with OKOF already 1 only resets the
@@ -555,7 +555,7 @@ Partial Public Class Кабель_основная
                                                 ElemBlock.layer = "Кабель_Пикет"
                                                 Dim atrib As Object = ElemBlock.GetAttributes
                                                 Dim propid As Object = ElemBlock.GetDynamicBlockProperties
-                                                atrib(0).Textstring = TEKST & CType(gsg, String)
+                                                atrib(0).Textstring = TEKST & CType(nomerPiketa, String)
                                                 ' The mark is rotated a quarter turn from the
                                                 ' section direction, which stands it across the
                                                 ' cable.
@@ -582,7 +582,7 @@ Partial Public Class Кабель_основная
                                             MTOP(0) = (MinMaxP1(0) - MinMaxP(0)) * (Rasstoyanie - vim2) / Rasstoyanie + MinMaxP(0)
                                             MTOP(1) = (MinMaxP1(1) - MinMaxP(1)) * (Rasstoyanie - vim2) / Rasstoyanie + MinMaxP(1)
                                             MTOP(2) = 0
-                                            gsg = gsg + 1
+                                            nomerPiketa = nomerPiketa + 1
                                             Dim ElemBlock As Object = Nothing
                                             Try
                                                 ElemBlock = ActivDoc.ModelSpace.InsertBlock(MTOP, "Пикет", 1, 1, 1, 0)
@@ -603,7 +603,7 @@ Partial Public Class Кабель_основная
                                                 ElemBlock.layer = "Кабель_Пикет"
                                                 Dim atrib As Object = ElemBlock.GetAttributes
                                                 Dim propid As Object = ElemBlock.GetDynamicBlockProperties
-                                                atrib(0).Textstring = TEKST & CType(gsg, String)
+                                                atrib(0).Textstring = TEKST & CType(nomerPiketa, String)
                                                 propid(1).value = TOP - Math.PI / 2
                                             Catch ex As Exception
                                             End Try
