@@ -39,9 +39,9 @@ Partial Public Class Совместная_работа_ZENTATIX
                                         Dim qq1 As Integer = 0
                                         ' Column 22 holds "^"-separated pole marks. The item stays
                                         ' only if one of them equals marcaOPOR exactly.
-                                        Dim ggl() As String = Database1DataSet1.Каталог.Rows(s).Item(22).ToString.Split("^")
-                                        For gg = 0 To ggl.Length - 1
-                                            If ggl(gg) = marcaOPOR Then
+                                        Dim markiOpor() As String = Database1DataSet1.Каталог.Rows(s).Item(22).ToString.Split("^")
+                                        For gg = 0 To markiOpor.Length - 1
+                                            If markiOpor(gg) = marcaOPOR Then
                                                 qq1 = 1
                                                 Exit For
                                             End If

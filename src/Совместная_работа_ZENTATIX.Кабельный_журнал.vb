@@ -862,9 +862,9 @@ Partial Public Class Совместная_работа_ZENTATIX
                     End If
 
 
-                    Dim brucm As Boolean = progIDstr = "BricscadApp.AcadApplication"
+                    Dim etoBricscad As Boolean = progIDstr = "BricscadApp.AcadApplication"
 
-                    If brucm = True Then
+                    If etoBricscad = True Then
                         Try
                             Block = CreateObject(progIDstr)
                         Catch ex As Exception
@@ -882,20 +882,20 @@ Partial Public Class Совместная_работа_ZENTATIX
                     End If
 
                     '**************************************************************************************************************************************
-                    Dim GGT As Boolean
+                    Dim estShablon As Boolean
                     Try
                         ' The template is looked up in put1 first, then in the Файлы folder next
                         ' to the program.
-                        GGT = File.Exists(put1 & "Кабельный журнал №1.dwg")
-                        If GGT = True Then
+                        estShablon = File.Exists(put1 & "Кабельный журнал №1.dwg")
+                        If estShablon = True Then
                             ' The template is opened read-only, and the result goes out through
                             ' SaveAs below, so the template file itself is not saved.
                             ITEM = Block.Documents.Open(put1 & "Кабельный журнал №1.dwg", True)
                             Block.Visible = True
                         Else
-                            Dim GGTI As Boolean
-                            GGTI = File.Exists(Application.StartupPath & "\Файлы\Кабельный журнал №1.dwg")
-                            If GGTI = True Then
+                            Dim estShablonVFailah As Boolean
+                            estShablonVFailah = File.Exists(Application.StartupPath & "\Файлы\Кабельный журнал №1.dwg")
+                            If estShablonVFailah = True Then
                                 ITEM = Block.Documents.Open(Application.StartupPath & "\Файлы\Кабельный журнал №1.dwg", True)
                                 Block.Visible = True
                             Else

@@ -310,8 +310,8 @@ Partial Public Class Совместная_работа_ZENTATIX
 
                                         Dim kol_koord As Double = objr.Coordinates.Length
                                         Dim gh As Double = 0
-                                        Dim gh2 As Double = kol_koord - 6
-                                        For gh = 0 To gh2 Step 3
+                                        Dim posledIndeks As Double = kol_koord - 6
+                                        For gh = 0 To posledIndeks Step 3
                                             DataGridView1.Rows.Add()
                                             FromM(0) = PLINECOORD(gh)
                                             FromM(1) = PLINECOORD(gh + 1)

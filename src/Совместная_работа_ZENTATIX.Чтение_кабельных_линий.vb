@@ -233,10 +233,10 @@ Partial Public Class Совместная_работа_ZENTATIX
 
                             End Try
 
-                            Dim cxem As String = ""
-                            Dim cxem2 As String = ""
-                            Dim cxem3 As String = ""
-                            Dim cxem4 As String = ""
+                            Dim dlinyPlanTrub As String = ""
+                            Dim dlinyUstanTrub As String = ""
+                            Dim naimenTrub As String = ""
+                            Dim handlyTrub As String = ""
                             Dim laz As Integer = 0
                             Try
 
@@ -279,24 +279,24 @@ Partial Public Class Совместная_работа_ZENTATIX
                                             ' "10.000", so it does not match.
                                             If Format(dlinastoroni1 + dlinastoroni2, "0.000") = Format(dlinastoroni, "0.000") Then
                                                 If laz = 0 Then
-                                                    cxem = mas(c, 5)
+                                                    dlinyPlanTrub = mas(c, 5)
                                                 Else
-                                                    cxem = cxem + ";" + mas(c, 5)
+                                                    dlinyPlanTrub = dlinyPlanTrub + ";" + mas(c, 5)
                                                 End If
                                                 If laz = 0 Then
-                                                    cxem2 = mas(c, 6)
+                                                    dlinyUstanTrub = mas(c, 6)
                                                 Else
-                                                    cxem2 = cxem2 + ";" + mas(c, 6)
+                                                    dlinyUstanTrub = dlinyUstanTrub + ";" + mas(c, 6)
                                                 End If
                                                 If laz = 0 Then
-                                                    cxem3 = mas(c, DISTANCE)
+                                                    naimenTrub = mas(c, DISTANCE)
                                                 Else
-                                                    cxem3 = cxem3 + ";" + mas(c, DISTANCE)
+                                                    naimenTrub = naimenTrub + ";" + mas(c, DISTANCE)
                                                 End If
                                                 If laz = 0 Then
-                                                    cxem4 = mas(c, 0)
+                                                    handlyTrub = mas(c, 0)
                                                 Else
-                                                    cxem4 = cxem4 + ";" + mas(c, 0)
+                                                    handlyTrub = handlyTrub + ";" + mas(c, 0)
                                                 End If
                                                 laz = 1
                                                 ' Clearing the flag hands the pipe to the first
@@ -313,10 +313,10 @@ Partial Public Class Совместная_работа_ZENTATIX
                                 ' four columns list, in the same order, the pipe lengths, the
                                 ' first attribute texts, the DISTANCE-column texts and the
                                 ' handles.
-                                DataGridView22.Item(24, DataGridView22.RowCount - 1).Value = cxem
-                                DataGridView22.Item(25, DataGridView22.RowCount - 1).Value = cxem2
-                                DataGridView22.Item(26, DataGridView22.RowCount - 1).Value = cxem3
-                                DataGridView22.Item(27, DataGridView22.RowCount - 1).Value = cxem4
+                                DataGridView22.Item(24, DataGridView22.RowCount - 1).Value = dlinyPlanTrub
+                                DataGridView22.Item(25, DataGridView22.RowCount - 1).Value = dlinyUstanTrub
+                                DataGridView22.Item(26, DataGridView22.RowCount - 1).Value = naimenTrub
+                                DataGridView22.Item(27, DataGridView22.RowCount - 1).Value = handlyTrub
                             Catch ex As Exception
 
                             End Try
@@ -369,10 +369,10 @@ Partial Public Class Совместная_работа_ZENTATIX
                             DataGridView22.Item(24, DataGridView22.RowCount - 1).Tag = prom2
 
 
-                            Dim cxem As String = ""
-                            Dim cxem2 As String = ""
-                            Dim cxem3 As String = ""
-                            Dim cxem4 As String = ""
+                            Dim dlinyPlanTrub As String = ""
+                            Dim dlinyUstanTrub As String = ""
+                            Dim naimenTrub As String = ""
+                            Dim handlyTrub As String = ""
                             Dim laz As Integer = 0
                             Dim dlinaSum As Double = 0
                             Try
@@ -424,24 +424,24 @@ Partial Public Class Совместная_работа_ZENTATIX
                                                 If Format(dlinastoroni1 + dlinastoroni2, "0.000") = Format(dlinastoroni, "0.000") Then
 
                                                     If laz = 0 Then
-                                                        cxem = mas(c, 5)
+                                                        dlinyPlanTrub = mas(c, 5)
                                                     Else
-                                                        cxem = cxem + ";" + mas(c, 5)
+                                                        dlinyPlanTrub = dlinyPlanTrub + ";" + mas(c, 5)
                                                     End If
                                                     If laz = 0 Then
-                                                        cxem2 = mas(c, 6)
+                                                        dlinyUstanTrub = mas(c, 6)
                                                     Else
-                                                        cxem2 = cxem2 + ";" + mas(c, 6)
+                                                        dlinyUstanTrub = dlinyUstanTrub + ";" + mas(c, 6)
                                                     End If
                                                     If laz = 0 Then
-                                                        cxem3 = mas(c, DISTANCE)
+                                                        naimenTrub = mas(c, DISTANCE)
                                                     Else
-                                                        cxem3 = cxem3 + ";" + mas(c, DISTANCE)
+                                                        naimenTrub = naimenTrub + ";" + mas(c, DISTANCE)
                                                     End If
                                                     If laz = 0 Then
-                                                        cxem4 = mas(c, 0)
+                                                        handlyTrub = mas(c, 0)
                                                     Else
-                                                        cxem4 = cxem4 + ";" + mas(c, 0)
+                                                        handlyTrub = handlyTrub + ";" + mas(c, 0)
                                                     End If
 
                                                     laz = 1
@@ -470,24 +470,24 @@ Partial Public Class Совместная_работа_ZENTATIX
                                                 ' against half-spacing 0.5 matches.
                                                 If Math.Round(vysotaTreug - 0.001, 3, MidpointRounding.AwayFromZero) <= Math.Round(dlinastoroni4, 3, MidpointRounding.AwayFromZero) And dlinastoroni > dlinastoroni1 And dlinastoroni > dlinastoroni2 Then
                                                     If laz = 0 Then
-                                                        cxem = mas(c, 5)
+                                                        dlinyPlanTrub = mas(c, 5)
                                                     Else
-                                                        cxem = cxem + ";" + mas(c, 5)
+                                                        dlinyPlanTrub = dlinyPlanTrub + ";" + mas(c, 5)
                                                     End If
                                                     If laz = 0 Then
-                                                        cxem2 = mas(c, 6)
+                                                        dlinyUstanTrub = mas(c, 6)
                                                     Else
-                                                        cxem2 = cxem2 + ";" + mas(c, 6)
+                                                        dlinyUstanTrub = dlinyUstanTrub + ";" + mas(c, 6)
                                                     End If
                                                     If laz = 0 Then
-                                                        cxem3 = mas(c, DISTANCE)
+                                                        naimenTrub = mas(c, DISTANCE)
                                                     Else
-                                                        cxem3 = cxem3 + ";" + mas(c, DISTANCE)
+                                                        naimenTrub = naimenTrub + ";" + mas(c, DISTANCE)
                                                     End If
                                                     If laz = 0 Then
-                                                        cxem4 = mas(c, 0)
+                                                        handlyTrub = mas(c, 0)
                                                     Else
-                                                        cxem4 = cxem4 + ";" + mas(c, 0)
+                                                        handlyTrub = handlyTrub + ";" + mas(c, 0)
                                                     End If
 
                                                     laz = 1
@@ -500,10 +500,10 @@ Partial Public Class Совместная_работа_ZENTATIX
                                     Next
                                 Next
 
-                                DataGridView22.Item(24, DataGridView22.RowCount - 1).Value = cxem
-                                DataGridView22.Item(25, DataGridView22.RowCount - 1).Value = cxem2
-                                DataGridView22.Item(26, DataGridView22.RowCount - 1).Value = cxem3
-                                DataGridView22.Item(27, DataGridView22.RowCount - 1).Value = cxem4
+                                DataGridView22.Item(24, DataGridView22.RowCount - 1).Value = dlinyPlanTrub
+                                DataGridView22.Item(25, DataGridView22.RowCount - 1).Value = dlinyUstanTrub
+                                DataGridView22.Item(26, DataGridView22.RowCount - 1).Value = naimenTrub
+                                DataGridView22.Item(27, DataGridView22.RowCount - 1).Value = handlyTrub
 
 
                             Catch ex As Exception
@@ -793,10 +793,10 @@ Partial Public Class Совместная_работа_ZENTATIX
 
                                 End If
 
-                                Dim cxem As String = ""
-                                Dim cxem2 As String = ""
-                                Dim cxem3 As String = ""
-                                Dim cxem4 As String = ""
+                                Dim dlinyPlanTrub As String = ""
+                                Dim dlinyUstanTrub As String = ""
+                                Dim naimenTrub As String = ""
+                                Dim handlyTrub As String = ""
 
                                 Try
 
@@ -824,25 +824,25 @@ Partial Public Class Совместная_работа_ZENTATIX
                                                     dlinastoroni2 = Sqrt((Mpt(0) - mas(c, 1)) * (Mpt(0) - mas(c, 1)) + (Mpt(1) - mas(c, 2)) * (Mpt(1) - mas(c, 2)))
                                                     If Format(dlinastoroni1 + dlinastoroni2, "0.000") = Format(dlinastoroni, "0.000") Then
                                                         If laz = 0 Then
-                                                            cxem = mas(c, 5)
+                                                            dlinyPlanTrub = mas(c, 5)
                                                         Else
-                                                            cxem = cxem + ";" + mas(c, 5)
+                                                            dlinyPlanTrub = dlinyPlanTrub + ";" + mas(c, 5)
                                                         End If
 
                                                         If laz = 0 Then
-                                                            cxem2 = mas(c, 6)
+                                                            dlinyUstanTrub = mas(c, 6)
                                                         Else
-                                                            cxem2 = cxem2 + ";" + mas(c, 6)
+                                                            dlinyUstanTrub = dlinyUstanTrub + ";" + mas(c, 6)
                                                         End If
                                                         If laz = 0 Then
-                                                            cxem3 = mas(c, DISTANCE)
+                                                            naimenTrub = mas(c, DISTANCE)
                                                         Else
-                                                            cxem3 = cxem3 + ";" + mas(c, DISTANCE)
+                                                            naimenTrub = naimenTrub + ";" + mas(c, DISTANCE)
                                                         End If
                                                         If laz = 0 Then
-                                                            cxem4 = mas(c, 0)
+                                                            handlyTrub = mas(c, 0)
                                                         Else
-                                                            cxem4 = cxem4 + ";" + mas(c, 0)
+                                                            handlyTrub = handlyTrub + ";" + mas(c, 0)
                                                         End If
                                                         laz = 1
                                                         mas(c, 20) = "0"
@@ -866,25 +866,25 @@ Partial Public Class Совместная_работа_ZENTATIX
                                                     ' distances must be shorter than the segment.
                                                     If Math.Round(vysotaTreug - 0.001, 3, MidpointRounding.AwayFromZero) <= Math.Round(CDbl(Dynamicprop(24).value), 3, MidpointRounding.AwayFromZero) And dlinastoroni > dlinastoroni1 And dlinastoroni > dlinastoroni2 Then
                                                         If laz = 0 Then
-                                                            cxem = mas(c, 5)
+                                                            dlinyPlanTrub = mas(c, 5)
                                                         Else
-                                                            cxem = cxem + ";" + mas(c, 5)
+                                                            dlinyPlanTrub = dlinyPlanTrub + ";" + mas(c, 5)
                                                         End If
 
                                                         If laz = 0 Then
-                                                            cxem2 = mas(c, 6)
+                                                            dlinyUstanTrub = mas(c, 6)
                                                         Else
-                                                            cxem2 = cxem2 + ";" + mas(c, 6)
+                                                            dlinyUstanTrub = dlinyUstanTrub + ";" + mas(c, 6)
                                                         End If
                                                         If laz = 0 Then
-                                                            cxem3 = mas(c, DISTANCE)
+                                                            naimenTrub = mas(c, DISTANCE)
                                                         Else
-                                                            cxem3 = cxem3 + ";" + mas(c, DISTANCE)
+                                                            naimenTrub = naimenTrub + ";" + mas(c, DISTANCE)
                                                         End If
                                                         If laz = 0 Then
-                                                            cxem4 = mas(c, 0)
+                                                            handlyTrub = mas(c, 0)
                                                         Else
-                                                            cxem4 = cxem4 + ";" + mas(c, 0)
+                                                            handlyTrub = handlyTrub + ";" + mas(c, 0)
                                                         End If
                                                         laz = 1
                                                         mas(c, 20) = "0"
@@ -898,10 +898,10 @@ Partial Public Class Совместная_работа_ZENTATIX
                                 Catch ex As Exception
 
                                 End Try
-                                DataGridView2.Item(24, DataGridView2.RowCount - 1).Value = cxem
-                                DataGridView2.Item(25, DataGridView2.RowCount - 1).Value = cxem2
-                                DataGridView2.Item(26, DataGridView2.RowCount - 1).Value = cxem3
-                                DataGridView2.Item(27, DataGridView2.RowCount - 1).Value = cxem4
+                                DataGridView2.Item(24, DataGridView2.RowCount - 1).Value = dlinyPlanTrub
+                                DataGridView2.Item(25, DataGridView2.RowCount - 1).Value = dlinyUstanTrub
+                                DataGridView2.Item(26, DataGridView2.RowCount - 1).Value = naimenTrub
+                                DataGridView2.Item(27, DataGridView2.RowCount - 1).Value = handlyTrub
                                 ' The attribute array and the dynamic property array themselves
                                 ' are kept in the row for later use.
                                 DataGridView2.Item(28, DataGridView2.RowCount - 1).Value = Attributes
