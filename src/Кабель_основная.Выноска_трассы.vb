@@ -192,7 +192,7 @@ Partial Public Class Кабель_основная
                 ' RichTextBox2 is cleared at the end.
                 Dim arrLinii As String() = Namelinii.Split(CChar("^")) 'массив линий
                 For u As Integer = 0 To arrLinii.Length - 1
-                    Dim nnn1 As String = ""
+                    Dim odinakovyeUch As String = ""
                     Dim FLS1 As Integer = 0
                     Dim obsh1 As Double = 0
                     Dim ustanovl1 As Double = 0
@@ -237,14 +237,14 @@ Partial Public Class Кабель_основная
                     Try
                         For i As Integer = 0 To DataGridView2.RowCount - 2
                             If ComboBox3.SelectedIndex <= 0 Then
-                                ' nnn1 holds row numbers padded with spaces, so that Contains
+                                ' odinakovyeUch holds row numbers padded with spaces, so that Contains
                                 ' matches whole numbers only: " 1 " does not match inside " 12 ".
                                 ' A row is flagged once, however many later rows share its column
                                 ' 3 key.
-                                If nnn1.Contains(" " + DataGridView2.Rows(i).Cells(2).Value + " ") = False Then
+                                If odinakovyeUch.Contains(" " + DataGridView2.Rows(i).Cells(2).Value + " ") = False Then
                                     For j As Integer = i + 1 To DataGridView2.RowCount - 1
                                         If DataGridView2.Rows(i).Cells(3).Value = DataGridView2.Rows(j).Cells(3).Value Then
-                                            nnn1 = nnn1 + " " + DataGridView2.Rows(i).Cells(2).Value + " "
+                                            odinakovyeUch = odinakovyeUch + " " + DataGridView2.Rows(i).Cells(2).Value + " "
                                             Exit For
                                         End If
                                     Next
@@ -257,10 +257,10 @@ Partial Public Class Кабель_основная
                                 For l As Integer = 0 To arr89.Length - 1
                                     Dim arr89s As String() = arr89(l).Split(CChar("*"))
                                     If arr89s(0) = ComboBox3.Text Then
-                                        If nnn1.Contains(" " + DataGridView2.Rows(i).Cells(2).Value + " ") = False Then
+                                        If odinakovyeUch.Contains(" " + DataGridView2.Rows(i).Cells(2).Value + " ") = False Then
                                             For j As Integer = i + 1 To DataGridView2.RowCount - 1
                                                 If DataGridView2.Rows(i).Cells(3).Value = DataGridView2.Rows(j).Cells(3).Value Then
-                                                    nnn1 = nnn1 + " " + DataGridView2.Rows(i).Cells(2).Value + " "
+                                                    odinakovyeUch = odinakovyeUch + " " + DataGridView2.Rows(i).Cells(2).Value + " "
                                                     Exit For
                                                 End If
                                             Next
@@ -272,9 +272,9 @@ Partial Public Class Кабель_основная
                                 Next
                             End If
                         Next
-                        If nnn1 <> "" Then
-                            nnn1 = "На трассе: " & arrLinii(u) & "-одинаковые участки №:" & nnn1
-                            LL0 = nnn1 & vbCr & "Продолжить???"
+                        If odinakovyeUch <> "" Then
+                            odinakovyeUch = "На трассе: " & arrLinii(u) & "-одинаковые участки №:" & odinakovyeUch
+                            LL0 = odinakovyeUch & vbCr & "Продолжить???"
                             LL2 = "Сообщение"
                             SREPLcom = MsgBox(LL0, LL1 + vbQuestion + TopMostMsg, LL2)
                             If SREPLcom = MsgBoxResult.No Or SREPLcom = MsgBoxResult.Cancel Or SREPLcom = MsgBoxResult.Abort Or SREPLcom = MsgBoxResult.Ignore Then

@@ -244,15 +244,15 @@ Partial Public Class Кабель_основная
                             ' VB's And evaluates both comparisons.
                             If Первоначальная_База.DataGridView2.Item(8, i).Value <> "" And Первоначальная_База.DataGridView2.Item(9, i).Value <> "" Then
                                 Dim s As String() = Первоначальная_База.DataGridView2.Item(8, i).Value.ToString.Split("^")
-                                Dim oio As String() = Первоначальная_База.DataGridView2.Item(9, i).Value.ToString.Split("^")
+                                Dim znachParam As String() = Первоначальная_База.DataGridView2.Item(9, i).Value.ToString.Split("^")
 
                                 ' Lists of different lengths add no rows at all. For example,
                                 ' "a^b" and "1^2" give two rows, but "a^b" and "1" give none.
-                                If s.Length = oio.Length Then
+                                If s.Length = znachParam.Length Then
                                     For o As Integer = 0 To s.Length - 1
                                         Инфо.DataGridView1.Rows.Add()
                                         Инфо.DataGridView1.Rows(Инфо.DataGridView1.Rows.Count - 1).Cells(0).Value = s(o).Replace("мм2", "мм²")
-                                        Инфо.DataGridView1.Rows(Инфо.DataGridView1.Rows.Count - 1).Cells(1).Value = oio(o)
+                                        Инфо.DataGridView1.Rows(Инфо.DataGridView1.Rows.Count - 1).Cells(1).Value = znachParam(o)
                                     Next
                                 End If
                             End If

@@ -245,12 +245,12 @@ Partial Public Class Кабель_основная
                         If ToolStripTextBox5.Text = "" And ToolStripTextBox6.Text = "" Then
                             texvar = texvar & "(handent " & """" & bsdoc.Handle & """" & ")" & vbCr
                         Else
-                            Dim nalli As Integer = 0
+                            Dim vneDiapazona As Integer = 0
                             ' This read is outside the inner Try, so a block without attributes
                             ' ends the whole command through the outer Catch.
                             atts = bsdoc.GetAttributes
                             Dim stroc As String = atts(0).TextString
-                            ' If parsing throws here, nalli stays 0 and the block is still
+                            ' If parsing throws here, vneDiapazona stays 0 and the block is still
                             ' selected.
                             Try
                                 If ToolStripTextBox5.Text <> "" Or ToolStripTextBox6.Text <> "" Then
@@ -321,18 +321,18 @@ Partial Public Class Кабель_основная
                                         If match.Length = 3 Then usl = CInt(match(0) * 100000 + match(1) * 1000 + match(2))
                                     End If
 
-                                    ' Both bounds are inclusive. A block outside them sets nalli
+                                    ' Both bounds are inclusive. A block outside them sets vneDiapazona
                                     ' to 1 and is not selected.
                                     If nIz <= usl And usl <= nDo Then
                                     Else
-                                        nalli = 1
+                                        vneDiapazona = 1
                                     End If
 
                                 End If
                             Catch
                             End Try
 
-                            If nalli = 0 Then
+                            If vneDiapazona = 0 Then
                                 texvar = texvar & "(handent " & """" & bsdoc.Handle & """" & ")" & vbCr
                             End If
 

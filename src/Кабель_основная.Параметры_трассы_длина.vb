@@ -311,11 +311,11 @@ Partial Public Class Кабель_основная
                             ' default (0 or 100000000).
                             k = 100000000
                             i = 0
-                            Dim fty1, fty2 As Double
-                            fty1 = 0 : fty2 = 0
+                            Dim naidenaNach, naidenaKon As Double
+                            naidenaNach = 0 : naidenaKon = 0
                             Dim regu As String
-                            If TextBox49.Text = "" Then fty1 = 1
-                            If TextBox50.Text = "" Then fty2 = 1
+                            If TextBox49.Text = "" Then naidenaNach = 1
+                            If TextBox50.Text = "" Then naidenaKon = 1
                             For x = 0 To DataGridView2.RowCount - 1
                                 If DataGridView2(6, x).Value = "Муфта" Then
                                     regu = ""
@@ -330,18 +330,18 @@ Partial Public Class Кабель_основная
                                     End If
                                     If TextBox49.Text <> "" And regu = TextBox49.Text Then
                                         i = DataGridView2(3, x).Value
-                                        fty1 = 1
+                                        naidenaNach = 1
                                     End If
                                     If TextBox50.Text <> "" And regu = TextBox50.Text Then
                                         k = DataGridView2(3, x).Value
-                                        fty2 = 1
+                                        naidenaKon = 1
                                     End If
                                     ' The scan stops once both ends are found. If a label repeats,
                                     ' the first matching joint row sets the bound.
-                                    If fty1 = 1 And fty2 = 1 Then Exit For
+                                    If naidenaNach = 1 And naidenaKon = 1 Then Exit For
                                 End If
                             Next
-                            If (fty1 = 0 Or fty2 = 0) Then
+                            If (naidenaNach = 0 Or naidenaKon = 0) Then
                                 MsgBox("Такие муфты не найдены!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Critical, "Ошибка")
                                 ' This jump leaves the whole run, not just the current line.
                                 ' Totals already built for earlier lines are never shown, because
@@ -590,22 +590,22 @@ Partial Public Class Кабель_основная
                                 End If
                             End If
                             If porog = 1 Then
-                                Dim vxew1(), vxew2() As Double
-                                vxew1 = New Double(2) {}
-                                vxew2 = New Double(2) {}
-                                vxew1 = DataGridView22(12, m).Value
-                                vxew2 = DataGridView22(13, m).Value
+                                Dim nachaloXY(), konecXY() As Double
+                                nachaloXY = New Double(2) {}
+                                konecXY = New Double(2) {}
+                                nachaloXY = DataGridView22(12, m).Value
+                                konecXY = DataGridView22(13, m).Value
 
                                 ' Distributors have two ends, in columns 12 and 13. Both ends
                                 ' widen the box.
-                                If vxew1(0) > max_y Then max_y = vxew1(0)
-                                If vxew1(0) < min_x Then min_x = vxew1(0)
-                                If vxew1(1) > max_y_do Then max_y_do = vxew1(1)
-                                If vxew1(1) < min_y Then min_y = vxew1(1)
-                                If vxew2(0) > max_y Then max_y = vxew2(0)
-                                If vxew2(0) < min_x Then min_x = vxew2(0)
-                                If vxew2(1) > max_y_do Then max_y_do = vxew2(1)
-                                If vxew2(1) < min_y Then min_y = vxew2(1)
+                                If nachaloXY(0) > max_y Then max_y = nachaloXY(0)
+                                If nachaloXY(0) < min_x Then min_x = nachaloXY(0)
+                                If nachaloXY(1) > max_y_do Then max_y_do = nachaloXY(1)
+                                If nachaloXY(1) < min_y Then min_y = nachaloXY(1)
+                                If konecXY(0) > max_y Then max_y = konecXY(0)
+                                If konecXY(0) < min_x Then min_x = konecXY(0)
+                                If konecXY(1) > max_y_do Then max_y_do = konecXY(1)
+                                If konecXY(1) < min_y Then min_y = konecXY(1)
 
                                 dlina_actual += DataGridView22(8, m).Value
 
@@ -726,21 +726,21 @@ Partial Public Class Кабель_основная
                         End If
 
                         If Naimen_namelinii = "" Then
-                            Dim iop As String
-                            iop = ""
-                            If RadioButton1.Checked = True Then iop = " (вся линия)"
-                            If RadioButton2.Checked = True Then iop = " (т. №" & TextBox49.Text & " - " & TextBox50.Text & ")"
-                            If RadioButton3.Checked = True Then iop = " (муфта №" & TextBox49.Text & " - " & TextBox50.Text & ")"
-                            If RadioButton4.Checked = True Then iop = " (выбранный участок)"
-                            Naimen_namelinii = pstr(l) & iop
+                            Dim podpisUchastka As String
+                            podpisUchastka = ""
+                            If RadioButton1.Checked = True Then podpisUchastka = " (вся линия)"
+                            If RadioButton2.Checked = True Then podpisUchastka = " (т. №" & TextBox49.Text & " - " & TextBox50.Text & ")"
+                            If RadioButton3.Checked = True Then podpisUchastka = " (муфта №" & TextBox49.Text & " - " & TextBox50.Text & ")"
+                            If RadioButton4.Checked = True Then podpisUchastka = " (выбранный участок)"
+                            Naimen_namelinii = pstr(l) & podpisUchastka
                         Else
-                            Dim iop As String
-                            iop = ""
-                            If RadioButton1.Checked = True Then iop = " (вся линия)"
-                            If RadioButton2.Checked = True Then iop = " (т. №" & TextBox49.Text & " - " & TextBox50.Text & ")"
-                            If RadioButton3.Checked = True Then iop = " (муфта №" & TextBox49.Text & " - " & TextBox50.Text & ")"
-                            If RadioButton4.Checked = True Then iop = " (выбранный участок)"
-                            Naimen_namelinii = Naimen_namelinii & vbCr & vbCr & pstr(l) & iop
+                            Dim podpisUchastka As String
+                            podpisUchastka = ""
+                            If RadioButton1.Checked = True Then podpisUchastka = " (вся линия)"
+                            If RadioButton2.Checked = True Then podpisUchastka = " (т. №" & TextBox49.Text & " - " & TextBox50.Text & ")"
+                            If RadioButton3.Checked = True Then podpisUchastka = " (муфта №" & TextBox49.Text & " - " & TextBox50.Text & ")"
+                            If RadioButton4.Checked = True Then podpisUchastka = " (выбранный участок)"
+                            Naimen_namelinii = Naimen_namelinii & vbCr & vbCr & pstr(l) & podpisUchastka
                         End If
                         Naimen_namelinii = Naimen_namelinii & vbCr & "Общая (установ.) длина: " & Format(dlina_plan, "0.0") & " м"
                         Naimen_namelinii = Naimen_namelinii & vbCr & "Длина трассы по плану: " & Format(dlina_actual, "0.0") & " м"

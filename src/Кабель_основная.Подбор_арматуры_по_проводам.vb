@@ -134,22 +134,22 @@ Partial Public Class Кабель_основная
                                         For zzz = 0 To promez.Length - 1
                                             For j As Integer = 0 To Первоначальная_База.DataGridView2.Rows.Count - 1
                                                 If Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value = promez(zzz) Then
-                                                    Dim ggf1 As String() = Первоначальная_База.DataGridView2(8, j).Value.ToString.Split("^")
-                                                    Dim ggf2 As String() = Первоначальная_База.DataGridView2(9, j).Value.ToString.Split("^")
-                                                    Dim marsamm As String = ""
-                                                    Dim marsamm1 As String = ""
-                                                    Dim marsamm2 As String = ""
+                                                    Dim imenaParam As String() = Первоначальная_База.DataGridView2(8, j).Value.ToString.Split("^")
+                                                    Dim znachParam As String() = Первоначальная_База.DataGridView2(9, j).Value.ToString.Split("^")
+                                                    Dim sechenie As String = ""
+                                                    Dim sechenieMag As String = ""
+                                                    Dim sechenieOtv As String = ""
                                                     ' Columns 8 and 9 are parallel '^' lists of property
                                                     ' names and values. A single-section entry ends the
                                                     ' scan.
-                                                    For i1 = 0 To ggf1.Length - 1
-                                                        If ggf1(i1) = "Сечение жилы, мм2" Then
-                                                            marsamm = ggf2(i1)
+                                                    For i1 = 0 To imenaParam.Length - 1
+                                                        If imenaParam(i1) = "Сечение жилы, мм2" Then
+                                                            sechenie = znachParam(i1)
                                                             Exit For
-                                                        ElseIf ggf1(i1) = "Сечение жил магистрали, мм2" Then
-                                                            marsamm1 = ggf2(i1)
-                                                        ElseIf ggf1(i1) = "Сечение жил ответвления, мм2" Then
-                                                            marsamm2 = ggf2(i1)
+                                                        ElseIf imenaParam(i1) = "Сечение жил магистрали, мм2" Then
+                                                            sechenieMag = znachParam(i1)
+                                                        ElseIf imenaParam(i1) = "Сечение жил ответвления, мм2" Then
+                                                            sechenieOtv = znachParam(i1)
                                                         End If
                                                     Next
                                                     ' The piece counts add up to the item quantity.
@@ -157,17 +157,17 @@ Partial Public Class Кабель_основная
                                                     ' plus 1 for the column-15 value. Quantity 5 yields
                                                     ' 4 plus 1.
                                                     If (a(k * 3 + 2) = "4") Then
-                                                        If marsamm <> "" Then
+                                                        If sechenie <> "" Then
                                                             ' A "lo-hi" value is an inclusive range. For
                                                             ' example, "16-95" accepts 50. The values go through
                                                             ' CDbl, so their decimal separator must suit the
                                                             ' current culture. An empty or non-numeric value
                                                             ' throws, and the Catch below falls back to the item
                                                             ' itself.
-                                                            If marsamm.Contains("-") Then
-                                                                Dim unun = marsamm.Split("-")
-                                                                If unun.Length = 2 Then
-                                                                    If CDbl(oom1) >= CDbl(unun(0)) And CDbl(oom1) <= CDbl(unun(1)) Then
+                                                            If sechenie.Contains("-") Then
+                                                                Dim diapazon = sechenie.Split("-")
+                                                                If diapazon.Length = 2 Then
+                                                                    If CDbl(oom1) >= CDbl(diapazon(0)) And CDbl(oom1) <= CDbl(diapazon(1)) Then
                                                                         If otv3 = "" Then
                                                                             otv3 = otv3 + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + ("3") + "*" + "шт."
                                                                         Else
@@ -175,7 +175,7 @@ Partial Public Class Кабель_основная
                                                                         End If
                                                                         kolprov += 1
                                                                     End If
-                                                                    If CDbl(oom11) >= CDbl(unun(0)) And CDbl(oom11) <= CDbl(unun(1)) Then
+                                                                    If CDbl(oom11) >= CDbl(diapazon(0)) And CDbl(oom11) <= CDbl(diapazon(1)) Then
                                                                         If otv3 = "" Then
                                                                             otv3 = otv3 + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + ("1") + "*" + "шт."
                                                                         Else
@@ -188,7 +188,7 @@ Partial Public Class Кабель_основная
                                                                 ' oom1 is compared character for character. Only the
                                                                 ' column-15 value has "." mapped to "," before
                                                                 ' comparing.
-                                                                If oom1 = marsamm Then
+                                                                If oom1 = sechenie Then
                                                                     If otv3 = "" Then
                                                                         otv3 = otv3 + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + ("3") + "*" + "шт."
                                                                     Else
@@ -196,7 +196,7 @@ Partial Public Class Кабель_основная
                                                                     End If
                                                                     kolprov += 1
                                                                 End If
-                                                                If oom11.Replace(".", ",") = marsamm.Replace(".", ",") Then
+                                                                If oom11.Replace(".", ",") = sechenie.Replace(".", ",") Then
                                                                     If otv3 = "" Then
                                                                         otv3 = otv3 + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + ("1") + "*" + "шт."
                                                                     Else
@@ -215,9 +215,9 @@ Partial Public Class Кабель_основная
                                                             ' this pass.
                                                             If kolprov = 2 Then zzz = promez.Length - 1 Else otv3 = otv3start : kolprov = 0
                                                         End If
-                                                        If marsamm1 <> "" And marsamm2 <> "" Then
-                                                            Dim snach = marsamm1.Split("-")
-                                                            Dim snach1 = marsamm2.Split("-")
+                                                        If sechenieMag <> "" And sechenieOtv <> "" Then
+                                                            Dim snach = sechenieMag.Split("-")
+                                                            Dim snach1 = sechenieOtv.Split("-")
                                                             If snach.Length = 2 And snach1.Length = 2 Then
                                                                 ' The same value must lie inside both the main and
                                                                 ' the branch range.
@@ -243,8 +243,8 @@ Partial Public Class Кабель_основная
 
                                                     End If
                                                     If (a(k * 3 + 2) = "5") Then
-                                                        If marsamm <> "" Then
-                                                            If oom1 = marsamm Then
+                                                        If sechenie <> "" Then
+                                                            If oom1 = sechenie Then
                                                                 If otv3 = "" Then
                                                                     otv3 = otv3 + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + ("4") + "*" + "шт."
                                                                 Else
@@ -252,7 +252,7 @@ Partial Public Class Кабель_основная
                                                                 End If
                                                                 kolprov += 1
                                                             End If
-                                                            If oom11.Replace(".", ",") = marsamm.Replace(".", ",") Then
+                                                            If oom11.Replace(".", ",") = sechenie.Replace(".", ",") Then
                                                                 If otv3 = "" Then
                                                                     otv3 = otv3 + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + ("1") + "*" + "шт."
                                                                 Else
@@ -264,9 +264,9 @@ Partial Public Class Кабель_основная
                                                             ' kept here and the search continues.
                                                             If kolprov = 2 Then zzz = promez.Length - 1
                                                         End If
-                                                        If marsamm1 <> "" And marsamm2 <> "" Then
-                                                            Dim snach = marsamm1.Split("-")
-                                                            Dim snach1 = marsamm2.Split("-")
+                                                        If sechenieMag <> "" And sechenieOtv <> "" Then
+                                                            Dim snach = sechenieMag.Split("-")
+                                                            Dim snach1 = sechenieOtv.Split("-")
                                                             If snach.Length = 2 And snach1.Length = 2 Then
                                                                 If CDbl(oom1) >= CDbl(snach(0)) And CDbl(oom1) <= CDbl(snach(1)) And CDbl(oom1) >= CDbl(snach1(0)) And CDbl(oom1) <= CDbl(snach1(1)) Then
                                                                     If otv3 = "" Then
@@ -292,7 +292,7 @@ Partial Public Class Кабель_основная
                                                         ' An alternative with none of the three
                                                         ' cross-section properties sends this conductor to
                                                         ' the generic matching by column 16.
-                                                        If marsamm = "" And marsamm1 = "" And marsamm2 = "" Then
+                                                        If sechenie = "" And sechenieMag = "" And sechenieOtv = "" Then
                                                             GoTo obrabotka
                                                         End If
                                                     Catch
@@ -400,27 +400,27 @@ obrabotka:
                                         For zzz = 0 To promez.Length - 1
                                             For j As Integer = 0 To Первоначальная_База.DataGridView2.Rows.Count - 1
                                                 If Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value = promez(zzz) Then
-                                                    Dim ggf1 As String() = Первоначальная_База.DataGridView2(8, j).Value.ToString.Split("^")
-                                                    Dim ggf2 As String() = Первоначальная_База.DataGridView2(9, j).Value.ToString.Split("^")
-                                                    Dim marsamm As String = ""
-                                                    Dim marsamm1 As String = ""
-                                                    Dim marsamm2 As String = ""
-                                                    For i1 = 0 To ggf1.Length - 1
-                                                        If ggf1(i1) = "Сечение жилы, мм2" Then
-                                                            marsamm = ggf2(i1)
+                                                    Dim imenaParam As String() = Первоначальная_База.DataGridView2(8, j).Value.ToString.Split("^")
+                                                    Dim znachParam As String() = Первоначальная_База.DataGridView2(9, j).Value.ToString.Split("^")
+                                                    Dim sechenie As String = ""
+                                                    Dim sechenieMag As String = ""
+                                                    Dim sechenieOtv As String = ""
+                                                    For i1 = 0 To imenaParam.Length - 1
+                                                        If imenaParam(i1) = "Сечение жилы, мм2" Then
+                                                            sechenie = znachParam(i1)
                                                             Exit For
-                                                        ElseIf ggf1(i1) = "Сечение жил магистрали, мм2" Then
-                                                            marsamm1 = ggf2(i1)
-                                                        ElseIf ggf1(i1) = "Сечение жил ответвления, мм2" Then
-                                                            marsamm2 = ggf2(i1)
+                                                        ElseIf imenaParam(i1) = "Сечение жил магистрали, мм2" Then
+                                                            sechenieMag = znachParam(i1)
+                                                        ElseIf imenaParam(i1) = "Сечение жил ответвления, мм2" Then
+                                                            sechenieOtv = znachParam(i1)
                                                         End If
                                                     Next
-                                                    If marsamm <> "" Then
+                                                    If sechenie <> "" Then
                                                         ' On an exact match the counts are always 3 and 1,
                                                         ' whatever the item quantity.
                                                         ' kolprov bit 1 marks the 3-piece entry and bit 2 the 1-piece entry, so each
                                                         ' is taken once, from the first alternative that fits it.
-                                                        If ber1 = marsamm And (kolprov And 1) = 0 Then
+                                                        If ber1 = sechenie And (kolprov And 1) = 0 Then
                                                             If otv3 = "" Then
                                                                 otv3 = otv3 + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + ("3") + "*" + "шт."
                                                             Else
@@ -428,7 +428,7 @@ obrabotka:
                                                             End If
                                                             kolprov += 1
                                                         End If
-                                                        If ber11.Replace(".", ",") = marsamm.Replace(".", ",") And (kolprov And 2) = 0 Then
+                                                        If ber11.Replace(".", ",") = sechenie.Replace(".", ",") And (kolprov And 2) = 0 Then
                                                             If otv3 = "" Then
                                                                 otv3 = otv3 + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + ("1") + "*" + "шт."
                                                             Else
@@ -438,9 +438,9 @@ obrabotka:
                                                         End If
                                                         If kolprov = 3 Then zzz = promez.Length - 1
                                                     End If
-                                                    If marsamm1 <> "" And marsamm2 <> "" Then
-                                                        Dim snach = marsamm1.Split("-")
-                                                        Dim snach1 = marsamm2.Split("-")
+                                                    If sechenieMag <> "" And sechenieOtv <> "" Then
+                                                        Dim snach = sechenieMag.Split("-")
+                                                        Dim snach1 = sechenieOtv.Split("-")
                                                         If snach.Length = 2 And snach1.Length = 2 Then
                                                             ' The kolprov = 0 guard keeps a range match from
                                                             ' adding a second 3-piece entry after an exact

@@ -364,9 +364,9 @@ Partial Public Class Кабель_основная
 
                             Dim oc() As Object = TryCast(oo, Object())
 
-                            Dim sas2 = oc(0)
+                            Dim xmlText = oc(0)
 
-                            Dim doc As XDocument = XDocument.Parse(sas2)
+                            Dim doc As XDocument = XDocument.Parse(xmlText)
 
                             ' Достаём в отдельные переменные те куски, которые будут использованы для обращения к другому куску
                             Dim rootElement As XElement = doc.Element("Instance")
@@ -382,9 +382,9 @@ Partial Public Class Кабель_основная
                             ' describe starBlock.
                             masKABEL2024(0, 0) = TextBox3.Text
                             masKABEL2024(0, 5) = handleBloka
-                            Dim sadsadsa As String = doc.ToString
+                            Dim newXml As String = doc.ToString
                             Try
-                                myDictObj.SetXRecordData(New Short() {1}, New Object() {sadsadsa})
+                                myDictObj.SetXRecordData(New Short() {1}, New Object() {newXml})
                             Catch ex As Exception
 
                             End Try
