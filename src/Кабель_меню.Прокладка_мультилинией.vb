@@ -28,14 +28,14 @@ Partial Public Class Кабель_меню
                     If nameBlock = "Кабельная линия" Or nameBlock = "Муфта" Then
                         Dim cpkl As Object
                         Dim paramdin As Object
-                        Dim agg As Object
+                        Dim starPoint As Object
                         Try
 
 
                             cpkl = Кабель_основная.starBlock.GetAttributes
                             paramdin = Кабель_основная.starBlock.GetDynamicBlockProperties
 
-                            agg = Кабель_основная.starBlock.Insertionpoint
+                            starPoint = Кабель_основная.starBlock.Insertionpoint
                         Catch ex As Exception
                             ' If the block's attributes, properties or insertion point can't be
                             ' read, control passes to the main form's ToolStripButton5 and this
@@ -51,11 +51,11 @@ Partial Public Class Кабель_меню
                         ' and angle paramdin(4) in radians. For example, insertion (100, 50),
                         ' length 10 and angle 0 give (110, 50).
                         If paramdin(8).value = "15) Точка" Then
-                            insPoint(0) = agg(0)
-                            insPoint(1) = agg(1)
+                            insPoint(0) = starPoint(0)
+                            insPoint(1) = starPoint(1)
                         Else
-                            insPoint(0) = agg(0) + paramdin(3).value * Math.Cos(paramdin(4).value)
-                            insPoint(1) = agg(1) + paramdin(3).value * Math.Sin(paramdin(4).value)
+                            insPoint(0) = starPoint(0) + paramdin(3).value * Math.Cos(paramdin(4).value)
+                            insPoint(1) = starPoint(1) + paramdin(3).value * Math.Sin(paramdin(4).value)
 
 
                             Dim newObj = Nothing
@@ -147,12 +147,12 @@ Partial Public Class Кабель_меню
                     If nameBlock = "ГНБ" Then
                         Dim cpkl As Object
                         Dim paramdin As Object
-                        Dim agg As Object
+                        Dim starPoint As Object
                         Try
                             cpkl = Кабель_основная.starBlock.GetAttributes
                             paramdin = Кабель_основная.starBlock.GetDynamicBlockProperties
 
-                            agg = Кабель_основная.starBlock.Insertionpoint
+                            starPoint = Кабель_основная.starBlock.Insertionpoint
                         Catch ex As Exception
                             Me.Hide()
                             Кабель_основная.ToolStripButton5.PerformClick()
@@ -163,8 +163,8 @@ Partial Public Class Кабель_меню
                         ' Drilling blocks keep length and angle in properties 4 and 5, not 3 and
                         ' 4. There is no point-mode check here, so a new cable line block is
                         ' always inserted at the far end.
-                        insPoint(0) = agg(0) + paramdin(4).value * Math.Cos(paramdin(5).value)
-                        insPoint(1) = agg(1) + paramdin(4).value * Math.Sin(paramdin(5).value)
+                        insPoint(0) = starPoint(0) + paramdin(4).value * Math.Cos(paramdin(5).value)
+                        insPoint(1) = starPoint(1) + paramdin(4).value * Math.Sin(paramdin(5).value)
 
 
                         Dim newObj = Nothing
