@@ -195,9 +195,9 @@ Partial Public Class Кабель_проект2
                     ' Random.Next returns the lower bound when both bounds are equal, so this
                     ' always passes 2000, and the height below is always 100. If rng is Nothing,
                     ' the inner Catch hides the error and no toast appears.
-                    Dim ngn As New ToastForm(rng.Next(2000, 2000), "Команда выполнена успешно!!!")
-                    ngn.Height = rng.Next(100, 100)
-                    ngn.Show()
+                    Dim toast As New ToastForm(rng.Next(2000, 2000), "Команда выполнена успешно!!!")
+                    toast.Height = rng.Next(100, 100)
+                    toast.Show()
                 Catch ex As Exception
 
                 End Try
