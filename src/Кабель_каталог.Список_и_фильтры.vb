@@ -232,13 +232,13 @@ Partial Public Class Кабель_каталог
 
         Try
             If e.ColumnIndex = 4 And e.RowIndex >= 0 Then
-                Dim opps As String = "Вы уверены, что хотитете УДАЛИТЬ " + DataGridView1.Item(0, e.RowIndex).Value + " из каталога???"
+                Dim vopros As String = "Вы уверены, что хотитете УДАЛИТЬ " + DataGridView1.Item(0, e.RowIndex).Value + " из каталога???"
                 Dim capt As String = "Сообщение"
                 Dim style As MsgBoxStyle = MsgBoxStyle.YesNoCancel
                 Dim ActionMessage_Render As MsgBoxResult
 
                 ' Only Yes deletes. No and Cancel leave the catalog unchanged.
-                ActionMessage_Render = MsgBox(opps, style + MsgBoxStyle.Question + TopMostMsg, capt)
+                ActionMessage_Render = MsgBox(vopros, style + MsgBoxStyle.Question + TopMostMsg, capt)
 
                 If ActionMessage_Render = MsgBoxResult.Yes Then
 
