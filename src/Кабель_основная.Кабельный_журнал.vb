@@ -1147,18 +1147,18 @@ Partial Public Class Кабель_основная
                                                     ' length per cable.
                                                     tablspc.SetText(il + 3, 1, rez(il, 2))
                                                     tablspc.SetText(il + 3, 2, rez(il, 3))
-                                                    Dim murr = rez(il, 4).ToString.Split("^")
+                                                    Dim kabeli = rez(il, 4).ToString.Split("^")
                                                     Dim KABZAP0 As Double = KABZAP
                                                     Dim KABZAP1 As Double = KABZAPTR
                                                     Dim KABZAP_TEXT As String = ""
                                                     Dim KABZAP_TEXT1 As String = ""
 
-                                                    For io1 = 0 To murr.Length - 1
-                                                        Dim murr1() As String = murr(io1).Split("*")
+                                                    For io1 = 0 To kabeli.Length - 1
+                                                        Dim polyaKabelya() As String = kabeli(io1).Split("*")
                                                         If io1 = 0 Then
-                                                            KABZAP_TEXT = murr1(0)
+                                                            KABZAP_TEXT = polyaKabelya(0)
                                                         Else
-                                                            KABZAP_TEXT = KABZAP_TEXT + vbCrLf + murr1(0)
+                                                            KABZAP_TEXT = KABZAP_TEXT + vbCrLf + polyaKabelya(0)
                                                         End If
                                                     Next
 
@@ -1176,8 +1176,8 @@ Partial Public Class Кабель_основная
                                                             If Первоначальная_База.DataGridView8(2, ipo).Value = "Открытая траншея" And Первоначальная_База.DataGridView8(1, ipo).Value = rez(il, 1) Then
                                                                 Try
                                                                     Dim Atetr1 As String = ""
-                                                                    Dim aaf() As String = Первоначальная_База.DataGridView8(3, ipo).Value.ToString.Split("#")
-                                                                    For i5 = 0 To aaf.Length - 1
+                                                                    Dim zapisiTransh() As String = Первоначальная_База.DataGridView8(3, ipo).Value.ToString.Split("#")
+                                                                    For i5 = 0 To zapisiTransh.Length - 1
                                                                         For i144 = 1 To 6
                                                                             ' Column 3 holds "#"-separated records. Each pass
                                                                             ' removes text up to and including the next "^", so
@@ -1185,12 +1185,12 @@ Partial Public Class Кабель_основная
                                                                             ' "a^b^c^d^e^f^X*1*..." becomes "X*1*...". A record
                                                                             ' with fewer than six "^" keeps the text after its
                                                                             ' last "^".
-                                                                            aaf(i5) = aaf(i5).Remove(0, aaf(i5).IndexOf("^") + 1)
+                                                                            zapisiTransh(i5) = zapisiTransh(i5).Remove(0, zapisiTransh(i5).IndexOf("^") + 1)
                                                                         Next
                                                                         If i5 = 0 Then
-                                                                            Atetr1 = aaf(i5)
+                                                                            Atetr1 = zapisiTransh(i5)
                                                                         Else
-                                                                            Atetr1 = Atetr1 + "^" + aaf(i5)
+                                                                            Atetr1 = Atetr1 + "^" + zapisiTransh(i5)
                                                                         End If
                                                                     Next
                                                                     If Atetr1 <> "" Then
@@ -1231,16 +1231,16 @@ Partial Public Class Кабель_основная
                                                     ' cables writes "2x..." on each line, while 4 over 3
                                                     ' cables leaves column 5 empty. A Zapas1 of 0 passes
                                                     ' and writes "0x...".
-                                                    If CInt(Zapas1 / murr.Length) = Zapas1 / murr.Length Then
-                                                        For io3 = 0 To murr.Length - 1
-                                                            Dim murr3() As String = murr(io3).Split("*")
-                                                            If murr3(2) = "" Or murr3(2) = "0" Then
+                                                    If CInt(Zapas1 / kabeli.Length) = Zapas1 / kabeli.Length Then
+                                                        For io3 = 0 To kabeli.Length - 1
+                                                            Dim polyaKabelya() As String = kabeli(io3).Split("*")
+                                                            If polyaKabelya(2) = "" Or polyaKabelya(2) = "0" Then
                                                                 If io3 = 0 Then
                                                                     ' KABZAP is a percentage added to the cable length.
                                                                     ' Example: length 100 with KABZAP 2 gives 102.00.
-                                                                    KABZAP_TEXT1 = Zapas1 / murr.Length & "x" & Format(CDbl(murr3(1)) * (1 + KABZAP0 / 100), "0.00")
+                                                                    KABZAP_TEXT1 = Zapas1 / kabeli.Length & "x" & Format(CDbl(polyaKabelya(1)) * (1 + KABZAP0 / 100), "0.00")
                                                                 Else
-                                                                    KABZAP_TEXT1 = KABZAP_TEXT1 & vbCrLf & Zapas1 / murr.Length & "x" & Format(CDbl(murr3(1)) * (1 + KABZAP0 / 100), "0.00")
+                                                                    KABZAP_TEXT1 = KABZAP_TEXT1 & vbCrLf & Zapas1 / kabeli.Length & "x" & Format(CDbl(polyaKabelya(1)) * (1 + KABZAP0 / 100), "0.00")
                                                                 End If
                                                             Else
                                                                 If io3 = 0 Then
@@ -1248,9 +1248,9 @@ Partial Public Class Кабель_основная
                                                                     ' the KABZAP margin and r gets the KABZAPTR margin.
                                                                     ' Example: length 100, r 20, KABZAP 2, KABZAPTR 5
                                                                     ' give 80 × 1.02 + 20 × 1.05 = 102.60.
-                                                                    KABZAP_TEXT1 = Zapas1 / murr.Length & "x" & Format((CDbl(murr3(1)) - CDbl(murr3(2))) * (1 + KABZAP0 / 100) + CDbl(murr3(2)) * (1 + KABZAP1 / 100), "0.00")
+                                                                    KABZAP_TEXT1 = Zapas1 / kabeli.Length & "x" & Format((CDbl(polyaKabelya(1)) - CDbl(polyaKabelya(2))) * (1 + KABZAP0 / 100) + CDbl(polyaKabelya(2)) * (1 + KABZAP1 / 100), "0.00")
                                                                 Else
-                                                                    KABZAP_TEXT1 = KABZAP_TEXT1 & vbCrLf & Zapas1 / murr.Length & "x" & Format((CDbl(murr3(1)) - CDbl(murr3(2))) * (1 + KABZAP0 / 100) + CDbl(murr3(2)) * (1 + KABZAP1 / 100), "0.00")
+                                                                    KABZAP_TEXT1 = KABZAP_TEXT1 & vbCrLf & Zapas1 / kabeli.Length & "x" & Format((CDbl(polyaKabelya(1)) - CDbl(polyaKabelya(2))) * (1 + KABZAP0 / 100) + CDbl(polyaKabelya(2)) * (1 + KABZAP1 / 100), "0.00")
                                                                 End If
                                                             End If
 
@@ -1317,18 +1317,18 @@ Partial Public Class Кабель_основная
                                                 For il = 0 To VTREZ - 1
                                                     tablspc.SetText(il + 3, 1, rez(il, 2))
                                                     tablspc.SetText(il + 3, 2, rez(il, 3))
-                                                    Dim murr = rez(il, 4).ToString.Split("^")
+                                                    Dim kabeli = rez(il, 4).ToString.Split("^")
                                                     Dim KABZAP0 As Double = KABZAP
                                                     Dim KABZAP1 As Double = KABZAPTR
                                                     Dim KABZAP_TEXT As String = ""
                                                     Dim KABZAP_TEXT1 As String = ""
 
-                                                    For io1 = 0 To murr.Length - 1
-                                                        Dim murr1() As String = murr(io1).Split("*")
+                                                    For io1 = 0 To kabeli.Length - 1
+                                                        Dim polyaKabelya() As String = kabeli(io1).Split("*")
                                                         If io1 = 0 Then
-                                                            KABZAP_TEXT = murr1(0)
+                                                            KABZAP_TEXT = polyaKabelya(0)
                                                         Else
-                                                            KABZAP_TEXT = KABZAP_TEXT + vbCrLf + murr1(0)
+                                                            KABZAP_TEXT = KABZAP_TEXT + vbCrLf + polyaKabelya(0)
                                                         End If
                                                     Next
 
@@ -1340,15 +1340,15 @@ Partial Public Class Кабель_основная
                                                             If Первоначальная_База.DataGridView8(2, ipo).Value = "Открытая траншея" And Первоначальная_База.DataGridView8(1, ipo).Value = rez(il, 1) Then
                                                                 Try
                                                                     Dim Atetr1 As String = ""
-                                                                    Dim aaf() As String = Первоначальная_База.DataGridView8(3, ipo).Value.ToString.Split("#")
-                                                                    For i5 = 0 To aaf.Length - 1
+                                                                    Dim zapisiTransh() As String = Первоначальная_База.DataGridView8(3, ipo).Value.ToString.Split("#")
+                                                                    For i5 = 0 To zapisiTransh.Length - 1
                                                                         For i144 = 1 To 6
-                                                                            aaf(i5) = aaf(i5).Remove(0, aaf(i5).IndexOf("^") + 1)
+                                                                            zapisiTransh(i5) = zapisiTransh(i5).Remove(0, zapisiTransh(i5).IndexOf("^") + 1)
                                                                         Next
                                                                         If i5 = 0 Then
-                                                                            Atetr1 = aaf(i5)
+                                                                            Atetr1 = zapisiTransh(i5)
                                                                         Else
-                                                                            Atetr1 = Atetr1 + "^" + aaf(i5)
+                                                                            Atetr1 = Atetr1 + "^" + zapisiTransh(i5)
                                                                         End If
                                                                     Next
                                                                     If Atetr1 <> "" Then
@@ -1374,20 +1374,20 @@ Partial Public Class Кабель_основная
                                                     If mas55.Length > 1 Then
                                                         tablspc.SetText(il + 3, 8, mas55(1))
                                                     End If
-                                                    If CInt(Zapas1 / murr.Length) = Zapas1 / murr.Length Then
-                                                        For io3 = 0 To murr.Length - 1
-                                                            Dim murr3() As String = murr(io3).Split("*")
-                                                            If murr3(2) = "" Or murr3(2) = "0" Then
+                                                    If CInt(Zapas1 / kabeli.Length) = Zapas1 / kabeli.Length Then
+                                                        For io3 = 0 To kabeli.Length - 1
+                                                            Dim polyaKabelya() As String = kabeli(io3).Split("*")
+                                                            If polyaKabelya(2) = "" Or polyaKabelya(2) = "0" Then
                                                                 If io3 = 0 Then
-                                                                    KABZAP_TEXT1 = Zapas1 / murr.Length & "x" & Format(CDbl(murr3(1)) * (1 + KABZAP0 / 100), "0.00")
+                                                                    KABZAP_TEXT1 = Zapas1 / kabeli.Length & "x" & Format(CDbl(polyaKabelya(1)) * (1 + KABZAP0 / 100), "0.00")
                                                                 Else
-                                                                    KABZAP_TEXT1 = KABZAP_TEXT1 & vbCrLf & Zapas1 / murr.Length & "x" & Format(CDbl(murr3(1)) * (1 + KABZAP0 / 100), "0.00")
+                                                                    KABZAP_TEXT1 = KABZAP_TEXT1 & vbCrLf & Zapas1 / kabeli.Length & "x" & Format(CDbl(polyaKabelya(1)) * (1 + KABZAP0 / 100), "0.00")
                                                                 End If
                                                             Else
                                                                 If io3 = 0 Then
-                                                                    KABZAP_TEXT1 = Zapas1 / murr.Length & "x" & Format((CDbl(murr3(1)) - CDbl(murr3(2))) * (1 + KABZAP0 / 100) + CDbl(murr3(2)) * (1 + KABZAP1 / 100), "0.00")
+                                                                    KABZAP_TEXT1 = Zapas1 / kabeli.Length & "x" & Format((CDbl(polyaKabelya(1)) - CDbl(polyaKabelya(2))) * (1 + KABZAP0 / 100) + CDbl(polyaKabelya(2)) * (1 + KABZAP1 / 100), "0.00")
                                                                 Else
-                                                                    KABZAP_TEXT1 = KABZAP_TEXT1 & vbCrLf & Zapas1 / murr.Length & "x" & Format((CDbl(murr3(1)) - CDbl(murr3(2))) * (1 + KABZAP0 / 100) + CDbl(murr3(2)) * (1 + KABZAP1 / 100), "0.00")
+                                                                    KABZAP_TEXT1 = KABZAP_TEXT1 & vbCrLf & Zapas1 / kabeli.Length & "x" & Format((CDbl(polyaKabelya(1)) - CDbl(polyaKabelya(2))) * (1 + KABZAP0 / 100) + CDbl(polyaKabelya(2)) * (1 + KABZAP1 / 100), "0.00")
                                                                 End If
                                                             End If
 
@@ -1445,15 +1445,15 @@ Partial Public Class Кабель_основная
                                                                                                 If Первоначальная_База.DataGridView8(2, ipk).Value = "Коммуникация" And Первоначальная_База.DataGridView8(1, ipk).Value = marka2 Then
                                                                                                     Dim Atetr4 As String = ""
                                                                                                     Try
-                                                                                                        Dim aaf2() As String = Первоначальная_База.DataGridView8(3, ipk).Value.ToString.Split("#")
-                                                                                                        For i6 = 0 To aaf2.Length - 1
+                                                                                                        Dim zapisiPeresech() As String = Первоначальная_База.DataGridView8(3, ipk).Value.ToString.Split("#")
+                                                                                                        For i6 = 0 To zapisiPeresech.Length - 1
                                                                                                             For i145 = 1 To 6
-                                                                                                                aaf2(i6) = aaf2(i6).Remove(0, aaf2(i6).IndexOf("^") + 1)
+                                                                                                                zapisiPeresech(i6) = zapisiPeresech(i6).Remove(0, zapisiPeresech(i6).IndexOf("^") + 1)
                                                                                                             Next
                                                                                                             If i6 = 0 Then
-                                                                                                                Atetr4 = aaf2(i6)
+                                                                                                                Atetr4 = zapisiPeresech(i6)
                                                                                                             Else
-                                                                                                                Atetr4 = Atetr4 + "^" + aaf2(i6)
+                                                                                                                Atetr4 = Atetr4 + "^" + zapisiPeresech(i6)
                                                                                                             End If
                                                                                                         Next
                                                                                                     Catch
@@ -1596,15 +1596,15 @@ Partial Public Class Кабель_основная
                                                                                                 If Первоначальная_База.DataGridView8(2, ipk).Value = "Дорога" And Первоначальная_База.DataGridView8(1, ipk).Value = marka4 Then
                                                                                                     Dim Atetr4 As String = ""
                                                                                                     Try
-                                                                                                        Dim aaf2() As String = Первоначальная_База.DataGridView8(3, ipk).Value.ToString.Split("#")
-                                                                                                        For i6 = 0 To aaf2.Length - 1
+                                                                                                        Dim zapisiPeresech() As String = Первоначальная_База.DataGridView8(3, ipk).Value.ToString.Split("#")
+                                                                                                        For i6 = 0 To zapisiPeresech.Length - 1
                                                                                                             For i145 = 1 To 6
-                                                                                                                aaf2(i6) = aaf2(i6).Remove(0, aaf2(i6).IndexOf("^") + 1)
+                                                                                                                zapisiPeresech(i6) = zapisiPeresech(i6).Remove(0, zapisiPeresech(i6).IndexOf("^") + 1)
                                                                                                             Next
                                                                                                             If i6 = 0 Then
-                                                                                                                Atetr4 = aaf2(i6)
+                                                                                                                Atetr4 = zapisiPeresech(i6)
                                                                                                             Else
-                                                                                                                Atetr4 = Atetr4 + "^" + aaf2(i6)
+                                                                                                                Atetr4 = Atetr4 + "^" + zapisiPeresech(i6)
                                                                                                             End If
                                                                                                         Next
                                                                                                     Catch
@@ -1723,13 +1723,13 @@ Partial Public Class Кабель_основная
                                                         ' cleared, so a second cable with the same name
                                                         ' takes the next entries. A cable with no entry
                                                         ' gets empty pipe lines.
-                                                        For io4 = 0 To murr.Length - 1
-                                                            Dim murr4() As String = murr(io4).Split("*")
+                                                        For io4 = 0 To kabeli.Length - 1
+                                                            Dim polyaKabelya() As String = kabeli(io4).Split("*")
                                                             Dim TRUBT As String = ""
                                                             Dim TRUBD As String = ""
                                                             Dim TRUBDM As String = ""
                                                             For itr2 = 0 To MASTRUBLINE - 1
-                                                                If MASTRUB(itr2, 1) <> "" And murr4(0) = MASTRUB(itr2, 0) Then
+                                                                If MASTRUB(itr2, 1) <> "" And polyaKabelya(0) = MASTRUB(itr2, 0) Then
                                                                     If TRUBT = "" Then
                                                                         TRUBT = MASTRUB(itr2, 1)
                                                                         TRUBD = MASTRUB(itr2, 2)
@@ -1749,7 +1749,7 @@ Partial Public Class Кабель_основная
                                                             ' cables, pipe length 10 and KABZAPTR 5 give
                                                             ' "2x10.50", written with the culture's decimal
                                                             ' separator.
-                                                            If TRUBD <> "" Then TRUBD = Zapas1 / murr.Length & "x" & Format(CDbl(TRUBD) * (1 + KABZAP1 / 100), "0.00")
+                                                            If TRUBD <> "" Then TRUBD = Zapas1 / kabeli.Length & "x" & Format(CDbl(TRUBD) * (1 + KABZAP1 / 100), "0.00")
                                                             If io4 = 0 Then
                                                                 TRUBTEXT = TRUBT
                                                                 TRUBDLINA = TRUBD

@@ -68,15 +68,15 @@ Partial Public Class Кабель_основная
             If RadioButton2.Checked And linii = 0 Then
                 polo = 1
                 Dim N1() As String
-                Dim ara As String = ""
+                Dim tekstNomera As String = ""
                 If TextBox49.Text = "" Then
                     polo1 = 0
                 Else
-                    ara = TextBox49.Text
+                    tekstNomera = TextBox49.Text
                     ' The digit runs become separate matches, so "12.3" gives "12" and "3" and the
                     ' key 12·10000 + 3 = 120003. "12" alone gives 120000. With three or more
                     ' numbers polo1 keeps 0.
-                    Dim matches As IEnumerable(Of Match) = From M As Match In Regex.Matches(ara, "[0-9]+(\[0-9]+)?")
+                    Dim matches As IEnumerable(Of Match) = From M As Match In Regex.Matches(tekstNomera, "[0-9]+(\[0-9]+)?")
                     N1 = matches.Select(Function(M As Match) M.Groups(0).Value).ToArray()
                     ' The product is converted to Integer. A first number above 214748 overflows,
                     ' and the swallowed exception leaves polo at 1 with the bounds set so far.
@@ -88,8 +88,8 @@ Partial Public Class Кабель_основная
                     ' as number·10000 + sub-number for first numbers below 10000.
                     polo2 = 100000000
                 Else
-                    ara = TextBox50.Text
-                    Dim matches As IEnumerable(Of Match) = From M As Match In Regex.Matches(ara, "[0-9]+(\[0-9]+)?")
+                    tekstNomera = TextBox50.Text
+                    Dim matches As IEnumerable(Of Match) = From M As Match In Regex.Matches(tekstNomera, "[0-9]+(\[0-9]+)?")
                     N1 = matches.Select(Function(M As Match) M.Groups(0).Value).ToArray()
                     If N1.Length = 1 Then polo2 = N1(0) * 10000
                     If N1.Length = 2 Then polo2 = N1(0) * 10000 + N1(1)
@@ -233,10 +233,10 @@ Partial Public Class Кабель_основная
                                 ' Column 18 is a "^"-separated list of "type*…" entries. A row
                                 ' matches when the part before "*" equals ComboBox3.Text. Example:
                                 ' "A*1^B*2" matches "B".
-                                Dim ara() As String = (DataGridView2.Item(18, iojk).Value.ToString).Split("^")
-                                For y = 0 To ara.Length - 1
-                                    Dim aras() As String = ara(y).Split("*")
-                                    If aras(0) = ComboBox3.Text Then
+                                Dim kabeli() As String = (DataGridView2.Item(18, iojk).Value.ToString).Split("^")
+                                For y = 0 To kabeli.Length - 1
+                                    Dim polyaKabelya() As String = kabeli(y).Split("*")
+                                    If polyaKabelya(0) = ComboBox3.Text Then
                                         If aitk2.Contains(" " + DataGridView2.Item(2, iojk).Value + " ") = False Then 'если в строке aitk уже есть данный участок то не добавляем
                                             For iojk2 = iojk + 1 To DataGridView2.RowCount - 1
                                                 If DataGridView2.Item(3, iojk).Value = DataGridView2.Item(3, iojk2).Value Then
@@ -329,10 +329,10 @@ Partial Public Class Кабель_основная
                                             If ComboBox3.SelectedIndex <= 0 Then
                                                 lk = 1 'по всей линии
                                             Else
-                                                Dim ara() As String = (DataGridView2.Item(18, i).Value.ToString).Split("^")
-                                                For y = 0 To ara.Length - 1
-                                                    Dim aras() As String = ara(y).Split("*")
-                                                    If aras(0) = ComboBox3.Text Then
+                                                Dim kabeli() As String = (DataGridView2.Item(18, i).Value.ToString).Split("^")
+                                                For y = 0 To kabeli.Length - 1
+                                                    Dim polyaKabelya() As String = kabeli(y).Split("*")
+                                                    If polyaKabelya(0) = ComboBox3.Text Then
                                                         lk = 1
                                                         Exit For 'если находим строку
                                                     End If
@@ -348,10 +348,10 @@ Partial Public Class Кабель_основная
                                     If ComboBox3.SelectedIndex <= 0 Then
                                         lk = 1 'по всей линии
                                     Else
-                                        Dim ara() As String = (DataGridView2.Item(18, i).Value.ToString).Split("^")
-                                        For y = 0 To ara.Length - 1
-                                            Dim aras() As String = ara(y).Split("*")
-                                            If aras(0) = ComboBox3.Text Then
+                                        Dim kabeli() As String = (DataGridView2.Item(18, i).Value.ToString).Split("^")
+                                        For y = 0 To kabeli.Length - 1
+                                            Dim polyaKabelya() As String = kabeli(y).Split("*")
+                                            If polyaKabelya(0) = ComboBox3.Text Then
                                                 lk = 1
                                                 Exit For 'если находим строку
                                             End If
@@ -471,10 +471,10 @@ Partial Public Class Кабель_основная
                                     If ComboBox3.SelectedIndex <= 0 Then
                                         tut = 1
                                     Else
-                                        Dim ara() As String = (DataGridView2.Item(18, i).Value.ToString).Split("^")
-                                        For y = 0 To ara.Length - 1
-                                            Dim aras() As String = ara(y).Split("*")
-                                            If aras(0) = ComboBox3.Text Then
+                                        Dim kabeli() As String = (DataGridView2.Item(18, i).Value.ToString).Split("^")
+                                        For y = 0 To kabeli.Length - 1
+                                            Dim polyaKabelya() As String = kabeli(y).Split("*")
+                                            If polyaKabelya(0) = ComboBox3.Text Then
                                                 tut = 1
                                                 Exit For 'если находим строку
                                             End If
@@ -701,10 +701,10 @@ Partial Public Class Кабель_основная
                                 If ComboBox3.SelectedIndex <= 0 Then
                                     lk = 1 'по всей линии
                                 Else
-                                    Dim ara() As String = (DataGridView22.Item(18, i).Value.ToString).Split("^")
-                                    For y = 0 To ara.Length - 1
-                                        Dim aras() As String = ara(y).Split("*")
-                                        If aras(0) = ComboBox3.Text Then
+                                    Dim kabeli() As String = (DataGridView22.Item(18, i).Value.ToString).Split("^")
+                                    For y = 0 To kabeli.Length - 1
+                                        Dim polyaKabelya() As String = kabeli(y).Split("*")
+                                        If polyaKabelya(0) = ComboBox3.Text Then
                                             lk = 1
                                             Exit For 'если находим строку
                                         End If

@@ -271,10 +271,10 @@ Partial Public Class Кабель_основная
                                 ' entry has fields separated by "*". Field 0 is compared with the
                                 ' ComboBox3 text. Further down, field 1 is read as a
                                 ' planned-length override and field 2 as the joint kind.
-                                Dim erg() = (DataGridView2(18, pov).Value.ToString.Split("^"))
-                                For d = 0 To erg.Length - 1
-                                    Dim epp() = erg(d).Split("*")
-                                    If epp(0) = ComboBox3.Text Then
+                                Dim kabeli() = (DataGridView2(18, pov).Value.ToString.Split("^"))
+                                For d = 0 To kabeli.Length - 1
+                                    Dim polyaKabelya() = kabeli(d).Split("*")
+                                    If polyaKabelya(0) = ComboBox3.Text Then
                                         If povtor.Contains(" " + DataGridView2(2, pov).Value + " ") = False Then
                                             For pov1 = pov + 1 To DataGridView2.RowCount - 1
                                                 If DataGridView2(3, pov).Value = DataGridView2(3, pov1).Value Then
@@ -377,10 +377,10 @@ Partial Public Class Кабель_основная
                                             If ComboBox3.SelectedIndex <= 0 Then
                                                 porog = 1
                                             Else
-                                                Dim erg() = (DataGridView2(18, m).Value.ToString.Split("^"))
-                                                For d = 0 To erg.Length - 1
-                                                    Dim epp() = erg(d).Split("*")
-                                                    If epp(0) = ComboBox3.Text Then
+                                                Dim kabeli() = (DataGridView2(18, m).Value.ToString.Split("^"))
+                                                For d = 0 To kabeli.Length - 1
+                                                    Dim polyaKabelya() = kabeli(d).Split("*")
+                                                    If polyaKabelya(0) = ComboBox3.Text Then
                                                         porog = 1
                                                         Exit For
                                                     End If
@@ -396,10 +396,10 @@ Partial Public Class Кабель_основная
                                     If ComboBox3.SelectedIndex <= 0 Then
                                         porog = 1
                                     Else
-                                        Dim erg() = (DataGridView2(18, m).Value.ToString.Split("^"))
-                                        For d = 0 To erg.Length - 1
-                                            Dim epp() = erg(d).Split("*")
-                                            If epp(0) = ComboBox3.Text Then
+                                        Dim kabeli() = (DataGridView2(18, m).Value.ToString.Split("^"))
+                                        For d = 0 To kabeli.Length - 1
+                                            Dim polyaKabelya() = kabeli(d).Split("*")
+                                            If polyaKabelya(0) = ComboBox3.Text Then
                                                 porog = 1
                                                 Exit For
                                             End If
@@ -485,12 +485,12 @@ Partial Public Class Кабель_основная
 
                                         End Try
                                     Else
-                                        Dim erg1() = (DataGridView2(18, m).Value.ToString.Split("^"))
-                                        For dd = 0 To erg1.Length - 1
-                                            Dim epp As String()
-                                            epp = erg1(dd).Split("*")
-                                            If epp(0) = ComboBox3.Text Then
-                                                If epp(1) = "" Then
+                                        Dim kabeli1() = (DataGridView2(18, m).Value.ToString.Split("^"))
+                                        For dd = 0 To kabeli1.Length - 1
+                                            Dim polyaKabelya As String()
+                                            polyaKabelya = kabeli1(dd).Split("*")
+                                            If polyaKabelya(0) = ComboBox3.Text Then
+                                                If polyaKabelya(1) = "" Then
                                                     If DataGridView2(9, m).Value <> "" And DataGridView2(9, m).Value <> Nothing Then
                                                         Try
                                                             dlina_plan += CDbl(DataGridView2(9, m).Value.ToString.Replace(".", ","))
@@ -505,20 +505,20 @@ Partial Public Class Кабель_основная
                                                     ' A length in field 1 of the selected cable's entry
                                                     ' replaces both column 9 and column 8 for that
                                                     ' cable.
-                                                    dlina_plan += CDbl(epp(1).Replace(".", ","))
-                                                    If DataGridView2(6, m).Value = "ГНБ" Then dlina_truba += CDbl(epp(1).Replace(".", ","))
+                                                    dlina_plan += CDbl(polyaKabelya(1).Replace(".", ","))
+                                                    If DataGridView2(6, m).Value = "ГНБ" Then dlina_truba += CDbl(polyaKabelya(1).Replace(".", ","))
                                                 End If
                                                 ' Joint kinds are counted only when a specific cable
                                                 ' is selected. "Соед." and "Тран." each add to their
                                                 ' own counter and to dlina_m. Any other kind adds
                                                 ' nothing.
                                                 If DataGridView2(6, m).Value = "Муфта" Then
-                                                    If epp.Length = 3 Then
-                                                        If epp(2) = "Соед." Then
+                                                    If polyaKabelya.Length = 3 Then
+                                                        If polyaKabelya(2) = "Соед." Then
                                                             dlina_g += 1
                                                             dlina_m += 1
                                                         End If
-                                                        If epp(2) = "Тран." Then
+                                                        If polyaKabelya(2) = "Тран." Then
                                                             dlina_sh += 1
                                                             dlina_m += 1
                                                         End If
@@ -579,10 +579,10 @@ Partial Public Class Кабель_основная
                                 If ComboBox3.SelectedIndex <= 0 Then
                                     porog = 1
                                 Else
-                                    Dim erg() = (DataGridView22(18, m).Value.ToString.Split("^"))
-                                    For d = 0 To erg.Length - 1
-                                        Dim epp() = erg(d).Split("*")
-                                        If epp(0) = ComboBox3.Text Then
+                                    Dim kabeli() = (DataGridView22(18, m).Value.ToString.Split("^"))
+                                    For d = 0 To kabeli.Length - 1
+                                        Dim polyaKabelya() = kabeli(d).Split("*")
+                                        If polyaKabelya(0) = ComboBox3.Text Then
                                             porog = 1
                                             Exit For
                                         End If
@@ -657,12 +657,12 @@ Partial Public Class Кабель_основная
 
                                         End Try
                                     Else
-                                        Dim erg1() = (DataGridView22(18, m).Value.ToString.Split("^"))
-                                        For dd = 0 To erg1.Length - 1
-                                            Dim epp As String()
-                                            epp = erg1(dd).Split("*")
-                                            If epp(0) = ComboBox3.Text Then
-                                                If epp(1) = "" Then
+                                        Dim kabeli1() = (DataGridView22(18, m).Value.ToString.Split("^"))
+                                        For dd = 0 To kabeli1.Length - 1
+                                            Dim polyaKabelya As String()
+                                            polyaKabelya = kabeli1(dd).Split("*")
+                                            If polyaKabelya(0) = ComboBox3.Text Then
+                                                If polyaKabelya(1) = "" Then
                                                     If DataGridView22(9, m).Value <> "" And DataGridView22(9, m).Value <> Nothing Then
                                                         Try
                                                             dlina_plan += CDbl(DataGridView22(9, m).Value.ToString.Replace(".", ","))
@@ -672,7 +672,7 @@ Partial Public Class Кабель_основная
                                                         dlina_plan += DataGridView22(8, m).Value
                                                     End If
                                                 Else
-                                                    dlina_plan += CDbl(epp(1).Replace(".", ","))
+                                                    dlina_plan += CDbl(polyaKabelya(1).Replace(".", ","))
                                                 End If
 
                                                 Try
