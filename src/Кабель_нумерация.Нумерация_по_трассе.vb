@@ -106,16 +106,16 @@ Partial Public Class Кабель_нумерация
                             End Try
                             Dim ProL As String = ""
                             Try
-                                Dim edsstr0 As Object = Nothing
-                                Dim edsstr As Object = Nothing
-                                ent2.GetXData("KVL_proekt", edsstr, edsstr0)
+                                Dim xdValues As Object = Nothing
+                                Dim xdTypes As Object = Nothing
+                                ent2.GetXData("KVL_proekt", xdTypes, xdValues)
                                 ' Index 0 of the returned values is the application name
                                 ' "KVL_proekt", so index 2 is the third item. For a block, the
                                 ' item written at 302 stores the handle of the next element. "0"
                                 ' or empty means no link is stored yet, and the window search
                                 ' below is used instead.
-                                If edsstr0(2) <> "0" And edsstr0(2) <> "" Then
-                                    ProL = edsstr0(2)
+                                If xdValues(2) <> "0" And xdValues(2) <> "" Then
+                                    ProL = xdValues(2)
                                 End If
                             Catch ex1 As Exception
                             End Try
@@ -258,15 +258,15 @@ Partial Public Class Кабель_нумерация
                                                 End If
                                             Else
                                                 If (ent.ObjectName = "AcDbPolyline" Or ent.ObjectName = "AcDbMline") And ent.Handle <> ent2.Handle And mcount <> ent.Handle Then
-                                                    Dim edsstr0 As Object = Nothing
-                                                    Dim edsstr As Object = Nothing
-                                                    ent.GetXData("KVL_proekt", edsstr, edsstr0)
+                                                    Dim xdValues As Object = Nothing
+                                                    Dim xdTypes As Object = Nothing
+                                                    ent.GetXData("KVL_proekt", xdTypes, xdValues)
                                                     Dim pp2 As Object
                                                     Try
                                                         ' A line counts only if its project XData has at
                                                         ' least six values. Lines without that data are
                                                         ' ignored here.
-                                                        pp2 = edsstr0(5)
+                                                        pp2 = xdValues(5)
                                                         nachShh = nachShh + 1
                                                         Trc1 = 1
                                                     Catch ex As Exception
@@ -321,9 +321,9 @@ Partial Public Class Кабель_нумерация
                                                     Catch ex As Exception
                                                     End Try
                                                     Try
-                                                        Dim edsstr0 As Object = Nothing
-                                                        Dim edsstr As Object = Nothing
-                                                        ent.GetXData("KVL_proekt", edsstr, edsstr0)
+                                                        Dim xdValues As Object = Nothing
+                                                        Dim xdTypes As Object = Nothing
+                                                        ent.GetXData("KVL_proekt", xdTypes, xdValues)
                                                         ' Block XData layout: [0] "KVL_proekt", [1] previous
                                                         ' handle, [2] next handle, [3] carried over
                                                         ' unchanged. Only [1] is rewritten on the neighbour,
@@ -336,8 +336,8 @@ Partial Public Class Кабель_нумерация
                                                         rbTip1(3) = 1000
                                                         rbVal1(0) = "KVL_proekt"
                                                         rbVal1(1) = ent2.Handle
-                                                        rbVal1(2) = edsstr0(2)
-                                                        rbVal1(3) = edsstr0(3)
+                                                        rbVal1(2) = xdValues(2)
+                                                        rbVal1(3) = xdValues(3)
                                                         ent.SetXData(rbTip1, rbVal1)
                                                         ent.Update()
                                                     Catch ex As Exception
@@ -361,11 +361,11 @@ Partial Public Class Кабель_нумерация
                                                         End Try
                                                     End Try
                                                     Try
-                                                        Dim edsstr0 As Object = Nothing
-                                                        Dim edsstr As Object = Nothing
+                                                        Dim xdValues As Object = Nothing
+                                                        Dim xdTypes As Object = Nothing
                                                         ' Only the next link of the current block is
                                                         ' replaced. Its previous link [1] and [3] are kept.
-                                                        ent2.GetXData("KVL_proekt", edsstr, edsstr0)
+                                                        ent2.GetXData("KVL_proekt", xdTypes, xdValues)
                                                         Dim rbTip1(3) As Short
                                                         Dim rbVal1(3) As Object
                                                         rbTip1(0) = 1001
@@ -373,9 +373,9 @@ Partial Public Class Кабель_нумерация
                                                         rbTip1(2) = 1000
                                                         rbTip1(3) = 1000
                                                         rbVal1(0) = "KVL_proekt"
-                                                        rbVal1(1) = edsstr0(1)
+                                                        rbVal1(1) = xdValues(1)
                                                         rbVal1(2) = ent.Handle
-                                                        rbVal1(3) = edsstr0(3)
+                                                        rbVal1(3) = xdValues(3)
                                                         ent2.SetXData(rbTip1, rbVal1)
                                                         ent2.Update()
                                                     Catch ex As Exception
@@ -409,9 +409,9 @@ Partial Public Class Кабель_нумерация
                                                 ' the far end.
                                                 If ent.ObjectName = "AcDbPolyline" Or (ent.ObjectName = "AcDbMline" And colvo1 = 0) Then
                                                     Try
-                                                        Dim edsstr0 As Object = Nothing
-                                                        Dim edsstr As Object = Nothing
-                                                        ent.GetXData("KVL_proekt", edsstr, edsstr0)
+                                                        Dim xdValues As Object = Nothing
+                                                        Dim xdTypes As Object = Nothing
+                                                        ent.GetXData("KVL_proekt", xdTypes, xdValues)
                                                         Dim rbTip1(7) As Short
                                                         Dim rbVal1(7) As Object
                                                         rbTip1(0) = 1001
@@ -423,23 +423,23 @@ Partial Public Class Кабель_нумерация
                                                         rbTip1(6) = 1000
                                                         rbTip1(7) = 1000
                                                         rbVal1(0) = "KVL_proekt"
-                                                        rbVal1(1) = edsstr0(1)
-                                                        rbVal1(2) = edsstr0(2)
-                                                        rbVal1(3) = edsstr0(3)
-                                                        rbVal1(4) = edsstr0(4)
-                                                        rbVal1(5) = edsstr0(5)
+                                                        rbVal1(1) = xdValues(1)
+                                                        rbVal1(2) = xdValues(2)
+                                                        rbVal1(3) = xdValues(3)
+                                                        rbVal1(4) = xdValues(4)
+                                                        rbVal1(5) = xdValues(5)
                                                         ' Item 6 of a line holds "previous^next". Only the
                                                         ' previous part is replaced and the next part is
                                                         ' kept. For example, "1A^2B" with current handle
                                                         ' "3C" becomes "3C^2B". Without exactly one "^", it
                                                         ' becomes "3C^".
-                                                        Dim sArr() As String = edsstr0(6).ToString.Split("^")
+                                                        Dim sArr() As String = xdValues(6).ToString.Split("^")
                                                         If sArr.Length = 2 Then
                                                             rbVal1(6) = ent2.Handle + "^" + sArr(1)
                                                         Else
                                                             rbVal1(6) = ent2.Handle + "^"
                                                         End If
-                                                        rbVal1(7) = edsstr0(7)
+                                                        rbVal1(7) = xdValues(7)
                                                         ent.SetXData(rbTip1, rbVal1)
                                                         ent.Update()
                                                     Catch ex As Exception
@@ -451,9 +451,9 @@ Partial Public Class Кабель_нумерация
                                                         GoTo r2
                                                     End Try
                                                     Try
-                                                        Dim edsstr0 As Object = Nothing
-                                                        Dim edsstr As Object = Nothing
-                                                        ent2.GetXData("KVL_proekt", edsstr, edsstr0)
+                                                        Dim xdValues As Object = Nothing
+                                                        Dim xdTypes As Object = Nothing
+                                                        ent2.GetXData("KVL_proekt", xdTypes, xdValues)
                                                         Dim rbTip1(3) As Short
                                                         Dim rbVal1(3) As Object
                                                         rbTip1(0) = 1001
@@ -461,9 +461,9 @@ Partial Public Class Кабель_нумерация
                                                         rbTip1(2) = 1000
                                                         rbTip1(3) = 1000
                                                         rbVal1(0) = "KVL_proekt"
-                                                        rbVal1(1) = edsstr0(1)
+                                                        rbVal1(1) = xdValues(1)
                                                         rbVal1(2) = ent.Handle
-                                                        rbVal1(3) = edsstr0(3)
+                                                        rbVal1(3) = xdValues(3)
                                                         ent2.SetXData(rbTip1, rbVal1)
                                                         ent2.Update()
                                                     Catch ex As Exception
@@ -534,9 +534,9 @@ Partial Public Class Кабель_нумерация
                         Try
                             Dim RB(7) As Short
                             Dim DB(7) As Object
-                            Dim edsstr0 As Object = Nothing
-                            Dim edsstr As Object = Nothing
-                            ent2.GetXData("KVL_proekt", edsstr, edsstr0)
+                            Dim xdValues As Object = Nothing
+                            Dim xdTypes As Object = Nothing
+                            ent2.GetXData("KVL_proekt", xdTypes, xdValues)
                             RB(0) = 1001
                             DB(0) = "KVL_proekt"
                             RB(1) = 1000
@@ -548,17 +548,17 @@ Partial Public Class Кабель_нумерация
                             DB(1) = TextBox1.Text & CInt(TextBox2.Text) - 1 & "." & nachSh & TextBox3.Text
                             nachSh = nachSh + 1
                             RB(2) = 1000
-                            DB(2) = edsstr0(2)
+                            DB(2) = xdValues(2)
                             RB(3) = 1000
-                            DB(3) = edsstr0(3)
+                            DB(3) = xdValues(3)
                             RB(4) = 1000
-                            DB(4) = edsstr0(4)
+                            DB(4) = xdValues(4)
                             RB(5) = 1000
-                            DB(5) = edsstr0(5)
+                            DB(5) = xdValues(5)
                             RB(6) = 1000
-                            DB(6) = edsstr0(6)
+                            DB(6) = xdValues(6)
                             RB(7) = 1000
-                            DB(7) = edsstr0(7)
+                            DB(7) = xdValues(7)
                             ent2.SetXData(RB, DB)
                             ent2.Update()
                         Catch eadf As Exception
@@ -584,13 +584,13 @@ Partial Public Class Кабель_нумерация
                         End Try
                         Dim ProB As String = ""
                         Try
-                            Dim edsstr0 As Object = Nothing
-                            Dim edsstr As Object = Nothing
-                            ent2.GetXData("KVL_proekt", edsstr, edsstr0)
+                            Dim xdValues As Object = Nothing
+                            Dim xdTypes As Object = Nothing
+                            ent2.GetXData("KVL_proekt", xdTypes, xdValues)
                             ' The stored next link of a line is the part after "^" in item 6. A
                             ' value of "0" or empty there falls through to the window search.
-                            If (edsstr0(6) <> "0" And edsstr0(6) <> "") Then
-                                Dim sArr() As String = edsstr0(6).ToString.Split("^")
+                            If (xdValues(6) <> "0" And xdValues(6) <> "") Then
+                                Dim sArr() As String = xdValues(6).ToString.Split("^")
                                 ' A value without "^" makes sArr(1) throw, and ProB stays empty.
                                 If (sArr(1) <> "0" And sArr(1) <> "") Then
                                     ProB = sArr(1)
@@ -715,12 +715,12 @@ Partial Public Class Кабель_нумерация
                                             End If
                                         Else
                                             If (Eent.ObjectName = "AcDbPolyline" Or Eent.ObjectName = "AcDbMline") And Eent.Handle <> ent2.Handle And mcount <> Eent.Handle Then
-                                                Dim edsstr0 As Object = Nothing
-                                                Dim edsstr As Object = Nothing
-                                                Eent.GetXData("KVL_proekt", edsstr, edsstr0)
+                                                Dim xdValues As Object = Nothing
+                                                Dim xdTypes As Object = Nothing
+                                                Eent.GetXData("KVL_proekt", xdTypes, xdValues)
                                                 Dim pp2 As Object
                                                 Try
-                                                    pp2 = edsstr0(5)
+                                                    pp2 = xdValues(5)
                                                     nachShhb = nachShhb + 1
                                                     Trcb = 1
                                                 Catch ex As Exception
@@ -759,9 +759,9 @@ Partial Public Class Кабель_нумерация
                                         If Eent.ObjectName = "AcDbBlockReference" Then
                                             If (Eent.EffectiveName = "Кабельная линия" Or Eent.EffectiveName = "Муфта" Or Eent.EffectiveName = "ГНБ") Then
                                                 Try
-                                                    Dim edsstr0 As Object = Nothing
-                                                    Dim edsstr As Object = Nothing
-                                                    Eent.GetXData("KVL_proekt", edsstr, edsstr0)
+                                                    Dim xdValues As Object = Nothing
+                                                    Dim xdTypes As Object = Nothing
+                                                    Eent.GetXData("KVL_proekt", xdTypes, xdValues)
                                                     Dim rbTip1(3) As Short
                                                     Dim rbVal1(3) As Object
                                                     rbTip1(0) = 1001
@@ -773,8 +773,8 @@ Partial Public Class Кабель_нумерация
                                                     ' link and keeps its own [2] and [3]. If it has no
                                                     ' project XData, those become "0".
                                                     rbVal1(1) = ent2.Handle
-                                                    rbVal1(2) = edsstr0(2)
-                                                    rbVal1(3) = edsstr0(3)
+                                                    rbVal1(2) = xdValues(2)
+                                                    rbVal1(3) = xdValues(3)
                                                     Eent.SetXData(rbTip1, rbVal1)
                                                     Eent.Update()
                                                 Catch exb As Exception
@@ -795,9 +795,9 @@ Partial Public Class Кабель_нумерация
                                                     End Try
                                                 End Try
                                                 Try
-                                                    Dim edsstr0 As Object = Nothing
-                                                    Dim edsstr As Object = Nothing
-                                                    ent2.GetXData("KVL_proekt", edsstr, edsstr0)
+                                                    Dim xdValues As Object = Nothing
+                                                    Dim xdTypes As Object = Nothing
+                                                    ent2.GetXData("KVL_proekt", xdTypes, xdValues)
                                                     Dim rbTip1(7) As Short
                                                     Dim rbVal1(7) As Object
                                                     rbTip1(0) = 1001
@@ -809,22 +809,22 @@ Partial Public Class Кабель_нумерация
                                                     rbTip1(6) = 1000
                                                     rbTip1(7) = 1000
                                                     rbVal1(0) = "KVL_proekt"
-                                                    rbVal1(1) = edsstr0(1)
-                                                    rbVal1(2) = edsstr0(2)
-                                                    rbVal1(3) = edsstr0(3)
-                                                    rbVal1(4) = edsstr0(4)
-                                                    rbVal1(5) = edsstr0(5)
+                                                    rbVal1(1) = xdValues(1)
+                                                    rbVal1(2) = xdValues(2)
+                                                    rbVal1(3) = xdValues(3)
+                                                    rbVal1(4) = xdValues(4)
+                                                    rbVal1(5) = xdValues(5)
                                                     ' The line keeps its previous part of item 6 and
                                                     ' sets its next part to the block handle. For
                                                     ' example, "3C^" followed by block "4D" becomes
                                                     ' "3C^4D".
-                                                    Dim sArr() As String = edsstr0(6).ToString.Split("^")
+                                                    Dim sArr() As String = xdValues(6).ToString.Split("^")
                                                     If sArr.Length = 2 Then
                                                         rbVal1(6) = sArr(0) + "^" + Eent.Handle
                                                     Else
                                                         rbVal1(6) = "^" + Eent.Handle
                                                     End If
-                                                    rbVal1(7) = edsstr0(7)
+                                                    rbVal1(7) = xdValues(7)
                                                     ent2.SetXData(rbTip1, rbVal1)
                                                     ent2.Update()
                                                 Catch exb As Exception
@@ -838,9 +838,9 @@ Partial Public Class Кабель_нумерация
                                             ' using colvob from this search.
                                             If Eent.ObjectName = "AcDbPolyline" Or (Eent.ObjectName = "AcDbMline" And colvob = 0) Then
                                                 Try
-                                                    Dim edsstr0 As Object = Nothing
-                                                    Dim edsstr As Object = Nothing
-                                                    Eent.GetXData("KVL_proekt", edsstr, edsstr0)
+                                                    Dim xdValues As Object = Nothing
+                                                    Dim xdTypes As Object = Nothing
+                                                    Eent.GetXData("KVL_proekt", xdTypes, xdValues)
                                                     Dim rbTip1(7) As Short
                                                     Dim rbVal1(7) As Object
                                                     rbTip1(0) = 1001
@@ -852,18 +852,18 @@ Partial Public Class Кабель_нумерация
                                                     rbTip1(6) = 1000
                                                     rbTip1(7) = 1000
                                                     rbVal1(0) = "KVL_proekt"
-                                                    rbVal1(1) = edsstr0(1)
-                                                    rbVal1(2) = edsstr0(2)
-                                                    rbVal1(3) = edsstr0(3)
-                                                    rbVal1(4) = edsstr0(4)
-                                                    rbVal1(5) = edsstr0(5)
-                                                    Dim sArr() As String = edsstr0(6).ToString.Split("^")
+                                                    rbVal1(1) = xdValues(1)
+                                                    rbVal1(2) = xdValues(2)
+                                                    rbVal1(3) = xdValues(3)
+                                                    rbVal1(4) = xdValues(4)
+                                                    rbVal1(5) = xdValues(5)
+                                                    Dim sArr() As String = xdValues(6).ToString.Split("^")
                                                     If sArr.Length = 2 Then
                                                         rbVal1(6) = ent2.Handle + "^" + sArr(1)
                                                     Else
                                                         rbVal1(6) = ent2.Handle + "^"
                                                     End If
-                                                    rbVal1(7) = edsstr0(7)
+                                                    rbVal1(7) = xdValues(7)
                                                     Eent.SetXData(rbTip1, rbVal1)
                                                     Eent.Update()
                                                 Catch exb As Exception
@@ -871,9 +871,9 @@ Partial Public Class Кабель_нумерация
                                                     GoTo r2
                                                 End Try
                                                 Try
-                                                    Dim edsstr0 As Object = Nothing
-                                                    Dim edsstr As Object = Nothing
-                                                    ent2.GetXData("KVL_proekt", edsstr, edsstr0)
+                                                    Dim xdValues As Object = Nothing
+                                                    Dim xdTypes As Object = Nothing
+                                                    ent2.GetXData("KVL_proekt", xdTypes, xdValues)
                                                     Dim rbTip1(7) As Short
                                                     Dim rbVal1(7) As Object
                                                     rbTip1(0) = 1001
@@ -885,18 +885,18 @@ Partial Public Class Кабель_нумерация
                                                     rbTip1(6) = 1000
                                                     rbTip1(7) = 1000
                                                     rbVal1(0) = "KVL_proekt"
-                                                    rbVal1(1) = edsstr0(1)
-                                                    rbVal1(2) = edsstr0(2)
-                                                    rbVal1(3) = edsstr0(3)
-                                                    rbVal1(4) = edsstr0(4)
-                                                    rbVal1(5) = edsstr0(5)
-                                                    Dim sArr() As String = edsstr0(6).ToString.Split("^")
+                                                    rbVal1(1) = xdValues(1)
+                                                    rbVal1(2) = xdValues(2)
+                                                    rbVal1(3) = xdValues(3)
+                                                    rbVal1(4) = xdValues(4)
+                                                    rbVal1(5) = xdValues(5)
+                                                    Dim sArr() As String = xdValues(6).ToString.Split("^")
                                                     If sArr.Length = 2 Then
                                                         rbVal1(6) = sArr(0) + "^" + Eent.Handle
                                                     Else
                                                         rbVal1(6) = "^" + Eent.Handle
                                                     End If
-                                                    rbVal1(7) = edsstr0(7)
+                                                    rbVal1(7) = xdValues(7)
                                                     ent2.SetXData(rbTip1, rbVal1)
                                                     ent2.Update()
                                                 Catch exb As Exception
