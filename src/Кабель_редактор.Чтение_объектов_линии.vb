@@ -61,26 +61,26 @@ Partial Public Class Кабель_редактор
             ToolStripProgressBar1.Step = 1
 
             Try
-                For Each itAXaxa0 In ss1
+                For Each obyekt In ss1
                     ToolStripProgressBar1.PerformStep()
-                    objType = itAXaxa0.ObjectName
+                    objType = obyekt.ObjectName
                     If objType = "AcDbBlockReference" Then 'Блок АВТОКАД
 
                         ' Invisible blocks are skipped. The progress bar has already stepped, so
                         ' it still reaches its maximum.
-                        If itAXaxa0.Visible = False Then GoTo m_2
+                        If obyekt.Visible = False Then GoTo m_2
 
-                        Dim BlockTableRecord As String = itAXaxa0.EffectiveName
+                        Dim BlockTableRecord As String = obyekt.EffectiveName
                         If BlockTableRecord = "Кабельная линия 2024" Then
 
                             Try
-                                Кабель_основная.infoKL2024(itAXaxa0, 1001)
+                                Кабель_основная.infoKL2024(obyekt, 1001)
 
                                 ' If row 1001 of masKABEL2024 has an empty column 5 after the
                                 ' infoKL2024 call, the block is skipped without adding a row.
                                 If Кабель_основная.masKABEL2024(1001, 5) = "" Then GoTo m_2
 
-                                Dim dinamicheskie As Object = itAXaxa0.GetDynamicBlockProperties
+                                Dim dinamicheskie As Object = obyekt.GetDynamicBlockProperties
                                 Dim strokaDANNIE As String = ""
                                 strokaDANNIE = Кабель_основная.masKABEL2024(1001, 1) + Кабель_основная.masKABEL2024(1001, 0)
                                 Dim guide As String = strokaDANNIE
@@ -106,7 +106,7 @@ Partial Public Class Кабель_редактор
                                 ' The end point is the insertion point plus the offsets in
                                 ' properties 15 and 16. z is set to 0, so the length below is
                                 ' measured in plan.
-                                pointBD = itAXaxa0.Insertionpoint
+                                pointBD = obyekt.Insertionpoint
                                 pointBD(2) = 0
                                 pointBD2(0) = dinamicheskie(15).value + pointBD(0)
                                 pointBD2(1) = dinamicheskie(16).value + pointBD(1)
@@ -166,17 +166,17 @@ Partial Public Class Кабель_редактор
 
                         If BlockTableRecord = "Кабельная линия" Or BlockTableRecord = "Муфта" Or BlockTableRecord = "ГНБ" Then  'кабельные линии
 
-                            Dim Raboba As Object = itAXaxa0.GetAttributes
-                            Dim dinamicheskie As Object = itAXaxa0.GetDynamicBlockProperties
+                            Dim atributy As Object = obyekt.GetAttributes
+                            Dim dinamicheskie As Object = obyekt.GetDynamicBlockProperties
 
-                            pointBD3 = itAXaxa0.Insertionpoint
+                            pointBD3 = obyekt.Insertionpoint
 
 
                             Try
                                 Dim strokaDANNIE As String = ""
                                 ' Attributes are read by their position in GetAttributes order, so
                                 ' the block definitions must keep that order.
-                                strokaDANNIE = Raboba(0).TextString
+                                strokaDANNIE = atributy(0).TextString
                                 Dim guide As String = strokaDANNIE
                                 Dim m2 As MatchCollection = Regex.Matches(guide, "[0-9]+(\[0-9]+)?")
                                 Dim strs As String() = (From M As Match In m2 Select M.Groups(0).Value).ToArray
@@ -186,7 +186,7 @@ Partial Public Class Кабель_редактор
                                 ' out of DataGridView2.
                                 If strs.Length = 0 Then
                                     DataGridView4.Rows.Add()
-                                    DataGridView4.Item(0, DataGridView4.RowCount - 1).Value = itAXaxa0.Handle
+                                    DataGridView4.Item(0, DataGridView4.RowCount - 1).Value = obyekt.Handle
                                     DataGridView4.Item(3, DataGridView4.RowCount - 1).Value = strokaDANNIE
                                     DataGridView4.Item(4, DataGridView4.RowCount - 1).Value = Imaliniy
 
@@ -194,7 +194,7 @@ Partial Public Class Кабель_редактор
                                     If BlockTableRecord = "Кабельная линия" Then
                                         DataGridView4.Item(6, DataGridView4.RowCount - 1).Value = "Кабельная линия"
                                         DataGridView4.Item(8, DataGridView4.RowCount - 1).Value = Format(dinamicheskie(3).value, "0.00").Replace(".", ",")
-                                        DataGridView4.Item(9, DataGridView4.RowCount - 1).Value = Raboba(1).TextString
+                                        DataGridView4.Item(9, DataGridView4.RowCount - 1).Value = atributy(1).TextString
 
                                         For Each yacheika In DataGridView4.Rows.Item(DataGridView4.RowCount - 1).Cells
                                             yacheika.Style.BackColor = Color.FromArgb(255, 192, 192)
@@ -203,9 +203,9 @@ Partial Public Class Кабель_редактор
                                     If BlockTableRecord = "Муфта" Then
                                         DataGridView4.Item(6, DataGridView4.RowCount - 1).Value = "Муфта"
                                         DataGridView4.Item(8, DataGridView4.RowCount - 1).Value = Format(dinamicheskie(3).value, "0.00").Replace(".", ",")
-                                        DataGridView4.Item(9, DataGridView4.RowCount - 1).Value = Raboba(1).TextString
+                                        DataGridView4.Item(9, DataGridView4.RowCount - 1).Value = atributy(1).TextString
 
-                                        DataGridView4.Item(14, DataGridView4.RowCount - 1).Value = Raboba(5).TextString
+                                        DataGridView4.Item(14, DataGridView4.RowCount - 1).Value = atributy(5).TextString
                                         For Each yacheika In DataGridView4.Rows.Item(DataGridView4.RowCount - 1).Cells
                                             yacheika.Style.BackColor = Color.Red
                                             yacheika.Style.ForeColor = Color.White
@@ -214,14 +214,14 @@ Partial Public Class Кабель_редактор
                                     If BlockTableRecord = "ГНБ" Then
                                         DataGridView4.Item(6, DataGridView4.RowCount - 1).Value = "Закрытый переход"
                                         DataGridView4.Item(8, DataGridView4.RowCount - 1).Value = Format(dinamicheskie(4).value, "0.00").Replace(".", ",")
-                                        DataGridView4.Item(9, DataGridView4.RowCount - 1).Value = Raboba(1).TextString
+                                        DataGridView4.Item(9, DataGridView4.RowCount - 1).Value = atributy(1).TextString
                                         If dinamicheskie(13).value = "7) Кривое ГНБ" Then
                                             ' The curved crossing text is MText. The "\W0.8000;"
                                             ' width code is removed first, then every other "\W"
                                             ' code up to the next ";" after it or, without
                                             ' one, the next "}". If the loop throws, razm1 keeps
                                             ' what was stripped so far.
-                                            Dim razm1 As String = Raboba(5).TextString.ToString.Replace("\W0.8000;", "")
+                                            Dim razm1 As String = atributy(5).TextString.ToString.Replace("\W0.8000;", "")
                                             Try
                                                 While razm1.Contains("\W") = True
                                                     Dim iof_pr As Integer = razm1.IndexOf("\W")
@@ -241,7 +241,7 @@ Partial Public Class Кабель_редактор
                                             ' the cell.
                                             DataGridView4.Item(14, DataGridView4.RowCount - 1).Value = razm1.Replace("\P", vbNewLine)
                                         Else
-                                            DataGridView4.Item(14, DataGridView4.RowCount - 1).Value = Raboba(6).TextString
+                                            DataGridView4.Item(14, DataGridView4.RowCount - 1).Value = atributy(6).TextString
                                         End If
                                         For Each yacheika In DataGridView4.Rows.Item(DataGridView4.RowCount - 1).Cells
                                             yacheika.Style.BackColor = Color.Blue
@@ -252,7 +252,7 @@ Partial Public Class Кабель_редактор
                                 End If
 
                                 DataGridView2.Rows.Add()
-                                DataGridView2.Item(0, DataGridView2.RowCount - 1).Value = itAXaxa0.Handle
+                                DataGridView2.Item(0, DataGridView2.RowCount - 1).Value = obyekt.Handle
                                 DataGridView2.Item(2, DataGridView2.RowCount - 1).Value = strokaDANNIE
                                 If strs.Length = 1 Then
                                     DataGridView2.Item(3, DataGridView2.RowCount - 1).Value = CDbl(strs(0)) * 10000
@@ -264,11 +264,11 @@ Partial Public Class Кабель_редактор
                                 If BlockTableRecord = "Кабельная линия" Then
                                     DataGridView2.Item(6, DataGridView2.RowCount - 1).Value = BlockTableRecord
                                     DataGridView2.Item(8, DataGridView2.RowCount - 1).Value = Format(dinamicheskie(3).value, "0.00").Replace(".", ",")
-                                    DataGridView2.Item(9, DataGridView2.RowCount - 1).Value = Raboba(1).TextString
-                                    DataGridView2.Item(10, DataGridView2.RowCount - 1).Value = Raboba(3).TextString
-                                    DataGridView2.Item(11, DataGridView2.RowCount - 1).Value = Raboba(4).TextString
+                                    DataGridView2.Item(9, DataGridView2.RowCount - 1).Value = atributy(1).TextString
+                                    DataGridView2.Item(10, DataGridView2.RowCount - 1).Value = atributy(3).TextString
+                                    DataGridView2.Item(11, DataGridView2.RowCount - 1).Value = atributy(4).TextString
 
-                                    pointBD = itAXaxa0.Insertionpoint
+                                    pointBD = obyekt.Insertionpoint
                                     pointBD(2) = 0
                                     ' The end point is a polar offset: the length from property 3
                                     ' along the angle in property 4, in radians. A length of 10 at
@@ -310,11 +310,11 @@ Partial Public Class Кабель_редактор
                                         DataGridView2.Item(8, DataGridView2.RowCount - 1).Value = "0"
                                     End If
 
-                                    Dim zm1 As String = Raboba(5).TextString
+                                    Dim zm1 As String = atributy(5).TextString
                                     Dim zm2 As String = ""
                                     zm1 = zm1.Remove(0, zm1.IndexOf("#") + 1)
-                                    If Raboba(5).TextString.ToString.Contains("#") = True Then
-                                        zm2 = Raboba(5).TextString.Substring(0, Raboba(5).TextString.IndexOf("#"))
+                                    If atributy(5).TextString.ToString.Contains("#") = True Then
+                                        zm2 = atributy(5).TextString.Substring(0, atributy(5).TextString.IndexOf("#"))
                                     Else
                                         zm2 = ""
                                     End If
@@ -324,11 +324,11 @@ Partial Public Class Кабель_редактор
                                 If BlockTableRecord = "Муфта" Then
                                     DataGridView2.Item(6, DataGridView2.RowCount - 1).Value = BlockTableRecord
                                     DataGridView2.Item(8, DataGridView2.RowCount - 1).Value = Format(dinamicheskie(3).value, "0.00").Replace(".", ",")
-                                    DataGridView2.Item(9, DataGridView2.RowCount - 1).Value = Raboba(1).TextString
-                                    DataGridView2.Item(10, DataGridView2.RowCount - 1).Value = Raboba(3).TextString
-                                    DataGridView2.Item(11, DataGridView2.RowCount - 1).Value = Raboba(4).TextString
+                                    DataGridView2.Item(9, DataGridView2.RowCount - 1).Value = atributy(1).TextString
+                                    DataGridView2.Item(10, DataGridView2.RowCount - 1).Value = atributy(3).TextString
+                                    DataGridView2.Item(11, DataGridView2.RowCount - 1).Value = atributy(4).TextString
 
-                                    pointBD = itAXaxa0.Insertionpoint
+                                    pointBD = obyekt.Insertionpoint
                                     pointBD(2) = 0
                                     pointBD2(0) = pointBD(0) + dinamicheskie(3).value * Math.Cos(dinamicheskie(4).value)
                                     pointBD2(1) = pointBD(1) + dinamicheskie(3).value * Math.Sin(dinamicheskie(4).value)
@@ -336,7 +336,7 @@ Partial Public Class Кабель_редактор
                                     DataGridView2.Item(12, DataGridView2.RowCount - 1).Value = CStr(Format(pointBD(0), "0.0000") + "; " + Format(pointBD(1), "0.0000"))
                                     DataGridView2.Item(13, DataGridView2.RowCount - 1).Value = CStr(Format(pointBD2(0), "0.0000") + "; " + Format(pointBD2(1), "0.0000"))
 
-                                    DataGridView2.Item(14, DataGridView2.RowCount - 1).Value = Raboba(5).TextString 'radiys пока так
+                                    DataGridView2.Item(14, DataGridView2.RowCount - 1).Value = atributy(5).TextString 'radiys пока так
                                     Try
                                         Dim strokaSVOISTVA As String = ""
                                         strokaSVOISTVA = CStr(dinamicheskie(8).value) + "^" + CStr(dinamicheskie(24).value).Replace(".", ",") + "^" + CStr(dinamicheskie(26).value).Replace(".", ",")
@@ -369,10 +369,10 @@ Partial Public Class Кабель_редактор
                                     Dim zm1 As String = ""
                                     Dim zm2 As String = ""
                                     Dim zm3 As String = ""
-                                    zm1 = Raboba(20).TextString
+                                    zm1 = atributy(20).TextString
                                     zm1 = zm1.Remove(0, zm1.IndexOf("#") + 1)
-                                    If Raboba(20).TextString.ToString.Contains("#") = True Then
-                                        zm2 = Raboba(20).TextString.Substring(0, Raboba(20).TextString.IndexOf("#"))
+                                    If atributy(20).TextString.ToString.Contains("#") = True Then
+                                        zm2 = atributy(20).TextString.Substring(0, atributy(20).TextString.IndexOf("#"))
                                     Else
                                         zm2 = ""
                                     End If
@@ -389,7 +389,7 @@ Partial Public Class Кабель_редактор
                                     DataGridView2.Item(25, DataGridView2.RowCount - 1).Value = zm3
                                     ' Attributes 6 to 17 go to column 23 as twelve "^"-separated
                                     ' values, in attribute order.
-                                    DataGridView2.Item(23, DataGridView2.RowCount - 1).Value = (Raboba(6).TextString + "^" + Raboba(7).TextString + "^" + Raboba(8).TextString + "^" + Raboba(9).TextString + "^" + Raboba(10).TextString + "^" + Raboba(11).TextString + "^" + Raboba(12).TextString + "^" + Raboba(13).TextString + "^" + Raboba(14).TextString + "^" + Raboba(15).TextString + "^" + Raboba(16).TextString + "^" + Raboba(17).TextString)
+                                    DataGridView2.Item(23, DataGridView2.RowCount - 1).Value = (atributy(6).TextString + "^" + atributy(7).TextString + "^" + atributy(8).TextString + "^" + atributy(9).TextString + "^" + atributy(10).TextString + "^" + atributy(11).TextString + "^" + atributy(12).TextString + "^" + atributy(13).TextString + "^" + atributy(14).TextString + "^" + atributy(15).TextString + "^" + atributy(16).TextString + "^" + atributy(17).TextString)
                                     If dinamicheskie(58).value = "С колодцем" Then
                                         DataGridView2.Item(15, DataGridView2.RowCount - 1).Value = True
                                     End If
@@ -397,11 +397,11 @@ Partial Public Class Кабель_редактор
                                 If BlockTableRecord = "ГНБ" Then
                                     DataGridView2.Item(6, DataGridView2.RowCount - 1).Value = "Закрытый переход"
                                     DataGridView2.Item(8, DataGridView2.RowCount - 1).Value = Format(dinamicheskie(4).value, "0.00").Replace(".", ",")
-                                    DataGridView2.Item(9, DataGridView2.RowCount - 1).Value = Raboba(1).TextString
-                                    DataGridView2.Item(10, DataGridView2.RowCount - 1).Value = Raboba(3).TextString
-                                    DataGridView2.Item(11, DataGridView2.RowCount - 1).Value = Raboba(4).TextString
+                                    DataGridView2.Item(9, DataGridView2.RowCount - 1).Value = atributy(1).TextString
+                                    DataGridView2.Item(10, DataGridView2.RowCount - 1).Value = atributy(3).TextString
+                                    DataGridView2.Item(11, DataGridView2.RowCount - 1).Value = atributy(4).TextString
 
-                                    pointBD = itAXaxa0.Insertionpoint
+                                    pointBD = obyekt.Insertionpoint
                                     pointBD(2) = 0
                                     ' Crossings take length from property 4 and angle from
                                     ' property 5, one index later than lines and couplings.
@@ -427,17 +427,17 @@ Partial Public Class Кабель_редактор
                                     End Try
                                     Dim zm1 As String = ""
                                     Dim zm2 As String = ""
-                                    zm1 = Raboba(7).TextString
+                                    zm1 = atributy(7).TextString
                                     zm1 = zm1.Remove(0, zm1.IndexOf("#") + 1)
-                                    If Raboba(7).TextString.ToString.Contains("#") = True Then
-                                        zm2 = Raboba(7).TextString.Substring(0, Raboba(7).TextString.IndexOf("#"))
+                                    If atributy(7).TextString.ToString.Contains("#") = True Then
+                                        zm2 = atributy(7).TextString.Substring(0, atributy(7).TextString.IndexOf("#"))
                                     Else
                                         zm2 = ""
                                     End If
                                     DataGridView2.Item(18, DataGridView2.RowCount - 1).Value = zm1
                                     DataGridView2.Item(24, DataGridView2.RowCount - 1).Value = zm2
                                     If dinamicheskie(13).value = "7) Кривое ГНБ" Then
-                                        Dim razm1 As String = Raboba(5).TextString.ToString.Replace("\W0.8000;", "")
+                                        Dim razm1 As String = atributy(5).TextString.ToString.Replace("\W0.8000;", "")
                                         Try
                                             While razm1.Contains("\W") = True
                                                 Dim iof_pr As Integer = razm1.IndexOf("\W")
@@ -455,7 +455,7 @@ Partial Public Class Кабель_редактор
 
                                         DataGridView2.Item(14, DataGridView2.RowCount - 1).Value = razm1.Replace("\P", vbNewLine)
                                     Else
-                                        DataGridView2.Item(14, DataGridView2.RowCount - 1).Value = Raboba(6).TextString
+                                        DataGridView2.Item(14, DataGridView2.RowCount - 1).Value = atributy(6).TextString
                                     End If
                                 End If
                             Catch ex As Exception 'пустые кабельные линии
@@ -466,12 +466,12 @@ Partial Public Class Кабель_редактор
 
                         If BlockTableRecord = "Труба" Then
                             Try
-                                Dim Raboba As Object = itAXaxa0.GetAttributes
-                                Dim dinamicheskie As Object = itAXaxa0.GetDynamicBlockProperties
-                                pointBD = itAXaxa0.Insertionpoint
+                                Dim atributy As Object = obyekt.GetAttributes
+                                Dim dinamicheskie As Object = obyekt.GetDynamicBlockProperties
+                                pointBD = obyekt.Insertionpoint
                                 ' Pipes go to the array, not a grid. Column 0 holds the handle, 1
                                 ' and 2 the insertion x and y, and column 20 is always "1".
-                                Bazatruba(koltr, 0) = itAXaxa0.Handle
+                                Bazatruba(koltr, 0) = obyekt.Handle
                                 Bazatruba(koltr, 1) = pointBD(0)
                                 Bazatruba(koltr, 2) = pointBD(1)
                                 ' Column 3 is set only for the variants listed here. For any other
@@ -482,9 +482,9 @@ Partial Public Class Кабель_редактор
 
                                 ' "%%C" is the AutoCAD control code for the diameter sign; it is
                                 ' shown as Ø.
-                                Bazatruba(koltr, 4) = Raboba(3).TextString.ToString.Replace("%%C", "Ø")
+                                Bazatruba(koltr, 4) = atributy(3).TextString.ToString.Replace("%%C", "Ø")
                                 Bazatruba(koltr, 5) = Format(dinamicheskie(0).value, "0.00").Replace(".", ",")
-                                Bazatruba(koltr, 6) = Raboba(0).TextString
+                                Bazatruba(koltr, 6) = atributy(0).TextString
                                 Bazatruba(koltr, 7) = Imaliniy
 
                                 pointBD(2) = 0
@@ -494,7 +494,7 @@ Partial Public Class Кабель_редактор
                                 Bazatruba(koltr, 8) = Format(pointBD(0), "0.0000") + "; " + Format(pointBD(1), "0.0000")
                                 Bazatruba(koltr, 9) = Format(pointBD2(0), "0.0000") + "; " + Format(pointBD2(1), "0.0000")
                                 Try
-                                    Bazatruba(koltr, 10) = Raboba(6).TextString
+                                    Bazatruba(koltr, 10) = atributy(6).TextString
                                 Catch ex As Exception
 
                                 End Try
@@ -522,8 +522,8 @@ Partial Public Class Кабель_редактор
                                     STROKADANNIE += "^" + CStr(dinamicheskie(15).value * 1000)
                                     STROKADANNIE += "^" + CStr(Math.Round(dinamicheskie(19).value * 1000))
                                     STROKADANNIE += "^" + CStr(Math.Round(dinamicheskie(21).value * 1000))
-                                    STROKADANNIE += "^" + Format(dinamicheskie(29).value, "0.00").Replace(".", ",") + "^" + Raboba(4).TextString
-                                    STROKADANNIE += "^" + Format(dinamicheskie(6).value, "0.00").Replace(".", ",") + "^" + Raboba(1).TextString + "^" + CStr(Math.Round((dinamicheskie(23).value + dinamicheskie(25).value) * 1000))
+                                    STROKADANNIE += "^" + Format(dinamicheskie(29).value, "0.00").Replace(".", ",") + "^" + atributy(4).TextString
+                                    STROKADANNIE += "^" + Format(dinamicheskie(6).value, "0.00").Replace(".", ",") + "^" + atributy(1).TextString + "^" + CStr(Math.Round((dinamicheskie(23).value + dinamicheskie(25).value) * 1000))
                                     Bazatruba(koltr, 11) = STROKADANNIE
                                 Catch ex As Exception
 
@@ -550,7 +550,7 @@ Partial Public Class Кабель_редактор
                         Try
                             Dim xdType = Nothing
                             Dim xdData = Nothing
-                            itAXaxa0.GetXData("KVL_proekt", xdType, xdData)
+                            obyekt.GetXData("KVL_proekt", xdType, xdData)
                             ' A polyline without "KVL_proekt" xdata is skipped before any row is
                             ' added.
                             If xdData Is Nothing Then Continue For
@@ -562,7 +562,7 @@ Partial Public Class Кабель_редактор
                             Dim m2 As MatchCollection = Regex.Matches(guide, "[0-9]+(\[0-9]+)?")
                             Dim strs As String() = (From M As Match In m2 Select M.Groups(0).Value).ToArray
                             DataGridView2.Rows.Add()
-                            DataGridView2.Item(0, DataGridView2.RowCount - 1).Value = itAXaxa0.Handle
+                            DataGridView2.Item(0, DataGridView2.RowCount - 1).Value = obyekt.Handle
                             DataGridView2.Item(2, DataGridView2.RowCount - 1).Value = cadastrnymer
                             If strs.Length = 1 Then DataGridView2.Item(3, DataGridView2.RowCount - 1).Value = CDbl(strs(0)) * 10000
                             If strs.Length = 2 Then DataGridView2.Item(3, DataGridView2.RowCount - 1).Value = CDbl(strs(0)) * 10000 + CDbl(strs(1))
@@ -579,7 +579,7 @@ Partial Public Class Кабель_редактор
                             Dim stomnost As String() = xdData(2).ToString.Split("*")
                             ' Column 8 is a × Length + b, where xdata field 2 is written "a*b".
                             ' For example "2*3" on a polyline 10 long gives 23, shown as "23,00".
-                            DataGridView2.Item(8, DataGridView2.RowCount - 1).Value = Format(CDbl(stomnost(0)) * itAXaxa0.Length + CDbl(stomnost(1)), "0.00").Replace(".", ",")
+                            DataGridView2.Item(8, DataGridView2.RowCount - 1).Value = Format(CDbl(stomnost(0)) * obyekt.Length + CDbl(stomnost(1)), "0.00").Replace(".", ",")
                             ' An empty value or "0" both leave column 9 blank.
                             If xdData(3) <> "" And xdData(3) <> "0" Then
                                 DataGridView2.Item(9, DataGridView2.RowCount - 1).Value = xdData(3)
@@ -603,11 +603,11 @@ Partial Public Class Кабель_редактор
                                 ' Columns 10 and 11 show "Z", and their Tags carry the vertex
                                 ' array and its element count. Here the count is an Integer; for
                                 ' multilines it is a Double.
-                                DataGridView2.Item(10, DataGridView2.RowCount - 1).Tag = itAXaxa0.Coordinates
-                                DataGridView2.Item(11, DataGridView2.RowCount - 1).Tag = itAXaxa0.Coordinates.Length
-                                Dim mas_x_y As Double() = itAXaxa0.Coordinates
+                                DataGridView2.Item(10, DataGridView2.RowCount - 1).Tag = obyekt.Coordinates
+                                DataGridView2.Item(11, DataGridView2.RowCount - 1).Tag = obyekt.Coordinates.Length
+                                Dim mas_x_y As Double() = obyekt.Coordinates
 
-                                Dim kol_elem As Double = itAXaxa0.Coordinates.Length
+                                Dim kol_elem As Double = obyekt.Coordinates.Length
 
                                 Dim pointPL(2) As Double
                                 Dim pointPL2(2) As Double
@@ -634,7 +634,7 @@ Partial Public Class Кабель_редактор
                         Try
                             Dim xdType = Nothing
                             Dim xdData = Nothing
-                            itAXaxa0.GetXData("KVL_proekt", xdType, xdData)
+                            obyekt.GetXData("KVL_proekt", xdType, xdData)
                             ' Without "KVL_proekt" xdata, xdData is Nothing and this line throws.
                             ' The catch then skips the multiline before its row is added.
                             Dim INFOPROEKT As String = xdData(4)
@@ -645,7 +645,7 @@ Partial Public Class Кабель_редактор
                             Dim m2 As MatchCollection = Regex.Matches(guide, "[0-9]+(\[0-9]+)?")
                             Dim strs As String() = (From M As Match In m2 Select M.Groups(0).Value).ToArray
                             DataGridView2.Rows.Add()
-                            DataGridView2.Item(0, DataGridView2.RowCount - 1).Value = itAXaxa0.Handle
+                            DataGridView2.Item(0, DataGridView2.RowCount - 1).Value = obyekt.Handle
                             DataGridView2.Item(2, DataGridView2.RowCount - 1).Value = cadastrnymer
                             If strs.Length = 1 Then DataGridView2.Item(3, DataGridView2.RowCount - 1).Value = CDbl(strs(0)) * 10000
                             If strs.Length = 2 Then DataGridView2.Item(3, DataGridView2.RowCount - 1).Value = CDbl(strs(0)) * 10000 + CDbl(strs(1))
@@ -676,8 +676,8 @@ Partial Public Class Кабель_редактор
                             DataGridView2.Item(11, DataGridView2.RowCount - 1).Value = "Z"
                             DataGridView2.Item(4, DataGridView2.RowCount - 1).Value = Imaliniy
                             Try
-                                Dim mcoord() As Double = itAXaxa0.Coordinates
-                                Dim kol_el_m As Double = itAXaxa0.Coordinates.Length
+                                Dim mcoord() As Double = obyekt.Coordinates
+                                Dim kol_el_m As Double = obyekt.Coordinates.Length
                                 Dim pointzss(2) As Double
                                 Dim pointzss2(2) As Double
                                 pointzss(0) = mcoord(0)
