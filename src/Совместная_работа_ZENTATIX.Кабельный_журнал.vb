@@ -944,7 +944,7 @@ Partial Public Class Совместная_работа_ZENTATIX
                                     ' KABZAP and KABZAPTR.
                                     Dim KABZAP0 As Double = KABZAP
                                     Dim KABZAPTR0 As Double = KABZAPTR
-                                    Dim koich As String = ""
+                                    Dim imenaKabeley As String = ""
                                     Dim ITOGDLIN As String = ""
                                     If itog(iy, 0) = "Воздушная линия" Then
                                         table.SetText(iy + 3, 0, itog(iy, 5))
@@ -1019,14 +1019,14 @@ Partial Public Class Совместная_работа_ZENTATIX
                                         For j As Integer = 0 To masbr.Length - 1
                                             Dim massint() As String = masbr(j).Split(CType("*", Char))
                                             If j = 0 Then
-                                                koich = massint(0)
+                                                imenaKabeley = massint(0)
                                             Else
-                                                koich = koich & vbCrLf & massint(0)
+                                                imenaKabeley = imenaKabeley & vbCrLf & massint(0)
                                             End If
                                         Next j
-                                        table.SetText(iy + 3, 0, koich)
+                                        table.SetText(iy + 3, 0, imenaKabeley)
 
-                                        Dim ikabb As Integer = 0
+                                        Dim kolKabeley As Integer = 0
                                         Dim kabz As String = ""
                                         Try
                                             For y As Integer = 0 To Me.Database1DataSet1.Траншея.Rows.Count - 1
@@ -1061,7 +1061,7 @@ Partial Public Class Совместная_работа_ZENTATIX
                                                                 ' gives the count.
                                                                 If polyaTrans(8) = "Кабель" And polyaTrans(1) = "1" Then
                                                                     kabz = polyaTrans(0)
-                                                                    ikabb = polyaTrans(3)
+                                                                    kolKabeley = polyaTrans(3)
                                                                 End If
                                                             Next y9
                                                         End If
@@ -1088,7 +1088,7 @@ Partial Public Class Совместная_работа_ZENTATIX
                                         ' over 2 gives 2.5, which fails, leaving column 5 as in
                                         ' the template. With no trench match the count is 0, which
                                         ' passes and gives "0x…".
-                                        If CInt(ikabb / masbr.Length) = ikabb / masbr.Length Then
+                                        If CInt(kolKabeley / masbr.Length) = kolKabeley / masbr.Length Then
                                             For j As Integer = 0 To masbr.Length - 1
                                                 Dim massint() As String = masbr(j).Split(CType("*", Char))
 
@@ -1098,18 +1098,18 @@ Partial Public Class Совместная_работа_ZENTATIX
                                                 ' at 5 % and 10 %, gives 80*1.05+20*1.10 = 106.00.
                                                 If massint(2) = "" Or massint(2) = "0" Then
                                                     If j = 0 Then
-                                                        ITOGDLIN = ikabb / masbr.Length & "x" & _
+                                                        ITOGDLIN = kolKabeley / masbr.Length & "x" & _
                                             Format(massint(1) * (1 + KABZAP0 / 100), "0.00")
                                                     Else
-                                                        ITOGDLIN = ITOGDLIN & vbCrLf & ikabb / masbr.Length &
+                                                        ITOGDLIN = ITOGDLIN & vbCrLf & kolKabeley / masbr.Length &
                                                         "x" & Format(massint(1) * (1 + KABZAP0 / 100), "0.00")
                                                     End If
                                                 Else
                                                     If j = 0 Then
-                                                        ITOGDLIN = ikabb / masbr.Length & "x" & _
+                                                        ITOGDLIN = kolKabeley / masbr.Length & "x" & _
                                                 Format((massint(1) - massint(2)) * (1 + KABZAP0 / 100) + massint(2) * (1 + KABZAPTR0 / 100), "0.00")
                                                     Else
-                                                        ITOGDLIN = ITOGDLIN & vbCrLf & ikabb / masbr.Length &
+                                                        ITOGDLIN = ITOGDLIN & vbCrLf & kolKabeley / masbr.Length &
                                            "x" & Format((massint(1) - massint(2)) * (1 + KABZAP0 / 100) + massint(2) * (1 + KABZAPTR0 / 100), "0.00")
                                                     End If
                                                 End If
