@@ -157,13 +157,13 @@ Partial Public Class Кабель_основная
             Try
 
                 Dim ent1 = ent
-                Dim tecstatc = "_UPDATEFIELD "
+                Dim komanda = "_UPDATEFIELD "
                 ' The handent expression passes the block to the command by its handle. The extra
                 ' vbCr sent below ends object selection.
-                Dim viiclad = "(handent " & Chr(34) & ent1.Handle & Chr(34) & ")"
+                Dim handentBloka = "(handent " & Chr(34) & ent1.Handle & Chr(34) & ")"
 
-                tecstatc = tecstatc & viiclad & vbCr
-                Activdoc.SendCommand(tecstatc & vbCr)
+                komanda = komanda & handentBloka & vbCr
+                Activdoc.SendCommand(komanda & vbCr)
             Catch ex As Exception
 
             End Try

@@ -163,7 +163,7 @@ Partial Public Class Кабель_основная
             End If
         Catch
         End Try
-        Dim rskm15 As Object = Nothing
+        Dim naborVybora As Object = Nothing
         If RadioButton4.Checked Then
             FunActiv()
             Try
@@ -177,9 +177,9 @@ Partial Public Class Кабель_основная
                 ' A leftover set named "Dorlalin" is deleted first, because SelectionSets.Add raises
                 ' an error when the name already exists.
                 For Each selectionSet As Object In selectionSets
-                    rskm15 = selectionSet
-                    If rskm15.Name = "Dorlalin" Then
-                        rskm15.Delete()
+                    naborVybora = selectionSet
+                    If naborVybora.Name = "Dorlalin" Then
+                        naborVybora.Delete()
                         Exit For
                     End If
                 Next
@@ -200,11 +200,11 @@ Partial Public Class Кабель_основная
                 para2(3) = "MLINE"
                 para1(4) = -4
                 para2(4) = "OR>"
-                rskm15 = Activdoc.SelectionSets.Add("Dorlalin")
-                rskm15.SelectOnScreen(para1, para2)
+                naborVybora = Activdoc.SelectionSets.Add("Dorlalin")
+                naborVybora.SelectOnScreen(para1, para2)
                 ' An empty pick ends the command, and any COM error in this block ends it through
                 ' the Catch.
-                If rskm15.Count = 0 Then
+                If naborVybora.Count = 0 Then
                     MsgBox("Вы не выбрали кабельную линю!!!", vbInformation + vbSystemModal, "Сообщение")
                     GoTo 10
                 End If
@@ -214,7 +214,7 @@ Partial Public Class Кабель_основная
         End If
         Panel1.Visible = False
         Dim kabinfo As String = ""
-        Dim vypofor As Integer = 0
+        Dim uspeshno As Integer = 0
         Dim TEXTDL1TRUB As String = ""
         Dim MASTNP2TVIZM(2) As Double
         Dim MASKDAVIZM(2) As Double
@@ -263,7 +263,7 @@ Partial Public Class Кабель_основная
                     If OKOF = 0 Then
                         If RadioButton4.Checked Then
                             Try
-                                Call MASSIVVIBtab(cKavichki(iolp), rskm15)
+                                Call MASSIVVIBtab(cKavichki(iolp), naborVybora)
                             Catch
                             End Try
 
@@ -980,9 +980,9 @@ Partial Public Class Кабель_основная
                     MsgBox("НЕ обнаружена линия: " + cKavichki(iolp), vbInformation + vbSystemModal, "Сообщение")
                     GoTo 20
                 End If
-                ' vypofor decides the final success message after the loop, and a cancelled save
+                ' uspeshno decides the final success message after the loop, and a cancelled save
                 ' dialog sets it back to 0.
-                vypofor = 1
+                uspeshno = 1
                 ' A box with extent in either direction is kept as it is. A single point becomes a
                 ' 60 × 60 square around it, so (100, 200) gives (70, 170) to (130, 230).
                 If Not maxx1 = minx1 Or Not maxy1 = miny1 Then
@@ -1803,7 +1803,7 @@ Partial Public Class Кабель_основная
                                 End Try
                             End If
                         Else
-                            vypofor = 0
+                            uspeshno = 0
                         End If
 
                     End If
@@ -1825,7 +1825,7 @@ Partial Public Class Кабель_основная
         End If
         Catch
         End Try
-        If vypofor = 1 Then
+        If uspeshno = 1 Then
 
             Dim i3r As Integer
             For i3r = 0 To 200

@@ -283,11 +283,11 @@ Partial Public Class Кабель_основная
                                 ' an assembly object name. Only the rows that list the chosen
                                 ' object are checked, although the rows they are compared with are
                                 ' not filtered.
-                                Dim ou() As String = DataGridView2.Rows(i).Cells(18).Value.ToString.Split("^")
+                                Dim kabeli() As String = DataGridView2.Rows(i).Cells(18).Value.ToString.Split("^")
 
-                                For p = 0 To ou.Length - 1
-                                    Dim ou1() As String = ou(p).Split("*")
-                                    If ou1(0) = ComboBox3.Text Then
+                                For p = 0 To kabeli.Length - 1
+                                    Dim polyaKabelya() As String = kabeli(p).Split("*")
+                                    If polyaKabelya(0) = ComboBox3.Text Then
                                         If STR.Contains(" " + DataGridView2.Rows(i).Cells(2).Value + " ") = False Then
                                             For j = i + 1 To DataGridView2.RowCount - 1
 
@@ -417,11 +417,11 @@ Partial Public Class Кабель_основная
                                             If ComboBox3.SelectedIndex <= 0 Then
                                                 t = 1
                                             Else
-                                                Dim ou() As String = DataGridView2.Rows(i).Cells(18).Value.ToString.Split("^")
+                                                Dim kabeli() As String = DataGridView2.Rows(i).Cells(18).Value.ToString.Split("^")
 
-                                                For p = 0 To ou.Length - 1
-                                                    Dim ou1() As String = ou(p).Split("*")
-                                                    If ou1(0) = ComboBox3.Text Then
+                                                For p = 0 To kabeli.Length - 1
+                                                    Dim polyaKabelya() As String = kabeli(p).Split("*")
+                                                    If polyaKabelya(0) = ComboBox3.Text Then
                                                         t = 1
                                                         Exit For
                                                     End If
@@ -443,11 +443,11 @@ Partial Public Class Кабель_основная
                                     If ComboBox3.SelectedIndex <= 0 Then
                                         t = 1
                                     Else
-                                        Dim ou() As String = DataGridView2.Rows(i).Cells(18).Value.ToString.Split("^")
+                                        Dim kabeli() As String = DataGridView2.Rows(i).Cells(18).Value.ToString.Split("^")
 
-                                        For p = 0 To ou.Length - 1
-                                            Dim ou1() As String = ou(p).Split("*")
-                                            If ou1(0) = ComboBox3.Text Then
+                                        For p = 0 To kabeli.Length - 1
+                                            Dim polyaKabelya() As String = kabeli(p).Split("*")
+                                            If polyaKabelya(0) = ComboBox3.Text Then
                                                 t = 1
                                                 Exit For
                                             End If
