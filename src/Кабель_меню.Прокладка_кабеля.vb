@@ -131,12 +131,12 @@ Partial Public Class Кабель_меню
                             Dim starAtt = Кабель_основная.starBlock.GetDynamicBlockProperties
 
                             Try
-                                Dim sesetvka As String = ""
-                                sesetvka = starTEXT(0).TextString
+                                Dim tekstNadpisi As String = ""
+                                tekstNadpisi = starTEXT(0).TextString
                                 ' "%%U" is the underline control code in the label and is not part
                                 ' of the number.
-                                sesetvka = sesetvka.Replace("%%U", "")
-                                Dim st As String = sesetvka
+                                tekstNadpisi = tekstNadpisi.Replace("%%U", "")
+                                Dim st As String = tekstNadpisi
 
                                 ' m holds the numbers found in the label.
                                 Dim m() As String = (From match As System.Text.RegularExpressions.Match In
@@ -149,10 +149,10 @@ Partial Public Class Кабель_меню
                                 ' as they were.
                                 If m.Length = 1 Then
                                     Кабель_основная.TextBox3.Text = CType(m(0), Integer) + 1
-                                    Кабель_основная.TextBox2.Text = sesetvka.Replace(m(0), "")
+                                    Кабель_основная.TextBox2.Text = tekstNadpisi.Replace(m(0), "")
                                 Else
                                     Кабель_основная.TextBox3.Text = CType(m(1), Integer) + 1
-                                    Кабель_основная.TextBox2.Text = sesetvka.Substring(0, sesetvka.LastIndexOf(m(1)))
+                                    Кабель_основная.TextBox2.Text = tekstNadpisi.Substring(0, tekstNadpisi.LastIndexOf(m(1)))
                                 End If
                             Catch ex As System.Exception
 
