@@ -108,13 +108,13 @@ Partial Public Class Кабель_Расчет
                                 MASSIV(mm, 8) = Format(pointstek(0), "0.0000") & "; " & Format(pointstek(1), "0.0000")
                                 MASSIV(mm, 9) = Format(pointstekz(0), "0.0000") & "; " & Format(pointstekz(1), "0.0000")
                                 Try
-                                    Dim ibaz As String = ""
-                                    ibaz = Attributes(6).TextString
+                                    Dim naimTruby As String = ""
+                                    naimTruby = Attributes(6).TextString
                                     ' IndexOf gives -1 when there is no '#', so Remove(0, 0) keeps
                                     ' the whole text. Otherwise everything up to and including the
                                     ' first '#' is dropped, so "A#12" becomes "12".
-                                    ibaz = ibaz.Remove(0, ibaz.IndexOf("#") + 1)
-                                    MASSIV(mm, 10) = ibaz
+                                    naimTruby = naimTruby.Remove(0, naimTruby.IndexOf("#") + 1)
+                                    MASSIV(mm, 10) = naimTruby
                                 Catch ex As Exception
 
                                 End Try
@@ -188,17 +188,17 @@ Partial Public Class Кабель_Расчет
                                     DataGridView2.Item(13, DataGridView2.RowCount - 1).Value = pointstekz
 
                                     Try
-                                        Dim bbaz As String = ""
+                                        Dim geometriya_sv As String = ""
                                         ' Caret-joined summary in fixed positions. Decimal points
                                         ' become commas, and properties 40, 15 and 41 become 1/0
                                         ' flags. Any missing property leaves column 17 empty
                                         ' without stopping the row.
-                                        bbaz = dynBlockProperties(8).value & "^" & CStr(dynBlockProperties(24).value).Replace(".", ",") & "^" & CStr(dynBlockProperties(26).value).Replace(".", ",")
-                                        bbaz = bbaz & "^" & CStr(dynBlockProperties(32).value).Replace(".", ",") & "^" & CStr(dynBlockProperties(13).value).Replace(".", ",") & "^" & CStr(dynBlockProperties(38).value).Replace(".", ",")
-                                        If dynBlockProperties(40).value = 1 Then bbaz = bbaz & "^1" Else bbaz = bbaz & "^0"
-                                        If dynBlockProperties(15).value = 1 Then bbaz = bbaz & "^1" Else bbaz = bbaz & "^0"
-                                        If dynBlockProperties(41).value = 1 Then bbaz = bbaz & "^1" Else bbaz = bbaz & "^0"
-                                        DataGridView2.Item(17, DataGridView2.RowCount - 1).Value = bbaz
+                                        geometriya_sv = dynBlockProperties(8).value & "^" & CStr(dynBlockProperties(24).value).Replace(".", ",") & "^" & CStr(dynBlockProperties(26).value).Replace(".", ",")
+                                        geometriya_sv = geometriya_sv & "^" & CStr(dynBlockProperties(32).value).Replace(".", ",") & "^" & CStr(dynBlockProperties(13).value).Replace(".", ",") & "^" & CStr(dynBlockProperties(38).value).Replace(".", ",")
+                                        If dynBlockProperties(40).value = 1 Then geometriya_sv = geometriya_sv & "^1" Else geometriya_sv = geometriya_sv & "^0"
+                                        If dynBlockProperties(15).value = 1 Then geometriya_sv = geometriya_sv & "^1" Else geometriya_sv = geometriya_sv & "^0"
+                                        If dynBlockProperties(41).value = 1 Then geometriya_sv = geometriya_sv & "^1" Else geometriya_sv = geometriya_sv & "^0"
+                                        DataGridView2.Item(17, DataGridView2.RowCount - 1).Value = geometriya_sv
                                     Catch ex As Exception
 
                                     End Try
@@ -238,13 +238,13 @@ Partial Public Class Кабель_Расчет
                                     DataGridView2.Item(13, DataGridView2.RowCount - 1).Value = pointstekz
                                     DataGridView2.Item(14, DataGridView2.RowCount - 1).Value = Attributes(5).TextString
                                     Try
-                                        Dim bbaz As String = ""
-                                        bbaz = dynBlockProperties(8).value & "^" & CStr(dynBlockProperties(24).value).Replace(".", ",") & "^" & CStr(dynBlockProperties(26).value).Replace(".", ",")
-                                        bbaz = bbaz & "^" & CStr(dynBlockProperties(32).value).Replace(".", ",") & "^" & CStr(dynBlockProperties(13).value).Replace(".", ",") & "^" & CStr(dynBlockProperties(38).value).Replace(".", ",")
-                                        If dynBlockProperties(40).value = 1 Then bbaz = bbaz & "^1" Else bbaz = bbaz & "^0"
-                                        If dynBlockProperties(15).value = 1 Then bbaz = bbaz & "^1" Else bbaz = bbaz & "^0"
-                                        If dynBlockProperties(41).value = 1 Then bbaz = bbaz & "^1" Else bbaz = bbaz & "^0"
-                                        DataGridView2.Item(17, DataGridView2.RowCount - 1).Value = bbaz
+                                        Dim geometriya_sv As String = ""
+                                        geometriya_sv = dynBlockProperties(8).value & "^" & CStr(dynBlockProperties(24).value).Replace(".", ",") & "^" & CStr(dynBlockProperties(26).value).Replace(".", ",")
+                                        geometriya_sv = geometriya_sv & "^" & CStr(dynBlockProperties(32).value).Replace(".", ",") & "^" & CStr(dynBlockProperties(13).value).Replace(".", ",") & "^" & CStr(dynBlockProperties(38).value).Replace(".", ",")
+                                        If dynBlockProperties(40).value = 1 Then geometriya_sv = geometriya_sv & "^1" Else geometriya_sv = geometriya_sv & "^0"
+                                        If dynBlockProperties(15).value = 1 Then geometriya_sv = geometriya_sv & "^1" Else geometriya_sv = geometriya_sv & "^0"
+                                        If dynBlockProperties(41).value = 1 Then geometriya_sv = geometriya_sv & "^1" Else geometriya_sv = geometriya_sv & "^0"
+                                        DataGridView2.Item(17, DataGridView2.RowCount - 1).Value = geometriya_sv
                                     Catch ex As Exception
 
                                     End Try
@@ -297,12 +297,12 @@ Partial Public Class Кабель_Расчет
                                     DataGridView2.Item(13, DataGridView2.RowCount - 1).Value = pointstekz
                                     DataGridView2.Item(15, DataGridView2.RowCount - 1).Value = ""
                                     Try
-                                        Dim bbaz As String = ""
-                                        bbaz = dynBlockProperties(13).value & "^" & dynBlockProperties(32).value & "^" & dynBlockProperties(34).value
+                                        Dim geometriya_sv As String = ""
+                                        geometriya_sv = dynBlockProperties(13).value & "^" & dynBlockProperties(32).value & "^" & dynBlockProperties(34).value
                                         ' These three properties are scaled by 1000 and rounded,
                                         ' e.g. 0.123 becomes 123.
-                                        bbaz = bbaz & "^" & Math.Round(dynBlockProperties(26).value * 1000) & "^" & Math.Round(dynBlockProperties(28).value * 1000) & "^" & Math.Round(dynBlockProperties(30).value * 1000)
-                                        DataGridView2.Item(17, DataGridView2.RowCount - 1).Value = bbaz
+                                        geometriya_sv = geometriya_sv & "^" & Math.Round(dynBlockProperties(26).value * 1000) & "^" & Math.Round(dynBlockProperties(28).value * 1000) & "^" & Math.Round(dynBlockProperties(30).value * 1000)
+                                        DataGridView2.Item(17, DataGridView2.RowCount - 1).Value = geometriya_sv
                                     Catch ex As Exception
 
                                     End Try
@@ -328,10 +328,10 @@ Partial Public Class Кабель_Расчет
 
                                 End If
 
-                                Dim btih As String = ""
-                                Dim btihadd As String = ""
-                                Dim btihnach As String = ""
-                                Dim btihkon As String = ""
+                                Dim dlinyPlanTrub As String = ""
+                                Dim dlinyUstanTrub As String = ""
+                                Dim naimenTrub As String = ""
+                                Dim handlyTrub As String = ""
                                 Try
                                     ' Only cable and coupling rows are matched against pipes.
                                     ' Directional-drilling rows keep the four pipe lists empty.
@@ -362,24 +362,24 @@ Partial Public Class Кабель_Расчет
                                                         ' are prefixed with ";", so the four lists stay
                                                         ' aligned entry by entry.
                                                         If kolvostyk = 0 Then
-                                                            btih = MASSIV(f, 5)
+                                                            dlinyPlanTrub = MASSIV(f, 5)
                                                         Else
-                                                            btih = btih & ";" & MASSIV(f, 5)
+                                                            dlinyPlanTrub = dlinyPlanTrub & ";" & MASSIV(f, 5)
                                                         End If
                                                         If kolvostyk = 0 Then
-                                                            btihadd = MASSIV(f, 6)
+                                                            dlinyUstanTrub = MASSIV(f, 6)
                                                         Else
-                                                            btihadd = btihadd & ";" & MASSIV(f, 6)
+                                                            dlinyUstanTrub = dlinyUstanTrub & ";" & MASSIV(f, 6)
                                                         End If
                                                         If kolvostyk = 0 Then
-                                                            btihnach = MASSIV(f, 10)
+                                                            naimenTrub = MASSIV(f, 10)
                                                         Else
-                                                            btihnach = btihnach & ";" & MASSIV(f, 10)
+                                                            naimenTrub = naimenTrub & ";" & MASSIV(f, 10)
                                                         End If
                                                         If kolvostyk = 0 Then
-                                                            btihkon = MASSIV(f, 0)
+                                                            handlyTrub = MASSIV(f, 0)
                                                         Else
-                                                            btihkon = btihkon & ";" & MASSIV(f, 0)
+                                                            handlyTrub = handlyTrub & ";" & MASSIV(f, 0)
                                                         End If
 
                                                         kolvostyk = 1
@@ -421,24 +421,24 @@ Partial Public Class Кабель_Расчет
                                                     If Math.Round(h - 0.001, 3) <= Math.Round(CDbl(dynBlockProperties(24).value), 3) And Dmin > d11 And Dmin > d22 Then
 
                                                         If kolvostyk = 0 Then
-                                                            btih = MASSIV(f, 5)
+                                                            dlinyPlanTrub = MASSIV(f, 5)
                                                         Else
-                                                            btih = btih & ";" & MASSIV(f, 5)
+                                                            dlinyPlanTrub = dlinyPlanTrub & ";" & MASSIV(f, 5)
                                                         End If
                                                         If kolvostyk = 0 Then
-                                                            btihadd = MASSIV(f, 6)
+                                                            dlinyUstanTrub = MASSIV(f, 6)
                                                         Else
-                                                            btihadd = btihadd & ";" & MASSIV(f, 6)
+                                                            dlinyUstanTrub = dlinyUstanTrub & ";" & MASSIV(f, 6)
                                                         End If
                                                         If kolvostyk = 0 Then
-                                                            btihnach = MASSIV(f, 10)
+                                                            naimenTrub = MASSIV(f, 10)
                                                         Else
-                                                            btihnach = btihnach & ";" & MASSIV(f, 10)
+                                                            naimenTrub = naimenTrub & ";" & MASSIV(f, 10)
                                                         End If
                                                         If kolvostyk = 0 Then
-                                                            btihkon = MASSIV(f, 0)
+                                                            handlyTrub = MASSIV(f, 0)
                                                         Else
-                                                            btihkon = btihkon & ";" & MASSIV(f, 0)
+                                                            handlyTrub = handlyTrub & ";" & MASSIV(f, 0)
                                                         End If
                                                         kolvostyk = 1
                                                         MASSIV(f, 20) = "0"
@@ -457,10 +457,10 @@ Partial Public Class Кабель_Расчет
                                 ' Columns 24-27 hold matched pipe lengths, first attributes, '#'
                                 ' suffixes and handles, joined by ';'. They are empty when nothing
                                 ' matched.
-                                DataGridView2.Item(24, DataGridView2.RowCount - 1).Value = btih
-                                DataGridView2.Item(25, DataGridView2.RowCount - 1).Value = btihadd
-                                DataGridView2.Item(26, DataGridView2.RowCount - 1).Value = btihnach
-                                DataGridView2.Item(27, DataGridView2.RowCount - 1).Value = btihkon
+                                DataGridView2.Item(24, DataGridView2.RowCount - 1).Value = dlinyPlanTrub
+                                DataGridView2.Item(25, DataGridView2.RowCount - 1).Value = dlinyUstanTrub
+                                DataGridView2.Item(26, DataGridView2.RowCount - 1).Value = naimenTrub
+                                DataGridView2.Item(27, DataGridView2.RowCount - 1).Value = handlyTrub
 
                                 'блоки со значениями
                                 DataGridView2.Item(28, DataGridView2.RowCount - 1).Value = Attributes
