@@ -151,9 +151,9 @@ Partial Public Class Кабель_редактор1
                             End Try
                         End If
                         If type_value = "Кабельная полилиния" Or type_value = "Кабельная мультилиния" Then
-                            Dim xntty As Object = Nothing
-                            Dim xdatatty As Object = Nothing
-                            Кабель_редактор.BlockPAM.GetXData("KVL_proekt", xntty, xdatatty)
+                            Dim xdTypes As Object = Nothing
+                            Dim xdValues As Object = Nothing
+                            Кабель_редактор.BlockPAM.GetXData("KVL_proekt", xdTypes, xdValues)
                             ' SetXData replaces the whole "KVL_proekt" list. So every slot is
                             ' copied back from the values just read, and only slot 4 takes the new
                             ' "specification#geometry" text. Code 1001 marks the application name
@@ -164,11 +164,11 @@ Partial Public Class Кабель_редактор1
                             arrayCodesPer(0) = 1001 : arrayCodesPer(1) = 1000 : arrayCodesPer(2) = 1000
                             arrayCodesPer(3) = 1000 : arrayCodesPer(4) = 1000 : arrayCodesPer(5) = 1000
                             arrayCodesPer(6) = 1000 : arrayCodesPer(7) = 1000
-                            arrayValuesPer(0) = "KVL_proekt" : arrayValuesPer(1) = xdatatty(1)
-                            arrayValuesPer(2) = xdatatty(2) : arrayValuesPer(3) = xdatatty(3)
+                            arrayValuesPer(0) = "KVL_proekt" : arrayValuesPer(1) = xdValues(1)
+                            arrayValuesPer(2) = xdValues(2) : arrayValuesPer(3) = xdValues(3)
                             arrayValuesPer(4) = Кабель_редактор.DataGridView1.Rows.Item(rowindex).Cells(24).Value + "#" + Кабель_редактор.DataGridView1.Rows.Item(rowindex).Cells(18).Value
-                            arrayValuesPer(5) = xdatatty(5) : arrayValuesPer(6) = xdatatty(6)
-                            arrayValuesPer(7) = xdatatty(7)
+                            arrayValuesPer(5) = xdValues(5) : arrayValuesPer(6) = xdValues(6)
+                            arrayValuesPer(7) = xdValues(7)
                             Кабель_редактор.BlockPAM.SetXData(arrayCodesPer, arrayValuesPer)
                         End If
                     Catch ex As Exception
@@ -401,17 +401,17 @@ Partial Public Class Кабель_редактор1
                                                     Dim blPantr As Object = drp.HandleToObject(Кабель_редактор.DataGridView1.Item(0, i).Value)
                                                     Dim VAR5 As Object = blPantr.GetDynamicBlockProperties()
                                                     Dim lch As Double
-                                                    Dim lsm As Double
+                                                    Dim sdvigVbok As Double
                                                     lch = Math.Sqrt(((point2(0) - point1(0)) * (point2(0) - point1(0))) + ((point2(1) - point1(1)) * (point2(1) - point1(1))))
-                                                    lsm = VAR5(24).value
+                                                    sdvigVbok = VAR5(24).value
                                                     ' point3 is the previous segment's start, shifted
-                                                    ' sideways by lsm, its dynamic property 24. The
+                                                    ' sideways by sdvigVbok, its dynamic property 24. The
                                                     ' shift is perpendicular to the segment, so lch must
                                                     ' not be zero. point4 continues from point3 by
                                                     ' property 3 at angle property 4 (radians). The
                                                     ' projection below then targets the line
                                                     ' point3–point4.
-                                                    Dim point3 As Double() = {point2(0) - lsm * (point1(1) - point2(1)) / lch, point2(1) + lsm * (point1(0) - point2(0)) / lch, 0}
+                                                    Dim point3 As Double() = {point2(0) - sdvigVbok * (point1(1) - point2(1)) / lch, point2(1) + sdvigVbok * (point1(0) - point2(0)) / lch, 0}
                                                     Dim point4(2) As Double
                                                     point4(0) = point3(0) + VAR5(3).value * Math.Cos(VAR5(4).value)
                                                     point4(1) = point3(1) + VAR5(3).value * Math.Sin(VAR5(4).value)
