@@ -249,7 +249,7 @@ Partial Public Class Кабель_основная
                 Dim SUMDline As Double = 0
                 Dim SUMDlinegzatrDDD As Double = 0
                 Dim SUMDlinegzatrDDD1 As Double = 0
-                Dim DDD As Double = 0
+                Dim dlinaTruby As Double = 0
                 Dim ZAPSUMMAGO As Double = 0
                 Dim ZAPSUMMAGOTR As Double = 0
                 Dim SUMMAPRIBAVKA As Double = 0
@@ -480,9 +480,9 @@ Partial Public Class Кабель_основная
 
                                     For iiuch = 0 To uchas.Length
                                         If uchasD(iiuch) <> "" Then
-                                            DDD = uchasD(iiuch)
+                                            dlinaTruby = uchasD(iiuch)
                                         Else
-                                            DDD = uchas(iiuch)
+                                            dlinaTruby = uchas(iiuch)
                                         End If
                                     Next
                                 Catch
@@ -783,9 +783,9 @@ Partial Public Class Кабель_основная
 
                                         For iiuch = 0 To uchas.Length
                                             If uchasD(iiuch) <> "" Then
-                                                DDD = uchasD(iiuch)
+                                                dlinaTruby = uchasD(iiuch)
                                             Else
-                                                DDD = uchas(iiuch)
+                                                dlinaTruby = uchas(iiuch)
                                             End If
                                         Next
                                     Catch

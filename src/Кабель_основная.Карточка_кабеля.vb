@@ -230,12 +230,12 @@ Partial Public Class Кабель_основная
                         Try
 
                             ' Column 7 holds the dimensions separated by '^'.
-                            Dim Ы() As String = Первоначальная_База.DataGridView6.Item(7, XXX).Value.ToString.Split("^")
+                            Dim razmery() As String = Первоначальная_База.DataGridView6.Item(7, XXX).Value.ToString.Split("^")
                             ' Exactly three parts are shown in one row as length, width and
                             ' height. Any other count leaves the row blank.
-                            If Ы.Length = 3 Then
+                            If razmery.Length = 3 Then
                                 Кабель_информация.DataGridView1.Item(0, 6).Value = "Длина, Ширина, Высота, мм"
-                                Кабель_информация.DataGridView1.Item(1, 6).Value = Ы(0) + " , " + Ы(1) + " , " + Ы(2)
+                                Кабель_информация.DataGridView1.Item(1, 6).Value = razmery(0) + " , " + razmery(1) + " , " + razmery(2)
                             End If
                         Catch ex As Exception
 
@@ -251,29 +251,29 @@ Partial Public Class Кабель_основная
                         Try
 
                             ' Column 7 is split on '^', as for plates and trays.
-                            Dim Ы() As String = Первоначальная_База.DataGridView6.Item(7, XXX).Value.ToString.Split("^")
+                            Dim razmery() As String = Первоначальная_База.DataGridView6.Item(7, XXX).Value.ToString.Split("^")
                             ' Two parts are shown as diameter and wall thickness in the single
                             ' "Размеры" row.
-                            If Ы.Length = 2 Then
+                            If razmery.Length = 2 Then
                                 Кабель_информация.DataGridView1.Item(0, 6).Value = "Диаметр, Толщина стенки, мм"
-                                Кабель_информация.DataGridView1.Item(1, 6).Value = Ы(0) + " , " + Ы(1)
+                                Кабель_информация.DataGridView1.Item(1, 6).Value = razmery(0) + " , " + razmery(1)
                             End If
                             ' With four parts, the last row at this point is the "Размеры" row. It
                             ' is overwritten with the diameter, and three more rows follow. From
                             ' here on the row count varies, so rows are addressed through RowCount
                             ' - 1 and not by fixed indices.
-                            If Ы.Length = 4 Then
+                            If razmery.Length = 4 Then
                                 Кабель_информация.DataGridView1.Item(0, Кабель_информация.DataGridView1.RowCount - 1).Value = "Диаметр трубы, мм"
-                                Кабель_информация.DataGridView1.Item(1, Кабель_информация.DataGridView1.RowCount - 1).Value = Ы(0)
+                                Кабель_информация.DataGridView1.Item(1, Кабель_информация.DataGridView1.RowCount - 1).Value = razmery(0)
                                 Кабель_информация.DataGridView1.Rows.Add()
                                 Кабель_информация.DataGridView1.Item(0, Кабель_информация.DataGridView1.RowCount - 1).Value = "Толщина стенки трубы, мм"
-                                Кабель_информация.DataGridView1.Item(1, Кабель_информация.DataGridView1.RowCount - 1).Value = Ы(1)
+                                Кабель_информация.DataGridView1.Item(1, Кабель_информация.DataGridView1.RowCount - 1).Value = razmery(1)
                                 Кабель_информация.DataGridView1.Rows.Add()
                                 Кабель_информация.DataGridView1.Item(0, Кабель_информация.DataGridView1.RowCount - 1).Value = "Кольцевая жесткость, кН/м²"
-                                Кабель_информация.DataGridView1.Item(1, Кабель_информация.DataGridView1.RowCount - 1).Value = Ы(2)
+                                Кабель_информация.DataGridView1.Item(1, Кабель_информация.DataGridView1.RowCount - 1).Value = razmery(2)
                                 Кабель_информация.DataGridView1.Rows.Add()
                                 Кабель_информация.DataGridView1.Item(0, Кабель_информация.DataGridView1.RowCount - 1).Value = "Усилие протяжки, кН"
-                                Кабель_информация.DataGridView1.Item(1, Кабель_информация.DataGridView1.RowCount - 1).Value = Ы(3)
+                                Кабель_информация.DataGridView1.Item(1, Кабель_информация.DataGridView1.RowCount - 1).Value = razmery(3)
                             End If
                         Catch ex As Exception
 

@@ -228,12 +228,12 @@ Partial Public Class Кабель_основная
                 Try
                     ' A LISP handent expression lets the command line pick the polyline by its
                     ' handle.
-                    Dim meass As String = "(handent """ + Ent.Handle + """" + ")"
+                    Dim handentObj As String = "(handent """ + Ent.Handle + """" + ")"
 
                     Dim lcom As String
                     lcom = "_.measure "
                     ' RAST is passed to MEASURE as the segment length.
-                    lcom = lcom & meass & vbCr & "_Y" & vbCr & RAST & vbCr
+                    lcom = lcom & handentObj & vbCr & "_Y" & vbCr & RAST & vbCr
                     Activdoc.SendCommand(lcom)
 
                     For Each Sel As Object In Activdoc.SelectionSets

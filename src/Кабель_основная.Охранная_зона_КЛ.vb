@@ -163,7 +163,7 @@ Partial Public Class Кабель_основная
         Dim stranKZ As Object = Nothing
         Dim idoff As Integer = 0
         Dim idoff2 As Integer = 0
-        Dim inllbb As Integer = 0
+        Dim dvuhStoron As Integer = 0
         Try
             If Namelinii <> "" Then
                 ' Several route names can be given, separated by "^". Each one is processed in
@@ -460,7 +460,7 @@ Partial Public Class Кабель_основная
                                 If i = 0 Then
                                     Dim a1workdoc = DataGridView2.Item(29, i).Value
                                     If a1workdoc(8).value = "1) 1 Линия" Then
-                                        inllbb = 1
+                                        dvuhStoron = 1
                                     End If
                                 End If
                                 Dim naimtrassi As Object = DataGridView2.Item(28, i).Value
@@ -712,7 +712,7 @@ Partial Public Class Кабель_основная
                                 End If
                             End If
                             If lk = 1 Then
-                                inllbb = 1
+                                dvuhStoron = 1
                                 Dim objj444 = Activdoc.HandleToObject(DataGridView22.Item(0, i).Value)
                                 Dim coordinateX(2) As Double
                                 Dim coordinateY(2) As Double
@@ -1030,11 +1030,11 @@ Met1:
                                     Exit For
                                 End If
                             Next
-                            ' With inllbb = 0 the chain is closed into a loop and offset.
+                            ' With dvuhStoron = 0 the chain is closed into a loop and offset.
                             ' Otherwise both sides are offset and stitched into one closed
-                            ' outline. inllbb is 1 when the first row is flagged "1) 1 Линия" or
+                            ' outline. dvuhStoron is 1 when the first row is flagged "1) 1 Линия" or
                             ' any fibre-optic run is used.
-                            If inllbb = 0 Then
+                            If dvuhStoron = 0 Then
                                 stranKZ1.Closed = True
                                 Try
                                     ' The offset distance is 1 drawing unit. Each side's failure

@@ -134,9 +134,9 @@ Partial Public Class Кабель_основная
                             ' line between the same two points, and that line is deleted
                             ' straight away. If this fails, the AngleFromXAxis value is kept.
                             If progIDstr = "NanoCAD.Application" Then
-                                Dim HHH33 As Object = Activdoc.ModelSpace.AddLine(masPoint2, masPoint1)
-                                angleUGGrad = HHH33.Angle
-                                HHH33.delete()
+                                Dim vremLiniya As Object = Activdoc.ModelSpace.AddLine(masPoint2, masPoint1)
+                                angleUGGrad = vremLiniya.Angle
+                                vremLiniya.delete()
                             End If
                         Catch ex As Exception
 
@@ -530,9 +530,9 @@ Partial Public Class Кабель_основная
 
                         Try
                             If progIDstr = "NanoCAD.Application" Then
-                                Dim HHH33 As Object = Activdoc.ModelSpace.AddLine(masPoint2, masPoint1)
-                                UgolGrad = HHH33.Angle
-                                HHH33.delete()
+                                Dim vremLiniya As Object = Activdoc.ModelSpace.AddLine(masPoint2, masPoint1)
+                                UgolGrad = vremLiniya.Angle
+                                vremLiniya.delete()
                             End If
                         Catch ex As Exception
 
