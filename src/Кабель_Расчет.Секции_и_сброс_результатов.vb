@@ -13,10 +13,10 @@ Partial Public Class Кабель_Расчет
                 Exit Sub
             End If
             'определяем индекс строки редактируемой. Если строка не редактируемая, то можно её двигать
-            Dim inick = DataGridView10.CurrentRow.Index
+            Dim tekStroka = DataGridView10.CurrentRow.Index
             ' Rows whose first cell is painted yellow are treated as fixed and cannot be moved
             ' down; every other row can.
-            If DataGridView10.Item(0, inick).Style.BackColor <> Color.Yellow Then
+            If DataGridView10.Item(0, tekStroka).Style.BackColor <> Color.Yellow Then
                 With DataGridView10
                     Dim countrows = .Rows.Count 'количество строк всего
                     Dim a = .SelectedCells(0).OwningRow.Index 'индекс строки выделенной
@@ -68,9 +68,9 @@ Partial Public Class Кабель_Расчет
                 Exit Sub
             End If
             'определяем индекс строки редактируемой. Если строка не редактируемая, то можно её двигать
-            Dim inick = DataGridView10.CurrentRow.Index
+            Dim tekStroka = DataGridView10.CurrentRow.Index
             ' The same yellow-row lock as the move-down button applies here.
-            If DataGridView10.Item(0, inick).Style.BackColor <> Color.Yellow Then
+            If DataGridView10.Item(0, tekStroka).Style.BackColor <> Color.Yellow Then
                 With DataGridView10
                     Dim countrows = .Rows.Count 'количество строк всего
                     Dim a = .SelectedCells(0).OwningRow.Index 'индекс строки выделенной
