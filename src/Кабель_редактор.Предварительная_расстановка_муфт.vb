@@ -40,15 +40,15 @@ Partial Public Class Кабель_редактор
                         Кабель_редактор11.DataGridView1.Item(10, Кабель_редактор11.DataGridView1.RowCount - 1).ToolTipText = "Показать на трассе!"
                         ' Only the first two parts of the split are read. They are converted to
                         ' Double with the current culture.
-                        Dim Sssk() As String = DataGridView1.Item(12, m).Value.ToString.Split(CChar(";"))
-                        Dim Ssskon() As String = DataGridView1.Item(13, m).Value.ToString.Split(CChar(";"))
+                        Dim nachaloXY() As String = DataGridView1.Item(12, m).Value.ToString.Split(CChar(";"))
+                        Dim konecXY() As String = DataGridView1.Item(13, m).Value.ToString.Split(CChar(";"))
                         Кабель_редактор11.DataGridView1.Item(5, Кабель_редактор11.DataGridView1.RowCount - 1).Value = DataGridView1.Item(12, m).Value
                         Кабель_редактор11.DataGridView1.Item(5, Кабель_редактор11.DataGridView1.RowCount - 1).ToolTipText = DataGridView1.Item(13, m).Value
                         'Координаты и длина текущей строки кабель-редактора
-                        p(0) = Sssk(0)
-                        p(1) = Sssk(1)
-                        pz(0) = Ssskon(0)
-                        pz(1) = Ssskon(1)
+                        p(0) = nachaloXY(0)
+                        p(1) = nachaloXY(1)
+                        pz(0) = konecXY(0)
+                        pz(1) = konecXY(1)
                         ' If the column 9 comparison throws, the column 8 length is kept.
                         D = DataGridView1.Item(8, m).Value
                         Try
@@ -70,12 +70,12 @@ Partial Public Class Кабель_редактор
                                 Do While DataGridView1.Item(6, k).Value = "Трубный блок" Or DataGridView1.Item(6, k).Value = "Труба под дорогой" Or DataGridView1.Item(6, k).Value = "Труба с футляром"
                                     Dim pd(2) As Double
                                     Dim pzd(2) As Double
-                                    Dim sssktr As String() = DataGridView1.Item(12, k).Value.ToString.Split(CChar(";"))
-                                    Dim ssskontr As String() = DataGridView1.Item(13, k).Value.ToString.Split(CChar(";"))
-                                    pd(0) = sssktr(0)
-                                    pd(1) = sssktr(1)
-                                    pzd(0) = ssskontr(0)
-                                    pzd(1) = ssskontr(1)
+                                    Dim nachaloXYtruby As String() = DataGridView1.Item(12, k).Value.ToString.Split(CChar(";"))
+                                    Dim konecXYtruby As String() = DataGridView1.Item(13, k).Value.ToString.Split(CChar(";"))
+                                    pd(0) = nachaloXYtruby(0)
+                                    pd(1) = nachaloXYtruby(1)
+                                    pzd(0) = konecXYtruby(0)
+                                    pzd(1) = konecXYtruby(1)
                                     Dim Ds As Double = DataGridView1.Item(8, k).Value
                                     Try
                                         If DataGridView1.Item(9, k).Value <> "" Then Ds = DataGridView1.Item(9, k).Value
@@ -100,8 +100,8 @@ Partial Public Class Кабель_редактор
                                     D = D - Ds
                                     ' The next pipe's approach is measured from this pipe's end
                                     ' point.
-                                    p(0) = ssskontr(0)
-                                    p(1) = ssskontr(1)
+                                    p(0) = konecXYtruby(0)
+                                    p(1) = konecXYtruby(1)
                                     k = k + 1
                                     Punct = 1
                                     Кабель_редактор11.DataGridView1.Rows.Add()
@@ -207,12 +207,12 @@ Partial Public Class Кабель_редактор
                                                     ' next row.
                                                     Dim pd(2) As Double
                                                     Dim pzd(2) As Double
-                                                    Dim sssk As String() = DataGridView1.Item(12, k).Value.ToString.Split(CChar(";"))
-                                                    Dim ssskon As String() = DataGridView1.Item(13, k).Value.ToString.Split(CChar(";"))
-                                                    pd(0) = sssk(0)
-                                                    pd(1) = sssk(1)
-                                                    pzd(0) = ssskon(0)
-                                                    pzd(1) = ssskon(1)
+                                                    Dim nachaloXYtruby As String() = DataGridView1.Item(12, k).Value.ToString.Split(CChar(";"))
+                                                    Dim konecXYtruby As String() = DataGridView1.Item(13, k).Value.ToString.Split(CChar(";"))
+                                                    pd(0) = nachaloXYtruby(0)
+                                                    pd(1) = nachaloXYtruby(1)
+                                                    pzd(0) = konecXYtruby(0)
+                                                    pzd(1) = konecXYtruby(1)
                                                     Dim Ds As Double = DataGridView1.Item(8, k).Value
                                                     Try
                                                         If DataGridView1.Item(9, k).Value <> "" Then Ds = DataGridView1.Item(9, k).Value
@@ -232,8 +232,8 @@ Partial Public Class Кабель_редактор
                                                     Кабель_редактор11.DataGridView1.Item(10, Кабель_редактор11.DataGridView1.RowCount - 1).ToolTipText = "Показать на трассе!"
                                                     L_kuska = L_kuska - Ds
 
-                                                    p(0) = ssskon(0)
-                                                    p(1) = ssskon(1)
+                                                    p(0) = konecXYtruby(0)
+                                                    p(1) = konecXYtruby(1)
                                                     ' Marks that the remainder row for this piece has
                                                     ' already been written.
                                                     FlagM = 1
@@ -293,12 +293,12 @@ Partial Public Class Кабель_редактор
                                                 If DataGridView1.Item(23, k).Tag = vd2 Then
                                                     Dim pd(2) As Double
                                                     Dim pzd(2) As Double
-                                                    Dim sssk As String() = DataGridView1.Item(12, k).Value.ToString.Split(CChar(";"))
-                                                    Dim ssskon As String() = DataGridView1.Item(13, k).Value.ToString.Split(CChar(";"))
-                                                    pd(0) = sssk(0)
-                                                    pd(1) = sssk(1)
-                                                    pzd(0) = ssskon(0)
-                                                    pzd(1) = ssskon(1)
+                                                    Dim nachaloXYtruby As String() = DataGridView1.Item(12, k).Value.ToString.Split(CChar(";"))
+                                                    Dim konecXYtruby As String() = DataGridView1.Item(13, k).Value.ToString.Split(CChar(";"))
+                                                    pd(0) = nachaloXYtruby(0)
+                                                    pd(1) = nachaloXYtruby(1)
+                                                    pzd(0) = konecXYtruby(0)
+                                                    pzd(1) = konecXYtruby(1)
                                                     Dim Ds As Double = DataGridView1.Item(8, k).Value
                                                     Try
                                                         If DataGridView1.Item(9, k).Value <> "" Then Ds = DataGridView1.Item(9, k).Value
@@ -374,8 +374,8 @@ Partial Public Class Кабель_редактор
                                                     Кабель_редактор11.DataGridView1.Item(10, Кабель_редактор11.DataGridView1.RowCount - 1).ToolTipText = "Показать на трассе!"
                                                     LS = LS - Ds
 
-                                                    p(0) = ssskon(0)
-                                                    p(1) = ssskon(1)
+                                                    p(0) = konecXYtruby(0)
+                                                    p(1) = konecXYtruby(1)
                                                     FlagM = 1
                                                     Кабель_редактор11.DataGridView1.Rows.Add()
                                                     Кабель_редактор11.DataGridView1.Item(1, Кабель_редактор11.DataGridView1.RowCount - 1).Value = ""
