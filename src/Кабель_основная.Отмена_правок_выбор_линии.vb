@@ -96,7 +96,7 @@ Partial Public Class Кабель_основная
                 Dim svprkabtx As String = svoistva(14)      'это типоразмер
                 ' Reading index 37 needs at least 38 entries. With fewer, the grid stays empty and
                 ' the project is not set.
-                Dim pvt As String = svoistva(37)            'это проект, путь, сторона для участка №9,10,11
+                Dim imyaProekta As String = svoistva(37)            'это проект, путь, сторона для участка №9,10,11
                 svprkabtx = svoistva(14)
                 If svprkabtx <> "" Then
                     DataGridView100.Columns(2).Visible = True
@@ -124,15 +124,15 @@ Partial Public Class Кабель_основная
                     DataGridView100.Columns(2).Visible = False
                 End If
 
-                If pvt <> "" Then       'постраивать проект только если название вообще есть
-                    If ComboBox7.Items.Contains(pvt) Then       'проект есть в базе
-                        ComboBox7.Text = pvt
+                If imyaProekta <> "" Then       'постраивать проект только если название вообще есть
+                    If ComboBox7.Items.Contains(imyaProekta) Then       'проект есть в базе
+                        ComboBox7.Text = imyaProekta
                         GroupBox13.Text = "Вариант трассы:"
                     Else
                         ' An unknown project is added to the list so the combo box can show it,
                         ' and the caption warns that it is missing.
-                        ComboBox7.Items.Add(pvt)
-                        ComboBox7.Text = pvt
+                        ComboBox7.Items.Add(imyaProekta)
+                        ComboBox7.Text = imyaProekta
                         GroupBox13.Text = "Такого варианта нет в проекте!!!"
                     End If
                 Else

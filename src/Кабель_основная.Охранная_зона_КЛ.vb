@@ -464,24 +464,24 @@ Partial Public Class Кабель_основная
                                     End If
                                 End If
                                 Dim naimtrassi As Object = DataGridView2.Item(28, i).Value
-                                Dim tut As Integer = 0
+                                Dim strokaVzyata As Integer = 0
                                 If ComboBox3.Items.Count = 0 Then
-                                    tut = 1
+                                    strokaVzyata = 1
                                 Else
                                     If ComboBox3.SelectedIndex <= 0 Then
-                                        tut = 1
+                                        strokaVzyata = 1
                                     Else
                                         Dim kabeli() As String = (DataGridView2.Item(18, i).Value.ToString).Split("^")
                                         For y = 0 To kabeli.Length - 1
                                             Dim polyaKabelya() As String = kabeli(y).Split("*")
                                             If polyaKabelya(0) = ComboBox3.Text Then
-                                                tut = 1
+                                                strokaVzyata = 1
                                                 Exit For 'если находим строку
                                             End If
                                         Next
                                     End If
                                 End If
-                                If tut = 1 Then
+                                If strokaVzyata = 1 Then
                                     If DataGridView2.Item(6, i).Value = "Кабельная линия" Then
                                         'строим кабельные линии
                                         Dim objj1 As Object = Activdoc.HandleToObject(DataGridView2.Item(0, i).Value)

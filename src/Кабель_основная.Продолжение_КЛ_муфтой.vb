@@ -138,10 +138,10 @@ Partial Public Class Кабель_основная
                     Try
                         TextBox1M.Text = somEnt.Layer
                         Try
-                            Dim texe As String = ""
-                            texe = Atributesvse(0).TextString
-                            If (progIDstr = "NanoCAD.Application") Then texe = texe.Replace("%%U", "") 'заменяем в нанокадовских номерах %%U на пустоту
-                            Dim str As String = texe
+                            Dim tekstNadpisi As String = ""
+                            tekstNadpisi = Atributesvse(0).TextString
+                            If (progIDstr = "NanoCAD.Application") Then tekstNadpisi = tekstNadpisi.Replace("%%U", "") 'заменяем в нанокадовских номерах %%U на пустоту
+                            Dim str As String = tekstNadpisi
                             ' Attribute 0 holds the line number text, and each run of digits
                             ' becomes one match. With one run, e.g. "КЛ-12", the next number
                             ' is 13 and the prefix is "КЛ-". Replace removes every copy of
@@ -151,14 +151,14 @@ Partial Public Class Кабель_основная
 
                             If (Array.Length = 1) Then
                                 TextBox3M.Text = CInt(Array(0)) + 1
-                                TextBox2M.Text = texe.Replace(Array(0), "")
+                                TextBox2M.Text = tekstNadpisi.Replace(Array(0), "")
                             Else
                                 ' With two or more runs only the second is used: "КЛ2-7" gives
                                 ' 8 and the prefix "КЛ2-", cut at the last occurrence of "7".
                                 ' With no digits, Array(1) throws, the Catch swallows it, and
                                 ' the number fields keep their old text.
                                 TextBox3M.Text = CInt(Array(1)) + 1
-                                TextBox2M.Text = texe.Substring(0, texe.LastIndexOf(Array(1)))
+                                TextBox2M.Text = tekstNadpisi.Substring(0, tekstNadpisi.LastIndexOf(Array(1)))
 
                             End If
                         Catch ex As Exception : End Try
@@ -177,8 +177,8 @@ Partial Public Class Кабель_основная
                                 If vid.Contains("^") Then
                                     Dim words As String() = vid.Split(New Char() {"^"c})
                                     vid = words(0)
-                                    Dim ter As Boolean = ComboBox8.Items.Contains(vid)
-                                    If (ter = True) Then
+                                    Dim variantEst As Boolean = ComboBox8.Items.Contains(vid)
+                                    If (variantEst = True) Then
                                         ComboBox8.Text = vid
                                     Else
                                         MsgBox("Такого варианта нет в проекте!!!", MsgBoxStyle.SystemModal + vbCritical, "Ошибка")
@@ -189,8 +189,8 @@ Partial Public Class Кабель_основная
                                         GoTo label1
                                     End If
                                 Else
-                                    Dim ter As Boolean = ComboBox8.Items.Contains(vid)
-                                    If (ter = True) Then
+                                    Dim variantEst As Boolean = ComboBox8.Items.Contains(vid)
+                                    If (variantEst = True) Then
                                         ComboBox8.Text = vid
                                     Else
                                         MsgBox("Такого варианта нет в проекте!!!", MsgBoxStyle.SystemModal + vbCritical, "Ошибка")
@@ -319,19 +319,19 @@ Partial Public Class Кабель_основная
                         TextBox1.Text = somEnt.Layer
 
                         Try
-                            Dim texe As String = ""
-                            texe = Atributesvse(0).TextString
-                            If (progIDstr = "NanoCAD.Application") Then texe = texe.Replace("%%U", "") 'заменяем в нанокадовских номерах %%U на пустоту
-                            Dim str As String = texe
+                            Dim tekstNadpisi As String = ""
+                            tekstNadpisi = Atributesvse(0).TextString
+                            If (progIDstr = "NanoCAD.Application") Then tekstNadpisi = tekstNadpisi.Replace("%%U", "") 'заменяем в нанокадовских номерах %%U на пустоту
+                            Dim str As String = tekstNadpisi
                             Dim mathes = Regex.Matches(str, "[0-9]+(\[0-9]+)?")
                             Dim Array() As String = (From m As Match In mathes Select m.Value).ToArray
 
                             If (Array.Length = 1) Then
                                 TextBox3.Text = CInt(Array(0)) + 1
-                                TextBox2.Text = texe.Replace(Array(0), "")
+                                TextBox2.Text = tekstNadpisi.Replace(Array(0), "")
                             Else
                                 TextBox3.Text = CInt(Array(1)) + 1
-                                TextBox2.Text = texe.Substring(0, texe.LastIndexOf(Array(1)))
+                                TextBox2.Text = tekstNadpisi.Substring(0, tekstNadpisi.LastIndexOf(Array(1)))
 
                             End If
                         Catch ex As Exception : End Try
