@@ -310,7 +310,7 @@ Partial Public Class Кабель_основная
                     Try
                         ' The layer has to exist before offsets are moved onto it. A failure here
                         ' is ignored.
-                        Dim obk As Object = Activdoc.Layers.Add("Кабель_Охранная зона")
+                        Dim sloiZony As Object = Activdoc.Layers.Add("Кабель_Охранная зона")
                     Catch ex As Exception
                     End Try
                     If DataGridView2.RowCount <> 0 Then
@@ -371,9 +371,9 @@ Partial Public Class Кабель_основная
                                     ' search runs from the second matching row on.
                                     If kosl = 1 Then
                                         Dim lSelSet11 As Object = Activdoc.SelectionSets
-                                        For Each tpp In lSelSet11
-                                            If tpp.Name = "Brirolio736" Then
-                                                tpp.Delete()
+                                        For Each staryiNabor In lSelSet11
+                                            If staryiNabor.Name = "Brirolio736" Then
+                                                staryiNabor.Delete()
                                                 Exit For
                                             End If
                                         Next
@@ -528,12 +528,12 @@ Partial Public Class Кабель_основная
                                                     chastiBloka(qq).Delete()
                                                 Else
                                                     If chastiBloka(qq).ObjectName = "AcDbPolyline" Then
-                                                        Dim ele As Object = chastiBloka(qq).Explode
-                                                        For dd = 0 To ele.length - 1
+                                                        Dim otrezki As Object = chastiBloka(qq).Explode
+                                                        For dd = 0 To otrezki.length - 1
                                                             If flaggnb = 0 And dd = 0 Then
-                                                                ele(dd).color = "255"
+                                                                otrezki(dd).color = "255"
                                                                 rr8 = rr8 + 1
-                                                                massiv8(rr8, 0) = ele(dd)
+                                                                massiv8(rr8, 0) = otrezki(dd)
                                                                 massiv8(rr8, 1) = "1"
                                                                 massiv8(rr8, 2) = objj1.Handle
                                                                 If rr8 >= 1 Then
@@ -541,9 +541,9 @@ Partial Public Class Кабель_основная
                                                                     massiv8(rr8, 3) = "1"
                                                                 End If
                                                             ElseIf flaggnb = 1 And dd = 2 Then
-                                                                ele(dd).color = "255"
+                                                                otrezki(dd).color = "255"
                                                                 rr8 = rr8 + 1
-                                                                massiv8(rr8, 0) = ele(dd)
+                                                                massiv8(rr8, 0) = otrezki(dd)
                                                                 massiv8(rr8, 1) = "1"
                                                                 massiv8(rr8, 2) = objj1.Handle
                                                                 If rr8 >= 1 Then
@@ -551,7 +551,7 @@ Partial Public Class Кабель_основная
                                                                     massiv8(rr8, 3) = "1"
                                                                 End If
                                                             Else
-                                                                ele(dd).Delete()
+                                                                otrezki(dd).Delete()
                                                             End If
                                                             ' flaggnb switches only after the first polyline
                                                             ' reaches a fourth segment, index 3. A shorter first
@@ -658,12 +658,12 @@ Partial Public Class Кабель_основная
                                                     End If
                                                     If chastiBloka(qq).Layer = "Кабель_Муфта" Then
                                                         If chastiBloka(qq).ObjectName = "AcDbPolyline" Then
-                                                            Dim ele As Object = chastiBloka(qq).Explode
-                                                            For dd = 0 To ele.length - 1
+                                                            Dim otrezki As Object = chastiBloka(qq).Explode
+                                                            For dd = 0 To otrezki.length - 1
                                                                 If dd = 0 Or dd = 2 Then
-                                                                    ele(dd).color = "255"
+                                                                    otrezki(dd).color = "255"
                                                                     rr8 = rr8 + 1
-                                                                    massiv8(rr8, 0) = ele(dd)
+                                                                    massiv8(rr8, 0) = otrezki(dd)
                                                                     massiv8(rr8, 1) = "1"
                                                                     massiv8(rr8, 2) = ""
                                                                     If rr8 >= 1 Then
@@ -671,7 +671,7 @@ Partial Public Class Кабель_основная
                                                                         massiv8(rr8, 3) = "1"
                                                                     End If
                                                                 Else
-                                                                    ele(dd).Delete()
+                                                                    otrezki(dd).Delete()
                                                                 End If
                                                             Next
                                                             chastiBloka(qq).Delete()

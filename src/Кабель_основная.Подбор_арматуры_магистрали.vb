@@ -55,11 +55,11 @@ Partial Public Class Кабель_основная
                                             ' first analogue that carries marcaOPOR replaces the
                                             ' item name.
                                             If Первоначальная_База.DataGridView2.Item(14, h).Value <> "" And Первоначальная_База.DataGridView2.Item(14, h).Value <> Nothing Then
-                                                Dim ttget() = Первоначальная_База.DataGridView2.Item(14, h).Value.ToString.Split("^")
+                                                Dim analogi() = Первоначальная_База.DataGridView2.Item(14, h).Value.ToString.Split("^")
                                                 Try
-                                                    For u = 0 To ttget.Length - 1
+                                                    For u = 0 To analogi.Length - 1
                                                         For j = 0 To Первоначальная_База.DataGridView2.Rows.Count - 1
-                                                            If Первоначальная_База.DataGridView2.Item(1, j).Value + " " + Первоначальная_База.DataGridView2.Item(DISTANCE, j).Value = ttget(u) Then
+                                                            If Первоначальная_База.DataGridView2.Item(1, j).Value + " " + Первоначальная_База.DataGridView2.Item(DISTANCE, j).Value = analogi(u) Then
                                                                 If Первоначальная_База.DataGridView2.Item(22, j).Value IsNot DBNull.Value Then
                                                                     ' Contains is only a quick filter. The exact check
                                                                     ' follows on the split list.
@@ -67,7 +67,7 @@ Partial Public Class Кабель_основная
                                                                         Dim maark() = Первоначальная_База.DataGridView2.Item(22, j).Value.ToString.Split("^")
                                                                         For kk = 0 To maark.Length - 1
                                                                             If marcaOPOR = maark(kk) Then
-                                                                                oldspec(i * 3 + 3) = ttget(u)
+                                                                                oldspec(i * 3 + 3) = analogi(u)
                                                                                 ' Row h still points at the original item. The
                                                                                 ' section checks below read its columns 14, 16 and
                                                                                 ' 17, while the fallback branches write the analogue
@@ -110,11 +110,11 @@ www:
                                 End If
                                 If Первоначальная_База.DataGridView2.Item(16, h).Value.ToString.Contains(t1) = False Then
                                     If Первоначальная_База.DataGridView2.Item(14, h).Value <> "" And Первоначальная_База.DataGridView2.Item(14, h).Value <> Nothing Then
-                                        Dim ttget() = Первоначальная_База.DataGridView2.Item(14, h).Value.ToString.Split("^")
+                                        Dim analogi() = Первоначальная_База.DataGridView2.Item(14, h).Value.ToString.Split("^")
                                         Try
-                                            For u = 0 To ttget.Length - 1
+                                            For u = 0 To analogi.Length - 1
                                                 For osf = 0 To Первоначальная_База.DataGridView2.Rows.Count - 1
-                                                    If Первоначальная_База.DataGridView2.Item(1, osf).Value + " " + Первоначальная_База.DataGridView2.Item(DISTANCE, osf).Value = ttget(u) Then
+                                                    If Первоначальная_База.DataGridView2.Item(1, osf).Value + " " + Первоначальная_База.DataGridView2.Item(DISTANCE, osf).Value = analogi(u) Then
                                                         If Первоначальная_База.DataGridView2.Item(16, osf).Value.ToString.Contains(t1) Then
                                                             If zametka = "" Then
                                                                 ' The quantity is split evenly over the entries. For
@@ -126,7 +126,7 @@ www:
                                                             ' Setting the loop variable to its last value ends
                                                             ' the analogue search after this pass, so only the
                                                             ' first fitting analogue is taken.
-                                                            u = ttget.Length - 1
+                                                            u = analogi.Length - 1
                                                         End If
                                                         Exit For
                                                     End If
@@ -166,9 +166,9 @@ www:
                                 ' back to 4.
                                 If oldspec(i * 3 + 4) = "4" And t1.Contains("СИП-2") Then
                                     Try
-                                        Dim vb = 0
-                                        Dim gg = 0
-                                        Dim gg2 = 0
+                                        Dim kolNaidennyh = 0
+                                        Dim fazaNaidena = 0
+                                        Dim neitralNaiden = 0
                                         Dim magsips = ""
                                         Dim magsipsneutr = ""
                                         Dim otvsips = ""
@@ -199,11 +199,11 @@ www:
                                         Catch ex As Exception
 
                                         End Try
-                                        Dim ttget() = Первоначальная_База.DataGridView2.Item(14, h).Value.ToString.Split("^")
-                                        vb = 0
-                                        For u = 0 To ttget.Length - 1
+                                        Dim analogi() = Первоначальная_База.DataGridView2.Item(14, h).Value.ToString.Split("^")
+                                        kolNaidennyh = 0
+                                        For u = 0 To analogi.Length - 1
                                             For j = 0 To Первоначальная_База.DataGridView2.Rows.Count - 1
-                                                If Первоначальная_База.DataGridView2.Item(1, j).Value + " " + Первоначальная_База.DataGridView2.Item(DISTANCE, j).Value = ttget(u) Then
+                                                If Первоначальная_База.DataGridView2.Item(1, j).Value + " " + Первоначальная_База.DataGridView2.Item(DISTANCE, j).Value = analogi(u) Then
                                                     ' Columns 8 and 9 are parallel "^" lists of
                                                     ' parameter names and values.
                                                     Dim provj() = Первоначальная_База.DataGridView2.Item(8, j).Value.ToString.Split("^")
@@ -228,31 +228,31 @@ www:
                                                         ' The phase section is compared as exact text. The
                                                         ' neutral comparison below ignores "." versus "," as
                                                         ' the decimal mark.
-                                                        If magsips = magf And gg = 0 Then
+                                                        If magsips = magf And fazaNaidena = 0 Then
                                                             If zametka = "" Then
                                                                 zametka = zametka + Первоначальная_База.DataGridView2.Item(1, j).Value + " " + Первоначальная_База.DataGridView2.Item(DISTANCE, j).Value + "*" + "3" + "*" + "шт."
                                                             Else
                                                                 zametka = zametka + "*" + Первоначальная_База.DataGridView2.Item(1, j).Value + " " + Первоначальная_База.DataGridView2.Item(DISTANCE, j).Value + "*" + "3" + "*" + "шт."
                                                             End If
-                                                            vb = vb + 1
-                                                            gg = 1
+                                                            kolNaidennyh = kolNaidennyh + 1
+                                                            fazaNaidena = 1
                                                         End If
                                                         ' If phase and neutral sections are equal, one
                                                         ' analogue receives both 3 and 1. The merge below
                                                         ' then sums them to 4.
-                                                        If magsipsneutr.Replace(".", ",") = magf.Replace(".", ",") And gg2 = 0 Then
+                                                        If magsipsneutr.Replace(".", ",") = magf.Replace(".", ",") And neitralNaiden = 0 Then
                                                             If zametka = "" Then
                                                                 zametka = zametka + Первоначальная_База.DataGridView2.Item(1, j).Value + " " + Первоначальная_База.DataGridView2.Item(DISTANCE, j).Value + "*" + "1" + "*" + "шт."
                                                             Else
                                                                 zametka = zametka + "*" + Первоначальная_База.DataGridView2.Item(1, j).Value + " " + Первоначальная_База.DataGridView2.Item(DISTANCE, j).Value + "*" + "1" + "*" + "шт."
                                                             End If
-                                                            vb = vb + 1
-                                                            gg2 = 1
+                                                            kolNaidennyh = kolNaidennyh + 1
+                                                            neitralNaiden = 1
                                                         End If
                                                         ' Both roles are found, so the analogue search
                                                         ' stops.
-                                                        If vb = 2 Then
-                                                            u = ttget.Length - 1
+                                                        If kolNaidennyh = 2 Then
+                                                            u = analogi.Length - 1
                                                         End If
                                                     End If
                                                     ' Range parameters look like "16-95". Bounds are
@@ -261,29 +261,29 @@ www:
                                                         Dim magf11() = magf1.Split("-")
                                                         Dim magf22() = magf2.Split("-")
                                                         If magf11.Length = 2 And magf22.Length = 2 Then
-                                                            ' gg and gg2 make sure each role, phase or neutral,
+                                                            ' fazaNaidena and neitralNaiden make sure each role, phase or neutral,
                                                             ' is filled by one analogue only.
-                                                            If CDbl(magsips) >= CDbl(magf11(0)) And CDbl(magsips) <= CDbl(magf11(1)) And CDbl(otvsips) >= CDbl(magf22(0)) And CDbl(otvsips) <= CDbl(magf22(1)) And gg = 0 Then
+                                                            If CDbl(magsips) >= CDbl(magf11(0)) And CDbl(magsips) <= CDbl(magf11(1)) And CDbl(otvsips) >= CDbl(magf22(0)) And CDbl(otvsips) <= CDbl(magf22(1)) And fazaNaidena = 0 Then
                                                                 If zametka = "" Then
                                                                     zametka = zametka + Первоначальная_База.DataGridView2.Item(1, j).Value + " " + Первоначальная_База.DataGridView2.Item(DISTANCE, j).Value + "*" + "3" + "*" + "шт."
                                                                 Else
                                                                     zametka = zametka + "*" + Первоначальная_База.DataGridView2.Item(1, j).Value + " " + Первоначальная_База.DataGridView2.Item(DISTANCE, j).Value + "*" + "3" + "*" + "шт."
                                                                 End If
-                                                                gg = 1
+                                                                fazaNaidena = 1
                                                             End If
-                                                            If CDbl(magsipsneutr) >= CDbl(magf11(0)) And CDbl(magsipsneutr) <= CDbl(magf11(1)) And CDbl(otvneutr) >= CDbl(magf22(0)) And CDbl(otvneutr) <= CDbl(magf22(1)) And gg2 = 0 Then
+                                                            If CDbl(magsipsneutr) >= CDbl(magf11(0)) And CDbl(magsipsneutr) <= CDbl(magf11(1)) And CDbl(otvneutr) >= CDbl(magf22(0)) And CDbl(otvneutr) <= CDbl(magf22(1)) And neitralNaiden = 0 Then
                                                                 If zametka = "" Then
                                                                     zametka = zametka + Первоначальная_База.DataGridView2.Item(1, j).Value + " " + Первоначальная_База.DataGridView2.Item(DISTANCE, j).Value + "*" + "1" + "*" + "шт."
                                                                 Else
                                                                     zametka = zametka + "*" + Первоначальная_База.DataGridView2.Item(1, j).Value + " " + Первоначальная_База.DataGridView2.Item(DISTANCE, j).Value + "*" + "1" + "*" + "шт."
                                                                 End If
-                                                                gg2 = 1
+                                                                neitralNaiden = 1
                                                             End If
                                                         End If
                                                         ' The search ends only when both the phase and the
                                                         ' neutral clamp have been found.
-                                                        If gg = 1 And gg2 = 1 Then
-                                                            u = ttget.Length - 1
+                                                        If fazaNaidena = 1 And neitralNaiden = 1 Then
+                                                            u = analogi.Length - 1
                                                         Else
 
                                                         End If
@@ -308,11 +308,11 @@ www:
                                     ' branch section badly.
                                     If Первоначальная_База.DataGridView2.Item(16, h).Value.ToString.Contains(t1) = False Or Первоначальная_База.DataGridView2.Item(17, h).Value.ToString.Contains(otv1) = False Then
                                         If Первоначальная_База.DataGridView2.Item(14, h).Value <> "" And Первоначальная_База.DataGridView2.Item(14, h).Value <> Nothing Then
-                                            Dim ttget() = Первоначальная_База.DataGridView2.Item(14, h).Value.ToString.Split("^")
+                                            Dim analogi() = Первоначальная_База.DataGridView2.Item(14, h).Value.ToString.Split("^")
                                             Try
-                                                For u = 0 To ttget.Length - 1
+                                                For u = 0 To analogi.Length - 1
                                                     For j = 0 To Первоначальная_База.DataGridView2.Rows.Count - 1
-                                                        If Первоначальная_База.DataGridView2.Item(1, j).Value + " " + Первоначальная_База.DataGridView2.Item(DISTANCE, j).Value = ttget(u) Then
+                                                        If Первоначальная_База.DataGridView2.Item(1, j).Value + " " + Первоначальная_База.DataGridView2.Item(DISTANCE, j).Value = analogi(u) Then
                                                             ' The analogue must fit both sections at once.
                                                             If Первоначальная_База.DataGridView2.Item(16, j).Value.ToString.Contains(t1) = True And Первоначальная_База.DataGridView2.Item(17, j).Value.ToString.Contains(otv1) = True Then
                                                                 If zametka = "" Then
@@ -322,7 +322,7 @@ www:
                                                                 End If
                                                                 ' If no analogue fits, nothing is added for this
                                                                 ' pair.
-                                                                u = ttget.Length - 1
+                                                                u = analogi.Length - 1
                                                             End If
                                                             Exit For
                                                         End If
