@@ -1175,7 +1175,7 @@ Partial Public Class Кабель_основная
                                                         For ipo = 0 To Первоначальная_База.DataGridView8.Rows.Count - 1
                                                             If Первоначальная_База.DataGridView8(2, ipo).Value = "Открытая траншея" And Первоначальная_База.DataGridView8(1, ipo).Value = rez(il, 1) Then
                                                                 Try
-                                                                    Dim Atetr1 As String = ""
+                                                                    Dim sostavTransh As String = ""
                                                                     Dim zapisiTransh() As String = Первоначальная_База.DataGridView8(3, ipo).Value.ToString.Split("#")
                                                                     For i5 = 0 To zapisiTransh.Length - 1
                                                                         For i144 = 1 To 6
@@ -1188,23 +1188,23 @@ Partial Public Class Кабель_основная
                                                                             zapisiTransh(i5) = zapisiTransh(i5).Remove(0, zapisiTransh(i5).IndexOf("^") + 1)
                                                                         Next
                                                                         If i5 = 0 Then
-                                                                            Atetr1 = zapisiTransh(i5)
+                                                                            sostavTransh = zapisiTransh(i5)
                                                                         Else
-                                                                            Atetr1 = Atetr1 + "^" + zapisiTransh(i5)
+                                                                            sostavTransh = sostavTransh + "^" + zapisiTransh(i5)
                                                                         End If
                                                                     Next
-                                                                    If Atetr1 <> "" Then
-                                                                        Dim Atetr2() As String = Atetr1.Split("^")
-                                                                        For i7 = 0 To Atetr2.Length - 1
-                                                                            Dim Atetr3() As String = Atetr2(i7).Split("*")
+                                                                    If sostavTransh <> "" Then
+                                                                        Dim elementyTransh() As String = sostavTransh.Split("^")
+                                                                        For i7 = 0 To elementyTransh.Length - 1
+                                                                            Dim polyaTransh() As String = elementyTransh(i7).Split("*")
                                                                             ' The last part with field 8 "Кабель" and field 1
                                                                             ' "1" wins. Its field 0 is the trench text and field
                                                                             ' 3 the cable count Zapas1. A field 3 that is not a
                                                                             ' whole number throws and leaves the values found
                                                                             ' before it.
-                                                                            If Atetr3(8) = "Кабель" And Atetr3(1) = "1" Then
-                                                                                Zapas2 = Atetr3(0)
-                                                                                Zapas1 = Atetr3(3)
+                                                                            If polyaTransh(8) = "Кабель" And polyaTransh(1) = "1" Then
+                                                                                Zapas2 = polyaTransh(0)
+                                                                                Zapas1 = polyaTransh(3)
                                                                             End If
 
                                                                         Next
@@ -1339,25 +1339,25 @@ Partial Public Class Кабель_основная
                                                         For ipo = 0 To Первоначальная_База.DataGridView8.Rows.Count - 1
                                                             If Первоначальная_База.DataGridView8(2, ipo).Value = "Открытая траншея" And Первоначальная_База.DataGridView8(1, ipo).Value = rez(il, 1) Then
                                                                 Try
-                                                                    Dim Atetr1 As String = ""
+                                                                    Dim sostavTransh As String = ""
                                                                     Dim zapisiTransh() As String = Первоначальная_База.DataGridView8(3, ipo).Value.ToString.Split("#")
                                                                     For i5 = 0 To zapisiTransh.Length - 1
                                                                         For i144 = 1 To 6
                                                                             zapisiTransh(i5) = zapisiTransh(i5).Remove(0, zapisiTransh(i5).IndexOf("^") + 1)
                                                                         Next
                                                                         If i5 = 0 Then
-                                                                            Atetr1 = zapisiTransh(i5)
+                                                                            sostavTransh = zapisiTransh(i5)
                                                                         Else
-                                                                            Atetr1 = Atetr1 + "^" + zapisiTransh(i5)
+                                                                            sostavTransh = sostavTransh + "^" + zapisiTransh(i5)
                                                                         End If
                                                                     Next
-                                                                    If Atetr1 <> "" Then
-                                                                        Dim Atetr2() As String = Atetr1.Split("^")
-                                                                        For i7 = 0 To Atetr2.Length - 1
-                                                                            Dim Atetr3() As String = Atetr2(i7).Split("*")
-                                                                            If Atetr3(8) = "Кабель" And Atetr3(1) = "1" Then
-                                                                                Zapas2 = Atetr3(0)
-                                                                                Zapas1 = Atetr3(3)
+                                                                    If sostavTransh <> "" Then
+                                                                        Dim elementyTransh() As String = sostavTransh.Split("^")
+                                                                        For i7 = 0 To elementyTransh.Length - 1
+                                                                            Dim polyaTransh() As String = elementyTransh(i7).Split("*")
+                                                                            If polyaTransh(8) = "Кабель" And polyaTransh(1) = "1" Then
+                                                                                Zapas2 = polyaTransh(0)
+                                                                                Zapas1 = polyaTransh(3)
                                                                             End If
 
                                                                         Next
@@ -1443,7 +1443,7 @@ Partial Public Class Кабель_основная
                                                                                         If marka2 <> "" Then
                                                                                             For ipk = 0 To Первоначальная_База.DataGridView8.Rows.Count - 1
                                                                                                 If Первоначальная_База.DataGridView8(2, ipk).Value = "Коммуникация" And Первоначальная_База.DataGridView8(1, ipk).Value = marka2 Then
-                                                                                                    Dim Atetr4 As String = ""
+                                                                                                    Dim sostavPeresech As String = ""
                                                                                                     Try
                                                                                                         Dim zapisiPeresech() As String = Первоначальная_База.DataGridView8(3, ipk).Value.ToString.Split("#")
                                                                                                         For i6 = 0 To zapisiPeresech.Length - 1
@@ -1451,19 +1451,19 @@ Partial Public Class Кабель_основная
                                                                                                                 zapisiPeresech(i6) = zapisiPeresech(i6).Remove(0, zapisiPeresech(i6).IndexOf("^") + 1)
                                                                                                             Next
                                                                                                             If i6 = 0 Then
-                                                                                                                Atetr4 = zapisiPeresech(i6)
+                                                                                                                sostavPeresech = zapisiPeresech(i6)
                                                                                                             Else
-                                                                                                                Atetr4 = Atetr4 + "^" + zapisiPeresech(i6)
+                                                                                                                sostavPeresech = sostavPeresech + "^" + zapisiPeresech(i6)
                                                                                                             End If
                                                                                                         Next
                                                                                                     Catch
-                                                                                                        Atetr4 = ""
+                                                                                                        sostavPeresech = ""
                                                                                                     End Try
-                                                                                                    If Atetr4 <> "" Then
-                                                                                                        Dim Atetr5() As String = Atetr4.Split("^")
-                                                                                                        For i8 = 0 To Atetr5.Length - 1
-                                                                                                            Dim Atetr6() As String = Atetr5(i8).Split("*")
-                                                                                                            If Atetr6(8) = "Труба" Then
+                                                                                                    If sostavPeresech <> "" Then
+                                                                                                        Dim elementyPeresech() As String = sostavPeresech.Split("^")
+                                                                                                        For i8 = 0 To elementyPeresech.Length - 1
+                                                                                                            Dim polyaPeresech() As String = elementyPeresech(i8).Split("*")
+                                                                                                            If polyaPeresech(8) = "Труба" Then
                                                                                                                 ' For marks starting with "110_" or "220_", a pipe
                                                                                                                 ' record is used only when Zapas1 does not exceed
                                                                                                                 ' its field 3. A non-numeric field 3 throws, and
@@ -1471,13 +1471,13 @@ Partial Public Class Кабель_основная
                                                                                                                 ' record.
                                                                                                                 If marka2.StartsWith("110_") Or marka2.StartsWith("220_") Then
                                                                                                                     Try
-                                                                                                                        If Zapas1 <= CDbl(Atetr6(3)) Then
+                                                                                                                        If Zapas1 <= CDbl(polyaPeresech(3)) Then
                                                                                                                             For itr = 0 To Первоначальная_База.DataGridView6.Rows.Count - 1
                                                                                                                                 ' A pipe record matches the first DataGridView6 row
                                                                                                                                 ' whose column 1 and column 9, joined by one space,
                                                                                                                                 ' equal field 0. That row is used only if its column
                                                                                                                                 ' 3 is "Труба".
-                                                                                                                                If Atetr6(0) = Первоначальная_База.DataGridView6(1, itr).Value + " " + Первоначальная_База.DataGridView6(9, itr).Value Then
+                                                                                                                                If polyaPeresech(0) = Первоначальная_База.DataGridView6(1, itr).Value + " " + Первоначальная_База.DataGridView6(9, itr).Value Then
                                                                                                                                     If Первоначальная_База.DataGridView6(3, itr).Value = "Труба" Then
                                                                                                                                         ' Column 7 may hold two values joined by "^", and
                                                                                                                                         ' then only the first is used. Any other count keeps
@@ -1528,7 +1528,7 @@ Partial Public Class Кабель_основная
                                                                                                                     End Try
                                                                                                                 Else
                                                                                                                     For itr = 0 To Первоначальная_База.DataGridView6.Rows.Count - 1
-                                                                                                                        If Atetr6(0) = Первоначальная_База.DataGridView6(1, itr).Value + " " + Первоначальная_База.DataGridView6(9, itr).Value Then
+                                                                                                                        If polyaPeresech(0) = Первоначальная_База.DataGridView6(1, itr).Value + " " + Первоначальная_База.DataGridView6(9, itr).Value Then
                                                                                                                             If Первоначальная_База.DataGridView6(3, itr).Value = "Труба" Then
                                                                                                                                 Dim DIAMTR As String = Первоначальная_База.DataGridView6(7, itr).Value
                                                                                                                                 Dim DIAMTR1() As String = DIAMTR.Split("^")
@@ -1594,7 +1594,7 @@ Partial Public Class Кабель_основная
                                                                                         If marka4 <> "" Then
                                                                                             For ipk = 0 To Первоначальная_База.DataGridView8.Rows.Count - 1
                                                                                                 If Первоначальная_База.DataGridView8(2, ipk).Value = "Дорога" And Первоначальная_База.DataGridView8(1, ipk).Value = marka4 Then
-                                                                                                    Dim Atetr4 As String = ""
+                                                                                                    Dim sostavPeresech As String = ""
                                                                                                     Try
                                                                                                         Dim zapisiPeresech() As String = Первоначальная_База.DataGridView8(3, ipk).Value.ToString.Split("#")
                                                                                                         For i6 = 0 To zapisiPeresech.Length - 1
@@ -1602,24 +1602,24 @@ Partial Public Class Кабель_основная
                                                                                                                 zapisiPeresech(i6) = zapisiPeresech(i6).Remove(0, zapisiPeresech(i6).IndexOf("^") + 1)
                                                                                                             Next
                                                                                                             If i6 = 0 Then
-                                                                                                                Atetr4 = zapisiPeresech(i6)
+                                                                                                                sostavPeresech = zapisiPeresech(i6)
                                                                                                             Else
-                                                                                                                Atetr4 = Atetr4 + "^" + zapisiPeresech(i6)
+                                                                                                                sostavPeresech = sostavPeresech + "^" + zapisiPeresech(i6)
                                                                                                             End If
                                                                                                         Next
                                                                                                     Catch
-                                                                                                        Atetr4 = ""
+                                                                                                        sostavPeresech = ""
                                                                                                     End Try
-                                                                                                    If Atetr4 <> "" Then
-                                                                                                        Dim Atetr5() As String = Atetr4.Split("^")
-                                                                                                        For i8 = 0 To Atetr5.Length - 1
-                                                                                                            Dim Atetr6() As String = Atetr5(i8).Split("*")
-                                                                                                            If Atetr6(8) = "Труба" Then
+                                                                                                    If sostavPeresech <> "" Then
+                                                                                                        Dim elementyPeresech() As String = sostavPeresech.Split("^")
+                                                                                                        For i8 = 0 To elementyPeresech.Length - 1
+                                                                                                            Dim polyaPeresech() As String = elementyPeresech(i8).Split("*")
+                                                                                                            If polyaPeresech(8) = "Труба" Then
                                                                                                                 If marka4.StartsWith("110_") Or marka4.StartsWith("220_") Then
                                                                                                                     Try
-                                                                                                                        If Zapas1 <= CDbl(Atetr6(3)) Then
+                                                                                                                        If Zapas1 <= CDbl(polyaPeresech(3)) Then
                                                                                                                             For itr = 0 To Первоначальная_База.DataGridView6.Rows.Count - 1
-                                                                                                                                If Atetr6(0) = Первоначальная_База.DataGridView6(1, itr).Value + " " + Первоначальная_База.DataGridView6(9, itr).Value Then
+                                                                                                                                If polyaPeresech(0) = Первоначальная_База.DataGridView6(1, itr).Value + " " + Первоначальная_База.DataGridView6(9, itr).Value Then
                                                                                                                                     If Первоначальная_База.DataGridView6(3, itr).Value = "Труба" Then
                                                                                                                                         Dim DIAMTR As String = Первоначальная_База.DataGridView6(7, itr).Value
                                                                                                                                         Dim DIAMTR1() As String = DIAMTR.Split("^")
@@ -1658,7 +1658,7 @@ Partial Public Class Кабель_основная
                                                                                                                     End Try
                                                                                                                 Else
                                                                                                                     For itr = 0 To Первоначальная_База.DataGridView6.Rows.Count - 1
-                                                                                                                        If Atetr6(0) = Первоначальная_База.DataGridView6(1, itr).Value + " " + Первоначальная_База.DataGridView6(9, itr).Value Then
+                                                                                                                        If polyaPeresech(0) = Первоначальная_База.DataGridView6(1, itr).Value + " " + Первоначальная_База.DataGridView6(9, itr).Value Then
                                                                                                                             If Первоначальная_База.DataGridView6(3, itr).Value = "Труба" Then
                                                                                                                                 Dim DIAMTR As String = Первоначальная_База.DataGridView6(7, itr).Value
                                                                                                                                 Dim DIAMTR1() As String = DIAMTR.Split("^")
