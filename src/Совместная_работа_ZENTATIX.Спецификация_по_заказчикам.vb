@@ -92,7 +92,7 @@ Sub SPEC(ByRef specif As String, ByVal prov As String, ByVal otvet As String, By
                     ' errors. Column 16 lists the customers the work covers; empty or "0" leaves
                     ' the entry untouched.
                     If Database1DataSet1.Каталог.Rows(IZM).Item(16) <> "" And Database1DataSet1.Каталог.Rows(IZM).Item(16) <> "0" Then
-                        Dim mary As String = ""
+                        Dim sostavPoZakazchiku As String = ""
                         Dim prov_2_1() As String 'массив из заказчиков
                         ' Customers are separated by ";", each with one leading space removed; the
                         ' same customer may be listed more than once.
@@ -101,15 +101,15 @@ Sub SPEC(ByRef specif As String, ByVal prov As String, ByVal otvet As String, By
                         Dim marker1 As String = ""
                         Try
                             For o = 0 To prov_2_1.Length - 1
-                                Dim marz As String = prov_2_1(o)
-                                If marz.StartsWith(" ") Then : marz = marz.Remove(0, 1) : End If
+                                Dim zakazchik As String = prov_2_1(o)
+                                If zakazchik.StartsWith(" ") Then : zakazchik = zakazchik.Remove(0, 1) : End If
                                 If marker1 = "" Then
-                                    marker1 = marz
+                                    marker1 = zakazchik
                                 Else
                                     ' proverka1 becomes 1 as soon as two different customers
                                     ' appear; otherwise the whole quantity goes to a single
                                     ' customer.
-                                    If marker1 <> marz Then
+                                    If marker1 <> zakazchik Then
                                         proverka1 = 1
                                         Exit For
                                     End If
@@ -122,12 +122,12 @@ Sub SPEC(ByRef specif As String, ByVal prov As String, ByVal otvet As String, By
                             Dim kolvo As Integer = 0
                             Try
                                 For ii = 0 To prov_2_1.Length - 1
-                                    Dim marz As String = prov_2_1(ii)
-                                    If marz.StartsWith(" ") Then : marz = marz.Remove(0, 1) : End If
+                                    Dim zakazchik As String = prov_2_1(ii)
+                                    If zakazchik.StartsWith(" ") Then : zakazchik = zakazchik.Remove(0, 1) : End If
                                     ' kolvo counts customers covered neither by this row nor by
                                     ' any alternative. They get no share, so the quantity is
                                     ' divided among the rest.
-                                    If Database1DataSet1.Каталог.Rows(IZM).Item(16).ToString.Contains(marz) = False Then
+                                    If Database1DataSet1.Каталог.Rows(IZM).Item(16).ToString.Contains(zakazchik) = False Then
                                         If Database1DataSet1.Каталог.Rows(IZM).Item(14) <> "" And Database1DataSet1.Каталог.Rows(IZM).Item(14) <> Nothing Then
                                             Dim massrab() As String 'маржрабство
                                             massrab = Database1DataSet1.Каталог.Rows(IZM).Item(14).ToString.Split("^") 'берем работы
@@ -137,7 +137,7 @@ Sub SPEC(ByRef specif As String, ByVal prov As String, ByVal otvet As String, By
                                                     For IZM1 = 0 To (Database1DataSet1.Каталог.Rows.Count - 1)
                                                         If Database1DataSet1.Каталог.Rows(IZM1).Item(1) + " " + Database1DataSet1.Каталог.Rows(IZM1).Item(DISTANCE) = massrab(i0) Then
 
-                                                            If Database1DataSet1.Каталог.Rows(IZM1).Item(16).ToString.Contains(marz) Then
+                                                            If Database1DataSet1.Каталог.Rows(IZM1).Item(16).ToString.Contains(zakazchik) Then
                                                                 i0 = massrab.Length - 1
                                                                 prov_4_1 = 1
                                                             End If
@@ -159,9 +159,9 @@ Sub SPEC(ByRef specif As String, ByVal prov As String, ByVal otvet As String, By
                             Dim kolvo_2 As Double = 0
                             Dim marker3 As String = ""
                             For i2 = 0 To prov_2_1.Length - 1
-                                Dim marz As String = prov_2_1(i2)
-                                If marz.StartsWith(" ") Then : marz = marz.Remove(0, 1) : End If
-                                If Database1DataSet1.Каталог.Rows(IZM).Item(16).ToString.Contains(marz) = False Then
+                                Dim zakazchik As String = prov_2_1(i2)
+                                If zakazchik.StartsWith(" ") Then : zakazchik = zakazchik.Remove(0, 1) : End If
+                                If Database1DataSet1.Каталог.Rows(IZM).Item(16).ToString.Contains(zakazchik) = False Then
                                     If Database1DataSet1.Каталог.Rows(IZM).Item(14) <> "" And Database1DataSet1.Каталог.Rows(IZM).Item(14) <> Nothing Then
                                         Dim massrab() As String 'маржрабство
                                         massrab = Database1DataSet1.Каталог.Rows(IZM).Item(14).ToString.Split("^") 'берем работы
@@ -171,8 +171,8 @@ Sub SPEC(ByRef specif As String, ByVal prov As String, ByVal otvet As String, By
                                                 For IZM1 = 0 To (Database1DataSet1.Каталог.Rows.Count - 1)
                                                     If Database1DataSet1.Каталог.Rows(IZM1).Item(1) + " " + Database1DataSet1.Каталог.Rows(IZM1).Item(DISTANCE) = massrab(i0) Then
 
-                                                        If Database1DataSet1.Каталог.Rows(IZM1).Item(16).ToString.Contains(marz) Then
-                                                            If mary = "" Then
+                                                        If Database1DataSet1.Каталог.Rows(IZM1).Item(16).ToString.Contains(zakazchik) Then
+                                                            If sostavPoZakazchiku = "" Then
                                                                 ' Keeps the running total kolvo_2 from going past
                                                                 ' the quantity. In this branch the test share is
                                                                 ' quantity over all customers; for customers the row
@@ -181,12 +181,12 @@ Sub SPEC(ByRef specif As String, ByVal prov As String, ByVal otvet As String, By
                                                                     ' Share is quantity / (customers - kolvo). Example:
                                                                     ' 6 pieces, 3 customers and kolvo 0 give three
                                                                     ' entries of 2, with kolvo_2 running 2, 4, 6.
-                                                                    mary = mary + Database1DataSet1.Каталог.Rows(IZM1).Item(1) + " " + Database1DataSet1.Каталог.Rows(IZM1).Item(DISTANCE) + "*" + CStr(CInt(prov_2(I * 3 + 5)) / (prov_2_1.Length - kolvo)) + "*" + "шт."
+                                                                    sostavPoZakazchiku = sostavPoZakazchiku + Database1DataSet1.Каталог.Rows(IZM1).Item(1) + " " + Database1DataSet1.Каталог.Rows(IZM1).Item(DISTANCE) + "*" + CStr(CInt(prov_2(I * 3 + 5)) / (prov_2_1.Length - kolvo)) + "*" + "шт."
                                                                     kolvo_2 = kolvo_2 + CInt(prov_2(I * 3 + 5)) / (prov_2_1.Length - kolvo)
                                                                 End If
                                                             Else
                                                                 If Math.Round(CInt(prov_2(I * 3 + 5)) / prov_2_1.Length + kolvo_2, 9) <= CInt(prov_2(I * 3 + 5)) Then
-                                                                    mary = mary + "*" + Database1DataSet1.Каталог.Rows(IZM1).Item(1) + " " + Database1DataSet1.Каталог.Rows(IZM1).Item(DISTANCE) + "*" + CStr(CInt(prov_2(I * 3 + 5)) / (prov_2_1.Length - kolvo)) + "*" + "шт."
+                                                                    sostavPoZakazchiku = sostavPoZakazchiku + "*" + Database1DataSet1.Каталог.Rows(IZM1).Item(1) + " " + Database1DataSet1.Каталог.Rows(IZM1).Item(DISTANCE) + "*" + CStr(CInt(prov_2(I * 3 + 5)) / (prov_2_1.Length - kolvo)) + "*" + "шт."
                                                                     kolvo_2 = kolvo_2 + CInt(prov_2(I * 3 + 5)) / (prov_2_1.Length - kolvo)
                                                                 End If
 
@@ -203,16 +203,16 @@ Sub SPEC(ByRef specif As String, ByVal prov As String, ByVal otvet As String, By
                                         End Try
                                     End If
                                 Else
-                                    If mary = "" Then
+                                    If sostavPoZakazchiku = "" Then
                                         If Math.Round(CInt(prov_2(I * 3 + 5)) / (prov_2_1.Length - kolvo) + kolvo_2, 9) <= CInt(prov_2(I * 3 + 5)) Then
                                             ' A customer listed in column 16 keeps the current
                                             ' name, which may already be the replacement.
-                                            mary = mary + prov_2((I * 3 + 4)) + "*" + CStr(CInt(prov_2(I * 3 + 5)) / (prov_2_1.Length - kolvo)) + "*шт."
+                                            sostavPoZakazchiku = sostavPoZakazchiku + prov_2((I * 3 + 4)) + "*" + CStr(CInt(prov_2(I * 3 + 5)) / (prov_2_1.Length - kolvo)) + "*шт."
                                             kolvo_2 = kolvo_2 + CInt(prov_2(I * 3 + 5)) / (prov_2_1.Length - kolvo)
                                         End If
                                     Else
                                         If Math.Round(CInt(prov_2(I * 3 + 5)) / (prov_2_1.Length - kolvo) + kolvo_2, 9) <= CInt(prov_2(I * 3 + 5)) Then
-                                            mary = mary + "*" + prov_2((I * 3 + 4)) + "*" + CStr(CInt(prov_2(I * 3 + 5)) / (prov_2_1.Length - kolvo)) + "*шт."
+                                            sostavPoZakazchiku = sostavPoZakazchiku + "*" + prov_2((I * 3 + 4)) + "*" + CStr(CInt(prov_2(I * 3 + 5)) / (prov_2_1.Length - kolvo)) + "*шт."
                                             kolvo_2 = kolvo_2 + CInt(prov_2(I * 3 + 5)) / (prov_2_1.Length - kolvo)
                                         End If
                                     End If
@@ -220,7 +220,7 @@ Sub SPEC(ByRef specif As String, ByVal prov As String, ByVal otvet As String, By
                             Next
                         Else
                             ' All customers are equal, so the first stands for all and gets the
-                            ' whole quantity. If the row already covers it, mary stays empty and
+                            ' whole quantity. If the row already covers it, sostavPoZakazchiku stays empty and
                             ' the entry is left as is.
                             Dim prov_4_1 As String = prov_2_1(0)
                             If Database1DataSet1.Каталог.Rows(IZM).Item(16).ToString.Contains(prov_4_1) = False Then
@@ -232,7 +232,7 @@ Sub SPEC(ByRef specif As String, ByVal prov As String, ByVal otvet As String, By
                                             For IZM1 = 0 To (Database1DataSet1.Каталог.Rows.Count - 1)
                                                 If Database1DataSet1.Каталог.Rows(IZM1).Item(1) + " " + Database1DataSet1.Каталог.Rows(IZM1).Item(DISTANCE) = massrab(i0) Then
                                                     If Database1DataSet1.Каталог.Rows(IZM1).Item(16).ToString.Contains(prov_4_1) Then
-                                                        mary = Database1DataSet1.Каталог.Rows(IZM1).Item(1) + " " + Database1DataSet1.Каталог.Rows(IZM1).Item(DISTANCE) + "*" + prov_2(I * 3 + 5) + "*" + "шт."
+                                                        sostavPoZakazchiku = Database1DataSet1.Каталог.Rows(IZM1).Item(1) + " " + Database1DataSet1.Каталог.Rows(IZM1).Item(DISTANCE) + "*" + prov_2(I * 3 + 5) + "*" + "шт."
                                                         i0 = massrab.Length - 1
                                                     End If
                                                     Exit For
@@ -245,9 +245,9 @@ Sub SPEC(ByRef specif As String, ByVal prov As String, ByVal otvet As String, By
                                 End If
                             End If
                         End If
-                        If mary <> "" Then
+                        If sostavPoZakazchiku <> "" Then
                             Try
-                                Dim masds As String() = mary.Split("*")
+                                Dim masds As String() = sostavPoZakazchiku.Split("*")
                                 For IZp = 0 To (masds.Length / 3 - 1)
                                     For IZp2 = 0 To (masds.Length / 3 - 1)
                                         If IZp <> IZp2 Then
@@ -271,22 +271,22 @@ Sub SPEC(ByRef specif As String, ByVal prov As String, ByVal otvet As String, By
                                         End If
                                     Next
                                 Next
-                                mary = ""
+                                sostavPoZakazchiku = ""
                                 For IZp = 0 To masds.Length - 1
                                     If masds(IZp) <> "-0" Then
-                                        mary = mary + masds(IZp) + "*"
+                                        sostavPoZakazchiku = sostavPoZakazchiku + masds(IZp) + "*"
                                     End If
                                 Next
-                                If mary.EndsWith("*") Then : mary = mary.Remove(mary.Length - 1, 1) : End If
+                                If sostavPoZakazchiku.EndsWith("*") Then : sostavPoZakazchiku = sostavPoZakazchiku.Remove(sostavPoZakazchiku.Length - 1, 1) : End If
                             Catch ex As Exception
                             End Try
                             ' The name slot now holds every triple joined by "*", and quantity and
                             ' unit become "&". The rebuilt string therefore keeps the triple
                             ' layout, only with more triples.
-                            prov_2((I * 3 + 4)) = mary 'Состав бригады для ОПОР
+                            prov_2((I * 3 + 4)) = sostavPoZakazchiku 'Состав бригады для ОПОР
                             Try
                                 If Razdel <> "" Then
-                                    Dim Razdel_2() As String = mary.Split("*")
+                                    Dim Razdel_2() As String = sostavPoZakazchiku.Split("*")
                                     Dim marvv As String = ""
                                     For IZp = 0 To (Razdel_2.Length / 3 - 1)
                                         If IZp = 0 Then
