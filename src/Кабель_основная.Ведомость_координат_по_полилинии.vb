@@ -473,7 +473,7 @@ Partial Public Class Кабель_основная
                         Form4.ProgressBar1.Step() = 1
                         Form4.ProgressBar1.Maximum() = ss2.Count
 
-                        Dim nik As Integer = 0
+                        Dim obrazecEst As Integer = 0
 
                         For Each block_rastor In ss2
 
@@ -502,12 +502,12 @@ Partial Public Class Кабель_основная
                                         p1_0(2) = 0
 
 
-                                        If nik = 0 Then
+                                        If obrazecEst = 0 Then
                                             myObj = Activdoc.ModelSpace.AddText(Str(nomer_tochki), p1_0, 2)
                                             'заменяем слой
                                             myObj.layer = NewLayerObj.name
                                             blueCircleObj = myObj
-                                            nik = 1
+                                            obrazecEst = 1
                                         Else
                                             myObj = blueCircleObj.Copy()
                                             myObj.Insertionpoint = p1_0
