@@ -431,23 +431,23 @@ Partial Public Class Кабель_Расчет
                                     ' ';' after it or, if there is none, the next '}'. Only the text
                                     ' before the first "\P" is kept. Example:
                                     ' "\W0.8;ГНБ-1\Pxx" becomes "ГНБ-1". If any step throws,
-                                    ' Suda keeps what was stripped so far. The loop cannot
+                                    ' tekstNadpisi keeps what was stripped so far. The loop cannot
                                     ' repeat endlessly, because a code with no ';' or '}'
                                     ' after it ends the stripping.
                                     If l(13).value = "7) Кривое ГНБ" Then
-                                        Dim Suda As String = k(5).TextString
+                                        Dim tekstNadpisi As String = k(5).TextString
                                         Try
-                                            While Suda.Contains("\W")
-                                                Dim indexo As Integer = Suda.IndexOf("\W")
+                                            While tekstNadpisi.Contains("\W")
+                                                Dim indexo As Integer = tekstNadpisi.IndexOf("\W")
                                                 Dim indexo2 As Integer
-                                                If Suda.IndexOf(";", indexo) >= 0 Then indexo2 = Suda.IndexOf(";", indexo) Else indexo2 = Suda.IndexOf("}", indexo)
+                                                If tekstNadpisi.IndexOf(";", indexo) >= 0 Then indexo2 = tekstNadpisi.IndexOf(";", indexo) Else indexo2 = tekstNadpisi.IndexOf("}", indexo)
                                                 If indexo2 < indexo Then Exit Try
-                                                Suda = Suda.Remove(indexo, indexo2 - indexo + 1)
+                                                tekstNadpisi = tekstNadpisi.Remove(indexo, indexo2 - indexo + 1)
                                             End While
-                                            Suda = Suda.Substring(0, Suda.IndexOf("\P")).Replace("{\L", "").Replace("}", "").Replace("%%U", "")
+                                            tekstNadpisi = tekstNadpisi.Substring(0, tekstNadpisi.IndexOf("\P")).Replace("{\L", "").Replace("}", "").Replace("%%U", "")
                                         Catch ex As Exception
                                         End Try
-                                        DataGridView2.Item(14, DataGridView2.RowCount - 1).Value = Suda
+                                        DataGridView2.Item(14, DataGridView2.RowCount - 1).Value = tekstNadpisi
                                     Else
                                         DataGridView2.Item(14, DataGridView2.RowCount - 1).Value = k(6).TextString
                                     End If
@@ -860,7 +860,7 @@ Partial Public Class Кабель_Расчет
                             Dim GOZ As String = ""
 
                             Dim PTV As Integer = 0
-                            Dim DIZCODI As Double = 0
+                            Dim dlinaMultilinii As Double = 0
 
                             Try
                                 DataGridView2.Item(10, DataGridView2.RowCount - 1).Value = 1
@@ -904,10 +904,10 @@ Partial Public Class Кабель_Расчет
                                     MassiveLinii22(2) = Iz(m * 3 + 5)
 
                                     Dim Krab As Double = Math.Sqrt(((MassiveLinii11(0) - MassiveLinii22(0)) * (MassiveLinii11(0) - MassiveLinii22(0))) + ((MassiveLinii11(1) - MassiveLinii22(1)) * (MassiveLinii11(1) - MassiveLinii22(1))))
-                                    ' DIZCODI sums the 2D segment lengths into the multiline
+                                    ' dlinaMultilinii sums the 2D segment lengths into the multiline
                                     ' length. If the loop throws part-way, the length below is
                                     ' computed from the segments summed so far.
-                                    DIZCODI = DIZCODI + Krab
+                                    dlinaMultilinii = dlinaMultilinii + Krab
 
                                     Dim StepTo11 As Double
                                     Dim StepTo22 As Double
@@ -1002,12 +1002,12 @@ Partial Public Class Кабель_Расчет
 
                             ' Same "a*b" rule as for polylines, applied to the summed segment
                             ' lengths. Example: "1*0" with segments 30 and 40 gives "70,00".
-                            DataGridView2.Item(8, DataGridView2.RowCount - 1).Value = Format(CDbl(masl(0)) * DIZCODI + CDbl(masl(1)), "0.00").Replace(".", ",")
+                            DataGridView2.Item(8, DataGridView2.RowCount - 1).Value = Format(CDbl(masl(0)) * dlinaMultilinii + CDbl(masl(1)), "0.00").Replace(".", ",")
 
                             If MASXData(3) <> "" And MASXData(3) <> "0" Then
                                 DataGridView2.Item(9, DataGridView2.RowCount - 1).Value = MASXData(3)
                             Else
-                                DataGridView2.Item(9, DataGridView2.RowCount - 1).Value = Format(CDbl(masl(0)) * DIZCODI + CDbl(masl(1)), "0.00").Replace(".", ",")
+                                DataGridView2.Item(9, DataGridView2.RowCount - 1).Value = Format(CDbl(masl(0)) * dlinaMultilinii + CDbl(masl(1)), "0.00").Replace(".", ",")
                             End If
 
                         Catch ex As Exception
