@@ -123,10 +123,10 @@ Partial Public Class Кабель_основная
 
                                 ' Column 18 holds "name^decoding". A value without a caret leaves
                                 ' the decoding cell empty.
-                                Dim stom As String() = Первоначальная_База.DataGridView2.Item(18, i).Value.ToString.Split("^")
+                                Dim naimRasshifrovka As String() = Первоначальная_База.DataGridView2.Item(18, i).Value.ToString.Split("^")
 
-                                Инфо.DataGridView2.Rows(9).Cells(1).Value = stom(0)
-                                Инфо.DataGridView2.Rows(DISTANCE).Cells(1).Value = If(stom.Length > 1, stom(1), "")
+                                Инфо.DataGridView2.Rows(9).Cells(1).Value = naimRasshifrovka(0)
+                                Инфо.DataGridView2.Rows(DISTANCE).Cells(1).Value = If(naimRasshifrovka.Length > 1, naimRasshifrovka(1), "")
 
                             End If
 
@@ -147,25 +147,25 @@ Partial Public Class Кабель_основная
                             If Первоначальная_База.DataGridView2.Item(20, i).Value <> "" Then
                                 Инфо.GroupBox1.Visible = True
                                 Инфо.DataGridView3.RowCount = 0
-                                Dim sok As String() = Первоначальная_База.DataGridView2.Item(20, i).Value.ToString.Split("^")
-                                For k As Integer = 0 To sok.Length - 1
+                                Dim sostavKompl As String() = Первоначальная_База.DataGridView2.Item(20, i).Value.ToString.Split("^")
+                                For k As Integer = 0 To sostavKompl.Length - 1
                                     ' For example, "Болт*2*шт.^Шайба" gives two rows: Болт, 2, шт.
                                     ' and Шайба, 1, шт. An item with two parts, or with four or
                                     ' more, is skipped without notice.
-                                    Dim sok2() As String = sok(k).Split("*")
+                                    Dim polyaKompl() As String = sostavKompl(k).Split("*")
 
-                                    If sok2.Length = 1 Then
+                                    If polyaKompl.Length = 1 Then
                                         Инфо.DataGridView3.Rows.Add()
-                                        Инфо.DataGridView3.Rows(Инфо.DataGridView3.Rows.Count - 1).Cells(0).Value = sok2(0)
+                                        Инфо.DataGridView3.Rows(Инфо.DataGridView3.Rows.Count - 1).Cells(0).Value = polyaKompl(0)
                                         Инфо.DataGridView3.Rows(Инфо.DataGridView3.Rows.Count - 1).Cells(1).Value = "1"
                                         Инфо.DataGridView3.Rows(Инфо.DataGridView3.Rows.Count - 1).Cells(2).Value = "шт."
                                     End If
 
-                                    If sok2.Length = 3 Then
+                                    If polyaKompl.Length = 3 Then
                                         Инфо.DataGridView3.Rows.Add()
-                                        Инфо.DataGridView3.Rows(Инфо.DataGridView3.Rows.Count - 1).Cells(0).Value = sok2(0)
-                                        Инфо.DataGridView3.Rows(Инфо.DataGridView3.Rows.Count - 1).Cells(1).Value = sok2(1)
-                                        Инфо.DataGridView3.Rows(Инфо.DataGridView3.Rows.Count - 1).Cells(2).Value = sok2(2)
+                                        Инфо.DataGridView3.Rows(Инфо.DataGridView3.Rows.Count - 1).Cells(0).Value = polyaKompl(0)
+                                        Инфо.DataGridView3.Rows(Инфо.DataGridView3.Rows.Count - 1).Cells(1).Value = polyaKompl(1)
+                                        Инфо.DataGridView3.Rows(Инфо.DataGridView3.Rows.Count - 1).Cells(2).Value = polyaKompl(2)
                                     End If
 
 
@@ -224,15 +224,15 @@ Partial Public Class Кабель_основная
                         ' Three or more parts leave both cells blank.
                         If Not Первоначальная_База.DataGridView2.Item(21, i).Value Is DBNull.Value Then
                             If Первоначальная_База.DataGridView2.Item(21, i).Value <> "" Then
-                                Dim nini As String() = Первоначальная_База.DataGridView2.Item(21, i).Value.ToString.Split("^")
+                                Dim kodArtikul As String() = Первоначальная_База.DataGridView2.Item(21, i).Value.ToString.Split("^")
 
-                                If nini.Length = 2 Then
-                                    Инфо.DataGridView2.Rows(12).Cells(1).Value = nini(0)
-                                    Инфо.DataGridView2.Rows(13).Cells(1).Value = nini(1)
+                                If kodArtikul.Length = 2 Then
+                                    Инфо.DataGridView2.Rows(12).Cells(1).Value = kodArtikul(0)
+                                    Инфо.DataGridView2.Rows(13).Cells(1).Value = kodArtikul(1)
                                 End If
 
-                                If nini.Length = 1 Then
-                                    Инфо.DataGridView2.Rows(12).Cells(1).Value = nini(0)
+                                If kodArtikul.Length = 1 Then
+                                    Инфо.DataGridView2.Rows(12).Cells(1).Value = kodArtikul(0)
                                 End If
 
                             End If

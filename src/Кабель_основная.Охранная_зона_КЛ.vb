@@ -458,8 +458,8 @@ Partial Public Class Кабель_основная
                                 ' Only the first row's column 29 item 8 decides between
                                 ' closed-loop and two-sided outline.
                                 If i = 0 Then
-                                    Dim a1workdoc = DataGridView2.Item(29, i).Value
-                                    If a1workdoc(8).value = "1) 1 Линия" Then
+                                    Dim dinSvoistva = DataGridView2.Item(29, i).Value
+                                    If dinSvoistva(8).value = "1) 1 Линия" Then
                                         dvuhStoron = 1
                                     End If
                                 End If
@@ -515,11 +515,11 @@ Partial Public Class Кабель_основная
                                         Next
                                     End If
                                     If DataGridView2.Item(6, i).Value = "ГНБ" Then
-                                        Dim a1workdoc = DataGridView2.Item(29, i).Value
+                                        Dim dinSvoistva = DataGridView2.Item(29, i).Value
                                         ' A straight HDD crossing contributes segments of its
                                         ' exploded "Кабель_ГНБ" polylines. The first polyline
                                         ' gives segment 0, and later ones give segment 2.
-                                        If a1workdoc(13).value <> "7) Кривое ГНБ" Then
+                                        If dinSvoistva(13).value <> "7) Кривое ГНБ" Then
                                             Dim objj1 As Object = Activdoc.HandleToObject(DataGridView2.Item(0, i).Value)
                                             Dim chastiBloka As Object = objj1.Explode
                                             Dim flaggnb As Integer = 0
