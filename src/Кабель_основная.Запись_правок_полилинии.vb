@@ -90,20 +90,20 @@ Partial Public Class Кабель_основная
                     Catch ex As Exception
 
                     End Try
-                    Dim zna12 = ""
+                    Dim strokiTablicy = ""
                     For ik = 0 To DataGridView100.RowCount - 1
                         If ik = 0 Then
                             ' Rows are packed as col1*col2 joined by "^", with dots turned to
                             ' commas. For example, rows ("A","1.5") and ("B","2") give
                             ' "A*1,5^B*2".
-                            zna12 = CStr(DataGridView100.Item(1, ik).Value) & "*" & CStr(DataGridView100.Item(2, ik).Value).Replace(".", ",")
+                            strokiTablicy = CStr(DataGridView100.Item(1, ik).Value) & "*" & CStr(DataGridView100.Item(2, ik).Value).Replace(".", ",")
                         Else
-                            zna12 = zna12 & "^" & CStr(DataGridView100.Item(1, ik).Value) & "*" & CStr(DataGridView100.Item(2, ik).Value).Replace(".", ",")
+                            strokiTablicy = strokiTablicy & "^" & CStr(DataGridView100.Item(1, ik).Value) & "*" & CStr(DataGridView100.Item(2, ik).Value).Replace(".", ",")
                         End If
                     Next
                     ' With ComboBox7 holding "X", the result is "X#A*1,5^B*2". It stays "0" when
                     ' the grid has no rows.
-                    numzkz = ComboBox7.Text & "#" & zna12
+                    numzkz = ComboBox7.Text & "#" & strokiTablicy
                 End If
 
             Catch ex As Exception
