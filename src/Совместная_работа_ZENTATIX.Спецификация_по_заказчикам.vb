@@ -287,18 +287,18 @@ Sub SPEC(ByRef specif As String, ByVal prov As String, ByVal otvet As String, By
                             Try
                                 If Razdel <> "" Then
                                     Dim Razdel_2() As String = sostavPoZakazchiku.Split("*")
-                                    Dim marvv As String = ""
+                                    Dim razdely As String = ""
                                     For IZp = 0 To (Razdel_2.Length / 3 - 1)
                                         If IZp = 0 Then
                                             ' Repeats the section once per new triple so sections
                                             ' stay aligned with entries; two triples turn "S" into
                                             ' "S*S".
-                                            marvv = Razdel_1(I + 1)
+                                            razdely = Razdel_1(I + 1)
                                         Else
-                                            marvv = marvv + "*" + Razdel_1(I + 1)
+                                            razdely = razdely + "*" + Razdel_1(I + 1)
                                         End If
                                     Next
-                                    Razdel_1(I + 1) = marvv
+                                    Razdel_1(I + 1) = razdely
                                 End If
                             Catch ex As Exception
                             End Try
