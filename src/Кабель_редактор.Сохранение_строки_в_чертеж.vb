@@ -348,27 +348,27 @@ Partial Public Class Кабель_редактор
                     acadObjAttr(4).TextString = DataGridView1.Rows(i).Cells(11).Value
 
                     Try
-                        Dim bazt As String = ""
+                        Dim tekstNadpisi As String = ""
                         If acadObjProp(13).value <> "7) Кривое ГНБ" Then
                             acadObjAttr(6).TextString = DataGridView1.Rows(i).Cells(14).Value
-                            bazt = DataGridView1.Rows(i).Cells(14).Value
+                            tekstNadpisi = DataGridView1.Rows(i).Cells(14).Value
                         Else
                             ' For this variant, attribute 5 is multiline text, so CR/LF pairs from
                             ' the grid become the "\P" paragraph code.
                             acadObjAttr(5).TextString = DataGridView1.Rows(i).Cells(14).Value.ToString.Replace(Chr(13) + Chr(10), "\P")
-                            bazt = acadObjAttr(5).TextString.ToString.Replace("\W0.8000;", "")
-                            bazt = bazt.Substring(0, bazt.IndexOf("\P"))
+                            tekstNadpisi = acadObjAttr(5).TextString.ToString.Replace("\W0.8000;", "")
+                            tekstNadpisi = tekstNadpisi.Substring(0, tekstNadpisi.IndexOf("\P"))
                         End If
                     Catch ex As Exception
 
                     End Try
 
-                    Dim vazt As Double = 0
+                    Dim sohrSvoistvo As Double = 0
                     Try
                         ' Property 14 is saved and set to 0 before the heights and widths below
                         ' are set. It is restored at the end of the measuring block, so that
                         ' restore must stay after every width setting.
-                        vazt = acadObjProp(14).value
+                        sohrSvoistvo = acadObjProp(14).value
                         acadObjProp(14).value = 0.0
                     Catch ex As Exception
 
@@ -438,7 +438,7 @@ Partial Public Class Кабель_редактор
                         End If
 
                         ' Reached only if every measurement above succeeded.
-                        acadObjProp(14).value = vazt
+                        acadObjProp(14).value = sohrSvoistvo
 
                     Catch ex As Exception
 
@@ -566,12 +566,12 @@ Partial Public Class Кабель_редактор
 
                     Try
 
-                        Dim vazt As Double = 0
+                        Dim sohrSvoistvo As Double = 0
                         Try
                             ' Property 13 is saved, set to 0 during the width measurement and
                             ' restored at the end of the inner block. An exception there skips the
                             ' restore.
-                            vazt = acadObjProp(13).value
+                            sohrSvoistvo = acadObjProp(13).value
                             acadObjProp(13).value = 0.0
                         Catch ex As Exception
 
@@ -623,7 +623,7 @@ Partial Public Class Кабель_редактор
                             End If
 
 
-                            acadObjProp(13).value = vazt
+                            acadObjProp(13).value = sohrSvoistvo
                         Catch ex As Exception
 
                         End Try
