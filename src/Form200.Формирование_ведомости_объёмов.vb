@@ -248,28 +248,28 @@ Partial Public Class Form200
 
                     If DataGridView10K(4, i).Value <> "" And DataGridView10K(4, i).Value <> "0" Then
                         If DataGridView10K(5, i).Value <> "" And DataGridView10K(5, i).Value <> Nothing Then
-                            Dim xxx As String() = DataGridView10K(5, i).Value.ToString.Split("^")
+                            Dim zapisiUchastka As String() = DataGridView10K(5, i).Value.ToString.Split("^")
 
                             If DataGridView10K(1, i).Value = "Закрытый переход" Then
 
-                                For k2 = 0 To xxx.Length - 1
+                                For k2 = 0 To zapisiUchastka.Length - 1
 
                                     'ЗП с закрытой разработкой
 
-                                    Dim xx5 As String() = xxx(k2).Split("*")
+                                    Dim polyaZapisi As String() = zapisiUchastka(k2).Split("*")
 
                                     ' Closed-crossing records put the kind at field 7, the include
                                     ' flag at 5, the quantity at 2 and the unit at 3. Only cable
                                     ' records flagged "1" feed the length rows here.
-                                    If xx5(7) = "Кабель" And xx5(5) = "1" Then
+                                    If polyaZapisi(7) = "Кабель" And polyaZapisi(5) = "1" Then
 
                                         For j = 0 To Совместная_работа_ZENTATIX.Database1DataSet1.Кабель.Rows.Count - 1
                                             ' The catalog key is "column 1 column 4" with one
                                             ' space. Only the first matching catalog row is used.
-                                            If xx5(0) = Совместная_работа_ZENTATIX.Database1DataSet1.Кабель.Rows(j).Item(1) + " " + Совместная_работа_ZENTATIX.Database1DataSet1.Кабель.Rows(j).Item(4) Then
+                                            If polyaZapisi(0) = Совместная_работа_ZENTATIX.Database1DataSet1.Кабель.Rows(j).Item(1) + " " + Совместная_работа_ZENTATIX.Database1DataSet1.Кабель.Rows(j).Item(4) Then
 
 
-                                                Dim fff As Integer = 0
+                                                Dim strokaNaidena As Integer = 0
 
                                                 For k = 0 To DataGridView330.RowCount - 1
 
@@ -286,38 +286,38 @@ Partial Public Class Form200
                                                             ' other unit is taken once. Example: count 3,
                                                             ' quantity 12, reserve 5: 3 × 1.05 × 12 = 37.8,
                                                             ' otherwise 12 × 1.05 = 12.6.
-                                                            If xx5(3) = "шт." Then
+                                                            If polyaZapisi(3) = "шт." Then
                                                                 ' Accumulated rows are formatted with two decimals,
                                                                 ' while new rows below use "0". One cable can
                                                                 ' therefore show "137.80" here, and the
                                                                 ' trailing-zero pass at the end turns it into
                                                                 ' "137.8".
-                                                                DataGridView330(2, k).Value = Format(CDbl(DataGridView10K(4, i).Value) * (1 + TextBox106.Text / 100) * xx5(2) + CDbl(DataGridView330(2, k).Value), "0.00")
+                                                                DataGridView330(2, k).Value = Format(CDbl(DataGridView10K(4, i).Value) * (1 + TextBox106.Text / 100) * polyaZapisi(2) + CDbl(DataGridView330(2, k).Value), "0.00")
                                                             Else
-                                                                DataGridView330(2, k).Value = Format((1 + TextBox106.Text / 100) * xx5(2) + CDbl(DataGridView330(2, k).Value), "0.00")
+                                                                DataGridView330(2, k).Value = Format((1 + TextBox106.Text / 100) * polyaZapisi(2) + CDbl(DataGridView330(2, k).Value), "0.00")
                                                             End If
                                                         Catch ex As Exception
 
                                                         End Try
-                                                        fff = 1
+                                                        strokaNaidena = 1
                                                         Exit For
                                                     End If
 
                                                 Next
 
 
-                                                If fff = 0 Then
+                                                If strokaNaidena = 0 Then
                                                     DataGridView330.Rows.Add()
                                                     DataGridView330(0, DataGridView330.RowCount - 1).Value = ii1 & "." & ii0
                                                     DataGridView330(1, DataGridView330.RowCount - 1).Value = Совместная_работа_ZENTATIX.Database1DataSet1.Кабель.Rows(j).Item(1)
                                                     DataGridView330(3, DataGridView330.RowCount - 1).Value = "м"
                                                     DataGridView330(4, DataGridView330.RowCount - 1).Value = ""
-                                                    If xx5(3) = "шт." Then
+                                                    If polyaZapisi(3) = "шт." Then
                                                         ' New rows round to whole metres. Example: 37.8
                                                         ' gives "38".
-                                                        DataGridView330(2, DataGridView330.RowCount - 1).Value = Format(CDbl(DataGridView10K(4, i).Value) * (1 + TextBox106.Text / 100) * xx5(2), "0")
+                                                        DataGridView330(2, DataGridView330.RowCount - 1).Value = Format(CDbl(DataGridView10K(4, i).Value) * (1 + TextBox106.Text / 100) * polyaZapisi(2), "0")
                                                     Else
-                                                        DataGridView330(2, DataGridView330.RowCount - 1).Value = Format((1 + TextBox106.Text / 100) * xx5(2), "0")
+                                                        DataGridView330(2, DataGridView330.RowCount - 1).Value = Format((1 + TextBox106.Text / 100) * polyaZapisi(2), "0")
                                                     End If
 
                                                     ii0 = ii0 + 1
@@ -336,19 +336,19 @@ Partial Public Class Form200
 
                             ElseIf DataGridView10K(1, i).Value = "Прокладка по мет.конструкциям" Then
 
-                                For k2 = 0 To xxx.Length - 1
+                                For k2 = 0 To zapisiUchastka.Length - 1
 
-                                    Dim xx5 As String() = xxx(k2).Split("*")
+                                    Dim polyaZapisi As String() = zapisiUchastka(k2).Split("*")
 
                                     ' Metal-structure records shift by one: kind at field 8,
                                     ' include flag at 6, quantity at 2, unit at 3.
-                                    If xx5(8) = "Кабель" And xx5(6) = "1" Then
+                                    If polyaZapisi(8) = "Кабель" And polyaZapisi(6) = "1" Then
 
                                         For j = 0 To Совместная_работа_ZENTATIX.Database1DataSet1.Кабель.Rows.Count - 1
-                                            If xx5(0) = Совместная_работа_ZENTATIX.Database1DataSet1.Кабель.Rows(j).Item(1) + " " + Совместная_работа_ZENTATIX.Database1DataSet1.Кабель.Rows(j).Item(4) Then
+                                            If polyaZapisi(0) = Совместная_работа_ZENTATIX.Database1DataSet1.Кабель.Rows(j).Item(1) + " " + Совместная_работа_ZENTATIX.Database1DataSet1.Кабель.Rows(j).Item(4) Then
 
 
-                                                Dim fff As Integer = 0
+                                                Dim strokaNaidena As Integer = 0
 
                                                 For k = 0 To DataGridView330.RowCount - 1
 
@@ -356,31 +356,31 @@ Partial Public Class Form200
 
                                                         Try
 
-                                                            If xx5(3) = "шт." Then
-                                                                DataGridView330(2, k).Value = Format(CDbl(DataGridView10K(4, i).Value) * (1 + TextBox106.Text / 100) * xx5(2) + CDbl(DataGridView330(2, k).Value), "0.00")
+                                                            If polyaZapisi(3) = "шт." Then
+                                                                DataGridView330(2, k).Value = Format(CDbl(DataGridView10K(4, i).Value) * (1 + TextBox106.Text / 100) * polyaZapisi(2) + CDbl(DataGridView330(2, k).Value), "0.00")
                                                             Else
-                                                                DataGridView330(2, k).Value = Format((1 + TextBox106.Text / 100) * xx5(2) + CDbl(DataGridView330(2, k).Value), "0.00")
+                                                                DataGridView330(2, k).Value = Format((1 + TextBox106.Text / 100) * polyaZapisi(2) + CDbl(DataGridView330(2, k).Value), "0.00")
                                                             End If
                                                         Catch ex As Exception
 
                                                         End Try
-                                                        fff = 1
+                                                        strokaNaidena = 1
                                                         Exit For
                                                     End If
 
                                                 Next
 
 
-                                                If fff = 0 Then
+                                                If strokaNaidena = 0 Then
                                                     DataGridView330.Rows.Add()
                                                     DataGridView330(0, DataGridView330.RowCount - 1).Value = ii1 & "." & ii0
                                                     DataGridView330(1, DataGridView330.RowCount - 1).Value = Совместная_работа_ZENTATIX.Database1DataSet1.Кабель.Rows(j).Item(1)
                                                     DataGridView330(3, DataGridView330.RowCount - 1).Value = "м"
                                                     DataGridView330(4, DataGridView330.RowCount - 1).Value = ""
-                                                    If xx5(3) = "шт." Then
-                                                        DataGridView330(2, DataGridView330.RowCount - 1).Value = Format(CDbl(DataGridView10K(4, i).Value) * (1 + TextBox106.Text / 100) * xx5(2), "0")
+                                                    If polyaZapisi(3) = "шт." Then
+                                                        DataGridView330(2, DataGridView330.RowCount - 1).Value = Format(CDbl(DataGridView10K(4, i).Value) * (1 + TextBox106.Text / 100) * polyaZapisi(2), "0")
                                                     Else
-                                                        DataGridView330(2, DataGridView330.RowCount - 1).Value = Format((1 + TextBox106.Text / 100) * xx5(2), "0")
+                                                        DataGridView330(2, DataGridView330.RowCount - 1).Value = Format((1 + TextBox106.Text / 100) * polyaZapisi(2), "0")
                                                     End If
 
 
@@ -399,19 +399,19 @@ Partial Public Class Form200
                                 Next
                             Else
 
-                                For k2 = 0 To xxx.Length - 1
+                                For k2 = 0 To zapisiUchastka.Length - 1
 
-                                    Dim xx5 As String() = xxx(k2).Split("*")
+                                    Dim polyaZapisi As String() = zapisiUchastka(k2).Split("*")
 
                                     ' Records of other section types put the kind at field 8, the
                                     ' include flag at 7, the quantity at 3 and the unit at 4.
-                                    If xx5(8) = "Кабель" And xx5(7) = "1" Then
+                                    If polyaZapisi(8) = "Кабель" And polyaZapisi(7) = "1" Then
 
                                         For j = 0 To Совместная_работа_ZENTATIX.Database1DataSet1.Кабель.Rows.Count - 1
-                                            If xx5(0) = Совместная_работа_ZENTATIX.Database1DataSet1.Кабель.Rows(j).Item(1) + " " + Совместная_работа_ZENTATIX.Database1DataSet1.Кабель.Rows(j).Item(4) Then
+                                            If polyaZapisi(0) = Совместная_работа_ZENTATIX.Database1DataSet1.Кабель.Rows(j).Item(1) + " " + Совместная_работа_ZENTATIX.Database1DataSet1.Кабель.Rows(j).Item(4) Then
 
 
-                                                Dim fff As Integer = 0
+                                                Dim strokaNaidena As Integer = 0
 
                                                 For k = 0 To DataGridView330.RowCount - 1
 
@@ -419,32 +419,32 @@ Partial Public Class Form200
 
                                                         Try
 
-                                                            If xx5(4) = "шт." Then
-                                                                DataGridView330(2, k).Value = Format(CDbl(DataGridView10K(4, i).Value) * (1 + TextBox106.Text / 100) * xx5(3) + CDbl(DataGridView330(2, k).Value), "0.00")
+                                                            If polyaZapisi(4) = "шт." Then
+                                                                DataGridView330(2, k).Value = Format(CDbl(DataGridView10K(4, i).Value) * (1 + TextBox106.Text / 100) * polyaZapisi(3) + CDbl(DataGridView330(2, k).Value), "0.00")
                                                             Else
-                                                                DataGridView330(2, k).Value = Format((1 + TextBox106.Text / 100) * xx5(3) + CDbl(DataGridView330(2, k).Value), "0.00")
+                                                                DataGridView330(2, k).Value = Format((1 + TextBox106.Text / 100) * polyaZapisi(3) + CDbl(DataGridView330(2, k).Value), "0.00")
                                                             End If
                                                         Catch ex As Exception
 
                                                         End Try
-                                                        fff = 1
+                                                        strokaNaidena = 1
                                                         Exit For
                                                     End If
 
                                                 Next
 
 
-                                                If fff = 0 Then
+                                                If strokaNaidena = 0 Then
                                                     DataGridView330.Rows.Add()
                                                     DataGridView330(0, DataGridView330.RowCount - 1).Value = ii1 & "." & ii0
                                                     DataGridView330(1, DataGridView330.RowCount - 1).Value = Совместная_работа_ZENTATIX.Database1DataSet1.Кабель.Rows(j).Item(1)
                                                     DataGridView330(3, DataGridView330.RowCount - 1).Value = "м"
                                                     DataGridView330(4, DataGridView330.RowCount - 1).Value = ""
 
-                                                    If xx5(4) = "шт." Then
-                                                        DataGridView330(2, DataGridView330.RowCount - 1).Value = Format(CDbl(DataGridView10K(4, i).Value) * (1 + TextBox106.Text / 100) * xx5(3), "0")
+                                                    If polyaZapisi(4) = "шт." Then
+                                                        DataGridView330(2, DataGridView330.RowCount - 1).Value = Format(CDbl(DataGridView10K(4, i).Value) * (1 + TextBox106.Text / 100) * polyaZapisi(3), "0")
                                                     Else
-                                                        DataGridView330(2, DataGridView330.RowCount - 1).Value = Format((1 + TextBox106.Text / 100) * xx5(3), "0")
+                                                        DataGridView330(2, DataGridView330.RowCount - 1).Value = Format((1 + TextBox106.Text / 100) * polyaZapisi(3), "0")
                                                     End If
 
 
@@ -504,35 +504,35 @@ Partial Public Class Form200
                         If DataGridView2(2, j).Value <> "0" And DataGridView2(2, j).Value <> "" Then
                             If DataGridView2(8, j).Value <> "" And DataGridView2(8, j).Value <> "0" Then
 
-                                Dim xxx As String() = DataGridView2(8, j).Value.ToString.Split("*")
+                                Dim polyaRabot As String() = DataGridView2(8, j).Value.ToString.Split("*")
 
-                                ' xxx.Length / 4 is floating division and the For takes only whole
+                                ' polyaRabot.Length / 4 is floating division and the For takes only whole
                                 ' steps from 0, so complete groups of four fields are read and a
                                 ' trailing partial group is ignored. Example: 9 fields from a
                                 ' trailing "*" give 0 To 1.25, so groups 0 and 1.
-                                For row As Double = 0 To xxx.Length / 4 - 1
-                                    Dim ff As Integer = 0
+                                For row As Double = 0 To polyaRabot.Length / 4 - 1
+                                    Dim strokaNaidena As Integer = 0
 
 
                                     For k = 0 To DataGridView23.RowCount - 1
-                                        If DataGridView23(1, k).Value = xxx(row * 4) Then
+                                        If DataGridView23(1, k).Value = polyaRabot(row * 4) Then
 
 
-                                            DataGridView23(2, k).Value = CStr(CDbl(DataGridView23(2, k).Value) + xxx(row * 4 + 1) * CDbl(DataGridView2(2, j).Value))
+                                            DataGridView23(2, k).Value = CStr(CDbl(DataGridView23(2, k).Value) + polyaRabot(row * 4 + 1) * CDbl(DataGridView2(2, j).Value))
 
-                                            ff = 1
+                                            strokaNaidena = 1
 
                                             Exit For
                                         End If
                                     Next
-                                    If ff = 0 Then
+                                    If strokaNaidena = 0 Then
                                         DataGridView23.Rows.Add()
-                                        DataGridView23(1, DataGridView23.RowCount - 1).Value = xxx(row * 4)
+                                        DataGridView23(1, DataGridView23.RowCount - 1).Value = polyaRabot(row * 4)
                                         ' The unit comes from the first occurrence of a work name.
                                         ' Later occurrences add their quantity under that unit
                                         ' whatever their own unit is.
-                                        DataGridView23(2, DataGridView23.RowCount - 1).Value = CStr(xxx(row * 4 + 1) * CDbl(DataGridView2(2, j).Value))
-                                        DataGridView23(3, DataGridView23.RowCount - 1).Value = xxx(row * 4 + 2)
+                                        DataGridView23(2, DataGridView23.RowCount - 1).Value = CStr(polyaRabot(row * 4 + 1) * CDbl(DataGridView2(2, j).Value))
+                                        DataGridView23(3, DataGridView23.RowCount - 1).Value = polyaRabot(row * 4 + 2)
                                     End If
 
 
@@ -595,48 +595,48 @@ Partial Public Class Form200
                                     ' Column 6 holds lines separated by "#", entries within a line
                                     ' separated by "^", and fields within an entry separated by
                                     ' "*", with the quantity at field 0 and the name at field 1.
-                                    Dim xxz As String() = DataGridView2(6, j).Value.ToString.Split("#")
+                                    Dim spisokLinii As String() = DataGridView2(6, j).Value.ToString.Split("#")
 
-                                    For g = 0 To xxz.Length - 1
-                                        Dim xxy As String() = xxz(g).Split("^")
+                                    For g = 0 To spisokLinii.Length - 1
+                                        Dim zapisiLinii As String() = spisokLinii(g).Split("^")
 
-                                        For gg = 0 To xxy.Length - 1
+                                        For gg = 0 To zapisiLinii.Length - 1
 
-                                            Dim xxx As String() = xxy(gg).Split("*")
+                                            Dim polyaZapisi As String() = zapisiLinii(gg).Split("*")
 
-                                            ' The length test keeps xxx(1) from being read for an
+                                            ' The length test keeps polyaZapisi(1) from being read for an
                                             ' entry with no "*". A quantity of "0" or an empty one
                                             ' skips the entry.
-                                            If xxx.Length > 1 And xxx(0) <> "0" And xxx(0) <> "" Then
+                                            If polyaZapisi.Length > 1 And polyaZapisi(0) <> "0" And polyaZapisi(0) <> "" Then
                                                 ' These three names make up the subscriber-branch
                                                 ' group. The extra-equipment loop takes every other
                                                 ' name, so each entry lands in exactly one of the
                                                 ' two groups.
-                                                If xxx(1) = "Абонентское ответвление (1-фазное)" Or xxx(1) = "Абонентское ответвление (3-фазное)" Or xxx(1) = "Магистральное ответвление" Then
+                                                If polyaZapisi(1) = "Абонентское ответвление (1-фазное)" Or polyaZapisi(1) = "Абонентское ответвление (3-фазное)" Or polyaZapisi(1) = "Магистральное ответвление" Then
 
                                                     ' + binds tighter than &, so the line number is g +
                                                     ' 1 and the first line gives "... - линия №1". The
                                                     ' suffix keeps the same item on different lines in
                                                     ' separate rows.
-                                                    Dim sss As String = xxx(1) & " - линия №" & g + 1
+                                                    Dim naimenovanie As String = polyaZapisi(1) & " - линия №" & g + 1
 
-                                                    Dim ff As Integer = 0
+                                                    Dim strokaNaidena As Integer = 0
 
                                                     For k = 0 To DataGridView23.RowCount - 1
-                                                        If DataGridView23(1, k).Value = sss Then
+                                                        If DataGridView23(1, k).Value = naimenovanie Then
 
                                                             ' Quantity times the support count in column 2.
                                                             ' Example: quantity 2 on a row with count 3 adds 6
                                                             ' компл.
-                                                            DataGridView23(2, k).Value = CStr(CDbl(DataGridView23(2, k).Value) + xxx(0) * CDbl(DataGridView2(2, j).Value))
-                                                            ff = 1
+                                                            DataGridView23(2, k).Value = CStr(CDbl(DataGridView23(2, k).Value) + polyaZapisi(0) * CDbl(DataGridView2(2, j).Value))
+                                                            strokaNaidena = 1
                                                             Exit For
                                                         End If
                                                     Next
-                                                    If ff = 0 Then
+                                                    If strokaNaidena = 0 Then
                                                         DataGridView23.Rows.Add()
-                                                        DataGridView23(1, DataGridView23.RowCount - 1).Value = sss
-                                                        DataGridView23(2, DataGridView23.RowCount - 1).Value = CStr(xxx(0) * CDbl(DataGridView2(2, j).Value))
+                                                        DataGridView23(1, DataGridView23.RowCount - 1).Value = naimenovanie
+                                                        DataGridView23(2, DataGridView23.RowCount - 1).Value = CStr(polyaZapisi(0) * CDbl(DataGridView2(2, j).Value))
                                                         DataGridView23(3, DataGridView23.RowCount - 1).Value = "компл."
                                                     End If
 
@@ -695,34 +695,34 @@ Partial Public Class Form200
                             If DataGridView2(2, j).Value <> "0" And DataGridView2(2, j).Value <> "" Then
                                 If DataGridView2(6, j).Value <> "" And DataGridView2(6, j).Value <> "0" Then
 
-                                    Dim xxz As String() = DataGridView2(6, j).Value.ToString.Split("#")
+                                    Dim spisokLinii As String() = DataGridView2(6, j).Value.ToString.Split("#")
 
-                                    For g = 0 To xxz.Length - 1
-                                        Dim xxy As String() = xxz(g).Split("^")
+                                    For g = 0 To spisokLinii.Length - 1
+                                        Dim zapisiLinii As String() = spisokLinii(g).Split("^")
 
-                                        For gg = 0 To xxy.Length - 1
+                                        For gg = 0 To zapisiLinii.Length - 1
 
-                                            Dim xxx As String() = xxy(gg).Split("*")
+                                            Dim polyaZapisi As String() = zapisiLinii(gg).Split("*")
 
-                                            If xxx.Length > 1 And xxx(0) <> "0" And xxx(0) <> "" Then
-                                                If xxx(1) <> "Абонентское ответвление (1-фазное)" And xxx(1) <> "Абонентское ответвление (3-фазное)" And xxx(1) <> "Магистральное ответвление" Then
+                                            If polyaZapisi.Length > 1 And polyaZapisi(0) <> "0" And polyaZapisi(0) <> "" Then
+                                                If polyaZapisi(1) <> "Абонентское ответвление (1-фазное)" And polyaZapisi(1) <> "Абонентское ответвление (3-фазное)" And polyaZapisi(1) <> "Магистральное ответвление" Then
 
-                                                    Dim sss As String = xxx(1) & " - линия №" & g + 1
+                                                    Dim naimenovanie As String = polyaZapisi(1) & " - линия №" & g + 1
 
-                                                    Dim ff As Integer = 0
+                                                    Dim strokaNaidena As Integer = 0
 
                                                     For k = 0 To DataGridView23.RowCount - 1
-                                                        If DataGridView23(1, k).Value = sss Then
+                                                        If DataGridView23(1, k).Value = naimenovanie Then
 
-                                                            DataGridView23(2, k).Value = CStr(CDbl(DataGridView23(2, k).Value) + xxx(0) * CDbl(DataGridView2(2, j).Value))
-                                                            ff = 1
+                                                            DataGridView23(2, k).Value = CStr(CDbl(DataGridView23(2, k).Value) + polyaZapisi(0) * CDbl(DataGridView2(2, j).Value))
+                                                            strokaNaidena = 1
                                                             Exit For
                                                         End If
                                                     Next
-                                                    If ff = 0 Then
+                                                    If strokaNaidena = 0 Then
                                                         DataGridView23.Rows.Add()
-                                                        DataGridView23(1, DataGridView23.RowCount - 1).Value = sss
-                                                        DataGridView23(2, DataGridView23.RowCount - 1).Value = CStr(xxx(0) * CDbl(DataGridView2(2, j).Value))
+                                                        DataGridView23(1, DataGridView23.RowCount - 1).Value = naimenovanie
+                                                        DataGridView23(2, DataGridView23.RowCount - 1).Value = CStr(polyaZapisi(0) * CDbl(DataGridView2(2, j).Value))
                                                         DataGridView23(3, DataGridView23.RowCount - 1).Value = "компл."
                                                     End If
 
@@ -784,36 +784,36 @@ Partial Public Class Form200
 
                                     If DataGridView10K(1, jj).Value = "Закрытый переход" Then
 
-                                        Dim xxz As String() = DataGridView10K(5, jj).Value.ToString.Split("^")
+                                        Dim zapisiUchastka As String() = DataGridView10K(5, jj).Value.ToString.Split("^")
 
-                                        For g = 0 To xxz.Length - 1
-                                            Dim xxx As String() = xxz(g).Split("*")
+                                        For g = 0 To zapisiUchastka.Length - 1
+                                            Dim polyaZapisi As String() = zapisiUchastka(g).Split("*")
 
                                             ' Closed-crossing items that are not cable: field 2
                                             ' times the section count, with no reserve and no
                                             ' rounding, grouped by the name in field 4.
-                                            If xxx(5) = "1" And xxx(7) <> "Кабель" Then
+                                            If polyaZapisi(5) = "1" And polyaZapisi(7) <> "Кабель" Then
 
-                                                Dim sss As String = xxx(4)
+                                                Dim naimenovanie As String = polyaZapisi(4)
 
-                                                Dim ff As Integer = 0
+                                                Dim strokaNaidena As Integer = 0
 
                                                 For k = 0 To DataGridView23.RowCount - 1
-                                                    If DataGridView23(1, k).Value = sss Then
+                                                    If DataGridView23(1, k).Value = naimenovanie Then
 
-                                                        DataGridView23(2, k).Value = CStr(CDbl(DataGridView23(2, k).Value) + xxx(2) * CDbl(DataGridView10K(4, jj).Value))
-                                                        ff = 1
+                                                        DataGridView23(2, k).Value = CStr(CDbl(DataGridView23(2, k).Value) + polyaZapisi(2) * CDbl(DataGridView10K(4, jj).Value))
+                                                        strokaNaidena = 1
                                                         Exit For
                                                     End If
                                                 Next
-                                                If ff = 0 Then
+                                                If strokaNaidena = 0 Then
                                                     DataGridView23.Rows.Add()
-                                                    DataGridView23(1, DataGridView23.RowCount - 1).Value = sss
-                                                    DataGridView23(2, DataGridView23.RowCount - 1).Value = CStr(xxx(2) * CDbl(DataGridView10K(4, jj).Value))
+                                                    DataGridView23(1, DataGridView23.RowCount - 1).Value = naimenovanie
+                                                    DataGridView23(2, DataGridView23.RowCount - 1).Value = CStr(polyaZapisi(2) * CDbl(DataGridView10K(4, jj).Value))
 
                                                     Try
                                                         For jj6 = 0 To Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows.Count - 1
-                                                            If Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows(jj6).Item(1) + " " + Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows(jj6).Item(9) = xxx(0) Then
+                                                            If Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows(jj6).Item(1) + " " + Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows(jj6).Item(9) = polyaZapisi(0) Then
                                                                 ' The unit is set only when the row is first
                                                                 ' created. It comes from catalog column 8 of the
                                                                 ' entry whose "column 1 column 9" equals field 0,
@@ -835,12 +835,12 @@ Partial Public Class Form200
 
                                     Else
                                         If DataGridView10K(1, jj).Value = "Прокладка по мет.конструкциям" Then
-                                            Dim xxz As String() = DataGridView10K(5, jj).Value.ToString.Split("^")
+                                            Dim zapisiUchastka As String() = DataGridView10K(5, jj).Value.ToString.Split("^")
 
-                                            For g = 0 To xxz.Length - 1
-                                                Dim xxx As String() = xxz(g).Split("*")
+                                            For g = 0 To zapisiUchastka.Length - 1
+                                                Dim polyaZapisi As String() = zapisiUchastka(g).Split("*")
 
-                                                If xxx(6) = "1" And xxx(8) <> "Кабель" Then
+                                                If polyaZapisi(6) = "1" And polyaZapisi(8) <> "Кабель" Then
 
                                                     ' Quantity per record = section count × quantity /
                                                     ' per-amount, where per-amount comes from field 4
@@ -852,15 +852,15 @@ Partial Public Class Form200
                                                     Dim EDIIER As String = "0"
                                                     Dim COUNTNEED As Double = DataGridView10K(4, jj).Value
                                                     Dim COUNTDEJA As Double = 1
-                                                    If xxx(4) <> "" Then
-                                                        COUNTDEJA = xxx(4)
+                                                    If polyaZapisi(4) <> "" Then
+                                                        COUNTDEJA = polyaZapisi(4)
                                                     End If
-                                                    If xxx(3) = "шт." Then
+                                                    If polyaZapisi(3) = "шт." Then
                                                         Dim a2, a3 As Double
-                                                        a2 = (COUNTNEED * xxx(2)) / COUNTDEJA
+                                                        a2 = (COUNTNEED * polyaZapisi(2)) / COUNTDEJA
                                                         ' Fix cuts toward zero, so for positive values a3 +
                                                         ' 1 is the ceiling whenever a2 has a fraction.
-                                                        a3 = Fix((COUNTNEED * xxx(2)) / COUNTDEJA)
+                                                        a3 = Fix((COUNTNEED * polyaZapisi(2)) / COUNTDEJA)
                                                         If a2 = a3 Then
                                                             EDIIER = a3
                                                         Else
@@ -868,34 +868,34 @@ Partial Public Class Form200
                                                         End If
                                                     Else
                                                         Try
-                                                            EDIIER = Format((COUNTNEED * xxx(2)) / COUNTDEJA, "0.00")
+                                                            EDIIER = Format((COUNTNEED * polyaZapisi(2)) / COUNTDEJA, "0.00")
                                                         Catch ex As Exception
 
                                                         End Try
                                                     End If
 
-                                                    Dim sss As String = xxx(5)
+                                                    Dim naimenovanie As String = polyaZapisi(5)
 
-                                                    Dim ff As Integer = 0
+                                                    Dim strokaNaidena As Integer = 0
 
                                                     For k = 0 To DataGridView23.RowCount - 1
-                                                        If DataGridView23(1, k).Value = sss Then
+                                                        If DataGridView23(1, k).Value = naimenovanie Then
 
                                                             ' Each record is rounded up before summing, so two
                                                             ' records of 4.2 pieces give 5 + 5 = 10, not 9.
                                                             DataGridView23(2, k).Value = CStr(CDbl(DataGridView23(2, k).Value) + CDbl(EDIIER))
-                                                            ff = 1
+                                                            strokaNaidena = 1
                                                             Exit For
                                                         End If
                                                     Next
-                                                    If ff = 0 Then
+                                                    If strokaNaidena = 0 Then
                                                         DataGridView23.Rows.Add()
-                                                        DataGridView23(1, DataGridView23.RowCount - 1).Value = sss
+                                                        DataGridView23(1, DataGridView23.RowCount - 1).Value = naimenovanie
                                                         DataGridView23(2, DataGridView23.RowCount - 1).Value = EDIIER
 
                                                         Try
                                                             For jj6 = 0 To Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows.Count - 1
-                                                                If Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows(jj6).Item(1) + " " + Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows(jj6).Item(9) = xxx(0) Then
+                                                                If Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows(jj6).Item(1) + " " + Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows(jj6).Item(9) = polyaZapisi(0) Then
                                                                     DataGridView23(3, DataGridView23.RowCount - 1).Value = Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows(jj6).Item(8).ToString.Replace("м2", "м²").Replace("м3", "м³")
                                                                     Exit For
                                                                 End If
@@ -910,12 +910,12 @@ Partial Public Class Form200
 
                                             Next
                                         Else
-                                            Dim xxz As String() = DataGridView10K(5, jj).Value.ToString.Split("^")
+                                            Dim zapisiUchastka As String() = DataGridView10K(5, jj).Value.ToString.Split("^")
 
-                                            For g = 0 To xxz.Length - 1
-                                                Dim xxx As String() = xxz(g).Split("*")
+                                            For g = 0 To zapisiUchastka.Length - 1
+                                                Dim polyaZapisi As String() = zapisiUchastka(g).Split("*")
 
-                                                If xxx(7) = "1" And xxx(8) <> "Кабель" Then
+                                                If polyaZapisi(7) = "1" And polyaZapisi(8) <> "Кабель" Then
 
                                                     ' Other section types read the quantity from field 3
                                                     ' and the per-amount from field 5. The fallback to
@@ -924,13 +924,13 @@ Partial Public Class Form200
                                                     Dim EDIIER As String = "0"
                                                     Dim COUNTNEED As Double = DataGridView10K(4, jj).Value
                                                     Dim COUNTDEJA As Double = 1
-                                                    If xxx(5) <> "" Then
-                                                        COUNTDEJA = xxx(5)
+                                                    If polyaZapisi(5) <> "" Then
+                                                        COUNTDEJA = polyaZapisi(5)
                                                     End If
-                                                    If xxx(4) = "шт." Then
+                                                    If polyaZapisi(4) = "шт." Then
                                                         Dim a2, a3 As Double
-                                                        a2 = (COUNTNEED * xxx(3)) / COUNTDEJA
-                                                        a3 = Fix((COUNTNEED * xxx(3)) / COUNTDEJA)
+                                                        a2 = (COUNTNEED * polyaZapisi(3)) / COUNTDEJA
+                                                        a3 = Fix((COUNTNEED * polyaZapisi(3)) / COUNTDEJA)
                                                         If a2 = a3 Then
                                                             EDIIER = a3
                                                         Else
@@ -938,36 +938,36 @@ Partial Public Class Form200
                                                         End If
                                                     Else
                                                         Try
-                                                            If xxx(3) <> "" Then
-                                                                EDIIER = Format((COUNTNEED * xxx(3)) / COUNTDEJA, "0.00")
+                                                            If polyaZapisi(3) <> "" Then
+                                                                EDIIER = Format((COUNTNEED * polyaZapisi(3)) / COUNTDEJA, "0.00")
                                                             Else
-                                                                EDIIER = Format((COUNTNEED * xxx(2)) / COUNTDEJA, "0.00")
+                                                                EDIIER = Format((COUNTNEED * polyaZapisi(2)) / COUNTDEJA, "0.00")
                                                             End If
                                                         Catch ex As Exception
 
                                                         End Try
                                                     End If
 
-                                                    Dim sss As String = xxx(6)
+                                                    Dim naimenovanie As String = polyaZapisi(6)
 
-                                                    Dim ff As Integer = 0
+                                                    Dim strokaNaidena As Integer = 0
 
                                                     For k = 0 To DataGridView23.RowCount - 1
-                                                        If DataGridView23(1, k).Value = sss Then
+                                                        If DataGridView23(1, k).Value = naimenovanie Then
 
                                                             DataGridView23(2, k).Value = CStr(CDbl(DataGridView23(2, k).Value) + CDbl(EDIIER))
-                                                            ff = 1
+                                                            strokaNaidena = 1
                                                             Exit For
                                                         End If
                                                     Next
-                                                    If ff = 0 Then
+                                                    If strokaNaidena = 0 Then
                                                         DataGridView23.Rows.Add()
-                                                        DataGridView23(1, DataGridView23.RowCount - 1).Value = sss
+                                                        DataGridView23(1, DataGridView23.RowCount - 1).Value = naimenovanie
                                                         DataGridView23(2, DataGridView23.RowCount - 1).Value = EDIIER
 
                                                         Try
                                                             For jj6 = 0 To Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows.Count - 1
-                                                                If Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows(jj6).Item(1) + " " + Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows(jj6).Item(9) = xxx(0) Then
+                                                                If Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows(jj6).Item(1) + " " + Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows(jj6).Item(9) = polyaZapisi(0) Then
                                                                     DataGridView23(3, DataGridView23.RowCount - 1).Value = Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows(jj6).Item(8).ToString.Replace("м2", "м²").Replace("м3", "м³")
                                                                     Exit For
                                                                 End If
@@ -1046,32 +1046,32 @@ Partial Public Class Form200
                             If DataGridView2(2, j).Value <> "0" And DataGridView2(2, j).Value <> "" Then
                                 If DataGridView2(8, j).Value <> "" And DataGridView2(8, j).Value <> "0" Then
 
-                                    Dim xxx As String() = DataGridView2(8, j).Value.ToString.Split("*")
+                                    Dim polyaRabot As String() = DataGridView2(8, j).Value.ToString.Split("*")
 
-                                    For row As Double = 0 To xxx.Length / 4 - 1
+                                    For row As Double = 0 To polyaRabot.Length / 4 - 1
                                         ' Height works match on the fourth field of each group of
                                         ' four.
-                                        If xxx(row * 4 + 3) = ТекущийРаздел Then
+                                        If polyaRabot(row * 4 + 3) = ТекущийРаздел Then
 
-                                            Dim ff As Integer = 0
+                                            Dim strokaNaidena As Integer = 0
 
 
                                             For k = 0 To DataGridView23.RowCount - 1
-                                                If DataGridView23(1, k).Value = xxx(row * 4) Then
+                                                If DataGridView23(1, k).Value = polyaRabot(row * 4) Then
 
 
-                                                    DataGridView23(2, k).Value = CStr(CDbl(DataGridView23(2, k).Value) + xxx(row * 4 + 1) * CDbl(DataGridView2(2, j).Value))
+                                                    DataGridView23(2, k).Value = CStr(CDbl(DataGridView23(2, k).Value) + polyaRabot(row * 4 + 1) * CDbl(DataGridView2(2, j).Value))
 
-                                                    ff = 1
+                                                    strokaNaidena = 1
 
                                                     Exit For
                                                 End If
                                             Next
-                                            If ff = 0 Then
+                                            If strokaNaidena = 0 Then
                                                 DataGridView23.Rows.Add()
-                                                DataGridView23(1, DataGridView23.RowCount - 1).Value = xxx(row * 4)
-                                                DataGridView23(2, DataGridView23.RowCount - 1).Value = CStr(xxx(row * 4 + 1) * CDbl(DataGridView2(2, j).Value))
-                                                DataGridView23(3, DataGridView23.RowCount - 1).Value = xxx(row * 4 + 2)
+                                                DataGridView23(1, DataGridView23.RowCount - 1).Value = polyaRabot(row * 4)
+                                                DataGridView23(2, DataGridView23.RowCount - 1).Value = CStr(polyaRabot(row * 4 + 1) * CDbl(DataGridView2(2, j).Value))
+                                                DataGridView23(3, DataGridView23.RowCount - 1).Value = polyaRabot(row * 4 + 2)
                                             End If
 
                                         End If
@@ -1094,35 +1094,35 @@ Partial Public Class Form200
 
                                         If DataGridView10K(1, jj).Value = "Закрытый переход" Then
 
-                                            Dim xxz As String() = DataGridView10K(5, jj).Value.ToString.Split("^")
+                                            Dim zapisiUchastka As String() = DataGridView10K(5, jj).Value.ToString.Split("^")
 
-                                            For g = 0 To xxz.Length - 1
-                                                Dim xxx As String() = xxz(g).Split("*")
+                                            For g = 0 To zapisiUchastka.Length - 1
+                                                Dim polyaZapisi As String() = zapisiUchastka(g).Split("*")
 
                                                 ' The section field is 6 for closed crossings, 7 for
                                                 ' metal structures and 9 for other types.
-                                                If xxx(5) = "1" And xxx(7) <> "Кабель" And xxx(6) = ТекущийРаздел Then
+                                                If polyaZapisi(5) = "1" And polyaZapisi(7) <> "Кабель" And polyaZapisi(6) = ТекущийРаздел Then
 
-                                                    Dim sss As String = xxx(4)
+                                                    Dim naimenovanie As String = polyaZapisi(4)
 
-                                                    Dim ff As Integer = 0
+                                                    Dim strokaNaidena As Integer = 0
 
                                                     For k = 0 To DataGridView23.RowCount - 1
-                                                        If DataGridView23(1, k).Value = sss Then
+                                                        If DataGridView23(1, k).Value = naimenovanie Then
 
-                                                            DataGridView23(2, k).Value = CStr(CDbl(DataGridView23(2, k).Value) + xxx(2) * CDbl(DataGridView10K(4, jj).Value))
-                                                            ff = 1
+                                                            DataGridView23(2, k).Value = CStr(CDbl(DataGridView23(2, k).Value) + polyaZapisi(2) * CDbl(DataGridView10K(4, jj).Value))
+                                                            strokaNaidena = 1
                                                             Exit For
                                                         End If
                                                     Next
-                                                    If ff = 0 Then
+                                                    If strokaNaidena = 0 Then
                                                         DataGridView23.Rows.Add()
-                                                        DataGridView23(1, DataGridView23.RowCount - 1).Value = sss
-                                                        DataGridView23(2, DataGridView23.RowCount - 1).Value = CStr(xxx(2) * CDbl(DataGridView10K(4, jj).Value))
+                                                        DataGridView23(1, DataGridView23.RowCount - 1).Value = naimenovanie
+                                                        DataGridView23(2, DataGridView23.RowCount - 1).Value = CStr(polyaZapisi(2) * CDbl(DataGridView10K(4, jj).Value))
 
                                                         Try
                                                             For jj6 = 0 To Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows.Count - 1
-                                                                If Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows(jj6).Item(1) + " " + Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows(jj6).Item(9) = xxx(0) Then
+                                                                If Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows(jj6).Item(1) + " " + Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows(jj6).Item(9) = polyaZapisi(0) Then
                                                                     DataGridView23(3, DataGridView23.RowCount - 1).Value = Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows(jj6).Item(8).ToString.Replace("м2", "м²").Replace("м3", "м³")
                                                                     Exit For
                                                                 End If
@@ -1139,23 +1139,23 @@ Partial Public Class Form200
 
                                         Else
                                             If DataGridView10K(1, jj).Value = "Прокладка по мет.конструкциям" Then
-                                                Dim xxz As String() = DataGridView10K(5, jj).Value.ToString.Split("^")
+                                                Dim zapisiUchastka As String() = DataGridView10K(5, jj).Value.ToString.Split("^")
 
-                                                For g = 0 To xxz.Length - 1
-                                                    Dim xxx As String() = xxz(g).Split("*")
+                                                For g = 0 To zapisiUchastka.Length - 1
+                                                    Dim polyaZapisi As String() = zapisiUchastka(g).Split("*")
 
-                                                    If xxx(6) = "1" And xxx(8) <> "Кабель" And xxx(7) = ТекущийРаздел Then
+                                                    If polyaZapisi(6) = "1" And polyaZapisi(8) <> "Кабель" And polyaZapisi(7) = ТекущийРаздел Then
 
                                                         Dim EDIIER As String = "0"
                                                         Dim COUNTNEED As Double = DataGridView10K(4, jj).Value
                                                         Dim COUNTDEJA As Double = 1
-                                                        If xxx(4) <> "" Then
-                                                            COUNTDEJA = xxx(4)
+                                                        If polyaZapisi(4) <> "" Then
+                                                            COUNTDEJA = polyaZapisi(4)
                                                         End If
-                                                        If xxx(3) = "шт." Then
+                                                        If polyaZapisi(3) = "шт." Then
                                                             Dim a2, a3 As Double
-                                                            a2 = (COUNTNEED * xxx(2)) / COUNTDEJA
-                                                            a3 = Fix((COUNTNEED * xxx(2)) / COUNTDEJA)
+                                                            a2 = (COUNTNEED * polyaZapisi(2)) / COUNTDEJA
+                                                            a3 = Fix((COUNTNEED * polyaZapisi(2)) / COUNTDEJA)
                                                             If a2 = a3 Then
                                                                 EDIIER = a3
                                                             Else
@@ -1163,32 +1163,32 @@ Partial Public Class Form200
                                                             End If
                                                         Else
                                                             Try
-                                                                EDIIER = Format((COUNTNEED * xxx(2)) / COUNTDEJA, "0.00")
+                                                                EDIIER = Format((COUNTNEED * polyaZapisi(2)) / COUNTDEJA, "0.00")
                                                             Catch ex As Exception
 
                                                             End Try
                                                         End If
 
-                                                        Dim sss As String = xxx(5)
+                                                        Dim naimenovanie As String = polyaZapisi(5)
 
-                                                        Dim ff As Integer = 0
+                                                        Dim strokaNaidena As Integer = 0
 
                                                         For k = 0 To DataGridView23.RowCount - 1
-                                                            If DataGridView23(1, k).Value = sss Then
+                                                            If DataGridView23(1, k).Value = naimenovanie Then
 
                                                                 DataGridView23(2, k).Value = CStr(CDbl(DataGridView23(2, k).Value) + CDbl(EDIIER))
-                                                                ff = 1
+                                                                strokaNaidena = 1
                                                                 Exit For
                                                             End If
                                                         Next
-                                                        If ff = 0 Then
+                                                        If strokaNaidena = 0 Then
                                                             DataGridView23.Rows.Add()
-                                                            DataGridView23(1, DataGridView23.RowCount - 1).Value = sss
+                                                            DataGridView23(1, DataGridView23.RowCount - 1).Value = naimenovanie
                                                             DataGridView23(2, DataGridView23.RowCount - 1).Value = EDIIER
 
                                                             Try
                                                                 For jj6 = 0 To Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows.Count - 1
-                                                                    If Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows(jj6).Item(1) + " " + Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows(jj6).Item(9) = xxx(0) Then
+                                                                    If Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows(jj6).Item(1) + " " + Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows(jj6).Item(9) = polyaZapisi(0) Then
                                                                         DataGridView23(3, DataGridView23.RowCount - 1).Value = Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows(jj6).Item(8).ToString.Replace("м2", "м²").Replace("м3", "м³")
                                                                         Exit For
                                                                     End If
@@ -1203,23 +1203,23 @@ Partial Public Class Form200
 
                                                 Next
                                             Else
-                                                Dim xxz As String() = DataGridView10K(5, jj).Value.ToString.Split("^")
+                                                Dim zapisiUchastka As String() = DataGridView10K(5, jj).Value.ToString.Split("^")
 
-                                                For g = 0 To xxz.Length - 1
-                                                    Dim xxx As String() = xxz(g).Split("*")
+                                                For g = 0 To zapisiUchastka.Length - 1
+                                                    Dim polyaZapisi As String() = zapisiUchastka(g).Split("*")
 
-                                                    If xxx(7) = "1" And xxx(8) <> "Кабель" And xxx(9) = ТекущийРаздел Then
+                                                    If polyaZapisi(7) = "1" And polyaZapisi(8) <> "Кабель" And polyaZapisi(9) = ТекущийРаздел Then
 
                                                         Dim EDIIER As String = "0"
                                                         Dim COUNTNEED As Double = DataGridView10K(4, jj).Value
                                                         Dim COUNTDEJA As Double = 1
-                                                        If xxx(5) <> "" Then
-                                                            COUNTDEJA = xxx(5)
+                                                        If polyaZapisi(5) <> "" Then
+                                                            COUNTDEJA = polyaZapisi(5)
                                                         End If
-                                                        If xxx(4) = "шт." Then
+                                                        If polyaZapisi(4) = "шт." Then
                                                             Dim a2, a3 As Double
-                                                            a2 = (COUNTNEED * xxx(3)) / COUNTDEJA
-                                                            a3 = Fix((COUNTNEED * xxx(3)) / COUNTDEJA)
+                                                            a2 = (COUNTNEED * polyaZapisi(3)) / COUNTDEJA
+                                                            a3 = Fix((COUNTNEED * polyaZapisi(3)) / COUNTDEJA)
                                                             If a2 = a3 Then
                                                                 EDIIER = a3
                                                             Else
@@ -1227,36 +1227,36 @@ Partial Public Class Form200
                                                             End If
                                                         Else
                                                             Try
-                                                                If xxx(3) <> "" Then
-                                                                    EDIIER = Format((COUNTNEED * xxx(3)) / COUNTDEJA, "0.00")
+                                                                If polyaZapisi(3) <> "" Then
+                                                                    EDIIER = Format((COUNTNEED * polyaZapisi(3)) / COUNTDEJA, "0.00")
                                                                 Else
-                                                                    EDIIER = Format((COUNTNEED * xxx(2)) / COUNTDEJA, "0.00")
+                                                                    EDIIER = Format((COUNTNEED * polyaZapisi(2)) / COUNTDEJA, "0.00")
                                                                 End If
                                                             Catch ex As Exception
 
                                                             End Try
                                                         End If
 
-                                                        Dim sss As String = xxx(6)
+                                                        Dim naimenovanie As String = polyaZapisi(6)
 
-                                                        Dim ff As Integer = 0
+                                                        Dim strokaNaidena As Integer = 0
 
                                                         For k = 0 To DataGridView23.RowCount - 1
-                                                            If DataGridView23(1, k).Value = sss Then
+                                                            If DataGridView23(1, k).Value = naimenovanie Then
 
                                                                 DataGridView23(2, k).Value = CStr(CDbl(DataGridView23(2, k).Value) + CDbl(EDIIER))
-                                                                ff = 1
+                                                                strokaNaidena = 1
                                                                 Exit For
                                                             End If
                                                         Next
-                                                        If ff = 0 Then
+                                                        If strokaNaidena = 0 Then
                                                             DataGridView23.Rows.Add()
-                                                            DataGridView23(1, DataGridView23.RowCount - 1).Value = sss
+                                                            DataGridView23(1, DataGridView23.RowCount - 1).Value = naimenovanie
                                                             DataGridView23(2, DataGridView23.RowCount - 1).Value = EDIIER
 
                                                             Try
                                                                 For jj6 = 0 To Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows.Count - 1
-                                                                    If Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows(jj6).Item(1) + " " + Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows(jj6).Item(9) = xxx(0) Then
+                                                                    If Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows(jj6).Item(1) + " " + Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows(jj6).Item(9) = polyaZapisi(0) Then
                                                                         DataGridView23(3, DataGridView23.RowCount - 1).Value = Совместная_работа_ZENTATIX.Database1DataSet1.Каталог_для_КЛ.Rows(jj6).Item(8).ToString.Replace("м2", "м²").Replace("м3", "м³")
                                                                         Exit For
                                                                     End If
@@ -1334,34 +1334,34 @@ Partial Public Class Form200
                             If DataGridView2(2, j).Value <> "0" And DataGridView2(2, j).Value <> "" Then
                                 If DataGridView2(6, j).Value <> "" And DataGridView2(6, j).Value <> "0" Then
 
-                                    Dim xxz As String() = DataGridView2(6, j).Value.ToString.Split("#")
+                                    Dim spisokLinii As String() = DataGridView2(6, j).Value.ToString.Split("#")
 
-                                    For g = 0 To xxz.Length - 1
-                                        Dim xxy As String() = xxz(g).Split("^")
+                                    For g = 0 To spisokLinii.Length - 1
+                                        Dim zapisiLinii As String() = spisokLinii(g).Split("^")
 
-                                        For gg = 0 To xxy.Length - 1
+                                        For gg = 0 To zapisiLinii.Length - 1
 
-                                            Dim xxx As String() = xxy(gg).Split("*")
+                                            Dim polyaZapisi As String() = zapisiLinii(gg).Split("*")
 
-                                            If xxx.Length > 1 And xxx(0) <> "0" And xxx(0) <> "" Then
-                                                If xxx(1) = "Абонентское ответвление (1-фазное)" Or xxx(1) = "Абонентское ответвление (3-фазное)" Or xxx(1) = "Магистральное ответвление" Then
+                                            If polyaZapisi.Length > 1 And polyaZapisi(0) <> "0" And polyaZapisi(0) <> "" Then
+                                                If polyaZapisi(1) = "Абонентское ответвление (1-фазное)" Or polyaZapisi(1) = "Абонентское ответвление (3-фазное)" Or polyaZapisi(1) = "Магистральное ответвление" Then
 
-                                                    Dim sss As String = xxx(1) & " - линия №" & g + 1
+                                                    Dim naimenovanie As String = polyaZapisi(1) & " - линия №" & g + 1
 
-                                                    Dim ff As Integer = 0
+                                                    Dim strokaNaidena As Integer = 0
 
                                                     For k = 0 To DataGridView23.RowCount - 1
-                                                        If DataGridView23(1, k).Value = sss Then
+                                                        If DataGridView23(1, k).Value = naimenovanie Then
 
-                                                            DataGridView23(2, k).Value = CStr(CDbl(DataGridView23(2, k).Value) + xxx(0) * CDbl(DataGridView2(2, j).Value))
-                                                            ff = 1
+                                                            DataGridView23(2, k).Value = CStr(CDbl(DataGridView23(2, k).Value) + polyaZapisi(0) * CDbl(DataGridView2(2, j).Value))
+                                                            strokaNaidena = 1
                                                             Exit For
                                                         End If
                                                     Next
-                                                    If ff = 0 Then
+                                                    If strokaNaidena = 0 Then
                                                         DataGridView23.Rows.Add()
-                                                        DataGridView23(1, DataGridView23.RowCount - 1).Value = sss
-                                                        DataGridView23(2, DataGridView23.RowCount - 1).Value = CStr(xxx(0) * CDbl(DataGridView2(2, j).Value))
+                                                        DataGridView23(1, DataGridView23.RowCount - 1).Value = naimenovanie
+                                                        DataGridView23(2, DataGridView23.RowCount - 1).Value = CStr(polyaZapisi(0) * CDbl(DataGridView2(2, j).Value))
                                                         DataGridView23(3, DataGridView23.RowCount - 1).Value = "компл."
                                                     End If
 
@@ -1422,34 +1422,34 @@ Partial Public Class Form200
                             If DataGridView2(2, j).Value <> "0" And DataGridView2(2, j).Value <> "" Then
                                 If DataGridView2(6, j).Value <> "" And DataGridView2(6, j).Value <> "0" Then
 
-                                    Dim xxz As String() = DataGridView2(6, j).Value.ToString.Split("#")
+                                    Dim spisokLinii As String() = DataGridView2(6, j).Value.ToString.Split("#")
 
-                                    For g = 0 To xxz.Length - 1
-                                        Dim xxy As String() = xxz(g).Split("^")
+                                    For g = 0 To spisokLinii.Length - 1
+                                        Dim zapisiLinii As String() = spisokLinii(g).Split("^")
 
-                                        For gg = 0 To xxy.Length - 1
+                                        For gg = 0 To zapisiLinii.Length - 1
 
-                                            Dim xxx As String() = xxy(gg).Split("*")
+                                            Dim polyaZapisi As String() = zapisiLinii(gg).Split("*")
 
-                                            If xxx.Length > 1 And xxx(0) <> "0" And xxx(0) <> "" Then
-                                                If xxx(1) <> "Абонентское ответвление (1-фазное)" And xxx(1) <> "Абонентское ответвление (3-фазное)" And xxx(1) <> "Магистральное ответвление" Then
+                                            If polyaZapisi.Length > 1 And polyaZapisi(0) <> "0" And polyaZapisi(0) <> "" Then
+                                                If polyaZapisi(1) <> "Абонентское ответвление (1-фазное)" And polyaZapisi(1) <> "Абонентское ответвление (3-фазное)" And polyaZapisi(1) <> "Магистральное ответвление" Then
 
-                                                    Dim sss As String = xxx(1) & " - линия №" & g + 1
+                                                    Dim naimenovanie As String = polyaZapisi(1) & " - линия №" & g + 1
 
-                                                    Dim ff As Integer = 0
+                                                    Dim strokaNaidena As Integer = 0
 
                                                     For k = 0 To DataGridView23.RowCount - 1
-                                                        If DataGridView23(1, k).Value = sss Then
+                                                        If DataGridView23(1, k).Value = naimenovanie Then
 
-                                                            DataGridView23(2, k).Value = CStr(CDbl(DataGridView23(2, k).Value) + xxx(0) * CDbl(DataGridView2(2, j).Value))
-                                                            ff = 1
+                                                            DataGridView23(2, k).Value = CStr(CDbl(DataGridView23(2, k).Value) + polyaZapisi(0) * CDbl(DataGridView2(2, j).Value))
+                                                            strokaNaidena = 1
                                                             Exit For
                                                         End If
                                                     Next
-                                                    If ff = 0 Then
+                                                    If strokaNaidena = 0 Then
                                                         DataGridView23.Rows.Add()
-                                                        DataGridView23(1, DataGridView23.RowCount - 1).Value = sss
-                                                        DataGridView23(2, DataGridView23.RowCount - 1).Value = CStr(xxx(0) * CDbl(DataGridView2(2, j).Value))
+                                                        DataGridView23(1, DataGridView23.RowCount - 1).Value = naimenovanie
+                                                        DataGridView23(2, DataGridView23.RowCount - 1).Value = CStr(polyaZapisi(0) * CDbl(DataGridView2(2, j).Value))
                                                         DataGridView23(3, DataGridView23.RowCount - 1).Value = "компл."
                                                     End If
 
@@ -1505,32 +1505,32 @@ Partial Public Class Form200
                 Try
                     For ii99 = 0 To DataGridView330.Rows.Count - 1
                         ' Column 2 holds the quantity.
-                        Dim ДДДД As String = DataGridView330(2, ii99).Value
+                        Dim kolichestvo As String = DataGridView330(2, ii99).Value
                         ' A missing cell gives Nothing, which VB compares equal to an empty
                         ' string, so both are skipped by this test.
-                        If ДДДД <> Nothing Or ДДДД <> "" Then
+                        If kolichestvo <> Nothing Or kolichestvo <> "" Then
                             ' Only values with a decimal separator are trimmed, so whole numbers
                             ' such as "100" keep their zeros. Format follows the current culture,
                             ' which is why both "," and "." are checked.
-                            If ДДДД.Contains(",") Or ДДДД.Contains(".") Then
-                                Dim sss As Integer = ДДДД.Length - 1
+                            If kolichestvo.Contains(",") Or kolichestvo.Contains(".") Then
+                                Dim posledniiSimvol As Integer = kolichestvo.Length - 1
                                 ' Walks back from the end. A trailing zero is cut and ii11 is
                                 ' reset to the new length, which Next lowers by one so it points
                                 ' at the new last character. A separator is cut and ends the walk.
                                 ' Example: "12.00" becomes "12.0", then "12.", then "12"; "12.50"
                                 ' becomes "12.5".
-                                For ii11 = sss To 0 Step -1
-                                    If ДДДД(ii11) = "0" Then
-                                        ДДДД = ДДДД.Substring(0, ДДДД.Length - 1)
-                                        ii11 = ДДДД.Length
-                                    ElseIf ДДДД(ii11) = "," Or ДДДД(ii11) = "." Then
-                                        ДДДД = ДДДД.Substring(0, ДДДД.Length - 1)
+                                For ii11 = posledniiSimvol To 0 Step -1
+                                    If kolichestvo(ii11) = "0" Then
+                                        kolichestvo = kolichestvo.Substring(0, kolichestvo.Length - 1)
+                                        ii11 = kolichestvo.Length
+                                    ElseIf kolichestvo(ii11) = "," Or kolichestvo(ii11) = "." Then
+                                        kolichestvo = kolichestvo.Substring(0, kolichestvo.Length - 1)
                                         Exit For
                                     Else
                                         Exit For
                                     End If
                                 Next
-                                DataGridView330(2, ii99).Value = ДДДД
+                                DataGridView330(2, ii99).Value = kolichestvo
                             End If
                         End If
                     Next
