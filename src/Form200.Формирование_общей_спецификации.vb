@@ -404,18 +404,18 @@ Partial Public Class Form200
                                 Try
                                     For j1 = 0 To Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows.Count - 1
                                         If Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(1) + " " + Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(11) = Massiv(j2 * 3) Then
-                                            Dim gvgv As String = ""
+                                            Dim razdel As String = ""
                                             If DG2_7.Length = mK Then
                                                 ' The section name is swapped for the entry at the
                                                 ' same position in PRAZDELgot, which must have an
                                                 ' entry for every index of PRAZDEL. E.g. PRAZDEL
                                                 ' "a^b", PRAZDELgot "x^y", name "b" gives "y". With
-                                                ' no match gvgv stays "".
+                                                ' no match razdel stays "".
                                                 Dim PRAZ1 As String() = PRAZDEL.Split("^")
                                                 Dim PRAZ2 As String() = PRAZDELgot.Split("^")
                                                 For prv = 0 To PRAZ1.Length - 1
                                                     If DG2_7(j2) = PRAZ1(prv) Then
-                                                        gvgv = PRAZ2(prv)
+                                                        razdel = PRAZ2(prv)
                                                         Exit For
                                                     End If
                                                 Next
@@ -440,7 +440,7 @@ Partial Public Class Form200
                                                         Massiv1(f_Massiv1, 5) = Format(Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) * 1000, "0.000")
                                                     End If
                                                     Massiv1(f_Massiv1, 6) = Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(12)
-                                                    Massiv1(f_Massiv1, 10) = gvgv
+                                                    Massiv1(f_Massiv1, 10) = razdel
                                                     f_Massiv1 = f_Massiv1 + 1
                                                 Else
                                                     For j = 0 To (f_Massiv1 - 1)
@@ -455,14 +455,14 @@ Partial Public Class Form200
                                                                 Exit For
                                                             End If
                                                         Else
-                                                            If Massiv1(j, 1) = Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(1) And Massiv1(j, 10) = gvgv Then
+                                                            If Massiv1(j, 1) = Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(1) And Massiv1(j, 10) = razdel Then
                                                                 Massiv1(j, 4) = Massiv1(j, 4) + Massiv(j2 * 3 + 1) * DataGridView2(2, i).Value
                                                                 Exit For
                                                             End If
                                                         End If
                                                         ' A new entry is appended only after the last stored
                                                         ' entry was checked without a match.
-                                                        If j = (f_Massiv1 - 1) And (Massiv1(j, 1) <> Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(1) Or Massiv1(j, 10) <> gvgv) Then
+                                                        If j = (f_Massiv1 - 1) And (Massiv1(j, 1) <> Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(1) Or Massiv1(j, 10) <> razdel) Then
                                                             Massiv1(f_Massiv1, 0) = Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(2)
                                                             Massiv1(f_Massiv1, 1) = Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(1)
                                                             Massiv1(f_Massiv1, 2) = Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(11)
@@ -474,7 +474,7 @@ Partial Public Class Form200
                                                                 Massiv1(f_Massiv1, 5) = Format(Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) * 1000, "0.000")
                                                             End If
                                                             Massiv1(f_Massiv1, 6) = Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(12)
-                                                            Massiv1(f_Massiv1, 10) = gvgv
+                                                            Massiv1(f_Massiv1, 10) = razdel
                                                             f_Massiv1 = f_Massiv1 + 1
                                                             Exit For
                                                         End If
@@ -497,7 +497,7 @@ Partial Public Class Form200
                                                     End If
 
                                                     Massiv8(f_Massiv8, 6) = Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(12)
-                                                    Massiv8(f_Massiv8, 10) = gvgv
+                                                    Massiv8(f_Massiv8, 10) = razdel
                                                     f_Massiv8 = f_Massiv8 + 1
                                                 Else
                                                     For j = 0 To (f_Massiv8 - 1)
@@ -507,12 +507,12 @@ Partial Public Class Form200
                                                                 Exit For
                                                             End If
                                                         Else
-                                                            If Massiv8(j, 1) = Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(1) And Massiv8(j, 10) = gvgv Then
+                                                            If Massiv8(j, 1) = Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(1) And Massiv8(j, 10) = razdel Then
                                                                 Massiv8(j, 4) = Massiv8(j, 4) + Massiv(j2 * 3 + 1) * DataGridView2(2, i).Value
                                                                 Exit For
                                                             End If
                                                         End If
-                                                        If j = (f_Massiv8 - 1) And (Massiv8(j, 1) <> Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(1) Or Massiv8(j, 10) <> gvgv) Then
+                                                        If j = (f_Massiv8 - 1) And (Massiv8(j, 1) <> Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(1) Or Massiv8(j, 10) <> razdel) Then
                                                             Massiv8(f_Massiv8, 0) = Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(2)
                                                             Massiv8(f_Massiv8, 1) = Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(1)
                                                             Massiv8(f_Massiv8, 2) = Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(11)
@@ -524,7 +524,7 @@ Partial Public Class Form200
                                                                 Massiv8(f_Massiv8, 5) = Format(Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) * 1000, "0.000")
                                                             End If
                                                             Massiv8(f_Massiv8, 6) = Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(12)
-                                                            Massiv8(f_Massiv8, 10) = gvgv
+                                                            Massiv8(f_Massiv8, 10) = razdel
                                                             f_Massiv8 = f_Massiv8 + 1
                                                             Exit For
                                                         End If
@@ -544,7 +544,7 @@ Partial Public Class Form200
                                                         Massiv3(f_Massiv3, 5) = Format(Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) * 1000, "0.000")
                                                     End If
                                                     Massiv3(f_Massiv3, 6) = Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(12)
-                                                    Massiv3(f_Massiv3, 10) = gvgv
+                                                    Massiv3(f_Massiv3, 10) = razdel
                                                     f_Massiv3 = f_Massiv3 + 1
                                                 Else
                                                     For j = 0 To (f_Massiv3 - 1)
@@ -554,12 +554,12 @@ Partial Public Class Form200
                                                                 Exit For
                                                             End If
                                                         Else
-                                                            If Massiv3(j, 1) = Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(1) And Massiv3(j, 10) = gvgv Then
+                                                            If Massiv3(j, 1) = Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(1) And Massiv3(j, 10) = razdel Then
                                                                 Massiv3(j, 4) = Massiv3(j, 4) + Massiv(j2 * 3 + 1) * DataGridView2(2, i).Value
                                                                 Exit For
                                                             End If
                                                         End If
-                                                        If j = (f_Massiv3 - 1) And (Massiv3(j, 1) <> Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(1) Or Massiv3(j, 10) <> gvgv) Then
+                                                        If j = (f_Massiv3 - 1) And (Massiv3(j, 1) <> Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(1) Or Massiv3(j, 10) <> razdel) Then
                                                             Massiv3(f_Massiv3, 0) = Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(2)
                                                             Massiv3(f_Massiv3, 1) = Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(1)
                                                             Massiv3(f_Massiv3, 2) = Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(11)
@@ -571,7 +571,7 @@ Partial Public Class Form200
                                                                 Massiv3(f_Massiv3, 5) = Format(Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) * 1000, "0.000")
                                                             End If
                                                             Massiv3(f_Massiv3, 6) = Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(12)
-                                                            Massiv3(f_Massiv3, 10) = gvgv
+                                                            Massiv3(f_Massiv3, 10) = razdel
                                                             f_Massiv3 = f_Massiv3 + 1
                                                             Exit For
                                                         End If
@@ -591,7 +591,7 @@ Partial Public Class Form200
                                                         Massiv5(f_Massiv5, 5) = Format(Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) * 1000, "0.000")
                                                     End If
                                                     Massiv5(f_Massiv5, 6) = Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(12)
-                                                    Massiv5(f_Massiv5, 10) = gvgv
+                                                    Massiv5(f_Massiv5, 10) = razdel
                                                     f_Massiv5 = f_Massiv5 + 1
                                                 Else
                                                     For j = 0 To (f_Massiv5 - 1)
@@ -601,12 +601,12 @@ Partial Public Class Form200
                                                                 Exit For
                                                             End If
                                                         Else
-                                                            If Massiv5(j, 1) = Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(1) And Massiv5(j, 10) = gvgv Then
+                                                            If Massiv5(j, 1) = Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(1) And Massiv5(j, 10) = razdel Then
                                                                 Massiv5(j, 4) = Massiv5(j, 4) + Massiv(j2 * 3 + 1) * DataGridView2(2, i).Value
                                                                 Exit For
                                                             End If
                                                         End If
-                                                        If j = (f_Massiv5 - 1) And (Massiv5(j, 1) <> Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(1) Or Massiv5(j, 10) <> gvgv) Then
+                                                        If j = (f_Massiv5 - 1) And (Massiv5(j, 1) <> Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(1) Or Massiv5(j, 10) <> razdel) Then
                                                             Massiv5(f_Massiv5, 0) = Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(2)
                                                             Massiv5(f_Massiv5, 1) = Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(1)
                                                             Massiv5(f_Massiv5, 2) = Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(11)
@@ -618,7 +618,7 @@ Partial Public Class Form200
                                                                 Massiv5(f_Massiv5, 5) = Format(Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(5) * 1000, "0.000")
                                                             End If
                                                             Massiv5(f_Massiv5, 6) = Совместная_работа_ZENTATIX.Database1DataSet1._Стойка_ж_б.Rows(j1).Item(12)
-                                                            Massiv5(f_Massiv5, 10) = gvgv
+                                                            Massiv5(f_Massiv5, 10) = razdel
                                                             f_Massiv5 = f_Massiv5 + 1
                                                             Exit For
                                                         End If
@@ -638,13 +638,13 @@ Partial Public Class Form200
                                 ' Other triples: field 0 is the name and field 1 the per-post
                                 ' quantity, multiplied by the number of posts.
                                 Dim StrokaMnoj2 As String = Massiv(j2 * 3 + 1) * DataGridView2(2, i).Value
-                                Dim gvgv As String = ""
+                                Dim razdel As String = ""
                                 If DG2_7.Length = mK Then
                                     Dim PRAZ1 As String() = PRAZDEL.Split("^")
                                     Dim PRAZ2 As String() = PRAZDELgot.Split("^")
                                     For prv = 0 To PRAZ1.Length - 1
                                         If DG2_7(j2) = PRAZ1(prv) Then
-                                            gvgv = PRAZ2(prv)
+                                            razdel = PRAZ2(prv)
                                             Exit For
                                         End If
                                     Next
@@ -657,7 +657,7 @@ Partial Public Class Form200
                                         Dim PRAZ2 As String() = PRAZDELgot.Split("^")
                                         For prv = 0 To PRAZ1.Length - 1
                                             If PRAZ1(prv) = "!Раздел отсутствует" Then
-                                                gvgv = PRAZ2(prv)
+                                                razdel = PRAZ2(prv)
                                                 Exit For
                                             End If
                                         Next
@@ -665,7 +665,7 @@ Partial Public Class Form200
                                 End If
                                 ' Entries that total "0" are left out.
                                 If StrokaMnoj2 <> "0" Then
-                                    PZapolnenie1(gvgv, StrokaMnoj1, StrokaMnoj2, Massiv1, f_Massiv1, Massiv2, f_Massiv2, Massiv3, f_Massiv3, Massiv4, f_Massiv4, Massiv5, f_Massiv5, Massiv6, f_Massiv6, Massiv7, f_Massiv7, Massiv8, f_Massiv8, Massiv9, f_Massiv9, Massiv10, f_Massiv10)
+                                    PZapolnenie1(razdel, StrokaMnoj1, StrokaMnoj2, Massiv1, f_Massiv1, Massiv2, f_Massiv2, Massiv3, f_Massiv3, Massiv4, f_Massiv4, Massiv5, f_Massiv5, Massiv6, f_Massiv6, Massiv7, f_Massiv7, Massiv8, f_Massiv8, Massiv9, f_Massiv9, Massiv10, f_Massiv10)
                                 End If
                             End If
                         Next
@@ -704,16 +704,16 @@ Partial Public Class Form200
                                         ' Section is the label plus the line number, counted from
                                         ' 1 in "#" order. An unmatched name stays as built instead
                                         ' of becoming "".
-                                        Dim gvgv As String = mas3(1) & " - линия №" & (i + 1)
+                                        Dim razdel As String = mas3(1) & " - линия №" & (i + 1)
                                         Dim PRAZ1 As String() = PRAZDEL.Split("^")
                                         Dim PRAZ2 As String() = PRAZDELgot.Split("^")
                                         For prv = 0 To PRAZ1.Length - 1
-                                            If gvgv = PRAZ1(prv) Then
-                                                gvgv = PRAZ2(prv)
+                                            If razdel = PRAZ1(prv) Then
+                                                razdel = PRAZ2(prv)
                                                 Exit For
                                             End If
                                         Next
-                                        PZapolnenie1(gvgv, SPstr, countstr, Massiv1, f_Massiv1, Massiv2, f_Massiv2, Massiv3, f_Massiv3, Massiv4, f_Massiv4, Massiv5, f_Massiv5, Massiv6, f_Massiv6, Massiv7, f_Massiv7, Massiv8, f_Massiv8, Massiv9, f_Massiv9, Massiv10, f_Massiv10)
+                                        PZapolnenie1(razdel, SPstr, countstr, Massiv1, f_Massiv1, Massiv2, f_Massiv2, Massiv3, f_Massiv3, Massiv4, f_Massiv4, Massiv5, f_Massiv5, Massiv6, f_Massiv6, Massiv7, f_Massiv7, Massiv8, f_Massiv8, Massiv9, f_Massiv9, Massiv10, f_Massiv10)
                                     Next
                                 Catch ex As Exception
 
