@@ -319,8 +319,8 @@ Partial Public Class Экспресс_панель
                                         sdvigy1 = massiv(1)
                                     End If
                                     If ik = 0 And DataGridView2.Item(6, ik).Value = "Кабельная линия" Then
-                                        Dim fvf = DataGridView2.Item(29, ik).Value
-                                        If fvf(8).value = "1) 1 Линия" Then
+                                        Dim parametryLinii = DataGridView2.Item(29, ik).Value
+                                        If parametryLinii(8).value = "1) 1 Линия" Then
                                             Sdvig1line = 1
                                         End If
                                     End If
@@ -445,14 +445,14 @@ Partial Public Class Экспресс_панель
                                                                 Next
                                                                 Try
 
-                                                                    Dim m1234 = Nothing
-                                                                    Dim m12345 = Nothing
+                                                                    Dim xdataZnacheniya = Nothing
+                                                                    Dim xdataTipy = Nothing
                                                                     ' An entity that has KVL_proekt XData with at least
                                                                     ' six items is treated as already handled and is not
-                                                                    ' copied. Without that XData, reading m1234(5)
+                                                                    ' copied. Without that XData, reading xdataZnacheniya(5)
                                                                     ' throws and ind1 keeps its value.
-                                                                    item1.GetXData("KVL_proekt", m12345, m1234)
-                                                                    Dim sotrnomer = m1234(5)
+                                                                    item1.GetXData("KVL_proekt", xdataTipy, xdataZnacheniya)
+                                                                    Dim sotrnomer = xdataZnacheniya(5)
                                                                     ind1 = 1
                                                                 Catch ex As Exception
                                                                 End Try
@@ -519,8 +519,8 @@ Partial Public Class Экспресс_панель
                                         ' types get a straight polyline from the column 12 point
                                         ' to the column 13 point.
                                         If DataGridView2.Item(6, ik).Value = "ГНБ" Then
-                                            Dim oso43 = DataGridView2.Item(29, ik).Value
-                                            Dim povtgnb As String = oso43(13).value
+                                            Dim parametryGNB = DataGridView2.Item(29, ik).Value
+                                            Dim povtgnb As String = parametryGNB(13).value
                                             If povtgnb = "1) ГНБ 1 прокол" Or povtgnb = "4) ГШБ 1 прокол" Then
                                                 ' The buffer holds 50001 values, which is at most
                                                 ' 25000 vertices.
@@ -555,17 +555,17 @@ Partial Public Class Экспресс_панель
                                             Else
                                                 If povtgnb = "700) Кривое ГНБ" Then
                                                     Dim object112 = Кабель_основная.Activdoc.HandleToObject(DataGridView2.Item(0, ik).Value)
-                                                    Dim dgn = object112.Explode()
-                                                    Dim itk = 0
-                                                    For jj = 0 To dgn.length - 1
-                                                        If dgn(jj).Layer <> "Кабель_ГНБ" Then
-                                                            dgn(jj).Delete
+                                                    Dim chastiGNB = object112.Explode()
+                                                    Dim pervayaObrabotana = 0
+                                                    For jj = 0 To chastiGNB.length - 1
+                                                        If chastiGNB(jj).Layer <> "Кабель_ГНБ" Then
+                                                            chastiGNB(jj).Delete
                                                         Else
-                                                            If dgn(jj).ObjectName = "AcDbPolyline" Then
-                                                                Dim kl1 = dgn(jj).Explode()
+                                                            If chastiGNB(jj).ObjectName = "AcDbPolyline" Then
+                                                                Dim kl1 = chastiGNB(jj).Explode()
                                                                 If povtgnb = "700) Кривое ГНБ" Then
                                                                     For kl = 0 To kl1.length - 1
-                                                                        If itk = 0 And kl = 0 Then
+                                                                        If pervayaObrabotana = 0 And kl = 0 Then
                                                                             kl1(kl).color = "255"
                                                                             kolshtr = kolshtr + 1
                                                                             Massiv1(kolshtr, 0) = kl1(kl)
@@ -575,7 +575,7 @@ Partial Public Class Экспресс_панель
                                                                                 Massiv1(kolshtr - 1, 3) = ""
                                                                                 Massiv1(kolshtr, 3) = "1"
                                                                             End If
-                                                                        ElseIf itk = 1 And kl = 2 Then
+                                                                        ElseIf pervayaObrabotana = 1 And kl = 2 Then
                                                                             kl1(kl).color = "255"
                                                                             kolshtr = kolshtr + 1
                                                                             Massiv1(kolshtr, 0) = kl1(kl)
@@ -590,16 +590,16 @@ Partial Public Class Экспресс_панель
                                                                         End If
 
                                                                         If kl = 3 Then
-                                                                            itk = 1
+                                                                            pervayaObrabotana = 1
                                                                         End If
                                                                     Next
 
-                                                                    dgn(jj).Delete
+                                                                    chastiGNB(jj).Delete
                                                                 Else
-                                                                    dgn(jj).Delete
+                                                                    chastiGNB(jj).Delete
                                                                 End If
                                                             Else
-                                                                dgn(jj).Delete
+                                                                chastiGNB(jj).Delete
                                                             End If
                                                         End If
                                                     Next
@@ -676,10 +676,10 @@ Partial Public Class Экспресс_панель
                                                         ' copied. With no match or more than three, nothing
                                                         ' is added for this crossing.
                                                         If patnumberin.Count = 3 Then
-                                                            Dim kik = 0
+                                                            Dim pervyPropushchen = 0
                                                             For Each item In patnumberin
-                                                                If kik = 0 Then
-                                                                    kik = 1
+                                                                If pervyPropushchen = 0 Then
+                                                                    pervyPropushchen = 1
                                                                     GoTo web11
                                                                 End If
                                                                 Dim object111 = item.Copy
@@ -883,7 +883,7 @@ lo:                         Dim ind11 = 0
 
                                         End If
                                     Else
-web1:                                   Dim sss = 0
+web1:                                   Dim prisoedineno = 0
                                         Dim sdform As Integer = 0
                                         Dim zoom As Double = 100000
                                         Dim zamp(2) As Double
@@ -916,7 +916,7 @@ web1:                                   Dim sss = 0
                                                                 Massiv1(j123, 1) = ""
                                                                 prnf = Massiv1(j123, 2)
                                                                 point11 = pointgnb121
-                                                                sss = 1
+                                                                prisoedineno = 1
                                                                 ' After a joint piece, scanning restarts just past
                                                                 ' it, so entries before that index are no longer
                                                                 ' tried for this chain.
@@ -951,7 +951,7 @@ web1:                                   Dim sss = 0
                                                             Massiv1(j123, 1) = ""
                                                             prnf = Massiv1(j123, 2)
                                                             point11 = pointgnb121
-                                                            sss = 1
+                                                            prisoedineno = 1
                                                             Try
                                                                 parenpoint = Massiv1(j123, 3)
                                                             Catch
@@ -971,7 +971,7 @@ web1:                                   Dim sss = 0
                                                                 Massiv1(j123, 1) = ""
                                                                 prnf = Massiv1(j123, 2)
                                                                 point11 = pointgnb11
-                                                                sss = 1
+                                                                prisoedineno = 1
                                                                 Try
                                                                     parenpoint = Massiv1(j123, 3)
                                                                 Catch
@@ -1025,8 +1025,8 @@ web1:                                   Dim sss = 0
                                                                 ' given the chain polyline and this arc, and the
                                                                 ' extra vbCr ends the selection, so the arc becomes
                                                                 ' part of object11 with its curve kept.
-                                                                Dim zt As String = "(handent " & Chr(34) & object11.Handle & Chr(34) & ")" & vbCr & "(handent " & Chr(34) & objecty123.Handle & Chr(34) & ")" & vbCr
-                                                                Кабель_основная.Activdoc.SendCommand("_JOIN" + vbCr + zt + vbCr)
+                                                                Dim komandaJoin As String = "(handent " & Chr(34) & object11.Handle & Chr(34) & ")" & vbCr & "(handent " & Chr(34) & objecty123.Handle & Chr(34) & ")" & vbCr
+                                                                Кабель_основная.Activdoc.SendCommand("_JOIN" + vbCr + komandaJoin + vbCr)
                                                                 object11.Update()
                                                                 ' The arc is marked used but not deleted, because
                                                                 ' JOIN has merged it into object11. Deleting it
@@ -1034,7 +1034,7 @@ web1:                                   Dim sss = 0
                                                                 Massiv1(j123, 1) = ""
                                                                 prnf = Massiv1(j123, 2)
                                                                 point11 = pointgnb121
-                                                                sss = 1
+                                                                prisoedineno = 1
                                                                 Exit For
                                                             End If
                                                         Else
@@ -1051,13 +1051,13 @@ web1:                                   Dim sss = 0
                                                                 array11(kl112) = pointgnb11(0)
                                                                 array11(kl112 + 1) = pointgnb11(1)
                                                                 kl112 = kl112 + 2
-                                                                Dim zt As String = "(handent " & Chr(34) & object11.Handle & Chr(34) & ")" & vbCr & "(handent " & Chr(34) & objecty123.Handle & Chr(34) & ")" & vbCr
-                                                                Кабель_основная.Activdoc.SendCommand("_JOIN" + vbCr + zt + vbCr)
+                                                                Dim komandaJoin As String = "(handent " & Chr(34) & object11.Handle & Chr(34) & ")" & vbCr & "(handent " & Chr(34) & objecty123.Handle & Chr(34) & ")" & vbCr
+                                                                Кабель_основная.Activdoc.SendCommand("_JOIN" + vbCr + komandaJoin + vbCr)
                                                                 object11.Update()
                                                                 Massiv1(j123, 1) = ""
                                                                 prnf = Massiv1(j123, 2)
                                                                 point11 = pointgnb11
-                                                                sss = 1
+                                                                prisoedineno = 1
                                                                 Exit For
                                                             Else
                                                                 If Math.Sqrt(((pointgnb121(0) - point11(0)) * (pointgnb121(0) - point11(0)) + (pointgnb121(1) - point11(1)) * (pointgnb121(1) - point11(1)))) < zoom And (prnf <> Massiv1(j123, 2) Or Massiv1(j123, 3) = "1" Or Massiv1(j123, 2) = "") Then
@@ -1109,7 +1109,7 @@ web1:                                   Dim sss = 0
                                                             Massiv1(j123, 1) = ""
                                                             prnf = Massiv1(j123, 2)
                                                             point11 = pointpoly12
-                                                            sss = 1
+                                                            prisoedineno = 1
                                                             Exit For
                                                         Else
                                                             If Math.Abs(pointpoly12(0) - point11(0)) < 0.2 And Math.Abs(pointpoly12(1) - point11(1)) < 0.2 Then
@@ -1142,7 +1142,7 @@ web1:                                   Dim sss = 0
                                                                 Massiv1(j123, 1) = ""
                                                                 prnf = Massiv1(j123, 2)
                                                                 point11 = pointpoly11
-                                                                sss = 1
+                                                                prisoedineno = 1
                                                                 Exit For
                                                             Else
                                                                 If Math.Sqrt(((pointpoly12(0) - point11(0)) * (pointpoly12(0) - point11(0)) + (pointpoly12(1) - point11(1)) * (pointpoly12(1) - point11(1)))) < zoom And (prnf <> Massiv1(j123, 2) Or Massiv1(j123, 3) = "1" Or Massiv1(j123, 2) = "") Then
@@ -1163,7 +1163,7 @@ web1:                                   Dim sss = 0
                                             ' layer. If unused entries are still left, a new chain
                                             ' is started from the first one that can start a
                                             ' chain.
-                                            If j123 = kolshtr And sss = 0 Then
+                                            If j123 = kolshtr And prisoedineno = 0 Then
                                                 object11.Layer = "Кабель_полилиния"
                                                 If sdform = 1 Then
                                                     paren = 0
@@ -1171,7 +1171,7 @@ web1:                                   Dim sss = 0
                                                 End If
                                             End If
                                         Next
-                                        If sdform = 1 And sss = 0 Then
+                                        If sdform = 1 And prisoedineno = 0 Then
                                             array11(kl112) = zamp(0)
                                             array11(kl112 + 1) = zamp(1)
                                             kl112 = kl112 + 2
@@ -1184,7 +1184,7 @@ web1:                                   Dim sss = 0
                                             ' A piece was joined, so the scan runs again from
                                             ' ind11 with the new chain end. Otherwise no unused
                                             ' entry is left and the chain loop ends.
-                                            If sss = 1 Then
+                                            If prisoedineno = 1 Then
                                                 GoTo web1
                                             End If
                                         End If
