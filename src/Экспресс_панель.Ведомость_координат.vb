@@ -102,13 +102,13 @@ Partial Public Class Экспресс_панель
                 Dim poperetot As String = ""
                 Dim pp(2) As Double
                 Dim pp1(2) As Double
-                ' pp11 and pp22 track the minimum and maximum X, and pp33 and pp44 track the
+                ' minX and maxX track the minimum and maximum X, and minY and maxY track the
                 ' minimum and maximum Y. Values outside the seeds (1e9 and -1e8) would not be
                 ' recorded.
-                Dim pp11 As Double = 1000000000
-                Dim pp22 As Double = -100000000
-                Dim pp33 As Double = 1000000000
-                Dim pp44 As Double = -100000000
+                Dim minX As Double = 1000000000
+                Dim maxX As Double = -100000000
+                Dim minY As Double = 1000000000
+                Dim maxY As Double = -100000000
                 ' Holds rows 0 to 10000. Past that, the index error is swallowed by the Try around
                 ' each row, so extra points are left out of the sheet.
                 Dim massiv(10000, 8) As Object
@@ -191,34 +191,34 @@ Partial Public Class Экспресс_панель
                                     flagvib = 1
                                     numposk = 100000000
                                     numposz = 0
-                                    Dim f1 As Double = 0
-                                    Dim f2 As Double = 0
-                                    If ToolStripTextBox2.Text = "" Then f1 = 1
-                                    If ToolStripTextBox3.Text = "" Then f2 = 1
+                                    Dim nachaloNaideno As Double = 0
+                                    Dim konecNaiden As Double = 0
+                                    If ToolStripTextBox2.Text = "" Then nachaloNaideno = 1
+                                    If ToolStripTextBox3.Text = "" Then konecNaiden = 1
 
                                     For i = 0 To DataGridView2.RowCount - 1
                                         If DataGridView2(6, i).Value = "Муфта" Then
-                                            Dim stre = ""
+                                            Dim metkaMufty = ""
                                             Dim arr1 = (From M As Match In Regex.Matches(DataGridView2(14, i).Value, "[0-9]+(\[0-9]+)?") Select M.Groups(0).Value).ToArray
                                             ' The label is compared from its first digit onward.
                                             ' For example, a coupling label "М-3а" is compared as
                                             ' "3а", so the box must hold exactly that text.
-                                            If arr1.Length <> 0 Then stre = DataGridView2(14, i).Value.ToString.Remove(0, DataGridView2(14, i).Value.ToString.IndexOf(arr1(0)))
-                                            If stre = ToolStripTextBox2.Text Then
+                                            If arr1.Length <> 0 Then metkaMufty = DataGridView2(14, i).Value.ToString.Remove(0, DataGridView2(14, i).Value.ToString.IndexOf(arr1(0)))
+                                            If metkaMufty = ToolStripTextBox2.Text Then
                                                 ' The bound becomes that coupling's column 3 value,
                                                 ' so the range runs between the two couplings'
                                                 ' positions.
                                                 numposz = DataGridView2(3, i).Value
-                                                f1 = 1
+                                                nachaloNaideno = 1
                                             End If
-                                            If stre = ToolStripTextBox3.Text Then
+                                            If metkaMufty = ToolStripTextBox3.Text Then
                                                 numposk = DataGridView2(3, i).Value
-                                                f2 = 1
+                                                konecNaiden = 1
                                             End If
-                                            If f1 = 1 And f2 = 1 Then Exit For
+                                            If nachaloNaideno = 1 And konecNaiden = 1 Then Exit For
                                         End If
                                     Next
-                                    If f1 = 0 Or f2 = 0 Then
+                                    If nachaloNaideno = 0 Or konecNaiden = 0 Then
                                         MsgBox("Такие муфты не найдены!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                                         GoTo pp4
                                     End If
@@ -299,10 +299,10 @@ Partial Public Class Экспресс_панель
                                         If DataGridView2(6, i).Value <> "Кабельная полилиния" And DataGridView2(6, i).Value <> "Кабельная мультилиния" Then
                                             Dim masspov As Object = Nothing
                                             masspov = DataGridView2(12, i).Value
-                                            If masspov(0) > pp22 Then pp22 = masspov(0)
-                                            If masspov(0) < pp11 Then pp11 = masspov(0)
-                                            If masspov(1) > pp44 Then pp44 = masspov(1)
-                                            If masspov(1) < pp33 Then pp33 = masspov(1)
+                                            If masspov(0) > maxX Then maxX = masspov(0)
+                                            If masspov(0) < minX Then minX = masspov(0)
+                                            If masspov(1) > maxY Then maxY = masspov(1)
+                                            If masspov(1) < minY Then minY = masspov(1)
 
                                             ' A point whose column 8 is "0" does not open a new
                                             ' sheet row. Instead, its label becomes the end label
@@ -310,12 +310,12 @@ Partial Public Class Экспресс_панель
                                             ' route always open one, so there is a row to attach to.
                                             If DataGridView2(8, i).Value <> "0" Or i = 0 Or kolp = 0 Then
                                                 DataGridView3.Rows.Add()
-                                                Dim ppp2(2) As Double
-                                                Dim ppp3(2) As Double
-                                                ppp2 = DataGridView2(12, i).Value
-                                                ppp3 = DataGridView2(13, i).Value
-                                                DataGridView3(11, DataGridView3.RowCount - 1).Value = Format(ppp2(0), "0.00000") + "; " + Format(ppp2(1), "0.00000")
-                                                DataGridView3(12, DataGridView3.RowCount - 1).Value = Format(ppp3(0), "0.00000") + "; " + Format(ppp3(1), "0.00000")
+                                                Dim tochkaNach(2) As Double
+                                                Dim tochkaKon(2) As Double
+                                                tochkaNach = DataGridView2(12, i).Value
+                                                tochkaKon = DataGridView2(13, i).Value
+                                                DataGridView3(11, DataGridView3.RowCount - 1).Value = Format(tochkaNach(0), "0.00000") + "; " + Format(tochkaNach(1), "0.00000")
+                                                DataGridView3(12, DataGridView3.RowCount - 1).Value = Format(tochkaKon(0), "0.00000") + "; " + Format(tochkaKon(1), "0.00000")
 
                                                 ' Any existing "т." prefix is removed and then added
                                                 ' back once. So "т.5" and "5" both become "т.5".
@@ -328,19 +328,19 @@ Partial Public Class Экспресс_панель
                                             End If
                                             kolp = 1
                                         Else
-                                            Dim ppp2(2) As Double
-                                            Dim ppp3(2) As Double
-                                            ppp2 = DataGridView2(12, i).Value
-                                            ppp3 = DataGridView2(13, i).Value
-                                            If ppp2(0) > pp22 Then pp22 = ppp2(0)
-                                            If ppp2(0) < pp11 Then pp11 = ppp2(0)
-                                            If ppp2(1) > pp44 Then pp44 = ppp2(1)
-                                            If ppp2(1) < pp33 Then pp33 = ppp2(1)
+                                            Dim tochkaNach(2) As Double
+                                            Dim tochkaKon(2) As Double
+                                            tochkaNach = DataGridView2(12, i).Value
+                                            tochkaKon = DataGridView2(13, i).Value
+                                            If tochkaNach(0) > maxX Then maxX = tochkaNach(0)
+                                            If tochkaNach(0) < minX Then minX = tochkaNach(0)
+                                            If tochkaNach(1) > maxY Then maxY = tochkaNach(1)
+                                            If tochkaNach(1) < minY Then minY = tochkaNach(1)
 
-                                            If ppp3(0) > pp22 Then pp22 = ppp3(0)
-                                            If ppp3(0) < pp11 Then pp11 = ppp3(0)
-                                            If ppp3(1) > pp44 Then pp44 = ppp3(1)
-                                            If ppp3(1) < pp33 Then pp33 = ppp3(1)
+                                            If tochkaKon(0) > maxX Then maxX = tochkaKon(0)
+                                            If tochkaKon(0) < minX Then minX = tochkaKon(0)
+                                            If tochkaKon(1) > maxY Then maxY = tochkaKon(1)
+                                            If tochkaKon(1) < minY Then minY = tochkaKon(1)
 
                                             If DataGridView2(6, i).Value = "Кабельная мультилиния" Then
                                                 ' Column 11 holds flat X,Y,Z triples, and its Tag
@@ -351,19 +351,19 @@ Partial Public Class Экспресс_панель
                                                 Dim kabolplos() As Double = DataGridView2(11, i).Value
                                                 Dim sumkl As Double = DataGridView2(11, i).Tag
                                                 For k12 = 0 To sumkl - 6 Step 3
-                                                    Dim p123(2) As Double
-                                                    Dim p456(2) As Double
-                                                    p123(0) = kabolplos(k12)
-                                                    p123(1) = kabolplos(k12 + 1)
-                                                    p123(2) = kabolplos(k12 + 2)
-                                                    p456(0) = kabolplos(k12 + 3)
-                                                    p456(1) = kabolplos(k12 + 4)
-                                                    p456(2) = kabolplos(k12 + 5)
+                                                    Dim nachaloSegmenta(2) As Double
+                                                    Dim konecSegmenta(2) As Double
+                                                    nachaloSegmenta(0) = kabolplos(k12)
+                                                    nachaloSegmenta(1) = kabolplos(k12 + 1)
+                                                    nachaloSegmenta(2) = kabolplos(k12 + 2)
+                                                    konecSegmenta(0) = kabolplos(k12 + 3)
+                                                    konecSegmenta(1) = kabolplos(k12 + 4)
+                                                    konecSegmenta(2) = kabolplos(k12 + 5)
 
                                                     DataGridView3.Rows.Add()
 
-                                                    DataGridView3(11, DataGridView3.RowCount - 1).Value = Format(p123(0), "0.00000") + "; " + Format(p123(1), "0.00000")
-                                                    DataGridView3(12, DataGridView3.RowCount - 1).Value = Format(p456(0), "0.00000") + "; " + Format(p456(1), "0.00000")
+                                                    DataGridView3(11, DataGridView3.RowCount - 1).Value = Format(nachaloSegmenta(0), "0.00000") + "; " + Format(nachaloSegmenta(1), "0.00000")
+                                                    DataGridView3(12, DataGridView3.RowCount - 1).Value = Format(konecSegmenta(0), "0.00000") + "; " + Format(konecSegmenta(1), "0.00000")
 
                                                     ' Both ends of a segment row are labelled "-//-".
                                                     ' The merge below replaces that label when a real
@@ -382,19 +382,19 @@ Partial Public Class Экспресс_панель
                                                 ' 0. For example, Tag = 6 (3 vertices) gives k12 = 0
                                                 ' and 2, which is two segments.
                                                 For k12 = 0 To sumkl - 4 Step 2
-                                                    Dim p123(2) As Double
-                                                    Dim p456(2) As Double
-                                                    p123(0) = kabolplos(k12)
-                                                    p123(1) = kabolplos(k12 + 1)
-                                                    p123(2) = 0
-                                                    p456(0) = kabolplos(k12 + 2)
-                                                    p456(1) = kabolplos(k12 + 3)
-                                                    p456(2) = 0
+                                                    Dim nachaloSegmenta(2) As Double
+                                                    Dim konecSegmenta(2) As Double
+                                                    nachaloSegmenta(0) = kabolplos(k12)
+                                                    nachaloSegmenta(1) = kabolplos(k12 + 1)
+                                                    nachaloSegmenta(2) = 0
+                                                    konecSegmenta(0) = kabolplos(k12 + 2)
+                                                    konecSegmenta(1) = kabolplos(k12 + 3)
+                                                    konecSegmenta(2) = 0
 
                                                     DataGridView3.Rows.Add()
 
-                                                    DataGridView3(11, DataGridView3.RowCount - 1).Value = Format(p123(0), "0.00000") + "; " + Format(p123(1), "0.00000")
-                                                    DataGridView3(12, DataGridView3.RowCount - 1).Value = Format(p456(0), "0.00000") + "; " + Format(p456(1), "0.00000")
+                                                    DataGridView3(11, DataGridView3.RowCount - 1).Value = Format(nachaloSegmenta(0), "0.00000") + "; " + Format(nachaloSegmenta(1), "0.00000")
+                                                    DataGridView3(12, DataGridView3.RowCount - 1).Value = Format(konecSegmenta(0), "0.00000") + "; " + Format(konecSegmenta(1), "0.00000")
 
                                                     DataGridView3(2, DataGridView3.RowCount - 1).Value = "-//-"
                                                     DataGridView3(3, DataGridView3.RowCount - 1).Value = "-//-"
@@ -489,10 +489,10 @@ Partial Public Class Экспресс_панель
                                         If DataGridView10(7, i).Value = "Магистральная линия" Then
                                             Dim masspov As Object = Nothing
                                             masspov = DataGridView10(11, i).Value
-                                            If masspov(0) > pp22 Then pp22 = masspov(0)
-                                            If masspov(0) < pp11 Then pp11 = masspov(0)
-                                            If masspov(1) > pp44 Then pp44 = masspov(1)
-                                            If masspov(1) < pp33 Then pp33 = masspov(1)
+                                            If masspov(0) > maxX Then maxX = masspov(0)
+                                            If masspov(0) < minX Then minX = masspov(0)
+                                            If masspov(1) > maxY Then maxY = masspov(1)
+                                            If masspov(1) < minY Then minY = masspov(1)
                                             ' Rows of type "2. Только опора", rows of type "8.
                                             ' Дополнительно", and rows whose column 39 contains
                                             ' "только опора" do not open a sheet row. Their label
@@ -500,12 +500,12 @@ Partial Public Class Экспресс_панель
                                             ' route; before its first sheet row nothing is added.
                                             If DataGridView10(6, i).Value <> "2. Только опора" And DataGridView10(39, i).Value.ToString.Contains("только опора") = False And DataGridView10(6, i).Value <> "8. Дополнительно" Then
                                                 DataGridView3.Rows.Add()
-                                                Dim ppp2(2) As Double
-                                                Dim ppp3(2) As Double
-                                                ppp2 = DataGridView10(11, i).Value
-                                                ppp3 = DataGridView10(12, i).Value
-                                                DataGridView3(11, DataGridView3.RowCount - 1).Value = Format(ppp2(0), "0.00000") + "; " + Format(ppp2(1), "0.00000")
-                                                DataGridView3(12, DataGridView3.RowCount - 1).Value = Format(ppp3(0), "0.00000") + "; " + Format(ppp3(1), "0.00000")
+                                                Dim tochkaNach(2) As Double
+                                                Dim tochkaKon(2) As Double
+                                                tochkaNach = DataGridView10(11, i).Value
+                                                tochkaKon = DataGridView10(12, i).Value
+                                                DataGridView3(11, DataGridView3.RowCount - 1).Value = Format(tochkaNach(0), "0.00000") + "; " + Format(tochkaNach(1), "0.00000")
+                                                DataGridView3(12, DataGridView3.RowCount - 1).Value = Format(tochkaKon(0), "0.00000") + "; " + Format(tochkaKon(1), "0.00000")
 
                                                 DataGridView3(2, DataGridView3.RowCount - 1).Value = DataGridView10(2, i).Value + DataGridView10(3, i).Value
                                                 DataGridView3(3, DataGridView3.RowCount - 1).Value = ""
@@ -679,18 +679,18 @@ pp5:
                     Try
                         If si > 0 And x1 = 1 Then
                             Dim bookmark6, wrdApp6, wrdDoc6 As New Object
-                            Dim ff1 = 0
+                            Dim wordZapushchen = 0
                             Try
                                 ' A template in the put1 folder takes precedence over the one in
                                 ' the program's "Файлы" folder.
                                 If IO.File.Exists(Кабель_основная.put1 + "Ведомость координат.docx") Then
                                     Try
-                                        ' An already running Word is reused. ff1 = 1 records that
+                                        ' An already running Word is reused. wordZapushchen = 1 records that
                                         ' Word was started here, so it is quit only in that case.
                                         wrdApp6 = GetObject(, "Word.Application")
                                     Catch ex As Exception
                                         wrdApp6 = CreateObject("Word.Application")
-                                        ff1 = 1
+                                        wordZapushchen = 1
                                     End Try
                                     wrdDoc6 = wrdApp6.Documents.Open(Кабель_основная.put1 + "Ведомость координат.docx")
                                 Else
@@ -700,7 +700,7 @@ pp5:
                                             wrdApp6 = GetObject(, "Word.Application")
                                         Catch ex As Exception
                                             wrdApp6 = CreateObject("Word.Application")
-                                            ff1 = 1
+                                            wordZapushchen = 1
                                         End Try
                                         wrdDoc6 = wrdApp6.Documents.Open(Application.StartupPath + "\Файлы\Ведомость координат.docx")
                                     Else
@@ -768,14 +768,14 @@ pp5:
                                 End Try
                                 MsgBox("Ведомость опор СФОРМИРОВАНА и открыта!!!", MsgBoxStyle.OkOnly + MsgBoxStyle.Information + MsgBoxStyle.SystemModal, "Сообщение")
                                 Catch ex As Exception
-                                    CloseWordDoc(wrdDoc6, wrdApp6, ff1)
+                                    CloseWordDoc(wrdDoc6, wrdApp6, wordZapushchen)
                                     MsgBox(ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                                 End Try
 
                             Else
                                 wrdDoc6.Close()
                                 wrdApp6.Visible = True
-                                If ff1 = 1 Then wrdApp6.Quit()
+                                If wordZapushchen = 1 Then wrdApp6.Quit()
                             End If
 
                         End If
