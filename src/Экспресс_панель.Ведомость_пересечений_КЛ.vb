@@ -1366,7 +1366,7 @@ Partial Public Class Экспресс_панель
                 ' yy counts every utility row collected, including rows with no clearance. With
                 ' none, no register is made.
                 If yy > 0 Then
-                    Dim Ov11 = New Object()
+                    Dim wordApp = New Object()
                     Try
                         Dim tabl1 = New Object()
                         Dim oDoc11 = New Object()
@@ -1382,28 +1382,28 @@ Partial Public Class Экспресс_панель
                             ' is chosen.
                             If System.IO.File.Exists(Кабель_основная.put1 & "Ведомость пересечений КЛ.docx") = True Then
                                 Try
-                                    Ov11 = GetObject(, "Word.Application")
+                                    wordApp = GetObject(, "Word.Application")
                                 Catch ex As Exception
                                     ' CreateObject runs only when no Word instance is already
                                     ' running.
-                                    Ov11 = CreateObject("Word.Application")
+                                    wordApp = CreateObject("Word.Application")
                                     kol_vo_stran = 1
                                 End Try
 
 
-                                oDoc11 = Ov11.Documents.Open(Кабель_основная.put1 & "Ведомость пересечений КЛ.docx")
+                                oDoc11 = wordApp.Documents.Open(Кабель_основная.put1 & "Ведомость пересечений КЛ.docx")
 
                             Else
                                 If System.IO.File.Exists(Application.StartupPath & "\Файлы\Ведомость пересечений КЛ.docx") = True Then
                                     Try
-                                        Ov11 = GetObject(, "Word.Application")
+                                        wordApp = GetObject(, "Word.Application")
                                     Catch ex As Exception
-                                        Ov11 = CreateObject("Word.Application")
+                                        wordApp = CreateObject("Word.Application")
                                         kol_vo_stran = 1
                                     End Try
 
 
-                                    oDoc11 = Ov11.Documents.Open(Application.StartupPath & "\Файлы\Ведомость пересечений КЛ.docx")
+                                    oDoc11 = wordApp.Documents.Open(Application.StartupPath & "\Файлы\Ведомость пересечений КЛ.docx")
 
                                 Else
                                     ' 16 + 4096 is MsgBoxStyle.Critical plus SystemModal. Without
@@ -1419,7 +1419,7 @@ Partial Public Class Экспресс_панель
                         End Try
 
                         ' Word stays hidden while the table is filled and is shown after the save.
-                        Ov11.Visible = False
+                        wordApp.Visible = False
 
                         SaveFileDialog1.FileName = "Ведомость пересечений"
                         SaveFileDialog1.Filter = "(*.docx)|*.docx|All files (*.*)|*.*"
@@ -1434,19 +1434,19 @@ Partial Public Class Экспресс_панель
                             Catch ex As Exception
 
                             End Try
-                            ' a222 is the next table row to fill; row 1 of the template table is
+                            ' strokaTabl is the next table row to fill; row 1 of the template table is
                             ' the header. nomer numbers the top-level entries and razd the entries
                             ' inside a trenchless section. prazd holds the file name of the
                             ' section being filled.
-                            Dim a222 = 2
+                            Dim strokaTabl = 2
                             tabl1 = oDoc11.Tables(1)
                             Dim nomer = 0
                             Dim razd As Integer = 1
                             Dim prazd = ""
                             For j = 0 To yy - 1
-                                ' a222 grows by one at a time, so at most one row is ever missing
+                                ' strokaTabl grows by one at a time, so at most one row is ever missing
                                 ' and a single Rows.Add is enough.
-                                If a222 > tabl1.Rows.Count Then
+                                If strokaTabl > tabl1.Rows.Count Then
                                     tabl1.Rows.Add()
                                 End If
                                 ' A route-profile row becomes a top-level entry 'n.'. prazd is
@@ -1454,10 +1454,10 @@ Partial Public Class Экспресс_панель
                                 ' even when its name repeats.
                                 If matr1(j, 0) = 0 Then
                                     nomer = nomer + 1
-                                    tabl1.Cell(a222, 1).Range.Text = CStr(nomer) & "."
-                                    tabl1.Cell(a222, 2).Range.Text = matr1(j, 1)
-                                    tabl1.Cell(a222, 3).Range.Text = matr1(j, 2)
-                                    tabl1.Cell(a222, 4).Range.Text = matr1(j, 3)
+                                    tabl1.Cell(strokaTabl, 1).Range.Text = CStr(nomer) & "."
+                                    tabl1.Cell(strokaTabl, 2).Range.Text = matr1(j, 1)
+                                    tabl1.Cell(strokaTabl, 3).Range.Text = matr1(j, 2)
+                                    tabl1.Cell(strokaTabl, 4).Range.Text = matr1(j, 3)
                                     prazd = ""
                                 Else
                                     ' A new trenchless section starts here. The file name goes
@@ -1469,29 +1469,29 @@ Partial Public Class Экспресс_панель
                                     If prazd = "" Then
                                         razd = 1
                                         nomer = nomer + 1
-                                        tabl1.Cell(a222, 3).Range.Text = matr1(j, 4)
-                                        a222 = a222 + 1
+                                        tabl1.Cell(strokaTabl, 3).Range.Text = matr1(j, 4)
+                                        strokaTabl = strokaTabl + 1
 
 
-                                        If a222 > tabl1.Rows.Count Then
+                                        If strokaTabl > tabl1.Rows.Count Then
                                             tabl1.Rows.Add()
                                         End If
                                         ' If the merge fails, the heading stays in column 3 of an
                                         ' unmerged row and filling goes on.
                                         Try
-                                            Dim tYf = tabl1.Cell(a222 - 1, 1)
-                                            tYf.Merge(tabl1.Cell(a222 - 1, 4))
+                                            Dim yacheika = tabl1.Cell(strokaTabl - 1, 1)
+                                            yacheika.Merge(tabl1.Cell(strokaTabl - 1, 4))
 
                                         Catch ex As Exception
 
                                         End Try
 
 
-                                        tabl1.Cell(a222, 1).Range.Text = CStr(nomer) & "." & CStr(razd) & "."
+                                        tabl1.Cell(strokaTabl, 1).Range.Text = CStr(nomer) & "." & CStr(razd) & "."
 
-                                        tabl1.Cell(a222, 2).Range.Text = matr1(j, 1)
-                                        tabl1.Cell(a222, 3).Range.Text = matr1(j, 2)
-                                        tabl1.Cell(a222, 4).Range.Text = matr1(j, 3)
+                                        tabl1.Cell(strokaTabl, 2).Range.Text = matr1(j, 1)
+                                        tabl1.Cell(strokaTabl, 3).Range.Text = matr1(j, 2)
+                                        tabl1.Cell(strokaTabl, 4).Range.Text = matr1(j, 3)
 
                                         razd = razd + 1
                                         prazd = matr1(j, 4)
@@ -1502,11 +1502,11 @@ Partial Public Class Экспресс_панель
                                         If prazd = matr1(j, 4) Then
 
 
-                                            tabl1.Cell(a222, 1).Range.Text = CStr(nomer) & "." & CStr(razd) & "."
+                                            tabl1.Cell(strokaTabl, 1).Range.Text = CStr(nomer) & "." & CStr(razd) & "."
 
-                                            tabl1.Cell(a222, 2).Range.Text = matr1(j, 1)
-                                            tabl1.Cell(a222, 3).Range.Text = matr1(j, 2)
-                                            tabl1.Cell(a222, 4).Range.Text = matr1(j, 3)
+                                            tabl1.Cell(strokaTabl, 2).Range.Text = matr1(j, 1)
+                                            tabl1.Cell(strokaTabl, 3).Range.Text = matr1(j, 2)
+                                            tabl1.Cell(strokaTabl, 4).Range.Text = matr1(j, 3)
 
                                             razd = razd + 1
                                         Else
@@ -1514,27 +1514,27 @@ Partial Public Class Экспресс_панель
                                             ' new section starts exactly as for the first one.
                                             razd = 1
                                             nomer = nomer + 1
-                                            tabl1.Cell(a222, 3).Range.Text = matr1(j, 4)
-                                            a222 = a222 + 1
+                                            tabl1.Cell(strokaTabl, 3).Range.Text = matr1(j, 4)
+                                            strokaTabl = strokaTabl + 1
 
 
-                                            If a222 > tabl1.Rows.Count Then
+                                            If strokaTabl > tabl1.Rows.Count Then
                                                 tabl1.Rows.Add()
                                             End If
                                             Try
-                                                Dim tYf = tabl1.Cell(a222 - 1, 1)
-                                                tYf.Merge(tabl1.Cell(a222 - 1, 4))
+                                                Dim yacheika = tabl1.Cell(strokaTabl - 1, 1)
+                                                yacheika.Merge(tabl1.Cell(strokaTabl - 1, 4))
 
                                             Catch ex As Exception
 
                                             End Try
 
 
-                                            tabl1.Cell(a222, 1).Range.Text = CStr(nomer) & "." & CStr(razd) & "."
+                                            tabl1.Cell(strokaTabl, 1).Range.Text = CStr(nomer) & "." & CStr(razd) & "."
 
-                                            tabl1.Cell(a222, 2).Range.Text = matr1(j, 1)
-                                            tabl1.Cell(a222, 3).Range.Text = matr1(j, 2)
-                                            tabl1.Cell(a222, 4).Range.Text = matr1(j, 3)
+                                            tabl1.Cell(strokaTabl, 2).Range.Text = matr1(j, 1)
+                                            tabl1.Cell(strokaTabl, 3).Range.Text = matr1(j, 2)
+                                            tabl1.Cell(strokaTabl, 4).Range.Text = matr1(j, 3)
 
                                             razd = razd + 1
                                             prazd = matr1(j, 4)
@@ -1545,7 +1545,7 @@ Partial Public Class Экспресс_панель
 
                                 ' Each record takes one row. A section heading has already taken
                                 ' one extra row.
-                                a222 = a222 + 1
+                                strokaTabl = strokaTabl + 1
 
                             Next
                             ' A failure in SHTAMPZapoln does not stop the save.
@@ -1561,7 +1561,7 @@ Partial Public Class Экспресс_панель
                             oDoc11.Activate()
 
 
-                            Ov11.Visible = True
+                            wordApp.Visible = True
                             Try
                                 thread1.Abort()
                             Catch ex As Exception
@@ -1574,9 +1574,9 @@ Partial Public Class Экспресс_панель
                             ' started here.
                             oDoc11.Close()
 
-                            Ov11.Visible = True
+                            wordApp.Visible = True
                             If kol_vo_stran = 1 Then
-                                Ov11.Quit()
+                                wordApp.Quit()
                             End If
                         End If
                     Catch ex As Exception
@@ -1586,7 +1586,7 @@ Partial Public Class Экспресс_панель
 
                         End Try
                         Try
-                            Ov11.Visible = True
+                            wordApp.Visible = True
                         Catch ex1 As Exception
 
                         End Try
