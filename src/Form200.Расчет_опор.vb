@@ -85,38 +85,38 @@ Partial Public Class Form200
                                         ' left as they are.
                                         If BAS8111.Length > 1 Then
                                             BAS8111(0) = "0"
-                                            Dim ffhh As String = ""
+                                            Dim punktStroka As String = ""
                                             For i666 = 0 To BAS8111.Length - 1
                                                 If i666 = 0 Then
-                                                    ffhh = BAS8111(i666)
+                                                    punktStroka = BAS8111(i666)
                                                 Else
-                                                    ffhh = ffhh + "*" + BAS8111(i666)
+                                                    punktStroka = punktStroka + "*" + BAS8111(i666)
                                                 End If
                                             Next
-                                            BAS7111(i555) = ffhh
+                                            BAS7111(i555) = punktStroka
                                         End If
                                     End If
                                 Next
-                                Dim ggjj As String = ""
+                                Dim gruppaStroka As String = ""
                                 For i777 = 0 To BAS7111.Length - 1
                                     If i777 = 0 Then
-                                        ggjj = BAS7111(i777)
+                                        gruppaStroka = BAS7111(i777)
                                     Else
-                                        ggjj = ggjj + "^" + BAS7111(i777)
+                                        gruppaStroka = gruppaStroka + "^" + BAS7111(i777)
                                     End If
                                 Next
-                                BAS4111(i44) = ggjj
+                                BAS4111(i44) = gruppaStroka
 
                             Next
-                            Dim vbg2 As String = ""
+                            Dim spisokStroka As String = ""
                             For i888 = 0 To BAS4111.Length - 1
                                 If i888 = 0 Then
-                                    vbg2 = BAS4111(i888)
+                                    spisokStroka = BAS4111(i888)
                                 Else
-                                    vbg2 = vbg2 + "#" + BAS4111(i888)
+                                    spisokStroka = spisokStroka + "#" + BAS4111(i888)
                                 End If
                             Next
-                            DataGridView2.Rows(i).Cells(6).Value = vbg2
+                            DataGridView2.Rows(i).Cells(6).Value = spisokStroka
                         End If
                     Next
                 Catch ex As Exception
@@ -261,39 +261,39 @@ Partial Public Class Form200
                                             End If
                                         End If
 
-                                        Dim ffhh As String = ""
+                                        Dim punktStroka As String = ""
                                         For i6 = 0 To BAS811.Length - 1
                                             If i6 = 0 Then
-                                                ffhh = BAS811(i6)
+                                                punktStroka = BAS811(i6)
                                             Else
-                                                ffhh = ffhh + "*" + BAS811(i6)
+                                                punktStroka = punktStroka + "*" + BAS811(i6)
                                             End If
                                         Next
-                                        BAS711(i5) = ffhh
+                                        BAS711(i5) = punktStroka
                                     End If
                                 End If
                             Next
-                            Dim ggjj As String = ""
+                            Dim gruppaStroka As String = ""
                             For i7 = 0 To BAS711.Length - 1
                                 If BAS711(i7) <> "" Then
                                     If i7 = 0 Then
-                                        ggjj = BAS711(i7)
+                                        gruppaStroka = BAS711(i7)
                                     Else
-                                        ggjj = ggjj + "^" + BAS711(i7)
+                                        gruppaStroka = gruppaStroka + "^" + BAS711(i7)
                                     End If
                                 End If
                             Next
-                            BAS411(i4) = ggjj
+                            BAS411(i4) = gruppaStroka
                         Next
-                        Dim vbg2 As String = ""
+                        Dim spisokStroka As String = ""
                         For i8 = 0 To BAS411.Length - 1
                             If i8 = 0 Then
-                                vbg2 = BAS411(i8)
+                                spisokStroka = BAS411(i8)
                             Else
-                                vbg2 = vbg2 + "#" + BAS411(i8)
+                                spisokStroka = spisokStroka + "#" + BAS411(i8)
                             End If
                         Next
-                        DataGridView2.Rows(i0).Cells(6).Value = vbg2
+                        DataGridView2.Rows(i0).Cells(6).Value = spisokStroka
                     End If
                 Next
             Catch ex As Exception
