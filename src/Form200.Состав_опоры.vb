@@ -55,15 +55,15 @@ Partial Public Class Form200
                                             ' part, so it is left as it is.
                                             If Совместная_работа_ZENTATIX.Database1DataSet1.Каталог.Rows(g1).Item(22) IsNot DBNull.Value Then
                                                 If Совместная_работа_ZENTATIX.Database1DataSet1.Каталог.Rows(g1).Item(22) <> "" Then
-                                                    Dim flo As Integer = 0
+                                                    Dim markaPodhodit As Integer = 0
                                                     Dim d() As String = Совместная_работа_ZENTATIX.Database1DataSet1.Каталог.Rows(g1).Item(22).ToString().Split("^")
                                                     For a = 0 To d.Length - 1
                                                         If d(a) = Form1.marcaOPOR Then
-                                                            flo = 1
+                                                            markaPodhodit = 1
                                                             Exit For
                                                         End If
                                                     Next
-                                                    If flo = 0 Then
+                                                    If markaPodhodit = 0 Then
                                                         Try
                                                             ' Replacements come only from the options already in
                                                             ' this row's combo cell. Options are tried in list
@@ -135,15 +135,15 @@ iik:
                                                 If Совместная_работа_ZENTATIX.Database1DataSet1.Каталог.Rows(pgl).Item(1) + " " + Совместная_работа_ZENTATIX.Database1DataSet1.Каталог.Rows(pgl).Item(10) = pg1 Then
                                                     If Совместная_работа_ZENTATIX.Database1DataSet1.Каталог.Rows(pgl).Item(22) IsNot DBNull.Value Then
                                                         If Совместная_работа_ZENTATIX.Database1DataSet1.Каталог.Rows(pgl).Item(22) <> "" Then
-                                                            Dim flo As Integer = 0
+                                                            Dim markaPodhodit As Integer = 0
                                                             Dim d() As String = Совместная_работа_ZENTATIX.Database1DataSet1.Каталог.Rows(pgl).Item(22).ToString().Split("^")
                                                             For a = 0 To d.Length - 1
                                                                 If d(a) = Form1.marcaOPOR Then
-                                                                    flo = 1
+                                                                    markaPodhodit = 1
                                                                     Exit For
                                                                 End If
                                                             Next
-                                                            If flo = 0 Then
+                                                            If markaPodhodit = 0 Then
                                                                 Try
                                                                     ' Item(14) lists the part's alternatives, separated
                                                                     ' by "^". A part that does not fit is replaced by
@@ -187,27 +187,27 @@ iik:
 iil:
                                         Next
                                         If k = 1 Then
-                                            Dim oz As String = ""
+                                            Dim sobrannayaStroka As String = ""
                                             For a = 0 To pk.Length - 1
                                                 If a = 0 Then
-                                                    oz = pk(a)
+                                                    sobrannayaStroka = pk(a)
                                                 Else
-                                                    oz = oz & "*" & pk(a)
+                                                    sobrannayaStroka = sobrannayaStroka & "*" & pk(a)
                                                 End If
                                             Next
-                                            sp(sp1) = oz
+                                            sp(sp1) = sobrannayaStroka
                                         End If
                                     Next
                                     If k = 1 Then
-                                        Dim oz As String = ""
+                                        Dim sobrannayaStroka As String = ""
                                         For a = 0 To sp.Length - 1
                                             If a = 0 Then
-                                                oz = sp(a)
+                                                sobrannayaStroka = sp(a)
                                             Else
-                                                oz = oz & "^" & sp(a)
+                                                sobrannayaStroka = sobrannayaStroka & "^" & sp(a)
                                             End If
                                         Next
-                                        pp(pp1) = oz
+                                        pp(pp1) = sobrannayaStroka
                                     End If
                                 Next
                                 ' Column 6 is written back only when at least one name in it was
@@ -239,13 +239,13 @@ iil:
                                 ' "*" where the grid shows " ". Row 0 therefore writes the stored
                                 ' form, for example "A*B" for a cell showing "A B". If no entry
                                 ' matches, row 0 adds nothing.
-                                Dim po() As String = DataGridView2.Item(9, stroka).Value.ToString.Split("^")
-                                For u = 0 To po.Length - 1
-                                    If po(u).Replace("*", " ") = DataGridView4.Item(0, k).Value Then
+                                Dim zapisiOpor() As String = DataGridView2.Item(9, stroka).Value.ToString.Split("^")
+                                For u = 0 To zapisiOpor.Length - 1
+                                    If zapisiOpor(u).Replace("*", " ") = DataGridView4.Item(0, k).Value Then
                                         If k = DataGridView4.Rows.Count - 1 Then
-                                            y = y + po(u) + "*" + DataGridView4.Item(1, k).Value + "*" + DataGridView4.Item(2, k).Value
+                                            y = y + zapisiOpor(u) + "*" + DataGridView4.Item(1, k).Value + "*" + DataGridView4.Item(2, k).Value
                                         Else
-                                            y = y + po(u) + "*" + DataGridView4.Item(1, k).Value + "*" + DataGridView4.Item(2, k).Value + "*"
+                                            y = y + zapisiOpor(u) + "*" + DataGridView4.Item(1, k).Value + "*" + DataGridView4.Item(2, k).Value + "*"
                                         End If
                                         Exit For
                                     End If
@@ -341,31 +341,31 @@ iil:
                     DataGridView4.Rows.RemoveAt(e.RowIndex)
                     ' Column 5 is rebuilt in the same layout as in CellValueChanged, so the
                     ' deleted row's part drops out of the stored text.
-                    Dim utre As String = ""
+                    Dim sostavOpory As String = ""
                     For cik As Integer = 0 To DataGridView4.Rows.Count - 1
                         If cik = 0 Then
-                            Dim mnb() As String = DataGridView2.Item(9, stroka).Value.ToString.Split("^")
-                            For bnm1 = 0 To mnb.Length - 1
-                                If mnb(bnm1).Replace("*", " ") = DataGridView4.Item(0, cik).Value Then
+                            Dim zapisiOpor() As String = DataGridView2.Item(9, stroka).Value.ToString.Split("^")
+                            For bnm1 = 0 To zapisiOpor.Length - 1
+                                If zapisiOpor(bnm1).Replace("*", " ") = DataGridView4.Item(0, cik).Value Then
 
                                     If cik = DataGridView4.Rows.Count - 1 Then
-                                        utre = utre + mnb(bnm1) + "*" + DataGridView4.Item(1, cik).Value + "*" + DataGridView4.Item(2, cik).Value
+                                        sostavOpory = sostavOpory + zapisiOpor(bnm1) + "*" + DataGridView4.Item(1, cik).Value + "*" + DataGridView4.Item(2, cik).Value
                                     Else
-                                        utre = utre + mnb(bnm1) + "*" + DataGridView4.Item(1, cik).Value + "*" + DataGridView4.Item(2, cik).Value + "*"
+                                        sostavOpory = sostavOpory + zapisiOpor(bnm1) + "*" + DataGridView4.Item(1, cik).Value + "*" + DataGridView4.Item(2, cik).Value + "*"
                                     End If
                                     Exit For
                                 End If
                             Next
                         Else
                             If cik = DataGridView4.Rows.Count - 1 Then
-                                utre = utre + DataGridView4.Item(0, cik).Value + "*" + DataGridView4.Item(1, cik).Value + "*" + DataGridView4.Item(2, cik).Value
+                                sostavOpory = sostavOpory + DataGridView4.Item(0, cik).Value + "*" + DataGridView4.Item(1, cik).Value + "*" + DataGridView4.Item(2, cik).Value
                             Else
-                                utre = utre + DataGridView4.Item(0, cik).Value + "*" + DataGridView4.Item(1, cik).Value + "*" + DataGridView4.Item(2, cik).Value + "*"
+                                sostavOpory = sostavOpory + DataGridView4.Item(0, cik).Value + "*" + DataGridView4.Item(1, cik).Value + "*" + DataGridView4.Item(2, cik).Value + "*"
                             End If
                         End If
 
                     Next
-                    DataGridView2.Item(5, stroka).Value = utre
+                    DataGridView2.Item(5, stroka).Value = sostavOpory
 
                     ' Column 7 is rebuilt so its "*" positions still line up with the remaining
                     ' rows.
