@@ -69,22 +69,22 @@ Partial Public Class Экспресс_панель
             GoTo Met
         End If
 
-        Dim shu As Integer = 0
-        Dim shu1 As Integer = 0
-        Dim shu2 As Integer = 0
+        Dim poDiapazonu As Integer = 0
+        Dim granicaNach As Integer = 0
+        Dim granicaKon As Integer = 0
         Dim otvet As String
         Dim inser As MsgBoxStyle
         Dim zag0 As String
         Dim rez As MsgBoxResult
         Try
             If ToolStripComboBox6.SelectedIndex = 1 Then 'если по точкам
-                shu = 1
+                poDiapazonu = 1
                 Dim s As String = ""
                 Dim matches As MatchCollection
 
                 'первая точка
                 If ToolStripTextBox2.Text = "" Then
-                    shu1 = 0
+                    granicaNach = 0
                 Else
                     s = ToolStripTextBox2.Text
                     matches = Regex.Matches(s, "[0-9]+(\[0-9]+)?")
@@ -92,27 +92,27 @@ Partial Public Class Экспресс_панель
                     ' Point text is read as digit runs: one run N gives N*10000 and two runs A,B
                     ' give A*10000+B. For example "12" gives 120000 and "12.3" gives 120003. Text
                     ' with no digits or more than two runs leaves the bound at 0.
-                    If x.Length = 1 Then shu1 = CDbl(x(0)) * 10000
-                    ' shu1 is an Integer, so a first run above 214748 overflows. The empty Catch
+                    If x.Length = 1 Then granicaNach = CDbl(x(0)) * 10000
+                    ' granicaNach is an Integer, so a first run above 214748 overflows. The empty Catch
                     ' below swallows that and skips the remaining range setup.
-                    If x.Length = 2 Then shu1 = (CDbl(x(0)) * 10000) + CDbl(x(1))
+                    If x.Length = 2 Then granicaNach = (CDbl(x(0)) * 10000) + CDbl(x(1))
                 End If
 
                 'вторая точка
                 If ToolStripTextBox3.Text = "" Then
                     ' An empty second box gives 100000000, which sits above every two-run key
                     ' whose first run is below 10000. That leaves the range open at the top.
-                    shu2 = 100000000
+                    granicaKon = 100000000
                 Else
                     s = ToolStripTextBox3.Text
                     matches = Regex.Matches(s, "[0-9]+(\[0-9]+)?")
                     Dim x As String() = (From match As Match In matches Select match.Groups(0).Value).ToArray
-                    If x.Length = 1 Then shu2 = CDbl(x(0)) * 10000
-                    If x.Length = 2 Then shu2 = (CDbl(x(0)) * 10000) + CDbl(x(1))
+                    If x.Length = 1 Then granicaKon = CDbl(x(0)) * 10000
+                    If x.Length = 2 Then granicaKon = (CDbl(x(0)) * 10000) + CDbl(x(1))
                 End If
 
                 ' Rejects a range whose first bound lies above the second. Equal bounds pass.
-                If shu1 > shu2 Then
+                If granicaNach > granicaKon Then
                     MsgBox("Номер 1-ой точки/муфты д.б. больше 2-ой!!!", MsgBoxStyle.Critical Or MsgBoxStyle.SystemModal, "Ошибка")
                     GoTo Met
                 End If
@@ -232,12 +232,12 @@ Partial Public Class Экспресс_панель
                     End Try
 
                     Try
-                        ' In joint mode shu, shu1 and shu2 are reset for each line, so bounds from
+                        ' In joint mode poDiapazonu, granicaNach and granicaKon are reset for each line, so bounds from
                         ' one line never carry into the next.
                         If ToolStripComboBox6.SelectedIndex = 2 Then 'если по муфтам
-                            shu = 1
-                            shu2 = 100000000
-                            shu1 = 0
+                            poDiapazonu = 1
+                            granicaKon = 100000000
+                            granicaNach = 0
                             Dim ras As Double = 0
                             Dim ras1 As Double = 0
                             ' An empty box counts as found, so its bound stays open: 0 below or
@@ -265,11 +265,11 @@ Partial Public Class Экспресс_панель
                                     If znachz = ToolStripTextBox2.Text Then
                                         ' The joint's column 3 key becomes the bound, so the range
                                         ' then follows the same half-open test as point mode.
-                                        shu1 = DataGridView2(3, i).Value
+                                        granicaNach = DataGridView2(3, i).Value
                                         ras = 1
                                     End If
                                     If znachz = ToolStripTextBox3.Text Then
-                                        shu2 = DataGridView2(3, i).Value
+                                        granicaKon = DataGridView2(3, i).Value
                                         ras1 = 1
                                     End If
                                     ' The scan stops once both bounds are found. A later joint
@@ -285,7 +285,7 @@ Partial Public Class Экспресс_панель
                                 GoTo Met
                             End If
 
-                            If shu1 > shu2 Then
+                            If granicaNach > granicaKon Then
                                 MsgBox("Номер 1-ой точки/муфты д.б. больше 2-ой!!!", MsgBoxStyle.Critical Or MsgBoxStyle.SystemModal, "Ошибка")
                                 GoTo Met
                             End If
@@ -314,13 +314,13 @@ Partial Public Class Экспресс_панель
                             ' One progress step per row, for each line.
                             Form4.ProgressBar1.PerformStep()
                             Dim flagprov2 As Integer = 0
-                            If shu = 1 Then 'если по точкам
+                            If poDiapazonu = 1 Then 'если по точкам
                                 ' In point mode, rows marked "-//-" in column 2 are left out. In
                                 ' whole-line mode they are counted.
                                 If DataGridView2(2, i).Value <> "-//-" Then
-                                    ' Cable rows use a half-open range on column 3: shu1 <= key <
-                                    ' shu2. Supports use a closed range (see 827).
-                                    If shu1 <= DataGridView2(3, i).Value And shu2 > DataGridView2(3, i).Value Then
+                                    ' Cable rows use a half-open range on column 3: granicaNach <= key <
+                                    ' granicaKon. Supports use a closed range (see 827).
+                                    If granicaNach <= DataGridView2(3, i).Value And granicaKon > DataGridView2(3, i).Value Then
                                         If ToolStripComboBox4.Items.Count = 0 Then
                                             flagprov2 = 1
                                         Else
@@ -956,12 +956,12 @@ Partial Public Class Экспресс_панель
                         For i = 0 To DataGridView10.RowCount - 1
                             Form4.ProgressBar1.PerformStep()
                             Dim fl4 As Integer = 0
-                            If shu = 1 Then 'если по точкам
+                            If poDiapazonu = 1 Then 'если по точкам
                                 'проверяем -скрыто или нет 
                                 If DataGridView10(3, i).Value <> "-//-" Then
-                                    ' Supports use a closed range on column 38: shu1 <= key <=
-                                    ' shu2. Cable rows stop before shu2.
-                                    If shu1 <= (DataGridView10(38, i).Value) And shu2 >= (DataGridView10(38, i).Value) Then
+                                    ' Supports use a closed range on column 38: granicaNach <= key <=
+                                    ' granicaKon. Cable rows stop before granicaKon.
+                                    If granicaNach <= (DataGridView10(38, i).Value) And granicaKon >= (DataGridView10(38, i).Value) Then
 
                                         fl4 = 1
                                     End If
@@ -986,9 +986,9 @@ Partial Public Class Экспресс_панель
                                         ' Supports marked "(только опора)" in column 39 add no
                                         ' span length but are still counted as supports below.
                                         If DataGridView10(39, i).Value.ToString.Contains("(только опора)") = False Then
-                                            If shu = 1 Then 'если по точкам
+                                            If poDiapazonu = 1 Then 'если по точкам
                                                 'проверяем -скрыто или нет 
-                                                If shu2 <> DataGridView10(38, i).Value Then
+                                                If granicaKon <> DataGridView10(38, i).Value Then
                                                     ' The span length is read from element 0 of the
                                                     ' column 1 object.
                                                     znachplana = znachplana + PtrString2(0).value
@@ -1060,9 +1060,9 @@ Partial Public Class Экспресс_панель
                                     'проверяем условие-магистраль
                                     If DataGridView10(6, i).Value <> "2. Только опора" And DataGridView10(7, i).Value = "Магистральная линия" Then
 
-                                        If shu = 1 Then 'если по точкам
+                                        If poDiapazonu = 1 Then 'если по точкам
                                             'проверяем -скрыто или нет 
-                                            If shu2 <> DataGridView10(38, i).Value Then
+                                            If granicaKon <> DataGridView10(38, i).Value Then
                                                 znachplana = znachplana + PtrString2(0).value
                                             End If
                                         Else
@@ -1163,17 +1163,17 @@ Met1:
 
                 ' Two 3D points: the arrowhead at the picked point, then a vertex 10 units right
                 ' and 20 up.
-                Dim ppexit(5) As Double
-                ppexit(0) = tochkavcrtavki(0)
-                ppexit(1) = tochkavcrtavki(1)
-                ppexit(2) = 0
-                ppexit(3) = tochkavcrtavki(0) + 10
-                ppexit(4) = tochkavcrtavki(1) + 20
-                ppexit(5) = 0
+                Dim tochkiVynoski(5) As Double
+                tochkiVynoski(0) = tochkavcrtavki(0)
+                tochkiVynoski(1) = tochkavcrtavki(1)
+                tochkiVynoski(2) = 0
+                tochkiVynoski(3) = tochkavcrtavki(0) + 10
+                tochkiVynoski(4) = tochkavcrtavki(1) + 20
+                tochkiVynoski(5) = 0
 
 
                 ' The leader carries no text until TextString is set.
-                Ptr = Кабель_основная.Activdoc.ModelSpace.AddMLeader(ppexit, 0)
+                Ptr = Кабель_основная.Activdoc.ModelSpace.AddMLeader(tochkiVynoski, 0)
                 Ptr.Layer = "Кабель_Выноска трассы"
                 Ptr.TextString = znach
                 Кабель_основная.AcadApp.Update()
