@@ -99,11 +99,11 @@ Partial Public Class Экспресс_панель
                 ' Stays 0 for a "ГНБ" block; only the polyline branch can set it.
                 Dim c13 As Integer = 0
 
-                Dim klk As String = EntityEx.ObjectName
+                Dim tipObekta As String = EntityEx.ObjectName
 
 
-                If klk = "AcDbBlockReference" Or klk = "AcDbPolyline" Then
-                    If klk = "AcDbBlockReference" Then
+                If tipObekta = "AcDbBlockReference" Or tipObekta = "AcDbPolyline" Then
+                    If tipObekta = "AcDbBlockReference" Then
 
                         If EntityEx.EffectiveName = "ГНБ" Then
                             Try
@@ -176,7 +176,7 @@ Partial Public Class Экспресс_панель
                     End If
 
 
-                    If klk = "AcDbPolyline" Then
+                    If tipObekta = "AcDbPolyline" Then
                         ' DL is the polyline length; it is compared with the profile span at
                         ' the end.
                         DL = EntityEx.Length
@@ -196,23 +196,23 @@ Partial Public Class Экспресс_панель
                         ' the measure command be told apart, so the older points are neither
                         ' used nor deleted.
                         Dim STRR As String = ""
-                        Dim SST As String = Кабель_основная.Activdoc.ActiveLayer.Name
-                        Dim pan As Object
-                        Dim ccor As Object
+                        Dim tekSloi As String = Кабель_основная.Activdoc.ActiveLayer.Name
+                        Dim nabory As Object
+                        Dim nabor As Object
 
                         Try
                             Dim Eq(0 To 1) As Short
                             Dim Eq1(0 To 1) As Object
 
 
-                            pan = Кабель_основная.Activdoc.SelectionSets
+                            nabory = Кабель_основная.Activdoc.SelectionSets
 
-                            For Each ccor In pan
+                            For Each nabor In nabory
 
                                 ' SelectionSets.Add fails when a set with that name already
                                 ' exists, so any leftover "Brirolio" set is deleted first.
-                                If ccor.Name = "Brirolio" Then
-                                    ccor.Delete()
+                                If nabor.Name = "Brirolio" Then
+                                    nabor.Delete()
                                     Exit For
                                 End If
                             Next
@@ -227,16 +227,16 @@ Partial Public Class Экспресс_панель
                             Eq(0) = 0
                             Eq1(0) = "point"
                             Eq(1) = 8
-                            Eq1(1) = SST
+                            Eq1(1) = tekSloi
 
 
-                            ccor = Кабель_основная.Activdoc.SelectionSets.Add("Brirolio")
+                            nabor = Кабель_основная.Activdoc.SelectionSets.Add("Brirolio")
 
-                            Dim se = ccor
+                            Dim se = nabor
 
                             se.Select(5, , , Eq, Eq1)
 
-                            For Each el As Object In ccor
+                            For Each el As Object In nabor
                                 STRR = STRR + "^" + el.Handle
 
                             Next
@@ -250,7 +250,7 @@ Partial Public Class Экспресс_панель
                             Dim IPP(2) As Double
                             Dim Eq(0 To 1) As Short
                             Dim Eq1(0 To 1) As Object
-                            Dim MzL21 As String = ""
+                            Dim komandaMeasure As String = ""
                             Dim STR1 As String
                             STR1 = ""
                             ' The polyline is handed to the command as a (handent "...")
@@ -278,18 +278,18 @@ Partial Public Class Экспресс_панель
 
                             Else
 
-                                MzL21 = "_.measure "
-                                MzL21 = MzL21 & STR1 & vbCr & "_Y" & vbCr & Кабель_основная.RAST & vbCr
-                                Кабель_основная.Activdoc.SendCommand(MzL21)
+                                komandaMeasure = "_.measure "
+                                komandaMeasure = komandaMeasure & STR1 & vbCr & "_Y" & vbCr & Кабель_основная.RAST & vbCr
+                                Кабель_основная.Activdoc.SendCommand(komandaMeasure)
 
                             End If
 
-                            pan = Кабель_основная.Activdoc.SelectionSets
+                            nabory = Кабель_основная.Activdoc.SelectionSets
 
-                            For Each ccor In pan
+                            For Each nabor In nabory
 
-                                If ccor.Name = "Brirolio" Then
-                                    ccor.Delete()
+                                If nabor.Name = "Brirolio" Then
+                                    nabor.Delete()
                                     Exit For
                                 End If
                             Next
@@ -300,12 +300,12 @@ Partial Public Class Экспресс_панель
                             Eq(0) = 0
                             Eq1(0) = "point"
                             Eq(1) = 8
-                            Eq1(1) = SST
+                            Eq1(1) = tekSloi
 
 
-                            ccor = Кабель_основная.Activdoc.SelectionSets.Add("Brirolio")
+                            nabor = Кабель_основная.Activdoc.SelectionSets.Add("Brirolio")
 
-                            Dim se = ccor
+                            Dim se = nabor
 
                             se.Select(5, , , Eq, Eq1)
 
@@ -320,7 +320,7 @@ Partial Public Class Экспресс_панель
                             ' existed already and are skipped. Only the new points become
                             ' stations, appended from tt = 1 because slot 0 holds the first
                             ' vertex.
-                            For Each el As Object In ccor
+                            For Each el As Object In nabor
                                 If Not STRR.Contains("^" + el.Handle) = True Then
 
                                     MyArray(tt, 0) = el.Coordinates(0)
@@ -360,7 +360,7 @@ Partial Public Class Экспресс_панель
                             ' their coordinates were already copied into MyArray.
                             Try
 
-                                For Each el In ccor
+                                For Each el In nabor
                                     If Not STRR.Contains("^" + el.Handle) = True Then el.delete
                                 Next
 
@@ -512,20 +512,20 @@ Partial Public Class Экспресс_панель
 
                                     Try
                                         Dim chasti() As String = FILENAzv.Split("\")
-                                        Dim BB As String = chasti(chasti.Length - 1)
+                                        Dim imyaFaila As String = chasti(chasti.Length - 1)
                                         Dim pathh As String = Кабель_основная.Activdoc.FullName
-                                        Dim nammme As String = Кабель_основная.Activdoc.Name
+                                        Dim imyaChertezha As String = Кабель_основная.Activdoc.Name
 
 
                                         ' Removing the file name from the full name leaves the
                                         ' folder with its trailing backslash:
                                         ' "folder\plan.dwg" gives "folder\".
-                                        Dim used As String = pathh.Replace(nammme, "")
-                                        Dim mmr() As String = Directory.GetFiles(used)
-                                        For vw As Integer = 0 To mmr.Length - 1
-                                            Dim fi As New FileInfo(mmr(vw))
-                                            If fi.Name = BB Then
-                                                FILENAzv = used + BB
+                                        Dim used As String = pathh.Replace(imyaChertezha, "")
+                                        Dim failyPapki() As String = Directory.GetFiles(used)
+                                        For vw As Integer = 0 To failyPapki.Length - 1
+                                            Dim fi As New FileInfo(failyPapki(vw))
+                                            If fi.Name = imyaFaila Then
+                                                FILENAzv = used + imyaFaila
                                                 gg = 1
                                                 Exit For
                                             End If
@@ -1245,32 +1245,32 @@ Partial Public Class Экспресс_панель
 
                             Try
                                 Кабель_основная.Activdoc.Activate()
-                                Dim MMM12(2) As Double
+                                Dim tochkaPiketa(2) As Double
                                 Dim Hobj1 As Object
                                 Dim ObjectLayer As Object
 
                                 For tt3 = 0 To tt
 
-                                    MMM12(0) = MyArray(tt3, 0)
-                                    MMM12(1) = MyArray(tt3, 1)
-                                    MMM12(2) = 0
+                                    tochkaPiketa(0) = MyArray(tt3, 0)
+                                    tochkaPiketa(1) = MyArray(tt3, 1)
+                                    tochkaPiketa(2) = 0
 
                                     Try
                                         ' If inserting "Пикетаж" fails, InsertBlock1 is called
                                         ' and the insert retried, and then tried once more. If
                                         ' all three fail, the command stops and keeps the
                                         ' stations placed so far.
-                                        Hobj1 = Кабель_основная.Activdoc.ModelSpace.InsertBlock(MMM12, "Пикетаж", 0.5, 0.5, 0.5, 0)
+                                        Hobj1 = Кабель_основная.Activdoc.ModelSpace.InsertBlock(tochkaPiketa, "Пикетаж", 0.5, 0.5, 0.5, 0)
                                     Catch ex As Exception
 
                                         Try
                                             Кабель_основная.InsertBlock1()
-                                            Hobj1 = Кабель_основная.Activdoc.ModelSpace.InsertBlock(MMM12, "Пикетаж", 0.5, 0.5, 0.5, 0)
+                                            Hobj1 = Кабель_основная.Activdoc.ModelSpace.InsertBlock(tochkaPiketa, "Пикетаж", 0.5, 0.5, 0.5, 0)
 
                                         Catch
 
                                             Try
-                                                Hobj1 = Кабель_основная.Activdoc.ModelSpace.InsertBlock(MMM12, "Пикетаж", 0.5, 0.5, 0.5, 0)
+                                                Hobj1 = Кабель_основная.Activdoc.ModelSpace.InsertBlock(tochkaPiketa, "Пикетаж", 0.5, 0.5, 0.5, 0)
 
                                             Catch
                                                 MsgBox("Нет доступа к шаблону блоков, вставь блок в файл вручную!!!", vbCritical + vbSystemModal, "Ошибка")
@@ -1357,39 +1357,39 @@ Partial Public Class Экспресс_панель
                                         ' drawn even where the station block was deleted.
                                         If Кабель_основная.Priaymok = 1 Then
                                             If tt3 = 0 Then
-                                                Dim MLT12 = Nothing
+                                                Dim vynoska = Nothing
                                                 Dim faceUV(0 To 5) As Double
 
-                                                faceUV(0) = MMM12(0)
-                                                faceUV(1) = MMM12(1)
+                                                faceUV(0) = tochkaPiketa(0)
+                                                faceUV(1) = tochkaPiketa(1)
                                                 faceUV(2) = 0
 
 
-                                                faceUV(3) = MMM12(0) + 10
-                                                faceUV(4) = MMM12(1) + 20
+                                                faceUV(3) = tochkaPiketa(0) + 10
+                                                faceUV(4) = tochkaPiketa(1) + 20
                                                 faceUV(5) = 0
 
-                                                MLT12 = Кабель_основная.Activdoc.ModelSpace.AddMLeader(faceUV, 0)
+                                                vynoska = Кабель_основная.Activdoc.ModelSpace.AddMLeader(faceUV, 0)
 
-                                                MLT12.TextString = "Рабочий котлован" + vbCrLf + "2x3x1,5 м"
+                                                vynoska.TextString = "Рабочий котлован" + vbCrLf + "2x3x1,5 м"
                                             End If
 
                                             If tt3 = tt Then
-                                                Dim MLT12 = Nothing
+                                                Dim vynoska = Nothing
                                                 Dim faceUV(0 To 5) As Double
 
-                                                faceUV(0) = MMM12(0)
-                                                faceUV(1) = MMM12(1)
+                                                faceUV(0) = tochkaPiketa(0)
+                                                faceUV(1) = tochkaPiketa(1)
                                                 faceUV(2) = 0
 
 
-                                                faceUV(3) = MMM12(0) + 10
-                                                faceUV(4) = MMM12(1) + 20
+                                                faceUV(3) = tochkaPiketa(0) + 10
+                                                faceUV(4) = tochkaPiketa(1) + 20
                                                 faceUV(5) = 0
 
-                                                MLT12 = Кабель_основная.Activdoc.ModelSpace.AddMLeader(faceUV, 0)
+                                                vynoska = Кабель_основная.Activdoc.ModelSpace.AddMLeader(faceUV, 0)
 
-                                                MLT12.TextString = "Приёмный котлован" + vbCrLf + "2x3x1,5 м"
+                                                vynoska.TextString = "Приёмный котлован" + vbCrLf + "2x3x1,5 м"
 
                                             End If
 
