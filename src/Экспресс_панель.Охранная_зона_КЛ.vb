@@ -1032,8 +1032,8 @@ TTN:
                                                     ' JOIN receives the path and the piece as its
                                                     ' selections. The extra carriage return after them
                                                     ' ends the selection.
-                                                    Dim LL As String = "(handent " & Chr(34) & ppPolyLine.Handle & Chr(34) & ")" & vbCr & "(handent " & Chr(34) & RowCoord1.Handle & Chr(34) & ")" & vbCr
-                                                    Кабель_основная.Activdoc.SendCommand("_JOIN" & vbCr & LL & vbCr)
+                                                    Dim komandaJoin As String = "(handent " & Chr(34) & ppPolyLine.Handle & Chr(34) & ")" & vbCr & "(handent " & Chr(34) & RowCoord1.Handle & Chr(34) & ")" & vbCr
+                                                    Кабель_основная.Activdoc.SendCommand("_JOIN" & vbCr & komandaJoin & vbCr)
                                                     ppPolyLine.Update()
                                                     DOV(iy1, 1) = ""
                                                     oldHandle = DOV(iy1, 2)
@@ -1059,8 +1059,8 @@ TTN:
                                                     vData10(schet + 1) = boli1(1)
                                                     schet = schet + 2
 
-                                                    Dim LL As String = "(handent " & Chr(34) & ppPolyLine.Handle & Chr(34) & ")" & vbCr & "(handent " & Chr(34) & RowCoord1.Handle & Chr(34) & ")" & vbCr
-                                                    Кабель_основная.Activdoc.SendCommand("_JOIN" & vbCr & LL & vbCr)
+                                                    Dim komandaJoin As String = "(handent " & Chr(34) & ppPolyLine.Handle & Chr(34) & ")" & vbCr & "(handent " & Chr(34) & RowCoord1.Handle & Chr(34) & ")" & vbCr
+                                                    Кабель_основная.Activdoc.SendCommand("_JOIN" & vbCr & komandaJoin & vbCr)
                                                     ppPolyLine.Update()
                                                     DOV(iy1, 1) = ""
                                                     oldHandle = DOV(iy1, 2)
@@ -1117,8 +1117,8 @@ TTN:
 
                                                 End Try
 
-                                                Dim LL As String = "(handent " & Chr(34) & ppPolyLine.Handle & Chr(34) & ")" & vbCr & "(handent " & Chr(34) & RowCoord1.Handle & Chr(34) & ")" & vbCr
-                                                Кабель_основная.Activdoc.SendCommand("_JOIN" & vbCr & LL & vbCr)
+                                                Dim komandaJoin As String = "(handent " & Chr(34) & ppPolyLine.Handle & Chr(34) & ")" & vbCr & "(handent " & Chr(34) & RowCoord1.Handle & Chr(34) & ")" & vbCr
+                                                Кабель_основная.Activdoc.SendCommand("_JOIN" & vbCr & komandaJoin & vbCr)
                                                 ppPolyLine.Update()
                                                 DOV(iy1, 1) = ""
                                                 oldHandle = DOV(iy1, 2)
@@ -1151,8 +1151,8 @@ TTN:
                                                 End Try
 
 
-                                                Dim LL As String = "(handent " & Chr(34) & ppPolyLine.Handle & Chr(34) & ")" & vbCr & "(handent " & Chr(34) & RowCoord1.Handle & Chr(34) & ")" & vbCr
-                                                Кабель_основная.Activdoc.SendCommand("_JOIN" & vbCr & LL & vbCr)
+                                                Dim komandaJoin As String = "(handent " & Chr(34) & ppPolyLine.Handle & Chr(34) & ")" & vbCr & "(handent " & Chr(34) & RowCoord1.Handle & Chr(34) & ")" & vbCr
+                                                Кабель_основная.Activdoc.SendCommand("_JOIN" & vbCr & komandaJoin & vbCr)
                                                 ppPolyLine.Update()
                                                 DOV(iy1, 1) = ""
                                                 oldHandle = DOV(iy1, 2)
@@ -1215,42 +1215,42 @@ TTN:
                         If massel2 = 0 Then
 
                             ppPolyLine.Closed = True
-                            Dim pp As Object
+                            Dim otstup As Object
                             Try
-                                pp = ppPolyLine.Offset(-razmeroz)
-                                pp(0).Layer = "Кабель_Охранная зона"
+                                otstup = ppPolyLine.Offset(-razmeroz)
+                                otstup(0).Layer = "Кабель_Охранная зона"
                             Catch ex As Exception
                                 error_text = 1
                             End Try
 
                             Try
-                                pp = ppPolyLine.Offset(razmeroz)
+                                otstup = ppPolyLine.Offset(razmeroz)
                                 ppPolyLine.Delete()
-                                pp(0).Layer = "Кабель_Охранная зона"
+                                otstup(0).Layer = "Кабель_Охранная зона"
                             Catch ex As Exception
                                 error_text1 = 1
                             End Try
 
                         Else
                             ' An open path (any cable polyline, or a first row with the
-                            ' single-line layout) gets one outline. The offsets on both sides, pp
-                            ' and qq, are joined into a closed ring. Offset keeps the source
+                            ' single-line layout) gets one outline. The offsets on both sides, otstupMinus
+                            ' and otstupPlus, are joined into a closed ring. Offset keeps the source
                             ' direction, so both run from the start end to the far end. Appending
-                            ' qq's last vertex to pp caps the far end, JOIN adds qq, and Closed =
+                            ' otstupPlus's last vertex to otstupMinus caps the far end, JOIN adds otstupPlus, and Closed =
                             ' True caps the start end. Example: a path A to B gives
                             ' A'→B'→B''→A''→A'.
                             Try
-                                Dim pp = Nothing
-                                Dim qq = Nothing
+                                Dim otstupMinus = Nothing
+                                Dim otstupPlus = Nothing
                                 Try
-                                    pp = ppPolyLine.Offset(-razmeroz)
-                                    pp(0).Layer = "Кабель_Охранная зона"
+                                    otstupMinus = ppPolyLine.Offset(-razmeroz)
+                                    otstupMinus(0).Layer = "Кабель_Охранная зона"
                                 Catch ex As Exception
 
                                 End Try
                                 Try
-                                    qq = ppPolyLine.Offset(razmeroz)
-                                    qq(0).Layer = "Кабель_Охранная зона"
+                                    otstupPlus = ppPolyLine.Offset(razmeroz)
+                                    otstupPlus(0).Layer = "Кабель_Охранная зона"
                                 Catch ex As Exception
 
                                 End Try
@@ -1258,30 +1258,30 @@ TTN:
                                 Try
                                     Dim CoordN(2) As Double
                                     Dim Coord10(2) As Double
-                                    ' Holds up to 5000 vertices of pp, including the cap vertex.
+                                    ' Holds up to 5000 vertices of otstupMinus, including the cap vertex.
                                     Dim vData11(10000) As Double
                                     Dim schetN As Integer = 0
 
-                                    For i6 As Object = 0 To pp(0).Coordinates.Length / 2 - 1
-                                        CoordN = pp(0).Coordinate(i6)
+                                    For i6 As Object = 0 To otstupMinus(0).Coordinates.Length / 2 - 1
+                                        CoordN = otstupMinus(0).Coordinate(i6)
                                         vData11(schetN) = CoordN(0)
                                         vData11(schetN + 1) = CoordN(1)
                                         schetN = schetN + 2
                                     Next
 
-                                    Coord10 = qq(0).Coordinate(qq(0).Coordinates.Length / 2 - 1)
+                                    Coord10 = otstupPlus(0).Coordinate(otstupPlus(0).Coordinates.Length / 2 - 1)
                                     vData11(schetN) = Coord10(0)
                                     vData11(schetN + 1) = Coord10(1)
                                     schetN = schetN + 2
                                     ReDim Preserve vData11(schetN - 1)
-                                    pp(0).Coordinates = vData11
-                                    ' JOIN merges qq onto pp so the zone becomes one closed
+                                    otstupMinus(0).Coordinates = vData11
+                                    ' JOIN merges otstupPlus onto otstupMinus so the zone becomes one closed
                                     ' polyline. The centre path ppPolyLine is deleted afterwards.
-                                    Dim LL As String = "(handent " & Chr(34) & pp(0).Handle & Chr(34) & ")" & vbCr & "(handent " & Chr(34) & qq(0).Handle & Chr(34) & ")" & vbCr
-                                    Кабель_основная.Activdoc.SendCommand("_JOIN" & vbCr & LL & vbCr)
-                                    pp(0).Update()
-                                    pp(0).Closed = True
-                                    pp(0).Layer = "Кабель_Охранная зона"
+                                    Dim komandaJoin As String = "(handent " & Chr(34) & otstupMinus(0).Handle & Chr(34) & ")" & vbCr & "(handent " & Chr(34) & otstupPlus(0).Handle & Chr(34) & ")" & vbCr
+                                    Кабель_основная.Activdoc.SendCommand("_JOIN" & vbCr & komandaJoin & vbCr)
+                                    otstupMinus(0).Update()
+                                    otstupMinus(0).Closed = True
+                                    otstupMinus(0).Layer = "Кабель_Охранная зона"
                                 Catch ex As Exception
                                     error_text = 1
                                     error_text1 = 1
