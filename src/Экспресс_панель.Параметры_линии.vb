@@ -26,13 +26,13 @@ Partial Public Class Экспресс_панель
 
     ' The document name is taken before FunCAD runs. If the active drawing changes, the loaded
     ' line belongs to another drawing and the selection is reset.
-    Dim aaa As String = Кабель_основная.Activdoc.Name
+    Dim imyaChertezha As String = Кабель_основная.Activdoc.Name
 
     Dim jik As Integer = 0
     Кабель_основная.FunCAD(jik, Кабель_основная.AcadApp, Кабель_основная.Activdoc)
     ' jik = 1 jumps past the Form4.Close at the end of the method.
     If jik = 1 Then GoTo 111
-    If Кабель_основная.Activdoc.Name <> aaa Then
+    If Кабель_основная.Activdoc.Name <> imyaChertezha Then
       ToolStripSplitButton2.Text = "Выберите линию!"
       Try
         ' "Выберите линию!" has 15 characters, so this sets the narrow 700-pixel form.
@@ -69,12 +69,12 @@ Partial Public Class Экспресс_панель
     Dim winz As Integer = 0
     Dim oknoD(2) As Double
     Dim oknoG(2) As Double
-    ' glx and dlx start high as the running X and Y minimum. gly and dly start low as the running
+    ' minX and minY start high as the running X and Y minimum. maxX and maxY start low as the running
     ' X and Y maximum.
-    Dim glx As Double = 1000000000
-    Dim gly As Double = -100000000
-    Dim dlx As Double = 1000000000
-    Dim dly As Double = -100000000
+    Dim minX As Double = 1000000000
+    Dim maxX As Double = -100000000
+    Dim minY As Double = 1000000000
+    Dim maxY As Double = -100000000
     Dim sumzaniatieG As Double = 0
     Dim sumzaniatieINN As Double = 0
     Dim sumINN As Double = 0
@@ -196,20 +196,20 @@ Partial Public Class Экспресс_панель
                 If DataGridView2.Item(2, i1).Value = "-//-" Then 'Пропускаем -//-
                   tr_nomer = 1
                 End If
-                Dim glG As Object = Nothing
-                glG = DataGridView2.Item(12, i1).Value
+                Dim tochka As Object = Nothing
+                tochka = DataGridView2.Item(12, i1).Value
                 ' Index 0 of the column 12 point is X and index 1 is Y.
-                If glG(0) > gly Then
-                  gly = glG(0) 'Получение граничных координат (X max)
+                If tochka(0) > maxX Then
+                  maxX = tochka(0) 'Получение граничных координат (X max)
                 End If
-                If glG(0) < glx Then
-                  glx = glG(0) 'Получение граничных координат (X min)
+                If tochka(0) < minX Then
+                  minX = tochka(0) 'Получение граничных координат (X min)
                 End If
-                If glG(1) > dly Then
-                  dly = glG(1) 'Получение граничных координат (Y max)
+                If tochka(1) > maxY Then
+                  maxY = tochka(1) 'Получение граничных координат (Y max)
                 End If
-                If glG(1) < dlx Then
-                  dlx = glG(1) 'Получение граничных координат (Y min)
+                If tochka(1) < minY Then
+                  minY = tochka(1) 'Получение граничных координат (Y min)
                 End If
                 sumzaniatieG = sumzaniatieG + DataGridView2.Item(8, i1).Value 'Суммируем протяженность по плану
                 ' Gnoy is counted before the crossing's length is stored, so row Gnoy - 1 of
@@ -396,30 +396,30 @@ Partial Public Class Экспресс_панель
                 Dim oknoG11(2) As Double
                 oknoG1 = DataGridView2.Item(12, i1).Value
                 oknoG11 = DataGridView2.Item(13, i1).Value
-                If oknoG1(0) > gly Then
-                  gly = oknoG1(0) 'Получение граничных координат (X max)
+                If oknoG1(0) > maxX Then
+                  maxX = oknoG1(0) 'Получение граничных координат (X max)
                 End If
-                If oknoG1(0) < glx Then
-                  glx = oknoG1(0) 'Получение граничных координат (X min)
+                If oknoG1(0) < minX Then
+                  minX = oknoG1(0) 'Получение граничных координат (X min)
                 End If
-                If oknoG1(1) > dly Then
-                  dly = oknoG1(1) 'Получение граничных координат (Y max)
+                If oknoG1(1) > maxY Then
+                  maxY = oknoG1(1) 'Получение граничных координат (Y max)
                 End If
-                If oknoG1(1) < dlx Then
-                  dlx = oknoG1(1) 'Получение граничных координат (Y min)
+                If oknoG1(1) < minY Then
+                  minY = oknoG1(1) 'Получение граничных координат (Y min)
                 End If
 
-                If oknoG11(0) > gly Then
-                  gly = oknoG11(0) 'Получение граничных координат (X max)
+                If oknoG11(0) > maxX Then
+                  maxX = oknoG11(0) 'Получение граничных координат (X max)
                 End If
-                If oknoG11(0) < glx Then
-                  glx = oknoG11(0) 'Получение граничных координат (X min)
+                If oknoG11(0) < minX Then
+                  minX = oknoG11(0) 'Получение граничных координат (X min)
                 End If
-                If oknoG11(1) > dly Then
-                  dly = oknoG11(1) 'Получение граничных координат (Y max)
+                If oknoG11(1) > maxY Then
+                  maxY = oknoG11(1) 'Получение граничных координат (Y max)
                 End If
-                If oknoG11(1) < dlx Then
-                  dlx = oknoG11(1) 'Получение граничных координат (Y min)
+                If oknoG11(1) < minY Then
+                  minY = oknoG11(1) 'Получение граничных координат (Y min)
                 End If
 
                 sumzaniatieG = sumzaniatieG + DataGridView2.Item(8, i1).Value 'Суммируем протяженность по плану
@@ -543,14 +543,14 @@ Partial Public Class Экспресс_панель
           ' Zoom to the collected extents if either the X range or the Y range is non-zero. Only
           ' when every point coincides is a 60 by 60 box used instead: the point (100,200) gives a
           ' zoom from (70,170) to (130,230).
-          If glx <> gly Or dlx <> dly Then
-            oknoG(0) = glx
-            oknoG(1) = dlx
-            oknoD(0) = gly
-            oknoD(1) = dly
+          If minX <> maxX Or minY <> maxY Then
+            oknoG(0) = minX
+            oknoG(1) = minY
+            oknoD(0) = maxX
+            oknoD(1) = maxY
           Else
-            oknoG(0) = glx - 30
-            oknoG(1) = dlx - 30
+            oknoG(0) = minX - 30
+            oknoG(1) = minY - 30
             oknoD(0) = oknoG(0) + 60
             oknoD(1) = oknoG(1) + 60
           End If
