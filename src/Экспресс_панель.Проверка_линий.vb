@@ -129,10 +129,10 @@ Partial Public Class Экспресс_панель
         Dim STR_OSH As String = ""
         Dim Pmin(2) As Double
         Dim Pmax(2) As Double
-        Dim BD000 As Double = 1000000000
-        Dim BD001 As Double = -100000000
-        Dim BD990 As Double = 1000000000
-        Dim BD991 As Double = -100000000
+        Dim Xmin As Double = 1000000000
+        Dim Xmax As Double = -100000000
+        Dim Ymin As Double = 1000000000
+        Dim Ymax As Double = -100000000
         Dim ITOG_STROKA_LINII As String = ""
 
         Try
@@ -168,10 +168,10 @@ Partial Public Class Экспресс_панель
                                     ' fields. Field 0 is matched against the text of
                                     ' ToolStripComboBox4, field 1 is an optional length, and field
                                     ' 2 is the joint kind.
-                                    Dim MASS777() As String = DataGridView2.Item(18, N1).Value.ToString.Split(New Char() {CType("^", Char)})
-                                    For C1 = 0 To MASS777.Length - 1
-                                        Dim MASS888() As String = MASS777(C1).Split(New Char() {CType("*", Char)})
-                                        If MASS888(0) = ToolStripComboBox4.Text Then
+                                    Dim MassZapisei() As String = DataGridView2.Item(18, N1).Value.ToString.Split(New Char() {CType("^", Char)})
+                                    For C1 = 0 To MassZapisei.Length - 1
+                                        Dim MassPolei() As String = MassZapisei(C1).Split(New Char() {CType("*", Char)})
+                                        If MassPolei(0) = ToolStripComboBox4.Text Then
                                             ' Values are padded with spaces so Contains matches
                                             ' whole tokens. For example, " 5 " is not found inside
                                             ' " 15 ". Column 3 is compared, and the column 2 value
@@ -310,10 +310,10 @@ Partial Public Class Экспресс_панель
                                             If ToolStripComboBox4.SelectedIndex <= 0 Then
                                                 PROV = 1
                                             Else
-                                                Dim MASS777() As String = DataGridView2.Item(18, N).Value.ToString.Split(New Char() {CType("^", Char)})
-                                                For C1 = 0 To MASS777.Length - 1
-                                                    Dim MASS888() As String = MASS777(C1).Split(New Char() {CType("*", Char)})
-                                                    If MASS888(0) = ToolStripComboBox4.Text Then
+                                                Dim MassZapisei() As String = DataGridView2.Item(18, N).Value.ToString.Split(New Char() {CType("^", Char)})
+                                                For C1 = 0 To MassZapisei.Length - 1
+                                                    Dim MassPolei() As String = MassZapisei(C1).Split(New Char() {CType("*", Char)})
+                                                    If MassPolei(0) = ToolStripComboBox4.Text Then
                                                         PROV = 1
                                                         Exit For
                                                     End If
@@ -331,10 +331,10 @@ Partial Public Class Экспресс_панель
                                     If ToolStripComboBox4.SelectedIndex <= 0 Then
                                         PROV = 1
                                     Else
-                                        Dim MASS777() As String = DataGridView2.Item(18, N).Value.ToString.Split(New Char() {CType("^", Char)})
-                                        For C1 = 0 To MASS777.Length - 1
-                                            Dim MASS888() As String = MASS777(C1).Split(New Char() {CType("*", Char)})
-                                            If MASS888(0) = ToolStripComboBox4.Text Then
+                                        Dim MassZapisei() As String = DataGridView2.Item(18, N).Value.ToString.Split(New Char() {CType("^", Char)})
+                                        For C1 = 0 To MassZapisei.Length - 1
+                                            Dim MassPolei() As String = MassZapisei(C1).Split(New Char() {CType("*", Char)})
+                                            If MassPolei(0) = ToolStripComboBox4.Text Then
                                                 PROV = 1
                                                 Exit For
                                             End If
@@ -354,10 +354,10 @@ Partial Public Class Экспресс_панель
                                     Dim MassTEST1 As Object = Nothing
                                     MassTEST1 = DataGridView2.Item(12, N).Value
                                     ' Column 12 holds an array with X at index 0 and Y at index 1.
-                                    If MassTEST1(0) > BD001 Then BD001 = MassTEST1(0) 'X max
-                                    If MassTEST1(0) < BD000 Then BD000 = MassTEST1(0) 'x min
-                                    If MassTEST1(1) > BD991 Then BD991 = MassTEST1(1) 'Y max
-                                    If MassTEST1(1) < BD990 Then BD990 = MassTEST1(1) 'Y min
+                                    If MassTEST1(0) > Xmax Then Xmax = MassTEST1(0) 'X max
+                                    If MassTEST1(0) < Xmin Then Xmin = MassTEST1(0) 'x min
+                                    If MassTEST1(1) > Ymax Then Ymax = MassTEST1(1) 'Y max
+                                    If MassTEST1(1) < Ymin Then Ymin = MassTEST1(1) 'Y min
                                     DLUSTROK = DLUSTROK + DataGridView2.Item(8, N).Value
 
 
@@ -453,11 +453,11 @@ Partial Public Class Экспресс_панель
                                             ' With a filter chosen, the row's lengths come only
                                             ' from its matching column 18 entry. Field 1, when
                                             ' filled, replaces both column 9 and column 8.
-                                            Dim MASS777() As String = DataGridView2.Item(18, N).Value.ToString.Split(New Char() {CType("^", Char)})
-                                            For C1 = 0 To MASS777.Length - 1
-                                                Dim MASS888() As String = MASS777(C1).Split(New Char() {CType("*", Char)})
-                                                If MASS888(0) = ToolStripComboBox4.Text Then
-                                                    If MASS888(1) = "" Then
+                                            Dim MassZapisei() As String = DataGridView2.Item(18, N).Value.ToString.Split(New Char() {CType("^", Char)})
+                                            For C1 = 0 To MassZapisei.Length - 1
+                                                Dim MassPolei() As String = MassZapisei(C1).Split(New Char() {CType("*", Char)})
+                                                If MassPolei(0) = ToolStripComboBox4.Text Then
+                                                    If MassPolei(1) = "" Then
                                                         If DataGridView2.Item(9, N).Value <> "" And DataGridView2.Item(9, N).Value <> Nothing Then
                                                             Try
                                                                 DLTRUB = DLTRUB + DataGridView2.Item(9, N).Value.ToString.Replace(".", ",")
@@ -473,9 +473,9 @@ Partial Public Class Экспресс_панель
                                                             End If
                                                         End If
                                                     Else
-                                                        DLTRUB = DLTRUB + MASS888(1)
+                                                        DLTRUB = DLTRUB + MassPolei(1)
                                                         If DataGridView2.Item(6, N).Value = "ГНБ" Then
-                                                            DLGNB = DLGNB + MASS888(1)
+                                                            DLGNB = DLGNB + MassPolei(1)
                                                         End If
                                                     End If
 
@@ -484,12 +484,12 @@ Partial Public Class Экспресс_панель
                                                         ' has a third field equal to "Соед." or "Тран.".
                                                         ' Joints of any other kind are not counted at all
                                                         ' under a filter.
-                                                        If MASS888.Length = 3 Then
-                                                            If MASS888(2) = "Соед." Then
+                                                        If MassPolei.Length = 3 Then
+                                                            If MassPolei(2) = "Соед." Then
                                                                 NMUFTSOED = NMUFTSOED + 1
                                                                 NMUFTall = NMUFTall + 1
                                                             End If
-                                                            If MASS888(2) = "Тран." Then
+                                                            If MassPolei(2) = "Тран." Then
                                                                 NMUFTTRAN = NMUFTTRAN + 1
                                                                 NMUFTall = NMUFTall + 1
                                                             End If
@@ -541,15 +541,15 @@ Partial Public Class Экспресс_панель
                                     PMM1 = DataGridView2.Item(12, N).Value
                                     PMM2 = DataGridView2.Item(13, N).Value
 
-                                    If PMM1(0) > BD001 Then BD001 = PMM1(0) 'X max
-                                    If PMM1(0) < BD000 Then BD000 = PMM1(0) 'x min
-                                    If PMM1(1) > BD991 Then BD991 = PMM1(1) 'Y max
-                                    If PMM1(1) < BD990 Then BD990 = PMM1(1) 'Y min
+                                    If PMM1(0) > Xmax Then Xmax = PMM1(0) 'X max
+                                    If PMM1(0) < Xmin Then Xmin = PMM1(0) 'x min
+                                    If PMM1(1) > Ymax Then Ymax = PMM1(1) 'Y max
+                                    If PMM1(1) < Ymin Then Ymin = PMM1(1) 'Y min
 
-                                    If PMM2(0) > BD001 Then BD001 = PMM2(0) 'X max
-                                    If PMM2(0) < BD000 Then BD000 = PMM2(0) 'x min
-                                    If PMM2(1) > BD991 Then BD991 = PMM2(1) 'Y max
-                                    If PMM2(1) < BD990 Then BD990 = PMM2(1) 'Y min
+                                    If PMM2(0) > Xmax Then Xmax = PMM2(0) 'X max
+                                    If PMM2(0) < Xmin Then Xmin = PMM2(0) 'x min
+                                    If PMM2(1) > Ymax Then Ymax = PMM2(1) 'Y max
+                                    If PMM2(1) < Ymin Then Ymin = PMM2(1) 'Y min
 
                                     DLUSTROK = DLUSTROK + DataGridView2.Item(8, N).Value
                                     If ToolStripComboBox4.Items.Count = 0 Then
@@ -600,11 +600,11 @@ Partial Public Class Экспресс_панель
 
 
                                         Else
-                                            Dim MASS777() As String = DataGridView2.Item(18, N).Value.ToString.Split(New Char() {CType("^", Char)})
-                                            For C1 = 0 To MASS777.Length - 1
-                                                Dim MASS888() As String = MASS777(C1).Split(New Char() {CType("*", Char)})
-                                                If MASS888(0) = ToolStripComboBox4.Text Then
-                                                    If MASS888(1) = "" Then
+                                            Dim MassZapisei() As String = DataGridView2.Item(18, N).Value.ToString.Split(New Char() {CType("^", Char)})
+                                            For C1 = 0 To MassZapisei.Length - 1
+                                                Dim MassPolei() As String = MassZapisei(C1).Split(New Char() {CType("*", Char)})
+                                                If MassPolei(0) = ToolStripComboBox4.Text Then
+                                                    If MassPolei(1) = "" Then
                                                         If DataGridView2.Item(9, N).Value <> "" And DataGridView2.Item(9, N).Value <> Nothing Then
                                                             Try
                                                                 DLTRUB = DLTRUB + DataGridView2.Item(9, N).Value.ToString.Replace(".", ",")
@@ -614,7 +614,7 @@ Partial Public Class Экспресс_панель
                                                             DLTRUB = DLTRUB + DataGridView2.Item(8, N).Value
                                                         End If
                                                     Else
-                                                        DLTRUB = DLTRUB + MASS888(1)
+                                                        DLTRUB = DLTRUB + MassPolei(1)
                                                     End If
 
 
@@ -675,16 +675,16 @@ Partial Public Class Экспресс_панель
                     ' A window of 60 by 60 is built only when both the X range and the Y range are
                     ' zero. For a single point at (100, 200) the window is (70, 170) to (130,
                     ' 230). If only one axis has a zero range, the window is used as it stands.
-                    If BD001 <> BD000 Or BD991 <> BD990 Then
+                    If Xmax <> Xmin Or Ymax <> Ymin Then
 
-                        Pmin(0) = BD000
-                        Pmin(1) = BD990
-                        Pmax(0) = BD001
-                        Pmax(1) = BD991
+                        Pmin(0) = Xmin
+                        Pmin(1) = Ymin
+                        Pmax(0) = Xmax
+                        Pmax(1) = Ymax
 
                     Else
-                        Pmin(0) = BD000 - 30
-                        Pmin(1) = BD990 - 30
+                        Pmin(0) = Xmin - 30
+                        Pmin(1) = Ymin - 30
                         Pmax(0) = Pmin(0) + 60
                         Pmax(1) = Pmin(1) + 60
                     End If
@@ -805,19 +805,19 @@ Partial Public Class Экспресс_панель
 
                         For N = 0 To DataGridView10.RowCount - 1
                             Form4.ProgressBar1.PerformStep()
-                            Dim MMVH As Integer = 0
+                            Dim VDiapazone As Integer = 0
 
                             If NZ1 = 1 Then
                                 If DataGridView10.Item(3, N).Value <> "-//-" Then
                                     ' Column 38 holds the support number used by the range, and
                                     ' both bounds are inclusive.
-                                    If NZer <= DataGridView10.Item(38, N).Value And MassDI >= DataGridView10.Item(38, N).Value Then MMVH = 1
+                                    If NZer <= DataGridView10.Item(38, N).Value And MassDI >= DataGridView10.Item(38, N).Value Then VDiapazone = 1
                                 End If
                             Else
-                                MMVH = 1
+                                VDiapazone = 1
                             End If
 
-                            If MMVH = 1 Then
+                            If VDiapazone = 1 Then
 
 
                                 Dim reader0 As Object
@@ -961,10 +961,10 @@ Partial Public Class Экспресс_панель
                                 ' Every support that passes the range widens the extent by its
                                 ' column 11 point.
                                 NOMER1 = 1
-                                If reader0(0) > BD001 Then BD001 = reader0(0) 'X max
-                                If reader0(0) < BD000 Then BD000 = reader0(0) 'x min
-                                If reader0(1) > BD991 Then BD991 = reader0(1) 'Y max
-                                If reader0(1) < BD990 Then BD990 = reader0(1) 'Y min
+                                If reader0(0) > Xmax Then Xmax = reader0(0) 'X max
+                                If reader0(0) < Xmin Then Xmin = reader0(0) 'x min
+                                If reader0(1) > Ymax Then Ymax = reader0(1) 'Y max
+                                If reader0(1) < Ymin Then Ymin = reader0(1) 'Y min
                             End If
 
                         Next
@@ -978,17 +978,17 @@ Partial Public Class Экспресс_панель
 
                     NOMER = 1
 
-                    If BD001 <> BD000 Or BD991 <> BD990 Then
+                    If Xmax <> Xmin Or Ymax <> Ymin Then
 
-                        Pmin(0) = BD000
-                        Pmin(1) = BD990
-                        Pmax(0) = BD001
-                        Pmax(1) = BD991
+                        Pmin(0) = Xmin
+                        Pmin(1) = Ymin
+                        Pmax(0) = Xmax
+                        Pmax(1) = Ymax
 
                     Else
 
-                        Pmin(0) = BD000 - 30
-                        Pmin(1) = BD990 - 30
+                        Pmin(0) = Xmin - 30
+                        Pmin(1) = Ymin - 30
                         Pmax(0) = Pmin(0) + 60
                         Pmax(1) = Pmin(1) + 60
                     End If
