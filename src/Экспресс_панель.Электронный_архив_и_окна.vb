@@ -23,19 +23,19 @@ Partial Public Class Экспресс_панель
                             MsgBox("Выберите файлы для архива!!!", vbSystemModal + vbCritical, "Ошибка")
                             Exit Sub
                         End If
-                        Dim Filttt As String() = FL.FileNames
+                        Dim vybrannyeFaily As String() = FL.FileNames
                         'проверяем не открыты ли файлы
                         Dim otkr As String = ""
                         Try
                             Dim A1 As Object = Nothing
                             For l As Integer = 0 To li - 1
                                 Try
-                                    A1 = New System.IO.DirectoryInfo(Filttt(l))
+                                    A1 = New System.IO.DirectoryInfo(vybrannyeFaily(l))
                                     ' Renaming fails while another program holds the file open, so
                                     ' a rename there and straight back serves as the open-file
                                     ' check.
-                                    My.Computer.FileSystem.RenameFile(Filttt(l), A1.Name + "1")
-                                    My.Computer.FileSystem.RenameFile(Filttt(l) + "1", A1.Name)
+                                    My.Computer.FileSystem.RenameFile(vybrannyeFaily(l), A1.Name + "1")
+                                    My.Computer.FileSystem.RenameFile(vybrannyeFaily(l) + "1", A1.Name)
                                 Catch ex As Exception
                                     ' Every file that could not be renamed is listed, so the user
                                     ' sees all open files at once.
@@ -52,7 +52,7 @@ Partial Public Class Экспресс_панель
 
                         ' The archive folder is made next to the first selected file, even if the
                         ' others are in other folders.
-                        Dim filepath1 As String = Path.GetDirectoryName(Filttt(0)) 'папка из первого выбранного файла
+                        Dim filepath1 As String = Path.GetDirectoryName(vybrannyeFaily(0)) 'папка из первого выбранного файла
                         ' Colons are not allowed in Windows file names, so the time part of the
                         ' folder name is written with dashes, e.g. 14:05:09 becomes 14-05-09.
                         Dim file1 As String = filepath1 + "\!Электронный архив_" + My.Computer.Clock.LocalTime.ToString.Replace(":", "-") 'папка новая
@@ -66,14 +66,14 @@ Partial Public Class Экспресс_панель
                         Form4.ProgressBar1.Maximum = li
                         For k As Integer = 0 To li - 1
                             Form4.ProgressBar1.PerformStep()
-                            If Filttt(k).ToLower.Contains(".dwg") Then
+                            If vybrannyeFaily(k).ToLower.Contains(".dwg") Then
                                 Dim bbs As Integer = 0
                                 Кабель_основная.FunCADplus(bbs, AcadApp, j)
                                 If bbs = 1 Then Exit Try
                                 Try
-                                    Dim Fii As New FileInfo(Filttt(k))
+                                    Dim Fii As New FileInfo(vybrannyeFaily(k))
                                     AcadApp.Visible = False
-                                    Doc = AcadApp.Documents.Open(Filttt(k))
+                                    Doc = AcadApp.Documents.Open(vybrannyeFaily(k))
                                     Doc.Save()
                                     ' With FILEDIA at 0, the CAD program takes file names from the
                                     ' command line rather than a dialog, so the scripted answers
@@ -95,9 +95,9 @@ Partial Public Class Экспресс_панель
                                 End Try
                             Else
                                 ' Office lock files (~$) and .bak backups are not archived.
-                                If Not Filttt(k).Contains("~$") And Not Filttt(k).Contains(".bak") Then
-                                    Dim fi As New FileInfo(Filttt(k))
-                                    If fi.Attributes <> FileAttributes.Directory Then FileIO.FileSystem.CopyFile(Filttt(k), file1 + "\" + fi.Name)
+                                If Not vybrannyeFaily(k).Contains("~$") And Not vybrannyeFaily(k).Contains(".bak") Then
+                                    Dim fi As New FileInfo(vybrannyeFaily(k))
+                                    If fi.Attributes <> FileAttributes.Directory Then FileIO.FileSystem.CopyFile(vybrannyeFaily(k), file1 + "\" + fi.Name)
                                 End If
                             End If
                         Next
