@@ -627,32 +627,32 @@ Partial Public Class Экспресс_панель
                                         Dim plan4 As Double = 0
                                         For j = 0 To KOLzapicey - 1
                                             tbl.SetText(j + 2, 0, "ГНБ т." + BLOK(j, 2) + " - т." + BLOK(j, 3) + vbCrLf + "(" + BLOK(j, 6) + ")")
-                                            Dim planfXXX As Double = 0
-                                            Dim planfXXX1 As Double = 0
+                                            Dim dlinaTruby1 As Double = 0
+                                            Dim dlinaTruby2 As Double = 0
                                             ' With two pipes, each cell gets two stacked values.
                                             ' kol1 still counts the crossing once, while plan12
                                             ' adds both lengths, so "120^130" adds 250.
                                             If BLOK(j, 7) = "2" Then
                                                 tbl.SetText(j + 2, 1, "2")
                                                 Dim strsf() As String = BLOK(j, 4).ToString.Split("^")
-                                                Dim WOWST As String = ""
+                                                Dim dlinyTekst As String = ""
                                                 For i66 As Integer = 0 To strsf.Length - 1
                                                     If i66 = 0 Then
-                                                        WOWST = strsf(i66)
+                                                        dlinyTekst = strsf(i66)
                                                     Else
-                                                        WOWST = WOWST + vbCrLf + strsf(i66)
+                                                        dlinyTekst = dlinyTekst + vbCrLf + strsf(i66)
                                                     End If
                                                 Next
                                                 Try
                                                     ' A missing or unparsable second length leaves
-                                                    ' planfXXX1 at 0.
-                                                    planfXXX = strsf(0)
-                                                    planfXXX1 = strsf(1)
+                                                    ' dlinaTruby2 at 0.
+                                                    dlinaTruby1 = strsf(0)
+                                                    dlinaTruby2 = strsf(1)
                                                 Catch
                                                 End Try
-                                                tbl.SetText(j + 2, 2, WOWST)
+                                                tbl.SetText(j + 2, 2, dlinyTekst)
                                                 kol1 = kol1 + 1
-                                                plan12 = plan12 + planfXXX + planfXXX1
+                                                plan12 = plan12 + dlinaTruby1 + dlinaTruby2
                                             Else
                                                 tbl.SetText(j + 2, 1, "1")
                                                 tbl.SetText(j + 2, 2, BLOK(j, 4))
@@ -660,9 +660,9 @@ Partial Public Class Экспресс_панель
                                                 ' that is not a number throws into the Catch of the
                                                 ' Try at 499, and the remaining rows and the totals
                                                 ' are not written.
-                                                planfXXX = BLOK(j, 4).ToString.Split("^")(0)
+                                                dlinaTruby1 = BLOK(j, 4).ToString.Split("^")(0)
                                                 kol1 = kol1 + 1
-                                                plan12 = plan12 + planfXXX
+                                                plan12 = plan12 + dlinaTruby1
                                             End If
                                             Dim strs() As String = BLOK(j, 4).ToString.Split("^")
                                             Try
@@ -704,10 +704,10 @@ Partial Public Class Экспресс_панель
                                                                         tbl.SetText(j + 2, 3, NameTruba + vbCrLf + NameTruba)
                                                                         tbl.SetText(j + 2, 4, classarea + vbCrLf + classarea)
                                                                         tbl.SetText(j + 2, 5, plminus / 2 & vbCrLf & plminus / 2)
-                                                                        tbl.SetText(j + 2, 6, plminus * planfXXX / 2 & vbCrLf & plminus * planfXXX1 / 2)
+                                                                        tbl.SetText(j + 2, 6, plminus * dlinaTruby1 / 2 & vbCrLf & plminus * dlinaTruby2 / 2)
                                                                         tbl.SetText(j + 2, 7, "2" + vbCrLf + "2")
                                                                         tbl.SetText(j + 2, 8, "12" + vbCrLf + "12")
-                                                                        plan1 = plan1 + plminus * planfXXX / 2 + plminus * planfXXX1 / 2
+                                                                        plan1 = plan1 + plminus * dlinaTruby1 / 2 + plminus * dlinaTruby2 / 2
                                                                         ' Each pipe line adds the fixed values 2 and 12 of
                                                                         ' columns 7 and 8 to planf and plan4, so two pipes
                                                                         ' add 4 and 24.
@@ -717,10 +717,10 @@ Partial Public Class Экспресс_панель
                                                                         tbl.SetText(j + 2, 3, NameTruba)
                                                                         tbl.SetText(j + 2, 4, classarea)
                                                                         tbl.SetText(j + 2, 5, CStr(plminus))
-                                                                        tbl.SetText(j + 2, 6, CStr(plminus * planfXXX))
+                                                                        tbl.SetText(j + 2, 6, CStr(plminus * dlinaTruby1))
                                                                         tbl.SetText(j + 2, 7, "2")
                                                                         tbl.SetText(j + 2, 8, "12")
-                                                                        plan1 = plan1 + plminus * planfXXX
+                                                                        plan1 = plan1 + plminus * dlinaTruby1
                                                                         planf = planf + 2
                                                                         plan4 = plan4 + 12
                                                                     End If
