@@ -115,13 +115,13 @@ Partial Public Class Экспресс_панель
         Dim flag As Integer = 0
         shet = ""
         ' PT and PB first hold the zoom window, and later a search box and the current segment
-        ' ends. mx and myy start high, Mx2 and My2 start low. VB names ignore case, so mx2 and my2
+        ' ends. minX and minY start high, maxX and maxY start low. VB names ignore case, so maxX and maxY
         ' below are these same variables.
         Dim PT(2), PB(2) As Double 'расширение рамок
-        Dim mx As Double = 1000000000
-        Dim Mx2 As Double = -100000000
-        Dim myy As Double = 1000000000
-        Dim My2 As Double = -100000000
+        Dim minX As Double = 1000000000
+        Dim maxX As Double = -100000000
+        Dim minY As Double = 1000000000
+        Dim maxY As Double = -100000000
         ' DataGridView3 collects the segments of all selected cable and overhead lines without
         ' being cleared between them, so chainage runs on continuously from one line into the
         ' next.
@@ -207,7 +207,7 @@ Partial Public Class Экспресс_панель
                             End If
                             For j As Integer = 0 To DataGridView2.RowCount - 1
                                 If DataGridView2(6, j).Value = "Муфта" Then
-                                    Dim shz As String = ""
+                                    Dim metkaMufty As String = ""
                                     Dim ms = Regex.Matches(DataGridView2(14, j).Value, "[0-9]+(\[0-9]+)?").
                                        Cast(Of Match).
                                        Select(Function(M)
@@ -217,15 +217,15 @@ Partial Public Class Экспресс_панель
                                                   Return M.Groups(0).Value
                                               End Function).
                                        ToArray()
-                                    ' shz is the column 14 text from its first digit onward, and
+                                    ' metkaMufty is the column 14 text from its first digit onward, and
                                     ' it must equal the field text exactly. Example: a label "М12"
                                     ' matches only the input "12".
-                                    If ms.Length <> 0 Then shz = CType(DataGridView2(14, j).Value.ToString(), String).Remove(0, CType(DataGridView2(14, j).Value.ToString(), String).IndexOf(ms(0)))
-                                    If shz = ToolStripTextBox2.Text Then
+                                    If ms.Length <> 0 Then metkaMufty = CType(DataGridView2(14, j).Value.ToString(), String).Remove(0, CType(DataGridView2(14, j).Value.ToString(), String).IndexOf(ms(0)))
+                                    If metkaMufty = ToolStripTextBox2.Text Then
                                         flgM = DataGridView2(3, j).Value
                                         flg1 = 1
                                     End If
-                                    If shz = ToolStripTextBox3.Text Then
+                                    If metkaMufty = ToolStripTextBox3.Text Then
                                         flgMU = DataGridView2(3, j).Value
                                         flg2 = 1
                                     End If
@@ -299,10 +299,10 @@ Partial Public Class Экспресс_панель
                                 tek = DataGridView2(12, j).Value 'определяем размер рамки
                                 ' For single segments only the start point widens the bounds.
                                 ' Polylines and multilines use both ends (344).
-                                If tek(0) > mx2 Then mx2 = tek(0)
-                                If tek(0) < mx Then mx = tek(0)
-                                If tek(1) > my2 Then my2 = tek(1)
-                                If tek(1) < myy Then myy = tek(1)
+                                If tek(0) > maxX Then maxX = tek(0)
+                                If tek(0) < minX Then minX = tek(0)
+                                If tek(1) > maxY Then maxY = tek(1)
+                                If tek(1) < minY Then minY = tek(1)
                                 If DataGridView2(8, j).Value <> "0" Then
                                     DataGridView3.Rows.Add()
                                     Dim koor(2) As Double : Dim koor2(2) As Double
@@ -396,14 +396,14 @@ Partial Public Class Экспресс_панель
                                 Dim koor2(2) As Double
                                 koor = DataGridView2(12, j).Value
                                 koor2 = DataGridView2(13, j).Value
-                                If koor(0) > mx2 Then mx2 = koor(0)
-                                If koor(0) < mx Then mx = koor(0)
-                                If koor(1) > my2 Then my2 = koor(1)
-                                If koor(1) < myy Then myy = koor(1)
-                                If koor2(0) > mx2 Then mx2 = koor2(0)
-                                If koor2(0) < mx Then mx = koor2(0)
-                                If koor2(1) > my2 Then my2 = koor2(1)
-                                If koor2(1) < myy Then myy = koor2(1)
+                                If koor(0) > maxX Then maxX = koor(0)
+                                If koor(0) < minX Then minX = koor(0)
+                                If koor(1) > maxY Then maxY = koor(1)
+                                If koor(1) < minY Then minY = koor(1)
+                                If koor2(0) > maxX Then maxX = koor2(0)
+                                If koor2(0) < minX Then minX = koor2(0)
+                                If koor2(1) > maxY Then maxY = koor2(1)
+                                If koor2(1) < minY Then minY = koor2(1)
                                 If DataGridView2(6, j).Value = "Кабельная мультилиния" Then
 
 
@@ -469,13 +469,13 @@ metkaLine1:
                         ' The bounds span every line processed so far. When all points coincide, a
                         ' 60 by 60 window around the point is used; for example, (100, 200) gives
                         ' (70, 170)–(130, 230).
-                        If mx <> mx2 Or myy <> my2 Then
-                            PT(0) = mx : PT(1) = myy
-                            PB(0) = mx2 : PB(1) = my2
+                        If minX <> maxX Or minY <> maxY Then
+                            PT(0) = minX : PT(1) = minY
+                            PB(0) = maxX : PB(1) = maxY
 
                         Else
-                            PT(0) = mx - 30
-                            PT(1) = myy - 30
+                            PT(0) = minX - 30
+                            PT(1) = minY - 30
 
                             PB(0) = PT(0) + 60
                             PB(1) = PT(1) + 60
@@ -546,10 +546,10 @@ metkaLine1E:
                             If DataGridView10(7, j).Value = "Магистральная линия" Then
                                 Dim tek As Object = Nothing
                                 tek = DataGridView10(11, j).Value
-                                If tek(0) > mx2 Then mx2 = tek(0)
-                                If tek(0) < mx Then mx = tek(0)
-                                If tek(1) > my2 Then my2 = tek(1)
-                                If tek(1) < myy Then myy = tek(1)
+                                If tek(0) > maxX Then maxX = tek(0)
+                                If tek(0) < minX Then minX = tek(0)
+                                If tek(1) > maxY Then maxY = tek(1)
+                                If tek(1) < minY Then minY = tek(1)
 
                                 ' Support-only and additional rows widen the bounds but add no
                                 ' segment.
@@ -571,12 +571,12 @@ metkaLine2:
                         MsgBox("НЕ обнаружена линия: " & line(i), MsgBoxStyle.Information + MsgBoxStyle.SystemModal, "Сообщение")
                     Else
                         flag = 1
-                        If mx <> mx2 Or myy <> my2 Then
-                            PT(0) = mx : PT(1) = myy
-                            PB(0) = mx2 : PB(1) = my2
+                        If minX <> maxX Or minY <> maxY Then
+                            PT(0) = minX : PT(1) = minY
+                            PB(0) = maxX : PB(1) = maxY
                         Else
-                            PT(0) = mx - 30
-                            PT(1) = myy - 30
+                            PT(0) = minX - 30
+                            PT(1) = minY - 30
                             PB(0) = PT(0) + 60
                             PB(1) = PT(1) + 60
                         End If
@@ -962,12 +962,12 @@ metkaLine2E:
         Try
             ' Inside the loop PT and PB served as search boxes and as segment ends, so the final
             ' zoom window is rebuilt here from the accumulated bounds.
-            If mx <> mx2 Or myy <> my2 Then
-                PT(0) = mx : PT(1) = myy
-                PB(0) = mx2 : PB(1) = my2
+            If minX <> maxX Or minY <> maxY Then
+                PT(0) = minX : PT(1) = minY
+                PB(0) = maxX : PB(1) = maxY
             Else
-                PT(0) = mx - 30
-                PT(1) = myy - 30
+                PT(0) = minX - 30
+                PT(1) = minY - 30
                 PB(0) = PT(0) + 60
                 PB(1) = PT(1) + 60
             End If
