@@ -787,27 +787,27 @@ Partial Public Class Form200
                                     Catch ex As Exception
                                     End Try
                                     Try
-                                        Dim ff1 As String = DataGridView5.Item(6, strokazamena).Value
+                                        Dim kolichestvo As String = DataGridView5.Item(6, strokazamena).Value
 
-                                        If ff1 <> Nothing Or ff1 <> "" Then
+                                        If kolichestvo <> Nothing Or kolichestvo <> "" Then
 
                                             ' Strips trailing zeros and then a dangling separator:
                                             ' "1,500" becomes "1,5", and "2,000" becomes "2".
                                             ' Setting i to the new length makes Next step back to
                                             ' the new last character, so each zero is re-checked.
-                                            For i = ff1.Length - 1 To 0 Step -1
-                                                If ff1(i) = "0" Then
-                                                    ff1 = ff1.Substring(0, ff1.Length - 1)
-                                                    i = ff1.Length
+                                            For i = kolichestvo.Length - 1 To 0 Step -1
+                                                If kolichestvo(i) = "0" Then
+                                                    kolichestvo = kolichestvo.Substring(0, kolichestvo.Length - 1)
+                                                    i = kolichestvo.Length
                                                 Else
-                                                    If ff1(i) = "," Or ff1(i) = "." Then
-                                                        ff1 = ff1.Substring(0, ff1.Length - 1)
+                                                    If kolichestvo(i) = "," Or kolichestvo(i) = "." Then
+                                                        kolichestvo = kolichestvo.Substring(0, kolichestvo.Length - 1)
                                                     End If
                                                     Exit For
                                                 End If
 
                                             Next
-                                            DataGridView5.Item(6, strokazamena).Value = ff1
+                                            DataGridView5.Item(6, strokazamena).Value = kolichestvo
                                         End If
                                     Catch ex As Exception
                                     End Try
