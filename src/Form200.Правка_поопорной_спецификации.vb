@@ -4,29 +4,29 @@ Partial Public Class Form200
 
     Private Sub ToolStripMenuItem53_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem53.Click
         Try
-            Dim oo As Integer = 1
-            Dim op As Integer = 1
-            Dim jj As Integer = 0
+            Dim nomer As Integer = 1
+            Dim podnomer As Integer = 1
+            Dim zheltayaBylo As Integer = 0
             ' Row 0 holds the per-column weights and is never numbered. Pink rows in column 0 are
             ' blanked. After the first yellow row, plain rows get whole numbers. Before it they
             ' get "0.1", "0.2": plain, plain, yellow, plain gives "0.1", "0.2", "", "1".
             For i = 1 To DataGridView500.RowCount - 1
                 If DataGridView500.Item(0, i).Style.BackColor = Color.FromArgb(255, 192, 192) = False Then
                     If DataGridView500.Item(1, i).Style.BackColor = Color.Yellow = False Then
-                        If jj = 1 Then
-                            DataGridView500.Item(0, i).Value = CStr(oo)
-                            oo = oo + 1
+                        If zheltayaBylo = 1 Then
+                            DataGridView500.Item(0, i).Value = CStr(nomer)
+                            nomer = nomer + 1
                         Else
-                            DataGridView500.Item(0, i).Value = oo - 1 & "." & op
-                            op = op + 1
+                            DataGridView500.Item(0, i).Value = nomer - 1 & "." & podnomer
+                            podnomer = podnomer + 1
                         End If
                     Else
                         If i = 0 Then
                             DataGridView500.Item(0, i).Value = ""
-                            oo = oo + 1
+                            nomer = nomer + 1
                         Else
                             DataGridView500.Item(0, i).Value = ""
-                            jj = 1
+                            zheltayaBylo = 1
                         End If
                     End If
                 Else
@@ -46,49 +46,49 @@ Partial Public Class Form200
 
     Private Sub ToolStripMenuItem54_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem54.Click
         Try
-            Dim v5 As Integer = 1
+            Dim nomerUrov1 As Integer = 1
             Dim vj As Integer = 1
-            Dim vjj As Integer = 1
-            Dim gg As Integer = 1
-            Dim ll As Integer = 0
+            Dim nomerUrov2 As Integer = 1
+            Dim nomerUrov3 As Integer = 1
+            Dim rozovayaBylo As Integer = 0
             For i = 1 To DataGridView500.RowCount - 1
                 If DataGridView500.Item(0, i).Style.BackColor = Color.FromArgb(255, 192, 192) Then
                     ' Applies only to the first pink row and only if numbered yellow rows came
                     ' before it. Top-level numbering then continues after them: yellow, yellow,
                     ' pink gives "1", "2", "3". A yellow row after that gives "3.1", and a plain
                     ' row under it gives "3.1.1".
-                    If vjj <> 1 And ll = 0 And v5 = 1 Then
-                        v5 = vjj
-                        ll = 1
+                    If nomerUrov2 <> 1 And rozovayaBylo = 0 And nomerUrov1 = 1 Then
+                        nomerUrov1 = nomerUrov2
+                        rozovayaBylo = 1
                     End If
-                    DataGridView500.Item(0, i).Value = CStr(v5)
-                    v5 = v5 + 1
-                    vjj = 1
-                    gg = 1
+                    DataGridView500.Item(0, i).Value = CStr(nomerUrov1)
+                    nomerUrov1 = nomerUrov1 + 1
+                    nomerUrov2 = 1
+                    nomerUrov3 = 1
                 Else
                     If DataGridView500.Item(1, i).Style.BackColor = Color.Yellow Then
-                        If v5 = 1 Then
-                            DataGridView500.Item(0, i).Value = CStr(vjj)
-                            vjj = vjj + 1
-                            gg = 1
+                        If nomerUrov1 = 1 Then
+                            DataGridView500.Item(0, i).Value = CStr(nomerUrov2)
+                            nomerUrov2 = nomerUrov2 + 1
+                            nomerUrov3 = 1
                         Else
-                            DataGridView500.Item(0, i).Value = v5 - 1 & "." & vjj
-                            vjj = vjj + 1
-                            gg = 1
+                            DataGridView500.Item(0, i).Value = nomerUrov1 - 1 & "." & nomerUrov2
+                            nomerUrov2 = nomerUrov2 + 1
+                            nomerUrov3 = 1
                         End If
                     Else
-                        If v5 = 1 Then
+                        If nomerUrov1 = 1 Then
                             ' A plain row before any pink row is numbered under the current yellow
                             ' count. With no yellow row yet, this gives "0.1", "0.2".
-                            DataGridView500.Item(0, i).Value = vjj - 1 & "." & gg
-                            gg = gg + 1
+                            DataGridView500.Item(0, i).Value = nomerUrov2 - 1 & "." & nomerUrov3
+                            nomerUrov3 = nomerUrov3 + 1
                         Else
-                            If vjj = 1 Then
-                                DataGridView500.Item(0, i).Value = v5 - 1 & "." & gg
-                                gg = gg + 1
+                            If nomerUrov2 = 1 Then
+                                DataGridView500.Item(0, i).Value = nomerUrov1 - 1 & "." & nomerUrov3
+                                nomerUrov3 = nomerUrov3 + 1
                             Else
-                                DataGridView500.Item(0, i).Value = v5 - 1 & "." & vjj - 1 & "." & gg
-                                gg = gg + 1
+                                DataGridView500.Item(0, i).Value = nomerUrov1 - 1 & "." & nomerUrov2 - 1 & "." & nomerUrov3
+                                nomerUrov3 = nomerUrov3 + 1
                             End If
                         End If
                     End If
@@ -107,8 +107,8 @@ Partial Public Class Form200
         Try
             Dim vj1 As Integer = 1
             Dim vjj1 As Integer = 1
-            Dim ff1 As Integer = 1
-            Dim gg1 As Integer = 1
+            Dim nomer As Integer = 1
+            Dim podnomer As Integer = 1
             ' Yellow rows are numbered 1, 2, … and plain rows below each one restart at .1. Rows
             ' before the first yellow row get "0.n". Pink rows are blanked.
             For i = 1 To DataGridView500.RowCount - 1
@@ -116,12 +116,12 @@ Partial Public Class Form200
                     DataGridView500.Item(0, i).Value = ""
                 Else
                     If DataGridView500.Item(1, i).Style.BackColor = Color.Yellow Then
-                        DataGridView500.Item(0, i).Value = CStr(ff1)
-                        ff1 = ff1 + 1
-                        gg1 = 1
+                        DataGridView500.Item(0, i).Value = CStr(nomer)
+                        nomer = nomer + 1
+                        podnomer = 1
                     Else
-                        DataGridView500.Item(0, i).Value = ff1 - 1 & "." & gg1
-                        gg1 = gg1 + 1
+                        DataGridView500.Item(0, i).Value = nomer - 1 & "." & podnomer
+                        podnomer = podnomer + 1
                     End If
                 End If
             Next
