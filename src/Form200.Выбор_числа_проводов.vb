@@ -148,16 +148,16 @@ Partial Public Class Form200
                 If DataGridView3.RowCount > 0 AndAlso (DataGridView3(0, 0).Value <> "" Or DataGridView3(0, 0).Value <> Nothing) Then
                     'Оформление специфика опоры
                     Try
-                        Dim sv As String = ""
+                        Dim spisokProvodov As String = ""
                         Dim sv2 As String = ""
                         ' Column 0 of every DataGridView3 row is joined by ";", e.g. "A;B" for two
                         ' rows, and the trailing ";" is removed.
                         Dim na As Integer = DataGridView3.RowCount - 1
                         For f As Integer = 0 To na
-                            sv = sv + DataGridView3(0, f).Value + ";"
+                            spisokProvodov = spisokProvodov + DataGridView3(0, f).Value + ";"
                         Next
-                        If sv.EndsWith(";") Then
-                            sv = sv.Remove(sv.Length - 1, 1)
+                        If spisokProvodov.EndsWith(";") Then
+                            spisokProvodov = spisokProvodov.Remove(spisokProvodov.Length - 1, 1)
                         End If
 
                         For f As Integer = 0 To DataGridView2.Rows.Count - 1
@@ -166,7 +166,7 @@ Partial Public Class Form200
                                 ' Set right before each call so it always holds the mark of the
                                 ' row being specified.
                                 Form1.marcaOPOR = DataGridView2(9, f).ToolTipText
-                                Совместная_работа_ZENTATIX.SPEC(DataGridView2(5, f).Value, sv, sv2, VedPr)
+                                Совместная_работа_ZENTATIX.SPEC(DataGridView2(5, f).Value, spisokProvodov, sv2, VedPr)
 
 
                             End If
@@ -180,36 +180,36 @@ Partial Public Class Form200
                         DataGridView60.Rows.Clear()
                         For i As Integer = 0 To DataGridView2.Rows.Count - 1
                             If DataGridView2(6, i).Value <> "" Then
-                                Dim ota() As String = DataGridView2(6, i).Value.ToString.Split("#")
-                                Dim sta As String = ""
-                                For z As Integer = 0 To ota.Length - 1
-                                    Dim so As String = ""
-                                    Dim oms() As String = ota(z).Split("^")
-                                    For j As Integer = 0 To oms.Length - 1
+                                Dim spisokLinii() As String = DataGridView2(6, i).Value.ToString.Split("#")
+                                Dim spisokStroka As String = ""
+                                For z As Integer = 0 To spisokLinii.Length - 1
+                                    Dim liniyaStroka As String = ""
+                                    Dim zapisiLinii() As String = spisokLinii(z).Split("^")
+                                    For j As Integer = 0 To zapisiLinii.Length - 1
                                         Dim otvName As String = ""
-                                        If oms(j) <> "" Then
-                                            Dim oms2() As String = oms(j).Split("*")
+                                        If zapisiLinii(j) <> "" Then
+                                            Dim polyaZapisi() As String = zapisiLinii(j).Split("*")
                                             ' Each entry is "count*kind*value". An entry with no
                                             ' "*" throws here, and the outer handler stops the
                                             ' branch pass for all remaining rows.
-                                            If oms2(1) = "Абонентское ответвление (1-фазное)" Then
-                                                otvName = oms(j).Remove(0, oms(j).IndexOf("*") + 1)
+                                            If polyaZapisi(1) = "Абонентское ответвление (1-фазное)" Then
+                                                otvName = zapisiLinii(j).Remove(0, zapisiLinii(j).IndexOf("*") + 1)
                                                 Form1.marcaOPOR = DataGridView2(9, i).ToolTipText
                                                 ' ToolStripComboBox2 must have at least as many
                                                 ' items as DataGridView3 has rows, or this index
                                                 ' throws.
                                                 CObj(Form1).SPECotv(otvName, ToolStripComboBox2.Items.Item(z), "СИП-4 2х25")
                                             End If
-                                            If oms2(1) = "Абонентское ответвление (3-фазное)" Then
-                                                otvName = oms(j).Remove(0, oms(j).IndexOf("*") + 1)
+                                            If polyaZapisi(1) = "Абонентское ответвление (3-фазное)" Then
+                                                otvName = zapisiLinii(j).Remove(0, zapisiLinii(j).IndexOf("*") + 1)
 
                                                 Form1.marcaOPOR = DataGridView2(9, i).ToolTipText
                                                 CObj(Form1).SPECotv(otvName, ToolStripComboBox2.Items.Item(z), "СИП-4 4х25")
 
 
                                             End If
-                                            If oms2(1) = "Магистральное ответвление" Then
-                                                otvName = oms(j).Remove(0, oms(j).IndexOf("*") + 1)
+                                            If polyaZapisi(1) = "Магистральное ответвление" Then
+                                                otvName = zapisiLinii(j).Remove(0, zapisiLinii(j).IndexOf("*") + 1)
                                                 Form1.marcaOPOR = DataGridView2(9, i).ToolTipText
                                                 CObj(Form1).SPECmag(otvName, ToolStripComboBox2.Items.Item(z), ToolStripComboBox2.Items.Item(z))
                                             End If
@@ -217,7 +217,7 @@ Partial Public Class Form200
                                             ' as the pole equipment taken from Item(16), go to
                                             ' SPECdop.
                                             If otvName = "" Then
-                                                otvName = oms(j).Remove(0, oms(j).IndexOf("*") + 1)
+                                                otvName = zapisiLinii(j).Remove(0, zapisiLinii(j).IndexOf("*") + 1)
                                                 Form1.marcaOPOR = DataGridView2(9, i).ToolTipText
                                                 Совместная_работа_ZENTATIX.SPECdop(otvName, ToolStripComboBox2.Items.Item(z), "")
                                             End If
@@ -225,24 +225,24 @@ Partial Public Class Form200
                                             ' everything after the count, so the entry keeps its
                                             ' "count*" prefix. Segments are rejoined with "^" and
                                             ' "#" in the same order.
-                                            oms(j) = oms2(0) & "*" & otvName
+                                            zapisiLinii(j) = polyaZapisi(0) & "*" & otvName
                                             If j = 0 Then
-                                                so = oms(j)
+                                                liniyaStroka = zapisiLinii(j)
                                             Else
-                                                so = so + "^" + oms(j)
+                                                liniyaStroka = liniyaStroka + "^" + zapisiLinii(j)
                                             End If
                                         End If
 
 
                                     Next
                                     If z = 0 Then
-                                        sta = so
+                                        spisokStroka = liniyaStroka
                                     Else
-                                        sta = sta & "#" & so
+                                        spisokStroka = spisokStroka & "#" & liniyaStroka
                                     End If
 
                                 Next
-                                DataGridView2(6, i).Value = sta
+                                DataGridView2(6, i).Value = spisokStroka
                             End If
                         Next
                     Catch
