@@ -62,7 +62,7 @@ Partial Public Class Экспресс_панель
             ' 6, and 16 the rotation. Column 17 is the road value, 18 the diameter text, 19
             ' half the line spacing and 20 the "free" flag.
             Dim masTRUB(0 To 10000, 0 To 20)
-            Dim MTX As Integer = 0
+            Dim kolTrub As Integer = 0
             Try
                 If Trub = 1 Then
                     Dim iinsPoint(2) As Double
@@ -81,19 +81,19 @@ Partial Public Class Экспресс_панель
                                     itemAtributs = itemTr.GetAttributes
                                     itemPropert = itemTr.GetDynamicBlockProperties
                                     iinsPoint = itemTr.Insertionpoint
-                                    masTRUB(MTX, 0) = itemTr.Handle 'хэндл
-                                    masTRUB(MTX, 1) = iinsPoint(0) 'координаты трубы куда вставлен блок
-                                    masTRUB(MTX, 2) = iinsPoint(1)
-                                    Dim dy As String = itemPropert(5).value
+                                    masTRUB(kolTrub, 0) = itemTr.Handle 'хэндл
+                                    masTRUB(kolTrub, 1) = iinsPoint(0) 'координаты трубы куда вставлен блок
+                                    masTRUB(kolTrub, 2) = iinsPoint(1)
+                                    Dim variantTruby As String = itemPropert(5).value
                                     ' Variants not named in these checks leave column 3 empty.
-                                    If dy = "1) На 1 ЛИНИЮ" Or dy = "2) На 2 ЛИНИИ" Or dy = "3) На 3 ЛИНИИ" Then masTRUB(MTX, 3) = "Трубный блок"
-                                    If dy = "6) Под дорогой 1 Линия" Or dy = "7) Под дорогой 2 Линии" Or dy = "8) Под дорогой 3 Линии" Then masTRUB(MTX, 3) = "Труба под дорогой"
-                                    If dy = "4) С футляром d710" Then masTRUB(MTX, 3) = "Труба с футляром"
+                                    If variantTruby = "1) На 1 ЛИНИЮ" Or variantTruby = "2) На 2 ЛИНИИ" Or variantTruby = "3) На 3 ЛИНИИ" Then masTRUB(kolTrub, 3) = "Трубный блок"
+                                    If variantTruby = "6) Под дорогой 1 Линия" Or variantTruby = "7) Под дорогой 2 Линии" Or variantTruby = "8) Под дорогой 3 Линии" Then masTRUB(kolTrub, 3) = "Труба под дорогой"
+                                    If variantTruby = "4) С футляром d710" Then masTRUB(kolTrub, 3) = "Труба с футляром"
                                     ' Format follows the current culture. Replacing '.' makes
                                     ' the decimal mark a comma either way, e.g. 12.3 gives
                                     ' "12,30".
-                                    masTRUB(MTX, 5) = Format(itemPropert(0).value, "0.00").Replace(".", ",")
-                                    masTRUB(MTX, 6) = itemAtributs(0).TextString
+                                    masTRUB(kolTrub, 5) = Format(itemPropert(0).value, "0.00").Replace(".", ",")
+                                    masTRUB(kolTrub, 6) = itemAtributs(0).TextString
                                     iinsPoint(2) = 0
                                     ' End point from length (property 0) and rotation in
                                     ' radians (property 1). Example: length 10 and angle 0 at
@@ -101,8 +101,8 @@ Partial Public Class Экспресс_панель
                                     pPoint(0) = iinsPoint(0) + (itemPropert(0).value * Math.Cos(itemPropert(1).value))
                                     pPoint(1) = iinsPoint(1) + (itemPropert(0).value * Math.Sin(itemPropert(1).value))
                                     pPoint(2) = 0
-                                    masTRUB(MTX, 8) = Format(iinsPoint(0), "0.0000") & "; " & Format(iinsPoint(1), "0.0000")
-                                    masTRUB(MTX, 9) = Format(pPoint(0), "0.0000") & "; " & Format(pPoint(1), "0.0000")
+                                    masTRUB(kolTrub, 8) = Format(iinsPoint(0), "0.0000") & "; " & Format(iinsPoint(1), "0.0000")
+                                    masTRUB(kolTrub, 9) = Format(pPoint(0), "0.0000") & "; " & Format(pPoint(1), "0.0000")
                                     Try
                                         Dim nameTr As String = ""
                                         nameTr = itemAtributs(6).TextString
@@ -111,23 +111,23 @@ Partial Public Class Экспресс_панель
                                         ' text is kept. A missing attribute 6 leaves column
                                         ' DISTANCE empty.
                                         nameTr = nameTr.Remove(0, nameTr.IndexOf("#") + 1)
-                                        masTRUB(MTX, DISTANCE) = nameTr
+                                        masTRUB(kolTrub, DISTANCE) = nameTr
                                     Catch ex As Exception
                                     End Try
                                     ' Set to 0 before the lookup. Single-line pipes, and
                                     ' multi-line pipes whose property read fails, then take
                                     ' the on-segment test when matched to a multi-line.
-                                    masTRUB(MTX, 19) = 0
+                                    masTRUB(kolTrub, 19) = 0
                                     Try
-                                        If dy = "2) На 2 ЛИНИИ" Or dy = "7) Под дорогой 2 Линии" Then
+                                        If variantTruby = "2) На 2 ЛИНИИ" Or variantTruby = "7) Под дорогой 2 Линии" Then
                                             ' Half the spacing between lines (property 19 for
                                             ' two lines, property 21 for three) is the tolerance
                                             ' used against multi-lines. Example: spacing 0.5
                                             ' gives 0.25.
-                                            masTRUB(MTX, 19) = CDbl(itemPropert(19).value) / 2
+                                            masTRUB(kolTrub, 19) = CDbl(itemPropert(19).value) / 2
                                         End If
-                                        If dy = "3) На 3 ЛИНИИ" Or dy = "8) Под дорогой 3 Линии" Then
-                                            masTRUB(MTX, 19) = CDbl(itemPropert(21).value) / 2
+                                        If variantTruby = "3) На 3 ЛИНИИ" Or variantTruby = "8) Под дорогой 3 Линии" Then
+                                            masTRUB(kolTrub, 19) = CDbl(itemPropert(21).value) / 2
                                         End If
                                     Catch ex As Exception
                                     End Try
@@ -136,32 +136,32 @@ Partial Public Class Экспресс_панель
                                     ' by two routes goes only to the one met first in
                                     ' selection order. Pipes still marked "1" at the end go to
                                     ' trVINOSKA and the other tr fields.
-                                    masTRUB(MTX, 20) = "1"
+                                    masTRUB(kolTrub, 20) = "1"
                                     ' "%%C" is the AutoCAD code for the diameter sign, shown
                                     ' here as "Ø".
-                                    masTRUB(MTX, 18) = itemAtributs(3).TextString.ToString.Replace("%%C", "Ø")
+                                    masTRUB(kolTrub, 18) = itemAtributs(3).TextString.ToString.Replace("%%C", "Ø")
                                     Try
-                                        If dy = "6) Под дорогой 1 Линия" Or dy = "7) Под дорогой 2 Линии" Or dy = "8) Под дорогой 3 Линии" Then
+                                        If variantTruby = "6) Под дорогой 1 Линия" Or variantTruby = "7) Под дорогой 2 Линии" Or variantTruby = "8) Под дорогой 3 Линии" Then
                                             ' Road pipes take attribute 4 when it is filled,
                                             ' otherwise property 29 to two places. Other kinds
                                             ' get "0". A failed read leaves column 17 empty.
                                             If itemAtributs(4).TextString <> "" Then
-                                                masTRUB(MTX, 17) = itemAtributs(4).TextString
+                                                masTRUB(kolTrub, 17) = itemAtributs(4).TextString
                                             Else
-                                                masTRUB(MTX, 17) = Format(itemPropert(29).value, "0.00").Replace(".", ",")
+                                                masTRUB(kolTrub, 17) = Format(itemPropert(29).value, "0.00").Replace(".", ",")
                                             End If
                                         Else
-                                            masTRUB(MTX, 17) = "0"
+                                            masTRUB(kolTrub, 17) = "0"
                                         End If
                                     Catch ex As Exception
                                     End Try
-                                    masTRUB(MTX, 16) = itemPropert(1).value
-                                    ' MTX advances only after a pipe's row has been read in
+                                    masTRUB(kolTrub, 16) = itemPropert(1).value
+                                    ' kolTrub advances only after a pipe's row has been read in
                                     ' full. A pipe that throws before this line is not
                                     ' counted, and the next pipe overwrites its partial row.
-                                    ' Once MTX reaches 10001, every later pipe throws on its
+                                    ' Once kolTrub reaches 10001, every later pipe throws on its
                                     ' first write and is dropped.
-                                    MTX = MTX + 1
+                                    kolTrub = kolTrub + 1
                                 Catch ex As Exception
                                 End Try
                             End If
@@ -262,19 +262,19 @@ Partial Public Class Экспресс_панель
                                     DataGridView2(17, DataGridView2.RowCount - 1).Tag = My.Forms.Кабель_основная.masKABEL2024(1001, 17)
                                 Catch ex As Exception
                                 End Try
-                                Dim ces As String = My.Forms.Кабель_основная.masKABEL2024(1001, 6)
-                                Dim pes As String = ""
-                                ' ces is the text after the first '#', or the whole text when
-                                ' there is none. pes is the text before it, or empty; pes goes
+                                Dim tekstPosle As String = My.Forms.Кабель_основная.masKABEL2024(1001, 6)
+                                Dim prefiks As String = ""
+                                ' tekstPosle is the text after the first '#', or the whole text when
+                                ' there is none. prefiks is the text before it, or empty; prefiks goes
                                 ' to the tag of column 24.
-                                ces = ces.Remove(0, ces.IndexOf("#") + 1)
+                                tekstPosle = tekstPosle.Remove(0, tekstPosle.IndexOf("#") + 1)
                                 If My.Forms.Кабель_основная.masKABEL2024(1001, 6).Contains("#") = True Then
-                                    pes = My.Forms.Кабель_основная.masKABEL2024(1001, 6).Substring(0, My.Forms.Кабель_основная.masKABEL2024(1001, 6).IndexOf("#"))
+                                    prefiks = My.Forms.Кабель_основная.masKABEL2024(1001, 6).Substring(0, My.Forms.Кабель_основная.masKABEL2024(1001, 6).IndexOf("#"))
                                 Else
-                                    pes = ""
+                                    prefiks = ""
                                 End If
-                                DataGridView2(18, DataGridView2.RowCount - 1).Value = ces
-                                DataGridView2(24, DataGridView2.RowCount - 1).Tag = pes
+                                DataGridView2(18, DataGridView2.RowCount - 1).Value = tekstPosle
+                                DataGridView2(24, DataGridView2.RowCount - 1).Tag = prefiks
                                 Dim vinosk As String = ""
                                 Dim kodkontr As String = ""
                                 Dim zaglush As String = ""
@@ -291,7 +291,7 @@ Partial Public Class Экспресс_панель
                                             ' masKABEL2024 column 13.
                                             If tipKL = "1. Одна линия (выноска)" Or tipKL = "4. Одна линия (без выноски)" Then
                                                 Dim dlinaTrass As Double = Math.Sqrt((iinsPoint(0) - pPoint(0)) * (iinsPoint(0) - pPoint(0)) + (iinsPoint(1) - pPoint(1)) * (iinsPoint(1) - pPoint(1)))
-                                                For ik = 0 To MTX - 1
+                                                For ik = 0 To kolTrub - 1
                                                     If masTRUB(ik, 20) = "1" Then
                                                         Dim a1 As Double = Math.Sqrt((masTRUB(ik, 1) - pPoint(0)) * (masTRUB(ik, 1) - pPoint(0)) + (masTRUB(ik, 2) - pPoint(1)) * (masTRUB(ik, 2) - pPoint(1)))
                                                         Dim b1 As Double = Math.Sqrt((iinsPoint(0) - masTRUB(ik, 1)) * (iinsPoint(0) - masTRUB(ik, 1)) + (iinsPoint(1) - masTRUB(ik, 2)) * (iinsPoint(1) - masTRUB(ik, 2)))
@@ -336,7 +336,7 @@ Partial Public Class Экспресс_панель
                                                 Next
                                             Else
                                                 Dim dlinaTrass As Double = Math.Sqrt((iinsPoint(0) - pPoint(0)) * (iinsPoint(0) - pPoint(0)) + (iinsPoint(1) - pPoint(1)) * (iinsPoint(1) - pPoint(1)))
-                                                For ik = 0 To MTX - 1
+                                                For ik = 0 To kolTrub - 1
                                                     If masTRUB(ik, 20) = "1" Then
                                                         Dim a1 As Double = Math.Sqrt((masTRUB(ik, 1) - pPoint(0)) * (masTRUB(ik, 1) - pPoint(0)) + (masTRUB(ik, 2) - pPoint(1)) * (masTRUB(ik, 2) - pPoint(1)))
                                                         Dim b1 As Double = Math.Sqrt((iinsPoint(0) - masTRUB(ik, 1)) * (iinsPoint(0) - masTRUB(ik, 1)) + (iinsPoint(1) - masTRUB(ik, 2)) * (iinsPoint(1) - masTRUB(ik, 2)))
@@ -461,16 +461,16 @@ Partial Public Class Экспресс_панель
                                     Catch ex As Exception
                                     End Try
                                     Dim cesText As String = itemAtributs(5).TextString
-                                    Dim ces As String = cesText
-                                    Dim pes As String = ""
-                                    ces = ces.Remove(0, ces.IndexOf("#") + 1)
+                                    Dim tekstPosle As String = cesText
+                                    Dim prefiks As String = ""
+                                    tekstPosle = tekstPosle.Remove(0, tekstPosle.IndexOf("#") + 1)
                                     If cesText.Contains("#") = True Then
-                                        pes = cesText.Substring(0, cesText.IndexOf("#"))
+                                        prefiks = cesText.Substring(0, cesText.IndexOf("#"))
                                     Else
-                                        pes = ""
+                                        prefiks = ""
                                     End If
-                                    DataGridView2(18, DataGridView2.RowCount - 1).Value = ces
-                                    DataGridView2(24, DataGridView2.RowCount - 1).Tag = pes
+                                    DataGridView2(18, DataGridView2.RowCount - 1).Value = tekstPosle
+                                    DataGridView2(24, DataGridView2.RowCount - 1).Tag = prefiks
                                     Try
                                         Dim itemXdat As Object = Nothing
                                         Dim itemXtip As Object = Nothing
@@ -563,17 +563,17 @@ Partial Public Class Экспресс_панель
                                         DataGridView2(17, DataGridView2.RowCount - 1).Value = infGnb
                                     Catch ex As Exception
                                     End Try
-                                    Dim ces As String = ""
-                                    Dim pes As String = ""
-                                    ces = itemAtributs(7).TextString
-                                    ces = ces.Remove(0, ces.IndexOf("#") + 1)
+                                    Dim tekstPosle As String = ""
+                                    Dim prefiks As String = ""
+                                    tekstPosle = itemAtributs(7).TextString
+                                    tekstPosle = tekstPosle.Remove(0, tekstPosle.IndexOf("#") + 1)
                                     If itemAtributs(7).TextString.ToString.Contains("#") = True Then
-                                        pes = itemAtributs(7).TextString.Substring(0, itemAtributs(7).TextString.IndexOf("#"))
+                                        prefiks = itemAtributs(7).TextString.Substring(0, itemAtributs(7).TextString.IndexOf("#"))
                                     Else
-                                        pes = ""
+                                        prefiks = ""
                                     End If
-                                    DataGridView2(18, DataGridView2.RowCount - 1).Value = ces
-                                    DataGridView2(24, DataGridView2.RowCount - 1).Tag = pes
+                                    DataGridView2(18, DataGridView2.RowCount - 1).Value = tekstPosle
+                                    DataGridView2(24, DataGridView2.RowCount - 1).Tag = prefiks
                                     If itemPropert(13).value = "7) Кривое ГНБ" Then
                                         Dim velichina As String = itemAtributs(5).TextString
                                         Try
@@ -621,7 +621,7 @@ Partial Public Class Экспресс_панель
                                             Dim flt1 As Integer = 0
                                             If itemPropert(8).value = "1) 1 Линия" Or itemPropert(8).value = "2) 1 Линия с ВОЛС" Then
                                                 Dim dlinaTrass As Double = Math.Sqrt((iinsPoint(0) - pPoint(0)) * (iinsPoint(0) - pPoint(0)) + (iinsPoint(1) - pPoint(1)) * (iinsPoint(1) - pPoint(1)))
-                                                For ik = 0 To MTX - 1
+                                                For ik = 0 To kolTrub - 1
                                                     If masTRUB(ik, 20) = "1" Then
                                                         Dim a1 As Double = Math.Sqrt((masTRUB(ik, 1) - pPoint(0)) * (masTRUB(ik, 1) - pPoint(0)) + (masTRUB(ik, 2) - pPoint(1)) * (masTRUB(ik, 2) - pPoint(1)))
                                                         Dim b1 As Double = Math.Sqrt((iinsPoint(0) - masTRUB(ik, 1)) * (iinsPoint(0) - masTRUB(ik, 1)) + (iinsPoint(1) - masTRUB(ik, 2)) * (iinsPoint(1) - masTRUB(ik, 2)))
@@ -651,7 +651,7 @@ Partial Public Class Экспресс_панель
                                                 Next
                                             Else
                                                 Dim dlinaTrass As Double = Math.Sqrt((iinsPoint(0) - pPoint(0)) * (iinsPoint(0) - pPoint(0)) + (iinsPoint(1) - pPoint(1)) * (iinsPoint(1) - pPoint(1)))
-                                                For ik = 0 To MTX - 1
+                                                For ik = 0 To kolTrub - 1
                                                     If masTRUB(ik, 20) = "1" Then
                                                         Dim a1 As Double = Math.Sqrt((masTRUB(ik, 1) - pPoint(0)) * (masTRUB(ik, 1) - pPoint(0)) + (masTRUB(ik, 2) - pPoint(1)) * (masTRUB(ik, 2) - pPoint(1)))
                                                         Dim b1 As Double = Math.Sqrt((iinsPoint(0) - masTRUB(ik, 1)) * (iinsPoint(0) - masTRUB(ik, 1)) + (iinsPoint(1) - masTRUB(ik, 2)) * (iinsPoint(1) - masTRUB(ik, 2)))
@@ -720,8 +720,8 @@ Partial Public Class Экспресс_панель
                             If itemXdat Is Nothing Then Continue For
                             ' Element 4 reads "prefix#text". The text after '#' goes to column
                             ' 18 and the prefix to tag 24.
-                            Dim slj As String = itemXdat(4)
-                            slj = slj.Remove(0, slj.IndexOf("#") + 1)
+                            Dim tekstPosle As String = itemXdat(4)
+                            tekstPosle = tekstPosle.Remove(0, tekstPosle.IndexOf("#") + 1)
                             namebl = itemXdat(1)
                             Dim numbers As String() = Regex.Matches(namebl, "[0-9]+(\[0-9]+)?").Cast(Of Object)().Select(Function(M) CType(M, Match)).Select(Function(M) M.Groups(0).Value).ToArray()
                             DataGridView2.Rows.Add()
@@ -741,20 +741,20 @@ Partial Public Class Экспресс_панель
                             ' Element 2 holds "k*b", and the length is k × polyline length +
                             ' b. Example: "2*5" with length 100 gives 205, shown as "205,00".
                             ' CDbl parses k and b with the current culture.
-                            Dim pls As String() = itemXdat(2).ToString.Split("*"c)
-                            DataGridView2(8, DataGridView2.RowCount - 1).Value = Format(CDbl(pls(0)) * itemBr.Length + CDbl(pls(1)), "0.00").Replace(".", ",")
+                            Dim koefDliny As String() = itemXdat(2).ToString.Split("*"c)
+                            DataGridView2(8, DataGridView2.RowCount - 1).Value = Format(CDbl(koefDliny(0)) * itemBr.Length + CDbl(koefDliny(1)), "0.00").Replace(".", ",")
                             ' Element 3, unless it is "" or "0", replaces column 9. Otherwise
                             ' column 9 repeats the computed length.
                             If itemXdat(3) <> "" And itemXdat(3) <> "0" Then
                                 DataGridView2(9, DataGridView2.RowCount - 1).Value = itemXdat(3)
                             Else
-                                DataGridView2(9, DataGridView2.RowCount - 1).Value = Format(CDbl(pls(0)) * itemBr.Length + CDbl(pls(1)), "0.00").Replace(".", ",")
+                                DataGridView2(9, DataGridView2.RowCount - 1).Value = Format(CDbl(koefDliny(0)) * itemBr.Length + CDbl(koefDliny(1)), "0.00").Replace(".", ",")
                             End If
-                            Dim mnj As String = ""
+                            Dim prefiks As String = ""
                             If itemXdat(4).Contains("#") = True Then
-                                mnj = itemXdat(4).Substring(0, itemXdat(4).IndexOf("#"))
+                                prefiks = itemXdat(4).Substring(0, itemXdat(4).IndexOf("#"))
                             Else
-                                mnj = ""
+                                prefiks = ""
                             End If
                             Dim mnojj As String()
                             Try
@@ -773,8 +773,8 @@ Partial Public Class Экспресс_панель
                                 End If
                             Catch ex As Exception
                             End Try
-                            DataGridView2(18, DataGridView2.RowCount - 1).Value = slj
-                            DataGridView2(24, DataGridView2.RowCount - 1).Tag = mnj
+                            DataGridView2(18, DataGridView2.RowCount - 1).Value = tekstPosle
+                            DataGridView2(24, DataGridView2.RowCount - 1).Tag = prefiks
                             Dim vinosk As String = ""
                             Dim kodkontr As String = ""
                             Dim zaglush As String = ""
@@ -853,7 +853,7 @@ Partial Public Class Экспресс_панель
                                             ' per segment, with no width tolerance.
                                             Dim bb2 As Double = Math.Sqrt((pp1(0) - pp2(0)) * (pp1(0) - pp2(0)) + (pp1(1) - pp2(1)) * (pp1(1) - pp2(1)))
                                             Dim a1, b1 As Double
-                                            For ik = 0 To MTX - 1
+                                            For ik = 0 To kolTrub - 1
                                                 If masTRUB(ik, 20) = "1" Then
                                                     a1 = Math.Sqrt((masTRUB(ik, 1) - pp2(0)) * (masTRUB(ik, 1) - pp2(0)) + (masTRUB(ik, 2) - pp2(1)) * (masTRUB(ik, 2) - pp2(1)))
                                                     b1 = Math.Sqrt((pp1(0) - masTRUB(ik, 1)) * (pp1(0) - masTRUB(ik, 1)) + (pp1(1) - masTRUB(ik, 2)) * (pp1(1) - masTRUB(ik, 2)))
@@ -889,7 +889,7 @@ Partial Public Class Экспресс_панель
                                             Dim arcEnd(2) As Double
                                             arcStart = segments(segIdx, 2)
                                             arcEnd = segments(segIdx, 3)
-                                            For ik = 0 To MTX - 1
+                                            For ik = 0 To kolTrub - 1
                                                 If masTRUB(ik, 20) = "1" Then
                                                     Dim pt(2) As Double
                                                     pt(0) = CDbl(masTRUB(ik, 1))
@@ -951,8 +951,8 @@ Partial Public Class Экспресс_панель
                             Dim itemXtip As Object = Nothing
                             itemBr.GetXData("KVL_proekt", itemXtip, itemXdat)
                             If itemXdat Is Nothing Then Continue For
-                            Dim slj As String = itemXdat(4)
-                            slj = slj.Remove(0, slj.IndexOf("#") + 1)
+                            Dim tekstPosle As String = itemXdat(4)
+                            tekstPosle = tekstPosle.Remove(0, tekstPosle.IndexOf("#") + 1)
                             namebl = itemXdat(1)
                             Dim numbers As String() = Regex.Matches(namebl, "[0-9]+(\[0-9]+)?").Cast(Of Object)().Select(Function(M) CType(M, Match)).Select(Function(M) M.Groups(0).Value).ToArray()
                             DataGridView2.Rows.Add()
@@ -969,12 +969,12 @@ Partial Public Class Экспресс_панель
                                 DataGridView2(3, DataGridView2.Rows.Count - 1).Value = 900000000.0
                             End If
                             DataGridView2(6, DataGridView2.RowCount - 1).Value = "Кабельная мультилиния"
-                            Dim pls As String() = itemXdat(2).ToString.Split("*"c)
-                            Dim mnj As String = ""
+                            Dim koefDliny As String() = itemXdat(2).ToString.Split("*"c)
+                            Dim prefiks As String = ""
                             If itemXdat(4).Contains("#") = True Then
-                                mnj = itemXdat(4).Substring(0, itemXdat(4).IndexOf("#"))
+                                prefiks = itemXdat(4).Substring(0, itemXdat(4).IndexOf("#"))
                             Else
-                                mnj = ""
+                                prefiks = ""
                             End If
                             Dim mnojj As String()
                             Try
@@ -990,8 +990,8 @@ Partial Public Class Экспресс_панель
                                 End If
                             Catch ex As Exception
                             End Try
-                            DataGridView2(18, DataGridView2.RowCount - 1).Value = slj
-                            DataGridView2(24, DataGridView2.RowCount - 1).Tag = mnj
+                            DataGridView2(18, DataGridView2.RowCount - 1).Value = tekstPosle
+                            DataGridView2(24, DataGridView2.RowCount - 1).Tag = prefiks
                             Dim vinosk As String = ""
                             Dim kodkontr As String = ""
                             Dim zaglush As String = ""
@@ -1041,7 +1041,7 @@ Partial Public Class Экспресс_панель
                                     ' and 9 below.
                                     poins = poins + bb2
                                     Dim l1 As Double = 0
-                                    For ik = 0 To MTX - 1
+                                    For ik = 0 To kolTrub - 1
                                         If masTRUB(ik, 20) = "1" Then
                                             ' The test depends on the pipe. Column 19 = 0 means
                                             ' a single-line pipe, checked with the on-segment
@@ -1118,8 +1118,8 @@ Partial Public Class Экспресс_панель
                             ' when the loop fails. poins then holds only the segments summed
                             ' before the failure, or 0 if there were none. Example: "2*5" with
                             ' poins 100 gives "205,00".
-                            DataGridView2(8, DataGridView2.RowCount - 1).Value = Format(CDbl(pls(0)) * poins + CDbl(pls(1)), "0.00").Replace(".", ",")
-                            If itemXdat(3) <> "" And itemXdat(3) <> "0" Then DataGridView2(9, DataGridView2.RowCount - 1).Value = itemXdat(3) Else DataGridView2(9, DataGridView2.RowCount - 1).Value = Format(CDbl(pls(0)) * poins + CDbl(pls(1)), "0.00").Replace(".", ",")
+                            DataGridView2(8, DataGridView2.RowCount - 1).Value = Format(CDbl(koefDliny(0)) * poins + CDbl(koefDliny(1)), "0.00").Replace(".", ",")
+                            If itemXdat(3) <> "" And itemXdat(3) <> "0" Then DataGridView2(9, DataGridView2.RowCount - 1).Value = itemXdat(3) Else DataGridView2(9, DataGridView2.RowCount - 1).Value = Format(CDbl(koefDliny(0)) * poins + CDbl(koefDliny(1)), "0.00").Replace(".", ",")
                         Catch ex As Exception
                         End Try
                     End If
@@ -1130,7 +1130,7 @@ Partial Public Class Экспресс_панель
                 ' Pipes never claimed still hold "1" and are appended with ';'. The tr fields
                 ' are not cleared here, so existing values are extended. The length shown is
                 ' attribute 0 when it is filled, otherwise the formatted length.
-                For ii = 0 To MTX - 1
+                For ii = 0 To kolTrub - 1
                     If masTRUB(ii, 20) = "1" Then
                         If trVINOSKA = "" Then
                             trVINOSKA = masTRUB(ii, 18)
