@@ -15,7 +15,7 @@ Partial Public Class Экспресс_панель
     Sub MASSIVPAM(ByVal Imaliniy As String)
         Try
             Dim massiv As Object
-            Dim dll As String
+            Dim imyaBloka As String
             Dim buffer As String
             buffer = ""
 
@@ -79,15 +79,15 @@ Partial Public Class Экспресс_панель
                         ' drawing.
                         If Bl.Visible = True Then
                             Dim At As Object
-                            Dim Gdr As Object
+                            Dim svoistvaBloka As Object
                             Dim IMPPUNKT As Object
                             At = Bl.GetAttributes
-                            Gdr = Bl.GetDynamicBlockProperties
+                            svoistvaBloka = Bl.GetDynamicBlockProperties
                             IMPPUNKT = Bl.Insertionpoint
                             ' EffectiveName gives the block definition name even when a dynamic
                             ' block's own Name is anonymous.
-                            dll = Bl.EffectiveName
-                            If dll = "Блок_ЛЭП_ПРО_Опора2023" Then
+                            imyaBloka = Bl.EffectiveName
+                            If imyaBloka = "Блок_ЛЭП_ПРО_Опора2023" Then
                                 Try
                                     Dim mybuf1 As Object = Nothing
                                     Dim mybuf2 As Object = Nothing
@@ -126,7 +126,7 @@ Partial Public Class Экспресс_панель
                                     ' Any failure from here on leaves the row in the grid with
                                     ' only the columns written so far.
                                     DataGridView10.Item(0, DataGridView10.RowCount - 1).Value = Bl.Handle
-                                    DataGridView10.Item(0, DataGridView10.RowCount - 1).Tag = dll
+                                    DataGridView10.Item(0, DataGridView10.RowCount - 1).Tag = imyaBloka
                                     ' The Tag of column 38 keeps the raw text, while the Value
                                     ' gets the numeric sort key.
                                     DataGridView10.Item(38, DataGridView10.Rows.Count - 1).Tag = propertys.ElementAt(1).Attribute("Value").Value
@@ -136,32 +136,32 @@ Partial Public Class Экспресс_панель
                                     ' and "12" give "Оп12".
                                     Dim Pos As String = propertys.ElementAt(0).Attribute("Value").Value + propertys.ElementAt(1).Attribute("Value").Value
 
-                                    Dim qq() As String
+                                    Dim chisla() As String
                                     ' The optional group needs the literal text "[0-9]" after the
                                     ' digits, so in practice each match is one run of digits. For
                                     ' example, "Оп12-3/4" gives "12", "3", "4". The count of runs
                                     ' decides the number split and the sort key below.
-                                    qq = (From M As Match In Regex.Matches(Pos, "[0-9]+(\[0-9]+)?") _
+                                    chisla = (From M As Match In Regex.Matches(Pos, "[0-9]+(\[0-9]+)?") _
                                           Select M.Groups(0).Value).ToArray
-                                    If qq.Length = 1 Then
+                                    If chisla.Length = 1 Then
                                         ' Replace drops every occurrence of the number, not only
                                         ' the first.
-                                        DataGridView10.Item(2, DataGridView10.Rows.Count - 1).Value = Pos.Replace(qq(0), "")
-                                        DataGridView10.Item(3, DataGridView10.Rows.Count - 1).Value = qq(0)
+                                        DataGridView10.Item(2, DataGridView10.Rows.Count - 1).Value = Pos.Replace(chisla(0), "")
+                                        DataGridView10.Item(3, DataGridView10.Rows.Count - 1).Value = chisla(0)
                                     Else
-                                        If qq.Length = 0 Then
+                                        If chisla.Length = 0 Then
                                             ' With no digits, the whole text is the prefix and
                                             ' column 3 stays empty.
                                             DataGridView10.Item(2, DataGridView10.Rows.Count - 1).Value = Pos
 
                                         Else
-                                            If Not Pos.IndexOf(qq(0)) = 0 Then
+                                            If Not Pos.IndexOf(chisla(0)) = 0 Then
                                                 ' With several digit runs, the text before the first
                                                 ' run is the prefix and the rest is the number.
                                                 ' Replace removes every copy of that prefix, not
                                                 ' just the leading one.
-                                                DataGridView10.Item(2, DataGridView10.Rows.Count - 1).Value = Pos.Substring(0, Pos.IndexOf(qq(0)))
-                                                DataGridView10.Item(3, DataGridView10.Rows.Count - 1).Value = Pos.Replace(Pos.Substring(0, Pos.IndexOf(qq(0))), "")
+                                                DataGridView10.Item(2, DataGridView10.Rows.Count - 1).Value = Pos.Substring(0, Pos.IndexOf(chisla(0)))
+                                                DataGridView10.Item(3, DataGridView10.Rows.Count - 1).Value = Pos.Replace(Pos.Substring(0, Pos.IndexOf(chisla(0))), "")
                                             Else
                                                 DataGridView10.Item(2, DataGridView10.Rows.Count - 1).Value = ""
                                                 DataGridView10.Item(3, DataGridView10.Rows.Count - 1).Value = Pos
@@ -175,30 +175,30 @@ Partial Public Class Экспресс_панель
 
                                     'SORT
                                     Try
-                                        If qq.Length = 1 Then
+                                        If chisla.Length = 1 Then
                                             ' The sort key weights the parts as first*100000 +
                                             ' second*1000 + third, then fourth/1000, fifth/100000,
                                             ' sixth/10000000. For example, "12-3-4" gives 1203004.
                                             ' Order holds only while the second part stays below
                                             ' 100 and the third below 1000.
-                                            DataGridView10.Item(38, DataGridView10.Rows.Count - 1).Value = CDbl(qq(0)) * 100000
+                                            DataGridView10.Item(38, DataGridView10.Rows.Count - 1).Value = CDbl(chisla(0)) * 100000
                                         End If
-                                        If qq.Length = 2 Then
-                                            DataGridView10.Item(38, DataGridView10.Rows.Count - 1).Value = CDbl(qq(0)) * 100000 + CInt(qq(1))
+                                        If chisla.Length = 2 Then
+                                            DataGridView10.Item(38, DataGridView10.Rows.Count - 1).Value = CDbl(chisla(0)) * 100000 + CInt(chisla(1))
                                         End If
-                                        If qq.Length = 3 Then
-                                            DataGridView10.Item(38, DataGridView10.Rows.Count - 1).Value = CDbl(qq(0)) * 100000 + CInt(qq(1)) * 1000 + CInt(qq(2))
+                                        If chisla.Length = 3 Then
+                                            DataGridView10.Item(38, DataGridView10.Rows.Count - 1).Value = CDbl(chisla(0)) * 100000 + CInt(chisla(1)) * 1000 + CInt(chisla(2))
                                         End If
-                                        If qq.Length = 4 Then
-                                            DataGridView10.Item(38, DataGridView10.Rows.Count - 1).Value = CInt(qq(0)) * 100000 + CInt(qq(1)) * 1000 + CInt(qq(2)) + CInt(qq(3)) / 1000
+                                        If chisla.Length = 4 Then
+                                            DataGridView10.Item(38, DataGridView10.Rows.Count - 1).Value = CInt(chisla(0)) * 100000 + CInt(chisla(1)) * 1000 + CInt(chisla(2)) + CInt(chisla(3)) / 1000
                                         End If
-                                        If qq.Length = 5 Then
-                                            DataGridView10.Item(38, DataGridView10.Rows.Count - 1).Value = CInt(qq(0)) * 100000 + CInt(qq(1)) * 1000 + CInt(qq(2)) + CInt(qq(3)) / 1000 + CInt(qq(4)) / 100000
+                                        If chisla.Length = 5 Then
+                                            DataGridView10.Item(38, DataGridView10.Rows.Count - 1).Value = CInt(chisla(0)) * 100000 + CInt(chisla(1)) * 1000 + CInt(chisla(2)) + CInt(chisla(3)) / 1000 + CInt(chisla(4)) / 100000
                                         End If
-                                        If qq.Length = 6 Then
-                                            DataGridView10.Item(38, DataGridView10.Rows.Count - 1).Value = CInt(qq(0)) * 100000 + CInt(qq(1)) * 1000 + CInt(qq(2)) + CInt(qq(3)) / 1000 + CInt(qq(4)) / 100000 + CInt(qq(5)) / 10000000
+                                        If chisla.Length = 6 Then
+                                            DataGridView10.Item(38, DataGridView10.Rows.Count - 1).Value = CInt(chisla(0)) * 100000 + CInt(chisla(1)) * 1000 + CInt(chisla(2)) + CInt(chisla(3)) / 1000 + CInt(chisla(4)) / 100000 + CInt(chisla(5)) / 10000000
                                         End If
-                                        If Not qq.Length = 1 And Not qq.Length = 2 And Not qq.Length = 3 And Not qq.Length = 4 And Not qq.Length = 5 And Not qq.Length = 6 Then
+                                        If Not chisla.Length = 1 And Not chisla.Length = 2 And Not chisla.Length = 3 And Not chisla.Length = 4 And Not chisla.Length = 5 And Not chisla.Length = 6 Then
                                             ' A number with no digit runs, or with more than six,
                                             ' gets key 1. That puts it above every numbered pole.
                                             ' The other block type uses 900000000 instead.
@@ -223,20 +223,20 @@ Partial Public Class Экспресс_панель
                                     ' Column 1 holds the dynamic property array and column 17
                                     ' holds the attribute array. These are references to drawing
                                     ' objects, and writing to them changes the drawing.
-                                    DataGridView10.Item(1, DataGridView10.RowCount - 1).Value = Gdr
+                                    DataGridView10.Item(1, DataGridView10.RowCount - 1).Value = svoistvaBloka
                                     MPUNKTX(2) = 0
                                     ' The far end is the insertion point plus dynamic properties
                                     ' 61 and 62 as X and Y offsets. These are taken by position in
                                     ' the property array.
-                                    MPUNKTA(0) = Gdr(61).value + MPUNKTX(0)
-                                    MPUNKTA(1) = Gdr(62).value + MPUNKTX(1)
+                                    MPUNKTA(0) = svoistvaBloka(61).value + MPUNKTX(0)
+                                    MPUNKTA(1) = svoistvaBloka(62).value + MPUNKTX(1)
                                     MPUNKTA(2) = 0
                                     DataGridView10.Item(11, DataGridView10.RowCount - 1).Value = MPUNKTX
                                     DataGridView10.Item(12, DataGridView10.RowCount - 1).Value = MPUNKTA
                                     DataGridView10.Item(13, DataGridView10.RowCount - 1).Value = propertys.ElementAt(24).Attribute("Value").Value
                                     ' Format uses the current culture's decimal separator. For
                                     ' example, 37.46 becomes "37.5" or "37,5".
-                                    DataGridView10.Item(16, DataGridView10.RowCount - 1).Value = Format(Gdr(0).value, "0.0")
+                                    DataGridView10.Item(16, DataGridView10.RowCount - 1).Value = Format(svoistvaBloka(0).value, "0.0")
                                     DataGridView10.Item(17, DataGridView10.RowCount - 1).Value = At
                                     DataGridView10.Item(18, DataGridView10.RowCount - 1).Value = propertys.ElementAt(7).Attribute("Value").Value
                                     DataGridView10.Item(20, DataGridView10.RowCount - 1).Value = DataGridView10.Item(18, DataGridView10.RowCount - 1).Value
@@ -251,7 +251,7 @@ Partial Public Class Экспресс_панель
                                     ' An array is a reference type, so columns 12 and 29 share one
                                     ' array. A change made through one cell shows in the other.
                                     DataGridView10.Item(29, DataGridView10.RowCount - 1).Value = DataGridView10.Item(12, DataGridView10.RowCount - 1).Value
-                                    DataGridView10.Item(39, DataGridView10.RowCount - 1).Value = Gdr(5).value
+                                    DataGridView10.Item(39, DataGridView10.RowCount - 1).Value = svoistvaBloka(5).value
                                     DataGridView10.Item(40, DataGridView10.RowCount - 1).Value = propertys.ElementAt(41).Attribute("Value").Value
                                     DataGridView10.Item(40, DataGridView10.RowCount - 1).ToolTipText = propertys.ElementAt(13).Attribute("Value").Value
                                 Catch ex As Exception
@@ -260,12 +260,12 @@ Partial Public Class Экспресс_панель
 
                             ' This block keeps its data in attributes and dynamic properties, not
                             ' in an xrecord.
-                            If dll = "Блок_Опора_Нилед" Then
+                            If imyaBloka = "Блок_Опора_Нилед" Then
                                 Try
                                     If buf = 0 Then
                                         ' A first block with 60 or more dynamic properties sets
                                         ' NOVIYBlock to 1 for the rest of the program.
-                                        If Gdr.Length >= 60 Then
+                                        If svoistvaBloka.Length >= 60 Then
                                             Form1.NOVIYBlock = 1
                                         Else
                                             Form1.NOVIYBlock = 0
@@ -325,7 +325,7 @@ Partial Public Class Экспресс_панель
 
                                         DataGridView10.Rows.Add()
                                         DataGridView10.Item(0, DataGridView10.RowCount - 1).Value = Bl.Handle
-                                        DataGridView10.Item(1, DataGridView10.RowCount - 1).Value = Gdr
+                                        DataGridView10.Item(1, DataGridView10.RowCount - 1).Value = svoistvaBloka
                                         DataGridView10.Item(38, DataGridView10.Rows.Count - 1).Tag = poss
 
                                         Try
@@ -429,7 +429,7 @@ Partial Public Class Экспресс_панель
                                     Else
                                         DataGridView10.Rows.Add()
                                         DataGridView10.Item(0, DataGridView10.RowCount - 1).Value = Bl.Handle
-                                        DataGridView10.Item(1, DataGridView10.RowCount - 1).Value = Gdr
+                                        DataGridView10.Item(1, DataGridView10.RowCount - 1).Value = svoistvaBloka
                                         DataGridView10.Item(2, DataGridView10.Rows.Count - 1).Value = "-//-"
                                         DataGridView10.Item(3, DataGridView10.Rows.Count - 1).Value = "-//-"
                                         DataGridView10.Item(DISTANCE, DataGridView10.Rows.Count - 1).Value = ""
@@ -437,10 +437,10 @@ Partial Public Class Экспресс_панель
                                     End If
                                     ' Written for both branches above. A block with too few
                                     ' attributes throws here and ends up with a partly filled row.
-                                    DataGridView10.Item(0, DataGridView10.RowCount - 1).Tag = dll
+                                    DataGridView10.Item(0, DataGridView10.RowCount - 1).Tag = imyaBloka
                                     DataGridView10.Item(4, DataGridView10.RowCount - 1).Value = At(4).TextString
                                     DataGridView10.Item(5, DataGridView10.RowCount - 1).Value = Imaliniy
-                                    Dim val14 As String = Gdr(23).value
+                                    Dim val14 As String = svoistvaBloka(23).value
                                     DataGridView10.Item(6, DataGridView10.RowCount - 1).Value = val14
                                     DataGridView10.Item(8, DataGridView10.RowCount - 1).Value = At(2).TextString
                                     Dim vstavka As String
@@ -460,11 +460,11 @@ Partial Public Class Экспресс_панель
                                     Mpunktx = IMPPUNKT
                                     Mpunktx(2) = 0
 
-                                    ' The far end lies Gdr(0) away at angle Gdr(1), taken in
+                                    ' The far end lies svoistvaBloka(0) away at angle svoistvaBloka(1), taken in
                                     ' radians. For example, a point at (100,50) with length 30 and
                                     ' angle 0 gives (130,50).
-                                    MpunktA(0) = Mpunktx(0) + Gdr(0).value * Math.Cos(Gdr(1).value)
-                                    MpunktA(1) = Mpunktx(1) + Gdr(0).value * Math.Sin(Gdr(1).value)
+                                    MpunktA(0) = Mpunktx(0) + svoistvaBloka(0).value * Math.Cos(svoistvaBloka(1).value)
+                                    MpunktA(1) = Mpunktx(1) + svoistvaBloka(0).value * Math.Sin(svoistvaBloka(1).value)
                                     MpunktA(2) = 0
                                     DataGridView10.Item(11, DataGridView10.RowCount - 1).Value = Mpunktx
                                     DataGridView10.Item(12, DataGridView10.RowCount - 1).Value = MpunktA
@@ -473,18 +473,18 @@ Partial Public Class Экспресс_панель
                                         ' CStr follows the current culture, so the "0,1" test
                                         ' matches a product of 0.1 only where the comma is the
                                         ' decimal separator. There it is shown as "0".
-                                        DataGridView10.Item(14, DataGridView10.RowCount - 1).Value = CStr(Gdr(15).value * 1000)
+                                        DataGridView10.Item(14, DataGridView10.RowCount - 1).Value = CStr(svoistvaBloka(15).value * 1000)
                                         If DataGridView10.Item(14, DataGridView10.RowCount - 1).Value = "0,1" Then
                                             DataGridView10.Item(14, DataGridView10.RowCount - 1).Value = "0"
                                         End If
-                                        DataGridView10.Item(15, DataGridView10.RowCount - 1).Value = CStr(Gdr(13).value * 1000)
+                                        DataGridView10.Item(15, DataGridView10.RowCount - 1).Value = CStr(svoistvaBloka(13).value * 1000)
                                         If DataGridView10.Item(15, DataGridView10.RowCount - 1).Value = "0,1" Then
                                             DataGridView10.Item(15, DataGridView10.RowCount - 1).Value = "0"
                                         End If
                                     Catch ex As Exception
 
                                     End Try
-                                    DataGridView10.Item(16, DataGridView10.RowCount - 1).Value = Format(Gdr(0).value, "0.0")
+                                    DataGridView10.Item(16, DataGridView10.RowCount - 1).Value = Format(svoistvaBloka(0).value, "0.0")
                                     DataGridView10.Item(17, DataGridView10.RowCount - 1).Value = At
                                     DataGridView10.Item(18, DataGridView10.RowCount - 1).Value = At(7).TextString
                                     DataGridView10.Item(20, DataGridView10.RowCount - 1).Value = DataGridView10.Item(18, DataGridView10.RowCount - 1).Value
