@@ -55,21 +55,21 @@ Partial Public Class Экспресс_панель
         Dim dublity1 As String = ""
 
         Try
-            Dim obh = ""
+            Dim tekstGranicy = ""
             ' Index 1 limits by point numbers and index 2 by coupling names. Any other index
             ' selects without a range.
             If ToolStripComboBox6.SelectedIndex = 1 Then
                 otmetka = 1
-                obh = ""
+                tekstGranicy = ""
                 If ToolStripTextBox2.Text = "" Then
                     otmetkanachala = 0
                 Else
-                    obh = ToolStripTextBox2.Text
+                    tekstGranicy = ToolStripTextBox2.Text
 
                     ' Each run of digits found becomes one element of results. One number N gives
                     ' N*10000; two give N*10000+M, so "12-5" gives 120005 and "12" gives 120000.
                     ' Three or more numbers leave the bound unchanged.
-                    Dim matches As MatchCollection = Regex.Matches(obh, "[0-9]+(\[0-9]+)?")
+                    Dim matches As MatchCollection = Regex.Matches(tekstGranicy, "[0-9]+(\[0-9]+)?")
                     Dim results As String() = matches.Cast(Of Match)().Select(Function(M) M.Groups(0).Value).ToArray()
 
                     If results.Length = 1 Then
@@ -88,9 +88,9 @@ Partial Public Class Экспресс_панель
                     ' An empty end field means an open upper bound. An empty start field means 0.
                     otmetkakonca = 100000000
                 Else
-                    obh = ToolStripTextBox3.Text
+                    tekstGranicy = ToolStripTextBox3.Text
 
-                    Dim matches As MatchCollection = Regex.Matches(obh, "[0-9]+(\[0-9]+)?")
+                    Dim matches As MatchCollection = Regex.Matches(tekstGranicy, "[0-9]+(\[0-9]+)?")
                     Dim results As String() = matches.Cast(Of Match)().Select(Function(M) M.Groups(0).Value).ToArray()
 
                     If results.Length = 1 Then
@@ -190,11 +190,11 @@ Partial Public Class Экспресс_панель
                                     ' With a name chosen in ToolStripComboBox4, only rows whose
                                     ' column 18 holds a "^"-separated entry starting with "name*"
                                     ' are checked as the earlier row of a pair.
-                                    Dim zn90() As String = DataGridView2.Item(18, i).Value.ToString.Split("^")
-                                    For t = 0 To zn90.Length - 1
-                                        Dim zn91() As String = zn90(t).Split("*")
+                                    Dim zapisiLinii() As String = DataGridView2.Item(18, i).Value.ToString.Split("^")
+                                    For t = 0 To zapisiLinii.Length - 1
+                                        Dim polyaZapisi() As String = zapisiLinii(t).Split("*")
 
-                                        If zn91(0) = ToolStripComboBox4.Text Then
+                                        If polyaZapisi(0) = ToolStripComboBox4.Text Then
                                             If dublity.Contains(" " + DataGridView2.Item(2, i).Value + " ") = False Then
                                                 For j = i + 1 To (DataGridView2.RowCount - 1)
                                                     If DataGridView2.Item(3, i).Value = DataGridView2.Item(3, j).Value Then
@@ -314,11 +314,11 @@ Partial Public Class Экспресс_панель
                                             If ToolStripComboBox4.SelectedIndex <= 0 Then
                                                 vivod = 1
                                             Else
-                                                Dim zn90() As String = DataGridView2.Item(18, i).Value.ToString.Split("^")
-                                                For t = 0 To zn90.Length - 1
-                                                    Dim zn91() As String = zn90(t).Split("*")
+                                                Dim zapisiLinii() As String = DataGridView2.Item(18, i).Value.ToString.Split("^")
+                                                For t = 0 To zapisiLinii.Length - 1
+                                                    Dim polyaZapisi() As String = zapisiLinii(t).Split("*")
 
-                                                    If zn91(0) = ToolStripComboBox4.Text Then
+                                                    If polyaZapisi(0) = ToolStripComboBox4.Text Then
                                                         vivod = 1
                                                         Exit For
                                                     End If
@@ -337,11 +337,11 @@ Partial Public Class Экспресс_панель
                                     If ToolStripComboBox4.SelectedIndex <= 0 Then
                                         vivod = 1
                                     Else
-                                        Dim zn90() As String = DataGridView2.Item(18, i).Value.ToString.Split("^")
-                                        For t = 0 To zn90.Length - 1
-                                            Dim zn91() As String = zn90(t).Split("*")
+                                        Dim zapisiLinii() As String = DataGridView2.Item(18, i).Value.ToString.Split("^")
+                                        For t = 0 To zapisiLinii.Length - 1
+                                            Dim polyaZapisi() As String = zapisiLinii(t).Split("*")
 
-                                            If zn91(0) = ToolStripComboBox4.Text Then
+                                            If polyaZapisi(0) = ToolStripComboBox4.Text Then
                                                 vivod = 1
                                                 Exit For
                                             End If
