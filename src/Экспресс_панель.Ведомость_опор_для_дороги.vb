@@ -99,31 +99,31 @@ Partial Public Class Экспресс_панель
                 ' command with a message.
                 Dim massDOR(0 To 3000, 0 To 5) As Object
                 Dim kolDOR As Integer = 0
-                Dim RES As Object = osDor.Explode
-                For i = 0 To RES.length - 1
-                    If RES(i).ObjectName = "AcDbLine" Then
+                Dim chastiOsi As Object = osDor.Explode
+                For i = 0 To chastiOsi.length - 1
+                    If chastiOsi(i).ObjectName = "AcDbLine" Then
 
 
                         massDOR(kolDOR, 0) = 0
-                        massDOR(kolDOR, 1) = RES(i).Length
-                        massDOR(kolDOR, 2) = RES(i).StartPoint
-                        massDOR(kolDOR, 3) = RES(i).EndPoint
+                        massDOR(kolDOR, 1) = chastiOsi(i).Length
+                        massDOR(kolDOR, 2) = chastiOsi(i).StartPoint
+                        massDOR(kolDOR, 3) = chastiOsi(i).EndPoint
                         kolDOR = kolDOR + 1
 
                     End If
 
-                    If RES(i).ObjectName = "AcDbArc" Then
+                    If chastiOsi(i).ObjectName = "AcDbArc" Then
 
 
                         massDOR(kolDOR, 0) = 1
-                        massDOR(kolDOR, 1) = RES(i).ArcLength
+                        massDOR(kolDOR, 1) = chastiOsi(i).ArcLength
                         ' Arc ends come from polyline vertices i and i+1. This relies on Explode
                         ' returning pieces in vertex order, so piece i is segment i.
                         massDOR(kolDOR, 2) = osDor.Coordinate(i)
                         massDOR(kolDOR, 3) = osDor.Coordinate((i + 1) Mod ((UBound(osDor.Coordinates) + 1) \ 2))
-                        massDOR(kolDOR, 4) = RES(i).Center
+                        massDOR(kolDOR, 4) = chastiOsi(i).Center
 
-                        massDOR(kolDOR, 5) = RES(i).Radius
+                        massDOR(kolDOR, 5) = chastiOsi(i).Radius
 
                         kolDOR = kolDOR + 1
 
@@ -131,7 +131,7 @@ Partial Public Class Экспресс_панель
 
                     ' Explode adds new entities to the drawing while the polyline stays. Each
                     ' piece is deleted so the drawing is left unchanged.
-                    RES(i).Delete()
+                    chastiOsi(i).Delete()
 
                 Next
 
@@ -260,7 +260,7 @@ Partial Public Class Экспресс_панель
                                                         If (Math.Sqrt((ptDistMIN2(0) - PointBlock(0)) ^ 2 + (ptDistMIN2(1) - PointBlock(1)) ^ 2)) <= ToolStripTextBox6.Text Then
 
 
-                                                            Dim atr4 As Object = ob.GetAttributes
+                                                            Dim atributy As Object = ob.GetAttributes
 
                                                             ' Chainage is the distance along this segment plus
                                                             ' every earlier segment length plus the start
@@ -285,7 +285,7 @@ Partial Public Class Экспресс_панель
                                                             ' The pole number is read from the first attribute.
                                                             ' A block with no attributes throws here, and the
                                                             ' outer handler ends the command with a message.
-                                                            NOM = atr4(0).TextString
+                                                            NOM = atributy(0).TextString
 
                                                             Dim DataArr() As String
                                                             ' Each run of digits in the first attribute's text
@@ -353,7 +353,7 @@ Partial Public Class Экспресс_панель
                                                         If (Math.Sqrt((ptDistMIN2(0) - PointBlock(0)) ^ 2 + (ptDistMIN2(1) - PointBlock(1)) ^ 2)) <= ToolStripTextBox6.Text Then
 
 
-                                                            Dim atr4 As Object = ob.GetAttributes
+                                                            Dim atributy As Object = ob.GetAttributes
 
                                                             Dim dlinaK As Double = (Math.Sqrt((ptDistMIN2(0) - PointDor0(0)) ^ 2 + (ptDistMIN2(1) - PointDor0(1)) ^ 2))
 
@@ -378,7 +378,7 @@ Partial Public Class Экспресс_панель
                                                             End If
 
                                                             Dim NOM As String = ""
-                                                            NOM = atr4(0).TextString
+                                                            NOM = atributy(0).TextString
                                                             Dim DataArr() As String
                                                             DataArr = (From M As System.Text.RegularExpressions.Match In System.Text.RegularExpressions.Regex.Matches(NOM, "[0-9]+(\[0-9]+)?") Select M.Groups(0).Value).ToArray
                                                             DataGridView1.Rows.Add()
@@ -504,7 +504,7 @@ Partial Public Class Экспресс_панель
 
                                 ' Row 1 of the template table is the header, so data starts at row
                                 ' 2.
-                                Dim kvo As Integer = 2
+                                Dim strokaTabl As Integer = 2
 
                                 Dim PromOBJ As Object
 
@@ -516,23 +516,23 @@ Partial Public Class Экспресс_панель
                                 For F = 0 To DataGridView1.RowCount - 1
                                     ' Rows are added only when the template has fewer rows than
                                     ' there are poles.
-                                    If kvo > DocsWord.Rows.Count Then
+                                    If strokaTabl > DocsWord.Rows.Count Then
                                         DocsWord.Rows.Add()
                                     End If
 
-                                    PromOBJ = DocsWord.Cell(kvo, 1)
+                                    PromOBJ = DocsWord.Cell(strokaTabl, 1)
                                     PromOBJ.Range.Text = DataGridView1.Item(2, F).Value
 
-                                    PromOBJ = DocsWord.Cell(kvo, 2)
+                                    PromOBJ = DocsWord.Cell(strokaTabl, 2)
                                     PromOBJ.Range.Text = DataGridView1.Item(9, F).Value
 
-                                    PromOBJ = DocsWord.Cell(kvo, 3)
+                                    PromOBJ = DocsWord.Cell(strokaTabl, 3)
                                     PromOBJ.Range.Text = DataGridView1.Item(DISTANCE, F).Value
 
-                                    PromOBJ = DocsWord.Cell(kvo, 4)
+                                    PromOBJ = DocsWord.Cell(strokaTabl, 4)
                                     PromOBJ.Range.Text = DataGridView1.Item(11, F).Value
 
-                                    kvo += 1
+                                    strokaTabl += 1
                                 Next
 
                                 Try
