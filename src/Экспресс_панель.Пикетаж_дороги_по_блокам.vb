@@ -235,12 +235,12 @@ Partial Public Class Экспресс_панель
                                             ' be read, the insertion point is used.
                                             If ps = "Труба для 007" Then
 
-                                                Dim d19 As Object = insertObj.GetDynamicBlockProperties
+                                                Dim insertProps As Object = insertObj.GetDynamicBlockProperties
 
                                                 Dim PointTrans2 As Double() = New Double(2) {}
 
-                                                PointTrans2(0) = config(0) + ((d19(0).value) * Math.Cos(d19(1).value - (Math.PI / 3)))
-                                                PointTrans2(1) = config(1) + ((d19(0).value) * Math.Sin(d19(1).value - (Math.PI / 3)))
+                                                PointTrans2(0) = config(0) + ((insertProps(0).value) * Math.Cos(insertProps(1).value - (Math.PI / 3)))
+                                                PointTrans2(1) = config(1) + ((insertProps(0).value) * Math.Sin(insertProps(1).value - (Math.PI / 3)))
 
                                                 config(0) = config(0) + ((PointTrans2(0) - config(0)) / 2)
                                                 config(1) = config(1) + ((PointTrans2(1) - config(1)) / 2)
@@ -255,12 +255,12 @@ Partial Public Class Экспресс_панель
                                             ' point (5,0).
                                             If ps = "Труба" Then
 
-                                                Dim d19 As Object = insertObj.GetDynamicBlockProperties
+                                                Dim insertProps As Object = insertObj.GetDynamicBlockProperties
 
                                                 Dim PointTrans2 As Double() = New Double(2) {}
 
-                                                PointTrans2(0) = config(0) + ((d19(0).value) * Math.Cos(d19(1).value))
-                                                PointTrans2(1) = config(1) + ((d19(0).value) * Math.Sin(d19(1).value))
+                                                PointTrans2(0) = config(0) + ((insertProps(0).value) * Math.Cos(insertProps(1).value))
+                                                PointTrans2(1) = config(1) + ((insertProps(0).value) * Math.Sin(insertProps(1).value))
 
                                                 config(0) = config(0) + ((PointTrans2(0) - config(0)) / 2)
                                                 config(1) = config(1) + ((PointTrans2(1) - config(1)) / 2)
@@ -312,14 +312,14 @@ Partial Public Class Экспресс_панель
                                                     ' outer handler.
                                                     If Math.Sqrt(((p0(0) - config(0)) ^ 2 + (p0(1) - config(1)) ^ 2)) <= CDbl(ToolStripTextBox6.Text) Then
 
-                                                        Dim rd7 = 0
+                                                        Dim labelFound = 0
                                                         Try
-                                                            Dim p10(2) As Double
-                                                            Dim p122(2) As Double
+                                                            Dim searchMin(2) As Double
+                                                            Dim searchMax(2) As Double
                                                             Dim p01(2) As Double
                                                             Dim p02(2) As Double
-                                                            Dim sss5 = Кабель_основная.Activdoc.SelectionSets
-                                                            For Each oldSet In sss5
+                                                            Dim labelSets = Кабель_основная.Activdoc.SelectionSets
+                                                            For Each oldSet In labelSets
                                                                 If oldSet.Name = "Brirolio74" Then
                                                                     oldSet.Delete()
                                                                     Exit For
@@ -338,12 +338,12 @@ Partial Public Class Экспресс_панель
                                                             ' The search window is a 3 by 3 box centred on the
                                                             ' block's point. It is wide enough to contain any
                                                             ' label that passes the 0.5 match below.
-                                                            p10(0) = config(0) - 1.5
-                                                            p10(1) = config(1) - 1.5
-                                                            p10(2) = 0
-                                                            p122(0) = config(0) + 1.5
-                                                            p122(1) = config(1) + 1.5
-                                                            p122(2) = 0
+                                                            searchMin(0) = config(0) - 1.5
+                                                            searchMin(1) = config(1) - 1.5
+                                                            searchMin(2) = 0
+                                                            searchMax(0) = config(0) + 1.5
+                                                            searchMax(1) = config(1) + 1.5
+                                                            searchMax(2) = 0
                                                             ' Window selection only sees what is on screen, so
                                                             ' the view is zoomed around the point before the
                                                             ' search. A zoom failure is ignored, and the search
@@ -361,7 +361,7 @@ Partial Public Class Экспресс_панель
                                                             ' Crossing selection keeps only inserts. Labels are
                                                             ' then told apart from other blocks by
                                                             ' EffectiveName.
-                                                            labelSet.Select(1, p10, p122, aFilterType2, aFilterData2)
+                                                            labelSet.Select(1, searchMin, searchMax, aFilterType2, aFilterData2)
 
                                                             Dim labelObj
                                                             For Each labelObj In labelSet
@@ -376,7 +376,7 @@ Partial Public Class Экспресс_панель
                                                                         ' stacking duplicates.
                                                                         If Math.Abs(config(0) - config2(0)) < 0.5 And Math.Abs(config(1) - config2(1)) < 0.5 Then
                                                                             ds1 = labelObj
-                                                                            rd7 = 1
+                                                                            labelFound = 1
                                                                             Exit For
 
                                                                         End If
@@ -388,7 +388,7 @@ Partial Public Class Экспресс_панель
                                                             Next
                                                         Catch ex As Exception
                                                         End Try
-                                                        If rd7 = 0 Then
+                                                        If labelFound = 0 Then
                                                             Try
                                                                 ' If the label block cannot be inserted, insertion
                                                                 ' is retried after InsertBlock1 and then once more.
@@ -415,7 +415,7 @@ Partial Public Class Экспресс_панель
                                                             ' and have only the text rewritten.
                                                             ds1.layer = "Кабель_Пикетаж дороги"
                                                             Dim dg As Object = ds1.GetAttributes
-                                                            Dim dd15 As Object = ds1.GetDynamicBlockProperties
+                                                            Dim labelProps As Object = ds1.GetDynamicBlockProperties
 
                                                             ' Chainage is pp1 plus the straight distance from
                                                             ' the segment start to p0. pp1 is NACH plus the full
@@ -442,8 +442,8 @@ Partial Public Class Экспресс_панель
                                                             ' from the road point to the block, and the first is
                                                             ' fixed at 20.
                                                             Dim ang5 As Double = Кабель_основная.Activdoc.Utility.AngleFromXAxis(p0, config)
-                                                            dd15(0).value = 20.0
-                                                            dd15(1).value = ang5
+                                                            labelProps(0).value = 20.0
+                                                            labelProps(1).value = ang5
                                                         Else
                                                             Dim dg As Object = ds1.GetAttributes
 
@@ -491,14 +491,14 @@ Partial Public Class Экспресс_панель
                                                     p0(0) = ((((config(0) - p5(0)) * r1) / r2) + p5(0))
                                                     p0(1) = ((((config(1) - p5(1)) * r1) / r2) + p5(1))
                                                     If Math.Sqrt((p0(0) - config(0)) ^ 2 + (p0(1) - config(1)) ^ 2) <= CDbl(ToolStripTextBox6.Text) Then
-                                                        Dim rd7 = 0
+                                                        Dim labelFound = 0
                                                         Try
-                                                            Dim p10(2) As Double
-                                                            Dim p122(2) As Double
+                                                            Dim searchMin(2) As Double
+                                                            Dim searchMax(2) As Double
                                                             Dim p01(2) As Double
                                                             Dim p02(2) As Double
-                                                            Dim sss5 = Кабель_основная.Activdoc.SelectionSets
-                                                            For Each oldSet In sss5
+                                                            Dim labelSets = Кабель_основная.Activdoc.SelectionSets
+                                                            For Each oldSet In labelSets
                                                                 If oldSet.Name = "Brirolio74" Then
                                                                     oldSet.Delete()
                                                                     Exit For
@@ -514,12 +514,12 @@ Partial Public Class Экспресс_панель
 
                                                             Dim labelSet As Object
                                                             labelSet = Кабель_основная.Activdoc.SelectionSets.Add("Brirolio74")
-                                                            p10(0) = config(0) - 1.5
-                                                            p10(1) = config(1) - 1.5
-                                                            p10(2) = 0
-                                                            p122(0) = config(0) + 1.5
-                                                            p122(1) = config(1) + 1.5
-                                                            p122(2) = 0
+                                                            searchMin(0) = config(0) - 1.5
+                                                            searchMin(1) = config(1) - 1.5
+                                                            searchMin(2) = 0
+                                                            searchMax(0) = config(0) + 1.5
+                                                            searchMax(1) = config(1) + 1.5
+                                                            searchMax(2) = 0
                                                             Try
                                                                 p01(0) = config(0) - DISTANCE
                                                                 p01(1) = config(1) - DISTANCE
@@ -530,7 +530,7 @@ Partial Public Class Экспресс_панель
                                                                 Кабель_основная.Activdoc.Application.ZoomWindow(p01, p02)
                                                             Catch ex As Exception
                                                             End Try
-                                                            labelSet.Select(1, p10, p122, aFilterType2, aFilterData2)
+                                                            labelSet.Select(1, searchMin, searchMax, aFilterType2, aFilterData2)
 
                                                             Dim labelObj
                                                             For Each labelObj In labelSet
@@ -540,7 +540,7 @@ Partial Public Class Экспресс_панель
 
                                                                         If Math.Abs(config(0) - config2(0)) < 0.5 And Math.Abs(config(1) - config2(1)) < 0.5 Then
                                                                             ds2 = labelObj
-                                                                            rd7 = 1
+                                                                            labelFound = 1
                                                                             Exit For
 
                                                                         End If
@@ -552,7 +552,7 @@ Partial Public Class Экспресс_панель
                                                             Next
                                                         Catch ex As Exception
                                                         End Try
-                                                        If rd7 = 0 Then
+                                                        If labelFound = 0 Then
                                                             Try
                                                                 ds2 = Кабель_основная.Activdoc.ModelSpace.InsertBlock(config, "Пикетаж_дорога", 1, 1, 1, 0)
                                                             Catch ex As Exception
@@ -572,7 +572,7 @@ Partial Public Class Экспресс_панель
                                                             End Try
                                                             ds2.layer = "Кабель_Пикетаж дороги"
                                                             Dim dg As Object = ds2.GetAttributes
-                                                            Dim dd15 As Object = ds2.GetDynamicBlockProperties
+                                                            Dim labelProps As Object = ds2.GetDynamicBlockProperties
 
                                                             Dim r11 As Double = Math.Sqrt(((p0(0) - p1(0)) ^ 2 + (p0(1) - p1(1)) ^ 2))
                                                             Dim ra1 = r1
@@ -596,8 +596,8 @@ Partial Public Class Экспресс_панель
                                                             dg(0).Textstring = Кабель_основная.TEKST & CStr(lno) & "+" & Format(lnV, Первоначальная.OKRUGLENIE)
 
                                                             Dim ang5 As Double = Кабель_основная.Activdoc.Utility.AngleFromXAxis(p0, config)
-                                                            dd15(0).value = 20.0
-                                                            dd15(1).value = ang5
+                                                            labelProps(0).value = 20.0
+                                                            labelProps(1).value = ang5
                                                         Else
                                                             Dim dg As Object = ds2.GetAttributes
                                                             Dim r11 As Double = Math.Sqrt(((p0(0) - p1(0)) ^ 2 + (p0(1) - p1(1)) ^ 2))
