@@ -921,7 +921,7 @@ Partial Public Class Экспресс_панель
                     ' through the Else branch unchanged.
                     If dist > marcerL Then
                         Try
-                            Dim ppss(2) As Double
+                            Dim tochkaMarkera(2) As Double
                             Dim cnt1 As Integer = 1
                             ' Equal spacing: dist 250 with marcerL 100 gives cnt1 = 3 and a
                             ' spacing of 83.33. Points land at 83.33, 166.67 and 250, so the last
@@ -929,39 +929,39 @@ Partial Public Class Экспресс_панель
                             cnt1 = Truncate(dist / marcerL) + 1
                             Dim marcerL1 As Double = dist / cnt1
 
-                            Dim dds As Double = marcerL1
-                            Dim dds1 As Double = 0, dd3 As Double = 0
+                            Dim distMarkera As Double = marcerL1
+                            Dim distProidena As Double = 0, dd3 As Double = 0
                             For minp_1 As Integer = jjp0 To jjp
                                 pt11(0) = MAS2(minp_1, 0)
                                 pt11(1) = MAS2(minp_1, 1)
 
                                 If minp_1 <> jjp0 Then
                                     dd3 = Math.Sqrt((pt11(0) - pt33(0)) * (pt11(0) - pt33(0)) + (pt11(1) - pt33(1)) * (pt11(1) - pt33(1)))
-                                    dds1 = dds1 + dd3
+                                    distProidena = distProidena + dd3
                                 End If
                                 ' The 0.000001 tolerance lets the final point at exactly dist be
                                 ' emitted despite rounding in the summed lengths. That final point
                                 ' stands in for the end point, because this branch never appends
                                 ' MAS2(jjp).
-                                If dds1 >= dds - 0.000001 Then
-                                    Do While dds1 >= (dds - 0.000001)
-                                        Dim ddr As Double = 0
-                                        ddr = dds1 - dds
-                                        ' Back off ddr from the current vertex pt11 toward the
+                                If distProidena >= distMarkera - 0.000001 Then
+                                    Do While distProidena >= (distMarkera - 0.000001)
+                                        Dim perelet As Double = 0
+                                        perelet = distProidena - distMarkera
+                                        ' Back off perelet from the current vertex pt11 toward the
                                         ' previous one pt33 to reach the exact cumulative distance
-                                        ' dds.
-                                        ppss(0) = ((pt11(0) - pt33(0)) * (dd3 - (ddr))) / dd3 + pt33(0)
-                                        ppss(1) = ((pt11(1) - pt33(1)) * (dd3 - (ddr))) / dd3 + pt33(1)
-                                        ppss(2) = 0
-                                        MAS3(z2, 0) = ppss(0)
-                                        MAS3(z2, 1) = ppss(1)
+                                        ' distMarkera.
+                                        tochkaMarkera(0) = ((pt11(0) - pt33(0)) * (dd3 - (perelet))) / dd3 + pt33(0)
+                                        tochkaMarkera(1) = ((pt11(1) - pt33(1)) * (dd3 - (perelet))) / dd3 + pt33(1)
+                                        tochkaMarkera(2) = 0
+                                        MAS3(z2, 0) = tochkaMarkera(0)
+                                        MAS3(z2, 1) = tochkaMarkera(1)
                                         MAS3(z2, 2) = 1
                                         ' Inserted points take the type of the row before them, so
                                         ' a point inside a pipe stretch is typed like that
                                         ' stretch.
                                         MAS3(z2, 3) = MAS3(z2 - 1, 3)
                                         z2 = z2 + 1
-                                        dds = dds + marcerL1
+                                        distMarkera = distMarkera + marcerL1
                                     Loop
                                 End If
                                 pt33(0) = pt11(0)
