@@ -600,43 +600,43 @@ Partial Public Class Form200
             End Try
             Try
                 For j10 = 0 To DataGridView500.Rows.Count - 1
-                    Dim myz As String = DataGridView500.Item(5, j10).Value
+                    Dim tekstYacheiki As String = DataGridView500.Item(5, j10).Value
                     ' Nothing and "" compare equal for VB strings, so this test passes for any
                     ' non-empty text.
-                    If myz <> Nothing Or myz <> "" Then
+                    If tekstYacheiki <> Nothing Or tekstYacheiki <> "" Then
                         ' Only text that contains a decimal separator is trimmed, so whole numbers
                         ' such as "100" keep their zeros. Trailing zeros are removed and then a
                         ' bare separator, so "1.250" becomes "1.25" and "3.000" becomes "3".
-                        If myz.Contains(",") Or myz.Contains(".") Then
-                            For j11 = myz.Length - 1 To 0 Step -1
-                                If myz(j11) = "0" Then
-                                    myz = myz.Substring(0, myz.Length - 1)
+                        If tekstYacheiki.Contains(",") Or tekstYacheiki.Contains(".") Then
+                            For j11 = tekstYacheiki.Length - 1 To 0 Step -1
+                                If tekstYacheiki(j11) = "0" Then
+                                    tekstYacheiki = tekstYacheiki.Substring(0, tekstYacheiki.Length - 1)
                                     ' Setting j11 to the new length makes Next step it back to the
                                     ' new last character.
-                                    j11 = myz.Length
+                                    j11 = tekstYacheiki.Length
                                 Else
-                                    If myz(j11) = "," Or myz(j11) = "." Then myz = myz.Substring(0, myz.Length - 1)
+                                    If tekstYacheiki(j11) = "," Or tekstYacheiki(j11) = "." Then tekstYacheiki = tekstYacheiki.Substring(0, tekstYacheiki.Length - 1)
                                     Exit For
                                 End If
                             Next
-                            DataGridView500.Item(5, j10).Value = myz
+                            DataGridView500.Item(5, j10).Value = tekstYacheiki
                         End If
                     End If
                     'удаляем нули
-                    myz = DataGridView500.Item(6, j10).Value
+                    tekstYacheiki = DataGridView500.Item(6, j10).Value
                     ' Column 6 gets the same trimming as column 5.
-                    If myz <> Nothing Or myz <> "" Then
-                        If myz.Contains(",") Or myz.Contains(".") Then
-                            For j11 = myz.Length - 1 To 0 Step -1
-                                If myz(j11) = "0" Then
-                                    myz = myz.Substring(0, myz.Length - 1)
-                                    j11 = myz.Length
+                    If tekstYacheiki <> Nothing Or tekstYacheiki <> "" Then
+                        If tekstYacheiki.Contains(",") Or tekstYacheiki.Contains(".") Then
+                            For j11 = tekstYacheiki.Length - 1 To 0 Step -1
+                                If tekstYacheiki(j11) = "0" Then
+                                    tekstYacheiki = tekstYacheiki.Substring(0, tekstYacheiki.Length - 1)
+                                    j11 = tekstYacheiki.Length
                                 Else
-                                    If myz(j11) = "," Or myz(j11) = "." Then myz = myz.Substring(0, myz.Length - 1)
+                                    If tekstYacheiki(j11) = "," Or tekstYacheiki(j11) = "." Then tekstYacheiki = tekstYacheiki.Substring(0, tekstYacheiki.Length - 1)
                                     Exit For
                                 End If
                             Next
-                            DataGridView500.Item(6, j10).Value = myz
+                            DataGridView500.Item(6, j10).Value = tekstYacheiki
                         End If
                     End If
                 Next
