@@ -46,9 +46,9 @@ Partial Public Class Form200
                     MsgBox("Поопорную спецификацию можно сохранить только в DWG или Excel!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                     GoTo Saidsohr ' выходим из сохранения в ВОРД
                 End If
-                Dim OKC5 = MsgBox("Вы уверены, что хотите сохранить СПЕЦИФИКАЦИЮ в PDF???", vbYesNoCancel + vbExclamation + TopMostMsg, "Сообщение") ' защита от дурака
+                Dim otvet = MsgBox("Вы уверены, что хотите сохранить СПЕЦИФИКАЦИЮ в PDF???", vbYesNoCancel + vbExclamation + TopMostMsg, "Сообщение") ' защита от дурака
                 ' With Yes/No/Cancel buttons, only Yes continues to the export.
-                If OKC5 = vbNo Or OKC5 = vbCancel Or OKC5 = vbAbort Or OKC5 = vbIgnore Then GoTo Saidsohr ' защита от дурака: выходим, если передумали сохраняться
+                If otvet = vbNo Or otvet = vbCancel Or otvet = vbAbort Or otvet = vbIgnore Then GoTo Saidsohr ' защита от дурака: выходим, если передумали сохраняться
                 Try
                     ' A template in the project folder put takes precedence over the one shipped
                     ' in Файлы.
