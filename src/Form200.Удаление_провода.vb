@@ -11,21 +11,21 @@ Partial Public Class Form200
             Else
                 Try
                     Try
-                        ' KV ends as the smallest wire count (Item(3)) among pole types of the
+                        ' minProvodov ends as the smallest wire count (Item(3)) among pole types of the
                         ' chosen design (Item(11) = ComboBox100.Text). Counts of 4 and 2 give
-                        ' KV = 2. With no matching pole type KV stays 100, which blocks
+                        ' minProvodov = 2. With no matching pole type minProvodov stays 100, which blocks
                         ' removal for any list of up to 100 wires.
-                        Dim KV As Integer = 100
+                        Dim minProvodov As Integer = 100
                         For i = 0 To My.Forms.Совместная_работа_ZENTATIX.Database1DataSet1.Опора.Count - 1
                             If My.Forms.Совместная_работа_ZENTATIX.Database1DataSet1.Опора.Rows(i).Item(11).ToString = ComboBox100.Text Then
-                                If IsNumeric(My.Forms.Совместная_работа_ZENTATIX.Database1DataSet1.Опора.Rows(i).Item(3)) AndAlso CInt(My.Forms.Совместная_работа_ZENTATIX.Database1DataSet1.Опора.Rows(i).Item(3)) < KV Then
-                                    KV = My.Forms.Совместная_работа_ZENTATIX.Database1DataSet1.Опора.Rows(i).Item(3)
+                                If IsNumeric(My.Forms.Совместная_работа_ZENTATIX.Database1DataSet1.Опора.Rows(i).Item(3)) AndAlso CInt(My.Forms.Совместная_работа_ZENTATIX.Database1DataSet1.Опора.Rows(i).Item(3)) < minProvodov Then
+                                    minProvodov = My.Forms.Совместная_работа_ZENTATIX.Database1DataSet1.Опора.Rows(i).Item(3)
                                 End If
                             End If
                         Next
-                        ' With KV = 2, three wires may drop to two, but two may not drop to
+                        ' With minProvodov = 2, three wires may drop to two, but two may not drop to
                         ' one. Rows with a non-numeric Item(3) are left out of the scan.
-                        If DataGridView3.Rows.Count <= KV Then
+                        If DataGridView3.Rows.Count <= minProvodov Then
                             MsgBox("Для данного типового проекта нельзя больше удалить провод!!!", MsgBoxStyle.OkOnly + MsgBoxStyle.Information + TopMostMsg, "Сообщение")
                             ' Jumps past every rebuild step, so all tables keep their state
                             ' from before the click.
