@@ -73,12 +73,12 @@ Partial Public Class Экспресс_панель
             Dim l As Integer = 0
             Dim m As Integer = 0
             Dim slayM As String
-            Dim yr As MsgBoxResult
+            Dim otvet As MsgBoxResult
 
             slayM = "Вы уверены, что хотите ВЫПОЛНИТЬ реверс трассы ZENTATIX???"
-            yr = MsgBox(slayM, vbYesNoCancel + vbQuestion + TopMostMsg, "Сообщение")
+            otvet = MsgBox(slayM, vbYesNoCancel + vbQuestion + TopMostMsg, "Сообщение")
             ' Only Yes continues.
-            If yr = vbNo Or yr = vbCancel Or yr = vbAbort Or yr = vbIgnore Then
+            If otvet = vbNo Or otvet = vbCancel Or otvet = vbAbort Or otvet = vbIgnore Then
                 GoTo label2
             End If
 
@@ -170,8 +170,8 @@ Partial Public Class Экспресс_панель
 
                                 slayM = message & vbCr & "Продолжить???"
 
-                                yr = MsgBox(slayM, vbYesNoCancel + vbQuestion + TopMostMsg, "Сообщение")
-                                If yr = vbNo Or yr = vbCancel Or yr = vbAbort Or yr = vbIgnore Then
+                                otvet = MsgBox(slayM, vbYesNoCancel + vbQuestion + TopMostMsg, "Сообщение")
+                                If otvet = vbNo Or otvet = vbCancel Or otvet = vbAbort Or otvet = vbIgnore Then
                                     ' Declining skips only this line; the next name is still
                                     ' processed.
                                     Continue For
@@ -790,8 +790,8 @@ Partial Public Class Экспресс_панель
 
                                 slayM = message & vbCr & "Продолжить???"
 
-                                yr = MsgBox(slayM, vbYesNoCancel + vbQuestion + TopMostMsg, "Сообщение")
-                                If yr = vbNo Or yr = vbCancel Or yr = vbAbort Or yr = vbIgnore Then
+                                otvet = MsgBox(slayM, vbYesNoCancel + vbQuestion + TopMostMsg, "Сообщение")
+                                If otvet = vbNo Or otvet = vbCancel Or otvet = vbAbort Or otvet = vbIgnore Then
                                     ' Declining jumps to label, which clears the grid; nothing on
                                     ' this line is changed.
                                     GoTo label
