@@ -61,7 +61,7 @@ Partial Public Class Экспресс_панель
             Dim j222 As Integer
             Dim pointptas1(), pointptas2(), pointptas3(), pointptas4(), pointptas12() As Double
             Dim pointptas13 As Double
-            Dim baba1, a52, d11, dopstroka1, ddd1 As Double
+            Dim urovenKommunikacii, a52, d11, dopstroka1, ddd1 As Double
             Dim ii11 As Integer
             Dim newptaa11(), newptaa111(), newptaa13(), newptaa14(), newptaa15(), newptaa151(), newptaa152() As Double
             Dim newptaa21(), newptaa22(), newptaa23(), newptaa24() As Double
@@ -373,8 +373,8 @@ Partial Public Class Экспресс_панель
                                                                 ' with equal X ends gives 0/0 here, and the
                                                                 ' resulting NaN never beats diff1.
                                                                 pointptas4(1) = pointptas2(1) - (pointptas2(1) - pointptas1(1)) * (pointptas2(0) - pointptas4(0)) / (pointptas2(0) - pointptas1(0))
-                                                                baba1 = attributesDC11(0).value
-                                                                a52 = Math.Abs(baba1 - pointptas4(1))
+                                                                urovenKommunikacii = attributesDC11(0).value
+                                                                a52 = Math.Abs(urovenKommunikacii - pointptas4(1))
 
                                                                 a52 = a52 - array1(j222, 3)
                                                                 ' diff1 keeps the smallest gap found. The grid shows
@@ -390,7 +390,7 @@ Partial Public Class Экспресс_панель
                                                                     ReDim newptaa111(2)
                                                                     newptaa11(0) = ptelip11(0)
                                                                     newptaa111(0) = ptelip11(0)
-                                                                    newptaa11(1) = baba1
+                                                                    newptaa11(1) = urovenKommunikacii
                                                                     newptaa111(1) = pointptas4(1) + array1(j222, 3)
 
                                                                     Профиль_Габарит.DataGridView1.Item(4, Профиль_Габарит.DataGridView1.RowCount - 1).Value = newptaa11
@@ -400,7 +400,7 @@ Partial Public Class Экспресс_панель
                                                                 ReDim newptaa15(2)
                                                                 newptaa15(0) = ptelip11(0)
                                                                 newptaa15(1) = pointptas2(1) - (pointptas2(1) - pointptas1(1)) * (pointptas2(0) - newptaa15(0)) / (pointptas2(0) - pointptas1(0))
-                                                                baba1 = attributesDC11(0).value
+                                                                urovenKommunikacii = attributesDC11(0).value
                                                                 ' Below the cable, the utility top is used: the base
                                                                 ' plus a height chosen by type, with nothing
                                                                 ' subtracted for the cable. Types not listed keep 0,
@@ -427,7 +427,7 @@ Partial Public Class Экспресс_панель
                                                                             ReDim pointptas12(2)
                                                                             pointptas12 = array2(ii11, 0)
                                                                             pointptas13 = array2(ii11, 1) * 2
-                                                                            dopstroka1 = baba1
+                                                                            dopstroka1 = urovenKommunikacii
                                                                             If (Math.Abs(pointptas12(1) - dopstroka1 - pointptas13) < 2) And (Math.Abs(pointptas12(0) - ptelip11(0)) < 2) Then
                                                                                 newptaa15(0) = pointptas12(0)
                                                                                 newptaa15(1) = pointptas2(1) - (pointptas2(1) - pointptas1(1)) * (pointptas2(0) - newptaa15(0)) / (pointptas2(0) - pointptas1(0))
@@ -459,8 +459,8 @@ Partial Public Class Экспресс_панель
                                                                 ' no ellipse matched, its row gets no clearance
                                                                 ' value.
                                                                 If attributesDC11(8).value <> "8) Пусто" Then
-                                                                    baba1 = baba1 + d11
-                                                                    ddd1 = Math.Abs(baba1 - newptaa15(1))
+                                                                    urovenKommunikacii = urovenKommunikacii + d11
+                                                                    ddd1 = Math.Abs(urovenKommunikacii - newptaa15(1))
 
 
                                                                     If diff1 > ddd1 Then
@@ -470,7 +470,7 @@ Partial Public Class Экспресс_панель
                                                                         ReDim newptaa14(2)
                                                                         newptaa13(0) = ptelip11(0)
                                                                         newptaa14(0) = ptelip11(0)
-                                                                        newptaa13(1) = baba1
+                                                                        newptaa13(1) = urovenKommunikacii
                                                                         newptaa14(1) = newptaa15(1)
 
                                                                         Профиль_Габарит.DataGridView1.Item(4, Профиль_Габарит.DataGridView1.RowCount - 1).Value = newptaa13
@@ -502,8 +502,8 @@ Partial Public Class Экспресс_панель
                                                                     ReDim pointptas4(2)
                                                                     pointptas4(0) = ptelip11(0)
                                                                     pointptas4(1) = pointptas2(1) - (pointptas2(1) - pointptas1(1)) * (pointptas2(0) - pointptas4(0)) / (pointptas2(0) - pointptas1(0))
-                                                                    baba1 = attributesDC11(0).value
-                                                                    a52 = Math.Abs(baba1 - pointptas4(1))
+                                                                    urovenKommunikacii = attributesDC11(0).value
+                                                                    a52 = Math.Abs(urovenKommunikacii - pointptas4(1))
 
                                                                     ' On the second segment, column 4 (property 20) is
                                                                     ' subtracted.
@@ -515,7 +515,7 @@ Partial Public Class Экспресс_панель
                                                                         ReDim newptaa111(2)
                                                                         newptaa11(0) = ptelip11(0)
                                                                         newptaa111(0) = ptelip11(0)
-                                                                        newptaa11(1) = baba1
+                                                                        newptaa11(1) = urovenKommunikacii
                                                                         newptaa111(1) = pointptas4(1) + array1(j222, 4)
 
                                                                         Профиль_Габарит.DataGridView1.Item(4, Профиль_Габарит.DataGridView1.RowCount - 1).Value = newptaa11
@@ -525,7 +525,7 @@ Partial Public Class Экспресс_панель
                                                                     ReDim newptaa15(2)
                                                                     newptaa15(0) = ptelip11(0)
                                                                     newptaa15(1) = pointptas2(1) - (pointptas2(1) - pointptas1(1)) * (pointptas2(0) - newptaa15(0)) / (pointptas2(0) - pointptas1(0))
-                                                                    baba1 = attributesDC11(0).value
+                                                                    urovenKommunikacii = attributesDC11(0).value
                                                                     d11 = 0
 
                                                                     Try
@@ -542,7 +542,7 @@ Partial Public Class Экспресс_панель
                                                                                 ReDim pointptas12(2)
                                                                                 pointptas12 = array2(ii11, 0)
                                                                                 pointptas13 = array2(ii11, 1) * 2
-                                                                                dopstroka1 = baba1
+                                                                                dopstroka1 = urovenKommunikacii
                                                                                 ' Same ellipse match as for the first segment,
                                                                                 ' measured against the second segment's line.
                                                                                 If (Math.Abs(pointptas12(1) - dopstroka1 - pointptas13) < 2) And (Math.Abs(pointptas12(0) - ptelip11(0)) < 2) Then
@@ -572,10 +572,10 @@ Partial Public Class Экспресс_панель
 
                                                                     End Try
                                                                     If attributesDC11(8).value <> "8) Пусто" Then
-                                                                        baba1 = baba1 + d11
+                                                                        urovenKommunikacii = urovenKommunikacii + d11
 
 
-                                                                        ddd1 = Math.Abs(baba1 - newptaa15(1))
+                                                                        ddd1 = Math.Abs(urovenKommunikacii - newptaa15(1))
 
 
                                                                         If diff1 > ddd1 Then
@@ -585,7 +585,7 @@ Partial Public Class Экспресс_панель
                                                                             ReDim newptaa14(2)
                                                                             newptaa13(0) = ptelip11(0)
                                                                             newptaa14(0) = ptelip11(0)
-                                                                            newptaa13(1) = baba1
+                                                                            newptaa13(1) = urovenKommunikacii
                                                                             newptaa14(1) = newptaa15(1)
 
                                                                             Профиль_Габарит.DataGridView1.Item(4, Профиль_Габарит.DataGridView1.RowCount - 1).Value = newptaa13
@@ -849,7 +849,7 @@ Partial Public Class Экспресс_панель
                                                     ' before the hole loop, and stay fixed for all
                                                     ' holes.
                                                     tipkom = attributesDC11(8).value
-                                                    baba1 = attributesDC11(0).value
+                                                    urovenKommunikacii = attributesDC11(0).value
                                                     For j222 = 0 To kolArray1 - 1
                                                         ReDim pointptas1(2)
                                                         ReDim pointptas2(2)
@@ -886,7 +886,7 @@ Partial Public Class Экспресс_панель
                                                                 If tipkom = "7) Кабели и телефоны №4" Then d11 = 0.1 Else d11 = attributesDC11(18).value
                                                             End If
                                                             If tipkom = "4) Кабели и телефоны №1" Or tipkom = "5) Кабели и телефоны №2" Or tipkom = "6) Кабели и телефоны №3" Then d11 = 0.1
-                                                            verh1 = baba1 + d11
+                                                            verh1 = urovenKommunikacii + d11
                                                             ' The direct-crossing test runs only when the
                                                             ' utility X lies within the hole's X range.
                                                             ' Otherwise only the distance measurement below can
@@ -896,13 +896,13 @@ Partial Public Class Экспресс_панель
                                                                 ' as level. It crosses when its Y lies between the
                                                                 ' utility base and top, both included.
                                                                 If Math.Abs(pointptas1(1) - pointptas2(1)) < 0.1 Then
-                                                                    If verh1 >= pointptas1(1) And baba1 <= pointptas1(1) Then
+                                                                    If verh1 >= pointptas1(1) And urovenKommunikacii <= pointptas1(1) Then
                                                                         Профиль_Габарит.DataGridView1.Item(1, Профиль_Габарит.DataGridView1.RowCount - 1).Value = Format(0, "0.00")
                                                                         Профиль_Габарит.DataGridView1.Item(1, Профиль_Габарит.DataGridView1.RowCount - 1).Style.ForeColor = Color.Red
                                                                         ReDim newptaa13(2)
                                                                         ReDim newptaa14(2)
                                                                         newptaa13(0) = ptelip11(0)
-                                                                        newptaa13(1) = baba1
+                                                                        newptaa13(1) = urovenKommunikacii
                                                                         newptaa14(0) = ptelip11(0)
                                                                         newptaa14(1) = verh1
                                                                         Профиль_Габарит.DataGridView1.Item(4, Профиль_Габарит.DataGridView1.RowCount - 1).Value = newptaa13
@@ -919,13 +919,13 @@ Partial Public Class Экспресс_панель
                                                                     ' Example: a hole falling from (0,10) to (6,4) and a
                                                                     ' utility at X 3 with base 6 and top 7 give a
                                                                     ' crossing, shown as 0.00 in red.
-                                                                    If verh1 >= pointptas2(1) - (pointptas2(1) - pointptas1(1)) * (pointptas2(0) - ptelip11(0)) / (pointptas2(0) - pointptas1(0)) And baba1 <= pointptas2(1) - (pointptas2(1) - pointptas1(1)) * (pointptas2(0) - ptelip11(0)) / (pointptas2(0) - pointptas1(0)) Then
+                                                                    If verh1 >= pointptas2(1) - (pointptas2(1) - pointptas1(1)) * (pointptas2(0) - ptelip11(0)) / (pointptas2(0) - pointptas1(0)) And urovenKommunikacii <= pointptas2(1) - (pointptas2(1) - pointptas1(1)) * (pointptas2(0) - ptelip11(0)) / (pointptas2(0) - pointptas1(0)) Then
                                                                         Профиль_Габарит.DataGridView1.Item(1, Профиль_Габарит.DataGridView1.RowCount - 1).Value = Format(0, "0.00")
                                                                         Профиль_Габарит.DataGridView1.Item(1, Профиль_Габарит.DataGridView1.RowCount - 1).Style.ForeColor = Color.Red
                                                                         ReDim newptaa13(2)
                                                                         ReDim newptaa14(2)
                                                                         newptaa13(0) = ptelip11(0)
-                                                                        newptaa13(1) = baba1
+                                                                        newptaa13(1) = urovenKommunikacii
                                                                         newptaa14(0) = ptelip11(0)
                                                                         newptaa14(1) = verh1
                                                                         Профиль_Габарит.DataGridView1.Item(4, Профиль_Габарит.DataGridView1.RowCount - 1).Value = newptaa13
@@ -950,7 +950,7 @@ Partial Public Class Экспресс_панель
                                                                         ReDim pointptas12(2)
                                                                         pointptas12 = array2(ii11, 0)
                                                                         pointptas13 = array2(ii11, 1) * 2
-                                                                        dopstroka1 = baba1
+                                                                        dopstroka1 = urovenKommunikacii
                                                                         ' The ellipse match is the same as in the route
                                                                         ' profile: start point within 2 units of the utility
                                                                         ' X and of base + diameter in Y. The circle centre
@@ -1027,9 +1027,9 @@ Partial Public Class Экспресс_панель
                                                                 If tipkom = "1) Труба" Or tipkom = "2) Труба с футляром" Then
                                                                     ReDim newptaa23(2)
                                                                     newptaa23(0) = ptelip11(0)
-                                                                    newptaa23(1) = baba1 + d11
+                                                                    newptaa23(1) = urovenKommunikacii + d11
                                                                     dtrub = d11
-                                                                    niz1 = baba1
+                                                                    niz1 = urovenKommunikacii
                                                                     ReDim newptaa21(2)
                                                                     newptaa21(0) = newptaa23(0)
                                                                     newptaa21(1) = newptaa23(1) - dtrub / 2
@@ -1073,15 +1073,15 @@ Partial Public Class Экспресс_панель
                                                                         ReDim newptaa24(2)
                                                                         If kt = 0 Then
                                                                             newptaa24(0) = ptelip11(0) - shir1 / 2
-                                                                            newptaa24(1) = baba1 + d11
+                                                                            newptaa24(1) = urovenKommunikacii + d11
                                                                         End If
                                                                         If kt = 1 Then
                                                                             newptaa24(0) = ptelip11(0)
-                                                                            newptaa24(1) = baba1 + d11
+                                                                            newptaa24(1) = urovenKommunikacii + d11
                                                                         End If
                                                                         If kt = 2 Then
                                                                             newptaa24(0) = ptelip11(0) + shir1 / 2
-                                                                            newptaa24(1) = baba1 + d11
+                                                                            newptaa24(1) = urovenKommunikacii + d11
                                                                         End If
                                                                         ReDim newptaa21(2)
                                                                         newptaa21(0) = newptaa24(0)
@@ -1120,7 +1120,7 @@ Partial Public Class Экспресс_панель
                                                                     d11 = 0
                                                                     ReDim newptaa23(2)
                                                                     newptaa23(0) = ptelip11(0)
-                                                                    newptaa23(1) = baba1 + d11
+                                                                    newptaa23(1) = urovenKommunikacii + d11
                                                                     ReDim newptaa21(2)
                                                                     newptaa21(0) = newptaa23(0)
                                                                     newptaa21(1) = newptaa23(1)
@@ -1157,7 +1157,7 @@ Partial Public Class Экспресс_панель
                                                                         ReDim pointptas12(2)
                                                                         pointptas12 = array2(ii11, 0)
                                                                         pointptas13 = array2(ii11, 1) * 2
-                                                                        dopstroka1 = baba1
+                                                                        dopstroka1 = urovenKommunikacii
                                                                         If (Math.Abs(pointptas12(1) - dopstroka1 - pointptas13) < 2) And (Math.Abs(pointptas12(0) - ptelip11(0)) < 2) Then
                                                                             ReDim newptaa21(2)
                                                                             newptaa21(0) = pointptas12(0)
@@ -1191,9 +1191,9 @@ Partial Public Class Экспресс_панель
                                                                 If tipkom = "1) Труба" Or tipkom = "2) Труба с футляром" Then
                                                                     ReDim newptaa23(2)
                                                                     newptaa23(0) = ptelip11(0)
-                                                                    newptaa23(1) = baba1 + d11
+                                                                    newptaa23(1) = urovenKommunikacii + d11
                                                                     dtrub = d11
-                                                                    niz1 = baba1
+                                                                    niz1 = urovenKommunikacii
                                                                     ReDim newptaa21(2)
                                                                     newptaa21(0) = newptaa23(0)
                                                                     newptaa21(1) = newptaa23(1) - dtrub / 2
@@ -1235,15 +1235,15 @@ Partial Public Class Экспресс_панель
                                                                         ReDim newptaa24(2)
                                                                         If kt = 0 Then
                                                                             newptaa24(0) = ptelip11(0) - shir1 / 2
-                                                                            newptaa24(1) = baba1 + d11
+                                                                            newptaa24(1) = urovenKommunikacii + d11
                                                                         End If
                                                                         If kt = 1 Then
                                                                             newptaa24(0) = ptelip11(0)
-                                                                            newptaa24(1) = baba1 + d11
+                                                                            newptaa24(1) = urovenKommunikacii + d11
                                                                         End If
                                                                         If kt = 2 Then
                                                                             newptaa24(0) = ptelip11(0) + shir1 / 2
-                                                                            newptaa24(1) = baba1 + d11
+                                                                            newptaa24(1) = urovenKommunikacii + d11
                                                                         End If
                                                                         ReDim newptaa21(2)
                                                                         newptaa21(0) = newptaa24(0)
@@ -1277,7 +1277,7 @@ Partial Public Class Экспресс_панель
                                                                     d11 = 0.1
                                                                     ReDim newptaa23(2)
                                                                     newptaa23(0) = ptelip11(0)
-                                                                    newptaa23(1) = baba1 + d11
+                                                                    newptaa23(1) = urovenKommunikacii + d11
                                                                     ReDim newptaa21(2)
                                                                     newptaa21(0) = newptaa23(0)
                                                                     newptaa21(1) = newptaa23(1)
