@@ -62,51 +62,51 @@ Partial Public Class Экспресс_панель
             '-----------------------------------------
 
 
-            Dim kol As Integer = 0
-            Dim vv As Integer = 0
-            Dim vv1 As Integer = 0
+            Dim poDiapazonu As Integer = 0
+            Dim granicaNach As Integer = 0
+            Dim granicaKon As Integer = 0
 
             'проверка числовых значений
             Try
                 If ToolStripComboBox6.SelectedIndex = 1 Then
-                    kol = 1
+                    poDiapazonu = 1
                     Dim MM As String = ""
                     '1-ый
                     If ToolStripTextBox2.Text = "" Then
-                        vv = 0
+                        granicaNach = 0
                     Else
                         MM = ToolStripTextBox2.Text
                         ' Each run of digits is read separately. Example: "12.5" gives "12" and
-                        ' "5", so vv = 12 * 10000 + 5 = 120005. Any other number of runs leaves vv
+                        ' "5", so granicaNach = 12 * 10000 + 5 = 120005. Any other number of runs leaves granicaNach
                         ' at 0.
                         Dim myStringCollection = From M As Match In Regex.Matches(MM, "[0-9]+(\[0-9]+)?") Select M.Groups(0).Value
 
                         Dim zz() As String = myStringCollection.ToArray
                         If zz.Length = 1 Then
-                            vv = CDbl(zz(0)) * 10000
+                            granicaNach = CDbl(zz(0)) * 10000
                         End If
                         If zz.Length = 2 Then
-                            vv = CDbl(zz(0)) * 10000 + CDbl(zz(1))
+                            granicaNach = CDbl(zz(0)) * 10000 + CDbl(zz(1))
                         End If
                     End If
                     '2-ой
                     If ToolStripTextBox3.Text = "" Then
                         ' An empty second box leaves the upper bound open.
-                        vv1 = 100000000
+                        granicaKon = 100000000
                     Else
                         MM = ToolStripTextBox3.Text
                         Dim myStringCollection = From M As Match In Regex.Matches(MM, "[0-9]+(\[0-9]+)?") Select M.Groups(0).Value
 
                         Dim zz() As String = myStringCollection.ToArray
                         If zz.Length = 1 Then
-                            vv1 = CDbl(zz(0)) * 10000
+                            granicaKon = CDbl(zz(0)) * 10000
                         End If
                         If zz.Length = 2 Then
-                            vv1 = CDbl(zz(0)) * 10000 + CDbl(zz(1))
+                            granicaKon = CDbl(zz(0)) * 10000 + CDbl(zz(1))
                         End If
                     End If
                     ' A range whose lower bound exceeds its upper bound is refused.
-                    If vv > vv1 Then
+                    If granicaNach > granicaKon Then
                         MsgBox("Номер 1-ой точки/муфты д.б. больше 2-ой!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Critical, "Ошибка")
                         GoTo 101
                     End If
@@ -214,9 +214,9 @@ Partial Public Class Экспресс_панель
                     If ToolStripComboBox6.SelectedIndex = 2 Then
 
 
-                        kol = 1
-                        vv1 = 100000000
-                        vv = 0
+                        poDiapazonu = 1
+                        granicaKon = 100000000
+                        granicaNach = 0
                         Dim kol11 As Double = 0
                         Dim kol22 As Double = 0
                         If ToolStripTextBox2.Text = "" Then
@@ -240,11 +240,11 @@ Partial Public Class Экспресс_панель
                                     timetime = DataGridView2.Item(14, i2).Value.ToString.Remove(0, DataGridView2.Item(14, i2).Value.ToString.IndexOf(zz(0)))
                                 End If
                                 If timetime = ToolStripTextBox2.Text Then
-                                    vv = DataGridView2.Item(3, i2).Value
+                                    granicaNach = DataGridView2.Item(3, i2).Value
                                     kol11 = 1
                                 End If
                                 If timetime = ToolStripTextBox3.Text Then
-                                    vv1 = DataGridView2.Item(3, i2).Value
+                                    granicaKon = DataGridView2.Item(3, i2).Value
                                     kol22 = 1
                                 End If
                                 ' The scan stops as soon as both joints are found.
@@ -259,7 +259,7 @@ Partial Public Class Экспресс_панель
                             MsgBox("Такие муфты не найдены!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Critical, "Ошибка")
                             GoTo 101
                         End If
-                        If vv > vv1 Then
+                        If granicaNach > granicaKon Then
                             MsgBox("Номер 1-ой точки/муфты д.б. больше 2-ой!!!", MsgBoxStyle.SystemModal + MsgBoxStyle.Critical, "Ошибка")
                             GoTo 101
                         End If
@@ -277,12 +277,12 @@ Partial Public Class Экспресс_панель
 
                         Form4.ProgressBar1.PerformStep()
                         Dim strokaVybrana As Integer = 0
-                        If kol = 1 Then
+                        If poDiapazonu = 1 Then
                             ' In range mode, rows whose section reads "-//-" are skipped.
                             If DataGridView2.Item(2, jj).Value <> "-//-" Then
-                                ' The range is half-open: rows from vv up to, but not including,
-                                ' vv1 are used.
-                                If vv <= DataGridView2.Item(3, jj).Value And vv1 > DataGridView2.Item(3, jj).Value Then
+                                ' The range is half-open: rows from granicaNach up to, but not including,
+                                ' granicaKon are used.
+                                If granicaNach <= DataGridView2.Item(3, jj).Value And granicaKon > DataGridView2.Item(3, jj).Value Then
                                     ' An empty branch list means the line has no branches, so
                                     ' every row is taken.
                                     If ToolStripComboBox4.Items.Count = 0 Then 'для несуществующей линии !!!
