@@ -35,17 +35,17 @@ Partial Public Class Экспресс_панель
             NameliniiV = ""
             MsgBox("Выберите линию из списка!!!", MsgBoxStyle.Information + MsgBoxStyle.SystemModal, "Сообщение") : GoTo metkaL20
         End If
-        Dim flg As Integer = 0
-        Dim flgM As Integer = 0
-        Dim flgMU As Integer = 0 'флаг наличия условий отображения муфт
+        Dim poDiapazonu As Integer = 0
+        Dim granicaNach As Integer = 0
+        Dim granicaKon As Integer = 0 'флаг наличия условий отображения муфт
         Try
             ' Index 1 limits the work by point numbers typed into the two text boxes, and index 2
-            ' (at 169) by coupling labels. In both cases flg = 1 turns on the range filter at 220.
+            ' (at 169) by coupling labels. In both cases poDiapazonu = 1 turns on the range filter at 220.
             If ToolStripComboBox6.SelectedIndex = 1 Then
-                flg = 1 'было выведено сообщение по муфтам
+                poDiapazonu = 1 'было выведено сообщение по муфтам
                 Dim str As String = ""
                 If ToolStripTextBox2.Text = "" Then
-                    flgM = 0
+                    granicaNach = 0
                 Else
                     str = ToolStripTextBox2.Text
                     Dim ms = Regex.Matches(str, "[0-9]+(\[0-9]+)?").
@@ -60,14 +60,14 @@ Partial Public Class Экспресс_панель
                     ' Each run of digits is one number; the first is scaled by 10000 and the
                     ' second added. Example: "12/5" gives 120005 and "12" gives 120000. Any other
                     ' count of numbers leaves the bound as it was.
-                    If ms.Length = 1 Then flgM = CDbl(ms(0)) * 10000
-                    If ms.Length = 2 Then flgM = CDbl(ms(0)) * 10000 + CDbl(ms(1))
+                    If ms.Length = 1 Then granicaNach = CDbl(ms(0)) * 10000
+                    If ms.Length = 2 Then granicaNach = CDbl(ms(0)) * 10000 + CDbl(ms(1))
                 End If
 
                 ' An empty upper field means no upper limit. 100000000 equals 10000 × 10000, which
                 ' is above every encoded value whose first number is under 10000.
                 If ToolStripTextBox3.Text = "" Then
-                    flgMU = 100000000
+                    granicaKon = 100000000
                 Else
                     str = ToolStripTextBox3.Text
                     Dim ms = Regex.Matches(str, "[0-9]+(\[0-9]+)?").
@@ -79,10 +79,10 @@ Partial Public Class Экспресс_панель
                                Return M.Groups(0).Value
                            End Function).
                     ToArray()
-                    If ms.Length = 1 Then flgMU = CDbl(ms(0)) * 10000
-                    If ms.Length = 2 Then flgMU = CDbl(ms(0)) * 10000 + CDbl(ms(1))
+                    If ms.Length = 1 Then granicaKon = CDbl(ms(0)) * 10000
+                    If ms.Length = 2 Then granicaKon = CDbl(ms(0)) * 10000 + CDbl(ms(1))
                 End If
-                If flgM > flgMU Then MsgBox("Номер 1-ой точки/муфты д.б. больше 2-ой!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка") : GoTo metkaL20
+                If granicaNach > granicaKon Then MsgBox("Номер 1-ой точки/муфты д.б. больше 2-ой!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка") : GoTo metkaL20
             End If
         Catch ex As Exception
         End Try
@@ -194,16 +194,16 @@ Partial Public Class Экспресс_панель
                         ' that line's own rows. An empty field leaves that side open: lower 0,
                         ' upper 100000000.
                         If ToolStripComboBox6.SelectedIndex = 2 Then
-                            flg = 1 'было выведено сообщение по муфтам
-                            flgMU = 100000000
-                            flgM = 0
-                            Dim flg1 As Double = 0 'проверка на наличие муфт на линии
-                            Dim flg2 As Double = 0
+                            poDiapazonu = 1 'было выведено сообщение по муфтам
+                            granicaKon = 100000000
+                            granicaNach = 0
+                            Dim nachaloNaideno As Double = 0 'проверка на наличие муфт на линии
+                            Dim konecNaiden As Double = 0
                             If ToolStripTextBox2.Text = "" Then
-                                flg1 = 1
+                                nachaloNaideno = 1
                             End If
                             If ToolStripTextBox3.Text = "" Then
-                                flg2 = 1
+                                konecNaiden = 1
                             End If
                             For j As Integer = 0 To DataGridView2.RowCount - 1
                                 If DataGridView2(6, j).Value = "Муфта" Then
@@ -222,23 +222,23 @@ Partial Public Class Экспресс_панель
                                     ' matches only the input "12".
                                     If ms.Length <> 0 Then metkaMufty = CType(DataGridView2(14, j).Value.ToString(), String).Remove(0, CType(DataGridView2(14, j).Value.ToString(), String).IndexOf(ms(0)))
                                     If metkaMufty = ToolStripTextBox2.Text Then
-                                        flgM = DataGridView2(3, j).Value
-                                        flg1 = 1
+                                        granicaNach = DataGridView2(3, j).Value
+                                        nachaloNaideno = 1
                                     End If
                                     If metkaMufty = ToolStripTextBox3.Text Then
-                                        flgMU = DataGridView2(3, j).Value
-                                        flg2 = 1
+                                        granicaKon = DataGridView2(3, j).Value
+                                        konecNaiden = 1
                                     End If
-                                    If flg1 = 1 And flg2 = 1 Then Exit For
+                                    If nachaloNaideno = 1 And konecNaiden = 1 Then Exit For
                                 End If
                             Next
                             ' Both couplings must be found (or their field left empty). Otherwise
                             ' the whole command stops.
-                            If flg1 = 0 Or flg2 = 0 Then
+                            If nachaloNaideno = 0 Or konecNaiden = 0 Then
                                 MsgBox("Такие муфты не найдены!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                                 GoTo metkaL20
                             End If
-                            If flgM > flgMU Then
+                            If granicaNach > granicaKon Then
                                 MsgBox("Номер 1-ой точки/муфты д.б. больше 2-ой!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                                 GoTo metkaL20
                             End If
@@ -249,24 +249,24 @@ Partial Public Class Экспресс_панель
                     If DataGridView2.RowCount = 0 Then GoTo metkaLine1
                     For j As Integer = 0 To DataGridView2.RowCount - 1
                         Form4.ProgressBar1.PerformStep()
-                        Dim flg14 As Integer = 0
-                        If flg = 1 Then
+                        Dim strokaVybrana As Integer = 0
+                        If poDiapazonu = 1 Then
                             If DataGridView2(2, j).Value <> "-//-" Then
                                 ' The lower bound is inclusive and the upper bound exclusive, both
                                 ' tested against column 3. For overhead lines, 473 tests column 38
                                 ' with both ends inclusive.
-                                If flgM <= DataGridView2(3, j).Value And flgMU > DataGridView2(3, j).Value Then
+                                If granicaNach <= DataGridView2(3, j).Value And granicaKon > DataGridView2(3, j).Value Then
                                     If ToolStripComboBox4.Items.Count = 0 Then
-                                        flg14 = 1
+                                        strokaVybrana = 1
                                     Else
                                         If ToolStripComboBox4.SelectedIndex <= 0 Then
-                                            flg14 = 1
+                                            strokaVybrana = 1
                                         Else
                                             Dim mas = CType(DataGridView2(18, j).Value.ToString, String).Split("^")
                                             For m = 0 To mas.Length - 1
                                                 Dim mas2 = mas(m).Split("*")
                                                 If mas2(0) = ToolStripComboBox4.Text Then
-                                                    flg14 = 1
+                                                    strokaVybrana = 1
                                                     Exit For
                                                 End If
                                             Next
@@ -277,23 +277,23 @@ Partial Public Class Экспресс_панель
                             End If
                         Else
                             If ToolStripComboBox4.Items.Count = 0 Then
-                                flg14 = 1
+                                strokaVybrana = 1
                             Else
                                 If ToolStripComboBox4.SelectedIndex <= 0 Then
-                                    flg14 = 1
+                                    strokaVybrana = 1
                                 Else
                                     Dim mas = CType(DataGridView2(18, j).Value.ToString, String).Split("^")
                                     For m = 0 To mas.Length - 1
                                         Dim mas2 = mas(m).Split("*")
                                         If mas2(0) = ToolStripComboBox4.Text Then
-                                            flg14 = 1
+                                            strokaVybrana = 1
                                             Exit For
                                         End If
                                     Next
                                 End If
                             End If
                         End If
-                        If flg14 = 1 Then
+                        If strokaVybrana = 1 Then
                             If DataGridView2(6, j).Value <> "Кабельная полилиния" And DataGridView2(6, j).Value <> "Кабельная мультилиния" Then
                                 Dim tek As Object
                                 tek = DataGridView2(12, j).Value 'определяем размер рамки
@@ -532,17 +532,17 @@ metkaLine1E:
                     If DataGridView10.RowCount = 0 Then GoTo metkaLine2
                     For j As Integer = 0 To DataGridView10.RowCount - 1
                         Form4.ProgressBar1.PerformStep()
-                        Dim flg14 As Integer = 0
-                        If flg = 1 Then
+                        Dim strokaVybrana As Integer = 0
+                        If poDiapazonu = 1 Then
                             If DataGridView10(3, j).Value <> "-//-" Then
-                                If flgM <= DataGridView10(38, j).Value And flgMU >= DataGridView10(38, j).Value Then
-                                    flg14 = 1
+                                If granicaNach <= DataGridView10(38, j).Value And granicaKon >= DataGridView10(38, j).Value Then
+                                    strokaVybrana = 1
                                 End If
                             End If
                         Else
-                            flg14 = 1
+                            strokaVybrana = 1
                         End If
-                        If flg14 = 1 Then
+                        If strokaVybrana = 1 Then
                             If DataGridView10(7, j).Value = "Магистральная линия" Then
                                 Dim tek As Object = Nothing
                                 tek = DataGridView10(11, j).Value
