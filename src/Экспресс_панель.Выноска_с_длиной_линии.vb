@@ -238,21 +238,21 @@ Partial Public Class Экспресс_панель
                             poDiapazonu = 1
                             granicaKon = 100000000
                             granicaNach = 0
-                            Dim ras As Double = 0
-                            Dim ras1 As Double = 0
+                            Dim nachaloNaideno As Double = 0
+                            Dim konecNaiden As Double = 0
                             ' An empty box counts as found, so its bound stays open: 0 below or
                             ' 100000000 above.
                             If ToolStripTextBox2.Text = "" Then
-                                ras = 1
+                                nachaloNaideno = 1
                             End If
                             If ToolStripTextBox3.Text = "" Then
-                                ras1 = 1
+                                konecNaiden = 1
                             End If
 
                             For i = 0 To DataGridView2.RowCount - 1
                                 ' Only joint rows are tested. Other rows are passed over.
                                 If DataGridView2(6, i).Value = "Муфта" Then
-                                    Dim znachz As String = ""
+                                    Dim metkaMufty As String = ""
                                     Dim matches1 As MatchCollection = Regex.Matches(DataGridView2(14, i).Value, "[0-9]+(\[0-9]+)?")
                                     Dim y As String() = (From match As Match In matches1 Select match.Groups(0).Value).ToArray
 
@@ -260,27 +260,27 @@ Partial Public Class Экспресс_панель
                                     ' example "М-12" becomes "12", and that is compared with the
                                     ' box text as typed. A label with no digits becomes "" and can
                                     ' match only an empty box.
-                                    If y.Length <> 0 Then znachz = DataGridView2(14, i).Value.ToString.Remove(0, DataGridView2(14, i).Value.ToString.IndexOf(y(0)))
+                                    If y.Length <> 0 Then metkaMufty = DataGridView2(14, i).Value.ToString.Remove(0, DataGridView2(14, i).Value.ToString.IndexOf(y(0)))
 
-                                    If znachz = ToolStripTextBox2.Text Then
+                                    If metkaMufty = ToolStripTextBox2.Text Then
                                         ' The joint's column 3 key becomes the bound, so the range
                                         ' then follows the same half-open test as point mode.
                                         granicaNach = DataGridView2(3, i).Value
-                                        ras = 1
+                                        nachaloNaideno = 1
                                     End If
-                                    If znachz = ToolStripTextBox3.Text Then
+                                    If metkaMufty = ToolStripTextBox3.Text Then
                                         granicaKon = DataGridView2(3, i).Value
-                                        ras1 = 1
+                                        konecNaiden = 1
                                     End If
                                     ' The scan stops once both bounds are found. A later joint
                                     ' with the same label is not seen.
-                                    If ras = 1 And ras1 = 1 Then Exit For
+                                    If nachaloNaideno = 1 And konecNaiden = 1 Then Exit For
                                 End If
 
                             Next
                             ' A missing joint aborts the whole command through Met. No callout is
                             ' placed, even for lines already summed.
-                            If ras = 0 Or ras1 = 0 Then
+                            If nachaloNaideno = 0 Or konecNaiden = 0 Then
                                 MsgBox("Такие муфты не найдены!!!", MsgBoxStyle.Critical Or MsgBoxStyle.SystemModal, "Ошибка")
                                 GoTo Met
                             End If
