@@ -192,49 +192,49 @@ Partial Public Class Экспресс_панель
                             indwordcont = 1
                             indwordcont2 = 100000000
                             indwordcont1 = 0
-                            Dim v1 As Double = 0
-                            Dim v2 As Double = 0
+                            Dim nachaloNaideno As Double = 0
+                            Dim konecNaiden As Double = 0
                             ' An empty box counts as found, and that side keeps its default bound
                             ' of 0 or 100000000.
                             If ToolStripTextBox2.Text = "" Then
-                                v1 = 1
+                                nachaloNaideno = 1
                             End If
                             If ToolStripTextBox3.Text = "" Then
-                                v2 = 1
+                                konecNaiden = 1
                             End If
                             For ioi = 0 To DataGridView2.RowCount - 1
                                 If DataGridView2.Item(6, ioi).Value = "Муфта" Then
-                                    Dim nstr = ""
+                                    Dim metkaMufty = ""
                                     ' сопоставлям шаблону
                                     ' получаем коллекцию найденных подстановок
                                     Dim maches = Regex.Matches(DataGridView2.Item(14, ioi).Value, "[0-9]+(\[0-9]+)?")
                                     ' вытаскиваем значения
                                     Dim res = (From M As Match In maches Select M.Groups(0).Value).ToArray()
                                     If res.Length <> 0 Then
-                                        ' nstr is the label from its first run of digits onward;
+                                        ' metkaMufty is the label from its first run of digits onward;
                                         ' for example "Муфта 12а" gives "12а". A label with no
-                                        ' digits leaves nstr as "", which equals an empty text
+                                        ' digits leaves metkaMufty as "", which equals an empty text
                                         ' box.
-                                        nstr = DataGridView2.Item(14, ioi).Value.ToString.Remove(0, DataGridView2.Item(14, ioi).Value.ToString.IndexOf(res(0)))
+                                        metkaMufty = DataGridView2.Item(14, ioi).Value.ToString.Remove(0, DataGridView2.Item(14, ioi).Value.ToString.IndexOf(res(0)))
                                     End If
-                                    If nstr = ToolStripTextBox2.Text Then
+                                    If metkaMufty = ToolStripTextBox2.Text Then
                                         indwordcont1 = CInt(DataGridView2.Item(3, ioi).Value)
-                                        v1 = 1
+                                        nachaloNaideno = 1
                                     End If
-                                    If nstr = ToolStripTextBox3.Text Then
+                                    If metkaMufty = ToolStripTextBox3.Text Then
                                         indwordcont2 = CInt(DataGridView2.Item(3, ioi).Value)
-                                        v2 = 1
+                                        konecNaiden = 1
                                     End If
                                     ' Until both ends are found, a later joint with the same label
                                     ' overwrites the earlier match.
-                                    If v1 = 1 And v2 = 1 Then
+                                    If nachaloNaideno = 1 And konecNaiden = 1 Then
                                         Exit For
                                     End If
                                 End If
                             Next
                             ' An unmatched label ends the whole command, so routes after this one
                             ' are not processed either.
-                            If v1 = 0 Or v2 = 0 Then
+                            If nachaloNaideno = 0 Or konecNaiden = 0 Then
                                 MsgBox("Такие муфты не найдены!!!", vbCritical + vbSystemModal, "Ошибка")
                                 GoTo web
                             End If
