@@ -476,7 +476,7 @@ Partial Public Class Экспресс_панель
                     Dim tt2 As Object = 0
                     Dim OtstY As String = ""
                     Dim nachY As String = ""
-                    Dim TZ As String = ""
+                    Dim tochkaOtscheta As String = ""
 
                     chtenieXL.Filter = "Файл профиля закрытого перехода (*.dwg*)|*.dwg*"
                     chtenieXL.Multiselect = False
@@ -597,11 +597,11 @@ Partial Public Class Экспресс_панель
                         ' The bar takes one step per model-space entity, plus one per plan
                         ' station in the c13 = 0 loop.
                         Form4.ProgressBar1.Maximum = ModSp.Count - 1 + tt
-                        ' TZ is added to every elevation label. The "." to "," replace lets
+                        ' tochkaOtscheta is added to every elevation label. The "." to "," replace lets
                         ' CDbl read the value where the current culture uses a comma. An empty
-                        ' or unreadable TZ makes CDbl throw at its first use, which ends the
+                        ' or unreadable tochkaOtscheta makes CDbl throw at its first use, which ends the
                         ' command through the outer Catch with no message.
-                        Hobj.SummaryInfo.GetCustomByKey("Точка отсчета", TZ)
+                        Hobj.SummaryInfo.GetCustomByKey("Точка отсчета", tochkaOtscheta)
 
 
                         For i = 0 To ModSp.Count - 1
@@ -632,13 +632,13 @@ Partial Public Class Экспресс_панель
                                                     If yMIN > p1(0) Then
                                                         yMIN = p1(0)
 
-                                                        OtstY = Format(c11(2).value + CDbl(TZ.Replace(".", ",")), "0.00")
+                                                        OtstY = Format(c11(2).value + CDbl(tochkaOtscheta.Replace(".", ",")), "0.00")
 
 
                                                     End If
                                                     If yMAX < p1(0) Then
                                                         yMAX = p1(0)
-                                                        nachY = Format(c11(2).value + CDbl(TZ.Replace(".", ",")), "0.00")
+                                                        nachY = Format(c11(2).value + CDbl(tochkaOtscheta.Replace(".", ",")), "0.00")
 
                                                     End If
                                                 End If
@@ -654,12 +654,12 @@ Partial Public Class Экспресс_панель
                                                 If yMIN > p1(0) Then
                                                     yMIN = p1(0)
 
-                                                    OtstY = Format(c11(2).value + CDbl(TZ.Replace(".", ",")), "0.00")
+                                                    OtstY = Format(c11(2).value + CDbl(tochkaOtscheta.Replace(".", ",")), "0.00")
 
                                                 End If
                                                 If yMAX < p1(0) Then
                                                     yMAX = p1(0)
-                                                    nachY = Format(c11(2).value + CDbl(TZ.Replace(".", ",")), "0.00")
+                                                    nachY = Format(c11(2).value + CDbl(tochkaOtscheta.Replace(".", ",")), "0.00")
 
                                                 End If
                                             End If
@@ -838,10 +838,10 @@ Partial Public Class Экспресс_панель
 
                                                     ' Axis elevation comes from linear interpolation.
                                                     ' For shu (100, 40), E4 (130, 34) and X = 110 it is
-                                                    ' 40 − 6·10/30 = 38; with TZ = 100 the label shows
+                                                    ' 40 − 6·10/30 = 38; with tochkaOtscheta = 100 the label shows
                                                     ' 138 to two decimals.
                                                     c11(2).value = (E4(1) - shu(1)) * (yMAX - shu(0)) / (E4(0) - shu(0)) + shu(1)
-                                                    ArrAtr(tt2) = Format(c11(2).value + CDbl(TZ.Replace(".", ",")), "0.00") & " о.тр."
+                                                    ArrAtr(tt2) = Format(c11(2).value + CDbl(tochkaOtscheta.Replace(".", ",")), "0.00") & " о.тр."
                                                     tt2 = tt2 + 1
 
                                                 End If
@@ -853,7 +853,7 @@ Partial Public Class Экспресс_панель
                                                     ' column 4 divided by the cosine of the segment
                                                     ' angle. This turns a size measured across the
                                                     ' inclined segment into a vertical offset; OSTRUB 1
-                                                    ' and 3 use the axis itself. The +TZ and −TZ inside
+                                                    ' and 3 use the axis itself. The +tochkaOtscheta and −tochkaOtscheta inside
                                                     ' the expression cancel. The helper line runs from
                                                     ' E4 back to shu, so its cosine is negative and
                                                     ' Math.Abs is needed. The line is drawn only to read
@@ -861,8 +861,8 @@ Partial Public Class Экспресс_панель
                                                     ' value of 0.5 at 0° gives 0.25, and at 60° gives
                                                     ' 0.5. An OSTRUB outside 0–5 leaves the station
                                                     ' without a label.
-                                                    c11(2).value = (E4(1) - shu(1)) * (yMAX - shu(0)) / (E4(0) - shu(0)) + shu(1) + CDbl(TZ.Replace(".", ",")) + Math.Abs(MyArray1(g, 4) / (2 * Math.Cos(lin.angle))) - CDbl(TZ.Replace(".", ","))
-                                                    ArrAtr(tt2) = Format(c11(2).value + CDbl(TZ.Replace(".", ",")), "0.00") & " в.тр."
+                                                    c11(2).value = (E4(1) - shu(1)) * (yMAX - shu(0)) / (E4(0) - shu(0)) + shu(1) + CDbl(tochkaOtscheta.Replace(".", ",")) + Math.Abs(MyArray1(g, 4) / (2 * Math.Cos(lin.angle))) - CDbl(tochkaOtscheta.Replace(".", ","))
+                                                    ArrAtr(tt2) = Format(c11(2).value + CDbl(tochkaOtscheta.Replace(".", ",")), "0.00") & " в.тр."
                                                     tt2 = tt2 + 1
                                                     lin.Delete()
 
@@ -871,8 +871,8 @@ Partial Public Class Экспресс_панель
                                                 If Кабель_основная.OSTRUB = 2 Then
 
                                                     lin = Кабель_основная.Activdoc.ModelSpace.AddLine(E4, shu)
-                                                    c11(2).value = (E4(1) - shu(1)) * (yMAX - shu(0)) / (E4(0) - shu(0)) + shu(1) + CDbl(TZ.Replace(".", ",")) - Math.Abs(MyArray1(g, 4) / (2 * Math.Cos(lin.angle))) - CDbl(TZ.Replace(".", ","))
-                                                    ArrAtr(tt2) = Format(c11(2).value + CDbl(TZ.Replace(".", ",")), "0.00") & " н.тр."
+                                                    c11(2).value = (E4(1) - shu(1)) * (yMAX - shu(0)) / (E4(0) - shu(0)) + shu(1) + CDbl(tochkaOtscheta.Replace(".", ",")) - Math.Abs(MyArray1(g, 4) / (2 * Math.Cos(lin.angle))) - CDbl(tochkaOtscheta.Replace(".", ","))
+                                                    ArrAtr(tt2) = Format(c11(2).value + CDbl(tochkaOtscheta.Replace(".", ",")), "0.00") & " н.тр."
                                                     tt2 = tt2 + 1
                                                     lin.Delete()
 
@@ -881,7 +881,7 @@ Partial Public Class Экспресс_панель
                                                 If Кабель_основная.OSTRUB = 3 Then
 
                                                     c11(2).value = (E4(1) - shu(1)) * (yMAX - shu(0)) / (E4(0) - shu(0)) + shu(1)
-                                                    ArrAtr(tt2) = Format(c11(2).value + CDbl(TZ.Replace(".", ",")), "0.00") & " в.скв."
+                                                    ArrAtr(tt2) = Format(c11(2).value + CDbl(tochkaOtscheta.Replace(".", ",")), "0.00") & " в.скв."
                                                     tt2 = tt2 + 1
 
                                                 End If
@@ -889,8 +889,8 @@ Partial Public Class Экспресс_панель
                                                 If Кабель_основная.OSTRUB = 4 Then
 
                                                     lin = Кабель_основная.Activdoc.ModelSpace.AddLine(E4, shu)
-                                                    c11(2).value = (E4(1) - shu(1)) * (yMAX - shu(0)) / (E4(0) - shu(0)) + shu(1) + CDbl(TZ.Replace(".", ",")) + Math.Abs(MyArray1(g, 4) / (2 * Math.Cos(lin.angle))) - CDbl(TZ.Replace(".", ","))
-                                                    ArrAtr(tt2) = Format(c11(2).value + CDbl(TZ.Replace(".", ",")), "0.00") & " о.скв."
+                                                    c11(2).value = (E4(1) - shu(1)) * (yMAX - shu(0)) / (E4(0) - shu(0)) + shu(1) + CDbl(tochkaOtscheta.Replace(".", ",")) + Math.Abs(MyArray1(g, 4) / (2 * Math.Cos(lin.angle))) - CDbl(tochkaOtscheta.Replace(".", ","))
+                                                    ArrAtr(tt2) = Format(c11(2).value + CDbl(tochkaOtscheta.Replace(".", ",")), "0.00") & " о.скв."
                                                     tt2 = tt2 + 1
                                                     lin.Delete()
 
@@ -899,8 +899,8 @@ Partial Public Class Экспресс_панель
                                                 If Кабель_основная.OSTRUB = 5 Then
 
                                                     lin = Кабель_основная.Activdoc.ModelSpace.AddLine(E4, shu)
-                                                    c11(2).value = (E4(1) - shu(1)) * (yMAX - shu(0)) / (E4(0) - shu(0)) + shu(1) + CDbl(TZ.Replace(".", ",")) - Math.Abs(MyArray1(g, 4) / (2 * Math.Cos(lin.angle))) - CDbl(TZ.Replace(".", ","))
-                                                    ArrAtr(tt2) = Format(c11(2).value + CDbl(TZ.Replace(".", ",")), "0.00") & " н.скв."
+                                                    c11(2).value = (E4(1) - shu(1)) * (yMAX - shu(0)) / (E4(0) - shu(0)) + shu(1) + CDbl(tochkaOtscheta.Replace(".", ",")) - Math.Abs(MyArray1(g, 4) / (2 * Math.Cos(lin.angle))) - CDbl(tochkaOtscheta.Replace(".", ","))
+                                                    ArrAtr(tt2) = Format(c11(2).value + CDbl(tochkaOtscheta.Replace(".", ",")), "0.00") & " н.скв."
                                                     tt2 = tt2 + 1
                                                     lin.Delete()
 
@@ -916,7 +916,7 @@ Partial Public Class Экспресс_панель
                                                 If Кабель_основная.OSTRUB = 1 Then
 
                                                     c11(2).value = (E4(1) - shu(1)) * (yMIN + Кабель_основная.RAST * shetosh - shu(0)) / (E4(0) - shu(0)) + shu(1)
-                                                    ArrAtr(tt2) = Format(c11(2).value + CDbl(TZ.Replace(".", ",")), "0.00") & " о.тр."
+                                                    ArrAtr(tt2) = Format(c11(2).value + CDbl(tochkaOtscheta.Replace(".", ",")), "0.00") & " о.тр."
                                                     tt2 = tt2 + 1
 
                                                 End If
@@ -924,8 +924,8 @@ Partial Public Class Экспресс_панель
                                                 If Кабель_основная.OSTRUB = 0 Then
 
                                                     lin = Кабель_основная.Activdoc.ModelSpace.AddLine(E4, shu)
-                                                    c11(2).value = (E4(1) - shu(1)) * (yMIN + Кабель_основная.RAST * shetosh - shu(0)) / (E4(0) - shu(0)) + shu(1) + CDbl(TZ.Replace(".", ",")) + Math.Abs(MyArray1(g, 4) / (2 * Math.Cos(lin.angle))) - CDbl(TZ.Replace(".", ","))
-                                                    ArrAtr(tt2) = Format(c11(2).value + CDbl(TZ.Replace(".", ",")), "0.00") & " в.тр."
+                                                    c11(2).value = (E4(1) - shu(1)) * (yMIN + Кабель_основная.RAST * shetosh - shu(0)) / (E4(0) - shu(0)) + shu(1) + CDbl(tochkaOtscheta.Replace(".", ",")) + Math.Abs(MyArray1(g, 4) / (2 * Math.Cos(lin.angle))) - CDbl(tochkaOtscheta.Replace(".", ","))
+                                                    ArrAtr(tt2) = Format(c11(2).value + CDbl(tochkaOtscheta.Replace(".", ",")), "0.00") & " в.тр."
                                                     tt2 = tt2 + 1
                                                     lin.Delete()
 
@@ -934,8 +934,8 @@ Partial Public Class Экспресс_панель
                                                 If Кабель_основная.OSTRUB = 2 Then
 
                                                     lin = Кабель_основная.Activdoc.ModelSpace.AddLine(E4, shu)
-                                                    c11(2).value = (E4(1) - shu(1)) * (yMIN + Кабель_основная.RAST * shetosh - shu(0)) / (E4(0) - shu(0)) + shu(1) + CDbl(TZ.Replace(".", ",")) - Math.Abs(MyArray1(g, 4) / (2 * Math.Cos(lin.angle))) - CDbl(TZ.Replace(".", ","))
-                                                    ArrAtr(tt2) = Format(c11(2).value + CDbl(TZ.Replace(".", ",")), "0.00") & " н.тр."
+                                                    c11(2).value = (E4(1) - shu(1)) * (yMIN + Кабель_основная.RAST * shetosh - shu(0)) / (E4(0) - shu(0)) + shu(1) + CDbl(tochkaOtscheta.Replace(".", ",")) - Math.Abs(MyArray1(g, 4) / (2 * Math.Cos(lin.angle))) - CDbl(tochkaOtscheta.Replace(".", ","))
+                                                    ArrAtr(tt2) = Format(c11(2).value + CDbl(tochkaOtscheta.Replace(".", ",")), "0.00") & " н.тр."
                                                     tt2 = tt2 + 1
                                                     lin.Delete()
 
@@ -944,7 +944,7 @@ Partial Public Class Экспресс_панель
                                                 If Кабель_основная.OSTRUB = 3 Then
 
                                                     c11(2).value = (E4(1) - shu(1)) * (yMIN + Кабель_основная.RAST * shetosh - shu(0)) / (E4(0) - shu(0)) + shu(1)
-                                                    ArrAtr(tt2) = Format(c11(2).value + CDbl(TZ.Replace(".", ",")), "0.00") & " в.скв."
+                                                    ArrAtr(tt2) = Format(c11(2).value + CDbl(tochkaOtscheta.Replace(".", ",")), "0.00") & " в.скв."
                                                     tt2 = tt2 + 1
 
                                                 End If
@@ -952,8 +952,8 @@ Partial Public Class Экспресс_панель
                                                 If Кабель_основная.OSTRUB = 4 Then
 
                                                     lin = Кабель_основная.Activdoc.ModelSpace.AddLine(E4, shu)
-                                                    c11(2).value = (E4(1) - shu(1)) * (yMIN + Кабель_основная.RAST * shetosh - shu(0)) / (E4(0) - shu(0)) + shu(1) + CDbl(TZ.Replace(".", ",")) + Math.Abs(MyArray1(g, 4) / (2 * Math.Cos(lin.angle))) - CDbl(TZ.Replace(".", ","))
-                                                    ArrAtr(tt2) = Format(c11(2).value + CDbl(TZ.Replace(".", ",")), "0.00") & " о.скв."
+                                                    c11(2).value = (E4(1) - shu(1)) * (yMIN + Кабель_основная.RAST * shetosh - shu(0)) / (E4(0) - shu(0)) + shu(1) + CDbl(tochkaOtscheta.Replace(".", ",")) + Math.Abs(MyArray1(g, 4) / (2 * Math.Cos(lin.angle))) - CDbl(tochkaOtscheta.Replace(".", ","))
+                                                    ArrAtr(tt2) = Format(c11(2).value + CDbl(tochkaOtscheta.Replace(".", ",")), "0.00") & " о.скв."
                                                     tt2 = tt2 + 1
                                                     lin.Delete()
 
@@ -962,8 +962,8 @@ Partial Public Class Экспресс_панель
                                                 If Кабель_основная.OSTRUB = 5 Then
 
                                                     lin = Кабель_основная.Activdoc.ModelSpace.AddLine(E4, shu)
-                                                    c11(2).value = (E4(1) - shu(1)) * (yMIN + Кабель_основная.RAST * shetosh - shu(0)) / (E4(0) - shu(0)) + shu(1) + CDbl(TZ.Replace(".", ",")) - Math.Abs(MyArray1(g, 4) / (2 * Math.Cos(lin.angle))) - CDbl(TZ.Replace(".", ","))
-                                                    ArrAtr(tt2) = Format(c11(2).value + CDbl(TZ.Replace(".", ",")), "0.00") & " н.скв."
+                                                    c11(2).value = (E4(1) - shu(1)) * (yMIN + Кабель_основная.RAST * shetosh - shu(0)) / (E4(0) - shu(0)) + shu(1) + CDbl(tochkaOtscheta.Replace(".", ",")) - Math.Abs(MyArray1(g, 4) / (2 * Math.Cos(lin.angle))) - CDbl(tochkaOtscheta.Replace(".", ","))
+                                                    ArrAtr(tt2) = Format(c11(2).value + CDbl(tochkaOtscheta.Replace(".", ",")), "0.00") & " н.скв."
                                                     tt2 = tt2 + 1
                                                     lin.Delete()
 
@@ -1073,7 +1073,7 @@ Partial Public Class Экспресс_панель
                                                 If Кабель_основная.OSTRUB = 1 Then
 
                                                     c11(2).value = (E4(1) - shu(1)) * (yMIN - shu(0)) / (E4(0) - shu(0)) + shu(1)
-                                                    ArrAtr(tt2) = Format(c11(2).value + CDbl(TZ.Replace(".", ",")), "0.00") & " о.тр."
+                                                    ArrAtr(tt2) = Format(c11(2).value + CDbl(tochkaOtscheta.Replace(".", ",")), "0.00") & " о.тр."
                                                     tt2 = tt2 - 1
 
                                                 End If
@@ -1081,8 +1081,8 @@ Partial Public Class Экспресс_панель
                                                 If Кабель_основная.OSTRUB = 0 Then
 
                                                     lin = Кабель_основная.Activdoc.ModelSpace.AddLine(E4, shu)
-                                                    c11(2).value = (E4(1) - shu(1)) * (yMIN - shu(0)) / (E4(0) - shu(0)) + shu(1) + CDbl(TZ.Replace(".", ",")) + Math.Abs(MyArray1(g, 4) / (2 * Math.Cos(lin.angle))) - CDbl(TZ.Replace(".", ","))
-                                                    ArrAtr(tt2) = Format(c11(2).value + CDbl(TZ.Replace(".", ",")), "0.00") & " в.тр."
+                                                    c11(2).value = (E4(1) - shu(1)) * (yMIN - shu(0)) / (E4(0) - shu(0)) + shu(1) + CDbl(tochkaOtscheta.Replace(".", ",")) + Math.Abs(MyArray1(g, 4) / (2 * Math.Cos(lin.angle))) - CDbl(tochkaOtscheta.Replace(".", ","))
+                                                    ArrAtr(tt2) = Format(c11(2).value + CDbl(tochkaOtscheta.Replace(".", ",")), "0.00") & " в.тр."
                                                     tt2 = tt2 - 1
                                                     lin.Delete()
 
@@ -1091,8 +1091,8 @@ Partial Public Class Экспресс_панель
                                                 If Кабель_основная.OSTRUB = 2 Then
 
                                                     lin = Кабель_основная.Activdoc.ModelSpace.AddLine(E4, shu)
-                                                    c11(2).value = (E4(1) - shu(1)) * (yMIN - shu(0)) / (E4(0) - shu(0)) + shu(1) + CDbl(TZ.Replace(".", ",")) - Math.Abs(MyArray1(g, 4) / (2 * Math.Cos(lin.angle))) - CDbl(TZ.Replace(".", ","))
-                                                    ArrAtr(tt2) = Format(c11(2).value + CDbl(TZ.Replace(".", ",")), "0.00") & " н.тр."
+                                                    c11(2).value = (E4(1) - shu(1)) * (yMIN - shu(0)) / (E4(0) - shu(0)) + shu(1) + CDbl(tochkaOtscheta.Replace(".", ",")) - Math.Abs(MyArray1(g, 4) / (2 * Math.Cos(lin.angle))) - CDbl(tochkaOtscheta.Replace(".", ","))
+                                                    ArrAtr(tt2) = Format(c11(2).value + CDbl(tochkaOtscheta.Replace(".", ",")), "0.00") & " н.тр."
                                                     tt2 = tt2 - 1
                                                     lin.Delete()
 
@@ -1101,7 +1101,7 @@ Partial Public Class Экспресс_панель
                                                 If Кабель_основная.OSTRUB = 3 Then
 
                                                     c11(2).value = (E4(1) - shu(1)) * (yMIN - shu(0)) / (E4(0) - shu(0)) + shu(1)
-                                                    ArrAtr(tt2) = Format(c11(2).value + CDbl(TZ.Replace(".", ",")), "0.00") & " в.скв."
+                                                    ArrAtr(tt2) = Format(c11(2).value + CDbl(tochkaOtscheta.Replace(".", ",")), "0.00") & " в.скв."
                                                     tt2 = tt2 - 1
 
                                                 End If
@@ -1109,8 +1109,8 @@ Partial Public Class Экспресс_панель
                                                 If Кабель_основная.OSTRUB = 4 Then
 
                                                     lin = Кабель_основная.Activdoc.ModelSpace.AddLine(E4, shu)
-                                                    c11(2).value = (E4(1) - shu(1)) * (yMIN - shu(0)) / (E4(0) - shu(0)) + shu(1) + CDbl(TZ.Replace(".", ",")) + Math.Abs(MyArray1(g, 4) / (2 * Math.Cos(lin.angle))) - CDbl(TZ.Replace(".", ","))
-                                                    ArrAtr(tt2) = Format(c11(2).value + CDbl(TZ.Replace(".", ",")), "0.00") & " о.скв."
+                                                    c11(2).value = (E4(1) - shu(1)) * (yMIN - shu(0)) / (E4(0) - shu(0)) + shu(1) + CDbl(tochkaOtscheta.Replace(".", ",")) + Math.Abs(MyArray1(g, 4) / (2 * Math.Cos(lin.angle))) - CDbl(tochkaOtscheta.Replace(".", ","))
+                                                    ArrAtr(tt2) = Format(c11(2).value + CDbl(tochkaOtscheta.Replace(".", ",")), "0.00") & " о.скв."
                                                     tt2 = tt2 - 1
                                                     lin.Delete()
 
@@ -1119,8 +1119,8 @@ Partial Public Class Экспресс_панель
                                                 If Кабель_основная.OSTRUB = 5 Then
 
                                                     lin = Кабель_основная.Activdoc.ModelSpace.AddLine(E4, shu)
-                                                    c11(2).value = (E4(1) - shu(1)) * (yMIN - shu(0)) / (E4(0) - shu(0)) + shu(1) + CDbl(TZ.Replace(".", ",")) - Math.Abs(MyArray1(g, 4) / (2 * Math.Cos(lin.angle))) - CDbl(TZ.Replace(".", ","))
-                                                    ArrAtr(tt2) = Format(c11(2).value + CDbl(TZ.Replace(".", ",")), "0.00") & " н.скв."
+                                                    c11(2).value = (E4(1) - shu(1)) * (yMIN - shu(0)) / (E4(0) - shu(0)) + shu(1) + CDbl(tochkaOtscheta.Replace(".", ",")) - Math.Abs(MyArray1(g, 4) / (2 * Math.Cos(lin.angle))) - CDbl(tochkaOtscheta.Replace(".", ","))
+                                                    ArrAtr(tt2) = Format(c11(2).value + CDbl(tochkaOtscheta.Replace(".", ",")), "0.00") & " н.скв."
                                                     tt2 = tt2 - 1
                                                     lin.Delete()
 
@@ -1137,7 +1137,7 @@ Partial Public Class Экспресс_панель
                                                 If Кабель_основная.OSTRUB = 1 Then
 
                                                     c11(2).value = (E4(1) - shu(1)) * (yMAX - Кабель_основная.RAST * shetosh - shu(0)) / (E4(0) - shu(0)) + shu(1)
-                                                    ArrAtr(tt2) = Format(c11(2).value + CDbl(TZ.Replace(".", ",")), "0.00") & " о.тр."
+                                                    ArrAtr(tt2) = Format(c11(2).value + CDbl(tochkaOtscheta.Replace(".", ",")), "0.00") & " о.тр."
                                                     tt2 = tt2 - 1
 
                                                 End If
@@ -1145,8 +1145,8 @@ Partial Public Class Экспресс_панель
                                                 If Кабель_основная.OSTRUB = 0 Then
 
                                                     lin = Кабель_основная.Activdoc.ModelSpace.AddLine(E4, shu)
-                                                    c11(2).value = (E4(1) - shu(1)) * (yMAX - Кабель_основная.RAST * shetosh - shu(0)) / (E4(0) - shu(0)) + shu(1) + CDbl(TZ.Replace(".", ",")) + Math.Abs(MyArray1(g, 4) / (2 * Math.Cos(lin.angle))) - CDbl(TZ.Replace(".", ","))
-                                                    ArrAtr(tt2) = Format(c11(2).value + CDbl(TZ.Replace(".", ",")), "0.00") & " в.тр."
+                                                    c11(2).value = (E4(1) - shu(1)) * (yMAX - Кабель_основная.RAST * shetosh - shu(0)) / (E4(0) - shu(0)) + shu(1) + CDbl(tochkaOtscheta.Replace(".", ",")) + Math.Abs(MyArray1(g, 4) / (2 * Math.Cos(lin.angle))) - CDbl(tochkaOtscheta.Replace(".", ","))
+                                                    ArrAtr(tt2) = Format(c11(2).value + CDbl(tochkaOtscheta.Replace(".", ",")), "0.00") & " в.тр."
                                                     tt2 = tt2 - 1
                                                     lin.Delete()
 
@@ -1155,8 +1155,8 @@ Partial Public Class Экспресс_панель
                                                 If Кабель_основная.OSTRUB = 2 Then
 
                                                     lin = Кабель_основная.Activdoc.ModelSpace.AddLine(E4, shu)
-                                                    c11(2).value = (E4(1) - shu(1)) * (yMAX - Кабель_основная.RAST * shetosh - shu(0)) / (E4(0) - shu(0)) + shu(1) + CDbl(TZ.Replace(".", ",")) - Math.Abs(MyArray1(g, 4) / (2 * Math.Cos(lin.angle))) - CDbl(TZ.Replace(".", ","))
-                                                    ArrAtr(tt2) = Format(c11(2).value + CDbl(TZ.Replace(".", ",")), "0.00") & " н.тр."
+                                                    c11(2).value = (E4(1) - shu(1)) * (yMAX - Кабель_основная.RAST * shetosh - shu(0)) / (E4(0) - shu(0)) + shu(1) + CDbl(tochkaOtscheta.Replace(".", ",")) - Math.Abs(MyArray1(g, 4) / (2 * Math.Cos(lin.angle))) - CDbl(tochkaOtscheta.Replace(".", ","))
+                                                    ArrAtr(tt2) = Format(c11(2).value + CDbl(tochkaOtscheta.Replace(".", ",")), "0.00") & " н.тр."
                                                     tt2 = tt2 - 1
                                                     lin.Delete()
 
@@ -1165,7 +1165,7 @@ Partial Public Class Экспресс_панель
                                                 If Кабель_основная.OSTRUB = 3 Then
 
                                                     c11(2).value = (E4(1) - shu(1)) * (yMAX - Кабель_основная.RAST * shetosh - shu(0)) / (E4(0) - shu(0)) + shu(1)
-                                                    ArrAtr(tt2) = Format(c11(2).value + CDbl(TZ.Replace(".", ",")), "0.00") & " в.скв."
+                                                    ArrAtr(tt2) = Format(c11(2).value + CDbl(tochkaOtscheta.Replace(".", ",")), "0.00") & " в.скв."
                                                     tt2 = tt2 - 1
 
                                                 End If
@@ -1173,8 +1173,8 @@ Partial Public Class Экспресс_панель
                                                 If Кабель_основная.OSTRUB = 4 Then
 
                                                     lin = Кабель_основная.Activdoc.ModelSpace.AddLine(E4, shu)
-                                                    c11(2).value = (E4(1) - shu(1)) * (yMAX - Кабель_основная.RAST * shetosh - shu(0)) / (E4(0) - shu(0)) + shu(1) + CDbl(TZ.Replace(".", ",")) + Math.Abs(MyArray1(g, 4) / (2 * Math.Cos(lin.angle))) - CDbl(TZ.Replace(".", ","))
-                                                    ArrAtr(tt2) = Format(c11(2).value + CDbl(TZ.Replace(".", ",")), "0.00") & " о.скв."
+                                                    c11(2).value = (E4(1) - shu(1)) * (yMAX - Кабель_основная.RAST * shetosh - shu(0)) / (E4(0) - shu(0)) + shu(1) + CDbl(tochkaOtscheta.Replace(".", ",")) + Math.Abs(MyArray1(g, 4) / (2 * Math.Cos(lin.angle))) - CDbl(tochkaOtscheta.Replace(".", ","))
+                                                    ArrAtr(tt2) = Format(c11(2).value + CDbl(tochkaOtscheta.Replace(".", ",")), "0.00") & " о.скв."
                                                     tt2 = tt2 - 1
                                                     lin.Delete()
 
@@ -1183,8 +1183,8 @@ Partial Public Class Экспресс_панель
                                                 If Кабель_основная.OSTRUB = 5 Then
 
                                                     lin = Кабель_основная.Activdoc.ModelSpace.AddLine(E4, shu)
-                                                    c11(2).value = (E4(1) - shu(1)) * (yMAX - Кабель_основная.RAST * shetosh - shu(0)) / (E4(0) - shu(0)) + shu(1) + CDbl(TZ.Replace(".", ",")) - Math.Abs(MyArray1(g, 4) / (2 * Math.Cos(lin.angle))) - CDbl(TZ.Replace(".", ","))
-                                                    ArrAtr(tt2) = Format(c11(2).value + CDbl(TZ.Replace(".", ",")), "0.00") & " н.скв."
+                                                    c11(2).value = (E4(1) - shu(1)) * (yMAX - Кабель_основная.RAST * shetosh - shu(0)) / (E4(0) - shu(0)) + shu(1) + CDbl(tochkaOtscheta.Replace(".", ",")) - Math.Abs(MyArray1(g, 4) / (2 * Math.Cos(lin.angle))) - CDbl(tochkaOtscheta.Replace(".", ","))
+                                                    ArrAtr(tt2) = Format(c11(2).value + CDbl(tochkaOtscheta.Replace(".", ",")), "0.00") & " н.скв."
                                                     tt2 = tt2 - 1
                                                     lin.Delete()
 
