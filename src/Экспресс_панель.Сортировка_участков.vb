@@ -18,7 +18,7 @@ Partial Public Class Экспресс_панель
             Try
                 For i = 0 To DataGridView2.RowCount - 1
                     If DataGridView2.Rows(i).Visible = True Then
-                        Dim QP1 = 0
+                        Dim PRED_NAIDEN = 0
 
                         Dim PODDIAP17 As Double() = DataGridView2.Item(11, i).Value
                         Dim PDN7 = PODDIAP17(0)
@@ -33,13 +33,13 @@ Partial Public Class Экспресс_панель
                                 ' Exact equality here, unlike the two-decimal comparison in the
                                 ' third pass.
                                 If (PDN7 = PDN8 And PDK7 = PDK8) Then
-                                    QP1 = 1
+                                    PRED_NAIDEN = 1
                                     Exit For
                                 End If
                             End If
                         Next
 
-                        If QP1 = 0 Then
+                        If PRED_NAIDEN = 0 Then
                             POS_red = i
                             Exit For
                         End If
