@@ -53,10 +53,10 @@ Partial Public Class Экспресс_панель
             Dim ptelip11(), ptelip12(), ptelip13() As Double
             Dim data11 As String
             Dim d1, dx3 As Integer
-            Dim pox1, pox2 As Double
-            Dim pox01, pox02 As String
+            Dim rasstLevo, rasstPravo As Double
+            Dim markerLevo, markerPravo As String
             Dim j23 As Integer
-            Dim aa7() As Double
+            Dim tochkaMarkera() As Double
             Dim diff1 As Double
             Dim j222 As Integer
             Dim pointptas1(), pointptas2(), pointptas3(), pointptas4(), pointptas12() As Double
@@ -316,26 +316,26 @@ Partial Public Class Экспресс_панель
                                                     ' markers 'A' at X 200 and 'B' at X 400 with a
                                                     ' utility at X 350 give the Tag 'A - B'. A side with
                                                     ' no marker in range shows '-//-'.
-                                                    pox1 = 1000
-                                                    pox2 = 1000
-                                                    pox01 = "-//-"
-                                                    pox02 = "-//-"
+                                                    rasstLevo = 1000
+                                                    rasstPravo = 1000
+                                                    markerLevo = "-//-"
+                                                    markerPravo = "-//-"
                                                     For j23 = 0 To iii - 1
-                                                        ReDim aa7(2)
-                                                        aa7 = array3(j23, 0)
-                                                        If aa7(0) < ptelip11(0) Then
-                                                            If ptelip11(0) - aa7(0) < pox1 Then
-                                                                pox1 = ptelip11(0) - aa7(0)
-                                                                pox01 = array3(j23, 1)
+                                                        ReDim tochkaMarkera(2)
+                                                        tochkaMarkera = array3(j23, 0)
+                                                        If tochkaMarkera(0) < ptelip11(0) Then
+                                                            If ptelip11(0) - tochkaMarkera(0) < rasstLevo Then
+                                                                rasstLevo = ptelip11(0) - tochkaMarkera(0)
+                                                                markerLevo = array3(j23, 1)
                                                             End If
                                                         Else
-                                                            If aa7(0) - ptelip11(0) < pox2 Then
-                                                                pox2 = aa7(0) - ptelip11(0)
-                                                                pox02 = array3(j23, 1)
+                                                            If tochkaMarkera(0) - ptelip11(0) < rasstPravo Then
+                                                                rasstPravo = tochkaMarkera(0) - ptelip11(0)
+                                                                markerPravo = array3(j23, 1)
                                                             End If
                                                         End If
                                                     Next
-                                                    Профиль_Габарит.DataGridView1.Item(0, Профиль_Габарит.DataGridView1.RowCount - 1).Tag = pox01 & " - " & pox02
+                                                    Профиль_Габарит.DataGridView1.Item(0, Профиль_Габарит.DataGridView1.RowCount - 1).Tag = markerLevo & " - " & markerPravo
                                                 Catch ex As Exception
 
                                                 End Try
@@ -814,26 +814,26 @@ Partial Public Class Экспресс_панель
                                                 Try
                                                     ' Same station search as for the route profile,
                                                     ' within 1000 units on each side.
-                                                    pox1 = 1000
-                                                    pox2 = 1000
-                                                    pox01 = "-//-"
-                                                    pox02 = "-//-"
+                                                    rasstLevo = 1000
+                                                    rasstPravo = 1000
+                                                    markerLevo = "-//-"
+                                                    markerPravo = "-//-"
                                                     For j23 = 0 To iii - 1
-                                                        ReDim aa7(2)
-                                                        aa7 = array3(j23, 0)
-                                                        If aa7(0) < ptelip11(0) Then
-                                                            If ptelip11(0) - aa7(0) < pox1 Then
-                                                                pox1 = ptelip11(0) - aa7(0)
-                                                                pox01 = array3(j23, 1)
+                                                        ReDim tochkaMarkera(2)
+                                                        tochkaMarkera = array3(j23, 0)
+                                                        If tochkaMarkera(0) < ptelip11(0) Then
+                                                            If ptelip11(0) - tochkaMarkera(0) < rasstLevo Then
+                                                                rasstLevo = ptelip11(0) - tochkaMarkera(0)
+                                                                markerLevo = array3(j23, 1)
                                                             End If
                                                         Else
-                                                            If aa7(0) - ptelip11(0) < pox2 Then
-                                                                pox2 = aa7(0) - ptelip11(0)
-                                                                pox02 = array3(j23, 1)
+                                                            If tochkaMarkera(0) - ptelip11(0) < rasstPravo Then
+                                                                rasstPravo = tochkaMarkera(0) - ptelip11(0)
+                                                                markerPravo = array3(j23, 1)
                                                             End If
                                                         End If
                                                     Next
-                                                    Профиль_Габарит.DataGridView1.Item(0, Профиль_Габарит.DataGridView1.RowCount - 1).Tag = pox01 & " - " & pox02
+                                                    Профиль_Габарит.DataGridView1.Item(0, Профиль_Габарит.DataGridView1.RowCount - 1).Tag = markerLevo & " - " & markerPravo
                                                 Catch ex As Exception
 
                                                 End Try
