@@ -91,12 +91,12 @@ Partial Public Class Экспресс_панель
                 Catch ex As Exception
                 End Try
 
-                Dim fs1 = "Вы уверены, что хотите СФОРМИРОВАТЬ ведомость координат ZENTATIX в Word???"
-                Dim fs3 = MsgBoxStyle.YesNoCancel
-                Dim fs2 = "Сообщение"
-                Dim fs = MsgBox(fs1, fs3 + MsgBoxStyle.Question + TopMostMsg, fs2)
+                Dim vopros = "Вы уверены, что хотите СФОРМИРОВАТЬ ведомость координат ZENTATIX в Word???"
+                Dim knopki = MsgBoxStyle.YesNoCancel
+                Dim zagolovok = "Сообщение"
+                Dim otvet = MsgBox(vopros, knopki + MsgBoxStyle.Question + TopMostMsg, zagolovok)
                 ' Only Yes continues. Every other answer goes to the shared cleanup at pp4.
-                If fs = MsgBoxResult.No Or fs = MsgBoxResult.Cancel Or fs = MsgBoxResult.Abort Or fs = MsgBoxResult.Ignore Then GoTo pp4
+                If otvet = MsgBoxResult.No Or otvet = MsgBoxResult.Cancel Or otvet = MsgBoxResult.Abort Or otvet = MsgBoxResult.Ignore Then GoTo pp4
 
                 Dim x1 = 0
                 Dim poperetot As String = ""
@@ -172,12 +172,12 @@ Partial Public Class Экспресс_панель
                                 Next
                                 If perechislpov <> "" Then
                                     perechislpov = "На трассе: " + massNamlin(inadz) + "-одинаковые участки №:" + perechislpov
-                                    fs1 = perechislpov + vbCr + "Продолжить???"
-                                    fs2 = "Сообщение"
-                                    fs = MsgBox(fs1, fs3 + MsgBoxStyle.Question + TopMostMsg, fs2)
+                                    vopros = perechislpov + vbCr + "Продолжить???"
+                                    zagolovok = "Сообщение"
+                                    otvet = MsgBox(vopros, knopki + MsgBoxStyle.Question + TopMostMsg, zagolovok)
                                     ' "Continue For" leaves the enclosing route loop. Only this
                                     ' route is skipped, and the other routes are still processed.
-                                    If fs = MsgBoxResult.No Or fs = MsgBoxResult.Cancel Or fs = MsgBoxResult.Abort Or fs = MsgBoxResult.Ignore Then Continue For
+                                    If otvet = MsgBoxResult.No Or otvet = MsgBoxResult.Cancel Or otvet = MsgBoxResult.Abort Or otvet = MsgBoxResult.Ignore Then Continue For
                                 End If
                             Catch ex As Exception
                             End Try
@@ -457,12 +457,12 @@ Partial Public Class Экспресс_панель
                                 Next
                                 If perechislvet <> "" Then
                                     perechislvet = "На трассе: " + massNamlin(inadz) + "-одинаковые опоры №:" + perechislvet
-                                    fs1 = perechislvet + vbCr + "Продолжить???"
-                                    fs2 = "Сообщение"
-                                    fs = MsgBox(fs1, fs3 + MsgBoxStyle.Question + TopMostMsg, fs2)
+                                    vopros = perechislvet + vbCr + "Продолжить???"
+                                    zagolovok = "Сообщение"
+                                    otvet = MsgBox(vopros, knopki + MsgBoxStyle.Question + TopMostMsg, zagolovok)
                                     ' This jumps past collection but still clears DataGridView10
                                     ' and fills the progress bar for the skipped route.
-                                    If fs = MsgBoxResult.No Or fs = MsgBoxResult.Cancel Or fs = MsgBoxResult.Abort Or fs = MsgBoxResult.Ignore Then GoTo pp5
+                                    If otvet = MsgBoxResult.No Or otvet = MsgBoxResult.Cancel Or otvet = MsgBoxResult.Abort Or otvet = MsgBoxResult.Ignore Then GoTo pp5
                                 End If
                             Catch ex As Exception
                             End Try
