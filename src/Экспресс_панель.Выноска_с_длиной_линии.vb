@@ -918,7 +918,7 @@ Partial Public Class Экспресс_панель
                     'Перебираем опоры
                     Dim fll4 As Integer = 0
                     Dim NEodinNazvUslov5 As String = "" ' промежуточная строка
-                    Dim fll5 As Integer = 0 'обнаружены ли опоры линии
+                    Dim oporyNaideny As Integer = 0 'обнаружены ли опоры линии
                     Dim NEodinNazvUslov6 As String = "" 'переменная названий опор
                     ' проверка одинаковых названий
                     MASSIVPAM(maswE(ote))
@@ -955,7 +955,7 @@ Partial Public Class Экспресс_панель
                     If DataGridView10.RowCount <> 0 Then
                         For i = 0 To DataGridView10.RowCount - 1
                             Form4.ProgressBar1.PerformStep()
-                            Dim fl4 As Integer = 0
+                            Dim strokaVybrana As Integer = 0
                             If poDiapazonu = 1 Then 'если по точкам
                                 'проверяем -скрыто или нет 
                                 If DataGridView10(3, i).Value <> "-//-" Then
@@ -963,15 +963,15 @@ Partial Public Class Экспресс_панель
                                     ' granicaKon. Cable rows stop before granicaKon.
                                     If granicaNach <= (DataGridView10(38, i).Value) And granicaKon >= (DataGridView10(38, i).Value) Then
 
-                                        fl4 = 1
+                                        strokaVybrana = 1
                                     End If
                                 End If
                             Else
-                                fl4 = 1
+                                strokaVybrana = 1
                             End If
 
                             'если нашли линию по проверке
-                            If fl4 = 1 Then
+                            If strokaVybrana = 1 Then
                                 Dim PtrSTol2 As Object = DataGridView10(11, i).Value
                                 Dim PtrString2 As Object = DataGridView10(1, i).Value
 
@@ -1117,11 +1117,11 @@ Partial Public Class Экспресс_панель
                                 End If
 
                                 'дальше 
-                                fll5 = 1
+                                oporyNaideny = 1
                             End If
                         Next
                     End If
-                    If fll5 = 0 Then
+                    If oporyNaideny = 0 Then
                         MsgBox("НЕ обнаружена линия: " + maswE(ote), MsgBoxStyle.Information Or MsgBoxStyle.SystemModal, "Сообщение")
                     Else
                         flag8 = 1
