@@ -98,7 +98,7 @@ Partial Public Class Экспресс_панель
                 ' Only Yes continues. Every other answer goes to the shared cleanup at pp4.
                 If otvet = MsgBoxResult.No Or otvet = MsgBoxResult.Cancel Or otvet = MsgBoxResult.Abort Or otvet = MsgBoxResult.Ignore Then GoTo pp4
 
-                Dim x1 = 0
+                Dim liniyaNaidena = 0
                 Dim poperetot As String = ""
                 Dim pp(2) As Double
                 Dim pp1(2) As Double
@@ -125,7 +125,7 @@ Partial Public Class Экспресс_панель
                         For inadz = 0 To massNamlin.Length - 1
                             Dim perechislpov As String = ""
                             Dim perechislpov1 As String = ""
-                            Dim kolp = 0
+                            Dim estTochki = 0
 
                             Try
                                 ' Errors from MASSIVtab are ignored, and the loops below read
@@ -308,7 +308,7 @@ Partial Public Class Экспресс_панель
                                             ' sheet row. Instead, its label becomes the end label
                                             ' of the last row. Row 0 and the first kept point of a
                                             ' route always open one, so there is a row to attach to.
-                                            If DataGridView2(8, i).Value <> "0" Or i = 0 Or kolp = 0 Then
+                                            If DataGridView2(8, i).Value <> "0" Or i = 0 Or estTochki = 0 Then
                                                 DataGridView3.Rows.Add()
                                                 Dim tochkaNach(2) As Double
                                                 Dim tochkaKon(2) As Double
@@ -326,7 +326,7 @@ Partial Public Class Экспресс_панель
                                                     DataGridView3(3, DataGridView3.RowCount - 1).Value = "т." + DataGridView2(2, i).Value.ToString.Replace("т.", "")
                                                 End If
                                             End If
-                                            kolp = 1
+                                            estTochki = 1
                                         Else
                                             Dim tochkaNach(2) As Double
                                             Dim tochkaKon(2) As Double
@@ -403,14 +403,14 @@ Partial Public Class Экспресс_панель
 
 
                                             End If
-                                            kolp = 1
+                                            estTochki = 1
 
                                         End If
                                     End If
                                 Next
                             End If
 
-                            If kolp = 0 Then
+                            If estTochki = 0 Then
                                 Try
                                     Form4.Close()
                                 Catch ex As Exception
@@ -425,7 +425,7 @@ Partial Public Class Экспресс_панель
                                 Next
                                 ' This marks that at least one route produced rows. The Word step
                                 ' runs only when it is set.
-                                x1 = 1
+                                liniyaNaidena = 1
                             End If
                         Next
 
@@ -437,9 +437,9 @@ Partial Public Class Экспресс_панель
                     If NameliniiV <> "" Then
                         Dim massNamlin() = NameliniiV.Split("^")
                         For inadz = 0 To massNamlin.Length - 1
-                            Dim kolv = 0
+                            Dim estStroka = 0
                             Dim perechislvet As String = ""
-                            Dim kolvet = 0
+                            Dim oporyNaideny = 0
                             Dim perechislvet1 As String = ""
                             ' This runs outside the inner Try, so a failure here ends processing
                             ' of all remaining overhead routes.
@@ -509,23 +509,23 @@ Partial Public Class Экспресс_панель
 
                                                 DataGridView3(2, DataGridView3.RowCount - 1).Value = DataGridView10(2, i).Value + DataGridView10(3, i).Value
                                                 DataGridView3(3, DataGridView3.RowCount - 1).Value = ""
-                                                kolv = 1
+                                                estStroka = 1
                                             Else
-                                                If kolv = 1 Then
+                                                If estStroka = 1 Then
                                                     DataGridView3(3, DataGridView3.RowCount - 1).Value = DataGridView10(2, i).Value + DataGridView10(3, i).Value
                                                 End If
                                             End If
-                                            kolvet = 1
+                                            oporyNaideny = 1
 
                                         End If
                                     End If
                                 Next
                             End If
 
-                            If kolvet = 0 Then
+                            If oporyNaideny = 0 Then
                                 MsgBox("НЕ обнаружена линия: " + massNamlin(inadz), MsgBoxStyle.OkOnly + MsgBoxStyle.Information + MsgBoxStyle.SystemModal, "Сообщение")
                             Else
-                                x1 = 1
+                                liniyaNaidena = 1
                             End If
 pp5:
                             ' DataGridView10 is cleared after each overhead route, so the next
@@ -666,7 +666,7 @@ pp5:
 
                 ' Word is touched only when some route produced rows and at least one merged point
                 ' exists.
-                If x1 = 1 Then
+                If liniyaNaidena = 1 Then
                     For i1 = 0 To 200
                         Form4.ProgressBar1.PerformStep()
                     Next
@@ -677,7 +677,7 @@ pp5:
                     End Try
 
                     Try
-                        If si > 0 And x1 = 1 Then
+                        If si > 0 And liniyaNaidena = 1 Then
                             Dim bookmark6, wrdApp6, wrdDoc6 As New Object
                             Dim wordZapushchen = 0
                             Try
