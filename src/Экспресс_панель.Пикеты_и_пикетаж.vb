@@ -617,25 +617,25 @@ metkaLine2E:
                     mas(0) = PT(0) : mas(1) = PT(1)
 
                     If DataGridView3(13, i).ToolTipText = "УЛ" Then
-                        Dim ost As Double = 0
-                        Dim ost2 As Double = 0
-                        ost = Int(Oskiz / Кабель_основная.PICKETL)
-                        ost2 = Oskiz - (ost * Кабель_основная.PICKETL)
+                        Dim nomerPK As Double = 0
+                        Dim plusPK As Double = 0
+                        nomerPK = Int(Oskiz / Кабель_основная.PICKETL)
+                        plusPK = Oskiz - (nomerPK * Кабель_основная.PICKETL)
                         ' A remainder that formats to a whole interval is carried into the next
-                        ' picket. Example: PICKETL 100 and Oskiz 199.6 give ost 1 and ost2 99.6,
+                        ' picket. Example: PICKETL 100 and Oskiz 199.6 give nomerPK 1 and plusPK 99.6,
                         ' which formats as "100", so the label becomes 2+00 instead of 1+100.
                         ' Otherwise 250 gives 2+50 and 205 gives 2+05.
-                        If Format(ost2, "00") = CDbl(Кабель_основная.PICKETL) Then ost = ost + 1 : ost2 = 0
+                        If Format(plusPK, "00") = CDbl(Кабель_основная.PICKETL) Then nomerPK = nomerPK + 1 : plusPK = 0
                         Dim temp2 As Object = DataGridView3(12, i).Tag
                         Dim temp1 As Object = DataGridView3(11, i).Tag
                         ' Tag "0" or "1" chooses which element of the callout receives the text:
                         ' index 2 or index 1.
-                        If DataGridView3(13, i).Tag = "0" Then temp1(2).Textstring = Кабель_основная.TEKST & CStr(ost) & "+" & Format(ost2, "00")
-                        If DataGridView3(13, i).Tag = "1" Then temp1(1).Textstring = Кабель_основная.TEKST & CStr(ost) & "+" & Format(ost2, "00")
+                        If DataGridView3(13, i).Tag = "0" Then temp1(2).Textstring = Кабель_основная.TEKST & CStr(nomerPK) & "+" & Format(plusPK, "00")
+                        If DataGridView3(13, i).Tag = "1" Then temp1(1).Textstring = Кабель_основная.TEKST & CStr(nomerPK) & "+" & Format(plusPK, "00")
                         Кабель_основная.VINOSKAOP(temp1, temp2)
                     Else
-                        Dim ost As Double = 0
-                        Dim ost2 As Double = 0
+                        Dim nomerPK As Double = 0
+                        Dim plusPK As Double = 0
                         Dim Blok1 As Object = Nothing
                         Dim Flag2 As Integer = 0
                         Try
@@ -716,17 +716,17 @@ metkaLine2E:
                             Blok1.layer = "Кабель_Пикетаж"
                             Dim au As Object = Blok1.GetAttributes
                             Dim ts As Object = Blok1.GetDynamicBlockProperties
-                            ost = Int(Oskiz / Кабель_основная.PICKETL)
-                            ost2 = Oskiz - (ost * Кабель_основная.PICKETL)
-                            If Format(ost2, "00") = CDbl(Кабель_основная.PICKETL) Then ost = ost + 1 : ost2 = 0
+                            nomerPK = Int(Oskiz / Кабель_основная.PICKETL)
+                            plusPK = Oskiz - (nomerPK * Кабель_основная.PICKETL)
+                            If Format(plusPK, "00") = CDbl(Кабель_основная.PICKETL) Then nomerPK = nomerPK + 1 : plusPK = 0
                             ' When dynamic property 4 is 1, it is set to 0 while the text changes
                             ' and restored to 1 afterwards. Otherwise the text is set directly.
                             If ts(4).value = CShort(1) Then
                                 ts(4).value = CShort(0)
-                                au(0).Textstring = Кабель_основная.TEKST & CStr(ost) & "+" & Format(ost2, "00")
+                                au(0).Textstring = Кабель_основная.TEKST & CStr(nomerPK) & "+" & Format(plusPK, "00")
                                 ts(4).value = CShort(1)
                             Else
-                                au(0).Textstring = Кабель_основная.TEKST & CStr(ost) & "+" & Format(ost2, "00")
+                                au(0).Textstring = Кабель_основная.TEKST & CStr(nomerPK) & "+" & Format(plusPK, "00")
                             End If
                         Catch ex As Exception
                         End Try
@@ -859,19 +859,19 @@ metkaLine2E:
                         mas(0) = PB(0) : mas(1) = PB(1)
 
                         If DataGridView3(13, i).ToolTipText = "УЛ" Then
-                            Dim ost As Double = 0
-                            Dim ost2 As Double = 0
-                            ost = Int(Oskiz / Кабель_основная.PICKETL)
-                            ost2 = Oskiz - (ost * Кабель_основная.PICKETL)
-                            If Format(ost2, "00") = CDbl(Кабель_основная.PICKETL) Then ost = ost + 1 : ost2 = 0
+                            Dim nomerPK As Double = 0
+                            Dim plusPK As Double = 0
+                            nomerPK = Int(Oskiz / Кабель_основная.PICKETL)
+                            plusPK = Oskiz - (nomerPK * Кабель_основная.PICKETL)
+                            If Format(plusPK, "00") = CDbl(Кабель_основная.PICKETL) Then nomerPK = nomerPK + 1 : plusPK = 0
                             Dim temp2 As Object = DataGridView3(22, i).Tag
                             Dim temp1 As Object = DataGridView3(21, i).Tag
-                            If DataGridView3(23, i).Tag = "0" Then temp1(2).Textstring = Кабель_основная.TEKST & CStr(ost) & "+" & Format(ost2, "00")
-                            If DataGridView3(23, i).Tag = "1" Then temp1(1).Textstring = Кабель_основная.TEKST & CStr(ost) & "+" & Format(ost2, "00")
+                            If DataGridView3(23, i).Tag = "0" Then temp1(2).Textstring = Кабель_основная.TEKST & CStr(nomerPK) & "+" & Format(plusPK, "00")
+                            If DataGridView3(23, i).Tag = "1" Then temp1(1).Textstring = Кабель_основная.TEKST & CStr(nomerPK) & "+" & Format(plusPK, "00")
                             Кабель_основная.VINOSKAOP(temp1, temp2)
                         Else
-                            Dim ost As Double = 0
-                            Dim ost2 As Double = 0
+                            Dim nomerPK As Double = 0
+                            Dim plusPK As Double = 0
                             Dim Blok1 As Object = Nothing
                             Dim Flag2 As Integer = 0
                             Try
@@ -935,16 +935,16 @@ metkaLine2E:
                                 Blok1.layer = "Кабель_Пикетаж"
                                 Dim au As Object = Blok1.GetAttributes
                                 Dim ts As Object = Blok1.GetDynamicBlockProperties
-                                ost = Int(Oskiz / Кабель_основная.PICKETL)
-                                ost2 = Oskiz - (ost * Кабель_основная.PICKETL)
+                                nomerPK = Int(Oskiz / Кабель_основная.PICKETL)
+                                plusPK = Oskiz - (nomerPK * Кабель_основная.PICKETL)
 
-                                If Format(ost2, "00") = CDbl(Кабель_основная.PICKETL) Then ost = ost + 1 : ost2 = 0
+                                If Format(plusPK, "00") = CDbl(Кабель_основная.PICKETL) Then nomerPK = nomerPK + 1 : plusPK = 0
                                 If ts(4).value = CShort(1) Then
                                     ts(4).value = CShort(0)
-                                    au(0).Textstring = Кабель_основная.TEKST & CStr(ost) & "+" & Format(ost2, "00")
+                                    au(0).Textstring = Кабель_основная.TEKST & CStr(nomerPK) & "+" & Format(plusPK, "00")
                                     ts(4).value = CShort(1)
                                 Else
-                                    au(0).Textstring = Кабель_основная.TEKST & CStr(ost) & "+" & Format(ost2, "00")
+                                    au(0).Textstring = Кабель_основная.TEKST & CStr(nomerPK) & "+" & Format(plusPK, "00")
                                 End If
 
                             Catch ex As Exception
