@@ -115,8 +115,7 @@ Partial Public Class Экспресс_панель
         Dim flag As Integer = 0
         shet = ""
         ' PT and PB first hold the zoom window, and later a search box and the current segment
-        ' ends. minX and minY start high, maxX and maxY start low. VB names ignore case, so maxX and maxY
-        ' below are these same variables.
+        ' ends. minX and minY start high, maxX and maxY start low.
         Dim PT(2), PB(2) As Double 'расширение рамок
         Dim minX As Double = 1000000000
         Dim maxX As Double = -100000000
