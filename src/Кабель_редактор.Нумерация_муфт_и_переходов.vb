@@ -93,7 +93,7 @@ Partial Public Class Кабель_редактор
                         End Try
 
                         If nomer_nayden = 1 Then
-                            DataGridView1(14, i2).Value = DataGridView1(14, i2).Value.ToString.Replace(num_lt, ntek)
+                            DataGridView1(14, i2).Value = DataGridView1(14, i2).Value.ToString.Remove(num1, num_lt.Length).Insert(num1, ntek)
                             ' ntek stays a string and goes up by one only for rows that got a
                             ' label, so the numbers have no gaps.
                             ntek = CInt(ntek) + 1
