@@ -117,18 +117,20 @@ Partial Public Class Кабель_редактор
                             End If
 
                             ' Rows of DataGridView1 on the block's layer are assumed to be in
-                            ' ascending number order. The new row is inserted before the first row
-                            ' with a larger key, and the loop stops there. If no row is larger,
-                            ' including when the layer has no rows, nothing is inserted. In that
-                            ' case i stays 0, the "Нет такого участка" toast is shown and the
-                            ' DataGridView4 row is kept.
-                            For a = 0 To DataGridView1.RowCount - 1 Step +1
+                            ' ascending number order, one run of rows a layer. The new row is
+                            ' inserted before the first row with a larger key or, when no row is
+                            ' larger, after the layer's last row; a layer with no rows gets it at
+                            ' the end of the grid (the step a = RowCount). The loop stops there.
+                            ' If nothing is inserted, i stays 0, the "Нет такого участка" toast
+                            ' is shown and the DataGridView4 row is kept.
+                            For a = 0 To DataGridView1.RowCount Step +1
                                 ToolStripProgressBar1.PerformStep()
                                 ' Only rows on the same layer as the block compete for the
-                                ' position.
-                                If DataGridView1.Item(4, a).Value = myRefParAc.Layer Then
+                                ' position; the step after the last row takes the element's own
+                                ' number.
+                                If a = DataGridView1.RowCount OrElse DataGridView1.Item(4, a).Value = myRefParAc.Layer Then
                                     Try
-                                        searchText = DataGridView1.Item(3, a).Value
+                                        searchText = If(a < DataGridView1.RowCount, DataGridView1.Item(3, a).Value, strlayerTrassa)
                                         ' A row whose column 3 has no digits throws at strlayer(0)
                                         ' and is skipped by the Catch.
                                         strlayer = Regex.Matches(searchText, "[0-9]+(\[0-9]+)?").Cast(Of Object).Select(Function(M) CType(M, Match)).Select(Function(M) M.Groups(0).Value).ToArray()
@@ -144,10 +146,12 @@ Partial Public Class Кабель_редактор
                                             chislo2 = CDbl(strlayer(0)) * 10000 + CDbl(strlayer(1))
                                         End If
 
-                                        If DelKolco < chislo2 Then
+                                        If DelKolco < chislo2 OrElse a >= DataGridView1.RowCount - 1 OrElse DataGridView1.Item(4, a + 1).Value <> myRefParAc.Layer Then
+                                            ' Not below the layer's last row: the new row goes after it.
+                                            If DelKolco >= chislo2 AndAlso a < DataGridView1.RowCount Then a += 1
                                             Try
-                                                ' Rows.Insert(a) pushes the larger row to a + 1, so
-                                                ' every write below targets the new row at a.
+                                                ' Rows.Insert(a) pushes the row there (if any) to a + 1,
+                                                ' so every write below targets the new row at a.
                                                 DataGridView1.Rows.Insert(a)
                                                 DataGridView1.Item(0, a).Value = myRefParAc.Handle
                                                 DataGridView1.Item(1, a).Value = True

@@ -292,6 +292,11 @@ Public Class КабельРедакторTests
         f.ToolStripTextBox6.Text = "7"
         f.ToolStripMenuItem2.PerformClick()
         Assert.Equal({"М-7", "М-7"}, {f.DataGridView1.Item(14, 1).Value, d.HandleToObject(h(1)).GetAttributes()(5).TextString})
+        ' Only the number changes, not the same digit in the rest of the label.
+        f.koff = 1 : f.DataGridView1.Item(14, 1).Value = "М-7 L=17" : f.koff = 0
+        f.ToolStripTextBox6.Text = "2"
+        f.ToolStripMenuItem2.PerformClick()
+        Assert.Equal({"М-2 L=17", "М-2 L=17"}, {f.DataGridView1.Item(14, 1).Value, d.HandleToObject(h(1)).GetAttributes()(5).TextString})
         f.Hide()
         Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", Nothing)
     End Sub
@@ -348,6 +353,34 @@ Public Class КабельРедакторTests
         Answer("Yes", 1)
         GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.DataGridView4, {New DataGridViewCellEventArgs(21, 0)})
         Assert.Equal({"5.1", "5.2", "5.3"}, From r As DataGridViewRow In f.DataGridView1.Rows Select CStr(r.Cells(3).Value))
+        f.Hide()
+        Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", Nothing)
+    End Sub
+
+    ' ОБНОВИТЬ of the route's last block, numbered 5.3 in the drawing, puts its row after 5.2; of the only block of
+    ' line КЛ2, numbered 1, after the rows of КЛ1.
+    <Fact>
+    Public Sub UpdatedLastElementsArePlaced()
+        Dim h As New List(Of String)
+        Dim d = Трасса(h, "Кабельная линия")
+        d.HandleToObject(h(0)).GetAttributes()(0).TextString = "5.1"
+        d.HandleToObject(h(1)).GetAttributes()(0).TextString = "5.2"
+        d.HandleToObject(h(2)).GetAttributes()(0).TextString = "Б"
+        d.Layers.Add("КЛ2")
+        Dim b = d.ModelSpace.InsertBlock(New Double() {0, 50, 0}, "Кабельная линия", 1, 1, 1, 0)
+        b.Layer = "КЛ2" : b.GetAttributes()(0).TextString = "В"
+        b.GetDynamicBlockProperties()(3).Value = 10.0 : b.GetDynamicBlockProperties()(8).Value = "1) 1 Линия"
+        Dim f = Редактор()
+        Answer("OK", 1)
+        f.ToolStripButton1.PerformClick()
+        d.HandleToObject(h(2)).GetAttributes()(0).TextString = "5.3"
+        b.GetAttributes()(0).TextString = "1"
+        For k = 1 To 2
+            f.DataGridView4.CurrentCell = f.DataGridView4.Item(21, 0)
+            Answer("Yes", 1)
+            GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.DataGridView4, {New DataGridViewCellEventArgs(21, 0)})
+        Next
+        Assert.Equal({"5.1|КЛ1", "5.2|КЛ1", "5.3|КЛ1", "1|КЛ2"}, From r As DataGridViewRow In f.DataGridView1.Rows Select r.Cells(3).Value & "|" & r.Cells(4).Value)
         f.Hide()
         Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", Nothing)
     End Sub
