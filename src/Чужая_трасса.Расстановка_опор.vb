@@ -538,6 +538,18 @@ Partial Class Чужая_трасса
 
             Dim MasOpor(0 To 200, 0 To 22) As String
             For i = 0 To DataGridView1.RowCount - 1
+                ' The backup is restored as the second row starts, before a cancel can leave the
+                ' loop and before the last-row branch reads row 3, or every later pole and command
+                ' would see the overwritten row 3.
+                If i = 1 Then
+                    If DataGridView1.Item(1, 0).Tag <> "" Then
+                        For jj = 0 To 200
+                            For j = 0 To 22
+                                Form1.MassivOpor(jj, j) = MasOpor(jj, j)
+                            Next
+                        Next
+                    End If
+                End If
                 Form4.ProgressBar1.PerformStep()
 
                 Try
@@ -624,18 +636,6 @@ Partial Class Чужая_трасса
                     End If
 
 
-                End If
-
-                ' The backup must be restored before the second pole is drawn, or every later pole
-                ' would see the overwritten row 3.
-                If i = 1 Then
-                    If DataGridView1.Item(1, 0).Tag <> "" Then
-                        For jj = 0 To 200
-                            For j = 0 To 22
-                                Form1.MassivOpor(jj, j) = MasOpor(jj, j)
-                            Next
-                        Next
-                    End If
                 End If
 
                 ' A last row without a brand keeps the end type name MassivOpor(3, 0) set above.

@@ -55,6 +55,30 @@ Public Class ТрассаTests
         Assert.Equal({"1\PА10-1", "2\PП10-1", "3\PУП10-1", "4\PА10-1"}, p.Select(Function(o) CStr(o.GetAttributes()(1).TextString)))
     End Sub
 
+    ' A first pole's typed brand goes only to that pole: of two points the end pole takes the end type, and a drawing
+    ' stopped at the second row (the third point left empty) leaves the end type in the project's row 3.
+    <Fact>
+    Public Sub ЧужаяТрассаМаркаПервойОпоры()
+        Dim t = ZENTATIX.My.MyProject.Forms.Чужая_трасса, g = t.DataGridView1
+        For Each n In {2, 3}
+            Dim f = Form1()
+            f.MassivOpor(3, 0) = "А10-1" : f.MassivOpor(5, 0) = "УП10-1" : f.MassivOpor(5, 5) = "90"
+            g.Rows.Clear()
+            t.Show()
+            For i = 0 To n - 1
+                g.Rows.Add(CStr(i + 1), If(i = 0, "УП10-1", ""), "")
+                If i < 2 Then g.CurrentCell = g(3, i) : g.BeginEdit(True) : g.EditingControl.Text = (i * 30) & ";" & (i * 40) : g.EndEdit()
+            Next
+            If n = 2 Then Ответить("Yes", "OK") Else Ответить("Yes")
+            t.ToolStripButton9.PerformClick()
+            t.Hide()
+            Assert.Equal("А10-1", f.MassivOpor(3, 0))
+            If n = 3 Then Exit For
+            Dim p = CType(CreateObject("AutoCAD.Application").ActiveDocument.ModelSpace, IEnumerable).Cast(Of Object).Where(Function(o) o.EffectiveName = "Блок_Опора_Нилед")
+            Assert.Equal({"1\PУП10-1", "2\PА10-1"}, p.Select(Function(o) CStr(o.GetAttributes()(1).TextString)))
+        Next
+    End Sub
+
     ' An empty point table stops before the CAD is touched.
     <Fact>
     Public Sub ЧужаяТрассаПустаяТаблица()
