@@ -232,8 +232,7 @@ Partial Public Class Механика_редактор_профиля
                         End Try
                     End If
                     ' Second pass: the section starts at the selected anchor. pravayaChast is reread from
-                    ' it, and the first pass has just written pravayaChast to both its sides, so the right
-                    ' section carries the left section's value.
+                    ' its right half, which the first pass kept.
                     If i01 = 2 Then                                                      'слева
                         Try
                             Dim kolonkaOt As Integer
@@ -294,7 +293,10 @@ Partial Public Class Механика_редактор_профиля
                                         Механика.DataGridView2P(i12 + 2, 16).Tag = pravayaChast + "^" + chastiTega(1)
                                     End If
                                 Else
-                                    Механика.DataGridView2P(i12 + 2, 16).Tag = pravayaChast + "^" + pravayaChast
+                                    Dim chastiTega() As String = Механика.DataGridView2P(i12 + 2, 16).Tag.ToString.Split("^")
+                                    If chastiTega.Length = 2 Then
+                                        Механика.DataGridView2P(i12 + 2, 16).Tag = pravayaChast + "^" + chastiTega(1)
+                                    End If
                                 End If
                             Else                                                                   'слева от анкерной опоры
                                 Dim chastiTega() As String = Механика.DataGridView2P(i12 + 2, 16).Tag.ToString.Split("^")

@@ -156,10 +156,9 @@ Public Class МеханикаРедакторTests
 End Class
 
 Public Class МеханикаПрофильTests
-    ' Anchored section of three supports (x 0, 50, 80) in the profile drawing with an old wire line:
-    ' the rebuild deletes it and draws one wire polyline per span, sagging as the state equation gives.
-    <Fact>
-    Public Sub RebuildRedrawsTheWirePolylines()
+    ' Three supports (x 0, 50, 80) in the profile drawing with an old wire line, of the kinds (row 4) and
+    ' with the wire data "left^right" (row 16 tags) given; the profile editor opened on them.
+    Private Shared Function Профиль(kinds As String(), tags As String()) As ZENTATIX.Механика
         Dim d = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName()) & ".dwg"
         Dim l As New List(Of String) From {"ZENTATIX-CAD 1"}
         For i = 0 To 2
@@ -176,13 +175,21 @@ Public Class МеханикаПрофильTests
         For c = 0 To 5 : g.Columns.Add("c" & c, If(c Mod 2 = 1, CStr((c + 1) \ 2), "")) : Next
         g.RowCount = 31
         For c = 1 To 5 Step 2
-            g(c, 0).Tag = "A" & (c \ 2) : g(c, 4).Value = If(c = 3, "П", "А") : g(c, 5).Tag = "АС*8000*300*1" : g(c, 6).Value = "8" : g(c, 6).Tag = {0, 50, 80}(c \ 2) : g(c, 16).Tag = "0^0"
+            g(c, 0).Tag = "A" & (c \ 2) : g(c, 4).Value = kinds(c \ 2) : g(c, 5).Tag = "АС*8000*300*1" : g(c, 6).Value = "8" : g(c, 6).Tag = {0, 50, 80}(c \ 2) : g(c, 16).Tag = tags(c \ 2)
         Next
         g(2, 8).Value = "50" : g(4, 8).Value = "30" : g(2, 7).Value = "1" : g(4, 7).Value = "1"
         m.DataGridView8P.Rows.Clear() : m.DataGridView8P.Rows.Add(True, "АС 50/8", Nothing, False, "1", "")
         m.MASPROVODP = {"АС 50/8^82500^0,0000192^0,034^0,1^135^^^^^^^^^^^"}
         m.ComboBox50P.SelectedIndex = 1 : m.ComboBox7.SelectedIndex = 0 : m.ComboBox8.SelectedIndex = 0
         m.ToolStripButton21.PerformClick()
+        Return m
+    End Function
+
+    ' Anchored section of the three supports: the rebuild deletes the old wire line and draws one wire
+    ' polyline per span, sagging as the state equation gives.
+    <Fact>
+    Public Sub RebuildRedrawsTheWirePolylines()
+        Dim m = Профиль({"А", "П", "А"}, {"0^0", "0^0", "0^0"}), g = m.DataGridView2P
         Dim f = ZENTATIX.My.MyProject.Forms.Механика_редактор_профиля
         Assert.Equal(3, f.ToolStripComboBox1.Items.Count)
         Dim seen As New List(Of String), t = МеханикаTests.Закрывать(seen)
@@ -197,6 +204,20 @@ Public Class МеханикаПрофильTests
         Dim s = CDbl(g(1, 21).Value), y = CDbl(g(1, 22).Value)
         Assert.Equal(16 - y * 50 ^ 2 / (8 * s), Enumerable.Range(0, w(0).Length \ 3).Min(Function(i) w(0)(3 * i + 1)), 2)
         Assert.Equal({0.0, 16.0}, {w(0)(0), w(0)(1)})
+    End Sub
+
+    ' Rebuilt around the middle support as an anchor (two passes), each section takes the wire data of
+    ' the right half of the anchor it starts at: the middle anchor keeps its own right half.
+    <Fact>
+    Public Sub RebuildAroundAnAnchorKeepsEachSectionsWireData()
+        Dim m = Профиль({"А", "А", "А"}, {"0^1", "1^2", "2^0"}), g = m.DataGridView2P
+        Dim f = ZENTATIX.My.MyProject.Forms.Механика_редактор_профиля
+        f.ToolStripComboBox1.SelectedIndex = 1
+        Dim seen As New List(Of String), t = МеханикаTests.Закрывать(seen)
+        f.ToolStripButton8.PerformClick()
+        t.Stop() : f.Close()
+        Assert.Equal({"1^2", "2^0"}, {g(3, 16).Tag, g(5, 16).Tag})
+        Assert.Equal("2", m.MASPROVODP(0).Split("^"c)(16))
     End Sub
 End Class
 
