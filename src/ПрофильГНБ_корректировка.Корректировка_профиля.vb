@@ -36,7 +36,7 @@ Partial Public Class ПрофильГНБ_корректировка
         If r = MsgBoxResult.No Or r = MsgBoxResult.Cancel Or r = MsgBoxResult.Abort Or r = MsgBoxResult.Ignore Then
             GoTo 1
         End If
-        If CheckBox1.Checked Then If TextBox1.Text = "" Or TextBox1.Text = "0" Then MsgBox("Установите диаметр скважины!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка") : Me.Close()
+        If CheckBox1.Checked Then If TextBox1.Text = "" Or TextBox1.Text = "0" Then MsgBox("Установите диаметр скважины!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка") : Me.Close() : GoTo 1
         Dim zoomUgol1(0 To 2) As Double
         Dim zoomUgol2(0 To 2) As Double
         ' Buffer for ellipses to redraw, filled at 400-405 and 461-507 and drawn at 712. II is the
