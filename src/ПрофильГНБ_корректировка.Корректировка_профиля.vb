@@ -163,30 +163,14 @@ Partial Public Class ПрофильГНБ_корректировка
                     ' Vertical change ratio, read from ComboBox1 against the stored vertical
                     ' scale. Y values are divided by it.
                     mashtabZanyaZ = CDbl(ComboBox1.Text.Replace("1:", "")) / mashtab
-                    ' Stored without the "1:" prefix, in the same form that 60-63 read back.
-                    Activdoc0.SummaryInfo.SetCustomByKey("Масштаб вертикальный", ComboBox1.Text.Replace("1:", ""))
-                    Activdoc0.SummaryInfo.SetCustomByKey("Масштаб горизонтальный", ComboBox2.Text.Replace("1:", ""))
                     Dim Pereyx#
                     ' The shift typed in TextBox5 is divided by the vertical ratio, in the same
                     ' units as the rescaled Y. Example: shift 5 with a vertical ratio of 2 gives
-                    ' Pereyx 2.5. A non-numeric TextBox5 makes CDbl throw, and the outer Try at
-                    ' 102 then skips the whole rescale.
+                    ' Pereyx 2.5. A non-numeric TextBox5 makes CDbl throw before anything is
+                    ' written, and the rescale's Catch shows the error and ends the handler.
                     Pereyx = (CDbl(TextBox5.Text) / mashtabZanyaZ)
-                    Dim referencePoint As Double = 0
-                    If TextBox5.Text <> "0" And TextBox5.Text <> "" Then
-                        Dim tochkaOtschetaStr As String = ""
-                        Activdoc0.SummaryInfo.GetCustomByKey("Точка отсчета", tochkaOtschetaStr)
-                        ' The stored value uses a dot. The dot is swapped for a comma before CDbl,
-                        ' so parsing expects a culture whose decimal separator is a comma.
-                        ' Example: "12.50" with Pereyx 2.5 is written back as "10.00".
-                        referencePoint = CDbl(tochkaOtschetaStr.Replace(".", ",")) - Pereyx
-                        Activdoc0.SummaryInfo.SetCustomByKey("Точка отсчета", Format(referencePoint, "0.00").Replace(",", "."))
-                    End If
-
                     ' The pre-check runs only when the profile moves down (negative shift). It
-                    ' aborts through GoTo 1 before any entity is moved. The new scales and the
-                    ' reference point were already written at 141-150, so an abort here leaves
-                    ' those properties changed.
+                    ' aborts through GoTo 1 before any entity is moved or any property written.
                     If Pereyx < 0 Then
 
                         ProgressBar1.Maximum = 2 * Mdl_Space_0.Count
@@ -312,6 +296,20 @@ Partial Public Class ПрофильГНБ_корректировка
                             Next
                         Catch ex As Exception
                         End Try
+                    End If
+
+                    ' Stored without the "1:" prefix, in the same form that 60-63 read back.
+                    Activdoc0.SummaryInfo.SetCustomByKey("Масштаб вертикальный", ComboBox1.Text.Replace("1:", ""))
+                    Activdoc0.SummaryInfo.SetCustomByKey("Масштаб горизонтальный", ComboBox2.Text.Replace("1:", ""))
+                    Dim referencePoint As Double = 0
+                    If TextBox5.Text <> "0" And TextBox5.Text <> "" Then
+                        Dim tochkaOtschetaStr As String = ""
+                        Activdoc0.SummaryInfo.GetCustomByKey("Точка отсчета", tochkaOtschetaStr)
+                        ' The stored value uses a dot. The dot is swapped for a comma before CDbl,
+                        ' so parsing expects a culture whose decimal separator is a comma.
+                        ' Example: "12.50" with Pereyx 2.5 is written back as "10.00".
+                        referencePoint = CDbl(tochkaOtschetaStr.Replace(".", ",")) - Pereyx
+                        Activdoc0.SummaryInfo.SetCustomByKey("Точка отсчета", Format(referencePoint, "0.00").Replace(",", "."))
                     End If
 
                     '---------------------Машина ГНБ
@@ -798,6 +796,8 @@ Dimens:
                     Next
                 End If
             Catch ex As Exception
+                MsgBox("Ошибка корректировки профиля!!! " & ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                GoTo 1
             End Try
 
 

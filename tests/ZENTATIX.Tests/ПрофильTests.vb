@@ -43,6 +43,33 @@ Public Class ПрофильTests
         Assert.Equal("200", v)
     End Sub
 
+    ' A correction that stops leaves the drawing as it was (line, ellipse, scale and reference point): the
+    ' profile lowered below the scale (shift -50 under a line at 20), a shift that is no number, and the
+    ' well diameter box ticked with no diameter.
+    <Fact>
+    Public Sub StoppedCorrectionLeavesTheDrawing()
+        For Each c As String() In {New String() {"-50", Nothing}, New String() {"abc", Nothing}, New String() {"0", ""}}
+            Dim d = Dwg("CUSTOM|Масштаб вертикальный|100", "CUSTOM|Масштаб горизонтальный|100", "CUSTOM|Шифр проекта|Ш1", "CUSTOM|Точка отсчета|100.00",
+                        "ENT|M|AcDbLine|StartPoint=[10,20,0]|EndPoint=[20,30,0]", "ENT|M|AcDbEllipse|Center=[30,10,0]|MajorAxis=[0,1,0]|RadiusRatio=#1")
+            Dim f = ZENTATIX.My.MyProject.Forms.ПрофильГНБ_корректировка
+            f.Activdoc0 = d
+            f.ComboBox1.Text = "1:100" : f.ComboBox2.Text = "1:200" : f.TextBox5.Text = c(0) : f.TextBox6.Text = "Ш1"
+            f.CheckBox1.Checked = c(1) IsNot Nothing : f.TextBox1.Text = c(1)
+            f.Show()
+            Dim t = AnswerYes()
+            f.Button9.PerformClick()
+            t.Stop()
+            If Not f.IsDisposed Then f.Close()
+            Assert.Equal(New Double() {10, 20, 0}, d.ModelSpace.Item(0).StartPoint)
+            Assert.Equal(2, d.ModelSpace.Count)
+            Assert.Equal(New Double() {30, 10, 0}, d.ModelSpace.Item(1).Center)
+            Dim v As Object = Nothing, o As Object = Nothing
+            d.SummaryInfo.GetCustomByKey("Масштаб горизонтальный", v)
+            d.SummaryInfo.GetCustomByKey("Точка отсчета", o)
+            Assert.Equal({"100", "100.00"}, {v, o})
+        Next
+    End Sub
+
     ' With a crossing bound (a ГНБ block 50 long at 0 rad from (100, 200)), СОЗДАТЬ fills the
     ' entry/exit table of Профиль_земля and shows it.
     <Fact>
