@@ -207,8 +207,9 @@ Partial Public Class Кабель_Расчет
 
                                     MULTIPLELEADER1 = Attributes(5).TextString
                                     ' Text after the first '#' goes to column 18 and text before
-                                    ' it to column 24. Without '#', the whole text goes to 18 and
-                                    ' 24 stays empty.
+                                    ' it to the Tag of column 24, whose Value takes the pipe list
+                                    ' below. Without '#', the whole text goes to 18 and the Tag
+                                    ' gets "".
                                     MULTIPLELEADER1 = MULTIPLELEADER1.Remove(0, MULTIPLELEADER1.IndexOf("#") + 1)
 
                                     If Attributes(5).TextString.ToString.Contains("#") Then
@@ -221,7 +222,7 @@ Partial Public Class Кабель_Расчет
 
                                     'для бда
                                     DataGridView2.Item(18, DataGridView2.RowCount - 1).Value = MULTIPLELEADER1
-                                    DataGridView2.Item(24, DataGridView2.RowCount - 1).Value = MULTIPLELEADER2
+                                    DataGridView2.Item(24, DataGridView2.RowCount - 1).Tag = MULTIPLELEADER2
                                 End If
                                 If acadObject.EffectiveName = "Муфта" Then
                                     DataGridView2.Item(6, DataGridView2.RowCount - 1).Value = acadObject.EffectiveName
@@ -270,8 +271,8 @@ Partial Public Class Кабель_Расчет
                                     If leaderParts.Length > 1 Then MULTIPLELEADER3 = leaderParts(1)
                                     'для бда
                                     DataGridView2.Item(18, DataGridView2.RowCount - 1).Value = MULTIPLELEADER1
-                                    DataGridView2.Item(24, DataGridView2.RowCount - 1).Value = MULTIPLELEADER2
-                                    DataGridView2.Item(25, DataGridView2.RowCount - 1).Value = MULTIPLELEADER3
+                                    DataGridView2.Item(24, DataGridView2.RowCount - 1).Tag = MULTIPLELEADER2
+                                    DataGridView2.Item(25, DataGridView2.RowCount - 1).Tag = MULTIPLELEADER3
                                     'для бда
                                     DataGridView2.Item(23, DataGridView2.RowCount - 1).Value = Attributes(6).TextString & "^" & Attributes(7).TextString & "^" & Attributes(8).TextString & "^" & Attributes(9).TextString & "^" & Attributes(10).TextString _
                                 & "^" & Attributes(11).TextString & "^" & Attributes(12).TextString & "^" & Attributes(13).TextString & "^" & Attributes(14).TextString & "^" & Attributes(15).TextString _
@@ -318,7 +319,7 @@ Partial Public Class Кабель_Расчет
                                     End If
                                     'для бда
                                     DataGridView2.Item(18, DataGridView2.RowCount - 1).Value = MULTIPLELEADER1
-                                    DataGridView2.Item(24, DataGridView2.RowCount - 1).Value = MULTIPLELEADER2
+                                    DataGridView2.Item(24, DataGridView2.RowCount - 1).Tag = MULTIPLELEADER2
 
                                     ' For the curved type, the label comes from attribute 5 with
                                     ' the width code "\W0.8000;" stripped and the paragraph codes

@@ -213,7 +213,7 @@ Partial Class Кабель_Расчет
                                         End If
 
                                         DataGridView2(18, DataGridView2.RowCount - 1).Value = Dn
-                                        DataGridView2(24, DataGridView2.RowCount - 1).Value = zd
+                                        DataGridView2(24, DataGridView2.RowCount - 1).Tag = zd
 
                                     End If
 
@@ -277,8 +277,8 @@ Partial Class Кабель_Расчет
                                         zd = elem(0)
                                         If elem.Length > 1 Then zd1 = elem(1)
                                         DataGridView2(18, DataGridView2.RowCount - 1).Value = Dn
-                                        DataGridView2(24, DataGridView2.RowCount - 1).Value = zd
-                                        DataGridView2(25, DataGridView2.RowCount - 1).Value = zd1
+                                        DataGridView2(24, DataGridView2.RowCount - 1).Tag = zd
+                                        DataGridView2(25, DataGridView2.RowCount - 1).Tag = zd1
 
                                         ' Column 23 joins attributes 6 to 17, twelve values, with
                                         ' '^' between them.
@@ -336,7 +336,7 @@ Partial Class Кабель_Расчет
                                             zd = ""
                                         End If
                                         DataGridView2(18, DataGridView2.RowCount - 1).Value = Dn
-                                        DataGridView2(24, DataGridView2.RowCount - 1).Value = zd
+                                        DataGridView2(24, DataGridView2.RowCount - 1).Tag = zd
                                         If EntBlkRef(13).value = "7) Кривое ГНБ" Then
                                             ' Drops the MText width code "\W0.8000;" and turns
                                             ' "\P" paragraph breaks into line breaks.

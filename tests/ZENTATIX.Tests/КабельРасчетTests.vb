@@ -157,6 +157,30 @@ Public Class КабельРасчетTests
         f.Hide()
     End Sub
 
+    ' A label's text before '#' (the cable's attribute 5, the joint's attribute 20 as «before^after») stays in the Tag of
+    ' columns 24/25 beside the pipe lists in their Values, in the line's and in the selection's reader.
+    <Fact>
+    Public Sub LabelPrefixesStayBesideThePipeLists()
+        Dim h As New List(Of String)
+        Dim d = КабельРедакторTests.Трасса(h, "Муфта")
+        d.HandleToObject(h(0)).GetAttributes()(5).TextString = "А1#Ц1"
+        d.HandleToObject(h(1)).GetAttributes()(20).TextString = "Б2^В3#Ц1"
+        Dim f = Форма()
+        Dim p As Control = f.Button2
+        Do While p IsNot Nothing
+            If TypeOf p Is TabPage Then CType(p.Parent, TabControl).SelectedTab = p
+            p = p.Parent
+        Loop
+        f.Button2.PerformClick()
+        Dim g = f.DataGridView2
+        f.MASSIVtab1("КЛ1")
+        Assert.Equal({"А1", "Б2", "В3"}, {CStr(g.Item(24, 0).Tag), CStr(g.Item(24, 1).Tag), CStr(g.Item(25, 1).Tag)})
+        f.MASSIVVIBtab("КЛ1", h.Select(Function(x) d.HandleToObject(x)).ToList())
+        Assert.Equal({"А1", "Б2", "В3"}, {CStr(g.Item(24, 0).Tag), CStr(g.Item(24, 1).Tag), CStr(g.Item(25, 1).Tag)})
+        Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", Nothing)
+        f.Hide()
+    End Sub
+
     ' The first page's text: the glyph codes of its strings read through the font's ToUnicode table.
     Private Shared Function ТекстPdf(p As String) As String
         Dim r As New iTextSharp.text.pdf.PdfReader(p)
