@@ -291,9 +291,9 @@ TEO:
                         Catch ex As Exception
                             Try
                                 ' When the definition is missing, InsertBlock1 runs and the insert
-                                ' is retried. On the first section Block is still Nothing after
-                                ' the message box, the next line throws, and the loop's Catch
-                                ' skips this section.
+                                ' is retried. Block is Nothing after the message box (on the first
+                                ' section still, on a later one cleared there), the next line throws,
+                                ' and the loop's Catch skips this section.
                                 InsertBlock1()
                                 Block = Activdoc.ModelSpace.InsertBlock(T2, "Муфта", 1, 1, 1, 0)
                             Catch
@@ -315,6 +315,7 @@ TEO:
                                 Try
                                     Block = Activdoc.ModelSpace.InsertBlock(T2, "Кабельная линия", 1, 1, 1, 0)
                                 Catch
+                                    Block = Nothing
                                     MsgBox("Нет доступа к шаблону блоков, вставь блок в файл вручную!!!", vbCritical + vbSystemModal, "Ошибка")
                                 End Try
                             End Try

@@ -326,6 +326,31 @@ Public Class КабельTests
         Assert.Contains("Кабельная линия КЛ-6", r)
         f.Close()
     End Sub
+    ' A joint span of 55 split at 30 in a drawing whose block template holds only the «Муфта»: the cable section that
+    ' can't be inserted is left out, and the joint keeps its number, shows and is not linked to itself.
+    <Fact>
+    Public Sub МуфтаБезБлокаКабеля()
+        Dim f = Открыть("0,0" & vbLf & "55,0" & vbLf)
+        Dim dir = Path.Combine(Path.GetTempPath(), "mf" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dir)
+        Dim l = File.ReadAllLines(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Файлы", "Шаблон_кабель.dwg"))
+        Dim m = l.SkipWhile(Function(x) x <> "BLOCK" & vbTab & "Муфта").ToList()
+        File.WriteAllLines(Path.Combine(dir, "Шаблон_кабель.dwg"), {l(0)}.Concat(m.Take(m.IndexOf("ENDBLOCK") + 1)))
+        f.put1 = dir & "/"
+        f.TextBox1M.Text = "КЛ-22" : f.TextBox3M.Text = "1" : f.TextBox24.Text = "2" : f.TextBox25.Text = "1"
+        f.CheckBox7.Checked = True : f.TextBox11.Text = "30"
+        Using New Отвечать()
+            f.ToolStripButton2.PerformClick()
+        End Using
+        Dim r As New List(Of String)
+        For Each o In f.Activdoc.ModelSpace
+            Dim t As Object = Nothing, v As Object = Nothing
+            o.GetXData("KVL_proekt", t, v)
+            r.Add(o.EffectiveName & " " & o.GetAttributes()(0).TextString & " " & o.Visible & " " & (v(1) = o.Handle))
+        Next
+        Assert.Equal({"Муфта 1 True False"}, r)
+        f.Close()
+    End Sub
     ' Job 5: a closed crossing (ГНБ) laid from picked points gives a "ГНБ" block on the line's layer.
     <Fact>
     Public Sub ЗакрытыйПереход()
