@@ -868,9 +868,7 @@ Partial Public Class База_данных
                     If TabControl1.TabPages.Count = 1 And kk = 0 Then
                         ' stoica holds records joined by "^", and each record is a list of fields
                         ' joined by "*". It is cleared before the loop and rebuilt record by
-                        ' record, so every record needs at least five fields. A shorter record
-                        ' throws at polyaStoiki(2), the catch below swallows the exception, and stoica
-                        ' keeps only the records rebuilt before it.
+                        ' record; a record with fewer than five fields is kept as it was.
                         Dim str() As String = stoica.Split("^")
                         stoica = ""
                         For ai = 0 To str.Length - 1
@@ -905,6 +903,8 @@ Partial Public Class База_данных
 
                                     stoica = stoica & zz + "^"
                                 End If
+                            ElseIf polyaStoiki.Length < 5 Then
+                                stoica = stoica & str(ai) & If(ai = str.Length - 1, "", "^")
                             Else
                                 If ai = str.Length - 1 Then
                                     stoica = stoica & polyaStoiki(0) & "*" & TextBox27.Text & "*" & polyaStoiki(2) & "*" & polyaStoiki(3) & "*" & polyaStoiki(4)

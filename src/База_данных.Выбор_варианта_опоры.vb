@@ -646,10 +646,9 @@ Partial Public Class База_данных
                     ' becomes "A*2*B*C*1000^D*2*E*F*1000".
                     If TabControl1.TabPages.Count = 1 And kk = 0 Then
                         Dim tt() As String = stoica.Split("^")
-                        ' stoica is cleared before the loop. If a record has fewer than four
-                        ' fields, s(2) or s(3) throws, and the empty catch leaves stoica holding
-                        ' only the records rebuilt before that one. An empty stoica splits into
-                        ' one empty record, so it stays "".
+                        ' stoica is cleared before the loop. A record with fewer than four
+                        ' fields is kept as it was, so an empty stoica, which splits into one
+                        ' empty record, stays "".
                         stoica = ""
                         For i As Integer = 0 To tt.Length - 1
                             Dim s() As String = tt(i).Split("*")
@@ -668,7 +667,9 @@ Partial Public Class База_данных
                             ' value is written. This is a string comparison, so "1000" and
                             ' "1000,0" count as different. The other layouts write TextBox32
                             ' alone, even when TextBox33 is visible.
-                            If ComboBox2.SelectedIndex = 2 Or ComboBox2.SelectedIndex = 10 Or ComboBox2.SelectedIndex = 11 Then
+                            If s.Length < 4 Then
+                                ss = tt(i)
+                            ElseIf ComboBox2.SelectedIndex = 2 Or ComboBox2.SelectedIndex = 10 Or ComboBox2.SelectedIndex = 11 Then
                                 If st = st1 Then
                                     ss = s(0) & "*" & TextBox27.Text & "*" & s(2) & "*" & s(3) & "*" & st
                                 Else

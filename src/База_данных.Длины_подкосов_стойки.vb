@@ -437,6 +437,9 @@ Partial Public Class База_данных
                                 Else
                                     stoica = stoica + stoica4 + "^"
                                 End If
+                            ElseIf ll2.Length < 5 Then
+                                ' A record too short to rebuild is kept as it stands.
+                                stoica = stoica + ll1(jj) + If(jj = ll1.Length - 1, "", "^")
                             Else
 
                                 If jj = ll1.Length - 1 Then

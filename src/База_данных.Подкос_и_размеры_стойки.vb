@@ -347,9 +347,8 @@ Partial Public Class База_данных
                 ' for some types. The key and the TextBox27 text must not contain "^" or "*", or
                 ' the next split shifts the fields.
                 Dim stroka1() As String = stoica.Split("^")
-                ' stoica is cleared before the loop and rebuilt record by record, so every record
-                ' must have at least five fields. A shorter record throws inside the loop, and the
-                ' outer Catch then leaves stoica holding only the records rebuilt before it.
+                ' stoica is cleared before the loop and rebuilt record by record; a record with
+                ' fewer than five fields is kept as it was.
                 stoica = ""
                 For k As Integer = 0 To stroka1.Length - 1
                     Dim stroka2() As String = stroka1(k).Split("*")
@@ -387,6 +386,9 @@ Partial Public Class База_данных
                             stoica = stoica & novayaZapis & "^"
 
                         End If
+                    ElseIf stroka2.Length < 5 Then
+                        ' A record too short to rebuild is kept as it stands.
+                        stoica = stoica & stroka1(k) & If(k = stroka1.Length - 1, "", "^")
                     Else
                         ' Other records keep fields 2 to 4 but take the current TextBox27 text, so
                         ' that field ends up the same in every record. Anything after the fifth
@@ -442,6 +444,8 @@ Partial Public Class База_данных
                             stoica = stoica & III & "^"
 
                         End If
+                    ElseIf stroka2.Length < 5 Then
+                        stoica = stoica & stroka1(k) & If(k = stroka1.Length - 1, "", "^")
                     Else
                         If k = stroka1.Length - 1 Then
                             stoica = stoica & stroka2(0) & "*" & TextBox27.Text & "*" & stroka2(2) & "*" & stroka2(3) & "*" & stroka2(4)

@@ -210,6 +210,25 @@ Public Class БазаДанныхTests
             AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
         End Try
     End Sub
+    ' A stored post record too short to rebuild stays, with the records after it, whichever post box or layout is changed.
+    <Fact>
+    Public Sub КороткаяЗаписьСтойкиНеСтираетСледующие()
+        Dim f = Опора(База(П1, О1))
+        Try
+            f.ComboBox2.SelectedIndex = 4
+            For Each b In {f.TextBox30, f.TextBox31, f.TextBox32, Nothing}
+                f.stoica = "A^" & f.ComboBox30.Text & "*1*0*0*0^C*1*5*6*7"
+                If b Is Nothing Then f.ComboBox2.SelectedIndex = 3 Else b.Text = "9"
+                Dim z = f.stoica.Split("^"c)
+                Assert.Equal(3, z.Length)
+                Assert.Equal("A", z(0))
+                Assert.StartsWith("C*", z(2))
+            Next
+            f.Close()
+        Finally
+            AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
+        End Try
+    End Sub
     ' "Общие настройки" (Button16) loads the base other into the local one, its messages answered.
     Private Shared Sub Импортировать(f As ZENTATIX.Первоначальная, other As String)
         Dim t = Отвечать()
