@@ -499,6 +499,8 @@ Partial Public Class Редактор_БАЗЫ
                         DataGridView20.Item(8, e.RowIndex).Style.ForeColor = Color.Black
 
                     Catch ex As Exception
+                        MsgBox(ex.Message, MsgBoxStyle.Critical + TopMostMsg, "Сообщение")
+                        Throw
                     End Try
 
 
