@@ -772,6 +772,8 @@ Partial Public Class Редактор_БАЗЫ
                                                             DataGridView1.Item(2, pr_10_Patch_4_pr_4_7).Style.ForeColor = Color.Black
                                                             DataGridView1.Item(0, pr_10_Patch_4_pr_4_7).Style.ForeColor = Color.Black
                                                             DataGridView1.Item(4, pr_10_Patch_4_pr_4_7).Style.ForeColor = Color.Black
+                                                            pr_4(pr_10_Patch_4_pr_4_7, 0) = "1"
+                                                            pr_4(pr_10_Patch_4_pr_4_7, 1) = DataGridView10.Item(0, pr_10_Patch_4_pr_4_9).Tag
                                                             DataGridView10.Item(9, pr_10_Patch_4_pr_4_9).Tag = "1"
                                                             DataGridView10.Item(9, pr_10_Patch_4_pr_4_9).Value = My.Resources.Resources.равно
                                                             DataGridView10.Item(9, pr_10_Patch_4_pr_4_9).ToolTipText = "Проекты СООТВЕТСТВУЮТ!!!"
@@ -787,6 +789,8 @@ Partial Public Class Редактор_БАЗЫ
                                                             DataGridView1.Item(2, pr_10_Patch_4_pr_4_7).Style.ForeColor = Color.Red
                                                             DataGridView1.Item(0, pr_10_Patch_4_pr_4_7).Style.ForeColor = Color.Red
                                                             DataGridView1.Item(4, pr_10_Patch_4_pr_4_7).Style.ForeColor = Color.Red
+                                                            pr_4(pr_10_Patch_4_pr_4_7, 0) = "0"
+                                                            pr_4(pr_10_Patch_4_pr_4_7, 1) = DataGridView10.Item(0, pr_10_Patch_4_pr_4_9).Tag
                                                             DataGridView10.Item(9, pr_10_Patch_4_pr_4_9).Tag = "0"
                                                             DataGridView10.Item(9, pr_10_Patch_4_pr_4_9).Value = My.Resources.Resources.Неравно
                                                             DataGridView10.Item(9, pr_10_Patch_4_pr_4_9).ToolTipText = "Проекты НЕ соответствуют!!!"
@@ -799,8 +803,10 @@ Partial Public Class Редактор_БАЗЫ
                                                 Else
                                                     If DataGridView1.Item(0, pr_10_Patch_4_pr_4_7).Tag = "" Then
                                                         DataGridView1.Item(0, pr_10_Patch_4_pr_4_7).Tag = DataGridView20.Item(2, w20).Value + "#" + DataGridView20.Item(3, w20).Value + "#" + DataGridView20.Item(8, w20).Value
+                                                        pr_4(pr_10_Patch_4_pr_4_7, 1) = DataGridView1.Item(0, pr_10_Patch_4_pr_4_7).Tag
                                                     Else
                                                         DataGridView1.Item(0, pr_10_Patch_4_pr_4_7).Tag = DataGridView1.Item(0, pr_10_Patch_4_pr_4_7).Tag + "^" + DataGridView20.Item(2, w20).Value + "#" + DataGridView20.Item(3, w20).Value + "#" + DataGridView20.Item(8, w20).Value
+                                                        pr_4(pr_10_Patch_4_pr_4_7, 1) = DataGridView1.Item(0, pr_10_Patch_4_pr_4_7).Tag
                                                     End If
                                                 End If
                                             End If

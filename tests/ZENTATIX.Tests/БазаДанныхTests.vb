@@ -414,6 +414,31 @@ Public Class БазаДанныхTests
             AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
         End Try
     End Sub
+    ' «Добавить всё» bringing a new project and a new wire of an own project: the own project, now with the same wires, shows equal after the save.
+    <Fact>
+    Public Sub РедакторДобавляетВсёИСверяетПроект()
+        Const W = "INSERT INTO [Провода Ункомтех] (Номер, СИП, [Марка провода], Изготовитель, Проект) VALUES "
+        Dim own = База(П1, W & "(1, 'СИП-2', 'A', 'M', '1')")
+        Dim other = База(П1, П1.Replace("(1, 'П1'", "(2, 'П2'"), W & "(1, 'СИП-2', 'A', 'M', '1^0')", W & "(2, 'СИП-2', 'B', 'M', '1^0')")
+        AppDomain.CurrentDomain.SetData("DataDirectory", Path.GetDirectoryName(own))
+        Try
+            Dim f = ZENTATIX.My.MyProject.Forms.Редактор_БАЗЫ
+            f.Show()
+            Dim t = Отвечать(f.OpenFileDialog1, other)
+            f.ToolStripButton14.PerformClick()
+            Assert.Equal("0", f.DataGridView1(9, 0).Tag)
+            f.ToolStripMenuItem6.PerformClick()
+            t.Stop()
+            Assert.Equal(2L, Значение(own, "SELECT COUNT(*) FROM Проект"))
+            Assert.Equal(2L, Значение(own, "SELECT COUNT(*) FROM [Провода Ункомтех]"))
+            Assert.Equal("1", f.DataGridView1(9, 0).Tag)
+            ZENTATIX.My.MyProject.Forms.Первоначальная.MOZHNO10 = 1
+            f.Close()
+            ZENTATIX.My.MyProject.Forms.Первоначальная.Hide()
+        Finally
+            AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
+        End Try
+    End Sub
     ' Saving a pole outside edit mode only tells so and writes nothing.
     <Fact>
     Public Sub ОпораНеСохраняетсяВнеПравки()
