@@ -88,6 +88,8 @@ Partial Public Class Редактор_траншеи
         DataGridView2U.Rows.Clear()
         bnomerU = Запись(ComboBox1U.Text, "Муфта", TextBox30U, PictureBox1U, ComboBox31U, TextBox32U, TextBox33U, TextBox34U)
         If bnomerU < 0 Then Exit Sub
+        ' The record's own picture, as the other tabs' loaders keep it, so a save leaves it in field 4.
+        PamkartinkaU = If(PictureBox1U.Image Is Nothing, "", put + Первоначальная_База.DataGridView8.Item(4, bnomerU).Value) : PamkartinkaUOLD = PamkartinkaU
         Dim p() As String = (Первоначальная_База.DataGridView8.Item(5, bnomerU).Value & "^^^^^^^^").Split("^")
         TextBox20U.Text = p(0) : TextBox21U.Text = p(1) : TextBox22U.Text = p(2) : CheckBox1U.Checked = p(3) = "1"
         TextBox23U.Text = p(4) : TextBox24U.Text = p(5) : TextBox25U.Text = p(6) : TextBox26U.Text = p(7) : TextBox27U.Text = p(8)
@@ -98,6 +100,7 @@ Partial Public Class Редактор_траншеи
         DataGridView2M.Rows.Clear()
         bnomerM = Запись(ComboBox1M.Text, "Металлоконструкции", TextBox30M, PictureBox1M, ComboBox31M, TextBox32M, TextBox33M, TextBox34M)
         If bnomerM >= 0 Then Спец(DataGridView2M, Первоначальная_База.DataGridView8.Item(3, bnomerM).Value & "")
+        If bnomerM >= 0 Then PamkartinkaM = If(PictureBox1M.Image Is Nothing, "", put + Первоначальная_База.DataGridView8.Item(4, bnomerM).Value) : PamkartinkaMOLD = PamkartinkaM
     End Sub
     Private Sub Спец(g As DataGridView, s As String)
         If s = "" Then Exit Sub

@@ -272,6 +272,27 @@ Public Class ТраншеяTests
         Assert.False(c1.Items.Contains(nm2))
         r.Hide()
     End Sub
+    ' Job: a joint pit (U) or metal record (M) saved with a picture, then a new one saved without: the new one names no picture, the first reopened and saved keeps its own.
+    <Theory>
+    <InlineData("U", "Муфта", "Button1U", "Button2U")>
+    <InlineData("M", "Металлоконструкции", "Button26", "Button29")>
+    Public Sub КартинкаЗаписиНеПереходитКДругой(x As String, вид As String, новая As String, сохранить As String)
+        Dim r = ОткрытьРедактор()
+        Dim nm = x & "-" & IO.Path.GetRandomFileName(), nm2 = nm & "-2"
+        Dim c1 = CType(Имя(r, "ComboBox1" & x), ComboBox)
+        c1.SelectedIndex = -1 : Назвать(nm) : Клик(Имя(r, новая))
+        Картинка(r, Имя(r, "Button11" & x))
+        Да() : Клик(Имя(r, сохранить))
+        Dim pic = CStr(Поле(nm, вид, 4))
+        Assert.EndsWith(".png", pic)
+        Назвать(nm2) : Клик(Имя(r, новая))
+        Да() : Клик(Имя(r, сохранить))
+        Assert.Equal("", Поле(nm2, вид, 4))
+        c1.SelectedItem = nm
+        Да() : Клик(Имя(r, сохранить))
+        Assert.Equal(pic, Поле(nm, вид, 4))
+        r.Hide()
+    End Sub
     ' Job: a metal record made (Button26) takes a slab with N 3, is saved, reopens with N 3, is saved as (Button28) and deleted.
     <Fact>
     Public Sub МеталлСохраняетсяИУдаляется()
