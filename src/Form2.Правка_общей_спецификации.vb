@@ -12,7 +12,7 @@ Partial Public Class Form2
     Private Sub DataGridView5_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView5.CellClick
 
         Try
-            If e.ColumnIndex = 13 Then
+            If e.ColumnIndex = 13 And e.RowIndex >= 0 Then
                 ' Plain rows are removed one at a time. Headers go to the category or section
                 ' branch below.
                 If DataGridView5.Item(1, DataGridView5.CurrentRow.Index).Style.BackColor <> Color.Yellow And DataGridView5.Item(1, DataGridView5.CurrentRow.Index).Style.BackColor <> Color.FromArgb(255, 192, 192) Then

@@ -11,7 +11,7 @@ Partial Public Class Form2
         'УДАЛЕНИЕ СТРОКИ ИЗ ТАБЛИЦЫ
         Try
             ' Delete button.
-            If sender.CurrentCell.ColumnIndex = 12 Then 'если нажата кнопка удаления строки таблицы
+            If e.ColumnIndex = 12 And e.RowIndex >= 0 Then 'если нажата кнопка удаления строки таблицы
 
                 ' VidSPEC 3 edits DataGridView130. The row to delete is taken from that grid's
                 ' current row, not from the clicked cell.

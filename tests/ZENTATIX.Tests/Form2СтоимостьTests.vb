@@ -65,6 +65,21 @@ Public Class Form2СтоимостьTests
         Assert.Equal(v, Лист())
     End Sub
 
+    ' A click on a column header, with the current cell in the delete column (13 of the preliminary list, 12 of the
+    ' list from the drawing), deletes no row. Mono's grid raises CellClick on cells only, so the test raises it as
+    ' .NET does for a header (row -1).
+    <Fact>
+    Public Sub ЗаголовокСтолбцаНеУдаляетСтроку()
+        Dim click = Sub(g As DataGridView, name As String, column As Integer) GetType(ZENTATIX.Form2).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g.FindForm(), {g, New DataGridViewCellEventArgs(column, -1)})
+        Dim f = Список(ZENTATIX.My.MyProject.Forms.Form2.DataGridView5) : f.PVidSPEC = 1
+        f.DataGridView5.CurrentCell = f.DataGridView5(13, 1)
+        click(f.DataGridView5, "DataGridView5_CellContentClick", 13)
+        Список(f.DataGridView13) : f.VidSPEC = 1
+        f.DataGridView13.CurrentCell = f.DataGridView13(12, 1)
+        click(f.DataGridView13, "DataGridView13_CellContentClick", 12)
+        Assert.Equal({5, 5}, {f.DataGridView5.RowCount, f.DataGridView13.RowCount})
+    End Sub
+
     ' A per-pole quantity with two commas empties the row's total (column 5), which the price sheet reads, instead of keeping the old one.
     <Fact>
     Public Sub ПоопорнаяСДвумяЗапятымиБезКоличества()
