@@ -173,18 +173,18 @@ Partial Public Class Form2
     End Sub
 
     ''' <summary>
-    ''' ShowDialog is modal, so RASHET and the ComboBox6 items below are set only after the dialog
-    ''' has closed, ready for its next opening. Механика's PictureBox59 opens it too, with its own lines.
+    ''' RASHET and the ComboBox6 items are set before the modal dialog opens, so it shows the
+    ''' caller's lines and choice. Механика's PictureBox59 opens it too, with its own lines.
     ''' </summary>
     Friend Shared Sub PRIVEDPROLET(f As Form, ComboBox9 As ComboBox)
         Try
-            ПРдлина.ShowDialog(f)
             ПРдлина.RASHET = 0
             ПРдлина.ComboBox6.Items.Clear()
             For I = 0 To ComboBox9.Items.Count - 1
                 ПРдлина.ComboBox6.Items.Add(ComboBox9.Items(I))
             Next
             ПРдлина.ComboBox6.SelectedIndex = ComboBox9.SelectedIndex
+            ПРдлина.ShowDialog(f)
         Catch ex As Exception
         End Try
     End Sub

@@ -47,6 +47,20 @@ Public Class Form2Tests
         Assert.Equal(1, p.RASHET)
     End Sub
 
+    ' The ruling-span dialog opens on the lines of ComboBox9, with its choice.
+    <Fact>
+    Public Sub RulingSpanDialogShowsTheLines()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form2, seen = ""
+        f.Show() : f.ComboBox9.Items.Clear() : f.ComboBox9.Items.AddRange({"ВЛ-7", "ВЛ-8"}) : f.ComboBox9.SelectedIndex = 1
+        Dim p = ZENTATIX.My.MyProject.Forms.ПРдлина
+        Dim h As EventHandler = Sub() If p.Visible Then seen = p.ComboBox6.Text : p.BeginInvoke(New Action(AddressOf p.Close))
+        AddHandler p.VisibleChanged, h
+        ZENTATIX.Form2.PRIVEDPROLET(f, f.ComboBox9)
+        RemoveHandler p.VisibleChanged, h
+        Assert.Equal("ВЛ-8", seen)
+        f.Hide()
+    End Sub
+
     ' The settings window writes the sections, categories and sort options back to the preliminary
     ' specification's fields (VID 3).
     <Fact>
