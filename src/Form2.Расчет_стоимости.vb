@@ -50,13 +50,13 @@ Partial Public Class Form2
                         For j = 0 To Form1.Database1DataSet1.Каталог.Rows.Count - 1
                             ' A catalog row matches on field 1 (name) and field 10 (supplier). The
                             ' first match wins because of the Exit For below.
-                            If Form1.Database1DataSet1.Каталог.Rows(j).Item(1) = Стоимость.DataGridView1.Item(1, i).Value And Form1.Database1DataSet1.Каталог.Rows(j).Item(10) = Стоимость.DataGridView1.Item(2, i).Value Then
+                            If Form1.Database1DataSet1.Каталог.Rows(j).Item(1).ToString = Стоимость.DataGridView1.Item(1, i).Value And Form1.Database1DataSet1.Каталог.Rows(j).Item(10).ToString = Стоимость.DataGridView1.Item(2, i).Value Then
                                 ' Field 8 holds "^"-separated attribute names and field 9 their
                                 ' values in the same order. The price is the value whose index
                                 ' matches "Стоимость, руб.".
                                 Dim nazv() As String = Form1.Database1DataSet1.Каталог.Rows(j).Item(8).ToString.Split(CChar("^"))
                                 Dim znach() As String = Form1.Database1DataSet1.Каталог.Rows(j).Item(9).ToString.Split(CChar("^"))
-                                For h = 0 To nazv.Length - 1
+                                For h = 0 To Math.Min(nazv.Length, znach.Length) - 1
                                     If nazv(h) = "Стоимость, руб." Then
                                         Стоимость.DataGridView1.Item(4, i).Value = znach(h).Replace(".", ",")
                                         Стоимость.DataGridView1.Item(5, i).Value = Format(CDbl(Стоимость.DataGridView1.Item(4, i).Value) * 1.2, "0.00")
@@ -139,10 +139,10 @@ Partial Public Class Form2
                 Try
                     For i As Integer = 0 To Стоимость.DataGridView1.RowCount - 1
                         For j = 0 To Form1.Database1DataSet1.Каталог.Rows.Count - 1
-                            If Form1.Database1DataSet1.Каталог.Rows(j).Item(1) = Стоимость.DataGridView1.Item(1, i).Value And Form1.Database1DataSet1.Каталог.Rows(j).Item(10) = Стоимость.DataGridView1.Item(2, i).Value Then
+                            If Form1.Database1DataSet1.Каталог.Rows(j).Item(1).ToString = Стоимость.DataGridView1.Item(1, i).Value And Form1.Database1DataSet1.Каталог.Rows(j).Item(10).ToString = Стоимость.DataGridView1.Item(2, i).Value Then
                                 Dim nazv() As String = Form1.Database1DataSet1.Каталог.Rows(j).Item(8).ToString.Split(CChar("^"))
                                 Dim znach() As String = Form1.Database1DataSet1.Каталог.Rows(j).Item(9).ToString.Split(CChar("^"))
-                                For h = 0 To nazv.Length - 1
+                                For h = 0 To Math.Min(nazv.Length, znach.Length) - 1
                                     If nazv(h) = "Стоимость, руб." Then
                                         Стоимость.DataGridView1.Item(4, i).Value = znach(h).Replace(".", ",")
                                         Стоимость.DataGridView1.Item(5, i).Value = Format(CDbl(Стоимость.DataGridView1.Item(4, i).Value) * 1.2, "0.00")

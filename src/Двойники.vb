@@ -2155,12 +2155,12 @@ Module Двойники
                             For j = 0 To Данные(f).Каталог.Rows.Count - 1
                                 ' A catalogue row matches on name (column 1) and brand (column
                                 ' 10); only the first match is used.
-                                If Данные(f).Каталог.Rows(j)(1) = Стоимость.DataGridView1.Item(1, i).Value And Данные(f).Каталог.Rows(j)(10) = Стоимость.DataGridView1.Item(2, i).Value Then
+                                If Данные(f).Каталог.Rows(j)(1).ToString = Стоимость.DataGridView1.Item(1, i).Value And Данные(f).Каталог.Rows(j)(10).ToString = Стоимость.DataGridView1.Item(2, i).Value Then
                                     ' Column 8 holds field names and column 9 the values, both
                                     ' split on "^", so index k pairs a name with its value.
                                     Dim massivskolkosovpadeny As String() = Данные(f).Каталог.Rows(j)(8).ToString.Split("^")
                                     Dim massivilizn As String() = Данные(f).Каталог.Rows(j)(9).ToString.Split("^")
-                                    For k = 0 To massivskolkosovpadeny.Length - 1
+                                    For k = 0 To Math.Min(massivskolkosovpadeny.Length, massivilizn.Length) - 1
                                         ' The price is the value paired with the field "Стоимость,
                                         ' руб.".
                                         If massivskolkosovpadeny(k) = "Стоимость, руб." Then
@@ -2242,10 +2242,10 @@ Module Двойники
                     Try
                         For i = 0 To Стоимость.DataGridView1.RowCount - 1
                             For j = 0 To Данные(f).Каталог.Rows.Count - 1
-                                If Данные(f).Каталог.Rows(j)(1) = Стоимость.DataGridView1.Item(1, i).Value And Данные(f).Каталог.Rows(j)(10) = Стоимость.DataGridView1.Item(2, i).Value Then
+                                If Данные(f).Каталог.Rows(j)(1).ToString = Стоимость.DataGridView1.Item(1, i).Value And Данные(f).Каталог.Rows(j)(10).ToString = Стоимость.DataGridView1.Item(2, i).Value Then
                                     Dim massivskolkosovpadeny As String() = Данные(f).Каталог.Rows(j)(8).ToString.Split("^")
                                     Dim massivilizn As String() = Данные(f).Каталог.Rows(j)(9).ToString.Split("^")
-                                    For k = 0 To massivskolkosovpadeny.Length - 1
+                                    For k = 0 To Math.Min(massivskolkosovpadeny.Length, massivilizn.Length) - 1
                                         If massivskolkosovpadeny(k) = "Стоимость, руб." Then
                                             Стоимость.DataGridView1.Item(4, i).Value = massivilizn(k).Replace(".", ",")
                                             Стоимость.DataGridView1.Item(5, i).Value = Format(CDbl(Стоимость.DataGridView1.Item(4, i).Value) * 1.2, "0.00")

@@ -65,6 +65,25 @@ Public Class Form2СтоимостьTests
         Assert.Equal(v, Лист())
     End Sub
 
+    ' A catalogue row with no name, and one with fewer values than names, leave the rows after them priced:
+    ' Зажим ПС has no price value, Зажим НА its 300 (2 × 300 = 600, with VAT 720), in both lists.
+    <Fact>
+    Public Sub СтоимостьПослеНеполныхСтрокКаталога()
+        Dim ds = ZENTATIX.My.MyProject.Forms.Form1.Database1DataSet1
+        ds.Каталог.Clear()
+        For Each p In {({Nothing, "НИЛЕД", "Стоимость, руб.", "100"}), ({"Зажим ПС", "НИЛЕД", "Масса, кг^Стоимость, руб.", "0.2"}), ({"Зажим НА", "ВК", "Стоимость, руб.", "300"})}
+            Dim r = ds.Каталог.NewRow()
+            If p(0) IsNot Nothing Then r(1) = p(0)
+            r(10) = p(1) : r(8) = p(2) : r(9) = p(3) : ds.Каталог.Rows.Add(r)
+        Next
+        Dim f = Список(ZENTATIX.My.MyProject.Forms.Form2.DataGridView5)
+        Dim v = {"1|СИП-2 3х50|НИЛЕД|210||", "2|Зажим ПС|НИЛЕД|10||", "3|Зажим НА|ВК|2|300|360,00", "|ИТОГО|||600,00|720,00"}
+        f.PVidSPEC = 1 : Клик(f.ToolStripButton40)
+        Assert.Equal(v, Лист())
+        Список(f.DataGridView13) : f.VidSPEC = 1 : Клик(f.ToolStripButton39)
+        Assert.Equal(v, Лист())
+    End Sub
+
     ' A click on a column header, with the current cell in the delete column (13 of the preliminary list, 12 of the
     ' list from the drawing), deletes no row. Mono's grid raises CellClick on cells only, so the test raises it as
     ' .NET does for a header (row -1).
