@@ -16,7 +16,7 @@ Partial Public Class Form2
             Try
                 ' An empty list stops here before the price sheet is opened or cleared.
                 If DataGridView130.Rows.Count = 0 Then MsgBox("Выполните расчет спецификации!!!", vbCritical + vbSystemModal, "Ошибка") : Exit Sub
-                Стоимость.Show()
+                Стоимость.Show(Me)
                 Стоимость.DataGridView1.RowCount = 0
                 Стоимость.DataGridView1.Visible = False
                 For i = 0 To DataGridView130.RowCount - 1
@@ -95,7 +95,7 @@ Partial Public Class Form2
                 Стоимость.DataGridView1.Visible = True
                 Стоимость.DataGridView1.CurrentCell = Nothing
                 Стоимость.DataGridView1.ClearSelection()
-                ' Nothing in this method enables this form again.
+                ' The price sheet enables this form again when it closes.
                 Me.Enabled = False
             Catch ex As Exception
                 ' A failure while grouping, such as a non-numeric quantity, closes the half-built
@@ -113,7 +113,7 @@ Partial Public Class Form2
                 ' The empty-list check runs first, so an empty list shows the calculation message
                 ' even when VidSPEC is neither 1 nor 3.
                 If Not VidSPEC = 1 Then MsgBox("Стоимость только для общей стоимости и поопорной №1!!!", vbCritical + vbSystemModal, "Ошибка") : Exit Sub
-                Стоимость.Show()
+                Стоимость.Show(Me)
                 Стоимость.DataGridView1.RowCount = 0
                 Стоимость.DataGridView1.Visible = False
                 For i = 0 To DataGridView13.RowCount - 1

@@ -2117,7 +2117,7 @@ Module Двойники
                     MsgBox("Заполните марку провода!!!", vbCritical + vbSystemModal, "Ошибка")
                     Exit Sub
                 Else
-                    Стоимость.Show()
+                    Стоимость.Show(f)
 
                     Стоимость.DataGridView1.RowCount = 0
                     Стоимость.DataGridView1.Visible = False
@@ -2212,7 +2212,7 @@ Module Двойники
                     MsgBox("Заполните марку провода!!!", vbCritical + vbSystemModal, "Ошибка")
                     Exit Sub
                 Else
-                    Стоимость.Show()
+                    Стоимость.Show(f)
 
                     Стоимость.DataGridView1.RowCount = 0
                     Стоимость.DataGridView1.Visible = False

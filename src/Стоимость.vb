@@ -16,4 +16,8 @@ Public Class Стоимость
         Me.ClientSize = New Size(900, 500)
         Me.Text = "Стоимость"
     End Sub
+
+    Private Sub Стоимость_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        If Owner IsNot Nothing Then Owner.Enabled = True
+    End Sub
 End Class

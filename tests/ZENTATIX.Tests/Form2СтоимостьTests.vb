@@ -65,6 +65,19 @@ Public Class Form2СтоимостьTests
         Assert.Equal(v, Лист())
     End Sub
 
+    ' The window is disabled while its price sheet is open; closing the sheet enables it again (both lists).
+    <Fact>
+    Public Sub ЗакрытыйЛистСтоимостиВключаетОкно()
+        Dim f = Список(ZENTATIX.My.MyProject.Forms.Form2.DataGridView5) : f.PVidSPEC = 1 : Клик(f.ToolStripButton40)
+        Assert.False(f.Enabled)
+        ZENTATIX.My.MyProject.Forms.Стоимость.Close()
+        Assert.True(f.Enabled)
+        Список(f.DataGridView13) : f.VidSPEC = 1 : Клик(f.ToolStripButton39)
+        Assert.False(f.Enabled)
+        ZENTATIX.My.MyProject.Forms.Стоимость.Close()
+        Assert.True(f.Enabled)
+    End Sub
+
     ' A catalogue row with no name, and one with fewer values than names, leave the rows after them priced:
     ' Зажим ПС has no price value, Зажим НА its 300 (2 × 300 = 600, with VAT 720), in both lists.
     <Fact>
