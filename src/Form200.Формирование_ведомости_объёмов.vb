@@ -241,8 +241,10 @@ Partial Public Class Form200
 
                 ' Adds cable lengths from technical sections. Column 4 is the section count, and
                 ' column 5 holds "^"-separated records of "*"-separated fields whose layout
-                ' depends on the section type in column 1.
+                ' depends on the section type in column 1. A failure inside one section drops only
+                ' that section.
                 For i = 0 To DataGridView10K.Rows.Count - 1
+                    Try
 
                     'Если добавлены тех. участки
 
@@ -466,6 +468,9 @@ Partial Public Class Form200
 
                         End If
                     End If
+                    Catch ex As Exception
+
+                    End Try
                 Next
 
 
@@ -778,6 +783,7 @@ Partial Public Class Form200
 
                     Try
                         For jj As Integer = 0 To DataGridView10K.Rows.Count - 1 'Добавление участков методом НБ
+                            Try
 
                             If DataGridView10K(4, jj).Value <> "0" And DataGridView10K(4, jj).Value <> "" Then
                                 If DataGridView10K(5, jj).Value <> Nothing And DataGridView10K(5, jj).Value <> "" Then
@@ -988,6 +994,9 @@ Partial Public Class Form200
 
                             End If
 
+                            Catch ex As Exception
+
+                            End Try
                         Next
 
                         If SORTV1 = "1" Then
@@ -1088,6 +1097,7 @@ Partial Public Class Form200
 
 
                             For jj As Integer = 0 To DataGridView10K.Rows.Count - 1 'Добавление участков методом НБ
+                                Try
 
                                 If DataGridView10K(4, jj).Value <> "0" And DataGridView10K(4, jj).Value <> "" Then
                                     If DataGridView10K(5, jj).Value <> Nothing And DataGridView10K(5, jj).Value <> "" Then
@@ -1277,6 +1287,9 @@ Partial Public Class Form200
 
                                 End If
 
+                                Catch ex As Exception
+
+                                End Try
                             Next
 
                         Catch ex As Exception

@@ -183,8 +183,9 @@ Partial Public Class Form200
                 End Try
             Next
             ' Cables laid in crossings. The non-cable items of the same crossings are collected
-            ' later.
+            ' later. A failure inside one crossing drops only that crossing.
             For i = 0 To DataGridView10K.Rows.Count - 1
+                Try
                 If DataGridView10K(4, i).Value <> "" And DataGridView10K(4, i).Value <> "0" Then
                     If DataGridView10K(5, i).Value <> "" And DataGridView10K(5, i).Value <> Nothing Then
                         ' Column 5 holds "^"-separated items, each with "*"-separated fields.
@@ -243,7 +244,7 @@ Partial Public Class Form200
                                                     DataGridView5(5, DataGridView5.RowCount - 1).Value = Format((1 + TextBox106.Text / 100) * massPuxKab(2), "0")
                                                 End If
                                                 'если указан в ТЗ
-                                                If Совместная_работа_ZENTATIX.Database1DataSet1.Кабель.Rows(i1).Item(38) <> "" And Совместная_работа_ZENTATIX.Database1DataSet1.Кабель.Rows(i1).Item(38) <> Nothing Then DataGridView5(6, DataGridView5.RowCount - 1).Value = Format(Совместная_работа_ZENTATIX.Database1DataSet1.Кабель.Rows(i1).Item(38) / 1000, "0.000")
+                                                If Совместная_работа_ZENTATIX.Database1DataSet1.Кабель.Rows(i1).Item(38).ToString <> "" And Совместная_работа_ZENTATIX.Database1DataSet1.Кабель.Rows(i1).Item(38).ToString <> Nothing Then DataGridView5(6, DataGridView5.RowCount - 1).Value = Format(Совместная_работа_ZENTATIX.Database1DataSet1.Кабель.Rows(i1).Item(38) / 1000, "0.000")
                                                 DataGridView5(9, DataGridView5.RowCount - 1).Value = Совместная_работа_ZENTATIX.Database1DataSet1.Кабель.Rows(i1).Item(1) + " " + Совместная_работа_ZENTATIX.Database1DataSet1.Кабель.Rows(i1).Item(4)
                                                 DataGridView5(12, DataGridView5.RowCount - 1).Value = Совместная_работа_ZENTATIX.Database1DataSet1.Кабель.Rows(i1).Item(5)
                                                 DataGridView5(11, DataGridView5.RowCount - 1).Value = DBNull.Value
@@ -290,7 +291,7 @@ Partial Public Class Form200
                                                     DataGridView5(5, DataGridView5.RowCount - 1).Value = Format((1 + TextBox106.Text / 100) * massPuxKab(2), "0")
                                                 End If
                                                 'если указан в ТЗ
-                                                If Совместная_работа_ZENTATIX.Database1DataSet1.Кабель.Rows(i1).Item(38) <> "" And Совместная_работа_ZENTATIX.Database1DataSet1.Кабель.Rows(i1).Item(38) <> Nothing Then DataGridView5(6, DataGridView5.RowCount - 1).Value = Format(Совместная_работа_ZENTATIX.Database1DataSet1.Кабель.Rows(i1).Item(38) / 1000, "0.000")
+                                                If Совместная_работа_ZENTATIX.Database1DataSet1.Кабель.Rows(i1).Item(38).ToString <> "" And Совместная_работа_ZENTATIX.Database1DataSet1.Кабель.Rows(i1).Item(38).ToString <> Nothing Then DataGridView5(6, DataGridView5.RowCount - 1).Value = Format(Совместная_работа_ZENTATIX.Database1DataSet1.Кабель.Rows(i1).Item(38) / 1000, "0.000")
                                                 DataGridView5(9, DataGridView5.RowCount - 1).Value = Совместная_работа_ZENTATIX.Database1DataSet1.Кабель.Rows(i1).Item(1) + " " + Совместная_работа_ZENTATIX.Database1DataSet1.Кабель.Rows(i1).Item(4)
                                                 DataGridView5(12, DataGridView5.RowCount - 1).Value = Совместная_работа_ZENTATIX.Database1DataSet1.Кабель.Rows(i1).Item(5)
                                                 DataGridView5(11, DataGridView5.RowCount - 1).Value = DBNull.Value
@@ -337,7 +338,7 @@ Partial Public Class Form200
                                                     DataGridView5(5, DataGridView5.RowCount - 1).Value = Format((1 + TextBox106.Text / 100) * massPuxKab(3), "0")
                                                 End If
                                                 'если указан в ТЗ
-                                                If Совместная_работа_ZENTATIX.Database1DataSet1.Кабель.Rows(i1).Item(38) <> "" And Совместная_работа_ZENTATIX.Database1DataSet1.Кабель.Rows(i1).Item(38) <> Nothing Then DataGridView5(6, DataGridView5.RowCount - 1).Value = Format(Совместная_работа_ZENTATIX.Database1DataSet1.Кабель.Rows(i1).Item(38) / 1000, "0.000")
+                                                If Совместная_работа_ZENTATIX.Database1DataSet1.Кабель.Rows(i1).Item(38).ToString <> "" And Совместная_работа_ZENTATIX.Database1DataSet1.Кабель.Rows(i1).Item(38).ToString <> Nothing Then DataGridView5(6, DataGridView5.RowCount - 1).Value = Format(Совместная_работа_ZENTATIX.Database1DataSet1.Кабель.Rows(i1).Item(38) / 1000, "0.000")
                                                 DataGridView5(9, DataGridView5.RowCount - 1).Value = Совместная_работа_ZENTATIX.Database1DataSet1.Кабель.Rows(i1).Item(1) + " " + Совместная_работа_ZENTATIX.Database1DataSet1.Кабель.Rows(i1).Item(4)
                                                 DataGridView5(12, DataGridView5.RowCount - 1).Value = Совместная_работа_ZENTATIX.Database1DataSet1.Кабель.Rows(i1).Item(5)
                                                 DataGridView5(11, DataGridView5.RowCount - 1).Value = DBNull.Value
@@ -351,6 +352,9 @@ Partial Public Class Form200
                         End If
                     End If
                 End If
+                Catch ex As Exception
+
+                End Try
             Next
             ' The following sections are numbered from 2 once the cable section has been filled
             ' without an exception.
@@ -728,8 +732,10 @@ Partial Public Class Form200
         End Try
         Try
             ' Non-cable items of the crossings. The field layout per type is the same as for
-            ' cables above, and no TextBox106 allowance is applied here.
+            ' cables above, and no TextBox106 allowance is applied here. A failure inside one
+            ' crossing drops only that crossing.
             For Kolpux = 0 To DataGridView10K.Rows.Count - 1
+                Try
                 If DataGridView10K(4, Kolpux).Value <> "0" And DataGridView10K(4, Kolpux).Value <> "" Then
                     If DataGridView10K(5, Kolpux).Value <> Nothing And DataGridView10K(5, Kolpux).Value <> "" Then
                         If DataGridView10K(1, Kolpux).Value = "Закрытый переход" Then
@@ -847,6 +853,9 @@ Partial Public Class Form200
                         End If
                     End If
                 End If
+                Catch ex As Exception
+
+                End Try
             Next
         Catch ex As Exception
 

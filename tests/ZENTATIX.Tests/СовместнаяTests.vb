@@ -339,6 +339,29 @@ Public Class СовместнаяTests
         Assert.Equal({"в", "г", "д"}, Enumerable.Range(6, 3).Select(Function(i) CStr(g(1, i).Value)))
     End Sub
 
+    ' A closed crossing whose make-up is too short for its fields, ahead of two laying a cable with no weight
+    ' (null) in the catalogue: the general specification and the bill of works keep the later crossings' cable,
+    ' in one row, and the general specification numbers its next section 2.
+    <Fact>
+    Public Sub CableOfCrossingAfterAShortOneIsKept()
+        Dim f = ДесятьОпор(), k = ZENTATIX.My.MyProject.Forms.Совместная_работа_ZENTATIX.Database1DataSet1.Кабель, c = k.NewRow()
+        For j = 1 To k.Columns.Count - 1 : c(j) = "" : Next
+        c(1) = "АВБбШв 4х120" : c(2) = "Кабель силовой" : c(4) = "Завод" : c(38) = DBNull.Value : k.Rows.Add(c)
+        Try
+            f.DataGridView10K.Rows.Clear()
+            For Each s In {"Труба*1*1", "АВБбШв 4х120 Завод*1*100*м*1*1*Прокол*Кабель", "АВБбШв 4х120 Завод*1*50*м*1*1*Прокол*Кабель"} : f.DataGridView10K.Rows.Add("", "Закрытый переход", Nothing, Nothing, "1", s) : Next
+            f.ToolStripButton13.PerformClick()
+            Dim g5 = f.DataGridView5.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value & "|" & r.Cells(1).Value & "|" & r.Cells(2).Value).ToList
+            Answer()
+            f.ToolStripButton66.PerformClick()
+            Dim g330 = f.DataGridView330.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value & "|" & r.Cells(1).Value).ToList
+            Assert.Equal({"1|Кабельно-проводниковая продукция|", "1.1|Кабель силовой|АВБбШв 4х120", "2|Линейная арматура|", "2.1|Зажим поддерживающий|Зажим ПС"}, g5)
+            Assert.Equal({"1|Прокладка провода/кабеля:", "1.1|АВБбШв 4х120"}, g330)
+        Finally
+            k.Rows.Remove(c) : f.DataGridView10K.Rows.Clear()
+        End Try
+    End Sub
+
     ' Clicking a pole lists its main specification: the stand, then the positions with count and unit.
     <Fact>
     Public Sub PoleClickListsItsSpecification()
