@@ -572,6 +572,8 @@ Partial Public Class Form200
                     Dim row As Integer = Math.Max(e.RowIndex - 1, 0)
                     DataGridView5.Rows.RemoveAt(e.RowIndex)
                     Dim ff As Integer = 0
+                    ' Parts whose placing failed, one a line.
+                    Dim neRazmesheny As String = ""
                     For m = 0 To massiv.Length - 1
                         Dim vett() As String = massiv(m).Split("*")
                         Dim vasyya As Double = 1
@@ -819,6 +821,7 @@ Partial Public Class Form200
                                 End If
                             Next
                         Catch ex As Exception
+                            neRazmesheny = neRazmesheny & vbCrLf & vett(0)
                         End Try
 
                     Next
@@ -863,6 +866,8 @@ Partial Public Class Form200
                     End Try
 
 
+                    ' A part that could not be placed is named, and the split is not reported as done.
+                    If neRazmesheny <> "" Then MsgBox("Не размещены позиции узла:" & neRazmesheny, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка") : Exit Sub
                     Try
                         Dim MyTeost As New ToastForm(rng.Next(2000, 2000), "Команда выполнена УСПЕШНО!!!") With {.Height = rng.Next(100, 100)}
                         MyTeost.Show()

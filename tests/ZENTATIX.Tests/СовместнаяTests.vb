@@ -548,6 +548,26 @@ Public Class СовместнаяTests
         Assert.Equal({"СВ95-3|", "Зажим ПС|6", "|"}, g.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(2).Value & "|" & r.Cells(5).Value))
     End Sub
 
+    ' Splitting an assembly whose part has no category in the catalogue: the part finds no row, so it is named
+    ' in an error, and no success is reported.
+    <Fact>
+    Public Sub UnplacedPartOfSplitIsReported()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form200, g = f.DataGridView5
+        f.Show() : f.Hide() : Project(f)
+        ZENTATIX.My.MyProject.Forms.Совместная_работа_ZENTATIX.Database1DataSet1.Каталог.Rows(1)(6) = DBNull.Value
+        g.Rows.Clear() : g.Rows.Add(4)
+        g(2, 0).Value = "Узел" : g(5, 0).Value = "3" : g(10, 0).Value = "Зажим ПС Завод*2*шт."
+        g(2, 1).Value = "СВ95-3" : g(2, 2).Value = "А" : g(2, 3).Value = "Б"
+        g.Columns(11).Visible = True : g.CurrentCell = g(11, 0)
+        For Each t In Application.OpenForms.OfType(Of ZENTATIX.ToastForm).ToList() : t.Dispose() : Next
+        Dim seen As New List(Of String), w = МеханикаTests.Закрывать(seen, DialogResult.Yes)
+        GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(11, 0)})
+        w.Stop()
+        Assert.Equal({"СВ95-3", "А", "Б"}, g.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(2).Value))
+        Assert.Contains("Ошибка: Не размещены позиции узла:" & vbCrLf & "Зажим ПС Завод", seen)
+        Assert.Empty(Application.OpenForms.OfType(Of ZENTATIX.ToastForm))
+    End Sub
+
     ' A support row with no project (empty Проект cell) ahead of a project's own supports leaves that project
     ' in Form200's project list.
     <Fact>
