@@ -120,6 +120,8 @@ Partial Public Class Совместная_работа_ZENTATIX
                             Инфо.DataGridView2.Rows(11).Cells(1).Value = Database1DataSet1.Каталог.Rows(ii)(19)
                         End If
 
+                        ' The previous position's composition goes, so an empty or null one shows (and saves) none.
+                        Инфо.DataGridView3.RowCount = 0
                         If Database1DataSet1.Каталог.Rows(ii)(20) IsNot DBNull.Value Then
                             If Database1DataSet1.Каталог.Rows(ii)(20) <> "" Then
                                 Инфо.GroupBox1.Visible = True

@@ -389,6 +389,26 @@ Public Class СовместнаяTests
         Assert.Equal("Линейная арматура", i.ComboBox1.Text)
     End Sub
 
+    ' The card of a position with no composition, shown after one with a composition, lists no composition.
+    <Fact>
+    Public Sub CardWithoutCompositionListsNone()
+        Dim z = ZENTATIX.My.MyProject.Forms.Совместная_работа_ZENTATIX, ds = z.Database1DataSet1
+        ds.Каталог.Clear()
+        For Each c In {({"Узел", "Зажим ПС Завод*2*шт."}), ({"Зажим ПС", ""})}
+            Dim r = ds.Каталог.NewRow()
+            For j = 1 To 22 : If j <> 7 Then r(j) = ""
+            Next
+            r(0) = ds.Каталог.Rows.Count + 1 : r(1) = c(0) : r(10) = "Завод" : r(13) = "шт." : r(20) = c(1)
+            ds.Каталог.Rows.Add(r)
+        Next
+        Dim i = ZENTATIX.My.MyProject.Forms.Инфо
+        z.INFOKATALOG("Узел Завод")
+        Assert.Equal({"Зажим ПС Завод|2|шт."}, i.DataGridView3.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value & "|" & r.Cells(1).Value & "|" & r.Cells(2).Value))
+        z.INFOKATALOG("Зажим ПС Завод")
+        Assert.Equal("Зажим ПС", i.DataGridView2(1, 0).Value)
+        Assert.Empty(i.DataGridView3.Rows)
+    End Sub
+
     ' Adding a wire lists the project's poles for two wires.
     <Fact>
     Public Sub AddedWireListsPolesForTwoWires()
