@@ -141,6 +141,8 @@ Partial Public Class Кабель_основная
                         End If
 
 
+                        ' The previous position's composition goes, so an empty or null one shows (and saves) none.
+                        Инфо.DataGridView3.RowCount = 0
                         ' Column 20 holds the components. Items are separated by "^", and each
                         ' item is either "name" or "name*qty*unit".
                         If Not Первоначальная_База.DataGridView2.Item(20, i).Value Is DBNull.Value Then
