@@ -8,7 +8,7 @@ Partial Public Class Form200
     ''' </summary>
     Private Sub DataGridView5_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView5.CellClick
         Try
-            If e.ColumnIndex = 13 Then
+            If e.ColumnIndex = 13 And e.RowIndex >= 0 Then
                 ' Yellow in column 1 marks a category header, and pink (255,192,192) marks a
                 ' section header. Ordinary rows are deleted at once with no confirmation; headers
                 ' go to the confirmed branches below.

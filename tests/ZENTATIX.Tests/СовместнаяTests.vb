@@ -568,6 +568,19 @@ Public Class СовместнаяTests
         Assert.Equal({"СВ95-3|", "Зажим ПС|6", "|"}, g.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(2).Value & "|" & r.Cells(5).Value))
     End Sub
 
+    ' A click on the header of the delete column (13), the current cell in it, deletes no row. Mono's grid raises
+    ' CellClick on cells only, so the test raises it as .NET does for a header (row -1).
+    <Fact>
+    Public Sub DeleteColumnHeaderDeletesNoRow()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form200, g = f.DataGridView5
+        f.Show() : f.Hide()
+        g.Rows.Clear()
+        For Each n In {"1.1", "1.2", "1.3"} : g.Rows.Add(n, "А") : Next
+        g.CurrentCell = g(13, 1)
+        GetType(ZENTATIX.Form200).GetMethod("DataGridView5_CellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {g, New DataGridViewCellEventArgs(13, -1)})
+        Assert.Equal({"1.1", "1.2", "1.3"}, g.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value))
+    End Sub
+
     ' Splitting an assembly whose part has no category in the catalogue: the part finds no row, so it is named
     ' in an error, and no success is reported.
     <Fact>
