@@ -333,7 +333,7 @@ Partial Public Class Form2
                                                         End If
 
 
-                                                        If bn = ii - 1 And (PAR_MAS_Iz_zh_b(bn, 1) <> Form1.Database1DataSet1.Каталог.Rows(an).Item(1) Or PAR_MAS_Iz_zh_b(bn, 10) <> got) Then
+                                                        If bn = ii - 1 And (PAR_MAS_Iz_zh_b(bn, 1) <> Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(1) Or PAR_MAS_Iz_zh_b(bn, 10) <> got) Then
                                                             PAR_MAS_Iz_zh_b(ii, 0) = Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(2)
                                                             PAR_MAS_Iz_zh_b(ii, 1) = Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(1)
                                                             PAR_MAS_Iz_zh_b(ii, 2) = Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(11)
@@ -388,7 +388,7 @@ Partial Public Class Form2
 
 
 
-                                                        If bn = iv5 - 1 And (MasDW(bn, 1) <> Form1.Database1DataSet1.Каталог.Rows(an).Item(1) Or MasDW(bn, 10) <> got) Then
+                                                        If bn = iv5 - 1 And (MasDW(bn, 1) <> Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(1) Or MasDW(bn, 10) <> got) Then
                                                             MasDW(iv5, 0) = Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(2)
                                                             MasDW(iv5, 1) = Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(1)
                                                             MasDW(iv5, 2) = Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(11)
@@ -449,7 +449,7 @@ Partial Public Class Form2
 
 
 
-                                                        If bn = iii - 1 And (PAR_MASMK(bn, 1) <> Form1.Database1DataSet1.Каталог.Rows(an).Item(1) Or PAR_MASMK(bn, 10) <> got) Then
+                                                        If bn = iii - 1 And (PAR_MASMK(bn, 1) <> Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(1) Or PAR_MASMK(bn, 10) <> got) Then
                                                             PAR_MASMK(iii, 0) = Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(2)
                                                             PAR_MASMK(iii, 1) = Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(1)
                                                             PAR_MASMK(iii, 2) = Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(11)
@@ -507,7 +507,7 @@ Partial Public Class Form2
                                                         End If
 
 
-                                                        If bn = iv - 1 And (PAR_MASMatrPost(bn, 1) <> Form1.Database1DataSet1.Каталог.Rows(an).Item(1) Or PAR_MASMatrPost(bn, 10) <> got) Then
+                                                        If bn = iv - 1 And (PAR_MASMatrPost(bn, 1) <> Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(1) Or PAR_MASMatrPost(bn, 10) <> got) Then
                                                             PAR_MASMatrPost(iv, 0) = Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(2)
                                                             PAR_MASMatrPost(iv, 1) = Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(1)
                                                             PAR_MASMatrPost(iv, 2) = Form1.Database1DataSet1._Стойка_ж_б.Rows(an).Item(11)

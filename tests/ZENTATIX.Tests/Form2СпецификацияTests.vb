@@ -103,6 +103,20 @@ Public Class Form2СпецификацияTests
         End Try
     End Sub
 
+    ' The per-pole list of two stand types (3 poles П1 on СВ95-3, 2 poles П2 on СВ110-5, no fittings in the
+    ' catalogue) lists the second stand too.
+    <Fact>
+    Public Sub PerPoleListHasTheSecondStand()
+        Dim f = Project("5"), ds = ZENTATIX.My.MyProject.Forms.Form1.Database1DataSet1
+        Row(ds._Стойка_ж_б, "1", "СВ110-5", "2", "Стойка железобетонная", "5", "1", "10", "Железобетонные элементы", "11", "ЖБИ")
+        ds.Каталог.Clear()
+        f.DataGridView2(5, 2).Value = "СВ110-5*ЖБИ*1*шт."
+        Answer("Yes", 1)
+        f.ToolStripButton72.PerformClick()
+        Dim l = f.DataGridView500.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(2).Value & "|" & r.Cells(5).Value)).ToList
+        Assert.Contains("СВ95-3|3", l) : Assert.Contains("СВ110-5|2", l)
+    End Sub
+
     ' A position whose number was cleared is deleted; the position below keeps its number.
     <Fact>
     Public Sub PositionWithoutNumberIsDeleted()
