@@ -15,7 +15,7 @@ Partial Public Class Form2
         ' Any exception below ends the whole method silently. Rows already added stay in the grid,
         ' the remaining sections are not printed, and nomer is not advanced for the section that
         ' failed. This happens, for example, when a ...Kol value is larger than the array's row
-        ' count, or when column 3 of a printed row holds Nothing.
+        ' count, or when column 3 of a printed row after the first section holds Nothing.
         Try
 
             ' A count of zero skips the section entirely, with no heading and no section number
@@ -58,9 +58,9 @@ Partial Public Class Form2
                         ' A non-empty code in column 0 goes to grid column 1, with array column 1
                         ' beside it in grid column 2. When the code is empty, array column 1 moves
                         ' into grid column 1 and grid column 2 is blanked, so the name never
-                        ' appears twice. A Nothing code compares equal to "" here and takes the
-                        ' same path.
-                        If ZHB(i, 0) <> "" Then
+                        ' appears twice. A Nothing or DBNull code (ZHB may be an Object array
+                        ' that keeps a catalogue null) counts as "" here and takes the same path.
+                        If ZHB(i, 0) & "" <> "" Then
                             DataGridView13.Item(1, DataGridView13.Rows.Count - 1).Value = ZHB(i, 0)
                             DataGridView13.Item(2, DataGridView13.Rows.Count - 1).Value = ZHB(i, 1)
 
@@ -70,9 +70,9 @@ Partial Public Class Form2
                         End If
                         DataGridView13.Item(3, DataGridView13.Rows.Count - 1).Value = ZHB(i, 2)
                         ' Column 3 is the unit text. Every "м2" becomes "м²" and every "м3"
-                        ' becomes "м³", so "м3" shows as "м³". The late-bound Replace needs a
-                        ' string, and Nothing in this column throws and ends the method.
-                        DataGridView13.Item(4, DataGridView13.Rows.Count - 1).Value = ZHB(i, 3).Replace("м2", "м²").Replace("м3", "м³")
+                        ' becomes "м³", so "м3" shows as "м³". A missing unit (Nothing or DBNull)
+                        ' gives an empty cell.
+                        DataGridView13.Item(4, DataGridView13.Rows.Count - 1).Value = (ZHB(i, 3) & "").Replace("м2", "м²").Replace("м3", "м³")
                         DataGridView13.Item(5, DataGridView13.Rows.Count - 1).Value = ZHB(i, 4)
                         DataGridView13.Item(6, DataGridView13.Rows.Count - 1).Value = ZHB(i, 5)
                         DataGridView13.Item(7, DataGridView13.Rows.Count - 1).Value = ZHB(i, 6)

@@ -129,6 +129,27 @@ Public Class Form2ЧертежTests
         End Using
     End Sub
 
+    ' J11: a concrete slab with no unit in the catalogue (Плита-1) and one with no code (Плита-2) on each pole are
+    ' listed, and the fittings' section after them too (ШН-1).
+    <Fact>
+    Public Sub ЖБИзделияБезЕдиницыИКода()
+        Dim ds = ZENTATIX.My.MyProject.Forms.Form1.Database1DataSet1
+        Using New Отвечать()
+            Dim f = Линия()
+            Строка(ds.Каталог, 1, "Плита-1", 2, "Плита", 4, "100", 6, "Железобетонные элементы", 10, "Завод", 12, "ГОСТ 5")
+            Строка(ds.Каталог, 1, "Плита-2", 4, "100", 6, "Железобетонные элементы", 10, "Завод", 12, "ГОСТ 5", 13, "шт.")
+            Try
+                For i = 0 To 2 : f.DataGridView100(4, i).Value = "СВ95-3*Завод*1*шт.*ШН-1 Завод*3*шт.*Плита-1 Завод*1*шт.*Плита-2 Завод*1*шт." : Next
+                f.ToolStripButton38.PerformClick()
+                Dim l = Строки(f.DataGridView13).Select(Function(r) r.Cells(1).Value & "|" & r.Cells(2).Value & "|" & r.Cells(4).Value & "|" & r.Cells(5).Value).ToList
+                Assert.Contains("Плита|Плита-1||1", l) : Assert.Contains("Плита-2||шт.|1", l) : Assert.Contains("Изолятор штыревой|ШН-1|шт.|3", l)
+            Finally
+                ds.Каталог.Rows.RemoveAt(ds.Каталог.Rows.Count - 1) : ds.Каталог.Rows.RemoveAt(ds.Каталог.Rows.Count - 1)
+            End Try
+            f.Hide()
+        End Using
+    End Sub
+
     ' J12: the per-pole list has a column for each pole with its 3 insulators.
     <Fact>
     Public Sub ПоопорнаяСпецификацияПоЧертежу()
