@@ -1203,6 +1203,7 @@ Partial Class Form2
         Me.DataGridView11.AllowUserToAddRows = False
         Me.TextBox23.Dock = DockStyle.Top
         Me.DataGridView201.Dock = DockStyle.Top
+        Me.DataGridView201.AllowUserToAddRows = False
         Me.SplitContainer9.Dock = DockStyle.Top
         Me.SplitContainer9.Panel1.Controls.AddRange(New Control() {Me.GroupBox13})
         Me.DataGridView103.Dock = DockStyle.Top
