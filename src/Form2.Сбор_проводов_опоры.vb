@@ -40,9 +40,9 @@ Partial Public Class Form2
                 For j = 0 To massiv.Length - 1
                     'Применение коэффициента в опорах
                     Dim koeff As Double = 1
-                    ' An empty entry, such as one after a trailing ';', makes Substring throw. The
-                    ' outer Try then skips every remaining entry and the attribute 13 and 18
-                    ' sections too.
+                    ' An empty entry, such as one after a trailing separator or between two in a
+                    ' row, names no wire and is passed over.
+                    If massiv(j).Trim() = "" Then Continue For
                     If massiv(j).Substring(0, 1) = " " Then
                         str = massiv(j).Remove(0, 1)
                     Else

@@ -150,6 +150,23 @@ Public Class Form2ЧертежTests
         End Using
     End Sub
 
+    ' An attribute or dynamic property of a pole block, as provod1 reads them.
+    Public Class Свойство
+        Public Property TextString As Object = ""
+        Public Property Value As Object = ""
+    End Class
+
+    ' J11: a pole's wire list that ends with its separator gives its two wires, and the rope of attribute 18 after them.
+    <Fact>
+    Public Sub ПроводаОпорыСРазделителемВКонце()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form2
+        Dim a = Enumerable.Range(0, 19).Select(Function(k) New Свойство).ToArray(), d = Enumerable.Range(0, 24).Select(Function(k) New Свойство).ToArray()
+        a(0).TextString = "СИП-2 3х50; АС 50; " : a(18).TextString = "ТК-50" : d(0).Value = 50
+        f.DataGridView201.Rows.Clear()
+        f.provod1(a, d)
+        Assert.Equal({"СИП-2 3х50", "АС 50", "Трос ТК-50"}, Строки(f.DataGridView201).Select(Function(r) CStr(r.Cells(1).Value)))
+    End Sub
+
     ' J12: the per-pole list has a column for each pole with its 3 insulators.
     <Fact>
     Public Sub ПоопорнаяСпецификацияПоЧертежу()
