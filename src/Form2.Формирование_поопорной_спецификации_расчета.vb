@@ -237,7 +237,7 @@ And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToSt
                                             Dim razdel As String = ""
                                             'ккон----------------------------------------------
                                             If masLinii.Length = act_count Then
-                                                Dim words221 As String() = RAZDEL.Split(New Char() {"^"c})
+                                                Dim words221 As String() = Me.RAZDEL.Split(New Char() {"^"c})
                                                 Dim words222 As String() = RAZDELgot.Split(New Char() {"^"c})
                                                 For ras = 0 To words221.Length - 1
                                                     If masLinii(j) = words221(ras) Then
@@ -247,7 +247,7 @@ And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToSt
                                                 Next
                                             Else
                                                 If DataGridView100(12, ii).Value = "" Then
-                                                    Dim words221 As String() = RAZDEL.Split(New Char() {"^"c})
+                                                    Dim words221 As String() = Me.RAZDEL.Split(New Char() {"^"c})
                                                     Dim words222 As String() = RAZDELgot.Split(New Char() {"^"c})
                                                     For ras = 0 To words221.Length - 1
                                                         If words221(ras) = "!Раздел отсутствует" Then
@@ -476,7 +476,7 @@ And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToSt
                                 Dim razdel As String = ""
                                 'ккон----------------------------------------------
                                 If masLinii.Length = act_count Then
-                                    Dim words221 As String() = RAZDEL.Split(New Char() {"^"c})
+                                    Dim words221 As String() = Me.RAZDEL.Split(New Char() {"^"c})
                                     Dim words222 As String() = RAZDELgot.Split(New Char() {"^"c})
                                     For ras = 0 To words221.Length - 1
                                         If masLinii(j) = words221(ras) Then
@@ -488,7 +488,7 @@ And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToSt
                                     ' An empty column 12 sends every record to the section mapped
                                     ' from "!Раздел отсутствует".
                                     If DataGridView100(12, ii).Value = "" Then
-                                        Dim words221 As String() = RAZDEL.Split(New Char() {"^"c})
+                                        Dim words221 As String() = Me.RAZDEL.Split(New Char() {"^"c})
                                         Dim words222 As String() = RAZDELgot.Split(New Char() {"^"c})
                                         For ras = 0 To words221.Length - 1
                                             If words221(ras) = "!Раздел отсутствует" Then
@@ -554,7 +554,7 @@ And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToSt
 
                                         End Try
                                         '----------раздел
-                                        Dim words221 As String() = RAZDEL.Split(New Char() {"^"c})
+                                        Dim words221 As String() = Me.RAZDEL.Split(New Char() {"^"c})
                                         Dim words222 As String() = RAZDELgot.Split(New Char() {"^"c})
                                         For ras = 0 To words221.Length - 1
                                             If razdel = words221(ras) Then
@@ -614,7 +614,7 @@ And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToSt
 
                                     End Try
 
-                                    Dim words221 As String() = RAZDEL.Split(New Char() {"^"c})
+                                    Dim words221 As String() = Me.RAZDEL.Split(New Char() {"^"c})
                                     Dim words222 As String() = RAZDELgot.Split(New Char() {"^"c})
                                     For ras = 0 To words221.Length - 1
                                         If razdel = words221(ras) Then
@@ -669,7 +669,7 @@ And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToSt
 
                                     End Try
 
-                                    Dim words221 As String() = RAZDEL.Split(New Char() {"^"c})
+                                    Dim words221 As String() = Me.RAZDEL.Split(New Char() {"^"c})
                                     Dim words222 As String() = RAZDELgot.Split(New Char() {"^"c})
                                     For ras = 0 To words221.Length - 1
                                         If razdel = words221(ras) Then
@@ -876,7 +876,7 @@ And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToSt
 
                                         'ккон----------------------------------------------
                                         If masLinii.Length = act_count Then
-                                            Dim words221 As String() = RAZDEL.Split(New Char() {"^"c})
+                                            Dim words221 As String() = Me.RAZDEL.Split(New Char() {"^"c})
                                             Dim words222 As String() = RAZDELgot.Split(New Char() {"^"c})
                                             For ras = 0 To words221.Length - 1
                                                 If masLinii(j) = words221(ras) Then
@@ -886,7 +886,7 @@ And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToSt
                                             Next
                                         Else
                                             If DataGridView100(12, k).Value = "" Then
-                                                Dim words221 As String() = RAZDEL.Split(New Char() {"^"c})
+                                                Dim words221 As String() = Me.RAZDEL.Split(New Char() {"^"c})
                                                 Dim words222 As String() = RAZDELgot.Split(New Char() {"^"c})
                                                 For ras = 0 To words221.Length - 1
                                                     If words221(ras) = "!Раздел отсутствует" Then
@@ -950,7 +950,7 @@ And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToSt
 
                                             End Try
 
-                                            Dim words221 As String() = RAZDEL.Split(New Char() {"^"c})
+                                            Dim words221 As String() = Me.RAZDEL.Split(New Char() {"^"c})
                                             Dim words222 As String() = RAZDELgot.Split(New Char() {"^"c})
                                             For ras = 0 To words221.Length - 1
                                                 If razdel = words221(ras) Then
@@ -1013,7 +1013,7 @@ And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToSt
                                             End Try
 
                                             '----------раздел
-                                            Dim words221 As String() = RAZDEL.Split(New Char() {"^"c})
+                                            Dim words221 As String() = Me.RAZDEL.Split(New Char() {"^"c})
                                             Dim words222 As String() = RAZDELgot.Split(New Char() {"^"c})
                                             For ras = 0 To words221.Length - 1
                                                 If razdel = words221(ras) Then
@@ -1090,7 +1090,7 @@ And Form1.Database1DataSet1.Провода_Ункомтех.Rows(j).Item(7).ToSt
 
                                                 End Try
 
-                                                Dim words221 As String() = RAZDEL.Split(New Char() {"^"c})
+                                                Dim words221 As String() = Me.RAZDEL.Split(New Char() {"^"c})
                                                 Dim words222 As String() = RAZDELgot.Split(New Char() {"^"c})
                                                 For ras = 0 To words221.Length - 1
                                                     If razdel = words221(ras) Then

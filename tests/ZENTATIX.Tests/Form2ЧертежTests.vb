@@ -224,6 +224,30 @@ Public Class Form2ЧертежTests
         End Using
     End Sub
 
+    ' J12: with the poles' section named in the settings («!Раздел отсутствует» shown as «Опоры ВЛ-1») and the list
+    ' split by sections, the insulators are listed under that section with their quantity on each pole.
+    <Fact>
+    Public Sub ПоопорнаяПоРазделам()
+        Using New Отвечать()
+            Dim f = Линия(), s = ZENTATIX.My.MyProject.Forms.Form2_Настройки
+            Try
+                s.DataGridView1.Rows.Clear() : s.DataGridView1.Rows.Add("1", "!Раздел отсутствует", "Опоры ВЛ-1")
+                s.DataGridView2.Rows.Clear()
+                For Each к In f.KATEGORIA.Split("^"c) : s.DataGridView2.Rows.Add("", к) : Next
+                s.ToolStripComboBox3.SelectedIndex = 1 : s.ToolStripComboBox1.SelectedIndex = 1 : s.ToolStripComboBox2.SelectedIndex = 1
+                s.VID = 1 : s.Show() : s.Button1.PerformClick()
+                f.ToolStripButton33.PerformClick()
+                Dim g = f.DataGridView130, l = Строки(g).ToList
+                Dim р = l.FindIndex(Function(r) CStr(r.Cells(1).Value) = "Опоры ВЛ-1"), ш = l.FindIndex(Function(r) CStr(r.Cells(2).Value) = "ШН-1")
+                Assert.InRange(р, 1, ш - 1)
+                Assert.Equal({"3", "3", "3"}, Enumerable.Range(g.ColumnCount - 3, 3).Select(Function(c) CStr(Кол(g, "ШН-1", c))))
+            Finally
+                f.RAZDEL = "" : f.RAZDELgot = "" : f.SORT2 = "0"
+            End Try
+            f.Hide()
+        End Using
+    End Sub
+
     ' J8: numbering by sections (pink) and categories (yellow): 1, 1.1, 1.1.1, 1.1.2, 2, 2.1.
     <Fact>
     Public Sub НумерацияРазделов()
