@@ -196,7 +196,9 @@ Partial Public Class Form2
             ' ^-separated list of *-separated entries in column 5. Field 0 is the name and field 1
             ' the flag; only "1" is used. "Закрытый переход" rows keep amount, unit, section and
             ' type at 2, 3, 6 and 7. Other rows keep them at 3, 4, 9 and 8, with a divisor at 5.
+            ' A failure inside one crossing drops only that crossing.
             For y = 0 To DataGridView10K.Rows.Count - 1
+                Try
                 If DataGridView10K.Item(4, y).Value <> "" And DataGridView10K.Item(4, y).Value <> "0" Then
                     If DataGridView10K.Item(5, y).Value <> "" And DataGridView10K.Item(5, y).Value <> Nothing Then
                         Dim words() As String = DataGridView10K.Item(5, y).Value.ToString.Split(New Char() {"^"c})
@@ -204,8 +206,7 @@ Partial Public Class Form2
                             For y1 = 0 To words.Length - 1
                                 Dim words1() As String = words(y1).Split(New Char() {"*"c})
                                 ' An entry with fewer than 8 fields (9 in the other branch) throws
-                                ' here outside any local handler, which ends the whole cable pass
-                                ' and skips the section increment.
+                                ' here, which drops the rest of this crossing.
                                 If words1(7) = "Кабель" And words1(1) = "1" Then
                                     For j1 = 0 To Form1.Database1DataSet1.Кабель.Rows.Count - 1
                                         ' Cables match on catalogue column 1 + " " + column 4. The
@@ -248,7 +249,7 @@ Partial Public Class Form2
                                                 Else
                                                     DataGridView5.Item(5, DataGridView5.RowCount - 1).Value = Format((1 + TextBox106.Text / 100) * words1(2), "0")
                                                 End If
-                                                If Form1.Database1DataSet1.Кабель.Rows.Item(j1).Item(38) <> "" And Form1.Database1DataSet1.Кабель.Rows.Item(j1).Item(38) <> Nothing Then
+                                                If Form1.Database1DataSet1.Кабель.Rows.Item(j1).Item(38).ToString <> "" And Form1.Database1DataSet1.Кабель.Rows.Item(j1).Item(38).ToString <> Nothing Then
                                                     DataGridView5.Item(6, DataGridView5.RowCount - 1).Value = Format(Form1.Database1DataSet1.Кабель.Rows.Item(j1).Item(38) / 1000, "0.000")
                                                 End If
                                                 DataGridView5.Item(9, DataGridView5.RowCount - 1).Value = Form1.Database1DataSet1.Кабель.Rows.Item(j1).Item(1) + " " + Form1.Database1DataSet1.Кабель.Rows.Item(j1).Item(4)
@@ -295,7 +296,7 @@ Partial Public Class Form2
                                                 Else
                                                     DataGridView5.Item(5, DataGridView5.RowCount - 1).Value = Format((1 + TextBox106.Text / 100) * words1(3), "0")
                                                 End If
-                                                If Form1.Database1DataSet1.Кабель.Rows.Item(j1).Item(38) <> "" And Form1.Database1DataSet1.Кабель.Rows.Item(j1).Item(38) <> Nothing Then
+                                                If Form1.Database1DataSet1.Кабель.Rows.Item(j1).Item(38).ToString <> "" And Form1.Database1DataSet1.Кабель.Rows.Item(j1).Item(38).ToString <> Nothing Then
                                                     DataGridView5.Item(6, DataGridView5.RowCount - 1).Value = Format(Form1.Database1DataSet1.Кабель.Rows.Item(j1).Item(38) / 1000, "0.000")
                                                 End If
                                                 DataGridView5.Item(9, DataGridView5.RowCount - 1).Value = Form1.Database1DataSet1.Кабель.Rows.Item(j1).Item(1) + " " + Form1.Database1DataSet1.Кабель.Rows.Item(j1).Item(4)
@@ -310,6 +311,8 @@ Partial Public Class Form2
                         End If
                     End If
                 End If
+                Catch ex As Exception
+                End Try
             Next
             ' Reached only if nothing above threw past its local handlers. Otherwise j stays 1
             ' when it is passed to PVIVOD1.
@@ -689,7 +692,10 @@ Partial Public Class Form2
         Catch ex As Exception
         End Try
         Try
+            ' Non-cable items of the crossings. A failure inside one crossing drops only that
+            ' crossing.
             For y = 0 To DataGridView10K.Rows.Count - 1
+                Try
                 If DataGridView10K.Item(4, y).Value <> "0" And DataGridView10K.Item(4, y).Value <> "" Then
                     If DataGridView10K.Item(5, y).Value <> Nothing And DataGridView10K.Item(5, y).Value <> "" Then
                         If DataGridView10K.Item(1, y).Value = "Закрытый переход" Then
@@ -769,6 +775,8 @@ Partial Public Class Form2
                         End If
                     End If
                 End If
+                Catch ex As Exception
+                End Try
             Next
         Catch ex As Exception
         End Try

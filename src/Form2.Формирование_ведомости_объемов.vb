@@ -191,8 +191,10 @@ Partial Public Class Form2
                     ' The second half of section 1 adds cable lengths from DataGridView10K. Column
                     ' 4 is the row quantity, and column 5 is a "^"-separated list of items with
                     ' "*"-separated fields. Only items of type "Кабель" with field 1 = "1" are
-                    ' counted here. Non-cable items go to the cable-line block later.
+                    ' counted here. Non-cable items go to the cable-line block later. A failure
+                    ' inside one row drops only that row.
                     For c4 As Integer = 0 To DataGridView10K.Rows.Count - 1
+                        Try
                         ' Rows with a blank or zero quantity, or no item list, contribute nothing.
                         If DataGridView10K.Item(4, c4).Value <> "" And DataGridView10K.Item(4, c4).Value <> "0" Then
                             If DataGridView10K.Item(5, c4).Value <> "" And DataGridView10K.Item(5, c4).Value <> Nothing Then
@@ -200,9 +202,8 @@ Partial Public Class Form2
                                 ' Field positions depend on the row type. For "Закрытый переход",
                                 ' the type is field 7, the unit field 3 and the amount field 2.
                                 ' For every other row, the type is field 8, the unit field 4 and
-                                ' the amount field 3. An item with too few fields throws into the
-                                ' catch that closes section 1. That skips the ColNach increment
-                                ' too, so later top-level numbers start from 1.
+                                ' the amount field 3. An item with too few fields throws, which
+                                ' drops the rest of this row.
                                 If DataGridView10K.Item(1, c4).Value = "Закрытый переход" Then
                                     For hj As Integer = 0 To form10k.Length - 1
                                         Dim polya As String() = form10k(hj).Split("*")
@@ -303,6 +304,9 @@ Partial Public Class Form2
 
                             End If
                         End If
+                        Catch ex As Exception
+
+                        End Try
                     Next
 
                     ' Section 1 is always number 1. Later blocks start from 2, even when section 1
@@ -526,6 +530,7 @@ Partial Public Class Form2
                         DataGridView23.Rows.Clear()
                         Try
                             For c4 As Integer = 0 To DataGridView10K.Rows.Count - 1
+                                Try
                                 If DataGridView10K.Item(4, c4).Value <> "0" And DataGridView10K.Item(4, c4).Value <> "" Then
                                     If DataGridView10K.Item(5, c4).Value <> Nothing And DataGridView10K.Item(5, c4).Value <> "" Then
                                         If DataGridView10K.Item(1, c4).Value = "Закрытый переход" Then
@@ -604,8 +609,8 @@ Partial Public Class Form2
                                                         ' 3 is blank, field 2 is used instead. If the
                                                         ' conversion fails, naim stays "0", so the item is
                                                         ' listed or added with zero. A bad amount or divisor
-                                                        ' in the "шт." branch is not caught here and ends
-                                                        ' the whole cable-line pass.
+                                                        ' in the "шт." branch is not caught here and drops
+                                                        ' the rest of this row.
                                                         Try
                                                             If polya(3) <> "" Then
                                                                 naim = Strings.Format(kol * CDbl(polya(3)) / del, "0.00")
@@ -646,6 +651,9 @@ Partial Public Class Form2
 
                                     End If
                                 End If
+                                Catch ex As Exception
+
+                                End Try
                             Next
                             If SORTV1 = "1" Then
                                 DataGridView23.Sort(DataGridView23.Columns(1), System.ComponentModel.ListSortDirection.Ascending)
@@ -722,6 +730,7 @@ Partial Public Class Form2
 
                             Try
                                 For jj As Integer = 0 To DataGridView10K.Rows.Count - 1
+                                    Try
                                     If DataGridView10K.Item(4, jj).Value <> "0" And DataGridView10K.Item(4, jj).Value <> "" Then
                                         If DataGridView10K.Item(5, jj).Value <> Nothing And DataGridView10K.Item(5, jj).Value <> "" Then
                                             If DataGridView10K.Item(1, jj).Value = "Закрытый переход" Then
@@ -814,6 +823,9 @@ Partial Public Class Form2
                                             End If
                                         End If
                                     End If
+                                    Catch ex As Exception
+
+                                    End Try
                                 Next
                             Catch ex As Exception
 

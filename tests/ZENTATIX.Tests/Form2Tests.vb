@@ -91,6 +91,34 @@ Public Class Form2Tests
         f.Hide()
     End Sub
 
+    ' A closed crossing whose make-up is too short for its fields, ahead of two laying a cable with no weight (null)
+    ' in the catalogue, the last with a pipe too: the general list keeps their cable in one row and the pipe under
+    ' section 2; the works list keeps the cable and the pipe, flat and by sections.
+    <Fact>
+    Public Sub CrossingsAfterAShortOneAreKept()
+        Dim ds = ZENTATIX.My.MyProject.Forms.Form1.Database1DataSet1, f = ZENTATIX.My.MyProject.Forms.Form2
+        Dim c = Form2СпецификацияTests.Row(ds.Кабель, "1", "АВБбШв 4х120", "2", "Кабель силовой", "4", "Завод")
+        Dim t = Form2СпецификацияTests.Row(ds.Каталог_для_КЛ, "1", "Труба ПНД", "2", "Труба", "4", "Материалы", "8", "м", "9", "Завод")
+        c(38) = DBNull.Value
+        Dim rows = Function(g As DataGridView, n As Integer) g.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("|", Enumerable.Range(0, n).Select(Function(j) r.Cells(j).Value))).ToList
+        Try
+            f.Show() : f.TextBox106.Text = "0" : f.DataGridView2.Rows.Clear() : f.DataGridView10K.Rows.Clear()
+            For Each s In {"Труба*1*1", "АВБбШв 4х120 Завод*1*100*м*1*1*Прокол*Кабель", "АВБбШв 4х120 Завод*1*50*м*1*1*Прокол*Кабель^Труба ПНД Завод*1*50*м*Труба ПНД*1*Прокол*Материал"}
+                f.DataGridView10K.Rows.Add("", "Закрытый переход", Nothing, Nothing, "1", s)
+            Next
+            Answer("Yes") : f.ToolStripButton13.PerformClick()
+            Assert.Equal({"1|Кабельно-проводниковая продукция|", "1.1|Кабель силовой|АВБбШв 4х120", "2|Материалы|", "2.1|Труба|Труба ПНД"}, rows(f.DataGridView5, 3))
+            Answer("Yes") : f.ToolStripButton66.PerformClick()
+            Assert.Equal({"1|Прокладка провода/кабеля:", "1.1|АВБбШв 4х120", "|Кабельная линия:", "2|Труба ПНД"}, rows(f.DataGridView330, 2))
+            f.PSORTV2 = "1" : f.PRAZDELV = "Прокол" : f.PRAZDELVgot = "Прокол"
+            Answer("Yes") : f.ToolStripButton66.PerformClick()
+            Assert.Equal({"1|Прокладка провода/кабеля:", "1.1|АВБбШв 4х120", "2|Прокол", "2.1|Труба ПНД"}, rows(f.DataGridView330, 2))
+        Finally
+            f.PSORTV2 = "0" : f.PRAZDELV = "" : f.PRAZDELVgot = ""
+            ds.Кабель.Rows.Remove(c) : ds.Каталог_для_КЛ.Rows.Remove(t) : f.DataGridView10K.Rows.Clear() : f.Hide()
+        End Try
+    End Sub
+
     ' Opened from Form1's «.СО» (Спецификация), titled with a drawing.
     <Fact>
     Public Sub OpenedFromForm1()
