@@ -599,6 +599,8 @@ Partial Public Class Form2
                     DataGridView5.Rows.RemoveAt(e.RowIndex)
 
                     Dim tyre As Integer = 0
+                    ' Components whose placing failed, one a line.
+                    Dim neRazmesheny As String = ""
                     For aaa = 0 To komponenty.Length - 1
 
 
@@ -823,7 +825,7 @@ Partial Public Class Form2
 
                                     End Try
 ' Reached both by GoTo and by falling through. If the search left rowNomer at -1, Rows(-1) throws,
-' and the Catch at the end of the catalogue loop skips this component.
+' and the Catch at the end of the catalogue loop skips this component and names it in the error below.
 lll:
                                     DataGridView5.Rows(rowNomer).Selected = True
 
@@ -934,7 +936,7 @@ lll:
                                 End If
                             Next
                         Catch ex As Exception
-
+                            neRazmesheny = neRazmesheny & vbCrLf & polyaKomponenta(0)
                         End Try
                     Next
 
@@ -978,6 +980,8 @@ lll:
 
                     End Try
 
+                    ' A component that could not be placed is named, and the split is not reported as done.
+                    If neRazmesheny <> "" Then MsgBox("Не размещены позиции узла:" & neRazmesheny, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка") : Exit Sub
                     Try
                         Dim t As New ToastForm(rng.Next(2000, 2000), "Команда выполнена УСПЕШНО!!!") With {.Height = rng.Next(100, 100)}
                         t.Show()

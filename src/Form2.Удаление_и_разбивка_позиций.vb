@@ -318,6 +318,8 @@ Partial Public Class Form2
                     DataGridView13.Rows.RemoveAt(e.RowIndex)
 
                     Dim proveryem As Integer = 0
+                    ' Parts whose placing failed, one a line.
+                    Dim neRazmesheny As String = ""
                     For ji As Integer = 0 To masRazbiv.Length - 1
                         ' Each entry is split into its "*" fields.
                         Dim masRazbiv2 As String() = masRazbiv(ji).Split("*")
@@ -745,7 +747,7 @@ promejytok:
                                 End If
                             Next
                         Catch
-
+                            neRazmesheny = neRazmesheny & vbCrLf & masRazbiv2(0)
                         End Try
 
                     Next
@@ -798,6 +800,8 @@ promejytok:
                     Catch ex As Exception 'проверьте правильность названий имен компонентов
 
                     End Try
+                    ' A part that could not be placed is named, and the split is not reported as done.
+                    If neRazmesheny <> "" Then MsgBox("Не размещены позиции узла:" & neRazmesheny, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка") : Exit Sub
                     ' Show a short notice.
                     Try
                         Dim toast1 As ToastForm

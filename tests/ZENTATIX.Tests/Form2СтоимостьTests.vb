@@ -112,6 +112,29 @@ Public Class Form2СтоимостьTests
         Assert.Equal({5, 5}, {f.DataGridView5.RowCount, f.DataGridView13.RowCount})
     End Sub
 
+    ' Splitting an assembly whose part has no category in the catalogue (preliminary list, list from the drawing):
+    ' the part finds no row, so it is named in an error, and no success is reported.
+    <Fact>
+    Public Sub НеразмещеннаяЧастьУзлаНазвана()
+        Dim ds = ZENTATIX.My.MyProject.Forms.Form1.Database1DataSet1, f = ZENTATIX.My.MyProject.Forms.Form2
+        ds.Каталог.Clear()
+        Form2СпецификацияTests.Row(ds.Каталог, "1", "Зажим ПС", "2", "Зажим поддерживающий", "10", "Завод", "13", "шт.")(6) = DBNull.Value
+        f.Show() : f.VidSPEC = 1
+        For Each g In {f.DataGridView5, f.DataGridView13}
+            g.Rows.Clear() : g.Rows.Add(4)
+            g(2, 0).Value = "Узел" : g(5, 0).Value = "3" : g(10, 0).Value = "Зажим ПС Завод*2*шт."
+            g(2, 1).Value = "СВ95-3" : g(2, 2).Value = "А" : g(2, 3).Value = "Б"
+            g.Columns(11).Visible = True : g.CurrentCell = g(11, 0)
+            For Each t In Application.OpenForms.OfType(Of ZENTATIX.ToastForm).ToList() : t.Dispose() : Next
+            Dim seen As New List(Of String), w = МеханикаTests.Закрывать(seen, DialogResult.Yes)
+            GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(11, 0)})
+            w.Stop()
+            Assert.Equal({"СВ95-3", "А", "Б"}, g.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(2).Value))
+            Assert.Contains("Ошибка: Не размещены позиции узла:" & vbCrLf & "Зажим ПС Завод", seen)
+            Assert.Empty(Application.OpenForms.OfType(Of ZENTATIX.ToastForm))
+        Next
+    End Sub
+
     ' A per-pole quantity with two commas empties the row's total (column 5), which the price sheet reads, instead of keeping the old one.
     <Fact>
     Public Sub ПоопорнаяСДвумяЗапятымиБезКоличества()
