@@ -102,7 +102,8 @@ Public Class Form2Tests
         c(38) = DBNull.Value
         Dim rows = Function(g As DataGridView, n As Integer) g.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("|", Enumerable.Range(0, n).Select(Function(j) r.Cells(j).Value))).ToList
         Try
-            f.Show() : f.TextBox106.Text = "0" : f.DataGridView2.Rows.Clear() : f.DataGridView10K.Rows.Clear()
+            f.Show() : f.TextBox106.Text = "0" : f.PSORT2 = "0" : f.PKATEGORIA = "Кабельно-проводниковая продукция^Материалы"
+            f.DataGridView2.Rows.Clear() : f.DataGridView10K.Rows.Clear()
             For Each s In {"Труба*1*1", "АВБбШв 4х120 Завод*1*100*м*1*1*Прокол*Кабель", "АВБбШв 4х120 Завод*1*50*м*1*1*Прокол*Кабель^Труба ПНД Завод*1*50*м*Труба ПНД*1*Прокол*Материал"}
                 f.DataGridView10K.Rows.Add("", "Закрытый переход", Nothing, Nothing, "1", s)
             Next
