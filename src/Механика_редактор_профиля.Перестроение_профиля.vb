@@ -284,19 +284,12 @@ Partial Public Class Механика_редактор_профиля
                             Механика.DataGridView2P(i12 + 2, 12).Value = Format(ipend(1) * MASHv + CDbl(Механика.TextBox18.Text), "0.00")
 
                             If kolProhodov = 2 Then                                                        'справа от анкерной опоры
-                                If i01 = 2 Then
-                                    ' The end anchor keeps its right half, which belongs to the
-                                    ' next section; a tag without exactly one "^" is left
-                                    ' unchanged.
-                                    Dim chastiTega() As String = Механика.DataGridView2P(i12 + 2, 16).Tag.ToString.Split("^")
-                                    If chastiTega.Length = 2 Then
-                                        Механика.DataGridView2P(i12 + 2, 16).Tag = pravayaChast + "^" + chastiTega(1)
-                                    End If
-                                Else
-                                    Dim chastiTega() As String = Механика.DataGridView2P(i12 + 2, 16).Tag.ToString.Split("^")
-                                    If chastiTega.Length = 2 Then
-                                        Механика.DataGridView2P(i12 + 2, 16).Tag = pravayaChast + "^" + chastiTega(1)
-                                    End If
+                                ' The end anchor keeps its right half, which belongs to the
+                                ' next section; a tag without exactly one "^" is left
+                                ' unchanged.
+                                Dim chastiTega() As String = Механика.DataGridView2P(i12 + 2, 16).Tag.ToString.Split("^")
+                                If chastiTega.Length = 2 Then
+                                    Механика.DataGridView2P(i12 + 2, 16).Tag = pravayaChast + "^" + chastiTega(1)
                                 End If
                             Else                                                                   'слева от анкерной опоры
                                 Dim chastiTega() As String = Механика.DataGridView2P(i12 + 2, 16).Tag.ToString.Split("^")
