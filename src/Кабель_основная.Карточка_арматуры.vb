@@ -148,7 +148,6 @@ Partial Public Class Кабель_основная
                         If Not Первоначальная_База.DataGridView2.Item(20, i).Value Is DBNull.Value Then
                             If Первоначальная_База.DataGridView2.Item(20, i).Value <> "" Then
                                 Инфо.GroupBox1.Visible = True
-                                Инфо.DataGridView3.RowCount = 0
                                 Dim sostavKompl As String() = Первоначальная_База.DataGridView2.Item(20, i).Value.ToString.Split("^")
                                 For k As Integer = 0 To sostavKompl.Length - 1
                                     ' For example, "Болт*2*шт.^Шайба" gives two rows: Болт, 2, шт.

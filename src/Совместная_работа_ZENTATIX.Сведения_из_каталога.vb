@@ -125,7 +125,6 @@ Partial Public Class Совместная_работа_ZENTATIX
                         If Database1DataSet1.Каталог.Rows(ii)(20) IsNot DBNull.Value Then
                             If Database1DataSet1.Каталог.Rows(ii)(20) <> "" Then
                                 Инфо.GroupBox1.Visible = True
-                                Инфо.DataGridView3.RowCount = 0
                                 ' Composition entries are separated by "^". Each entry is either a
                                 ' bare name, which means 1 шт., or name*qty*unit. Any other number
                                 ' of "*" parts drops that entry silently. Example: "A^B*2*м" gives
