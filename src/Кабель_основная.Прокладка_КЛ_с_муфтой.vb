@@ -800,7 +800,7 @@ TEO:
                                     dynBlock2(15).value = 1
                                 End If
                                 dynBlock2(13).value = CDbl(TextBox7.Text.Replace(".", ","))
-                                If g = 0 Then
+                                If g = 0 And i = 1 Then
                                     Coordinates25 = dynBlock2(DISTANCE).value
                                     Coordinates26 = dynBlock2(12).value
                                     Coordinates28(0) = Coordinates25(0) + T2(0)

@@ -134,4 +134,40 @@ Public Class КабельЛинияTests
         Assert.Contains("INFO" & vbTab & "Subject" & vbTab & "Профиль закрытого перехода", File.ReadAllLines(dwg))
         ЗакрытьОкна()
     End Sub
+
+    ' A joint (ToolStripButton2) with three lines and the middle fibre, its span to (100,37) split at 30 into four
+    ' sections: only the joint is trimmed against the block before it, so the later sections keep their middle
+    ' track (property 11) and the sections before them theirs (property 9). The template's blocks carry the tracks'
+    ' points, the main one ending at the block's end point (Конец).
+    <Fact>
+    Public Sub МуфтаТриЛинииСредняяВОЛСПоУчасткам()
+        Dim f = КабельTests.Открыть("0,0" & vbLf & "100,37" & vbLf)
+        Dim dir = Path.Combine(Path.GetTempPath(), "mf" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dir)
+        Dim l = File.ReadAllLines(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Файлы", "Шаблон_кабель.dwg"))
+        Dim блок = ""
+        For j = 0 To l.Length - 1
+            If l(j).StartsWith("BLOCK" & vbTab) Then блок = l(j).Substring(6)
+            If (блок = "Муфта" Or блок = "Кабельная линия") AndAlso l(j).StartsWith("DYNDEF" & vbTab) Then
+                Dim п = l(j).Split(vbTab)(1)
+                If {"Свойство10", "Свойство17", "Свойство19", "Свойство21", "Свойство23"}.Contains(п) Then l(j) = "DYNDEF" & vbTab & п & vbTab & "[0,0,0]"
+                If п = "Свойство12" Then l(j) = "DYNDEF" & vbTab & "Конец" & vbTab & "[0,0,0]"
+                If п = "Свойство3" Then l(j) = "DYNDEF" & vbTab & "Длина" & vbTab & "#0"
+                If п = "Свойство4" Then l(j) = "DYNDEF" & vbTab & "Угол" & vbTab & "#0"
+            End If
+        Next
+        File.WriteAllLines(Path.Combine(dir, "Шаблон_кабель.dwg"), l)
+        f.put1 = dir & "/"
+        f.TextBox1M.Text = "КЛ-23" : f.TextBox3M.Text = "1" : f.TextBox24.Text = "2" : f.TextBox25.Text = "1"
+        f.CheckBox1M.Checked = True : f.TextBox4M.Text = "600" : f.CheckBox3M.Checked = True : f.TextBox5M.Text = "600"
+        f.CheckBox4M.Checked = True : f.TextBox7M.Text = "300" : f.CheckBox5M.Checked = False : f.CheckBox6M.Checked = False
+        f.CheckBox7.Checked = True : f.TextBox11.Text = "30"
+        f.ToolStripButton2.PerformClick()
+        Dim r As New List(Of String)
+        For Each o In f.Activdoc.ModelSpace
+            If o.ObjectName = "AcDbBlockReference" Then r.Add(o.EffectiveName & " " & o.GetAttributes()(0).TextString & " " & CDbl(o.GetDynamicBlockProperties()(9).Value) & " " & CDbl(o.GetDynamicBlockProperties()(11).Value))
+        Next
+        Assert.Equal({"Муфта 1 0 " & -0.5, "Кабельная линия 2 0 0", "Кабельная линия 3 0 0", "Кабельная линия 4 0 0"}, r)
+        ЗакрытьОкна()
+    End Sub
 End Class
