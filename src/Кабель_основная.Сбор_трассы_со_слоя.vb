@@ -5,8 +5,8 @@ Partial Public Class Кабель_основная
 
     ''' <summary>
     ''' Fills trassa from visible blocks on layer Imaliniy, raises maxx to the highest line number,
-    ''' and writes duplicate names into Sovpadenie from index 0. Every error is swallowed, so the
-    ''' caller gets whatever was stored before a failure.
+    ''' and writes duplicate names into Sovpadenie from index 0. Every error is swallowed: a block
+    ''' that throws keeps what was stored for it before the failure, and the scan goes on.
     ''' </summary>
     Sub MASSIV(ByRef trassa As Object, ByVal Imaliniy$, ByRef maxx%, ByRef Sovpadenie As Object)
         Try
@@ -116,13 +116,14 @@ Partial Public Class Кабель_основная
                 Next
             Catch ex As Exception
             End Try
-            ' An exception outside the inner Try blocks ends this loop, and the slots already
-            ' filled stay in trassa.
+            ' As in the pipe pass, a segment block that throws is skipped and the loop goes on,
+            ' so the lines after it are still stored.
             Try
                 For Each SSObjects In BlockName
                     If SSObjects.ObjectName = "AcDbBlockReference" Then
                         If (SSObjects.EffectiveName = "Кабельная линия" Or
                                 SSObjects.EffectiveName = "Муфта" Or SSObjects.EffectiveName = "ГНБ") Then
+                          Try
                             Block = SSObjects
                             If Block.Visible = False Then Continue For
                             ' Attributes and dynamic properties are read by position, so these
@@ -446,6 +447,8 @@ Partial Public Class Кабель_основная
                                     If CInt(JJ(0)) > maxx Then maxx = CInt(JJ(0))
                                 End If
                             End If
+                          Catch ex As Exception
+                          End Try
                         End If
                     End If
                 Next
