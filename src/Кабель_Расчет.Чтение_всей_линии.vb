@@ -95,7 +95,7 @@ Partial Public Class Кабель_Расчет
 
                                 ' MAS columns: 0 handle, 1 and 2 insertion X and Y, 3 pipe
                                 ' kind, 5 length text, 6 attribute 0, 8 and 9 start and end as
-                                ' "x; y", 10 text after '#', 16 rotation, 17 depth, 18
+                                ' "x; y", 10 text after '#', 15 length, 16 rotation, 17 depth, 18
                                 ' diameter, 19 half spread, 20 free flag.
                                 MAS(KolVO, 0) = ii.Handle
                                 MAS(KolVO, 1) = Iznach(0)
@@ -179,6 +179,7 @@ Partial Public Class Кабель_Расчет
 
                                 End Try
 
+                                MAS(KolVO, 15) = l(0).value
                                 MAS(KolVO, 16) = l(1).value
 
                                 ' KolVO grows only after every required field above has been
@@ -499,8 +500,8 @@ Partial Public Class Кабель_Расчет
                                                         Try
                                                             Dim MANAP As String = ""
                                                             ' A pipe whose rotation differs from the cable angle
-                                                            ' by more than 1 radian has MAS column 15 subtracted
-                                                            ' from its distance. Each entry is "distance from
+                                                            ' by more than 1 radian has its length (MAS column 15)
+                                                            ' subtracted from its distance. Each entry is "distance from
                                                             ' cable start^pipe length". Entries are joined with
                                                             ' ';' and shown as the tooltip of column 27.
                                                             If Math.Abs(MAS(U, 16) - l(4).value) > 1 Then

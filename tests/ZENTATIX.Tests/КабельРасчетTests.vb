@@ -157,6 +157,29 @@ Public Class КабельРасчетTests
         f.Hide()
     End Sub
 
+    ' A pipe on line КЛ1 laid against the cable (inserted at 60 m, 20 m long, turned by π) is listed in the first
+    ' span from its near end, 40 m.
+    <Fact>
+    Public Sub PipeLaidBackwardsIsListedFromItsNearEnd()
+        Dim d = КабельРедакторTests.Трасса(New List(Of String), "Кабельная линия")
+        Dim т = d.ModelSpace.InsertBlock(New Double() {60, 0, 0}, "Труба", 1, 1, 1, 0)
+        т.Layer = "КЛ1"
+        т.GetDynamicBlockProperties()(0).Value = 20.0
+        т.GetDynamicBlockProperties()(1).Value = Math.PI
+        Dim f = Форма()
+        Dim p As Control = f.Button2
+        Do While p IsNot Nothing
+            If TypeOf p Is TabPage Then CType(p.Parent, TabControl).SelectedTab = p
+            p = p.Parent
+        Loop
+        f.Button2.PerformClick()
+        f.ComboBox6.Text = "КЛ1"
+        Dim r = f.DataGridView2.Rows.Cast(Of DataGridViewRow).Single(Function(x) CStr(x.Cells(2).Value) = "1")
+        Assert.Equal("40^20,00", r.Cells(27).ToolTipText)
+        Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", Nothing)
+        f.Hide()
+    End Sub
+
     ' A label's text before '#' (the cable's attribute 5, the joint's attribute 20 as «before^after») stays in the Tag of
     ' columns 24/25 beside the pipe lists in their Values, in the line's and in the selection's reader.
     <Fact>
