@@ -59,7 +59,7 @@ Partial Public Class Экспресс_панель
             ' masTRUB holds one row per pipe, up to 10001 rows. Column 0 is the handle, 1-2
             ' the insertion X/Y, 3 the pipe kind, 5 the length text and 6 attribute 0. Columns
             ' 8-9 hold start and end as text, column DISTANCE the text after '#' in attribute
-            ' 6, and 16 the rotation. Column 17 is the road value, 18 the diameter text, 19
+            ' 6, 15 the length and 16 the rotation. Column 17 is the road value, 18 the diameter text, 19
             ' half the line spacing and 20 the "free" flag.
             Dim masTRUB(0 To 10000, 0 To 20)
             Dim kolTrub As Integer = 0
@@ -155,6 +155,7 @@ Partial Public Class Экспресс_панель
                                         End If
                                     Catch ex As Exception
                                     End Try
+                                    masTRUB(kolTrub, 15) = itemPropert(0).value
                                     masTRUB(kolTrub, 16) = itemPropert(1).value
                                     ' kolTrub advances only after a pipe's row has been read in
                                     ' full. A pipe that throws before this line is not
@@ -313,7 +314,7 @@ Partial Public Class Экспресс_панель
                                                                 Dim infkol As String = ""
                                                                 ' If the pipe rotation (column 16) and the route
                                                                 ' angle differ by more than one radian, the offset
-                                                                ' is b1 minus column 15 of the pipe. Otherwise b1,
+                                                                ' is b1 minus column 15, the pipe length. Otherwise b1,
                                                                 ' the distance from the route start to the pipe
                                                                 ' insertion point, is used as it is. Each entry
                                                                 ' reads "offset^pipe length", e.g. "4^12,30".
