@@ -29,7 +29,7 @@ Partial Public Class Редактор_траншеи_и_скважины
             ' Validation messages for this paint only; the text starts empty on every repaint.
             ' Each check appends its message, separated by Chr(13) from any earlier one. Each
             ' check reports at most once per paint, because its scan stops at the first offending
-            ' row.
+            ' row. The messages are drawn over the picture last, with the axes.
             Dim soob = ""
             Me.DoubleBuffered = True
             Dim Y As Single = PictureBox1.Height
@@ -2389,10 +2389,12 @@ Partial Public Class Редактор_траншеи_и_скважины
                     End If
 
                 Else
-                    ' Checked is reset while painting. If the box was checked, this raises its
-                    ' CheckedChanged event from inside the paint handler.
-                    CheckBox1.Checked = False
-                    If soob = "" Then soob = "Инвентарные крепления только для прямоугольной траншеи" Else soob = soob + Chr(13) & "Инвентарные крепления только для прямоугольной траншеи"
+                    ' A checked box is reset while painting, which raises its CheckedChanged event
+                    ' from inside the paint handler, and the planks are refused with a message.
+                    If CheckBox1.Checked = True Then
+                        CheckBox1.Checked = False
+                        If soob = "" Then soob = "Инвентарные крепления только для прямоугольной траншеи" Else soob = soob + Chr(13) & "Инвентарные крепления только для прямоугольной траншеи"
+                    End If
                 End If
 
             Catch ex As Exception
@@ -2577,6 +2579,8 @@ Partial Public Class Редактор_траншеи_и_скважины
                 e.Graphics.DrawLine(myPen2, X / 2, Y - 10, X / 2, 10)
                 e.Graphics.DrawString("ось Y", myFont, myBrush, X / 2 + 5, 10, sf)
                 e.Graphics.DrawString("ось X", myFont, myBrush, X - 75, Y / 2 + vys * tt / 2 - 30, sf)
+                ' The checks' messages, one a line, in red at the top-left corner of the picture.
+                If soob <> "" Then e.Graphics.DrawString(soob, myFont1m, Brushes.Red, 10, 10, sf)
 
             Catch ex As Exception
             End Try

@@ -63,6 +63,31 @@ Public Class РазрезТраншеиTests
         r.Dispose()
     End Sub
 
+    ' A layer left without its height: the cross-section says so in red at its top-left corner, and no more once it
+    ' is filled, nor for a sloped trench with no planks asked for.
+    <Fact>
+    Public Sub НезаполненнаяВысотаСлояПоказана()
+        Dim r As New ZENTATIX.Редактор_траншеи_и_скважины()
+        r.PictureBox1.Dock = DockStyle.None : r.PictureBox1.Size = New Size(1000, 1000)
+        r.TextBox1.Text = "1000" : r.TextBox2.Text = "800" : r.TextBox3.Text = "800"
+        r.ComboBox1.SelectedIndex = 0
+        Dim m = GetType(ZENTATIX.Редактор_траншеи_и_скважины).GetMethod("PictureBox1_Paint", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim красных = Function()
+                          Using b As New Bitmap(1000, 1000), g = Graphics.FromImage(b)
+                              g.Clear(Color.White)
+                              m.Invoke(r, {r.PictureBox1, New PaintEventArgs(g, New Rectangle(0, 0, 1000, 1000))})
+                              Return (From x In Enumerable.Range(0, 200), y In Enumerable.Range(0, 150)
+                                      Let c = b.GetPixel(x, y) Where c.R > 200 AndAlso c.G < 100 AndAlso c.B < 100).Count()
+                          End Using
+                      End Function
+        Assert.True(красных() > 20)
+        r.DataGridView1.Item(2, 0).Value = "500"
+        Assert.Equal(0, красных())
+        r.TextBox2.Text = "900"
+        Assert.Equal(0, красных())
+        r.Dispose()
+    End Sub
+
     ' Mirror of a marked pipe lying in a marked case (column 8): the pipe's copy keeps its offset and lies in the case's copy.
     <Fact>
     Public Sub ЗеркалоТрубыВФутляре()
