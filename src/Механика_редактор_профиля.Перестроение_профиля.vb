@@ -600,6 +600,8 @@ Partial Public Class Механика_редактор_профиля
                         Dim GL As Double = 0.0
                         Dim Line1 As Object = Nothing
                         Dim F2 As Double = 0.0
+                        Dim FF3 As Double = 0.0
+                        Dim FF4 As Double = 0.0
                         Dim Stroka As String = ""
                         Dim Stroka2 As String = ""
 
@@ -671,8 +673,6 @@ Partial Public Class Механика_редактор_профиля
                                     Dim STRANGLES11 As String() = Механика.DataGridView2P(i12 + 2, 5).Tag.ToString.Replace("^", "*").Split("*")
                                     Dim FF As Double = 0.0
                                     Dim FF2 As Double = 0.0
-                                    Dim FF3 As Double = 0.0
-                                    Dim FF4 As Double = 0.0
                                     For j1 As Double = 0 To STRANGLES10.Length / 4 - 1
                                         If STRANGLES10(j1 * 4 + 3) = CStr(I33 + 1) Then
                                             Dim ARR_POINTS(50000) As Double

@@ -219,6 +219,25 @@ Public Class МеханикаПрофильTests
         Assert.Equal({"1^2", "2^0"}, {g(3, 16).Tag, g(5, 16).Tag})
         Assert.Equal("2", m.MASPROVODP(0).Split("^"c)(16))
     End Sub
+
+    ' Two wires hung at 8 + 8 and 8 + 6 m: the end supports' property 7 takes the higher attachment
+    ' (16) and property 3 the lower (14), whatever wire comes last.
+    <Fact>
+    Public Sub RebuildGivesTheSupportsTheHighestAndLowestAttachment()
+        Dim m = Профиль({"А", "П", "А"}, {"0^0", "0^0", "0^0"}), g = m.DataGridView2P
+        m.Activdoc99.Layers.Add("Профиль ВЛ_Провод")
+        m.DataGridView8P.Rows.Add(True, "АС 50/8", Nothing, False, "2", "")
+        m.MASPROVODP = {m.MASPROVODP(0), m.MASPROVODP(0)}
+        For c = 1 To 5 Step 2 : g(c, 5).Tag = "АС*8000*300*1^АС*6000*300*2" : Next
+        Dim f = ZENTATIX.My.MyProject.Forms.Механика_редактор_профиля
+        Dim seen As New List(Of String), t = МеханикаTests.Закрывать(seen)
+        f.ToolStripButton8.PerformClick()
+        t.Stop() : f.Close()
+        For Each h In {"A0", "A2"}
+            Dim p = m.Activdoc99.HandleToObject(h).GetDynamicBlockProperties
+            Assert.Equal({16.0, 14.0}, {CDbl(p(7).Value), CDbl(p(3).Value)})
+        Next
+    End Sub
 End Class
 
 Public Class МеханикаПроверкаTests
