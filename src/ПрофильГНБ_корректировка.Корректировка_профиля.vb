@@ -829,9 +829,17 @@ Dimens:
                         For I = 0 To II - 1 'Перерисовываем эллипсики-кружки размерные
                             ' One record in each ellipsy row: 0 is the centre, 1 is the major-axis
                             ' vector (vertical), 2 is the radius ratio and 3 is the layer.
-                            ' AddEllipse accepts a radius ratio only up to 1. Because the Try
-                            ' encloses the whole loop, the first failed AddEllipse stops the
-                            ' remaining redraws.
+                            ' AddEllipse accepts a radius ratio only up to 1, so an ellipse wider
+                            ' than high (ratio above 1) takes a horizontal major axis and the
+                            ' inverse ratio. Example: axis (0, 1) with ratio 2 gives (2, 0) with
+                            ' 0.5. Because the Try encloses the whole loop, the first failed
+                            ' AddEllipse stops the remaining redraws.
+                            If ellipsy(I, 2) > 1 Then
+                                Dim osGoriz(0 To 2) As Double
+                                osGoriz(0) = ellipsy(I, 1)(1) * ellipsy(I, 2)
+                                ellipsy(I, 1) = osGoriz
+                                ellipsy(I, 2) = 1 / ellipsy(I, 2)
+                            End If
                             Activdoc0.ModelSpace.AddEllipse(ellipsy(I, 0), ellipsy(I, 1), ellipsy(I, 2)).Layer = ellipsy(I, 3)
                         Next
                     Catch ex As Exception
