@@ -332,14 +332,14 @@ Partial Public Class ПрофильГНБ_корректировка
                                         obj5 = Mdl_Space_0.Item(K)
                                         PM = obj5.Insertionpoint
                                         ' Both branches apply the same move. Y gets the shift and
-                                        ' X is divided by the vertical ratio.
+                                        ' X is divided by the horizontal ratio, as the entry point's.
                                         If PT_MASH(35).value = CShort(0) Then
-                                            PM(0) = PM(0) / mashtabZanyaZ
+                                            PM(0) = PM(0) / mashtabZanya
                                             PM(1) = PM(1) / mashtabZanyaZ + Pereyx
                                             obj5 = Mdl_Space_0.Item(K)
                                             obj5.Insertionpoint = PM
                                         Else
-                                            PM(0) = PM(0) / mashtabZanyaZ
+                                            PM(0) = PM(0) / mashtabZanya
                                             PM(1) = PM(1) / mashtabZanyaZ + Pereyx
                                             obj5 = Mdl_Space_0.Item(K)
                                             obj5.Insertionpoint = PM
@@ -704,7 +704,7 @@ Dimens:
                                     obj5 = Mdl_Space_0.Item(K)
                                     tochka1 = obj5.Insertionpoint
                                     If tochka1(0) > 0 Then 'Для конечной отрисовки ГНБ
-                                        tochka1(0) = tochka1(0) / mashtabZanyaZ
+                                        tochka1(0) = tochka1(0) / mashtabZanya
                                         tochka1(1) = tochka1(1) / mashtabZanyaZ + Pereyx
                                         tochka1(2) = 0
                                         obj5 = Mdl_Space_0.Item(K)

@@ -43,12 +43,14 @@ Public Class ПрофильTests
         Assert.Equal("200", v)
     End Sub
 
-    ' The vertical scale 1:100 set to 1:200, the horizontal kept: a line's Y is halved and its X kept, and the
-    ' scale ellipse (a circle at (30, 10)) is drawn again centred at y 5, twice as wide as high.
+    ' The vertical scale 1:100 set to 1:200, the horizontal kept: the Y of a line, a well and the drilling rig is
+    ' halved and their X kept, and the scale ellipse (a circle at (30, 10)) is drawn again centred at y 5, twice as wide as high.
     <Fact>
     Public Sub CorrectingTheVerticalScaleRedrawsTheProfile()
-        Dim d = Dwg("CUSTOM|Масштаб вертикальный|100", "CUSTOM|Масштаб горизонтальный|100", "CUSTOM|Шифр проекта|Ш1", "CUSTOM|Точка отсчета|100.00",
-                    "ENT|M|AcDbLine|StartPoint=[10,20,0]|EndPoint=[20,30,0]", "ENT|M|AcDbEllipse|Center=[30,10,0]|MajorAxis=[0,1,0]|RadiusRatio=#1")
+        Dim d = Dwg({"CUSTOM|Масштаб вертикальный|100", "CUSTOM|Масштаб горизонтальный|100", "CUSTOM|Шифр проекта|Ш1", "CUSTOM|Точка отсчета|100.00",
+                    "ENT|M|AcDbLine|StartPoint=[10,20,0]|EndPoint=[20,30,0]", "ENT|M|AcDbBlockReference|Name=Скважина ГНБ|EffectiveName=Скважина ГНБ|InsertionPoint=[40,20,0]"}.Concat(
+                    Enumerable.Range(0, 22).Select(Function(i) "DYN|p" & i & "|#" & If(i = 2, 10, 0))).Concat(
+                    {"ENT|M|AcDbBlockReference|Name=Машина ГНБ|EffectiveName=Машина ГНБ|InsertionPoint=[15,20,0]"}).Concat(Enumerable.Range(0, 36).Select(Function(i) "DYN|m" & i & "|#0")).Concat({"ENT|M|AcDbEllipse|Center=[30,10,0]|MajorAxis=[0,1,0]|RadiusRatio=#1"}).ToArray())
         Dim f = ZENTATIX.My.MyProject.Forms.ПрофильГНБ_корректировка
         f.Activdoc0 = d
         f.ComboBox1.Text = "1:200" : f.ComboBox2.Text = "1:100" : f.TextBox5.Text = "0" : f.TextBox6.Text = "Ш1"
@@ -58,8 +60,10 @@ Public Class ПрофильTests
         t.Stop()
         f.Close()
         Assert.Equal(New Double() {10, 10, 0}, d.ModelSpace.Item(0).StartPoint)
-        Assert.Equal(2, d.ModelSpace.Count)
-        Dim el = d.ModelSpace.Item(1)
+        Assert.Equal(New Double() {40, 10, 0}, d.ModelSpace.Item(1).InsertionPoint)
+        Assert.Equal(New Double() {15, 10, 0}, d.ModelSpace.Item(2).InsertionPoint)
+        Assert.Equal(4, d.ModelSpace.Count)
+        Dim el = d.ModelSpace.Item(3)
         Assert.Equal("AcDbEllipse", el.ObjectName)
         Assert.Equal(New Double() {30, 5, 2, 0, 0.5}, New Double() {el.Center(0), el.Center(1), el.MajorAxis(0), el.MajorAxis(1), el.RadiusRatio})
     End Sub
