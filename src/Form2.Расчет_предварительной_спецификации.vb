@@ -14,8 +14,8 @@ Partial Public Class Form2
         pred = 1
         Try
             If DataGridView2.RowCount = 0 Then MsgBox("Выберите типовой проект!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка") : GoTo 1
-            If TextBox101.Text = "" Or TextBox101.Text = "0" Then MsgBox("Установите длину трассы!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка") : GoTo 1
-            If TextBox102.Text = "" Or TextBox102.Text = "0" Then MsgBox("Установите среднюю длину пролета!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка") : GoTo 1
+            If TextBox101.Text = "" Or TextBox101.Text = "0" Or Not IsNumeric(TextBox101.Text) Then MsgBox("Установите длину трассы!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка") : GoTo 1
+            If TextBox102.Text = "" Or TextBox102.Text = "0" Or Not IsNumeric(TextBox102.Text) Then MsgBox("Установите среднюю длину пролета!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка") : GoTo 1
             If Not IsNumeric(TextBox104.Text) Or Not IsNumeric(TextBox105.Text) Then MsgBox("Установите количество опор!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка") : GoTo 1
             For c As Integer = 0 To DataGridView3.RowCount - 1
                 ' Every row of DataGridView3 must have a wire grade in column 0 before the run.

@@ -24,13 +24,12 @@ Partial Public Class Form200
                 MsgBox("Выберите типовой проект!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                 Exit Try
             End If
-            ' Only an empty field or the literal "0" is rejected here. Non-numeric text is caught
-            ' later, when it is converted.
-            If Me.TextBox101.Text = "" Or Me.TextBox101.Text = "0" Then
+            ' An empty field, the literal "0" or text that is not a number is rejected here.
+            If Me.TextBox101.Text = "" Or Me.TextBox101.Text = "0" Or Not IsNumeric(Me.TextBox101.Text) Then
                 MsgBox("Установите длину трассы!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                 Exit Try
             End If
-            If Me.TextBox102.Text = "" Or Me.TextBox102.Text = "0" Then
+            If Me.TextBox102.Text = "" Or Me.TextBox102.Text = "0" Or Not IsNumeric(Me.TextBox102.Text) Then
                 MsgBox("Установите среднюю длину пролета!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
                 Exit Try
             End If
@@ -135,8 +134,7 @@ Partial Public Class Form200
             Try
 
                 ' Total poles is the number of spans plus one. For example, 1000 / 40 gives 25
-                ' spans, so 26 poles. Non-numeric text throws here and skips all the assignments
-                ' below, so every count stays "0".
+                ' spans, so 26 poles. The checks above let only numbers reach here.
                 SOS = Fix(Me.TextBox101.Text / Me.TextBox102.Text) + 1
                 OUA = TextBox104.Text
                 ' Each unit in TextBox105 adds two poles to this count.

@@ -667,6 +667,35 @@ Public Class СовместнаяTests
         Assert.Equal({"0", "2"}, {f.DataGridView2(2, 1).Value, f.DataGridView2(2, 2).Value})
     End Sub
 
+    ' РАСЧЕТ with a span that is no number ("50 м") is refused with the span's message, in Form200 and in Form2,
+    ' and the pole count entered stays.
+    <Fact>
+    Public Sub SpanThatIsNoNumberIsRefused()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form200, f2 = ZENTATIX.My.MyProject.Forms.Form2
+        f.Show() : f.Hide()
+        Project(f)
+        f.TextBox101.Text = "1000" : f.TextBox102.Text = "50 м" : f.ComboBox103.Text = "Простая"
+        f.DataGridView3(0, 0).Value = "СИП-2 3х50"
+        f.DataGridView2(2, 1).Value = "5"
+        Dim click = GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim seen As New List(Of String), w = МеханикаTests.Закрывать(seen, DialogResult.Yes)
+        click.Invoke(f.Button5, {EventArgs.Empty})
+        Wait(Function() seen.Count > 0)
+        Assert.Equal({"Ошибка: Установите среднюю длину пролета!!!"}, seen)
+        Assert.Equal("5", f.DataGridView2(2, 1).Value)
+        Try
+            f2.Show()
+            f2.DataGridView2.Rows.Clear() : f2.DataGridView2.Rows.Add()
+            f2.TextBox101.Text = "1000" : f2.TextBox102.Text = "50 м"
+            seen.Clear()
+            click.Invoke(f2.Button5, {EventArgs.Empty})
+            Wait(Function() seen.Count > 0)
+            Assert.Equal({"Ошибка: Установите среднюю длину пролета!!!"}, seen)
+        Finally
+            w.Stop() : f2.Dispose()
+        End Try
+    End Sub
+
     ' The СИП-2 submenu of the projects menu lists each project flagged on a СИП-2 wire, also the project added
     ' after a wire's flags were saved (its flag list is then shorter).
     <Fact>
