@@ -488,8 +488,8 @@ Partial Public Class Form2
     End Sub
 
     ''' <summary>
-    ''' Sorts each section's rows alphabetically by column 1. Rows before the first section are
-    ''' never sorted.
+    ''' Sorts the rows of each section and of each category alphabetically by column 1, so each
+    ''' category keeps its items under it. Rows before the first section or category are never sorted.
     ''' </summary>
     Private Sub ToolStripButton71_Click(sender As Object, e As EventArgs) Handles ToolStripButton71.Click
         Try
@@ -511,13 +511,13 @@ Partial Public Class Form2
             Dim spanRows As Integer = 0
 
             For i As Integer = 0 To DataGridView330.RowCount - 1
-                If DataGridView330.Item(1, i).Style.BackColor = Color.FromArgb(255, 192, 192) Then
+                If DataGridView330.Item(1, i).Style.BackColor = Color.FromArgb(255, 192, 192) Or DataGridView330.Item(1, i).Style.BackColor = Color.Yellow Then
                     firstRow = i + 1
                     spanRows = DataGridView330.RowCount - firstRow
-                    ' The span ends at the next section header. Categories are not boundaries, so
-                    ' category headers and items are sorted together.
+                    ' The span ends at the next section or category header, so category headers
+                    ' stay in place and only their items are sorted.
                     For ii As Integer = firstRow To DataGridView330.RowCount - 1
-                        If DataGridView330.Item(1, ii).Style.BackColor = Color.FromArgb(255, 192, 192) Then
+                        If DataGridView330.Item(1, ii).Style.BackColor = Color.FromArgb(255, 192, 192) Or DataGridView330.Item(1, ii).Style.BackColor = Color.Yellow Then
                             spanRows = ii - firstRow
                             Exit For
                         End If

@@ -443,7 +443,8 @@ Partial Public Class Form200
     End Sub
 
     ''' <summary>
-    ''' Sorts the rows after each section row, up to the next one or the end, alphabetically by column 1.
+    ''' Sorts the rows after each section or category row, up to the next one or the end, alphabetically by
+    ''' column 1, so each category keeps its items under it.
     ''' </summary>
     Private Sub ToolStripButton71_Click(sender As Object, e As EventArgs) Handles ToolStripButton71.Click
         Try
@@ -458,13 +459,13 @@ Partial Public Class Form200
             Dim n As Integer = 0
 
             For i = 0 To DataGridView330.RowCount - 1
-                If DataGridView330.Item(1, i).Style.BackColor = Color.FromArgb((255), (192), (192)) Then
-                    ' m is the first row after the section, and n is the number of rows up to the
-                    ' next section row or the end of the grid.
+                If DataGridView330.Item(1, i).Style.BackColor = Color.FromArgb((255), (192), (192)) Or DataGridView330.Item(1, i).Style.BackColor = Color.Yellow Then
+                    ' m is the first row after the section or category, and n is the number of rows
+                    ' up to the next section or category row or the end of the grid.
                     m = i + 1
                     n = DataGridView330.RowCount - m
                     For j = m To DataGridView330.RowCount - 1
-                        If DataGridView330.Item(1, j).Style.BackColor = Color.FromArgb((255), (192), (192)) Then
+                        If DataGridView330.Item(1, j).Style.BackColor = Color.FromArgb((255), (192), (192)) Or DataGridView330.Item(1, j).Style.BackColor = Color.Yellow Then
                             n = j - m
                             Exit For
                         End If
@@ -475,8 +476,8 @@ Partial Public Class Form200
                         DataGridView23.Rows.Clear()
 
                         ' Only the values of columns 1–4 go through the scratch grid and back.
-                        ' Column 0 numbers and cell styles stay at their positions, so the yellow
-                        ' category marking stays with the row position, not with the moved text.
+                        ' Column 0 numbers and cell styles stay at their positions; the run holds
+                        ' items only, so no category marking is moved off its text.
                         For j = 0 To n - 1
                             DataGridView23.Rows.Add()
                             DataGridView23.Item(1, j).Value = DataGridView330.Item(1, m + j).Value

@@ -339,6 +339,23 @@ Public Class СовместнаяTests
         Assert.Equal({"в", "г", "д"}, Enumerable.Range(6, 3).Select(Function(i) CStr(g(1, i).Value)))
     End Sub
 
+    ' Sorting the bill of works, in Form200 and in Form2, sorts each category's items under it: the categories
+    ' keep their place and their yellow marking.
+    <Fact>
+    Public Sub BillOfWorksSortKeepsCategoriesWithTheirItems()
+        For Each g In {ZENTATIX.My.MyProject.Forms.Form200.DataGridView330, ZENTATIX.My.MyProject.Forms.Form2.DataGridView330}
+            g.Rows.Clear()
+            For Each n In {"Р1", "Кб", "б", "а", "Ка", "г", "в"} : g.Rows.Add("", n) : Next
+            g(0, 0).Style.BackColor = System.Drawing.Color.FromArgb(255, 192, 192) : g(1, 0).Style.BackColor = System.Drawing.Color.FromArgb(255, 192, 192)
+            For Each i In {1, 4} : g(1, i).Style.BackColor = System.Drawing.Color.Yellow : Next
+            Answer("Yes|OK", 2)
+            If g.FindForm Is ZENTATIX.My.MyProject.Forms.Form2 Then ZENTATIX.My.MyProject.Forms.Form2.ToolStripButton71.PerformClick() Else ZENTATIX.My.MyProject.Forms.Form200.ToolStripButton71.PerformClick()
+            Assert.Equal({"Р1", "Кб", "а", "б", "Ка", "в", "г"}, g.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(1).Value)))
+            Assert.Equal({"Кб", "Ка"}, g.Rows.Cast(Of DataGridViewRow).Where(Function(r) r.Cells(1).Style.BackColor = System.Drawing.Color.Yellow).Select(Function(r) CStr(r.Cells(1).Value)))
+        Next
+        ZENTATIX.My.MyProject.Forms.Form2.Dispose()
+    End Sub
+
     ' A closed crossing whose make-up is too short for its fields, ahead of two laying a cable with no weight
     ' (null) in the catalogue: the general specification and the bill of works keep the later crossings' cable,
     ' in one row, and the general specification numbers its next section 2.
