@@ -244,7 +244,7 @@ Partial Public Class Кабель_основная
                                                     End If
                                                     If (a(k * 3 + 2) = "5") Then
                                                         If sechenie <> "" Then
-                                                            If oom1 = sechenie Then
+                                                            If oom1 = sechenie And (kolprov And 1) = 0 Then
                                                                 If otv3 = "" Then
                                                                     otv3 = otv3 + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + ("4") + "*" + "шт."
                                                                 Else
@@ -252,17 +252,20 @@ Partial Public Class Кабель_основная
                                                                 End If
                                                                 kolprov += 1
                                                             End If
-                                                            If oom11.Replace(".", ",") = sechenie.Replace(".", ",") Then
+                                                            If oom11.Replace(".", ",") = sechenie.Replace(".", ",") And (kolprov And 2) = 0 Then
                                                                 If otv3 = "" Then
                                                                     otv3 = otv3 + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + ("1") + "*" + "шт."
                                                                 Else
                                                                     otv3 = otv3 + "*" + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + ("1") + "*" + "шт."
                                                                 End If
-                                                                kolprov += 1
+                                                                kolprov += 2
                                                             End If
                                                             ' Unlike the quantity-4 branches, a single match is
-                                                            ' kept here and the search continues.
-                                                            If kolprov = 2 Then zzz = promez.Length - 1
+                                                            ' kept here and the search continues. kolprov bit 1
+                                                            ' marks the 4-piece line and bit 2 the 1-piece line,
+                                                            ' so each is taken once, from the first alternative
+                                                            ' that fits it.
+                                                            If kolprov = 3 Then zzz = promez.Length - 1
                                                         End If
                                                         If sechenieMag <> "" And sechenieOtv <> "" Then
                                                             Dim snach = sechenieMag.Split("-")

@@ -257,10 +257,12 @@ Partial Public Class Совместная_работа_ZENTATIX
                                                         End If
                                                     End If
                                                     ' Quantity 5 gives 4 pieces at the first
-                                                    ' cross-section and 1 at the second.
+                                                    ' cross-section and 1 at the second. qq1 bit 1 marks
+                                                    ' the 4-piece line and bit 2 the 1-piece line, so each
+                                                    ' is taken once, from the first analog that fits it.
                                                     If speclist(i * 3 + 2) = "5" Then
                                                         If sech <> "" Then
-                                                            If prov105 = sech Then
+                                                            If prov105 = sech And (qq1 And 1) = 0 Then
                                                                 If analogi_spec = "" Then
                                                                     analogi_spec = analogi_spec + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "4" + "*" + "шт."
                                                                 Else
@@ -268,18 +270,18 @@ Partial Public Class Совместная_работа_ZENTATIX
                                                                 End If
                                                                 qq1 = qq1 + 1
                                                             End If
-                                                            If prov104.Replace(".", ",") = sech.Replace(".", ",") Then
+                                                            If prov104.Replace(".", ",") = sech.Replace(".", ",") And (qq1 And 2) = 0 Then
                                                                 If analogi_spec = "" Then
                                                                     analogi_spec = analogi_spec + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "1" + "*" + "шт."
                                                                 Else
                                                                     analogi_spec = analogi_spec + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "1" + "*" + "шт."
                                                                 End If
-                                                                qq1 = qq1 + 1
+                                                                qq1 = qq1 + 2
                                                             End If
                                                             ' Unlike quantity 4, hits are not cleared here. The
                                                             ' 4 and the 1 may come from different analogs, and a
                                                             ' single hit stays in analogi_spec.
-                                                            If qq1 = 2 Then zn = analogs.Length - 1
+                                                            If qq1 = 3 Then zn = analogs.Length - 1
                                                         End If
                                                         If sechMag <> "" And sechOtv <> "" Then
                                                             Dim mag() As String = sechMag.Split("-")

@@ -142,6 +142,27 @@ Public Class СовместнаяTests
         Assert.Equal("x*Зажим B1 Завод*3*шт.*Зажим B3 Завод*1*шт.", spec)
     End Sub
 
+    ' 5 clamps of an item for one СИП-2 wire, its analogs B1 and B2 fitting only the wire's phase section (70)
+    ' and B3 its neutral (54,6): 4 of B1 and 1 of B3, not 4 of B1 and 4 of B2.
+    <Fact>
+    Public Sub FiveClampsTakeFourPhaseAndOneNeutral()
+        Dim z = ZENTATIX.My.MyProject.Forms.Совместная_работа_ZENTATIX, ds = z.Database1DataSet1
+        ds.Каталог.Clear() : ds.Провода_Ункомтех.Clear()
+        Form2СпецификацияTests.Row(ds.Провода_Ункомтех, "1", "СИП-2", "2", "3х70+1х54,6", "11", "70", "15", "54,6")
+        For Each c In {({"A", ""}), ({"B1", "70"}), ({"B2", "70"}), ({"B3", "54,6"})}
+            Dim r = ds.Каталог.NewRow()
+            For j = 1 To 22 : If j <> 7 Then r(j) = ""
+            Next
+            r(0) = ds.Каталог.Rows.Count + 1 : r(1) = "Зажим " & c(0) : r(10) = "Завод" : r(13) = "шт."
+            If c(0) = "A" Then r(14) = "Зажим B1 Завод^Зажим B2 Завод^Зажим B3 Завод" : r(16) = "СИП-2 3х70+1х54,6" Else r(8) = "Сечение жилы, мм2" : r(9) = c(1)
+            ds.Каталог.Rows.Add(r)
+        Next
+        z.marcaOPOR = ""
+        Dim spec As Object = "x*Зажим A Завод*5*шт."
+        z.SPECdop(spec, "СИП-2 3х70+1х54,6", "")
+        Assert.Equal("x*Зажим B1 Завод*4*шт.*Зажим B3 Завод*1*шт.", spec)
+    End Sub
+
     <Runtime.InteropServices.DllImport("libX11")> Private Shared Function XOpenDisplay(d As IntPtr) As IntPtr
     End Function
     <Runtime.InteropServices.DllImport("libX11")> Private Shared Function XDefaultRootWindow(d As IntPtr) As IntPtr
