@@ -48,6 +48,11 @@ Partial Public Class Form2
             End If
         Catch ex As Exception
         End Try
+        ' The reserve goes into every length, so it must be a number.
+        If Not IsNumeric(TextBox106.Text) Then
+            MsgBox("Неверное значение запаса!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+            Exit Sub
+        End If
         Dim Message, Caption As String
         Dim Buttons As MsgBoxStyle
         Dim myValue As MsgBoxResult

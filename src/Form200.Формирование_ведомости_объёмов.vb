@@ -53,6 +53,11 @@ Partial Public Class Form200
             Catch ex As Exception
 
             End Try
+            ' The reserve goes into every length, so it must be a number.
+            If Not IsNumeric(TextBox106.Text) Then
+                MsgBox("Неверное значение запаса!!!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Ошибка")
+                Exit Sub
+            End If
 
 
             vopros = "Вы уверены, что хотите сформировать ведомость объёмов работ!!!"

@@ -734,6 +734,29 @@ Public Class СовместнаяTests
         End Try
     End Sub
 
+    ' The general specification and the bill of works with a reserve that is no number ("5 %") are refused
+    ' with the reserve's message, in Form200 and in Form2, not built with blank lengths.
+    <Fact>
+    Public Sub ReserveThatIsNoNumberIsRefused()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form200, f2 = ZENTATIX.My.MyProject.Forms.Form2
+        f.Show() : f.Hide()
+        Project(f)
+        f.TextBox106.Text = "5 %"
+        Dim seen As New List(Of String), w = МеханикаTests.Закрывать(seen, DialogResult.Yes)
+        Try
+            f.ToolStripButton13.PerformClick()
+            f.ToolStripButton66.PerformClick()
+            f2.Show()
+            f2.DataGridView2.Rows.Clear() : f2.DataGridView2.Rows.Add()
+            f2.TextBox106.Text = "5 %"
+            f2.ToolStripButton13.PerformClick()
+            f2.ToolStripButton66.PerformClick()
+            Assert.Equal(Enumerable.Repeat("Ошибка: Неверное значение запаса!!!", 4), seen)
+        Finally
+            w.Stop() : f2.Dispose()
+        End Try
+    End Sub
+
     ' The СИП-2 submenu of the projects menu lists each project flagged on a СИП-2 wire, also the project added
     ' after a wire's flags were saved (its flag list is then shorter).
     <Fact>
