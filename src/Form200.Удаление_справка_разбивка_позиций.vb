@@ -827,14 +827,14 @@ Partial Public Class Form200
                     Next
 
                     ' Full renumbering after the split. Yellow rows get 1, 2, 3…, and every other
-                    ' row gets "category.n"; rows green in column 0 get no number. Example:
-                    ' yellow, item, item, yellow, item gives 1, 1.1, 1.2, 2, 2.1. Rows before the
-                    ' first yellow row get "0.n", because c starts at 1.
+                    ' row gets "category.n"; rows green in column 0 and pink section headers get no
+                    ' number. Example: yellow, item, item, yellow, item gives 1, 1.1, 1.2, 2, 2.1.
+                    ' Rows before the first yellow row get "0.n", because c starts at 1.
                     Try
                         Dim c As Integer = 1
                         Dim c2 As Integer = 1
                         For i = 0 To DataGridView5.RowCount - 1
-                            If DataGridView5.Item(0, i).Style.BackColor <> Color.Green Then
+                            If DataGridView5.Item(0, i).Style.BackColor <> Color.Green And DataGridView5.Item(0, i).Style.BackColor <> Color.FromArgb(255, 192, 192) Then
                                 If DataGridView5.Item(1, i).Style.BackColor = Color.Yellow Then
                                     DataGridView5.Item(0, i).Value = CStr(c)
                                     c = c + 1
