@@ -940,17 +940,17 @@ lll:
                         End Try
                     Next
 
-                    ' Full renumbering after a split. Rows with Green in column 0 get an empty
-                    ' number and do not advance the counters. Yellow category rows get 1, 2, 3.
-                    ' Every other row, section headers included, gets "category.sub", and sub
-                    ' restarts at 1 after each category. Example: category, row, row, category,
+                    ' Full renumbering after a split. Rows with Green or the pink of a section
+                    ' header in column 0 get an empty number and do not advance the counters.
+                    ' Yellow category rows get 1, 2, 3. Every other row gets "category.sub", and
+                    ' sub restarts at 1 after each category. Example: category, row, row, category,
                     ' row gives 1, 1.1, 1.2, 2, 2.1. Rows above the first category get "0.1",
                     ' "0.2".
                     Try
                         Dim NomeraKat As Integer = 1
                         Dim NomeraSub As Integer = 1
                         For r = 0 To DataGridView5.RowCount - 1
-                            If DataGridView5.Item(0, r).Style.BackColor <> Color.Green Then
+                            If DataGridView5.Item(0, r).Style.BackColor <> Color.Green And DataGridView5.Item(0, r).Style.BackColor <> Color.FromArgb(255, 192, 192) Then
                                 If DataGridView5.Item(1, r).Style.BackColor = Color.Yellow Then 'если категория
                                     DataGridView5.Item(0, r).Value = CStr(NomeraKat)
                                     NomeraKat = NomeraKat + 1

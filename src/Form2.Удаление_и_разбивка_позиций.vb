@@ -752,7 +752,8 @@ promejytok:
 
                     Next
                     ' Full renumbering uses the same scheme as in the monitoring-table branch:
-                    ' green rows are blank, yellow rows get N, and other rows get N.M.
+                    ' section rows (green, or pink in VidSPEC 1) are blank, yellow rows get N, and
+                    ' other rows get N.M.
                     Try
                         Dim uu2% = 1
                         ' The member counter restarts at 1 after each yellow header.
@@ -760,7 +761,7 @@ promejytok:
                         ' Scan every row.
                         For item As Integer = 0 To DataGridView13.RowCount - 1
                             ' Section rows are left unnumbered.
-                            If DataGridView13.Item(0, item).Style.BackColor <> Color.Green Then
+                            If DataGridView13.Item(0, item).Style.BackColor <> Color.Green And DataGridView13.Item(0, item).Style.BackColor <> Color.FromArgb(255, 192, 192) Then
                                 If DataGridView13.Item(1, item).Style.BackColor = Color.Yellow Then
                                     ' Number the header.
                                     DataGridView13.Item(0, item).Value = CStr(uu2)

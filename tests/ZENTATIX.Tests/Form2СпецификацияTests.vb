@@ -145,6 +145,35 @@ Public Class Form2СпецификацияTests
         Assert.Contains("Болт М12|6", f.DataGridView5.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(2).Value & "|" & r.Cells(5).Value)))
     End Sub
 
+    ' Splitting an assembly in a list of two pink sections, each with a yellow category, numbers the categories and
+    ' their rows and leaves the section rows blank: the general list (DataGridView5), the calculated list of kind 1
+    ' (DataGridView13) and the general list of the preliminary specification (Form200).
+    <Fact>
+    Public Sub SplitAssemblyLeavesSectionRowsUnnumbered()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form2, z = ZENTATIX.My.MyProject.Forms.Form200, v = f.VidSPEC
+        f.Show() : z.Show() : f.VidSPEC = 1
+        For Each t In {ZENTATIX.My.MyProject.Forms.Form1.Database1DataSet1.Каталог, ZENTATIX.My.MyProject.Forms.Совместная_работа_ZENTATIX.Database1DataSet1.Каталог}
+            t.Clear() : Row(t, "1", "Болт М12", "2", "Болт", "6", "Метизы", "10", "Завод", "13", "шт.")
+        Next
+        For Each g In {f.DataGridView5, f.DataGridView13, z.DataGridView5}
+            g.Rows.Clear()
+            For Each r In {New Object() {"", "Раздел A"}, New Object() {"1", "Метизы"}, New Object() {"1.1", "Узел", "У-1", "Завод", "шт.", "2", "", "", Nothing, "", "Болт М12 Завод*3*шт."}, New Object() {"", "Раздел B"}, New Object() {"2", "Провод"}, New Object() {"2.1", "Провод", "СИП-2", "Завод", "м", "100"}}
+                Dim n = g.Rows.Add(r)
+                If r(0) = "" Then
+                    For Each c As DataGridViewCell In g.Rows(n).Cells : c.Style.BackColor = System.Drawing.Color.FromArgb(255, 192, 192) : Next
+                ElseIf Not r(0).Contains(".") Then
+                    g(1, n).Style.BackColor = System.Drawing.Color.Yellow
+                End If
+            Next
+            g.Columns(11).Visible = True : g.CurrentCell = g(11, 2)
+            Answer("Yes", 1)
+            GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(11, 2)})
+            Assert.Equal({"", "1", "1.1", "", "2", "2.1"}, g.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)))
+            Assert.Equal("Болт М12|6", g(2, 2).Value & "|" & g(5, 2).Value)
+        Next
+        f.VidSPEC = v : z.Hide()
+    End Sub
+
     ' «Добавить цепь»: a second wire row, and the project's poles for two wires (П3) in place of those for one.
     <Fact>
     Public Sub AddCircuitListsPolesForTwoWires()
