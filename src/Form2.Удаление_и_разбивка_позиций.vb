@@ -885,8 +885,8 @@ promejytok:
                         Next
                         'перенумеруем строки
                         Try
-                            ' Full renumbering. Green in column 0 marks a section row, which gets
-                            ' an empty number. Yellow in column 1 marks a group header, which gets
+                            ' Full renumbering. Green or pink in column 0 marks a section row,
+                            ' which gets an empty number. Yellow in column 1 marks a group header, which gets
                             ' N and resets the member counter. For example, yellow, plain, plain,
                             ' yellow, plain become 1, 1.1, 1.2, 2, 2.1.
                             Dim yy% = 1
@@ -896,7 +896,7 @@ promejytok:
                                 With DataGridView130
 
                                     ' Section rows carry no number.
-                                    If DataGridView130.Item(0, item).Style.BackColor <> Color.Green Then
+                                    If DataGridView130.Item(0, item).Style.BackColor <> Color.Green And DataGridView130.Item(0, item).Style.BackColor <> Color.FromArgb(255, 192, 192) Then
                                         If DataGridView130.Item(1, item).Style.BackColor = Color.Yellow Then
                                             ' Number the header.
                                             DataGridView130.Item(0, item).Value = CStr(yy)

@@ -174,6 +174,26 @@ Public Class Form2СпецификацияTests
         f.VidSPEC = v : z.Hide()
     End Sub
 
+    ' Deleting a whole category from the per-pole list of two pink sections numbers the categories left and their
+    ' rows and leaves the section rows blank.
+    <Fact>
+    Public Sub DeletingAPerPoleCategoryLeavesSectionRowsUnnumbered()
+        Dim f = ZENTATIX.My.MyProject.Forms.Form2, g = f.DataGridView500
+        f.Show() : g.Rows.Clear()
+        For Each r In {New Object() {"", "Раздел A"}, New Object() {"1", "Метизы"}, New Object() {"1.1", "Болт", "Болт М12"}, New Object() {"1.2", "Гайка", "Гайка М12"}, New Object() {"", "Раздел B"}, New Object() {"2", "Провод"}, New Object() {"2.1", "Провод", "СИП-2"}}
+            Dim n = g.Rows.Add(r)
+            If r(0) = "" Then
+                For Each c As DataGridViewCell In g.Rows(n).Cells : c.Style.BackColor = System.Drawing.Color.FromArgb(255, 192, 192) : Next
+            ElseIf Not r(0).Contains(".") Then
+                g(1, n).Style.BackColor = System.Drawing.Color.Yellow
+            End If
+        Next
+        g.CurrentCell = g(12, 1)
+        Answer("Yes", 1)
+        GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(12, 1)})
+        Assert.Equal({"|Раздел A", "|Раздел B", "1|Провод", "1.1|Провод"}, g.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value & "|" & r.Cells(1).Value))
+    End Sub
+
     ' «Добавить цепь»: a second wire row, and the project's poles for two wires (П3) in place of those for one.
     <Fact>
     Public Sub AddCircuitListsPolesForTwoWires()
