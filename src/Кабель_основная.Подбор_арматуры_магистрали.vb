@@ -162,8 +162,8 @@ www:
                                     otv1 = otv1.Remove(0, 1)
                                 End If
                                 ' Special case for exactly "4" pieces on a СИП-2 main line: 3
-                                ' clamps for the phase cores and 1 for the neutral, which sums
-                                ' back to 4.
+                                ' clamps for the phase cores and 1 for the neutral, shared over
+                                ' the entries of prov as below, which sums back to 4.
                                 If oldspec(i * 3 + 4) = "4" And t1.Contains("СИП-2") Then
                                     Try
                                         Dim kolNaidennyh = 0
@@ -230,21 +230,21 @@ www:
                                                         ' the decimal mark.
                                                         If magsips = magf And fazaNaidena = 0 Then
                                                             If zametka = "" Then
-                                                                zametka = zametka + Первоначальная_База.DataGridView2.Item(1, j).Value + " " + Первоначальная_База.DataGridView2.Item(DISTANCE, j).Value + "*" + "3" + "*" + "шт."
+                                                                zametka = zametka + Первоначальная_База.DataGridView2.Item(1, j).Value + " " + Первоначальная_База.DataGridView2.Item(DISTANCE, j).Value + "*" + CStr(3 / prrv.Length) + "*" + "шт."
                                                             Else
-                                                                zametka = zametka + "*" + Первоначальная_База.DataGridView2.Item(1, j).Value + " " + Первоначальная_База.DataGridView2.Item(DISTANCE, j).Value + "*" + "3" + "*" + "шт."
+                                                                zametka = zametka + "*" + Первоначальная_База.DataGridView2.Item(1, j).Value + " " + Первоначальная_База.DataGridView2.Item(DISTANCE, j).Value + "*" + CStr(3 / prrv.Length) + "*" + "шт."
                                                             End If
                                                             kolNaidennyh = kolNaidennyh + 1
                                                             fazaNaidena = 1
                                                         End If
                                                         ' If phase and neutral sections are equal, one
-                                                        ' analogue receives both 3 and 1. The merge below
-                                                        ' then sums them to 4.
+                                                        ' analogue receives both shares (3 and 1 for one
+                                                        ' entry). The merge below then sums them to 4.
                                                         If magsipsneutr.Replace(".", ",") = magf.Replace(".", ",") And neitralNaiden = 0 Then
                                                             If zametka = "" Then
-                                                                zametka = zametka + Первоначальная_База.DataGridView2.Item(1, j).Value + " " + Первоначальная_База.DataGridView2.Item(DISTANCE, j).Value + "*" + "1" + "*" + "шт."
+                                                                zametka = zametka + Первоначальная_База.DataGridView2.Item(1, j).Value + " " + Первоначальная_База.DataGridView2.Item(DISTANCE, j).Value + "*" + CStr(1 / prrv.Length) + "*" + "шт."
                                                             Else
-                                                                zametka = zametka + "*" + Первоначальная_База.DataGridView2.Item(1, j).Value + " " + Первоначальная_База.DataGridView2.Item(DISTANCE, j).Value + "*" + "1" + "*" + "шт."
+                                                                zametka = zametka + "*" + Первоначальная_База.DataGridView2.Item(1, j).Value + " " + Первоначальная_База.DataGridView2.Item(DISTANCE, j).Value + "*" + CStr(1 / prrv.Length) + "*" + "шт."
                                                             End If
                                                             kolNaidennyh = kolNaidennyh + 1
                                                             neitralNaiden = 1
@@ -265,17 +265,17 @@ www:
                                                             ' is filled by one analogue only.
                                                             If CDbl(magsips) >= CDbl(magf11(0)) And CDbl(magsips) <= CDbl(magf11(1)) And CDbl(otvsips) >= CDbl(magf22(0)) And CDbl(otvsips) <= CDbl(magf22(1)) And fazaNaidena = 0 Then
                                                                 If zametka = "" Then
-                                                                    zametka = zametka + Первоначальная_База.DataGridView2.Item(1, j).Value + " " + Первоначальная_База.DataGridView2.Item(DISTANCE, j).Value + "*" + "3" + "*" + "шт."
+                                                                    zametka = zametka + Первоначальная_База.DataGridView2.Item(1, j).Value + " " + Первоначальная_База.DataGridView2.Item(DISTANCE, j).Value + "*" + CStr(3 / prrv.Length) + "*" + "шт."
                                                                 Else
-                                                                    zametka = zametka + "*" + Первоначальная_База.DataGridView2.Item(1, j).Value + " " + Первоначальная_База.DataGridView2.Item(DISTANCE, j).Value + "*" + "3" + "*" + "шт."
+                                                                    zametka = zametka + "*" + Первоначальная_База.DataGridView2.Item(1, j).Value + " " + Первоначальная_База.DataGridView2.Item(DISTANCE, j).Value + "*" + CStr(3 / prrv.Length) + "*" + "шт."
                                                                 End If
                                                                 fazaNaidena = 1
                                                             End If
                                                             If CDbl(magsipsneutr) >= CDbl(magf11(0)) And CDbl(magsipsneutr) <= CDbl(magf11(1)) And CDbl(otvneutr) >= CDbl(magf22(0)) And CDbl(otvneutr) <= CDbl(magf22(1)) And neitralNaiden = 0 Then
                                                                 If zametka = "" Then
-                                                                    zametka = zametka + Первоначальная_База.DataGridView2.Item(1, j).Value + " " + Первоначальная_База.DataGridView2.Item(DISTANCE, j).Value + "*" + "1" + "*" + "шт."
+                                                                    zametka = zametka + Первоначальная_База.DataGridView2.Item(1, j).Value + " " + Первоначальная_База.DataGridView2.Item(DISTANCE, j).Value + "*" + CStr(1 / prrv.Length) + "*" + "шт."
                                                                 Else
-                                                                    zametka = zametka + "*" + Первоначальная_База.DataGridView2.Item(1, j).Value + " " + Первоначальная_База.DataGridView2.Item(DISTANCE, j).Value + "*" + "1" + "*" + "шт."
+                                                                    zametka = zametka + "*" + Первоначальная_База.DataGridView2.Item(1, j).Value + " " + Первоначальная_База.DataGridView2.Item(DISTANCE, j).Value + "*" + CStr(1 / prrv.Length) + "*" + "шт."
                                                                 End If
                                                                 neitralNaiden = 1
                                                             End If

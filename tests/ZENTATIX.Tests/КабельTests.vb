@@ -665,4 +665,30 @@ Public Class КабельTests
         f.Close()
     End Sub
 
+    ' Main-branch fittings (SPECmag): a set of 4 clamps on two СИП-2 main lines with their branches is shared
+    ' between the pairs as the other fittings are, so the analogue's 3 phase and 1 neutral clamps make 4 in all.
+    <Fact>
+    Public Sub ЗажимыМагистралиНаДвухЛиниях()
+        Dim f = Открыть("")
+        Dim b = ZENTATIX.My.MyProject.Forms.Первоначальная_База
+        Dim k = CType(b.DataGridView2.DataSource, DataView).Table, p = CType(b.DataGridView5.DataSource, DataView).Table
+        For Each r In k.Select() : r.Delete() : Next
+        For Each r In p.Select() : r.Delete() : Next
+        For Each s In {"Зажим|ОТВ|Зажим П||", "Зажим|П||Сечение жилы, мм2|70"}
+            Dim v = s.Split("|"c), r = k.NewRow()
+            For i = 1 To 29 : r(i) = "" : Next
+            r(1) = v(0) : r(10) = v(1) : r(14) = v(2) : r(8) = v(3) : r(9) = v(4) : r(16) = "СИП-2" : r(17) = "СИП-4"
+            k.Rows.Add(r)
+        Next
+        Dim w = p.NewRow()
+        w(1) = "СИП-2" : w(2) = "3х70+1х70" : w(11) = "70" : w(15) = "70"
+        p.Rows.Add(w)
+        f.marcaOPOR = ""
+        Dim spec As Object = "1*2*3*Зажим ОТВ*4*шт."
+        f.SPECmag(spec, "СИП-2 3х70+1х70; СИП-2 3х70+1х70", "СИП-4 4х25; СИП-4 4х25")
+        Assert.Equal("1*2*3*Зажим П*4*шт.", spec)
+        k.RejectChanges() : p.RejectChanges()
+        f.Close()
+    End Sub
+
 End Class
