@@ -295,8 +295,13 @@ Partial Class Кабель_основная
             End Try
             If koffBL = 2 Then
                 Try
-                    dyn(44).value = CDbl(TextBox26.Text)
-                    dyn(42).value = CDbl(TextBox27.Text)
+                    ' A length or width that is no number is reported; the attributes below are still written.
+                    Try
+                        dyn(44).value = CDbl(TextBox26.Text)
+                        dyn(42).value = CDbl(TextBox27.Text)
+                    Catch ex As Exception
+                        MsgBox(ex.Message, vbSystemModal + vbCritical, "Ошибка")
+                    End Try
                     If CheckBox15.Checked Then
                         dyn(58).value = "С колодцем"
                     Else
