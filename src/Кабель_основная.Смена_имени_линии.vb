@@ -71,14 +71,13 @@ Partial Public Class Кабель_основная
                                         ComboBox7.Items.Add(shag21(jj * 6))
                                     Next
                                     ' With fewer than six fields no mark is added, so this throws
-                                    ' and the catch below leaves the handler before the layer
-                                    ' move.
+                                    ' and the catch below ends the lookup; the layer move still
+                                    ' runs.
                                     ComboBox7.SelectedIndex = 0
                                 End If
                             Next
                         End If
                     Catch ex As Exception
-                        Exit Sub
                     End Try
                 Catch ex As Exception
                 End Try
