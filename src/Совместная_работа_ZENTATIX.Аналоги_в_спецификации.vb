@@ -113,8 +113,8 @@ Partial Public Class Совместная_работа_ZENTATIX
                                 ' the name matches the catalogue.
                                 If pr1.StartsWith(" ") Then pr1 = pr1.Remove(0, 1)
                                 ' Quantities 4 and 5, compared as text, are split for СИП-2 wires
-                                ' into 3 + 1 and 4 + 1 pieces. Each part is matched to its own
-                                ' cross-section.
+                                ' into 3 + 1 and 4 + 1 pieces, each shared over the wires as the
+                                ' other lines are. Each part is matched to its own cross-section.
                                 If (speclist(i * 3 + 2) = "5" Or speclist(i * 3 + 2) = "4") And pr1.Contains("СИП-2") Then
                                     Try
                                         Dim qq1 As Integer = 0
@@ -170,24 +170,24 @@ Partial Public Class Совместная_работа_ZENTATIX
                                                         If sech <> "" Then
                                                             ' A value like "16-95" is an inclusive range read
                                                             ' with CDbl under the current culture. A prov105 of
-                                                            ' 50 gives the analog 3 pieces, and a prov104 of 25
-                                                            ' adds 1 more.
+                                                            ' 50 gives the analog this wire's share of 3 pieces,
+                                                            ' and a prov104 of 25 adds its share of 1 more.
                                                             If sech.Contains("-") Then
                                                                 Dim diap() As String = sech.Split("-")
                                                                 If diap.Length = 2 Then
                                                                     If CDbl(prov105) >= CDbl(diap(0)) And CDbl(prov105) <= CDbl(diap(1)) Then
                                                                         If analogi_spec = "" Then
-                                                                            analogi_spec = analogi_spec + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "3" + "*" + "шт."
+                                                                            analogi_spec = analogi_spec + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + CStr(3 / prov1.Length) + "*" + "шт."
                                                                         Else
-                                                                            analogi_spec = analogi_spec + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "3" + "*" + "шт."
+                                                                            analogi_spec = analogi_spec + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + CStr(3 / prov1.Length) + "*" + "шт."
                                                                         End If
                                                                         qq1 = qq1 + 1
                                                                     End If
                                                                     If CDbl(prov104) >= CDbl(diap(0)) And CDbl(prov104) <= CDbl(diap(1)) Then
                                                                         If analogi_spec = "" Then
-                                                                            analogi_spec = analogi_spec + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "1" + "*" + "шт."
+                                                                            analogi_spec = analogi_spec + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + CStr(1 / prov1.Length) + "*" + "шт."
                                                                         Else
-                                                                            analogi_spec = analogi_spec + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "1" + "*" + "шт."
+                                                                            analogi_spec = analogi_spec + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + CStr(1 / prov1.Length) + "*" + "шт."
                                                                         End If
                                                                         qq1 = qq1 + 1
                                                                     End If
@@ -198,17 +198,17 @@ Partial Public Class Совместная_работа_ZENTATIX
                                                                 ' treats "2.5" and "2,5" alike.
                                                                 If prov105 = sech Then
                                                                     If analogi_spec = "" Then
-                                                                        analogi_spec = analogi_spec + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "3" + "*" + "шт."
+                                                                        analogi_spec = analogi_spec + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + CStr(3 / prov1.Length) + "*" + "шт."
                                                                     Else
-                                                                        analogi_spec = analogi_spec + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "3" + "*" + "шт."
+                                                                        analogi_spec = analogi_spec + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + CStr(3 / prov1.Length) + "*" + "шт."
                                                                     End If
                                                                     qq1 = qq1 + 1
                                                                 End If
                                                                 If prov104.Replace(".", ",") = sech.Replace(".", ",") Then
                                                                     If analogi_spec = "" Then
-                                                                        analogi_spec = analogi_spec + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "1" + "*" + "шт."
+                                                                        analogi_spec = analogi_spec + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + CStr(1 / prov1.Length) + "*" + "шт."
                                                                     Else
-                                                                        analogi_spec = analogi_spec + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "1" + "*" + "шт."
+                                                                        analogi_spec = analogi_spec + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + CStr(1 / prov1.Length) + "*" + "шт."
                                                                     End If
                                                                     qq1 = qq1 + 1
                                                                 End If
@@ -233,17 +233,17 @@ Partial Public Class Совместная_работа_ZENTATIX
                                                                 ' magistral and the branch range of the same analog.
                                                                 If CDbl(prov105) >= CDbl(mag(0)) And CDbl(prov105) <= CDbl(mag(1)) And CDbl(prov105) >= CDbl(otvD(0)) And CDbl(prov105) <= CDbl(otvD(1)) Then
                                                                     If analogi_spec = "" Then
-                                                                        analogi_spec = analogi_spec + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "3" + "*" + "шт."
+                                                                        analogi_spec = analogi_spec + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + CStr(3 / prov1.Length) + "*" + "шт."
                                                                     Else
-                                                                        analogi_spec = analogi_spec + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "3" + "*" + "шт."
+                                                                        analogi_spec = analogi_spec + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + CStr(3 / prov1.Length) + "*" + "шт."
                                                                     End If
                                                                     qq1 = qq1 + 1
                                                                 End If
                                                                 If CDbl(prov104) >= CDbl(mag(0)) And CDbl(prov104) <= CDbl(mag(1)) And CDbl(prov104) >= CDbl(otvD(0)) And CDbl(prov104) <= CDbl(otvD(1)) Then
                                                                     If analogi_spec = "" Then
-                                                                        analogi_spec = analogi_spec + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "1" + "*" + "шт."
+                                                                        analogi_spec = analogi_spec + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + CStr(1 / prov1.Length) + "*" + "шт."
                                                                     Else
-                                                                        analogi_spec = analogi_spec + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "1" + "*" + "шт."
+                                                                        analogi_spec = analogi_spec + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + CStr(1 / prov1.Length) + "*" + "шт."
                                                                     End If
                                                                     qq1 = qq1 + 1
                                                                 End If
@@ -257,24 +257,25 @@ Partial Public Class Совместная_работа_ZENTATIX
                                                         End If
                                                     End If
                                                     ' Quantity 5 gives 4 pieces at the first
-                                                    ' cross-section and 1 at the second. qq1 bit 1 marks
+                                                    ' cross-section and 1 at the second, each shared
+                                                    ' over the wires. qq1 bit 1 marks
                                                     ' the 4-piece line and bit 2 the 1-piece line, so each
                                                     ' is taken once, from the first analog that fits it.
                                                     If speclist(i * 3 + 2) = "5" Then
                                                         If sech <> "" Then
                                                             If prov105 = sech And (qq1 And 1) = 0 Then
                                                                 If analogi_spec = "" Then
-                                                                    analogi_spec = analogi_spec + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "4" + "*" + "шт."
+                                                                    analogi_spec = analogi_spec + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + CStr(4 / prov1.Length) + "*" + "шт."
                                                                 Else
-                                                                    analogi_spec = analogi_spec + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "4" + "*" + "шт."
+                                                                    analogi_spec = analogi_spec + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + CStr(4 / prov1.Length) + "*" + "шт."
                                                                 End If
                                                                 qq1 = qq1 + 1
                                                             End If
                                                             If prov104.Replace(".", ",") = sech.Replace(".", ",") And (qq1 And 2) = 0 Then
                                                                 If analogi_spec = "" Then
-                                                                    analogi_spec = analogi_spec + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "1" + "*" + "шт."
+                                                                    analogi_spec = analogi_spec + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + CStr(1 / prov1.Length) + "*" + "шт."
                                                                 Else
-                                                                    analogi_spec = analogi_spec + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "1" + "*" + "шт."
+                                                                    analogi_spec = analogi_spec + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + CStr(1 / prov1.Length) + "*" + "шт."
                                                                 End If
                                                                 qq1 = qq1 + 2
                                                             End If
@@ -289,17 +290,17 @@ Partial Public Class Совместная_работа_ZENTATIX
                                                             If mag.Length = 2 And otvD.Length = 2 Then
                                                                 If CDbl(prov105) >= CDbl(mag(0)) And CDbl(prov105) <= CDbl(mag(1)) And CDbl(prov105) >= CDbl(otvD(0)) And CDbl(prov105) <= CDbl(otvD(1)) Then
                                                                     If analogi_spec = "" Then
-                                                                        analogi_spec = analogi_spec + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "4" + "*" + "шт."
+                                                                        analogi_spec = analogi_spec + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + CStr(4 / prov1.Length) + "*" + "шт."
                                                                     Else
-                                                                        analogi_spec = analogi_spec + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "4" + "*" + "шт."
+                                                                        analogi_spec = analogi_spec + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + CStr(4 / prov1.Length) + "*" + "шт."
                                                                     End If
                                                                     qq1 = qq1 + 1
                                                                 End If
                                                                 If CDbl(prov104) >= CDbl(mag(0)) And CDbl(prov104) <= CDbl(mag(1)) And CDbl(prov104) >= CDbl(otvD(0)) And CDbl(prov104) <= CDbl(otvD(1)) Then
                                                                     If analogi_spec = "" Then
-                                                                        analogi_spec = analogi_spec + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "1" + "*" + "шт."
+                                                                        analogi_spec = analogi_spec + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + CStr(1 / prov1.Length) + "*" + "шт."
                                                                     Else
-                                                                        analogi_spec = analogi_spec + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "1" + "*" + "шт."
+                                                                        analogi_spec = analogi_spec + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + CStr(1 / prov1.Length) + "*" + "шт."
                                                                     End If
                                                                     qq1 = qq1 + 1
                                                                 End If
@@ -460,17 +461,17 @@ Partial Public Class Совместная_работа_ZENTATIX
                                                     If sech <> "" Then
                                                         If prov105 = sech And (qq1 And 1) = 0 Then
                                                             If analogi_spec = "" Then
-                                                                analogi_spec = analogi_spec + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "3" + "*" + "шт."
+                                                                analogi_spec = analogi_spec + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + CStr(3 / prov1.Length) + "*" + "шт."
                                                             Else
-                                                                analogi_spec = analogi_spec + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "3" + "*" + "шт."
+                                                                analogi_spec = analogi_spec + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + CStr(3 / prov1.Length) + "*" + "шт."
                                                             End If
                                                             qq1 = qq1 + 1
                                                         End If
                                                         If prov104.Replace(".", ",") = sech.Replace(".", ",") And (qq1 And 2) = 0 Then
                                                             If analogi_spec = "" Then
-                                                                analogi_spec = analogi_spec + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "1" + "*" + "шт."
+                                                                analogi_spec = analogi_spec + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + CStr(1 / prov1.Length) + "*" + "шт."
                                                             Else
-                                                                analogi_spec = analogi_spec + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "1" + "*" + "шт."
+                                                                analogi_spec = analogi_spec + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + CStr(1 / prov1.Length) + "*" + "шт."
                                                             End If
                                                             qq1 = qq1 + 2
                                                         End If
@@ -487,17 +488,17 @@ Partial Public Class Совместная_работа_ZENTATIX
                                                             ' analogs here.
                                                             If CDbl(prov105) >= CDbl(mag(0)) And CDbl(prov105) <= CDbl(mag(1)) And CDbl(otot5) >= CDbl(otvD(0)) And CDbl(otot5) <= CDbl(otvD(1)) And qq1 = 0 Then
                                                                 If analogi_spec = "" Then
-                                                                    analogi_spec = analogi_spec + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "3" + "*" + "шт."
+                                                                    analogi_spec = analogi_spec + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + CStr(3 / prov1.Length) + "*" + "шт."
                                                                 Else
-                                                                    analogi_spec = analogi_spec + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "3" + "*" + "шт."
+                                                                    analogi_spec = analogi_spec + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + CStr(3 / prov1.Length) + "*" + "шт."
                                                                 End If
                                                                 qq1 = qq1 + 1
                                                             End If
                                                             If CDbl(prov104) >= CDbl(mag(0)) And CDbl(prov104) <= CDbl(mag(1)) And CDbl(otot4) >= CDbl(otvD(0)) And CDbl(otot4) <= CDbl(otvD(1)) And qq1 = 1 Then
                                                                 If analogi_spec = "" Then
-                                                                    analogi_spec = analogi_spec + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "1" + "*" + "шт."
+                                                                    analogi_spec = analogi_spec + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + CStr(1 / prov1.Length) + "*" + "шт."
                                                                 Else
-                                                                    analogi_spec = analogi_spec + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + "1" + "*" + "шт."
+                                                                    analogi_spec = analogi_spec + "*" + Database1DataSet1.Каталог.Rows(j).Item(1) + " " + Database1DataSet1.Каталог.Rows(j).Item(DISTANCE) + "*" + CStr(1 / prov1.Length) + "*" + "шт."
                                                                 End If
                                                                 qq1 = qq1 + 1
                                                             End If

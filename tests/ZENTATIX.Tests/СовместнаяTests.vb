@@ -163,6 +163,29 @@ Public Class СовместнаяTests
         Assert.Equal("x*Зажим B1 Завод*4*шт.*Зажим B3 Завод*1*шт.", spec)
     End Sub
 
+    ' 4 and then 5 clamps of an item for two СИП-2 wires of phase and neutral section 70, its analog B1 fitting 70:
+    ' the 3+1 and 4+1 pieces are shared over the two wires, so B1 takes 4 and 5 in all, not 8 and 10.
+    <Fact>
+    Public Sub ClampsOfTwoWiresAreShared()
+        Dim z = ZENTATIX.My.MyProject.Forms.Совместная_работа_ZENTATIX, ds = z.Database1DataSet1
+        ds.Каталог.Clear() : ds.Провода_Ункомтех.Clear()
+        Form2СпецификацияTests.Row(ds.Провода_Ункомтех, "1", "СИП-2", "2", "3х70+1х70", "11", "70", "15", "70")
+        For Each c In {"A", "B1"}
+            Dim r = ds.Каталог.NewRow()
+            For j = 1 To 22 : If j <> 7 Then r(j) = ""
+            Next
+            r(0) = ds.Каталог.Rows.Count + 1 : r(1) = "Зажим " & c : r(10) = "Завод" : r(13) = "шт."
+            If c = "A" Then r(14) = "Зажим B1 Завод" : r(16) = "СИП-2 3х70+1х70" Else r(8) = "Сечение жилы, мм2" : r(9) = "70"
+            ds.Каталог.Rows.Add(r)
+        Next
+        z.marcaOPOR = ""
+        For Each n In {"4", "5"}
+            Dim spec As Object = "x*Зажим A Завод*" & n & "*шт."
+            z.SPECdop(spec, "СИП-2 3х70+1х70; СИП-2 3х70+1х70", "")
+            Assert.Equal("x*Зажим B1 Завод*" & n & "*шт.", spec)
+        Next
+    End Sub
+
     <Runtime.InteropServices.DllImport("libX11")> Private Shared Function XOpenDisplay(d As IntPtr) As IntPtr
     End Function
     <Runtime.InteropServices.DllImport("libX11")> Private Shared Function XDefaultRootWindow(d As IntPtr) As IntPtr
