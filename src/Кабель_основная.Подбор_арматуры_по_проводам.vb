@@ -110,7 +110,7 @@ Partial Public Class Кабель_основная
                                 ' Removes just one leading space, as left by a "; " separator.
                                 If otv1.StartsWith(" ") Then otv1 = otv1.Remove(0, 1)
                                 ' Quantities 4 and 5 for СИП-2 conductors are matched by
-                                ' cross-section instead of split evenly.
+                                ' cross-section, each piece count split evenly over the conductors.
                                 If (a(k * 3 + 2) = "5" Or a(k * 3 + 2) = "4") And otv1.Contains("СИП-2") = True Then
                                     Try
                                         Dim kolprov = 0
@@ -152,7 +152,8 @@ Partial Public Class Кабель_основная
                                                             sechenieOtv = znachParam(i1)
                                                         End If
                                                     Next
-                                                    ' The piece counts add up to the item quantity.
+                                                    ' The piece counts, each shared over the conductors,
+                                                    ' add up to the item quantity.
                                                     ' Quantity 4 yields 3 pieces for the column-11 value
                                                     ' plus 1 for the column-15 value. Quantity 5 yields
                                                     ' 4 plus 1.
@@ -169,17 +170,17 @@ Partial Public Class Кабель_основная
                                                                 If diapazon.Length = 2 Then
                                                                     If CDbl(oom1) >= CDbl(diapazon(0)) And CDbl(oom1) <= CDbl(diapazon(1)) Then
                                                                         If otv3 = "" Then
-                                                                            otv3 = otv3 + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + ("3") + "*" + "шт."
+                                                                            otv3 = otv3 + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + CStr(3 / otvet1.Length) + "*" + "шт."
                                                                         Else
-                                                                            otv3 = otv3 + "*" + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + ("3") + "*" + "шт."
+                                                                            otv3 = otv3 + "*" + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + CStr(3 / otvet1.Length) + "*" + "шт."
                                                                         End If
                                                                         kolprov += 1
                                                                     End If
                                                                     If CDbl(oom11) >= CDbl(diapazon(0)) And CDbl(oom11) <= CDbl(diapazon(1)) Then
                                                                         If otv3 = "" Then
-                                                                            otv3 = otv3 + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + ("1") + "*" + "шт."
+                                                                            otv3 = otv3 + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + CStr(1 / otvet1.Length) + "*" + "шт."
                                                                         Else
-                                                                            otv3 = otv3 + "*" + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + ("1") + "*" + "шт."
+                                                                            otv3 = otv3 + "*" + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + CStr(1 / otvet1.Length) + "*" + "шт."
                                                                         End If
                                                                         kolprov += 1
                                                                     End If
@@ -190,17 +191,17 @@ Partial Public Class Кабель_основная
                                                                 ' comparing.
                                                                 If oom1 = sechenie Then
                                                                     If otv3 = "" Then
-                                                                        otv3 = otv3 + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + ("3") + "*" + "шт."
+                                                                        otv3 = otv3 + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + CStr(3 / otvet1.Length) + "*" + "шт."
                                                                     Else
-                                                                        otv3 = otv3 + "*" + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + ("3") + "*" + "шт."
+                                                                        otv3 = otv3 + "*" + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + CStr(3 / otvet1.Length) + "*" + "шт."
                                                                     End If
                                                                     kolprov += 1
                                                                 End If
                                                                 If oom11.Replace(".", ",") = sechenie.Replace(".", ",") Then
                                                                     If otv3 = "" Then
-                                                                        otv3 = otv3 + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + ("1") + "*" + "шт."
+                                                                        otv3 = otv3 + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + CStr(1 / otvet1.Length) + "*" + "шт."
                                                                     Else
-                                                                        otv3 = otv3 + "*" + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + ("1") + "*" + "шт."
+                                                                        otv3 = otv3 + "*" + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + CStr(1 / otvet1.Length) + "*" + "шт."
                                                                     End If
                                                                     kolprov += 1
                                                                 End If
@@ -223,17 +224,17 @@ Partial Public Class Кабель_основная
                                                                 ' the branch range.
                                                                 If CDbl(oom1) >= CDbl(snach(0)) And CDbl(oom1) <= CDbl(snach(1)) And CDbl(oom1) >= CDbl(snach1(0)) And CDbl(oom1) <= CDbl(snach1(1)) Then
                                                                     If otv3 = "" Then
-                                                                        otv3 = otv3 + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + ("3") + "*" + "шт."
+                                                                        otv3 = otv3 + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + CStr(3 / otvet1.Length) + "*" + "шт."
                                                                     Else
-                                                                        otv3 = otv3 + "*" + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + ("3") + "*" + "шт."
+                                                                        otv3 = otv3 + "*" + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + CStr(3 / otvet1.Length) + "*" + "шт."
                                                                     End If
                                                                     kolprov += 1
                                                                 End If
                                                                 If CDbl(oom11) >= CDbl(snach(0)) And CDbl(oom11) <= CDbl(snach(1)) And CDbl(oom11) >= CDbl(snach1(0)) And CDbl(oom11) <= CDbl(snach1(1)) Then
                                                                     If otv3 = "" Then
-                                                                        otv3 = otv3 + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + ("1") + "*" + "шт."
+                                                                        otv3 = otv3 + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + CStr(1 / otvet1.Length) + "*" + "шт."
                                                                     Else
-                                                                        otv3 = otv3 + "*" + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + ("1") + "*" + "шт."
+                                                                        otv3 = otv3 + "*" + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + CStr(1 / otvet1.Length) + "*" + "шт."
                                                                     End If
                                                                     kolprov += 1
                                                                 End If
@@ -246,17 +247,17 @@ Partial Public Class Кабель_основная
                                                         If sechenie <> "" Then
                                                             If oom1 = sechenie And (kolprov And 1) = 0 Then
                                                                 If otv3 = "" Then
-                                                                    otv3 = otv3 + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + ("4") + "*" + "шт."
+                                                                    otv3 = otv3 + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + CStr(4 / otvet1.Length) + "*" + "шт."
                                                                 Else
-                                                                    otv3 = otv3 + "*" + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + ("4") + "*" + "шт."
+                                                                    otv3 = otv3 + "*" + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + CStr(4 / otvet1.Length) + "*" + "шт."
                                                                 End If
                                                                 kolprov += 1
                                                             End If
                                                             If oom11.Replace(".", ",") = sechenie.Replace(".", ",") And (kolprov And 2) = 0 Then
                                                                 If otv3 = "" Then
-                                                                    otv3 = otv3 + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + ("1") + "*" + "шт."
+                                                                    otv3 = otv3 + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + CStr(1 / otvet1.Length) + "*" + "шт."
                                                                 Else
-                                                                    otv3 = otv3 + "*" + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + ("1") + "*" + "шт."
+                                                                    otv3 = otv3 + "*" + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + CStr(1 / otvet1.Length) + "*" + "шт."
                                                                 End If
                                                                 kolprov += 2
                                                             End If
@@ -273,17 +274,17 @@ Partial Public Class Кабель_основная
                                                             If snach.Length = 2 And snach1.Length = 2 Then
                                                                 If CDbl(oom1) >= CDbl(snach(0)) And CDbl(oom1) <= CDbl(snach(1)) And CDbl(oom1) >= CDbl(snach1(0)) And CDbl(oom1) <= CDbl(snach1(1)) Then
                                                                     If otv3 = "" Then
-                                                                        otv3 = otv3 + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + ("4") + "*" + "шт."
+                                                                        otv3 = otv3 + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + CStr(4 / otvet1.Length) + "*" + "шт."
                                                                     Else
-                                                                        otv3 = otv3 + "*" + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + ("4") + "*" + "шт."
+                                                                        otv3 = otv3 + "*" + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + CStr(4 / otvet1.Length) + "*" + "шт."
                                                                     End If
                                                                     kolprov += 1
                                                                 End If
                                                                 If CDbl(oom11) >= CDbl(snach(0)) And CDbl(oom11) <= CDbl(snach(1)) And CDbl(oom11) >= CDbl(snach1(0)) And CDbl(oom11) <= CDbl(snach1(1)) Then
                                                                     If otv3 = "" Then
-                                                                        otv3 = otv3 + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + ("1") + "*" + "шт."
+                                                                        otv3 = otv3 + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + CStr(1 / otvet1.Length) + "*" + "шт."
                                                                     Else
-                                                                        otv3 = otv3 + "*" + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + ("1") + "*" + "шт."
+                                                                        otv3 = otv3 + "*" + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + CStr(1 / otvet1.Length) + "*" + "шт."
                                                                     End If
                                                                     kolprov += 1
                                                                 End If
@@ -420,22 +421,22 @@ obrabotka:
                                                     Next
                                                     If sechenie <> "" Then
                                                         ' On an exact match the counts are always 3 and 1,
-                                                        ' whatever the item quantity.
+                                                        ' shared over the pairs, whatever the item quantity.
                                                         ' kolprov bit 1 marks the 3-piece entry and bit 2 the 1-piece entry, so each
                                                         ' is taken once, from the first alternative that fits it.
                                                         If ber1 = sechenie And (kolprov And 1) = 0 Then
                                                             If otv3 = "" Then
-                                                                otv3 = otv3 + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + ("3") + "*" + "шт."
+                                                                otv3 = otv3 + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + CStr(3 / otvet1.Length) + "*" + "шт."
                                                             Else
-                                                                otv3 = otv3 + "*" + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + ("3") + "*" + "шт."
+                                                                otv3 = otv3 + "*" + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + CStr(3 / otvet1.Length) + "*" + "шт."
                                                             End If
                                                             kolprov += 1
                                                         End If
                                                         If ber11.Replace(".", ",") = sechenie.Replace(".", ",") And (kolprov And 2) = 0 Then
                                                             If otv3 = "" Then
-                                                                otv3 = otv3 + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + ("1") + "*" + "шт."
+                                                                otv3 = otv3 + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + CStr(1 / otvet1.Length) + "*" + "шт."
                                                             Else
-                                                                otv3 = otv3 + "*" + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + ("1") + "*" + "шт."
+                                                                otv3 = otv3 + "*" + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + CStr(1 / otvet1.Length) + "*" + "шт."
                                                             End If
                                                             kolprov += 2
                                                         End If
@@ -451,17 +452,17 @@ obrabotka:
                                                             ' 1-piece entry only after the 3-piece one.
                                                             If CDbl(ber1) >= CDbl(snach(0)) And CDbl(ber1) <= CDbl(snach(1)) And CDbl(ber2) >= CDbl(snach1(0)) And CDbl(ber2) <= CDbl(snach1(1)) And kolprov = 0 Then
                                                                 If otv3 = "" Then
-                                                                    otv3 = otv3 + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + ("3") + "*" + "шт."
+                                                                    otv3 = otv3 + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + CStr(3 / otvet1.Length) + "*" + "шт."
                                                                 Else
-                                                                    otv3 = otv3 + "*" + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + ("3") + "*" + "шт."
+                                                                    otv3 = otv3 + "*" + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + CStr(3 / otvet1.Length) + "*" + "шт."
                                                                 End If
                                                                 kolprov += 1
                                                             End If
                                                             If CDbl(ber11) >= CDbl(snach(0)) And CDbl(ber11) <= CDbl(snach(1)) And CDbl(ber22) >= CDbl(snach1(0)) And CDbl(ber22) <= CDbl(snach1(1)) And kolprov = 1 Then
                                                                 If otv3 = "" Then
-                                                                    otv3 = otv3 + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + ("1") + "*" + "шт."
+                                                                    otv3 = otv3 + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + CStr(1 / otvet1.Length) + "*" + "шт."
                                                                 Else
-                                                                    otv3 = otv3 + "*" + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + ("1") + "*" + "шт."
+                                                                    otv3 = otv3 + "*" + Первоначальная_База.DataGridView2(1, j).Value + " " + Первоначальная_База.DataGridView2(DISTANCE, j).Value + "*" + CStr(1 / otvet1.Length) + "*" + "шт."
                                                                 End If
                                                                 kolprov += 1
                                                             End If
