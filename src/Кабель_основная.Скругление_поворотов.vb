@@ -25,8 +25,8 @@ Partial Public Class Кабель_основная
         ' For the ProgID string tested here, nothing is drawn or written, and DugaHandle comes
         ' back unchanged.
         If progIDstr <> "NanoCAD.Application" Then
-            ' Any exception ends the method silently. Arcs already drawn, handles already appended
-            ' and lengths already written all stay as they are.
+            ' Any exception ends the method and its message is shown. Arcs already drawn, handles
+            ' already appended and lengths already written all stay as they are.
             Try
                 Dim xab As Double = 0
                 Dim xap As Double = 0
@@ -809,12 +809,18 @@ Partial Public Class Кабель_основная
                     ArcLine11.Visible = False
 
                     ObjArc = Activdoc.ModelSpace.AddArc(qq, Rep, ArcLine1.Angle, ArcLine11.Angle)
-                    ' Here a failed layer assignment goes to the outer Catch, leaving this arc and
-                    ' both helper lines in the drawing. The section at 733 is then skipped.
-                    ObjArc.Layer = "Кабель_ВОЛС"
+                    ' As for the fibre above, a layer that cannot be set leaves the arc on its
+                    ' default layer and drawing goes on.
+                    Try
+                        ObjArc.Layer = "Кабель_ВОЛС"
+                    Catch ex As Exception
+                    End Try
 
                     ObjArc1 = Activdoc.ModelSpace.AddArc(qq, Rep, ArcLine11.Angle, ArcLine1.Angle)
-                    ObjArc1.Layer = "Кабель_ВОЛС"
+                    Try
+                        ObjArc1.Layer = "Кабель_ВОЛС"
+                    Catch ex As Exception
+                    End Try
 
                     If ObjArc.ArcLength > ObjArc1.ArcLength Then
                         ObjArc.Delete()
@@ -926,12 +932,16 @@ Partial Public Class Кабель_основная
                     ArcLine11.Visible = False
 
                     ObjArc = Activdoc.ModelSpace.AddArc(qq, Rap, ArcLine1.Angle, ArcLine11.Angle)
-                    ' A failed layer assignment here also ends the method through the outer Catch,
-                    ' before the choice between the two arcs is made.
-                    ObjArc.Layer = "Кабель_ВОЛС"
+                    Try
+                        ObjArc.Layer = "Кабель_ВОЛС"
+                    Catch ex As Exception
+                    End Try
 
                     ObjArc1 = Activdoc.ModelSpace.AddArc(qq, Rap, ArcLine11.Angle, ArcLine1.Angle)
-                    ObjArc1.Layer = "Кабель_ВОЛС"
+                    Try
+                        ObjArc1.Layer = "Кабель_ВОЛС"
+                    Catch ex As Exception
+                    End Try
 
                     If ObjArc.ArcLength > ObjArc1.ArcLength Then
                         ObjArc.Delete()
@@ -957,7 +967,7 @@ Partial Public Class Кабель_основная
 
 
             Catch ex As Exception
-
+                MsgBox(ex.Message, vbSystemModal + vbCritical, "Ошибка")
             End Try
         End If
     End Sub

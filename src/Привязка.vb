@@ -15,8 +15,8 @@ Partial Public Class Привязка
     ''' DugaHandle is empty the first handle is stored with no separator.
     ''' </summary>
     Public Sub SOPR(ByRef vardynamicblockproperties As Object, ByRef vardynamicblockpropertiespr As Object, ByVal radius As Double, ByVal T2() As Double, ByVal T3() As Double, ByVal sloy As String, ByRef DugaHandle As String)
-        ' Any error ends the method without a message. Lengths already written, arcs already added
-        ' and handles already appended to DugaHandle are all kept; nothing is undone.
+        ' Any error ends the method and its message is shown. Lengths already written, arcs already
+        ' added and handles already appended to DugaHandle are all kept; nothing is undone.
         Try
             Dim rasst1, rasst2, rasst3 As Double
             Dim rasst4 As Double = 0
@@ -616,12 +616,18 @@ Partial Public Class Привязка
 
                 duga1 = Activdoc.ModelSpace.AddArc(PP2, l6,
                     liniya1.Angle, liniya2.Angle)
-                ' An error setting this layer goes to the outer Catch and ends the method. Both
-                ' arcs, the hidden lines and the lengths written so far stay in the drawing.
-                duga1.Layer = "Кабель_ВОЛС"
+                ' As for the DISTANCE/12 cable, a layer that cannot be set leaves the arc on the
+                ' layer it was created on.
+                Try
+                    duga1.Layer = "Кабель_ВОЛС"
+                Catch ex As Exception
+                End Try
                 duga2 = Activdoc.ModelSpace.AddArc(PP2, l6,
                     liniya2.Angle, liniya1.Angle)
-                duga2.Layer = "Кабель_ВОЛС"
+                Try
+                    duga2.Layer = "Кабель_ВОЛС"
+                Catch ex As Exception
+                End Try
                 If duga1.ArcLength > duga2.ArcLength Then
                     duga1.Delete()
                     If DugaHandle = "" Then
@@ -716,12 +722,16 @@ Partial Public Class Привязка
 
                 duga1 = Activdoc.ModelSpace.AddArc(PP2, l2,
                     liniya1.Angle, liniya2.Angle)
-                ' As for the 29/31 cable, an error setting this layer ends the method and leaves
-                ' both arcs and the hidden lines in the drawing.
-                duga1.Layer = "Кабель_ВОЛС"
+                Try
+                    duga1.Layer = "Кабель_ВОЛС"
+                Catch ex As Exception
+                End Try
                 duga2 = Activdoc.ModelSpace.AddArc(PP2, l2,
                     liniya2.Angle, liniya1.Angle)
-                duga2.Layer = "Кабель_ВОЛС"
+                Try
+                    duga2.Layer = "Кабель_ВОЛС"
+                Catch ex As Exception
+                End Try
                 If duga1.ArcLength > duga2.ArcLength Then
                     duga1.Delete()
                     If DugaHandle = "" Then
@@ -744,7 +754,7 @@ Partial Public Class Привязка
             End If
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 End Class

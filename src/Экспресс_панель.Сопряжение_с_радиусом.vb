@@ -14,8 +14,8 @@ Partial Public Class Экспресс_панель
     ''' </summary>
     Public Sub SOPR(ByRef vardynamicblockproperties As Object, ByRef vardynamicblockpropertiespr As Object, radius As Double, T2 As Double(), T3 As Double(), sloy As String, ByRef DugaHandle As String)
 
-        ' Any exception ends the method silently. Lengths already written and arcs already drawn
-        ' stay in place, and DugaHandle keeps the handles recorded up to that point.
+        ' Any exception ends the method and its message is shown. Lengths already written and arcs
+        ' already drawn stay in place, and DugaHandle keeps the handles recorded up to that point.
         Try
             Dim Otrez1, Otrez2, Otrez3, Otrez4, Otrez5, Otrez6 As Double
             Dim Angle1, Angle2 As Double
@@ -580,11 +580,16 @@ Partial Public Class Экспресс_панель
                 Line2 = My.Forms.Кабель_основная.Activdoc.ModelSpace.AddLine(Centr, Kas2)
                 Line2.Visible = False
                 Duga1 = My.Forms.Кабель_основная.Activdoc.ModelSpace.AddArc(Centr, pz6, Line1.Angle, Line2.Angle)
-                ' This step has no local handler. If the layer cannot be set, control jumps to the
-                ' outer handler, and the two arcs and the hidden lines stay in the drawing.
-                Duga1.Layer = "Кабель_ВОЛС"
+                ' As above, a layer that cannot be set leaves the arc on the layer it was created on.
+                Try
+                    Duga1.Layer = "Кабель_ВОЛС"
+                Catch ex As Exception
+                End Try
                 Duga2 = My.Forms.Кабель_основная.Activdoc.ModelSpace.AddArc(Centr, pz6, Line2.Angle, Line1.Angle)
-                Duga2.Layer = "Кабель_ВОЛС"
+                Try
+                    Duga2.Layer = "Кабель_ВОЛС"
+                Catch ex As Exception
+                End Try
                 If Duga1.ArcLength > Duga2.ArcLength Then
                     Duga1.Delete()
                     If DugaHandle = "" Then
@@ -675,11 +680,15 @@ Partial Public Class Экспресс_панель
                 Line2 = My.Forms.Кабель_основная.Activdoc.ModelSpace.AddLine(Centr, Kas2)
                 Line2.Visible = False
                 Duga1 = My.Forms.Кабель_основная.Activdoc.ModelSpace.AddArc(Centr, pz2, Line1.Angle, Line2.Angle)
-                ' A failure here leaves Duga1 and both hidden lines in the drawing, because the
-                ' outer handler does not delete them.
-                Duga1.Layer = "Кабель_ВОЛС"
+                Try
+                    Duga1.Layer = "Кабель_ВОЛС"
+                Catch ex As Exception
+                End Try
                 Duga2 = My.Forms.Кабель_основная.Activdoc.ModelSpace.AddArc(Centr, pz2, Line2.Angle, Line1.Angle)
-                Duga2.Layer = "Кабель_ВОЛС"
+                Try
+                    Duga2.Layer = "Кабель_ВОЛС"
+                Catch ex As Exception
+                End Try
                 If Duga1.ArcLength > Duga2.ArcLength Then
                     Duga1.Delete()
                     If DugaHandle = "" Then
@@ -701,6 +710,7 @@ Partial Public Class Экспресс_панель
             End If
 
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
     End Sub

@@ -148,4 +148,28 @@ Public Class ЭкспрессTests
         Assert.Contains(File.ReadAllLines(dwg), Function(l) l.StartsWith("CELL" & vbTab & "2" & vbTab & "0" & vbTab & "ГНБ т."))
         f.Close()
     End Sub
+
+    ' Кабель_основная's lay with a bend radius (10) of a line with its fibre (CheckBox4): the stand-in's block has no
+    ' fibre points, so the fibre's bend can't be fitted, and a message says so instead of passing over it.
+    <Fact>
+    Public Sub ПрокладкаСРадиусомСообщаетОшибку()
+        Dim f = Панель("КЛ-27")
+        Dim k = ZENTATIX.My.MyProject.Forms.Кабель_основная
+        File.WriteAllText(Environment.GetEnvironmentVariable("ZENTATIX_CAD_PICKS"), "0,100" & vbLf & "100,100" & vbLf & "100,150" & vbLf)
+        k.TextBox1.Text = "КЛ-27В" : k.CheckBox4.Checked = True : k.TextBox7.Text = "0,5"
+        k.ComboBox1.SelectedIndex = 1 : k.TextBox9.Text = "10"
+        Dim сказано = False, стоп = False
+        Dim t As New Threading.Thread(Sub()
+                                          Do Until стоп
+                                              Threading.Thread.Sleep(300)
+                                              If Xdo("search --onlyvisible --name ^OK$") <> "" Then сказано = True : Xdo("search --onlyvisible --name ^OK$ mousemove --window %1 5 5 click 1")
+                                          Loop
+                                      End Sub) With {.IsBackground = True}
+        t.Start()
+        k.ToolStripButton4.PerformClick()
+        стоп = True
+        Assert.True(сказано)
+        k.CheckBox4.Checked = False : k.ComboBox1.SelectedIndex = 0
+        f.Close()
+    End Sub
 End Class
