@@ -240,17 +240,17 @@ Partial Public Class Экспресс_панель
                                                     PointDor1 = massDOR(j, 3)
 
 
-                                                    ' The product of the two dot products is negative
-                                                    ' only when the pole projects strictly between the
-                                                    ' segment's ends. A pole that projects onto an end
-                                                    ' point or beyond it is tested against the next
-                                                    ' segment instead.
-                                                    If ((PointBlock(0) - PointDor0(0)) * (PointDor1(0) - PointDor0(0)) + (PointBlock(1) - PointDor0(1)) * (PointDor1(1) - PointDor0(1))) * ((PointBlock(0) - PointDor1(0)) * (PointDor1(0) - PointDor0(0)) + (PointBlock(1) - PointDor1(1)) * (PointDor1(1) - PointDor0(1))) < 0 Then
+                                                    ' The product of the two dot products is zero or
+                                                    ' negative when the pole projects onto the segment,
+                                                    ' its ends included. A pole before this segment's
+                                                    ' start and past the previous one's end (outside a
+                                                    ' bend) is taken at their shared vertex.
+                                                    If ((PointBlock(0) - PointDor0(0)) * (PointDor1(0) - PointDor0(0)) + (PointBlock(1) - PointDor0(1)) * (PointDor1(1) - PointDor0(1))) * ((PointBlock(0) - PointDor1(0)) * (PointDor1(0) - PointDor0(0)) + (PointBlock(1) - PointDor1(1)) * (PointDor1(1) - PointDor0(1))) <= 0 OrElse j > 0 AndAlso ((PointBlock(0) - PointDor0(0)) * (PointDor1(0) - PointDor0(0)) + (PointBlock(1) - PointDor0(1)) * (PointDor1(1) - PointDor0(1))) < 0 AndAlso ((PointBlock(0) - massDOR(j - 1, 3)(0)) * (massDOR(j - 1, 3)(0) - massDOR(j - 1, 2)(0)) + (PointBlock(1) - massDOR(j - 1, 3)(1)) * (massDOR(j - 1, 3)(1) - massDOR(j - 1, 2)(1))) > 0 Then
                                                         ' This is the projection parameter t, between 0 and
-                                                        ' 1 here. For a segment (0,0)-(10,0) and a pole at
-                                                        ' (4,3), t = 40/100 = 0.4, the foot is (4,0) and the
-                                                        ' offset is 3.
-                                                        DlinaTypePoint = ((PointBlock(0) - PointDor0(0)) * (PointDor1(0) - PointDor0(0)) + (PointDor1(1) - PointDor0(1)) * (PointBlock(1) - PointDor0(1))) / ((PointDor1(0) - PointDor0(0)) ^ 2 + (PointDor1(1) - PointDor0(1)) ^ 2)
+                                                        ' 1 here (0 at the vertex of a bend). For a segment
+                                                        ' (0,0)-(10,0) and a pole at (4,3), t = 40/100 = 0.4,
+                                                        ' the foot is (4,0) and the offset is 3.
+                                                        DlinaTypePoint = Math.Max(0.0, ((PointBlock(0) - PointDor0(0)) * (PointDor1(0) - PointDor0(0)) + (PointDor1(1) - PointDor0(1)) * (PointBlock(1) - PointDor0(1))) / ((PointDor1(0) - PointDor0(0)) ^ 2 + (PointDor1(1) - PointDor0(1)) ^ 2))
                                                         ptDistMIN2(0) = PointDor0(0) + DlinaTypePoint * (PointDor1(0) - PointDor0(0))
                                                         ptDistMIN2(1) = PointDor0(1) + DlinaTypePoint * (PointDor1(1) - PointDor0(1))
 
@@ -336,7 +336,7 @@ Partial Public Class Экспресс_панель
                                                     ' Arcs use the same between-the-ends test, but
                                                     ' against the chord joining the arc's two vertices,
                                                     ' not the curve.
-                                                    If ((PointBlock(0) - PointDor0(0)) * (PointDor1(0) - PointDor0(0)) + (PointBlock(1) - PointDor0(1)) * (PointDor1(1) - PointDor0(1))) * ((PointBlock(0) - PointDor1(0)) * (PointDor1(0) - PointDor0(0)) + (PointBlock(1) - PointDor1(1)) * (PointDor1(1) - PointDor0(1))) < 0 Then
+                                                    If ((PointBlock(0) - PointDor0(0)) * (PointDor1(0) - PointDor0(0)) + (PointBlock(1) - PointDor0(1)) * (PointDor1(1) - PointDor0(1))) * ((PointBlock(0) - PointDor1(0)) * (PointDor1(0) - PointDor0(0)) + (PointBlock(1) - PointDor1(1)) * (PointDor1(1) - PointDor0(1))) <= 0 Then
                                                         Dim centerArkPoint(0 To 2) As Double
 
                                                         centerArkPoint = massDOR(j, 4)

@@ -149,6 +149,32 @@ Public Class ЭкспрессTests
         f.Close()
     End Sub
 
+    ' Job 65: the statement of poles by a road (pickets of 100 m, «ПК», within 20 m of the axis) lists a pole beside a
+    ' segment, one that projects onto the axis' bend and one outside the bend, these two at the bend's chainage.
+    <Fact>
+    Public Sub ВедомостьОпорДляДороги()
+        Dim f = Панель("КЛ-43")
+        Dim k = ZENTATIX.My.MyProject.Forms.Кабель_основная
+        Dim dir = Path.GetDirectoryName(Environment.GetEnvironmentVariable("ZENTATIX_CAD_PICKS"))
+        File.WriteAllLines(Path.Combine(dir, "Опора.dwg"), {"ZENTATIX-CAD 1", "BLOCK" & vbTab & "Опора", "ATTDEF" & vbTab & "НОМЕР", "ENDBLOCK"})
+        Dim h As New List(Of String)
+        For Each x In {50, 100, 110}
+            Dim b = k.Activdoc.ModelSpace.InsertBlock(New Double() {x, -10, 0}, Path.Combine(dir, "Опора.dwg"), 1, 1, 1, 0)
+            b.GetAttributes()(0).TextString = CStr(h.Count + 1)
+            h.Add(b.Handle)
+        Next
+        Dim дорога = k.Activdoc.ModelSpace.AddLightweightPolyline(New Double() {0, -20, 100, -20, 100, -120})
+        File.WriteAllText(Environment.GetEnvironmentVariable("ZENTATIX_CAD_PICKS"), дорога.Handle & vbLf & h(0) & vbLf)
+        k.PICKET = "0" : k.PICKETAZH = "1" : k.PICKETL = "100" : k.TEKST = "ПК" : k.NACH = "0"
+        f.ToolStripTextBox6.Text = "20"
+        Dim doc = Path.Combine(dir, "Опоры.docx")
+        Answer("OK", 3)
+        Ответы("^File name:$", "mousemove --window ID 150 8 click 1 key ctrl+a type " & doc, "^File name:$", "mousemove --window ID 420 8 click 1")
+        f.ToolStripMenuItem65.PerformClick()
+        Assert.Equal({"1 ПК0+50", "2 ПК1+00", "3 ПК1+00"}, f.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(2).Value & " " & r.Cells(9).Value))
+        f.Close()
+    End Sub
+
     ' Кабель_основная's lay with a bend radius (10) of a line with its fibre (CheckBox4): the stand-in's block has no
     ' fibre points, so the fibre's bend can't be fitted, and a message says so instead of passing over it.
     <Fact>
