@@ -357,13 +357,13 @@ Partial Class Чужая_трасса
                                         End If
 
 
-                                        If Math.Abs(UG - UG1) / Math.PI * 180.0# > CDbl(Form1.MassivOpor(1, 5)) And Math.Abs(UG - UG1) / Math.PI * 180.0# <= CDbl(Form1.MassivOpor(2, 5)) And Form1.MassivOpor(2, 3) = "2" Then
+                                        If Math.Abs(UG - UG1) / Math.PI * 180.0# > CDbl(If(Form1.MassivOpor(1, 5) = "-1", Form1.MassivOpor(0, 5), Form1.MassivOpor(1, 5))) And Math.Abs(UG - UG1) / Math.PI * 180.0# <= CDbl(Form1.MassivOpor(2, 5)) And Form1.MassivOpor(2, 3) = "2" Then
                                             MasTN(r - 1) = 2
                                         End If
-                                        If Math.Abs(UG - UG1) / Math.PI * 180.0# > CDbl(Form1.MassivOpor(1, 5)) And Math.Abs(UG - UG1) / Math.PI * 180.0# <= CDbl(Form1.MassivOpor(2, 5)) And Form1.MassivOpor(2, 3) = "1" Then
+                                        If Math.Abs(UG - UG1) / Math.PI * 180.0# > CDbl(If(Form1.MassivOpor(1, 5) = "-1", Form1.MassivOpor(0, 5), Form1.MassivOpor(1, 5))) And Math.Abs(UG - UG1) / Math.PI * 180.0# <= CDbl(Form1.MassivOpor(2, 5)) And Form1.MassivOpor(2, 3) = "1" Then
                                             MasTN(r - 1) = 2
                                         End If
-                                        If Math.Abs(UG - UG1) / Math.PI * 180.0# > CDbl(Form1.MassivOpor(1, 5)) And Math.Abs(UG - UG1) / Math.PI * 180.0# <= CDbl(Form1.MassivOpor(2, 5)) And Form1.MassivOpor(2, 3) = "3" Then
+                                        If Math.Abs(UG - UG1) / Math.PI * 180.0# > CDbl(If(Form1.MassivOpor(1, 5) = "-1", Form1.MassivOpor(0, 5), Form1.MassivOpor(1, 5))) And Math.Abs(UG - UG1) / Math.PI * 180.0# <= CDbl(Form1.MassivOpor(2, 5)) And Form1.MassivOpor(2, 3) = "3" Then
                                             MasTN(r - 1) = 2
                                         End If
                                         If Math.Abs(UG - UG1) / Math.PI * 180.0# > CDbl(Form1.MassivOpor(2, 5)) Then
@@ -386,13 +386,13 @@ Partial Class Чужая_трасса
                                             MasTN(r - 1) = 1
                                         End If
 
-                                        If Math.Abs(6.283185307179586 + UG - UG1) / Math.PI * 180.0# > CDbl(Form1.MassivOpor(1, 5)) And Math.Abs(6.283185307179586 + UG - UG1) / Math.PI * 180.0# <= CDbl(Form1.MassivOpor(2, 5)) And Form1.MassivOpor(2, 3) = "2" Then
+                                        If Math.Abs(6.283185307179586 + UG - UG1) / Math.PI * 180.0# > CDbl(If(Form1.MassivOpor(1, 5) = "-1", Form1.MassivOpor(0, 5), Form1.MassivOpor(1, 5))) And Math.Abs(6.283185307179586 + UG - UG1) / Math.PI * 180.0# <= CDbl(Form1.MassivOpor(2, 5)) And Form1.MassivOpor(2, 3) = "2" Then
                                             MasTN(r - 1) = 2
                                         End If
-                                        If Math.Abs(6.283185307179586 + UG - UG1) / Math.PI * 180.0# > CDbl(Form1.MassivOpor(1, 5)) And Math.Abs(6.283185307179586 + UG - UG1) / Math.PI * 180.0# <= CDbl(Form1.MassivOpor(2, 5)) And Form1.MassivOpor(2, 3) = "1" Then
+                                        If Math.Abs(6.283185307179586 + UG - UG1) / Math.PI * 180.0# > CDbl(If(Form1.MassivOpor(1, 5) = "-1", Form1.MassivOpor(0, 5), Form1.MassivOpor(1, 5))) And Math.Abs(6.283185307179586 + UG - UG1) / Math.PI * 180.0# <= CDbl(Form1.MassivOpor(2, 5)) And Form1.MassivOpor(2, 3) = "1" Then
                                             MasTN(r - 1) = 2
                                         End If
-                                        If Math.Abs(6.283185307179586 + UG - UG1) / Math.PI * 180.0# > CDbl(Form1.MassivOpor(1, 5)) And Math.Abs(6.283185307179586 + UG - UG1) / Math.PI * 180.0# <= CDbl(Form1.MassivOpor(2, 5)) And Form1.MassivOpor(2, 3) = "3" Then
+                                        If Math.Abs(6.283185307179586 + UG - UG1) / Math.PI * 180.0# > CDbl(If(Form1.MassivOpor(1, 5) = "-1", Form1.MassivOpor(0, 5), Form1.MassivOpor(1, 5))) And Math.Abs(6.283185307179586 + UG - UG1) / Math.PI * 180.0# <= CDbl(Form1.MassivOpor(2, 5)) And Form1.MassivOpor(2, 3) = "3" Then
                                             MasTN(r - 1) = 2
                                         End If
                                         If Math.Abs(6.283185307179586 + UG - UG1) / Math.PI * 180.0# > CDbl(Form1.MassivOpor(2, 5)) Then
@@ -409,13 +409,13 @@ Partial Class Чужая_трасса
                                         If Math.Abs(6.283185307179586 - UG + UG1) / Math.PI * 180.0# > CDbl(Form1.MassivOpor(0, 5)) And Math.Abs(6.283185307179586 - UG + UG1) / Math.PI * 180.0# <= CDbl(Form1.MassivOpor(1, 5)) And Form1.MassivOpor(1, 5) <> "-1" Then
                                             MasTN(r - 1) = 1
                                         End If
-                                        If Math.Abs(6.283185307179586 - UG + UG1) / Math.PI * 180.0# > CDbl(Form1.MassivOpor(1, 5)) And Math.Abs(6.283185307179586 - UG + UG1) / Math.PI * 180.0# <= CDbl(Form1.MassivOpor(2, 5)) And Form1.MassivOpor(2, 3) = "2" Then
+                                        If Math.Abs(6.283185307179586 - UG + UG1) / Math.PI * 180.0# > CDbl(If(Form1.MassivOpor(1, 5) = "-1", Form1.MassivOpor(0, 5), Form1.MassivOpor(1, 5))) And Math.Abs(6.283185307179586 - UG + UG1) / Math.PI * 180.0# <= CDbl(Form1.MassivOpor(2, 5)) And Form1.MassivOpor(2, 3) = "2" Then
                                             MasTN(r - 1) = 2
                                         End If
-                                        If Math.Abs(6.283185307179586 - UG + UG1) / Math.PI * 180.0# > CDbl(Form1.MassivOpor(1, 5)) And Math.Abs(6.283185307179586 - UG + UG1) / Math.PI * 180.0# <= CDbl(Form1.MassivOpor(2, 5)) And Form1.MassivOpor(2, 3) = "1" Then
+                                        If Math.Abs(6.283185307179586 - UG + UG1) / Math.PI * 180.0# > CDbl(If(Form1.MassivOpor(1, 5) = "-1", Form1.MassivOpor(0, 5), Form1.MassivOpor(1, 5))) And Math.Abs(6.283185307179586 - UG + UG1) / Math.PI * 180.0# <= CDbl(Form1.MassivOpor(2, 5)) And Form1.MassivOpor(2, 3) = "1" Then
                                             MasTN(r - 1) = 2
                                         End If
-                                        If Math.Abs(6.283185307179586 - UG + UG1) / Math.PI * 180.0# > CDbl(Form1.MassivOpor(1, 5)) And Math.Abs(6.283185307179586 - UG + UG1) / Math.PI * 180.0# <= CDbl(Form1.MassivOpor(2, 5)) And Form1.MassivOpor(2, 3) = "3" Then
+                                        If Math.Abs(6.283185307179586 - UG + UG1) / Math.PI * 180.0# > CDbl(If(Form1.MassivOpor(1, 5) = "-1", Form1.MassivOpor(0, 5), Form1.MassivOpor(1, 5))) And Math.Abs(6.283185307179586 - UG + UG1) / Math.PI * 180.0# <= CDbl(Form1.MassivOpor(2, 5)) And Form1.MassivOpor(2, 3) = "3" Then
                                             MasTN(r - 1) = 2
                                         End If
                                         If Math.Abs(6.283185307179586 - UG + UG1) / Math.PI * 180.0# > CDbl(Form1.MassivOpor(2, 5)) Then
