@@ -196,21 +196,24 @@ Partial Public Class Расстановка_размеров
                                     k2 = Mas(i, 3)
                                     ' The product of the two dot products is negative only when
                                     ' the foot of the perpendicular from c falls strictly between
-                                    ' k1 and k2. A point that projects onto an endpoint or beyond
-                                    ' it gives zero or a positive value, and the segment is
-                                    ' counted as passed.
+                                    ' k1 and k2. A point that projects onto k1 or before it, and
+                                    ' onto the previous segment's end or past it (outside a bend),
+                                    ' takes the shared vertex k1 as its foot (t = 0). Any other
+                                    ' point that projects onto an endpoint or beyond it gives zero
+                                    ' or a positive value, and the segment is counted as passed.
                                     If ((c(0) - k1(0)) * (k2(0) - k1(0)) + (c(1) - k1(1)) * (k2(1) - k1(1))) * (
                                         (c(0) - k2(0)) * (k2(0) - k1(0)) + (c(1) - k2(1)) *
-                                        (k2(1) - k1(1))) < 0 Then
+                                        (k2(1) - k1(1))) < 0 OrElse i > 0 AndAlso (c(0) - k1(0)) * (k2(0) - k1(0)) + (c(1) - k1(1)) * (k2(1) - k1(1)) <= 0 AndAlso
+                                        (c(0) - Mas(i - 1, 3)(0)) * (Mas(i - 1, 3)(0) - Mas(i - 1, 2)(0)) + (c(1) - Mas(i - 1, 3)(1)) * (Mas(i - 1, 3)(1) - Mas(i - 1, 2)(1)) >= 0 Then
                                         Dim oObj As Object = Nothing
                                         ' t is the position of the foot along k1→k2, 0 at k1 and 1
                                         ' at k2. For k1=(0,0), k2=(10,0), c=(4,3): t = 40/100 =
-                                        ' 0.4, so k6 = (4,0). When k1 equals k2 the test above is
-                                        ' zero, so this division is never reached.
-                                        Dim t As Double =
+                                        ' 0.4, so k6 = (4,0). When k1 equals k2 the product above is
+                                        ' zero and t is 0, so this division is never reached.
+                                        Dim t As Double = If((c(0) - k1(0)) * (k2(0) - k1(0)) + (c(1) - k1(1)) * (k2(1) - k1(1)) <= 0, 0.0,
                                                 ((c(0) - k1(0)) * (k2(0) - k1(0)) + (k2(1) - k1(1)) *
                                                  (c(1) - k1(1))) /
-                                                ((k2(0) - k1(0)) ^ 2 + (k2(1) - k1(1)) ^ 2)
+                                                ((k2(0) - k1(0)) ^ 2 + (k2(1) - k1(1)) ^ 2))
                                         k6(0) = k1(0) + t * (k2(0) - k1(0))
                                         k6(1) = k1(1) + t * (k2(1) - k1(1))
                                         ' If insertion fails, InsertBlock1 is called and the
@@ -524,12 +527,13 @@ Partial Public Class Расстановка_размеров
                                     ' insertion point k1 and the segment ends k3 and k4.
                                     If ((k1(0) - k3(0)) * (k4(0) - k3(0)) + (k1(1) - k3(1)) * (k4(1) - k3(1))) * (
                                         (k1(0) - k4(0)) * (k4(0) - k3(0)) + (k1(1) - k4(1)) *
-                                        (k4(1) - k3(1))) < 0 Then
+                                        (k4(1) - k3(1))) < 0 OrElse i > 0 AndAlso (k1(0) - k3(0)) * (k4(0) - k3(0)) + (k1(1) - k3(1)) * (k4(1) - k3(1)) <= 0 AndAlso
+                                        (k1(0) - Mas(i - 1, 3)(0)) * (Mas(i - 1, 3)(0) - Mas(i - 1, 2)(0)) + (k1(1) - Mas(i - 1, 3)(1)) * (Mas(i - 1, 3)(1) - Mas(i - 1, 2)(1)) >= 0 Then
                                         Dim oObj As Object = Nothing
-                                        Dim t As Double =
+                                        Dim t As Double = If((k1(0) - k3(0)) * (k4(0) - k3(0)) + (k1(1) - k3(1)) * (k4(1) - k3(1)) <= 0, 0.0,
                                                 ((k1(0) - k3(0)) * (k4(0) - k3(0)) + (k4(1) - k3(1)) *
                                                  (k1(1) - k3(1))) /
-                                                ((k4(0) - k3(0)) ^ 2 + (k4(1) - k3(1)) ^ 2)
+                                                ((k4(0) - k3(0)) ^ 2 + (k4(1) - k3(1)) ^ 2))
                                         k6(0) = k3(0) + t * (k4(0) - k3(0))
                                         k6(1) = k3(1) + t * (k4(1) - k3(1))
                                         Try

@@ -149,12 +149,10 @@ Public Class ЭкспрессTests
         f.Close()
     End Sub
 
-    ' Job 65: the statement of poles by a road (pickets of 100 m, «ПК», within 20 m of the axis) lists a pole beside a
-    ' segment, one that projects onto the axis' bend and one outside the bend, these two at the bend's chainage.
-    <Fact>
-    Public Sub ВедомостьОпорДляДороги()
-        Dim f = Панель("КЛ-43")
-        Dim k = ZENTATIX.My.MyProject.Forms.Кабель_основная
+    ' Three «Опора» poles, numbered 1-3, at (50,-10), (100,-10) and (110,-10) by a road axis (0,-20)-(100,-20)-(100,-120):
+    ' beside the first segment, projecting onto the bend and outside the bend. Pickets of 100 m, «ПК», from 0.
+    ' Gives the poles' handles and the axis' handle.
+    Private Shared Function ОпорыУИзлома(k As ZENTATIX.Кабель_основная) As List(Of String)
         Dim dir = Path.GetDirectoryName(Environment.GetEnvironmentVariable("ZENTATIX_CAD_PICKS"))
         File.WriteAllLines(Path.Combine(dir, "Опора.dwg"), {"ZENTATIX-CAD 1", "BLOCK" & vbTab & "Опора", "ATTDEF" & vbTab & "НОМЕР", "ENDBLOCK"})
         Dim h As New List(Of String)
@@ -163,15 +161,48 @@ Public Class ЭкспрессTests
             b.GetAttributes()(0).TextString = CStr(h.Count + 1)
             h.Add(b.Handle)
         Next
-        Dim дорога = k.Activdoc.ModelSpace.AddLightweightPolyline(New Double() {0, -20, 100, -20, 100, -120})
-        File.WriteAllText(Environment.GetEnvironmentVariable("ZENTATIX_CAD_PICKS"), дорога.Handle & vbLf & h(0) & vbLf)
+        h.Add(k.Activdoc.ModelSpace.AddLightweightPolyline(New Double() {0, -20, 100, -20, 100, -120}).Handle)
         k.PICKET = "0" : k.PICKETAZH = "1" : k.PICKETL = "100" : k.TEKST = "ПК" : k.NACH = "0"
+        Return h
+    End Function
+
+    ' Job 65: the statement of poles by a road (within 20 m of the axis) lists all three poles, the two at the bend at
+    ' the bend's chainage.
+    <Fact>
+    Public Sub ВедомостьОпорДляДороги()
+        Dim f = Панель("КЛ-43")
+        Dim h = ОпорыУИзлома(ZENTATIX.My.MyProject.Forms.Кабель_основная)
+        File.WriteAllText(Environment.GetEnvironmentVariable("ZENTATIX_CAD_PICKS"), h(3) & vbLf & h(0) & vbLf)
         f.ToolStripTextBox6.Text = "20"
-        Dim doc = Path.Combine(dir, "Опоры.docx")
+        Dim doc = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".docx")
         Answer("OK", 3)
         Ответы("^File name:$", "mousemove --window ID 150 8 click 1 key ctrl+a type " & doc, "^File name:$", "mousemove --window ID 420 8 click 1")
         f.ToolStripMenuItem65.PerformClick()
         Assert.Equal({"1 ПК0+50", "2 ПК1+00", "3 ПК1+00"}, f.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(2).Value & " " & r.Cells(9).Value))
+        f.Close()
+    End Sub
+
+    ' Job 74: the road chainage labels of the three poles (read into the table from a sample, then «Расставить») are
+    ' all placed, the two at the bend at the bend's chainage.
+    <Fact>
+    Public Sub ПикетажДорогиУИзлома()
+        Dim f = Панель("КЛ-74")
+        Dim k = ZENTATIX.My.MyProject.Forms.Кабель_основная
+        Dim h = ОпорыУИзлома(k)
+        File.WriteAllText(Environment.GetEnvironmentVariable("ZENTATIX_CAD_PICKS"), h(0) & vbLf & h(3) & vbLf)
+        f.ToolStripMenuItem74.PerformClick()
+        Dim r = ZENTATIX.My.MyProject.Forms.Расстановка_размеров
+        Answer("Yes", 2)
+        r.ToolStripButton1.PerformClick()
+        Assert.Equal(3, r.DataGridView1.RowCount)
+        Answer("OK", 1)
+        r.ToolStripButton6.PerformClick()
+        Dim м As New List(Of String)
+        For Each o In k.Activdoc.ModelSpace
+            If o.ObjectName = "AcDbBlockReference" AndAlso o.EffectiveName = "Пикетаж_дорога" Then м.Add(o.GetAttributes()(0).TextString)
+        Next
+        Assert.Equal({"ПК0+50", "ПК1+00", "ПК1+00"}, м)
+        r.Close()
         f.Close()
     End Sub
 
