@@ -247,11 +247,11 @@ Partial Public Class Кабель_редактор
                             Else
                                 min = ""
                             End If
-                            ' The min part of a coupling holds "min^klim". With no "^", a(1)
-                            ' throws and none of columns 18, 24 or 25 is updated for this row.
+                            ' The min part of a coupling holds "min^klim". With no "^", klim
+                            ' stays empty.
                             Dim a() As String = min.Split("^")
                             min = a(0)
-                            klim = a(1)
+                            If a.Length > 1 Then klim = a(1)
 
                             Me.DataGridView1.Item(18, i).Value = max
                             Me.DataGridView1.Item(18, i).ToolTipText = "На трассе: " + CStr(Me.DataGridView1.Item(18, i).Value)

@@ -283,8 +283,7 @@ Partial Public Class Кабель_редактор
                             Dim zapom_name3 = ""
                             ' For a coupling the "#"-split text is in attribute 20, and its part
                             ' before "#" holds two '^'-separated values for columns 24 and 25. If
-                            ' the second value is missing, toks(1) throws before any assignment,
-                            ' and columns 18, 24 and 25 all keep their old values.
+                            ' the second value is missing, column 25 is left empty.
                             zapom_name1 = att(20).TextString
                             zapom_name1 = zapom_name1.Remove(0, zapom_name1.IndexOf("#") + 1)
                             If att(20).TextString.ToString.Contains("#") Then
@@ -294,7 +293,7 @@ Partial Public Class Кабель_редактор
                             End If
                             Dim toks() As String = zapom_name2.Split("^")
                             zapom_name2 = toks(0)
-                            zapom_name3 = toks(1)
+                            If toks.Length > 1 Then zapom_name3 = toks(1)
                             DataGridView1(18, i).Value = zapom_name1
                             DataGridView1(18, i).ToolTipText = "На трассе: " & DataGridView1(18, i).Value
                             DataGridView1(24, i).Value = zapom_name2

@@ -377,10 +377,10 @@ Partial Public Class Кабель_редактор
                                         zm2 = ""
                                     End If
                                     ' The part before "#" holds two values split by "^": "A^B#C"
-                                    ' gives 24 = "A", 25 = "B", 18 = "C".
+                                    ' gives 24 = "A", 25 = "B", 18 = "C"; without the "^" 25 stays empty.
                                     Dim ms_stro() As String = zm2.Split("^")
                                     zm2 = ms_stro(0)
-                                    zm3 = ms_stro(1)
+                                    If ms_stro.Length > 1 Then zm3 = ms_stro(1)
 
 
 

@@ -179,6 +179,36 @@ Public Class КабельРедакторTests
         Return f
     End Function
 
+    ' A joint whose attribute 20 has no "^" before "#" (variant В1 alone, lines Ц1*0) loads with its lines, variant,
+    ' attributes 6–17 and well; ОБНОВЛЕНИЕ of its row and ОБНОВИТЬ of the table read a changed attribute 20 back the same way.
+    <Fact>
+    Public Sub JointWithoutASecondVariantLoadsAndUpdates()
+        Dim h As New List(Of String)
+        Dim d = Трасса(h, "Муфта")
+        Dim j = d.HandleToObject(h(1))
+        j.GetAttributes()(5).TextString = "М-1" : j.GetAttributes()(6).TextString = "6"
+        j.GetAttributes()(20).TextString = "В1#Ц1*0"
+        j.GetDynamicBlockProperties()(58).Value = "С колодцем"
+        Dim f = Редактор()
+        Answer("OK", 1)
+        f.ToolStripButton1.PerformClick()
+        Dim r = f.DataGridView1.Rows(1)
+        Assert.Equal({"Муфта", "Ц1*0", "В1", "", "True"}, {CStr(r.Cells(6).Value), CStr(r.Cells(18).Value), CStr(r.Cells(24).Value), CStr(r.Cells(25).Value), CStr(r.Cells(15).Value)})
+        Assert.StartsWith("6^", CStr(r.Cells(23).Value))
+        j.GetAttributes()(20).TextString = "В2#Ц2*0"
+        r.Cells(1).Value = True
+        f.DataGridView1.CurrentCell = r.Cells(21)
+        Answer("Yes", 1)
+        GetType(DataGridView).GetMethod("OnCellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.DataGridView1, {New DataGridViewCellEventArgs(21, 1)})
+        Assert.Equal({"Ц2*0", "В2"}, {CStr(f.DataGridView1.Item(18, 1).Value), CStr(f.DataGridView1.Item(24, 1).Value)})
+        j.GetAttributes()(20).TextString = "В3#Ц3*0"
+        Answer("Yes", 1)
+        f.ToolStripButton13.PerformClick()
+        Assert.Equal({"Ц3*0", "В3"}, {CStr(f.DataGridView1.Item(18, 1).Value), CStr(f.DataGridView1.Item(24, 1).Value)})
+        f.Hide()
+        Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", Nothing)
+    End Sub
+
     ' The editor's rows of line КЛ1 ticked: a span of 100 m, then joint М-1 with its span of 200 m.
     Private Shared Function СМуфтой() As ZENTATIX.Кабель_редактор
         Dim f = Редактор()
