@@ -14,9 +14,9 @@ Partial Public Class Редактор_БАЗЫ
     ''' row gets a new id and is linked to the projects and supports it belongs to. The changed
     ''' tables are then saved and the markers are redrawn. Marker tags mean: "0" differs (red,
     ''' Неравно icon), "1" matches (black, равно icon), "2" new (red, Плюс icon). An exception in
-    ''' the outer Try ends the work early. Rows already added stay in the dataset, and tables whose
-    ''' save had not yet run are not written. The toolbar restore at moga still runs, because that
-    ''' label sits after End Try.
+    ''' the outer Try, such as a failed save, ends the work early and is shown. Rows already added
+    ''' stay in the dataset, and tables whose save had not yet run are not written. The toolbar
+    ''' restore at moga still runs, because that label sits after End Try.
     ''' </summary>
     Private Sub ToolStripMenuItem6_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem6.Click
         Try
@@ -1517,11 +1517,13 @@ vra:
             Catch ex As Exception
             End Try
             DataGridView1.ClearSelection()
-            ' Selects the last project row. With an empty grid the index is -1, the exception
-            ' lands in the outer Catch, and moga still runs.
-            DataGridView1.CurrentCell = DataGridView1.Item(0, DataGridView1.RowCount - 1)
-            DataGridView1.Item(0, DataGridView1.RowCount - 1).Selected = True
+            ' Selects the last project row; an empty grid has none.
+            If DataGridView1.RowCount > 0 Then
+                DataGridView1.CurrentCell = DataGridView1.Item(0, DataGridView1.RowCount - 1)
+                DataGridView1.Item(0, DataGridView1.RowCount - 1).Selected = True
+            End If
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical + TopMostMsg, "Сообщение")
         End Try
 ' Reached after No or Cancel, after a normal run, and after any swallowed exception. Puts the
 ' toolbar back in its usual state.

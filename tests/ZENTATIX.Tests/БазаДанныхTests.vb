@@ -439,6 +439,32 @@ Public Class БазаДанныхTests
             AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
         End Try
     End Sub
+    ' «Добавить всё» whose save fails (another window has since written a project under the number the new one takes)
+    ' shows the error instead of ending silently.
+    <Fact>
+    Public Sub РедакторПоказываетНесохранённоеДобавление()
+        Dim own = База(П1)
+        Dim other = База(П1, П1.Replace("(1, 'П1'", "(2, 'П2'"))
+        AppDomain.CurrentDomain.SetData("DataDirectory", Path.GetDirectoryName(own))
+        Try
+            Dim f = ZENTATIX.My.MyProject.Forms.Редактор_БАЗЫ
+            f.Show()
+            Dim t = Отвечать(f.OpenFileDialog1, other)
+            f.ToolStripButton14.PerformClick()
+            Выполнить(own, "INSERT INTO Проект (Номер, Шифр) VALUES (2, 'П3')")
+            answered.Clear()
+            f.ToolStripMenuItem6.PerformClick()
+            t.Stop()
+            Assert.Equal(2, answered.Count)
+            Assert.Contains("UNIQUE", answered(1))
+            Assert.Equal("П3", Значение(own, "SELECT Шифр FROM Проект WHERE Номер = 2"))
+            ZENTATIX.My.MyProject.Forms.Первоначальная.MOZHNO10 = 1
+            f.Close()
+            ZENTATIX.My.MyProject.Forms.Первоначальная.Hide()
+        Finally
+            AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
+        End Try
+    End Sub
     ' Saving a pole outside edit mode only tells so and writes nothing.
     <Fact>
     Public Sub ОпораНеСохраняетсяВнеПравки()
