@@ -20,15 +20,17 @@ Partial Public Class Первоначальная_настройки
             ToolStripProgressBar1.Maximum = Первоначальная_База.DataGridView11.Rows.Count + Первоначальная_База.DataGridView21.Rows.Count + Первоначальная_База.DataGridView31.Rows.Count + Первоначальная_База.DataGridView41.Rows.Count + Первоначальная_База.DataGridView51.Rows.Count
             ToolStripProgressBar1.Value = 0
             ToolStripProgressBar1.Step = 1
-            ' Each table is merged in its own Try. An exception stops only the rest of that
-            ' table's loop, and the later tables are still merged. The catch is empty, so no error
-            ' is shown.
+            ' Each table is merged in its own Try. An exception in the wire merge is shown and
+            ' ends the import there; in a later table it stops only the rest of that table's loop,
+            ' and the tables after it are still merged.
             Try
                 For l = 0 To Первоначальная_База.DataGridView51.Rows.Count - 1
                     ' The step comes before the status check, so skipped rows also count.
                     ToolStripProgressBar1.PerformStep()
                     ' Only imported wires with status "1", "2" or "3" are merged. Any other value
-                    ' is skipped, but the row has already advanced the progress bar.
+                    ' is skipped, but the row has already advanced the progress bar. A DBNull
+                    ' status is skipped before the string comparison.
+                    If IsDBNull(Первоначальная_База.DataGridView51.Item(27, l).Value) Then Continue For
                     If Первоначальная_База.DataGridView51.Item(27, l).Value = "1" Or Первоначальная_База.DataGridView51.Item(27, l).Value = "3" Or Первоначальная_База.DataGridView51.Item(27, l).Value = "2" Then
                         Dim it As Integer = 0
                         For j = 0 To Первоначальная_База.DataGridView5.Rows.Count - 1
@@ -140,14 +142,16 @@ Partial Public Class Первоначальная_настройки
                     End If
                 Next
             Catch ex As Exception
-
+                MsgBox(ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal)
+                Exit Sub
             End Try
-            ' This block follows the same rule: a failure ends only the project merge.
+            ' A failure in the blocks below ends only that table's merge, with no message.
             Try
                 For iiy = 0 To Первоначальная_База.DataGridView11.Rows.Count - 1
                     ToolStripProgressBar1.PerformStep()
                     ' Only statuses "1" and "2" are merged here; status "3" is accepted only for
-                    ' wires.
+                    ' wires. A DBNull status is skipped before the string comparison.
+                    If IsDBNull(Первоначальная_База.DataGridView11.Item(5, iiy).Value) Then Continue For
                     If Первоначальная_База.DataGridView11.Item(5, iiy).Value = "1" Or Первоначальная_База.DataGridView11.Item(5, iiy).Value = "2" Then
                         Dim a As Integer = 0
                         For j = 0 To Первоначальная_База.DataGridView1.Rows.Count - 1

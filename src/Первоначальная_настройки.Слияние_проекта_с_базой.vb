@@ -11,8 +11,9 @@ Partial Public Class Первоначальная_настройки
     ''' tables of Первоначальная. Each project row with a handled status either overwrites the first
     ''' base row with the same key or is added as a new row with status "2". Some columns are always
     ''' blanked. Changed tables are saved at the end, and a message in the IAZIK language reports
-    ''' the result. Each of the five sections has its own Try, so an exception ends that section's
-    ''' remaining rows silently while later sections still run.
+    ''' the result. Each of the five sections has its own Try. An exception in the wire section is
+    ''' shown and ends the merge there; in a later section it ends that section's remaining rows
+    ''' silently while later sections still run.
     ''' </summary>
     Sub BAZACE(ByVal NameP As String)
         Try
@@ -32,6 +33,8 @@ Partial Public Class Первоначальная_настройки
                     ' The step comes before the status check, so skipped rows still count toward
                     ' the maximum.
                     ToolStripProgressBar1.PerformStep()
+                    ' Rows with no status are skipped before the string comparison.
+                    If Первоначальная_База.DataGridView51(27, I).Value Is DBNull.Value Then Continue For
                     '==Проверяем на актуальность 
                     If Первоначальная_База.DataGridView51(27, I).Value = "1" Or Первоначальная_База.DataGridView51(27, I).Value = "3" Or Первоначальная_База.DataGridView51(27, I).Value = "2" Then
                         '================================================================
@@ -144,6 +147,8 @@ Partial Public Class Первоначальная_настройки
                     End If
                 Next
             Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.SystemModal)
+                Exit Sub
             End Try
             '====================================================
             'Работаем С ОПОРАМИ
@@ -152,6 +157,8 @@ Partial Public Class Первоначальная_настройки
                 ' table dsПроект. Flag G is set here, and A when wire lists are rewritten.
                 For I As Integer = 0 To Первоначальная_База.DataGridView11.Rows.Count - 1 'Перебираем проект
                     ToolStripProgressBar1.PerformStep()
+                    ' Rows with no status are skipped before the string comparison.
+                    If Первоначальная_База.DataGridView11(5, I).Value Is DBNull.Value Then Continue For
                     '==Проверяем на актуальность 
                     If Первоначальная_База.DataGridView11(5, I).Value = "1" Or Первоначальная_База.DataGridView11(5, I).Value = "2" Then
                         '================================================================
@@ -693,8 +700,8 @@ Partial Public Class Первоначальная_настройки
             If B = 1 Then Первоначальная.daОпора.Update(Первоначальная.dsОпора.Tables(0))
             If C = 1 Then Первоначальная.daКаталог.Update(Первоначальная.dsКаталог.Tables(0))
             If D = 1 Then Первоначальная.daСтойка.Update(Первоначальная.dsСтойка.Tables(0))
-            ' The message depends only on the flags. A section that stopped on an exception still
-            ' reports success if any earlier row had changed.
+            ' The message depends only on the flags. A section after the wire section that stopped
+            ' on an exception still reports success if any earlier row had changed.
             If G = 0 And A = 0 And B = 0 And C = 0 And D = 0 Then
                 ' IAZIK 0 selects Russian and 1 selects English. Any other value shows no message.
                 If IAZIK = 0 Then MsgBox("Изменений в базе не было!!!", MsgBoxStyle.Information + MsgBoxStyle.SystemModal, "Сообщение")

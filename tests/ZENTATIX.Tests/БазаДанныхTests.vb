@@ -322,6 +322,52 @@ Public Class БазаДанныхTests
         f.Hide()
     End Sub
 
+    ' A wire and a project of the other base with no status (NULL) are passed over: the wire and the project after them
+    ' are still added.
+    <Fact>
+    Public Sub НастройкиПропускаютСтрокиБезСтатуса()
+        Dim f = ZENTATIX.My.MyProject.Forms.Первоначальная
+        f.MOZHNO10 = 1
+        f.Show()
+        Dim local = f.SQLite_DB.Substring("Data Source=".Length), other = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".db")
+        Выполнить(local, "DELETE FROM Проект; DELETE FROM Провод")
+        File.Copy(local, other)
+        Выполнить(other, "INSERT INTO Проект (Номер, Шифр, Доп1) VALUES (1, 'БЕЗ-1', NULL), (2, 'ИМП-2', '1')",
+                  "INSERT INTO Провод (Номер, СИП, [Марка провода], Изготовитель, Проект, Доп3) VALUES (1, 'СИП-2', '3х16', 'З', '0^0', NULL), (2, 'СИП-2', '3х50', 'З', '0^0', '1')")
+        Using cn As New SQLiteConnection("Data Source=" & other)
+            cn.Open()
+            Call New SQLiteCommand("UPDATE Проект SET Доп1 = NULL WHERE Номер = 1; UPDATE Провод SET Доп3 = NULL WHERE Номер = 1", cn).ExecuteNonQuery()
+        End Using
+        For Each x In {(f.dsПроект, f.daПроект), (f.dsПровод, f.daПровод)}
+            x.Item1.Tables(0).Clear() : x.Item2.Fill(x.Item1.Tables(0))
+        Next
+        Импортировать(f, other)
+        Assert.Equal("ИМП-2", Значение(local, "SELECT group_concat(Шифр) FROM Проект"))
+        Assert.Equal("3х50", Значение(local, "SELECT group_concat([Марка провода]) FROM Провод"))
+        f.Hide()
+    End Sub
+
+    ' A new wire that cannot be saved (another window has since written a wire under the number it takes) is shown as
+    ' the error, not passed over with the success message.
+    <Fact>
+    Public Sub НастройкиПоказываютНесохранённыйПровод()
+        Dim f = ZENTATIX.My.MyProject.Forms.Первоначальная
+        f.MOZHNO10 = 1
+        f.Show()
+        Dim local = f.SQLite_DB.Substring("Data Source=".Length), other = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".db")
+        Выполнить(local, "DELETE FROM Проект; DELETE FROM Провод", "INSERT INTO Провод (Номер, СИП, [Марка провода], Изготовитель, Проект, Доп3) VALUES (1, 'СИП-2', '3х16', 'З', '', '1')")
+        File.Copy(local, other)
+        Выполнить(other, "DELETE FROM Провод", "INSERT INTO Провод (Номер, СИП, [Марка провода], Изготовитель, Проект, Доп3) VALUES (1, 'СИП-4', '4х25', 'З', '', '1')")
+        f.dsПровод.Tables(0).Clear() : f.daПровод.Fill(f.dsПровод.Tables(0))
+        Выполнить(local, "INSERT INTO Провод (Номер, СИП, [Марка провода], Изготовитель, Проект, Доп3) VALUES (2, 'СИП-3', '4х16', 'З', '', '1')")
+        answered.Clear()
+        Импортировать(f, other)
+        Assert.Single(answered)
+        Assert.Contains("UNIQUE", answered(0))
+        f.dsПровод.Tables(0).Clear() : f.daПровод.Fill(f.dsПровод.Tables(0))
+        f.Hide()
+    End Sub
+
     ' Two pasted lines mapped as Марка and Артикул fill two rows of BIG_DATA's table and show the Артикул column.
     <Fact>
     Public Sub БуферРаскладываетСтолбцы()
