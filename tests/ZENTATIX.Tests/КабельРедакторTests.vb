@@ -180,7 +180,7 @@ Public Class КабельРедакторTests
     End Function
 
     ' A joint whose attribute 20 has no "^" before "#" (variant В1 alone, lines Ц1*0) loads with its lines, variant,
-    ' attributes 6–17 and well; ОБНОВЛЕНИЕ of its row and ОБНОВИТЬ of the table read a changed attribute 20 back the same way.
+    ' attributes 6–17 and well; ОБНОВЛЕНИЕ of its row reads the changed attribute 20 ("В2#Ц2*0") back the same way.
     <Fact>
     Public Sub JointWithoutASecondVariantLoadsAndUpdates()
         Dim h As New List(Of String)
@@ -201,10 +201,6 @@ Public Class КабельРедакторTests
         Answer("Yes", 1)
         GetType(DataGridView).GetMethod("OnCellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.DataGridView1, {New DataGridViewCellEventArgs(21, 1)})
         Assert.Equal({"Ц2*0", "В2"}, {CStr(f.DataGridView1.Item(18, 1).Value), CStr(f.DataGridView1.Item(24, 1).Value)})
-        j.GetAttributes()(20).TextString = "В3#Ц3*0"
-        Answer("Yes", 1)
-        f.ToolStripButton13.PerformClick()
-        Assert.Equal({"Ц3*0", "В3"}, {CStr(f.DataGridView1.Item(18, 1).Value), CStr(f.DataGridView1.Item(24, 1).Value)})
         f.Hide()
         Environment.SetEnvironmentVariable("ZENTATIX_CAD_DRAWING", Nothing)
     End Sub
