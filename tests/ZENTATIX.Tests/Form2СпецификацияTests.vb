@@ -145,6 +145,18 @@ Public Class Form2СпецификацияTests
         Assert.Contains("Болт М12|6", f.DataGridView5.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(2).Value & "|" & r.Cells(5).Value)))
     End Sub
 
+    ' Adds the rows to g: a row with no number is a pink section header, one numbered without a point a yellow category.
+    Private Shared Sub Разделы(g As DataGridView, ParamArray rows As Object()())
+        For Each r In rows
+            Dim n = g.Rows.Add(r)
+            If r(0) = "" Then
+                For Each c As DataGridViewCell In g.Rows(n).Cells : c.Style.BackColor = System.Drawing.Color.FromArgb(255, 192, 192) : Next
+            ElseIf Not r(0).Contains(".") Then
+                g(1, n).Style.BackColor = System.Drawing.Color.Yellow
+            End If
+        Next
+    End Sub
+
     ' Splitting an assembly in a list of two pink sections, each with a yellow category, numbers the categories and
     ' their rows and leaves the section rows blank: the general list (DataGridView5), the calculated list of kind 1
     ' (DataGridView13) and the general list of the preliminary specification (Form200).
@@ -157,14 +169,7 @@ Public Class Form2СпецификацияTests
         Next
         For Each g In {f.DataGridView5, f.DataGridView13, z.DataGridView5}
             g.Rows.Clear()
-            For Each r In {New Object() {"", "Раздел A"}, New Object() {"1", "Метизы"}, New Object() {"1.1", "Узел", "У-1", "Завод", "шт.", "2", "", "", Nothing, "", "Болт М12 Завод*3*шт."}, New Object() {"", "Раздел B"}, New Object() {"2", "Провод"}, New Object() {"2.1", "Провод", "СИП-2", "Завод", "м", "100"}}
-                Dim n = g.Rows.Add(r)
-                If r(0) = "" Then
-                    For Each c As DataGridViewCell In g.Rows(n).Cells : c.Style.BackColor = System.Drawing.Color.FromArgb(255, 192, 192) : Next
-                ElseIf Not r(0).Contains(".") Then
-                    g(1, n).Style.BackColor = System.Drawing.Color.Yellow
-                End If
-            Next
+            Разделы(g, New Object() {"", "Раздел A"}, New Object() {"1", "Метизы"}, New Object() {"1.1", "Узел", "У-1", "Завод", "шт.", "2", "", "", Nothing, "", "Болт М12 Завод*3*шт."}, New Object() {"", "Раздел B"}, New Object() {"2", "Провод"}, New Object() {"2.1", "Провод", "СИП-2", "Завод", "м", "100"})
             g.Columns(11).Visible = True : g.CurrentCell = g(11, 2)
             Answer("Yes", 1)
             GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(11, 2)})
@@ -180,14 +185,7 @@ Public Class Form2СпецификацияTests
     Public Sub DeletingAPerPoleCategoryLeavesSectionRowsUnnumbered()
         Dim f = ZENTATIX.My.MyProject.Forms.Form2, g = f.DataGridView500
         f.Show() : g.Rows.Clear()
-        For Each r In {New Object() {"", "Раздел A"}, New Object() {"1", "Метизы"}, New Object() {"1.1", "Болт", "Болт М12"}, New Object() {"1.2", "Гайка", "Гайка М12"}, New Object() {"", "Раздел B"}, New Object() {"2", "Провод"}, New Object() {"2.1", "Провод", "СИП-2"}}
-            Dim n = g.Rows.Add(r)
-            If r(0) = "" Then
-                For Each c As DataGridViewCell In g.Rows(n).Cells : c.Style.BackColor = System.Drawing.Color.FromArgb(255, 192, 192) : Next
-            ElseIf Not r(0).Contains(".") Then
-                g(1, n).Style.BackColor = System.Drawing.Color.Yellow
-            End If
-        Next
+        Разделы(g, New Object() {"", "Раздел A"}, New Object() {"1", "Метизы"}, New Object() {"1.1", "Болт", "Болт М12"}, New Object() {"1.2", "Гайка", "Гайка М12"}, New Object() {"", "Раздел B"}, New Object() {"2", "Провод"}, New Object() {"2.1", "Провод", "СИП-2"})
         g.CurrentCell = g(12, 1)
         Answer("Yes", 1)
         GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(12, 1)})

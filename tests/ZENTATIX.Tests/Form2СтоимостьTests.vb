@@ -45,6 +45,16 @@ Public Class Form2СтоимостьTests
         Return ZENTATIX.My.MyProject.Forms.Стоимость.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.Value))).ToArray()
     End Function
 
+    ' The price sheet of the general list (ToolStripButton40) and of the list from the drawing (ToolStripButton39) both
+    ' read v.
+    Private Shared Sub ЛистыОбоихСписков(ParamArray v As String())
+        Dim f = Список(ZENTATIX.My.MyProject.Forms.Form2.DataGridView5)
+        f.PVidSPEC = 1 : Клик(f.ToolStripButton40)
+        Assert.Equal(v, Лист())
+        Список(f.DataGridView13) : f.VidSPEC = 1 : Клик(f.ToolStripButton39)
+        Assert.Equal(v, Лист())
+    End Sub
+
     ' J9: the НИЛЕД and ВК rows only, same items summed, Каталог's «Стоимость, руб.» and +20 % VAT:
     ' 10 × 150,5 + 2 × 300 = 2105; 10 × 180,6 + 2 × 360 = 2526. The list from the drawing gives the same sheet.
     <Fact>
@@ -57,12 +67,7 @@ Public Class Form2СтоимостьTests
             Next
             r(1) = p(0) : r(10) = p(1) : r(8) = p(2) : r(9) = p(3) : ds.Каталог.Rows.Add(r)
         Next
-        Dim f = Список(ZENTATIX.My.MyProject.Forms.Form2.DataGridView5)
-        Dim v = {"1|СИП-2 3х50|НИЛЕД|210||", "2|Зажим ПС|НИЛЕД|10|150,5|180,60", "3|Зажим НА|ВК|2|300|360,00", "|ИТОГО|||2105,00|2526,00"}
-        f.PVidSPEC = 1 : Клик(f.ToolStripButton40)
-        Assert.Equal(v, Лист())
-        Список(f.DataGridView13) : f.VidSPEC = 1 : Клик(f.ToolStripButton39)
-        Assert.Equal(v, Лист())
+        ЛистыОбоихСписков("1|СИП-2 3х50|НИЛЕД|210||", "2|Зажим ПС|НИЛЕД|10|150,5|180,60", "3|Зажим НА|ВК|2|300|360,00", "|ИТОГО|||2105,00|2526,00")
     End Sub
 
     ' The window is disabled while its price sheet is open; closing the sheet enables it again (both lists).
@@ -89,12 +94,7 @@ Public Class Form2СтоимостьTests
             If p(0) IsNot Nothing Then r(1) = p(0)
             r(10) = p(1) : r(8) = p(2) : r(9) = p(3) : ds.Каталог.Rows.Add(r)
         Next
-        Dim f = Список(ZENTATIX.My.MyProject.Forms.Form2.DataGridView5)
-        Dim v = {"1|СИП-2 3х50|НИЛЕД|210||", "2|Зажим ПС|НИЛЕД|10||", "3|Зажим НА|ВК|2|300|360,00", "|ИТОГО|||600,00|720,00"}
-        f.PVidSPEC = 1 : Клик(f.ToolStripButton40)
-        Assert.Equal(v, Лист())
-        Список(f.DataGridView13) : f.VidSPEC = 1 : Клик(f.ToolStripButton39)
-        Assert.Equal(v, Лист())
+        ЛистыОбоихСписков("1|СИП-2 3х50|НИЛЕД|210||", "2|Зажим ПС|НИЛЕД|10||", "3|Зажим НА|ВК|2|300|360,00", "|ИТОГО|||600,00|720,00")
     End Sub
 
     ' A click on a column header, with the current cell in the delete column (13 of the preliminary list, 12 of the
@@ -121,18 +121,24 @@ Public Class Form2СтоимостьTests
         Form2СпецификацияTests.Row(ds.Каталог, "1", "Зажим ПС", "2", "Зажим поддерживающий", "10", "Завод", "13", "шт.")(6) = DBNull.Value
         f.Show() : f.VidSPEC = 1
         For Each g In {f.DataGridView5, f.DataGridView13}
-            g.Rows.Clear() : g.Rows.Add(4)
-            g(2, 0).Value = "Узел" : g(5, 0).Value = "3" : g(10, 0).Value = "Зажим ПС Завод*2*шт."
-            g(2, 1).Value = "СВ95-3" : g(2, 2).Value = "А" : g(2, 3).Value = "Б"
-            g.Columns(11).Visible = True : g.CurrentCell = g(11, 0)
-            For Each t In Application.OpenForms.OfType(Of ZENTATIX.ToastForm).ToList() : t.Dispose() : Next
-            Dim seen As New List(Of String), w = МеханикаTests.Закрывать(seen, DialogResult.Yes)
-            GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(11, 0)})
-            w.Stop()
-            Assert.Equal({"СВ95-3", "А", "Б"}, g.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(2).Value))
-            Assert.Contains("Ошибка: Не размещены позиции узла:" & vbCrLf & "Зажим ПС Завод", seen)
-            Assert.Empty(Application.OpenForms.OfType(Of ZENTATIX.ToastForm))
+            РазбитьУзелСНеразмещённойЧастью(g)
         Next
+    End Sub
+
+    ' Splits the assembly «Узел» (3 pieces of «Зажим ПС Завод»*2, which the catalogue gives no category) in the list g
+    ' above rows СВ95-3, А, Б: the rows stay, the part is named in an error and no success toast shows.
+    Public Shared Sub РазбитьУзелСНеразмещённойЧастью(g As DataGridView)
+        g.Rows.Clear() : g.Rows.Add(4)
+        g(2, 0).Value = "Узел" : g(5, 0).Value = "3" : g(10, 0).Value = "Зажим ПС Завод*2*шт."
+        g(2, 1).Value = "СВ95-3" : g(2, 2).Value = "А" : g(2, 3).Value = "Б"
+        g.Columns(11).Visible = True : g.CurrentCell = g(11, 0)
+        For Each t In Application.OpenForms.OfType(Of ZENTATIX.ToastForm).ToList() : t.Dispose() : Next
+        Dim seen As New List(Of String), w = МеханикаTests.Закрывать(seen, DialogResult.Yes)
+        GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(11, 0)})
+        w.Stop()
+        Assert.Equal({"СВ95-3", "А", "Б"}, g.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(2).Value))
+        Assert.Contains("Ошибка: Не размещены позиции узла:" & vbCrLf & "Зажим ПС Завод", seen)
+        Assert.Empty(Application.OpenForms.OfType(Of ZENTATIX.ToastForm))
     End Sub
 
     ' A per-pole quantity with two commas empties the row's total (column 5), which the price sheet reads, instead of keeping the old one.

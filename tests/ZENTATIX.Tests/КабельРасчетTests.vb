@@ -134,17 +134,22 @@ Public Class КабельРасчетTests
         Assert.Equal({"т0", "т1", "т2"}, (From r As DataGridViewRow In g.Rows Where Not r.IsNewRow Select CStr(r.Cells(2).Value)).ToArray())
         f.Hide()
     End Sub
-    ' Line КЛ1 in the drawing (spans of 100 and 200 m and its end point) gives the section lengths.
-    <Fact>
-    Public Sub RouteLengthsFromTheDrawing()
-        КабельРедакторTests.Трасса(New List(Of String), "Кабельная линия")
-        Dim f = Форма()
+    ' Brings Button2's tab to the front and clicks it, so the window reads the lines of the drawing.
+    Private Shared Sub ПрочитатьЧертёж(f As ZENTATIX.Кабель_Расчет)
         Dim p As Control = f.Button2
         Do While p IsNot Nothing
             If TypeOf p Is TabPage Then CType(p.Parent, TabControl).SelectedTab = p
             p = p.Parent
         Loop
         f.Button2.PerformClick()
+    End Sub
+
+    ' Line КЛ1 in the drawing (spans of 100 and 200 m and its end point) gives the section lengths.
+    <Fact>
+    Public Sub RouteLengthsFromTheDrawing()
+        КабельРедакторTests.Трасса(New List(Of String), "Кабельная линия")
+        Dim f = Форма()
+        ПрочитатьЧертёж(f)
         Assert.Contains("КЛ1", f.ComboBox6.Items.Cast(Of String))
         f.ComboBox6.Text = "КЛ1"
         Assert.Equal(3, f.DataGridView2.RowCount)
@@ -167,12 +172,7 @@ Public Class КабельРасчетTests
         т.GetDynamicBlockProperties()(0).Value = 20.0
         т.GetDynamicBlockProperties()(1).Value = Math.PI
         Dim f = Форма()
-        Dim p As Control = f.Button2
-        Do While p IsNot Nothing
-            If TypeOf p Is TabPage Then CType(p.Parent, TabControl).SelectedTab = p
-            p = p.Parent
-        Loop
-        f.Button2.PerformClick()
+        ПрочитатьЧертёж(f)
         f.ComboBox6.Text = "КЛ1"
         Dim r = f.DataGridView2.Rows.Cast(Of DataGridViewRow).Single(Function(x) CStr(x.Cells(2).Value) = "1")
         Assert.Equal("40^20,00", r.Cells(27).ToolTipText)
@@ -189,12 +189,7 @@ Public Class КабельРасчетTests
         d.HandleToObject(h(0)).GetAttributes()(5).TextString = "А1#Ц1"
         d.HandleToObject(h(1)).GetAttributes()(20).TextString = "Б2^В3#Ц1"
         Dim f = Форма()
-        Dim p As Control = f.Button2
-        Do While p IsNot Nothing
-            If TypeOf p Is TabPage Then CType(p.Parent, TabControl).SelectedTab = p
-            p = p.Parent
-        Loop
-        f.Button2.PerformClick()
+        ПрочитатьЧертёж(f)
         Dim g = f.DataGridView2
         f.MASSIVtab1("КЛ1")
         Assert.Equal({"А1", "Б2", "В3"}, {CStr(g.Item(24, 0).Tag), CStr(g.Item(24, 1).Tag), CStr(g.Item(25, 1).Tag)})

@@ -120,23 +120,32 @@ Public Class СовместнаяTests
         z.Hide()
     End Sub
 
+    ' Совместная_работа_ZENTATIX with the СИП-2 wires main and branch (none when "") in its wire list, and a clamp A for
+    ' them (catalogue columns 16, 17) whose analogs are the clamps given as «name|core section».
+    Private Shared Function Зажимы(main As String, branch As String, ParamArray аналоги As String()) As ZENTATIX.Совместная_работа_ZENTATIX
+        Dim z = ZENTATIX.My.MyProject.Forms.Совместная_работа_ZENTATIX, ds = z.Database1DataSet1
+        ds.Каталог.Clear() : ds.Провода_Ункомтех.Clear()
+        For Each w In {main, branch}.Where(Function(x) x <> "")
+            Dim m = w.Substring("СИП-2 ".Length), сечения = m.Split("+"c)
+            Form2СпецификацияTests.Row(ds.Провода_Ункомтех, "1", "СИП-2", "2", m, "11", сечения(0).Substring(2), "15", сечения(1).Substring(2))
+        Next
+        For Each c In {"A|"}.Concat(аналоги)
+            Dim a = c.Split("|"c), r = ds.Каталог.NewRow()
+            For j = 1 To 22 : If j <> 7 Then r(j) = ""
+            Next
+            r(0) = ds.Каталог.Rows.Count + 1 : r(1) = "Зажим " & a(0) : r(10) = "Завод" : r(13) = "шт."
+            If a(0) = "A" Then r(14) = String.Join("^", аналоги.Select(Function(x) "Зажим " & x.Split("|"c)(0) & " Завод")) : r(16) = main : r(17) = branch Else r(8) = "Сечение жилы, мм2" : r(9) = a(1)
+            ds.Каталог.Rows.Add(r)
+        Next
+        z.marcaOPOR = ""
+        Return z
+    End Function
+
     ' 4 clamps of an item for paired main/branch СИП-2 wires, its analogs B1 and B2 fitting the main wire's phase
     ' section (70) and B3 its neutral (54,6): 3 of B1 and 1 of B3.
     <Fact>
     Public Sub PairedWiresTakePhaseAndNeutralClamps()
-        Dim z = ZENTATIX.My.MyProject.Forms.Совместная_работа_ZENTATIX, ds = z.Database1DataSet1
-        ds.Каталог.Clear() : ds.Провода_Ункомтех.Clear()
-        Form2СпецификацияTests.Row(ds.Провода_Ункомтех, "1", "СИП-2", "2", "3х70+1х54,6", "11", "70", "15", "54,6")
-        Form2СпецификацияTests.Row(ds.Провода_Ункомтех, "1", "СИП-2", "2", "3х50+1х54,6", "11", "50", "15", "54,6")
-        For Each c In {({"A", ""}), ({"B1", "70"}), ({"B2", "70"}), ({"B3", "54,6"})}
-            Dim r = ds.Каталог.NewRow()
-            For j = 1 To 22 : If j <> 7 Then r(j) = ""
-            Next
-            r(0) = ds.Каталог.Rows.Count + 1 : r(1) = "Зажим " & c(0) : r(10) = "Завод" : r(13) = "шт."
-            If c(0) = "A" Then r(14) = "Зажим B1 Завод^Зажим B2 Завод^Зажим B3 Завод" : r(16) = "СИП-2 3х70+1х54,6" : r(17) = "СИП-2 3х50+1х54,6" Else r(8) = "Сечение жилы, мм2" : r(9) = c(1)
-            ds.Каталог.Rows.Add(r)
-        Next
-        z.marcaOPOR = ""
+        Dim z = Зажимы("СИП-2 3х70+1х54,6", "СИП-2 3х50+1х54,6", "B1|70", "B2|70", "B3|54,6")
         Dim spec As Object = "x*Зажим A Завод*4*шт."
         z.SPECdop(spec, "СИП-2 3х70+1х54,6", "СИП-2 3х50+1х54,6")
         Assert.Equal("x*Зажим B1 Завод*3*шт.*Зажим B3 Завод*1*шт.", spec)
@@ -146,18 +155,7 @@ Public Class СовместнаяTests
     ' and B3 its neutral (54,6): 4 of B1 and 1 of B3, not 4 of B1 and 4 of B2.
     <Fact>
     Public Sub FiveClampsTakeFourPhaseAndOneNeutral()
-        Dim z = ZENTATIX.My.MyProject.Forms.Совместная_работа_ZENTATIX, ds = z.Database1DataSet1
-        ds.Каталог.Clear() : ds.Провода_Ункомтех.Clear()
-        Form2СпецификацияTests.Row(ds.Провода_Ункомтех, "1", "СИП-2", "2", "3х70+1х54,6", "11", "70", "15", "54,6")
-        For Each c In {({"A", ""}), ({"B1", "70"}), ({"B2", "70"}), ({"B3", "54,6"})}
-            Dim r = ds.Каталог.NewRow()
-            For j = 1 To 22 : If j <> 7 Then r(j) = ""
-            Next
-            r(0) = ds.Каталог.Rows.Count + 1 : r(1) = "Зажим " & c(0) : r(10) = "Завод" : r(13) = "шт."
-            If c(0) = "A" Then r(14) = "Зажим B1 Завод^Зажим B2 Завод^Зажим B3 Завод" : r(16) = "СИП-2 3х70+1х54,6" Else r(8) = "Сечение жилы, мм2" : r(9) = c(1)
-            ds.Каталог.Rows.Add(r)
-        Next
-        z.marcaOPOR = ""
+        Dim z = Зажимы("СИП-2 3х70+1х54,6", "", "B1|70", "B2|70", "B3|54,6")
         Dim spec As Object = "x*Зажим A Завод*5*шт."
         z.SPECdop(spec, "СИП-2 3х70+1х54,6", "")
         Assert.Equal("x*Зажим B1 Завод*4*шт.*Зажим B3 Завод*1*шт.", spec)
@@ -167,18 +165,7 @@ Public Class СовместнаяTests
     ' the 3+1 and 4+1 pieces are shared over the two wires, so B1 takes 4 and 5 in all, not 8 and 10.
     <Fact>
     Public Sub ClampsOfTwoWiresAreShared()
-        Dim z = ZENTATIX.My.MyProject.Forms.Совместная_работа_ZENTATIX, ds = z.Database1DataSet1
-        ds.Каталог.Clear() : ds.Провода_Ункомтех.Clear()
-        Form2СпецификацияTests.Row(ds.Провода_Ункомтех, "1", "СИП-2", "2", "3х70+1х70", "11", "70", "15", "70")
-        For Each c In {"A", "B1"}
-            Dim r = ds.Каталог.NewRow()
-            For j = 1 To 22 : If j <> 7 Then r(j) = ""
-            Next
-            r(0) = ds.Каталог.Rows.Count + 1 : r(1) = "Зажим " & c : r(10) = "Завод" : r(13) = "шт."
-            If c = "A" Then r(14) = "Зажим B1 Завод" : r(16) = "СИП-2 3х70+1х70" Else r(8) = "Сечение жилы, мм2" : r(9) = "70"
-            ds.Каталог.Rows.Add(r)
-        Next
-        z.marcaOPOR = ""
+        Dim z = Зажимы("СИП-2 3х70+1х70", "", "B1|70")
         For Each n In {"4", "5"}
             Dim spec As Object = "x*Зажим A Завод*" & n & "*шт."
             z.SPECdop(spec, "СИП-2 3х70+1х70; СИП-2 3х70+1х70", "")
@@ -649,17 +636,7 @@ Public Class СовместнаяTests
         Dim f = ZENTATIX.My.MyProject.Forms.Form200, g = f.DataGridView5
         f.Show() : f.Hide() : Project(f)
         ZENTATIX.My.MyProject.Forms.Совместная_работа_ZENTATIX.Database1DataSet1.Каталог.Rows(1)(6) = DBNull.Value
-        g.Rows.Clear() : g.Rows.Add(4)
-        g(2, 0).Value = "Узел" : g(5, 0).Value = "3" : g(10, 0).Value = "Зажим ПС Завод*2*шт."
-        g(2, 1).Value = "СВ95-3" : g(2, 2).Value = "А" : g(2, 3).Value = "Б"
-        g.Columns(11).Visible = True : g.CurrentCell = g(11, 0)
-        For Each t In Application.OpenForms.OfType(Of ZENTATIX.ToastForm).ToList() : t.Dispose() : Next
-        Dim seen As New List(Of String), w = МеханикаTests.Закрывать(seen, DialogResult.Yes)
-        GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(11, 0)})
-        w.Stop()
-        Assert.Equal({"СВ95-3", "А", "Б"}, g.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(2).Value))
-        Assert.Contains("Ошибка: Не размещены позиции узла:" & vbCrLf & "Зажим ПС Завод", seen)
-        Assert.Empty(Application.OpenForms.OfType(Of ZENTATIX.ToastForm))
+        Form2СтоимостьTests.РазбитьУзелСНеразмещённойЧастью(g)
     End Sub
 
     ' A support row with no project (empty Проект cell) ahead of a project's own supports leaves that project
