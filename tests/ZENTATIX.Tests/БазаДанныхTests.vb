@@ -411,28 +411,35 @@ Public Class БазаДанныхTests
             AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
         End Try
     End Sub
-    ' "Добавить новые Опоры!" adds every pole marked + in the loaded base, tied to its typical project.
-    <Fact>
-    Public Sub РедакторДобавляетНовыеОпоры()
-        Dim own = База(П1)
-        Dim other = База(П1, О1, О1.Replace("(1, 'О1'", "(2, 'О2'"))
+    ' Редактор_БАЗЫ on the base own (the program's DataDirectory) with the base other loaded (ToolStripButton14); act
+    ' gets the window and the timer that answers its dialogs, then the window closes.
+    Private Shared Sub ВРедакторе(own As String, other As String, act As Action(Of ZENTATIX.Редактор_БАЗЫ, Timer))
         AppDomain.CurrentDomain.SetData("DataDirectory", Path.GetDirectoryName(own))
         Try
             Dim f = ZENTATIX.My.MyProject.Forms.Редактор_БАЗЫ
             f.Show()
             Dim t = Отвечать(f.OpenFileDialog1, other)
             f.ToolStripButton14.PerformClick()
-            Assert.Equal({"2", "2"}, {f.DataGridView30(27, 0).Tag, f.DataGridView30(27, 1).Tag})
-            f.ToolStripMenuItem3.PerformClick()
-            t.Stop()
-            Assert.Equal(2L, Значение(own, "SELECT COUNT(*) FROM Опора WHERE Проект = 'П1' AND Имя IN ('О1', 'О2')"))
-            Assert.Equal("1", f.DataGridView30(27, 1).Tag)
+            act(f, t)
             ZENTATIX.My.MyProject.Forms.Первоначальная.MOZHNO10 = 1
             f.Close()
             ZENTATIX.My.MyProject.Forms.Первоначальная.Hide()
         Finally
             AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
         End Try
+    End Sub
+    ' "Добавить новые Опоры!" adds every pole marked + in the loaded base, tied to its typical project.
+    <Fact>
+    Public Sub РедакторДобавляетНовыеОпоры()
+        Dim own = База(П1)
+        Dim other = База(П1, О1, О1.Replace("(1, 'О1'", "(2, 'О2'"))
+        ВРедакторе(own, other, Sub(f, t)
+            Assert.Equal({"2", "2"}, {f.DataGridView30(27, 0).Tag, f.DataGridView30(27, 1).Tag})
+            f.ToolStripMenuItem3.PerformClick()
+            t.Stop()
+            Assert.Equal(2L, Значение(own, "SELECT COUNT(*) FROM Опора WHERE Проект = 'П1' AND Имя IN ('О1', 'О2')"))
+            Assert.Equal("1", f.DataGridView30(27, 1).Tag)
+        End Sub)
     End Sub
     ' A loaded post whose brand and maker differ from the own post's, though both joined read the same, is new and its info shows no match.
     <Fact>
@@ -440,12 +447,7 @@ Public Class БазаДанныхTests
         Const R = "INSERT INTO [Стойка ж/б] (Номер, Марка, Изготовитель) VALUES "
         Dim own = База(R & "(1, 'СВ110-5', 'М')")
         Dim other = База(R & "(1, 'СВ110-', '5М')")
-        AppDomain.CurrentDomain.SetData("DataDirectory", Path.GetDirectoryName(own))
-        Try
-            Dim f = ZENTATIX.My.MyProject.Forms.Редактор_БАЗЫ
-            f.Show()
-            Dim t = Отвечать(f.OpenFileDialog1, other)
-            f.ToolStripButton14.PerformClick()
+        ВРедакторе(own, other, Sub(f, t)
             t.Stop()
             Assert.Equal("2", f.DataGridView40(14, 0).Tag)
             GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.DataGridView4, {New DataGridViewCellEventArgs(15, 0)})
@@ -453,12 +455,7 @@ Public Class БазаДанныхTests
             Assert.True(i.Visible)
             Assert.True(i.SplitContainer1.Panel2Collapsed)
             i.Close()
-            ZENTATIX.My.MyProject.Forms.Первоначальная.MOZHNO10 = 1
-            f.Close()
-            ZENTATIX.My.MyProject.Forms.Первоначальная.Hide()
-        Finally
-            AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
-        End Try
+        End Sub)
     End Sub
     ' «Добавить всё» bringing a new project and a new wire of an own project: the own project, now with the same wires, shows equal after the save.
     <Fact>
@@ -466,24 +463,14 @@ Public Class БазаДанныхTests
         Const W = "INSERT INTO [Провода Ункомтех] (Номер, СИП, [Марка провода], Изготовитель, Проект) VALUES "
         Dim own = База(П1, W & "(1, 'СИП-2', 'A', 'M', '1')")
         Dim other = База(П1, П1.Replace("(1, 'П1'", "(2, 'П2'"), W & "(1, 'СИП-2', 'A', 'M', '1^0')", W & "(2, 'СИП-2', 'B', 'M', '1^0')")
-        AppDomain.CurrentDomain.SetData("DataDirectory", Path.GetDirectoryName(own))
-        Try
-            Dim f = ZENTATIX.My.MyProject.Forms.Редактор_БАЗЫ
-            f.Show()
-            Dim t = Отвечать(f.OpenFileDialog1, other)
-            f.ToolStripButton14.PerformClick()
+        ВРедакторе(own, other, Sub(f, t)
             Assert.Equal("0", f.DataGridView1(9, 0).Tag)
             f.ToolStripMenuItem6.PerformClick()
             t.Stop()
             Assert.Equal(2L, Значение(own, "SELECT COUNT(*) FROM Проект"))
             Assert.Equal(2L, Значение(own, "SELECT COUNT(*) FROM [Провода Ункомтех]"))
             Assert.Equal("1", f.DataGridView1(9, 0).Tag)
-            ZENTATIX.My.MyProject.Forms.Первоначальная.MOZHNO10 = 1
-            f.Close()
-            ZENTATIX.My.MyProject.Forms.Первоначальная.Hide()
-        Finally
-            AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
-        End Try
+        End Sub)
     End Sub
     ' «Добавить всё» whose save fails (another window has since written a project under the number the new one takes)
     ' shows the error instead of ending silently.
@@ -491,12 +478,7 @@ Public Class БазаДанныхTests
     Public Sub РедакторПоказываетНесохранённоеДобавление()
         Dim own = База(П1)
         Dim other = База(П1, П1.Replace("(1, 'П1'", "(2, 'П2'"))
-        AppDomain.CurrentDomain.SetData("DataDirectory", Path.GetDirectoryName(own))
-        Try
-            Dim f = ZENTATIX.My.MyProject.Forms.Редактор_БАЗЫ
-            f.Show()
-            Dim t = Отвечать(f.OpenFileDialog1, other)
-            f.ToolStripButton14.PerformClick()
+        ВРедакторе(own, other, Sub(f, t)
             Выполнить(own, "INSERT INTO Проект (Номер, Шифр) VALUES (2, 'П3')")
             answered.Clear()
             f.ToolStripMenuItem6.PerformClick()
@@ -504,12 +486,7 @@ Public Class БазаДанныхTests
             Assert.Equal(2, answered.Count)
             Assert.Contains("UNIQUE", answered(1))
             Assert.Equal("П3", Значение(own, "SELECT Шифр FROM Проект WHERE Номер = 2"))
-            ZENTATIX.My.MyProject.Forms.Первоначальная.MOZHNO10 = 1
-            f.Close()
-            ZENTATIX.My.MyProject.Forms.Первоначальная.Hide()
-        Finally
-            AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
-        End Try
+        End Sub)
     End Sub
     ' Saving a pole outside edit mode only tells so and writes nothing.
     <Fact>
@@ -658,22 +635,12 @@ Public Class БазаДанныхTests
     Public Sub РедакторДобавляетПроектБезПроводов()
         Dim own = База(П1.Replace("'П1'", "'П0'"), "INSERT INTO [Провода Ункомтех] (Номер, СИП, [Марка провода], Проект) VALUES (1, 'СИП-2', 'СИП-2 3х50', '1')")
         Dim other = База(П1, О1)
-        AppDomain.CurrentDomain.SetData("DataDirectory", Path.GetDirectoryName(own))
-        Try
-            Dim f = ZENTATIX.My.MyProject.Forms.Редактор_БАЗЫ
-            f.Show()
-            Dim t = Отвечать(f.OpenFileDialog1, other)
-            f.ToolStripButton14.PerformClick()
+        ВРедакторе(own, other, Sub(f, t)
             GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.DataGridView10, {New DataGridViewCellEventArgs(11, 0)})
             t.Stop()
             Assert.Equal("1^0", Значение(own, "SELECT Проект FROM [Провода Ункомтех] WHERE Номер = 1"))
             Assert.Equal(1L, Значение(own, "SELECT COUNT(*) FROM Опора WHERE Проект = 'П1' AND Имя = 'О1'"))
-            ZENTATIX.My.MyProject.Forms.Первоначальная.MOZHNO10 = 1
-            f.Close()
-            ZENTATIX.My.MyProject.Forms.Первоначальная.Hide()
-        Finally
-            AppDomain.CurrentDomain.SetData("DataDirectory", Nothing)
-        End Try
+        End Sub)
     End Sub
 
     ' Boxes ticked on an edited pole are saved in its Оборудование field, a digit per box: the first gives "1", the sixth "5".
