@@ -8,7 +8,7 @@ Partial Public Class Кабель_Расчет
     ''' <summary>
     ''' Reads cable, laying and load inputs from DataGridView1, DataGridView10, DataGridView20 and
     ''' the text boxes. It fills rezultat with intermediate and final values and writes the main
-    ''' results to the form. Any exception jumps to the empty Catch and ends the run without a
+    ''' results to the form. Any exception jumps to the Catch, which ends the run with an error
     ''' message, for example an empty or non-numeric input that cannot become a Double. Everything
     ''' written before that point stays on the form and in rezultat. Dividing a Double by zero does
     ''' not throw, so bad geometry shows up as Infinity or NaN instead.
@@ -1217,7 +1217,7 @@ Partial Public Class Кабель_Расчет
             TextBox112.Text = Format(t_2_OV_z_parlen6, "0.00")
             TextBox113.Text = Format(T_p_OV_z_parlen, "0.00")
         Catch ex As Exception
-
+            MsgBox("Заполните параметры для расчёта!!!", vbCritical + vbSystemModal, "Ошибка")
         End Try
 
     End Sub

@@ -253,4 +253,15 @@ Public Class КабельРасчетTests
         f.TRAN = 0 : f.Hide()
         Assert.InRange(медь / CDbl(f.TextBox105.Text), 1.3, 2)
     End Sub
+    ' RASCHET with the cable's conductor resistance cell (row 9) left blank reports the error, not silence.
+    <Fact>
+    Public Sub BlankCableCellInRaschetIsReported()
+        Dim f = Форма()
+        Входные(f)
+        f.DataGridView1.Item(1, 9).Value = ""
+        Dim seen As New List(Of String), w = МеханикаTests.Закрывать(seen)
+        f.RASCHET()
+        w.Stop() : f.Hide()
+        Assert.Equal({"Ошибка: Заполните параметры для расчёта!!!"}, seen)
+    End Sub
 End Class
