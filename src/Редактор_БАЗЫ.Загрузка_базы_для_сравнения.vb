@@ -472,8 +472,9 @@ Partial Public Class Редактор_БАЗЫ
                         ' flags are matched by position against the project rows, in the order the
                         ' query returned them. With three projects, "0^1^1" attaches this wire to
                         ' the second and third project rows. A flag list of any other length is
-                        ' skipped, so that wire is attached to no project.
-                        If DataGridView20.Item(11, i).Value <> "" Then
+                        ' skipped, so that wire is attached to no project, as is a wire with no list
+                        ' (DBNull).
+                        If Not IsDBNull(DataGridView20.Item(11, i).Value) AndAlso DataGridView20.Item(11, i).Value <> "" Then
                             Dim a() As String = DataGridView20.Item(11, i).Value.ToString.Split("^")
                             If a.Length = DataGridView10.RowCount Then ' в таблицах одинаковое количество строки
                                 For j As Integer = 0 To a.Length - 1 ' сумма проводов строки
@@ -503,8 +504,9 @@ Partial Public Class Редактор_БАЗЫ
                             ' A pole belongs to a project when its column 12 text equals the
                             ' project code in column 2. The project's column 1 tag collects the
                             ' pole brands joined with "^", in the pole grid's order, which is
-                            ' sorted by column 12.
-                            If DataGridView30.Item(12, i).Value = DataGridView10.Item(2, j).Value Then
+                            ' sorted by column 12. A pole or project with no code (DBNull) is
+                            ' passed over.
+                            If Not IsDBNull(DataGridView30.Item(12, i).Value) AndAlso Not IsDBNull(DataGridView10.Item(2, j).Value) AndAlso DataGridView30.Item(12, i).Value = DataGridView10.Item(2, j).Value Then
                                 If DataGridView10.Item(1, j).Tag = "" Then
                                     DataGridView10.Item(1, j).Tag = DataGridView30.Item(2, i).Value
                                 Else

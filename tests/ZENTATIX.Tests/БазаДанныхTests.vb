@@ -472,6 +472,20 @@ Public Class БазаДанныхTests
             Assert.Equal("1", f.DataGridView1(9, 0).Tag)
         End Sub)
     End Sub
+    ' A loaded wire and pole with no project (NULL) belong to none: the wire and pole after them are still П1's.
+    <Fact>
+    Public Sub РедакторПропускаетПроводИОпоруБезПроекта()
+        Const W = "INSERT INTO [Провода Ункомтех] (Номер, СИП, [Марка провода], Изготовитель, Проект) VALUES "
+        Dim other = База(П1, О1, О1.Replace("(1, 'О1'", "(2, 'О0'"), W & "(1, 'СИП-1', 'B', 'M', '1')", W & "(2, 'СИП-2', 'A', 'M', '1')")
+        Using cn As New SQLiteConnection("Data Source=" & other)
+            cn.Open()
+            Call New SQLiteCommand("UPDATE [Провода Ункомтех] SET Проект = NULL WHERE Номер = 1; UPDATE Опора SET Проект = NULL WHERE Номер = 2", cn).ExecuteNonQuery()
+        End Using
+        ВРедакторе(База(П1), other, Sub(f, t)
+            t.Stop()
+            Assert.Equal({"СИП-2#A#M", "О1"}, {f.DataGridView10(0, 0).Tag, f.DataGridView10(1, 0).Tag})
+        End Sub)
+    End Sub
     ' «Добавить всё» whose save fails (another window has since written a project under the number the new one takes)
     ' shows the error instead of ending silently.
     <Fact>
