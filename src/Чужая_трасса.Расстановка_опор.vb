@@ -426,26 +426,27 @@ Partial Class Чужая_трасса
                                 Else
                                     ' With a project brand the point keeps code 4 whatever the
                                     ' turn. The turn is only compared with the limit held in the
-                                    ' column-0 Tag, and it can raise ugolPrevyshen.
+                                    ' column-0 Tag, and it can raise ugolPrevyshen. A brand with no
+                                    ' limit in the project skips that comparison.
                                     MasTN(r - 1) = 4
                                     If UG1 / Math.PI * 180.0# >= 90.0# And UG / Math.PI * 180.0# > 180.0# And UG / Math.PI * 180.0# <= 270.0# Or UG1 / Math.PI * 180.0# <= 270.0# And UG / Math.PI * 180.0# <= 180.0# And UG / Math.PI * 180.0# >= 90.0# Or UG1 / Math.PI * 180.0# <= 180.0# And UG / Math.PI * 180.0# <= 90.0# Or UG1 / Math.PI * 180.0# >= 180.0# And UG / Math.PI * 180.0# >= 180.0# Or UG1 / Math.PI * 180.0# <= 90.0# And UG / Math.PI * 180.0# <= 270.0# And
                                    UG / Math.PI * 180.0# > 180.0# And Math.Abs(UG1 / Math.PI * 180.0# - UG / Math.PI * 180.0#) < 180.0# Or UG1 / Math.PI * 180.0# > 270.0# And UG / Math.PI * 180.0# >= 90.0# And UG / Math.PI * 180.0# < 180.0# And Math.Abs(UG1 / Math.PI * 180.0# - UG / Math.PI * 180.0#) < 180.0# Or UG1 / Math.PI * 180.0# > 180.0# And UG / Math.PI * 180.0# < 90.0# And Math.Abs(UG1 / Math.PI * 180.0# - UG / Math.PI * 180.0#) < 180.0# Or UG1 / Math.PI * 180.0# < 180.0# And UG / Math.PI * 180.0# > 270.0# And
                                     Math.Abs(UG1 / Math.PI * 180.0# - UG / Math.PI * 180.0#) < 180.0# Then
-                                        If Math.Abs(UG - UG1) / Math.PI * 180.0# > CDbl(DataGridView1.Item(0, r - 1).Tag) Then
+                                        If DataGridView1.Item(0, r - 1).Tag <> "" AndAlso Math.Abs(UG - UG1) / Math.PI * 180.0# > CDbl(DataGridView1.Item(0, r - 1).Tag) Then
                                             ugolPrevyshen = 1
                                         End If
 
 
                                     End If
                                     If UG1 / Math.PI * 180.0# > 180.0# And UG / Math.PI * 180.0# < 90.0# And Math.Abs(UG1 / Math.PI * 180.0# - UG / Math.PI * 180.0#) > 180.0# Or UG1 / Math.PI * 180.0# > 270.0# And UG / Math.PI * 180.0# >= 90.0# And UG / Math.PI * 180.0# < 180.0# And Math.Abs(UG1 / Math.PI * 180.0# - UG / Math.PI * 180.0#) > 180.0# Then
-                                        If Math.Abs(6.283185307179586 + UG - UG1) / Math.PI * 180.0# > CDbl(DataGridView1.Item(0, r - 1).Tag) Then
+                                        If DataGridView1.Item(0, r - 1).Tag <> "" AndAlso Math.Abs(6.283185307179586 + UG - UG1) / Math.PI * 180.0# > CDbl(DataGridView1.Item(0, r - 1).Tag) Then
                                             ugolPrevyshen = 1
                                         End If
 
 
                                     End If
                                     If UG1 / Math.PI * 180.0# < 180.0# And UG / Math.PI * 180.0# > 270.0# And Math.Abs(UG1 / Math.PI * 180.0# - UG / Math.PI * 180.0#) > 180.0# Or UG1 / Math.PI * 180.0# <= 90.0# And UG / Math.PI * 180.0# <= 270.0# And UG / Math.PI * 180.0# > 180.0# And Math.Abs(UG1 / Math.PI * 180.0# - UG / Math.PI * 180.0#) > 180.0# Then
-                                        If Math.Abs(6.283185307179586 - UG + UG1) / Math.PI * 180.0# > CDbl(DataGridView1.Item(0, r - 1).Tag) Then
+                                        If DataGridView1.Item(0, r - 1).Tag <> "" AndAlso Math.Abs(6.283185307179586 - UG + UG1) / Math.PI * 180.0# > CDbl(DataGridView1.Item(0, r - 1).Tag) Then
                                             ugolPrevyshen = 1
                                         End If
 
@@ -456,6 +457,10 @@ Partial Class Чужая_трасса
                             End If
                             UG1 = UG
                         End If
+                    Catch ex As InvalidCastException
+                        ' A turn limit of the project that is empty or not a number.
+                        MsgBox("Установите корректные углы поворота опор в проекте!!!", vbCritical + vbSystemModal, "Ошибка")
+                        Exit Sub
                     Catch ex As Exception
 
                     End Try

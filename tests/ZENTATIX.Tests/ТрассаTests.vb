@@ -79,6 +79,45 @@ Public Class ТрассаTests
         Next
     End Sub
 
+    ' A brand with no turn limit in the project skips only its own check: the next point is typed by its own turn (16°,
+    ' within the 30° of ОП), not by the 53° from the span before the brand (ОУП).
+    <Fact>
+    Public Sub ЧужаяТрассаМаркаБезУгла()
+        Dim f = Form1()
+        f.MassivOpor(0, 5) = "30" : f.MassivOpor(1, 0) = "ОУП10-1" : f.MassivOpor(5, 0) = "УП10-1" : f.MassivOpor(5, 5) = ""
+        Dim t = ZENTATIX.My.MyProject.Forms.Чужая_трасса, g = t.DataGridView1
+        g.Rows.Clear()
+        t.Show()
+        Dim pts = {"0;0", "30;0", "70;30", "100;70"}
+        For i = 0 To 3
+            g.Rows.Add(CStr(i + 1), If(i = 1, "УП10-1", ""), "")
+            g.CurrentCell = g(3, i) : g.BeginEdit(True) : g.EditingControl.Text = pts(i) : g.EndEdit()
+        Next
+        Ответить("Yes", "OK")
+        t.ToolStripButton9.PerformClick()
+        t.Hide()
+        Dim p = CType(CreateObject("AutoCAD.Application").ActiveDocument.ModelSpace, IEnumerable).Cast(Of Object).Where(Function(o) o.EffectiveName = "Блок_Опора_Нилед")
+        Assert.Equal({"1\PП10-1", "2\PУП10-1", "3\PП10-1", "4\PП10-1"}, p.Select(Function(o) CStr(o.GetAttributes()(1).TextString)))
+    End Sub
+
+    ' An empty turn limit of the project's intermediate pole stops with a message before any pole is drawn.
+    <Fact>
+    Public Sub ЧужаяТрассаПустойУголПроекта()
+        Dim f = Form1()
+        f.MassivOpor(0, 5) = ""
+        Dim t = ZENTATIX.My.MyProject.Forms.Чужая_трасса, g = t.DataGridView1
+        g.Rows.Clear()
+        t.Show()
+        For i = 0 To 2
+            g.Rows.Add(CStr(i + 1), "", "")
+            g.CurrentCell = g(3, i) : g.BeginEdit(True) : g.EditingControl.Text = (i * 30) & ";" & (i * i * 40) : g.EndEdit()
+        Next
+        Ответить("Yes", "OK")
+        t.ToolStripButton9.PerformClick()
+        t.Hide()
+        Assert.Empty(CType(CreateObject("AutoCAD.Application").ActiveDocument.ModelSpace, IEnumerable).Cast(Of Object).Where(Function(o) o.EffectiveName = "Блок_Опора_Нилед"))
+    End Sub
+
     ' An empty point table stops before the CAD is touched.
     <Fact>
     Public Sub ЧужаяТрассаПустаяТаблица()
