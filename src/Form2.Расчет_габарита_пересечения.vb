@@ -34,9 +34,11 @@ Partial Public Class Form2
                 ' before the loop.
                 TextBox54.Text = "0"
                 TextBox154.Text = "0"
-                ' Each row is one line with its own geometry. An empty cell (Nothing) converts to
-                ' 0. A non-numeric cell throws and ends the loop for all remaining rows.
+                ' Each row is one line with its own geometry. A row not computed yet (column 1
+                ' empty) is passed over; another empty cell (Nothing) converts to 0. A non-numeric
+                ' cell throws and ends the loop for all remaining rows.
                 For i = 0 To DataGridView17.Rows.Count - 1
+                    If CStr(DataGridView17.Item(1, i).Value) = "" Then Continue For
                     Dim b1 As Double = DataGridView17.Item(1, i).Value  'db
                     Dim b2 As Double = DataGridView17.Item(2, i).Value
                     dTddH = Math.Abs(bx + b1 - by - b2)   ' - абс значение разности общей ширины свободной от шахтной крепи со свободной от породы со стороны коробки. Для штрека это dTdd
@@ -195,6 +197,10 @@ Partial Public Class Form2
                                     End If
                                 Next
                             Catch ex As Exception
+                                ' TextBox48 or TextBox52 is not a number yet (for example "-" or
+                                ' "," typed first): there is no clearance, so TextBox54 and
+                                ' TextBox154 keep the "0" set above instead of the start value 1000.
+                                Exit Sub
                             End Try
                             If TextBox54.Text = "0" Then
                                 TextBox54.Text = Format(Sechenia_soedineni, "0.00")
@@ -225,6 +231,7 @@ Partial Public Class Form2
                                     End If
                                 Next
                             Catch ex As Exception
+                                Exit Sub
                             End Try
                             If TextBox54.Text = "0" Then
                                 TextBox54.Text = Format(Sechenia_soedineni, "0.00")
@@ -266,8 +273,9 @@ Partial Public Class Form2
                 TextBox49.Text = "0"
                 TextBox149.Text = "0"
                 For i = 0 To DataGridView17.Rows.Count - 1
-                    ' A DataGridView17 row with no linked wire rows adds nothing. If no row links
-                    ' at all, TextBox49 stays "0".
+                    ' A DataGridView17 row with no linked wire rows, or not computed yet (column 1
+                    ' empty), adds nothing. If no row links at all, TextBox49 stays "0".
+                    If CStr(DataGridView17.Item(1, i).Value) = "" Then Continue For
                     For j As Integer = 0 To DataGridView50.Rows.Count - 1
                         ' Links to DataGridView17 by its 1-based row number. A cell holding a
                         ' string is compared as text, so "01" does not match row 1.

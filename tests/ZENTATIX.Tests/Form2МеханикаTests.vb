@@ -249,4 +249,28 @@ Public Class Form2МеханикаTests
         Assert.Equal(was, {f.TextBox54.Text, f.TextBox154.Text, f.TextBox49.Text, f.TextBox149.Text})
     End Sub
 
+    ' J16: a band width (TextBox52) that is not a number yet ("-" typed first) gives no clearance ("0"), not the
+    ' scan's start value 1000 as a clearance that passes the norm.
+    <Fact>
+    Public Sub TypedBandWidthNotYetANumberGivesNoClearance()
+        Dim seen As New List(Of String), f = Участок(seen)
+        Рассчитать(f, seen, "-5").Stop()
+        f.TextBox52.Text = "-"
+        Assert.Equal({"0", "0"}, {f.TextBox54.Text, f.TextBox154.Text})
+    End Sub
+
+    ' J16: a wire not computed yet (its row of DataGridView17 blank) before the computed one is passed over:
+    ' the computed wire's clearances stand when the crossing heights are edited again.
+    <Fact>
+    Public Sub UncomputedWireRowIsPassedOver()
+        Dim seen As New List(Of String), f = Участок(seen)
+        f.ComboBox32.SelectedIndex = 0 : f.TextBox55.Text = "1" : f.TextBox56.Text = "2"
+        Рассчитать(f, seen, "-5").Stop()
+        Dim was = {f.TextBox54.Text, f.TextBox154.Text, f.TextBox49.Text, f.TextBox149.Text}, g = f.DataGridView17
+        g.Rows.Insert(0, Enumerable.Repeat("", g.ColumnCount).ToArray())
+        f.DataGridView50(3, 0).Value = "2" : f.DataGridView50.Rows.Add("2", "0", "300", "1")
+        f.TextBox47.Text = "1,0" : f.TextBox55.Text = "1,0"
+        Assert.Equal(was, {f.TextBox54.Text, f.TextBox154.Text, f.TextBox49.Text, f.TextBox149.Text})
+    End Sub
+
 End Class
