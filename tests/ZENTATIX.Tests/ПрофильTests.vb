@@ -22,20 +22,27 @@ Public Class ПрофильTests
         Return t
     End Function
 
+    ' ПрофильГНБ_корректировка run on the drawing: vertical and horizontal scales, the shift and, where given, the well
+    ' diameter box ticked with that diameter; each message answered Yes, then the form closed.
+    Private Shared Sub Скорректировать(d As Object, vertical As String, horizontal As String, shift As String, Optional diameter As String = Nothing)
+        Dim f = ZENTATIX.My.MyProject.Forms.ПрофильГНБ_корректировка
+        f.Activdoc0 = d
+        f.ComboBox1.Text = vertical : f.ComboBox2.Text = horizontal : f.TextBox5.Text = shift : f.TextBox6.Text = "Ш1"
+        f.CheckBox1.Checked = diameter IsNot Nothing : f.TextBox1.Text = diameter
+        f.Show()
+        Dim t = AnswerYes()
+        f.Button9.PerformClick()
+        t.Stop()
+        If Not f.IsDisposed Then f.Close()
+    End Sub
+
     ' A ground line of three points in a 1:100 / 1:100 profile: the horizontal scale set to 1:200
     ' halves its X and the drawing keeps the new scale.
     <Fact>
     Public Sub CorrectingTheScaleRedrawsTheProfile()
         Dim d = Dwg("CUSTOM|Масштаб вертикальный|100", "CUSTOM|Масштаб горизонтальный|100", "CUSTOM|Шифр проекта|Ш1", "CUSTOM|Точка отсчета|100.00",
                     "ENT|M|AcDbLine|StartPoint=[10,20,0]|EndPoint=[20,30,0]", "ENT|M|AcDbLine|StartPoint=[20,30,0]|EndPoint=[40,25,0]")
-        Dim f = ZENTATIX.My.MyProject.Forms.ПрофильГНБ_корректировка
-        f.Activdoc0 = d
-        f.ComboBox1.Text = "1:100" : f.ComboBox2.Text = "1:200" : f.TextBox5.Text = "0" : f.TextBox6.Text = "Ш1"
-        f.Show()
-        Dim t = AnswerYes()
-        f.Button9.PerformClick()
-        t.Stop()
-        f.Close()
+        Скорректировать(d, "1:100", "1:200", "0")
         Assert.Equal(New Double() {5, 20, 0}, d.ModelSpace.Item(0).StartPoint)
         Assert.Equal(New Double() {20, 25, 0}, d.ModelSpace.Item(1).EndPoint)
         Dim v As Object = Nothing
@@ -51,14 +58,7 @@ Public Class ПрофильTests
                     "ENT|M|AcDbLine|StartPoint=[10,20,0]|EndPoint=[20,30,0]", "ENT|M|AcDbBlockReference|Name=Скважина ГНБ|EffectiveName=Скважина ГНБ|InsertionPoint=[40,20,0]"}.Concat(
                     Enumerable.Range(0, 22).Select(Function(i) "DYN|p" & i & "|#" & If(i = 2, 10, 0))).Concat(
                     {"ENT|M|AcDbBlockReference|Name=Машина ГНБ|EffectiveName=Машина ГНБ|InsertionPoint=[15,20,0]"}).Concat(Enumerable.Range(0, 36).Select(Function(i) "DYN|m" & i & "|#0")).Concat({"ENT|M|AcDbEllipse|Center=[30,10,0]|MajorAxis=[0,1,0]|RadiusRatio=#1"}).ToArray())
-        Dim f = ZENTATIX.My.MyProject.Forms.ПрофильГНБ_корректировка
-        f.Activdoc0 = d
-        f.ComboBox1.Text = "1:200" : f.ComboBox2.Text = "1:100" : f.TextBox5.Text = "0" : f.TextBox6.Text = "Ш1"
-        f.Show()
-        Dim t = AnswerYes()
-        f.Button9.PerformClick()
-        t.Stop()
-        f.Close()
+        Скорректировать(d, "1:200", "1:100", "0")
         Assert.Equal(New Double() {10, 10, 0}, d.ModelSpace.Item(0).StartPoint)
         Assert.Equal(New Double() {40, 10, 0}, d.ModelSpace.Item(1).InsertionPoint)
         Assert.Equal(New Double() {15, 10, 0}, d.ModelSpace.Item(2).InsertionPoint)
@@ -76,15 +76,7 @@ Public Class ПрофильTests
         For Each c As String() In {New String() {"-50", Nothing}, New String() {"abc", Nothing}, New String() {"0", ""}}
             Dim d = Dwg("CUSTOM|Масштаб вертикальный|100", "CUSTOM|Масштаб горизонтальный|100", "CUSTOM|Шифр проекта|Ш1", "CUSTOM|Точка отсчета|100.00",
                         "ENT|M|AcDbLine|StartPoint=[10,20,0]|EndPoint=[20,30,0]", "ENT|M|AcDbEllipse|Center=[30,10,0]|MajorAxis=[0,1,0]|RadiusRatio=#1")
-            Dim f = ZENTATIX.My.MyProject.Forms.ПрофильГНБ_корректировка
-            f.Activdoc0 = d
-            f.ComboBox1.Text = "1:100" : f.ComboBox2.Text = "1:200" : f.TextBox5.Text = c(0) : f.TextBox6.Text = "Ш1"
-            f.CheckBox1.Checked = c(1) IsNot Nothing : f.TextBox1.Text = c(1)
-            f.Show()
-            Dim t = AnswerYes()
-            f.Button9.PerformClick()
-            t.Stop()
-            If Not f.IsDisposed Then f.Close()
+            Скорректировать(d, "1:100", "1:200", c(0), c(1))
             Assert.Equal(New Double() {10, 20, 0}, d.ModelSpace.Item(0).StartPoint)
             Assert.Equal(2, d.ModelSpace.Count)
             Assert.Equal(New Double() {30, 10, 0}, d.ModelSpace.Item(1).Center)
